@@ -1,0 +1,34 @@
+Partial Public Class cPlMM_NY_NYS202 : Inherits cPrBase
+
+    Private mb_DoPrint As Boolean
+    Private mb_DoDisplay As Boolean
+
+    ''' <summary>
+    ''' Print default choice, Preview display
+    ''' </summary>
+    Public Sub New(ByVal au_PrArgs As PrArgsType)
+        PrArgs = au_PrArgs
+        Initialize()
+
+        ' Print both prints and shows; Preview only shows; any other output type leaves both flags
+        ' False.
+        Select Case PrArgs.OutputType
+        Case PrOutputType.Print
+            mb_DoPrint = True
+            mb_DoDisplay = True
+        Case PrOutputType.Preview
+            mb_DoPrint = False
+            mb_DoDisplay = True
+        End Select
+    End Sub
+
+    Public Sub Print()
+        ' Page 1 has its own layout; later pages are drawn without a page node.
+        If PrArgs.Page = 1 Then
+            Print_Page1()
+        Else
+            Print_PageX()
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,9 @@
+Public Class cPlTS_CoTaxList : Inherits cPrBase
+
+    Public Sub New(ByVal au_PrArgs As PrArgsType)
+        ' The arguments are stored before Initialize runs, so they are in place for it.
+        PrArgs = au_PrArgs
+        Initialize()
+    End Sub
+
+End Class

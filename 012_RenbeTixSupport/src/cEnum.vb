@@ -1,0 +1,2291 @@
+Option Explicit On
+Option Infer Off
+Option Strict On
+
+#Region " Notes "
+'=================================================================================================================================
+' Class ....... cEnum
+' Date ........ 6/20/09
+' Notes ....... This class is a central storage location for all Class/Module Level Enums.
+'               All Public/Global Enums are contained in this class.
+'=================================================================================================================================
+#End Region
+
+''' <summary>
+''' Every enum here is stored by number in company databases, so a member's number must not change
+''' once it is in use; appending new members is the only change that leaves stored data readable.
+''' Under Option Strict On, a stored Integer comes back only through an explicit conversion such as
+''' CType. That conversion accepts any number, even one no member names, and Enum.IsDefined tells
+''' the two cases apart.
+''' </summary>
+Public Class cEnum
+
+#Region " Data "
+
+#Region " General Enums "
+
+    ''' <summary>
+    ''' Undetermined is 0, so an unset edition reads as Undetermined; 6 to 8 are unused and Lite is
+    ''' 9.
+    ''' </summary>
+    Public Enum ProgramEdition
+        Undetermined = 0
+        Standard = 1
+        Professional = 2
+        Enterprise = 3
+        Platinum = 4
+        Accounting = 5
+        Lite = 9
+    End Enum
+
+    ''' <remarks>Do Not Change Order Of These Enums</remarks>
+    Public Enum Status
+        ''' <summary>
+        ''' Values run 0 to 17 with no gaps, and a new status goes at the end as 18. None is 0, so
+        ''' an unset Status reads as None.
+        ''' </summary>
+        None = 0
+        Active = 1
+        Inactive = 2
+        Archive = 3
+        Modified = 4
+        Deleted = 5
+        IsNew = 6
+        Voided = 7
+        VoidAndModify = 8
+        VoidOnly = 9
+        Open = 10
+        Processed = 11
+        Cleared = 12
+        Bad = 13
+        IsInEdit = 14
+        Unconverted_Active = 15
+        Unconverted_Archive = 16
+        Blank = 17
+    End Enum
+
+    Public Enum RecordType
+        ''' <summary>
+        ''' Permanent and Normal take implicit values 2 and 3; a member inserted above them changes
+        ''' both.
+        ''' </summary>
+        PermanentHidden = 1
+        Permanent
+        Normal
+    End Enum
+
+    Public Enum AddSuffix
+        Void = 1
+        a = 2
+        b = 3
+        c = 4
+        one = 5
+        two = 6
+        three = 7
+    End Enum
+
+    Public Enum Breakout
+        Employee = 1
+        Recipient = 2
+        Department = 3
+        JobCode = 4
+        JobClass = 5
+        JobCategory = 6
+    End Enum
+
+    Public Enum BreakoutFamily
+        Report = 1
+        Export = 2
+    End Enum
+
+    Public Enum CheckNum As Short
+        ''' <summary>
+        ''' Both values are negative, so neither can be mistaken for a check number of zero or more;
+        ''' a Short holds up to 32,767.
+        ''' </summary>
+        None = -1
+        EFTPS = -2
+    End Enum
+
+    Public Enum CkActOptions As Short
+        PrintCheckNumber = 1
+        IncrementInReverse = 2
+        PrintCompanyNameAndAddress = 3
+        PrintZeroChecks = 4
+        PrintNegativeChecks = 5
+        PrintSignature = 6
+        PrintBankNameAndAddress = 7
+        PrintCompanyAddressOnStub = 8
+        IncrementOnTest = 9
+    End Enum
+
+    Public Enum CkBlock As Short
+        Check = 1
+        Stub = 2
+        Message = 4
+        ZStub = 6
+        ZCheck = 7
+        ZAddress = 8
+        Data = 9
+        CheckHandwritten = 10
+        StubHandwritten = 11
+    End Enum
+
+    Public Enum CkElement
+        ''' <summary>
+        ''' Members are numbered in ranges by prefix: CHECK_ 1 to 13, CHECKMICR_ 100 to 155, STUB_
+        ''' 200 to 213, STUBMICR_ 220 to 253, ZFOLD_ 300s, MSG_ 400 and SETUP_ from 1000. A new
+        ''' element goes in the free numbers of its own prefix's range.
+        ''' </summary>
+        CHECK_CheckNumber = 1
+        CHECK_AmountInWords = 2
+        CHECK_AmountWithDollarSign_Leading = 3
+        CHECK_AmountWithoutDollarSign = 4
+        CHECK_DateOfCheck = 5
+        CHECK_Payee = 6
+        CHECK_PayeeNameAndAddress = 7
+        CHECK_CompanyNameAndAddress = 8
+        CHECK_Memo = 9
+        CHECK_SignatureBlock = 10
+        CHECK_CheckNumberWithLabel = 11
+        CHECK_AmountInWords_UpperCase = 12
+        CHECK_AmountWithDollarSign_Trailing = 13
+        CHECKMICR_BankNameAndAddress = 100
+        CHECKMICR_Dollars = 101
+        CHECKMICR_PayTo2Lines = 102
+        CHECKMICR_PayTo4Lines = 103
+        CHECKMICR_Memo = 104
+        CHECKMICR_Date = 105
+        CHECKMICR_Amount = 106
+        CHECKMICR_CheckNumber = 107
+        CHECKMICR_SignatureLine = 108
+        CHECKMICR_Line_PayTo = 150
+        CHECKMICR_Line_AmountNumber = 151
+        CHECKMICR_Line_AmountScript = 152
+        CHECKMICR_DollarSign = 153
+        CHECKMICR_Line_Date = 154
+        CHECKMICR_Line_Memo = 155
+        STUB_CheckNumber = 200
+        STUB_Payee = 201
+        STUB_SSAN = 202
+        STUB_EmNumber = 203
+        STUB_Date = 204
+        STUB_IncList = 205
+        STUB_DedList = 206
+        STUB_FedStatus = 207
+        STUB_FedExemptions = 208
+        STUB_StateStatus = 209
+        STUB_StateExemptionsA = 210
+        STUB_StateExemptionsB = 211
+        STUB_Department = 212
+        STUB_SSAN_LastFour = 213
+        STUBMICR_CompanyName = 220
+        STUBMICR_CompanyNameAndAddress = 221
+        STUBMICR_CompanyFEIN = 222
+        STUBMICR_Date = 250
+        STUBMICR_To = 251
+        STUBMICR_Amount = 252
+        STUBMICR_Memo = 253
+        ZFOLD_CompanyNameAndAddress = 300
+        ZFOLD_PayeeNameAndAddress = 301
+        MSG_StandardMessage = 400
+        SETUP_Payee = 1000
+        SETUP_PayeeNameAndAddress = 1001
+        SETUP_EmNumber = 1002
+        SETUP_SSAN = 1003
+        SETUP_DateOfBirth = 1004
+        SETUP_Sex = 1005
+        SETUP_Race = 1006
+        SETUP_HomePhone = 1010
+        SETUP_SpouseName = 1011
+        SETUP_EmergencyPhone = 1012
+        SETUP_ContactName = 1013
+        SETUP_MobilePhone = 1014
+        SETUP_EMailAddress = 1015
+        SETUP_Custom0 = 1020
+        SETUP_Custom1 = 1021
+        SETUP_Custom2 = 1022
+        SETUP_Custom3 = 1023
+        SETUP_Custom4 = 1024
+        SETUP_Custom5 = 1025
+        SETUP_Custom6 = 1026
+        SETUP_Custom7 = 1027
+        SETUP_Dp = 1030
+        SETUP_J1 = 1031
+        SETUP_J2 = 1032
+        SETUP_J3 = 1033
+        SETUP_JobTitle = 1040
+        SETUP_Badge = 1041
+        SETUP_DateHired = 1042
+        SETUP_DateRehired = 1043
+        SETUP_DateEval = 1044
+        SETUP_DateRaise = 1045
+        SETUP_Frequency = 1050
+        SETUP_CkMemo = 1051
+        SETUP_RetireAccount = 1060
+        SETUP_RetireDateEligible = 1061
+        SETUP_RetireDateEnrolled = 1062
+        SETUP_FedStatus = 1070
+        SETUP_FedExemptions = 1071
+        SETUP_StateStatus = 1072
+        SETUP_StateExemptionsA = 1073
+        SETUP_StateExemptionsB = 1074
+    End Enum
+
+    Public Enum CkFamily
+        Payroll = 1
+        Form1099 = 2
+        Deposit = 3
+        Payment = 4
+        MICRAlignment = 5
+        Test = 6
+        Blank = 7
+    End Enum
+
+    Public Enum CkStyleAnchor
+        ''' <summary>
+        ''' Custom is 0, so a style left unset reads as Custom.
+        ''' </summary>
+        Custom = 0
+        No876 = 1
+        No876_1Stub = 2
+        No877 = 3
+        No877_1Stub = 4
+        No878_MICR = 5
+        No879_MICR = 6
+        No880_ZFold = 7
+        PDS_MICR = 8
+        PDS_Standard = 9
+        StubOnly = 10
+    End Enum
+
+    Public Enum CmpAnchor
+        ''' <summary>
+        ''' Numbers here do not line up with Form1099Box (Rent is 5, MISC_Rents is 1), so map
+        ''' between them by name.
+        ''' </summary>
+        RegularWages = 1
+        OvertimeWages = 2
+        DoubletimeWages = 3
+        PieceWork = 4
+        Rent = 5
+        Royalty = 6
+        OtherIncome = 7
+        Medical = 8
+        InLieuOfInterest = 9
+        CropInsurance = 10
+        Fishing = 11
+        NonEmployee = 12
+        Parachute = 13
+        Attorney = 14
+        OrdinaryDividend = 20
+        Qualified5YearGain = 21
+        Section1202Gain = 22
+        Section1250Gain = 23
+        Percent28Gain = 24
+        CashLiquidation = 25
+        NonDividendDistribution = 26
+        NonCashDistributions = 27
+        InterestIncome = 40
+        USSavingsBonds = 41
+        BondInterest = 42
+        Distribution = 50
+        CapitalGain = 51
+        UnrealizedAppreciation = 52
+        UserDefined = 1000
+    End Enum
+
+    Public Enum CmpCalculation
+        Hourly = 1
+        Piece = 2
+        Variable = 3
+        Fixed = 4
+        PercentOfSales = 5
+    End Enum
+
+    Public Enum CoOpt
+        ''' <summary>
+        ''' Message formats take 1 to 5, and the level and invoice-number choices sit apart at 100
+        ''' to 102.
+        ''' </summary>
+        Msg = 1
+        MsgDate = 2
+        MsgNum = 3
+        MsgNumDate = 4
+        NumDate = 5
+        UseGlobal = 100
+        UseCompany = 101
+        NoInvNum = 102
+    End Enum
+
+    Public Enum CoType
+        Regular = 0
+        Agricultural = 1
+        Household = 2
+        Annual = 3
+    End Enum
+
+    Public Enum DDCalculation
+        Amount = 0
+        Percent = 1
+    End Enum
+
+    Public Enum DDCoOption
+        One = 1
+        Many = 2
+    End Enum
+
+    Public Enum DDCompanyIdOption As Byte
+        EIN = 1
+        DUNS = 2
+        Assigned = 3
+    End Enum
+
+    Public Enum DDDiscretionaryField As Byte
+        Intercept = 1
+        ExtendedName = 2
+    End Enum
+
+    Public Enum DDEntryClassType
+        PPD = 1
+        CCD = 2
+    End Enum
+
+    Public Enum DDFileBalanceOption As Byte
+        Balanced = 1
+        CompanyZero = 2
+        OmitCompany = 3
+    End Enum
+
+    Public Enum DDOriginatorOption As Byte
+        ACH = 1
+        FEIN_LeftSpace = 2
+        FEIN_Right1 = 3
+        FEIN_RightSpace = 4
+        FEIN_Right9 = 5
+        FEIN_Right2 = 6
+    End Enum
+
+    Public Enum DDTransactionCode
+        ''' <summary>
+        ''' These numbers are the NACHA transaction codes written into ACH entry detail records, so
+        ''' they follow that standard, not the numbering of the other enums. Each prenote code is
+        ''' its live code plus one (22 to 23, 27 to 28). Deposits (credits) end in 2 and payments
+        ''' (debits) end in 7.
+        ''' </summary>
+        CheckingDeposit = 22
+        CheckingDepositPrenote = 23
+        SavingsDeposit = 32
+        SavingsDepositPrenote = 33
+        GeneralLedgerDeposit = 42
+        GeneralLedgerDepositPrenote = 43
+        LoanAccountDeposit = 52
+        LoanAccountDepositPrenote = 53
+        CheckingPayment = 27
+        CheckingPaymentPrenote = 28
+        SavingsPayment = 37
+        SavingsPaymentPrenote = 38
+        GeneralLedgerPayment = 47
+        GeneralLedgerPaymentPrenote = 48
+    End Enum
+
+    Public Enum DataSource
+        Unknown = 0
+        Shiva = 1
+        Nemesis = 2
+    End Enum
+
+    Public Enum DebitOrCredit
+        Neither = 0
+        Credit = 1
+        Debit = 2
+        Both = 3
+    End Enum
+
+    Public Enum DedAnchor
+        ''' <summary>
+        ''' Built-in anchors stay below UserDefined at 1000, and the state anchors sit in blocks of
+        ''' ten per state. The lines are not in numeric order (WY_ESF at 580 comes after the 590s),
+        ''' so choose a new value from the numbers, not from its position.
+        ''' </summary>
+        Fed = 1
+        FedAdd = 2
+        FedFixed = 3
+        FICA_C = 4
+        FICA_E = 5
+        Medicare_C = 6
+        Medicare_E = 7
+        FUTA = 8
+        EIC_Single = 9
+        EIC_Married = 10
+        EIC_Dual = 11
+        State = 90
+        StateAdd = 91
+        StateFixed = 92
+        StateUI = 93
+        AK_UI_E = 100
+        AL_ESA = 110
+        AZ_JTT = 130
+        CA_SDI = 140
+        CA_ETT = 141
+        DC_AA = 170
+        GA_AA = 200
+        HI_ETA = 210
+        HI_HLTH = 211
+        HI_SDI = 212
+        IA_Reserve = 220
+        IA_Surcharge = 221
+        ID_AR = 230
+        ID_WFD = 231
+        IN_County = 250
+        KY_SCUF = 270
+        MA_HLTH = 290
+        MA_WTF = 291
+        ME_CSSF = 310
+        MN_WEF = 330
+        MO_UAF = 340
+        MS_TC = 350
+        MT_AF = 360
+        NE_SUIT = 390
+        NV_CEP = 400
+        NH_AC = 410
+        NJ_UI_E = 420
+        NJ_SDI_C = 421
+        NJ_SDI_E = 422
+        NJ_WFD_C = 423
+        NJ_WFD_E = 424
+        NJ_HCS_C = 425
+        NJ_HCS_E = 426
+        NJ_FLI_E = 427
+        NM_STF = 430
+        NY_RSF = 440
+        NY_SDI = 441
+        NY_SDI_M = 442
+        NY_SDI_F = 443
+        NY_NYC_Res = 445
+        NY_YNK_Res = 446
+        NY_YNK_Non = 447
+        OR_WBF_C = 470
+        OR_WBF_E = 471
+        OR_TriMet = 472
+        OR_Lane = 473
+        OR_Offset = 474
+        OR_Multnomah = 475
+        PA_UI_E = 480
+        PR_SDI_C = 490
+        PR_SDI_E = 491
+        PR_SA = 492
+        RI_JDF = 500
+        RI_REA = 501
+        RI_TDI = 502
+        SC_CA = 510
+        SD_IF = 520
+        TN_JSF = 530
+        TX_ETA = 540
+        TX_UIO = 541
+        WA_IIF_C = 590
+        WA_IIF_E = 591
+        WA_EAF = 593
+        WY_ESF = 580
+        Plan401A = 900
+        Plan401k_E = 901
+        Plan401k_C = 902
+        Plan403B = 903
+        Plan457B = 904
+        SIMPLE_IRA_E = 905
+        SIMPLE_IRA_C = 906
+        SARSEP_E = 907
+        SARSEP_C = 908
+        SIMPLE_401k_E = 909
+        SIMPLE_401k_C = 910
+        Cafe = 920
+        CafeAlt = 921
+        FlexSpendingAcct = 922
+        Garnishment = 923
+        AdvancedWages = 924
+        AdvancedTips = 925
+        HealthSavings_E = 926
+        HealthSavings_C = 927
+        SavingsBond = 940
+        UnionDues = 941
+        Charity = 942
+        UserDefined = 1000
+    End Enum
+
+    Public Enum DedCalculation
+        Federal = 1
+        State = 2
+        Percent = 3
+        CoPercent = 4
+        Variable = 5
+        Fixed = 6
+        MatchTips = 7
+        Hourly = 8
+        CoHourly = 9
+        EIC_Single = 10
+        EIC_Married = 11
+        EIC_Dual = 12
+        Annual = 13
+        Piece = 14
+        AgPercent = 15
+        PercentDeduction = 16
+        PercentAfterTax = 17
+        NoCalc = 18
+        IN_County = 100
+        OH_School = 101
+        NY_NewYorkResident = 102
+        NY_YonkersResident = 103
+        NY_YonkersNonResident = 104
+        OR_Multnomah = 105
+        Hourly_Dp = 200
+        Hourly_J1 = 201
+        Hourly_J2 = 202
+        Hourly_J3 = 203
+        Percent_Dp = 210
+        Percent_J1 = 211
+        Percent_J2 = 212
+        Percent_J3 = 213
+    End Enum
+
+    Public Enum DedModCodeC
+        ''' <summary>
+        ''' Each member is a single bit (32 is not assigned), so values can be combined with Or and
+        ''' tested with And. The enum has no Flags attribute, so ToString on a combination such as
+        ''' ModifyDpo Or ModifyCalculation returns "20", not the names.
+        ''' </summary>
+        Unrestricted = 1
+        NoModification = 2
+        ModifyDpo = 4
+        ModifyW2Other = 8
+        ModifyCalculation = 16
+        ModifyCoRate = 64
+    End Enum
+
+    Public Enum DedModCodeE
+        ''' <summary>
+        ''' These are single bits like DedModCodeC, but ModifyCoRate is 8 here and 64 there, so the
+        ''' two enums cannot be mapped onto each other by number.
+        ''' </summary>
+        Unrestricted = 1
+        NoModification = 2
+        ModifyRate = 4
+        ModifyCoRate = 8
+    End Enum
+
+    Public Enum DedPatternType
+        ''' <summary>
+        ''' Each pattern after None is one bit, doubling from 1 up to StateNJAux at 131072; the next
+        ''' free bit is 262144, well inside Integer. None is 0, not a bit, so And-ing any value with
+        ''' None always gives 0.
+        ''' </summary>
+        None = 0
+        Federal = 1
+        FedOtherC = 2
+        FedOtherE = 4
+        FedAux = 8
+        State = 16
+        StateTaxExemptC = 32
+        StateTaxExemptE = 64
+        StateTaxNotExemptC = 128
+        StateTaxNotExemptE = 256
+        StateAux = 512
+        LocalTax = 1024
+        ForeignTax = 2048
+        DeductionE = 4096
+        DeductionC = 8192
+        StateNoCafe = 16384
+        StateNoRetire = 32768
+        StateNJ = 65536
+        StateNJAux = 131072
+    End Enum
+
+    Public Enum DedPayer
+        None = 0
+        Employee = 1
+        Company = 2
+    End Enum
+
+    Public Enum DedPriority
+        Always = 1
+        ByState = 2
+        Never = 3
+    End Enum
+
+    Public Enum DedSwitches
+        Round = 1
+        Withhold = 2
+    End Enum
+
+    Public Enum DpoAnchor
+        None = 0
+        Form941 = 1
+        FUTA = 2
+        State = 3
+        StateWH = 4
+        StateUI = 5
+        Form1099_Form945 = 10
+        Form1099_State = 11
+        Form1099_Foreign = 12
+        IN_County = 100
+        MA_HLTH = 101
+        PR_SDI = 102
+        WA_IIF = 103
+        OR_Multnomah = 104
+        UserDefined = 1000
+    End Enum
+
+    Public Enum DpoLineAnchor
+        ''' <summary>
+        ''' From NH_AC on, several names shared with DedAnchor carry different numbers: NH_AC is 400
+        ''' here and 410 there, and RI_TDI is 500 here and 502 there. Map between the two enums by
+        ''' name.
+        ''' </summary>
+        None = 0
+        Form941_FedIncomeTax = 1
+        Form941_SocialSecurity = 2
+        Form941_Medicare = 3
+        Form941_CreditOverpayment = 4
+        Form941_CreditCOBRA = 5
+        Form1099_Form945 = 10
+        Form1099_State = 11
+        Form1099_Foreign = 12
+        FUTA = 20
+        FUTA_CreditOverpayment = 21
+        StateWH = 50
+        StateWH_Credit = 51
+        StateWH_Interest = 52
+        StateWH_Penalty = 53
+        StateWH_AmountDue = 54
+        StateUI = 60
+        StateUI_Credit = 61
+        StateUI_Interest = 62
+        StateUI_Penalty = 63
+        StateUI_AmountDue = 64
+        AL_ESA = 110
+        AZ_JTT = 130
+        CA_SDI = 140
+        CA_ETT = 141
+        DC_AA = 170
+        GA_AA = 200
+        HI_ETA = 210
+        HI_HLTH = 211
+        HI_SDI = 212
+        IA_Reserve = 220
+        IA_Surcharge = 221
+        ID_AR = 230
+        ID_WFD = 231
+        IN_County = 250
+        KY_SCUF = 270
+        MA_HLTH = 290
+        MA_WTF = 291
+        ME_CSSF = 310
+        MN_WEF = 330
+        MO_UAF = 340
+        MS_TC = 350
+        MT_AF = 360
+        NE_SUIT = 390
+        NH_AC = 400
+        NJ_DI_WF_HC_FL = 410
+        NM_STF = 420
+        NY_RSF = 430
+        NY_SDI = 431
+        NV_CEP = 440
+        NV_MBT = 441
+        OR_WBF = 470
+        OR_TriMet = 471
+        OR_Lane = 472
+        OR_Multnomah = 473
+        PR_SDI = 490
+        PR_SA = 491
+        RI_TDI = 500
+        RI_JDF = 501
+        RI_REA = 502
+        SC_CA = 510
+        SD_IF = 520
+        TN_JSF = 530
+        TX_ETA = 540
+        TX_UIO = 541
+        WA_IIF = 590
+        WA_EAF = 591
+        WY_ESF = 580
+        UserDefined = 1000
+    End Enum
+
+    Public Enum EditStatus As Byte
+        Never = 0
+        Possible = 1
+        Always = 2
+    End Enum
+
+    Public Enum EmRc
+        Employee = 1
+        Recipient = 2
+    End Enum
+
+    Public Enum EmSwitches
+        ''' <summary>
+        ''' Zero is a real switch here, not an empty state, so a variable left at its default reads
+        ''' as WithholdFederal.
+        ''' </summary>
+        WithholdFederal = 0
+        WithholdState = 1
+        WithholdLocal = 2
+        IsOfficer = 3
+        IsStatutory = 4
+        IsFamily = 5
+        IsSeasonal = 6
+        SuffixOnSSCard = 7
+    End Enum
+
+    Public Enum EmailAuthentication
+        None = 0
+        Basic = 1
+        NTLM = 2
+    End Enum
+
+    Public Enum Encoding
+        Encode_None = 0
+        Encode_ASCII = 1
+        Encode_Unicode = 2
+        Encode_UTF7 = 3
+        Encode_UTF8 = 4
+    End Enum
+
+    Public Enum ExCategory
+        Payroll = 1
+        TaxDeposit = 2
+        DeductionPayment = 3
+        Form1099 = 4
+    End Enum
+
+    Public Enum ExFamily
+        Blank = 0
+        Income = 1
+        CoDeduction = 2
+        NetPay = 3
+        Deduction = 4
+        NonMonetary = 5
+        NetPayOnly = 6
+        NetPayByDp = 7
+        Compensation = 100
+        Tax = 101
+        DpoLine = 200
+        DpoLineRefund = 201
+        DpoAmount = 202
+        DpoAmountOnly = 203
+        Header = 300
+        Totals = 301
+        Department = 400
+        JobCode = 401
+        JobClass = 402
+        JobCategory = 403
+        RoundingDebit = 500
+        RoundingCredit = 501
+    End Enum
+
+    Public Enum ExIdentifier
+        None = 0
+        Business = 1
+        Charter = 2
+        CompUFloor = 3
+        Custom = 4
+        GeneralLedger = 5
+        GeneralLedger_Dept = 6
+        MicrosoftMoney = 7
+        MoneyManager = 8
+        PeachTree = 9
+        P21_Acclaim = 10
+        QuickBooks = 11
+        Quicken = 12
+        SoftwareTechnology = 13
+        GenericGLS_Summary = 14
+        YesICan = 15
+        GenericGLS_Detail = 16
+        CaltaNorSolutions = 17
+        Universal = 18
+        Juris = 22
+        Employee = 100
+        Recipient = 101
+        LegacyEmployeeComp = 102
+        LegacyRecipientComp = 103
+        LegacyEmployeeLtd = 104
+        LegacyRecipientLtd = 105
+    End Enum
+
+    Public Enum ExModifier
+        Full = 1
+        NetOnly = 2
+        NetByDepartment = 3
+        UseSetup = 4
+        UseDpTitle = 5
+        UseJ1Title = 6
+        UseJ2Title = 7
+        UseJ3Title = 8
+    End Enum
+
+    Public Enum ExResult
+        Successful = 1
+        Failed = 2
+        Qualified = 3
+        FailedHard = 4
+    End Enum
+
+    Public Enum Form1099Box
+        ''' <summary>
+        ''' Grouped by form: MISC 1 to 13 (8 unused), DIV 20s, INT 40s, R 50, TAX 60s, DED 70s. NONE
+        ''' is 100, not 0, so an unset value holds 0, which names no box.
+        ''' </summary>
+        MISC_Rents = 1
+        MISC_Royalties = 2
+        MISC_OtherIncome = 3
+        MISC_FishingBoat = 4
+        MISC_MedicalPayments = 5
+        MISC_NonEmployeeCompensation = 6
+        MISC_InLieuOfDividend = 7
+        MISC_CropInsurance = 9
+        MISC_GoldenParachute = 10
+        MISC_Attorney = 11
+        MISC_409ADeferral = 12
+        MISC_409AIncome = 13
+        DIV_OrdinaryDividends = 20
+        DIV_GainTotal = 21
+        DIV_Gain28 = 22
+        DIV_Gain5Year = 23
+        DIV_Gain1250 = 24
+        DIV_Gain1202 = 25
+        DIV_NonDividend = 26
+        DIV_Cash = 27
+        DIV_NonCash = 28
+        INT_Interest = 40
+        INT_SavingsBonds = 41
+        INT_TaxExempt = 42
+        INT_BondInterest = 43
+        R_GrossDistribution = 50
+        TAX_Federal = 60
+        TAX_Foreign = 61
+        TAX_State = 62
+        TAX_Local = 63
+        DED_EarlyWithdrawal = 70
+        DED_InvestmentExpenses = 71
+        NONE = 100
+    End Enum
+
+    Public Enum Form1099Option
+        FillBlankA = 1
+        FillBlankB = 2
+        FillBlankC = 3
+        FillBlankD = 4
+        FillBlank1 = 5
+        FillBlank2 = 6
+        CopyA = 10
+        CopyB = 11
+        CopyB_Reverse = 12
+        CopyC = 13
+        CopyC_Reverse = 14
+        CopyD = 15
+        CopyD_Reverse = 16
+        Copy1 = 17
+        Copy2 = 18
+    End Enum
+
+    Public Enum Form1099Type
+        ''' <summary>
+        ''' Single-bit values, so form types can be combined, e.g. MISC Or INT = 5; the next type
+        ''' would take 16.
+        ''' </summary>
+        MISC = 1
+        DIV = 2
+        INT = 4
+        R = 8
+    End Enum
+
+    Public Enum FormW2Option
+        FillBlank = 1
+        CopyA_2Up = 2
+        CopyB_2Up = 3
+        CopyB_2Up_Reverse = 4
+        CopyC_2Up = 5
+        CopyC_2Up_Reverse = 6
+        CopyD_2Up = 7
+        Copy1_2Up = 8
+        Copy2_2Up = 9
+        Employee_4Up = 10
+        Company_4Up = 11
+        CopyD_2Up_Reverse = 12
+        Copy2_2Up_Reverse = 13
+    End Enum
+
+    Public Enum Frequency
+        ''' <summary>
+        ''' Each value is the number of pay periods in a year, so a yearly amount divides by it
+        ''' directly. For example, 52,000 a year is 52,000 / 52 = 1,000 per Weekly period and 52,000
+        ''' / 24 = 2,166.67 per Semimonthly period. No member is 0, so an unset Frequency holds 0,
+        ''' which names no member and cannot serve as a divisor.
+        ''' </summary>
+        Daily = 365
+        Weekly = 52
+        Biweekly = 26
+        Semimonthly = 24
+        Monthly = 12
+        Quarterly = 4
+        Semiannually = 2
+        Annually = 1
+    End Enum
+
+    Public Enum HoursMap As Byte
+        None = 0
+        ''' <summary>
+        ''' Hours (1), Pieces (2) and Sales (4) are bits, and every other member is their sum, e.g.
+        ''' HoursPiecesSales = 1 + 2 + 4 = 7. A test such as (map And Pieces) &lt;&gt; 0 matches
+        ''' every member that includes pieces.
+        ''' </summary>
+        Hours = 1
+        Pieces = 2
+        HoursPieces = 3
+        Sales = 4
+        HoursSales = 5
+        PiecesSales = 6
+        HoursPiecesSales = 7
+    End Enum
+
+    Public Enum ImExistingRecordOption
+        Skip = 1
+        DoubleUp = 2
+    End Enum
+
+    Public Enum ImIdentifier
+        ''' <summary>
+        ''' Legacy formats take 1 to 6, and XML file types step by 10 from 10.
+        ''' </summary>
+        Legacy_PyStandard = 1
+        Legacy_PyAdvanced = 2
+        Legacy_EmLimited = 3
+        Legacy_EmComplete = 4
+        Legacy_RcLimited = 5
+        Legacy_RcComplete = 6
+        Payroll_XML_File = 10
+        Form1099_XML_File = 20
+        Timesheet_XML_File = 30
+        Employee_XML_File = 40
+        Recipient_XML_File = 50
+    End Enum
+
+    Public Enum InCalculation
+        ''' <summary>
+        ''' Individual, at 99999, lies outside the grouped ranges (1 to 14, 20s, 30s, 100s).
+        ''' </summary>
+        Fixed = 1
+        Variable = 2
+        Hourly = 3
+        BlankLine = 4
+        DescriptionOnly = 5
+        Period = 6
+        PeriodBeginningDate = 7
+        PeriodEndingDate = 8
+        ManualCount = 9
+        AmountPerPayrollRecord = 10
+        AmountPerPayrollCheck = 11
+        AmountPerPayrollDD = 12
+        FixedCountAndRate = 13
+        FixedCountAndAmount = 14
+        AmountPer1099Record = 20
+        AmountPer1099Check = 21
+        AmountPer1099DD = 22
+        BalanceForward = 30
+        PreviousCredit = 31
+        PreviousDebit = 32
+        PreviousRemainder = 33
+        EmployeeHoursZeroRate = 100
+        EmployeeHoursZeroAmount = 101
+        EmployeeTitleOnly = 102
+        Individual = 99999
+    End Enum
+
+    Public Enum InSort
+        None = 0
+        Number_Ascending = 1
+        Number_Descending = 2
+        Date_Ascending = 3
+        Date_Descending = 4
+        Total_Ascending = 5
+        Total_Descending = 6
+    End Enum
+
+    Public Enum IncAnchor
+        ''' <summary>
+        ''' RegularWages through PieceWork share 1 to 4 with CmpAnchor; from 5 on the two enums
+        ''' diverge (Salary here, Rent there).
+        ''' </summary>
+        RegularWages = 1
+        OvertimeWages = 2
+        DoubletimeWages = 3
+        PieceWork = 4
+        Salary = 5
+        Tips = 6
+        Bonus = 7
+        Commission = 8
+        Reimbursement = 9
+        FringeBenefits = 10
+        Meals = 11
+        ThirdPartySick = 12
+        ThirdPartySickNoTax = 13
+        LifeInsurance50000 = 14
+        Vacation = 15
+        Sick = 16
+        Personal = 17
+        UserDefined = 1000
+    End Enum
+
+    Public Enum IncCalculation
+        Hourly = 1
+        Piece = 2
+        Salary = 3
+        Variable = 4
+        Fixed = 5
+        PercentOfSales = 6
+        HourlyNoCount = 7
+        HoursAndAmount = 8
+    End Enum
+
+    Public Enum InputMode As Byte
+        AlphaNumeric = 0
+        DatePicker = 1
+    End Enum
+
+    Public Enum InvActivity
+        Active = 1
+        NonActive = 2
+    End Enum
+
+    Public Enum InvActivitySort
+        CoByDateByNum = 1
+        InvNum = 2
+        InvDate = 3
+    End Enum
+
+    Public Enum InvAnchor
+        Period = 1
+        PeriodBeginingDate = 2
+        PeriodEndingDate = 3
+        BalanceForward = 4
+        HourlyRate = 5
+        BasicService = 6
+        PayrollRecordsProcessed = 7
+        PayrollChecksPrinted = 8
+        PayrollDDProcessed = 9
+        Form1099RecordsProcessed = 10
+        Form1099ChecksPrinted = 11
+        Form1099DDProcessed = 12
+        Credit = 13
+        PaymentReceived = 14
+        BlankLine = 15
+    End Enum
+
+    Public Enum InvFrmRtn
+        MainFrm = 1
+        CoOptFrm = 2
+        CoSetFrm = 3
+        InvLstFrm = 4
+    End Enum
+
+    Public Enum InvIdentRL
+        ''' <summary>
+        ''' Numbered consecutively from 35000 to 35007; the next identifier would be 35008.
+        ''' </summary>
+        Inv_DefaultSetup = 35000
+        Inv_Email = 35001
+        Inv_Paper = 35002
+        Inv_DisplayOnly = 35003
+        Inv_Dates = 35004
+        Inv_GlbPrintInvNum = 35005
+        Inv_CoPrintInvNum = 35006
+        Inv_PrintNote = 35007
+    End Enum
+
+    Public Enum InvLevel
+        CompanyLevel = 1
+        GlobalLevel = 2
+    End Enum
+
+    Public Enum InvMemoTerms
+        InvCo = 1
+        InvDef = 2
+        Manual = 3
+        EditMemo = 4
+        EditTerms = 5
+        Modified = 6
+    End Enum
+
+    Public Enum InvSort
+        NoEffect = 0
+        InvAlphaNum = 1
+        InvDateNum = 2
+        InvAmount = 3
+        ''' <summary>
+        ''' NoEffect to InvAmount pick the sort field. From 20, each order is a pair with ascending
+        ''' even and descending odd (AlphaNumAsc 20, AlphaNumDec 21).
+        ''' </summary>
+        AlphaNumAsc = 20
+        AlphaNumDec = 21
+        NumAsc = 22
+        NumDec = 23
+        DateAlphaNumAsc = 24
+        DateAlphaNumDec = 25
+        DateNumAsc = 26
+        DateNumDec = 27
+        AmtAsc = 28
+        AmtDec = 29
+        ActualOrderAsc = 30
+        ActualOrderDec = 31
+    End Enum
+
+    Public Enum KeyAction As Byte
+        None = 0
+        TimeCalc = 1
+        NumberCalc = 2
+        TimeOrNumber = 3
+    End Enum
+
+    Public Enum LvAnchor As Short
+        ''' <summary>
+        ''' As Short; UserDefined at 1000 fits the range, which tops out at 32,767.
+        ''' </summary>
+        None = 0
+        Vacation = 1
+        Sick = 2
+        Personal = 3
+        UserDefined = 1000
+    End Enum
+
+    Public Enum LvEarnCalculation As Short
+        None = 0
+        ByPeriod = 1
+        ByHour = 2
+        ByPercentageOfIncome = 3
+        OnAnniversary = 4
+    End Enum
+
+    Public Enum LvUseCalculation As Short
+        None = 0
+        ByHour = 1
+        ByAmount = 2
+        Added = 3
+    End Enum
+
+    Public Enum LvUseEarn As Byte
+        Earn = 1
+        Use = 2
+    End Enum
+
+    Public Enum MMCoOption
+        One = 1
+        Many = 2
+    End Enum
+
+    Public Enum MMNotification
+        Email = 1
+        Postal = 2
+    End Enum
+
+    Public Enum MMPreparerCode
+        AccountingFirm = 1
+        SelfPrepared = 2
+        ServiceBureau = 3
+        ParentCompany = 4
+        Other = 5
+    End Enum
+
+    Public Enum MagMediaType
+        ICESA = 1
+        MMREF = 2
+        XML = 3
+    End Enum
+
+    Public Enum NewCoStatus
+        OK = 0
+        NoName = 1
+        NoFile = 2
+        FileExists = 3
+        CantCreateFile = 4
+        NewDirRefused = 5
+        NewDirFailed = 6
+        NoIdFound = 7
+        NoSeedFile = 8
+        NoDatabaseName = 9
+        UnanticipatedError = 10
+        InvalidDBName = 11
+        DBExists = 12
+    End Enum
+
+    Public Enum OpenCoCaller
+        LastOpen = 1
+        LastFour = 2
+        CommandLine = 3
+        Selection = 4
+        IsNew = 5
+        Menu = 6
+        Browse = 7
+        Restore = 8
+        Permission = 9
+        DirectDeposit = 10
+        PreviouslyOpen = 11
+        InternalProcess = 12
+    End Enum
+
+    Public Enum OpenCoResults
+        AlreadyOpen = 1
+        OK = 2
+        BadPassword = 3
+        OpenFailed = 4
+        NoPermission = 5
+        VersionConflict = 6
+    End Enum
+
+    Public Enum Orientation
+        None = 0
+        Up = 1
+        Down = 2
+        Left = 3
+        Right = 4
+    End Enum
+
+    Public Enum PasswordOption
+        ''' <summary>
+        ''' None is 1, not 0; an unset PasswordOption holds 0, which names no member.
+        ''' </summary>
+        None = 1
+        Required = 2
+        Logon = 3
+    End Enum
+
+    Public Enum PasswordType
+        System = 1
+        Company = 2
+        Administrator = 3
+        User = 4
+    End Enum
+
+    Public Enum PayrollFactor
+        Income = 1
+        Tax = 2
+        Deduction = 3
+        CompensationMISC = 4
+        CompensationDIV = 5
+        CompensationINT = 6
+        CompensationR = 7
+        Tax1099 = 10
+        Deduction1099 = 11
+        CheckingAccount = 12
+        DepositType = 13
+        LeaveType = 14
+    End Enum
+
+    Public Enum PayrollSequence
+        ''' <summary>
+        ''' Cancel is 0, so an unset PayrollSequence means Cancel.
+        ''' </summary>
+        Cancel = 0
+        MoveNext = 1
+        MoveBack = 2
+        ''' <summary>
+        ''' Continue is a Visual Basic keyword, so the member name is bracketed here; callers still
+        ''' write PayrollSequence.Continue.
+        ''' </summary>
+        [Continue] = 3
+        Void = 4
+        Delete = 5
+    End Enum
+
+    Public Enum PySwitches
+        ''' <summary>
+        ''' Zero is CheckPrinted, so a variable left at its default reads as CheckPrinted, not as
+        ''' "no switch".
+        ''' </summary>
+        CheckPrinted = 0
+        DDProcessed = 1
+        Exported = 2
+    End Enum
+
+    Public Enum RegisterSort
+        ByNumber = 1
+        ByDate = 2
+        ByPayee = 3
+        ByType = 4
+    End Enum
+
+    Public Enum RegisterSource
+        PayrollCheck = 1
+        PayrollDD = 2
+        Form1099Check = 3
+        Form1099DD = 4
+        TaxDepositCheck = 5
+        TaxDepositEFTPS = 6
+        DeductionPaymentCheck = 7
+        DeductionPaymentDD = 8
+        Account = 100
+        Total = 101
+    End Enum
+
+    Public Enum ReportCode
+        ''' <summary>
+        ''' None is 0 and each code after it is a single bit, up to 16384; a combination prints as a
+        ''' number, since the enum has no Flags attribute.
+        ''' </summary>
+        None = 0
+        MinWage = 1
+        FringeBenefit = 2
+        Tips = 4
+        SickPay = 8
+        Advance = 16
+        Reimbursement = 32
+        Overtime = 64
+        RetirementPlanE = 128
+        RetirementPlanC = 256
+        DependentCare = 512
+        NonMonetary = 1024
+        W2OtherBox = 2048
+        F1099QualifiedDividend = 4096
+        F1099PostMay5 = 8192
+        F1099IRASEPSIMPLE = 16384
+    End Enum
+
+    Public Enum SelectFrom As Byte
+        None = 0
+        Employees = 1
+        Recipients = 2
+        Payroll = 3
+        Form1099 = 4
+        Deposits = 5
+        Payments = 6
+        EmW2Item = 7
+        Checks = 8
+    End Enum
+
+    Public Enum Selection As Byte
+        ByEmployeeGroup = 1
+        ByRecipientGroup = 2
+        ByDepartment = 3
+        ByJobCode = 4
+        ByJobClass = 5
+        ByJobCategory = 6
+    End Enum
+
+    Public Enum ShiftMethod
+        Multiply = 1
+        Add = 2
+    End Enum
+
+    Public Enum TaxAnchor
+        Fed = 1
+        FedAdd = 2
+        FedFixed = 3
+        FedBackup = 4
+        State = 100
+        StateAdd = 101
+        StateFixed = 102
+        EarlyWithdrawal = 300
+        InvestmentExpenses = 301
+        UserDefined = 1000
+    End Enum
+
+    Public Enum TaxCalculation
+        Federal = 1
+        State = 2
+        Percent = 3
+        Variable = 4
+        Fixed = 5
+        Hourly = 6
+    End Enum
+
+    Public Enum TaxDed
+        None = 0
+        Tax = 1
+        Deduction = 2
+        Other = 3
+    End Enum
+
+    ''' <summary>
+    ''' These are codes, not bit flags, and Or-ing them does not make a set. For example,
+    ''' PyViewEmployee (16) Or ExportData (8) gives 24, which is PyModifyEmployee. Payroll
+    ''' permissions step by 8 from 16 and 1099 permissions step by 8 from 128. The list-report
+    ''' entries, 65 and 177, sit one past the entry before them.
+    ''' </summary>
+    Public Enum UserPermission
+        OpenCompany = 1
+        ModifyCompany = 2
+        BackupData = 3
+        ViewDeposits = 4
+        ModifyDeposits = 5
+        PrintDepositChecks = 6
+        ImportData = 7
+        ExportData = 8
+        PyViewEmployee = 16
+        PyModifyEmployee = 24
+        PyEnterData = 32
+        PyPrintChecks = 40
+        PyProcessDD = 48
+        PyEmployeeReports = 56
+        PyAgReports = 64
+        PyListReports = 65
+        PaViewRecipient = 128
+        PaModifyRecipient = 136
+        PaEnterData = 144
+        PaPrintChecks = 152
+        PaProcessDD = 160
+        PaRecipientReports = 168
+        PaAgReports = 176
+        PaListReports = 177
+    End Enum
+
+    Public Enum UserSetting
+        Administrator = 1
+        AddUser = 2
+        AddCompany = 3
+        RestoreData = 4
+        TabOnEnter = 5
+        UseSound = 6
+        AutoCapitals = 7
+        ShowPrintDialog = 8
+        ModifyDDOriginator = 9
+        AutoTelephone = 10
+        UseAntiAlias = 11
+        DirectExport = 12
+        SetDefaultPrinter = 13
+    End Enum
+
+    Public Enum ValidateDataType
+        PostalCode = 1
+        State = 2
+        ACH = 3
+        SSAN = 4
+        EIN = 5
+        Telephone = 6
+        NumericOnly = 7
+        AccountNumber = 8
+        MICRAccountNumber = 9
+        PTIN = 10
+    End Enum
+
+    Public Enum ppExpandExport
+        ''' <summary>
+        ''' Grouped by hundreds: payroll fields 1 to 19, name and address 100 to 129, job fields
+        ''' 200s, file markers 250s, delimiters 500s, adjustments 600s, blank handling 700s, formats
+        ''' 8000s, summary and debit/credit choices 9000s.
+        ''' </summary>
+        PayDate = 1
+        PayrollItem = 2
+        Hours = 3
+        Pieces = 4
+        Rate = 5
+        Debit = 6
+        Credit = 7
+        CreditNeg = 8
+        Debit_Credit = 9
+        AccountNo = 10
+        CheckNum = 11
+        BeginDate = 12
+        EndDate = 13
+        Frequency = 14
+        Weeks = 15
+        RecordNumber = 16
+        ExportStartDate = 17
+        ExportEndDate = 18
+        SystemDate = 19
+        FullName = 100
+        FirstName = 101
+        MiddleName = 102
+        MiddleInitial = 103
+        LastName = 104
+        Suffix = 105
+        Street1 = 106
+        Street2 = 107
+        AddressCombined = 108
+        City = 109
+        State = 110
+        PostalCode = 111
+        CityStateZip = 112
+        Country = 113
+        EmNumber = 114
+        SSAN = 115
+        FEIN = 116
+        FormType = 117
+        RcAccountNo = 118
+        ContractTitle = 119
+        Badge = 120
+        Custom0 = 121
+        Custom1 = 122
+        Custom2 = 123
+        Custom3 = 124
+        Custom4 = 125
+        Custom5 = 126
+        Custom6 = 127
+        Custom7 = 128
+        Custom8 = 129
+        Department = 200
+        DepartAbbreviation = 201
+        JobCode = 202
+        JobCodeAbbreviation = 203
+        JobClass = 204
+        JobClassAbbreviation = 205
+        JobCategory = 206
+        JobCategoryAbbreviation = 207
+        EOF = 250
+        BOF = 251
+        EOR = 252
+        SOR = 253
+        RcName = 300
+        SortEmployee = 400
+        SortPayrollItems = 401
+        DelimiterComma = 500
+        DelimiterTab = 501
+        DelimiterSemicolon = 502
+        DelimiterSpace = 503
+        DelimiterNone = 504
+        DelimiterOther = 505
+        AdjDONot = 600
+        AdjByEm = 601
+        AdjByFile = 602
+        ExportAsIs = 700
+        ExportAsBlank = 701
+        ExportAsSelectedText = 702
+        DateYYYYMMDD = 8000
+        DateYYYYMMDDSlashes = 8001
+        LastFirstMNoComma = 8002
+        SummaryJobOne = 9001
+        SummaryJobMulti = 9002
+        DetailEm = 9003
+        AllCredits = 9004
+        AllDebits = 9005
+        IncomeDebit = 9006
+        IncomeCredit = 9007
+        TaxDedDebit = 9008
+        TaxDedCredit = 9009
+        NonRateIncDebit = 9010
+        NonRateIncCredit = 9011
+        RateIncDebit = 9012
+        RateIncCredit = 9013
+        TaxOnlyDebit = 9014
+        TaxOnlyCredit = 9015
+        DedOnlyDebit = 9016
+        DedOnlyCredit = 9017
+        NetPay = 9018
+    End Enum
+
+#End Region
+
+#Region " International "
+
+    Public Enum StateSet
+        ''' <summary>
+        ''' IncludeAll is 100 and not a sum of the other members, so compare it by equality.
+        ''' </summary>
+        IncludeUS = 1
+        IncludeCanada = 2
+        IncludeUSPlusMU = 3
+        IncludeAll = 100
+    End Enum
+
+#End Region
+
+#Region " Appearance "
+
+    ''' <remarks>Do Not Change Order Of These Enums, Table Key In Database</remarks>
+    Public Enum FormatName
+        ''' <summary>
+        ''' The members from here to PrefixFirstMiddleLastSuffix take implicit values 1 through 11,
+        ''' each one more than the line above. Inserting or reordering a line renumbers every later
+        ''' member in the run and breaks its stored table key, so give any new format an explicit
+        ''' value.
+        ''' </summary>
+        FLast = 1
+        FMLast
+        FirstLast
+        FirstMLast
+        PrefixFirstMLast
+        FirstMLastSuffix
+        PrefixFirstMLastSuffix
+        FirstMiddleLast
+        PrefixFirstMiddleLast
+        FirstMiddleLastSuffix
+        PrefixFirstMiddleLastSuffix
+
+        ''' <summary>
+        ''' LastF is 20, so the implicit members that follow run 21 to 26, ending with
+        ''' LastSuffixFirstMiddle at 26.
+        ''' </summary>
+        LastF = 20
+        LastFM
+        LastFirst
+        LastFirstM
+        LastFirstMiddle
+        LastSuffixFirstM
+        LastSuffixFirstMiddle
+
+        ''' <summary>
+        ''' Set explicitly to 17, inside the gap between 11 and 20, so it collides with neither
+        ''' implicit run; its place in the list does not reflect its value.
+        ''' </summary>
+        LastFirstNoComma = 17
+
+        ''' <summary>
+        ''' FMLast_NoPunc is 100 and the next four lines follow implicitly as 101 to 104, ending
+        ''' with FLast_NoPunc at 104.
+        ''' </summary>
+        FMLast_NoPunc = 100
+        LastFirstM_NoPunc
+        LastFM_NoPunc
+        LastFirst_NoPunc
+        FLast_NoPunc
+    End Enum
+
+#End Region
+
+#Region " Reports "
+
+#Region " Positioning "
+
+    Public Enum Round As Byte
+        ''' <summary>
+        ''' Values are choices, not rounding units: Dollar is 2 and Tenth is 5.
+        ''' </summary>
+        OneCent = 1
+        Dollar = 2
+        TruncateToCents = 3
+        TruncateToDollars = 4
+        Tenth = 5
+    End Enum
+
+    Public Enum JobType As Byte
+        ''' <summary>
+        ''' No explicit values: None is 0, Department 1, JobCode 2, JobClass 3, JobCategory 4.
+        ''' Breakout and Selection give Department 3, so convert between these enums by name, not by
+        ''' number.
+        ''' </summary>
+        None
+        Department
+        JobCode
+        JobClass
+        JobCategory
+    End Enum
+
+#End Region
+
+    Public Enum RpAllowableDates
+        All = 1
+        Month = 2
+        Quarter = 3
+        PayDate = 4
+        UpToQuarter = 5
+        QuarterAndAnnual = 6
+        TimeDate = 7
+    End Enum
+
+    Public Enum RpContributionItem As Short
+        ''' <summary>
+        ''' Each item is followed by its year-to-date form at the next number: the period item is
+        ''' odd and its YTD is even (Hours 3, HoursYTD 4).
+        ''' </summary>
+        Income = 1
+        IncomeYTD = 2
+        Hours = 3
+        HoursYTD = 4
+        Contribution = 5
+        ContributionYTD = 6
+        Match = 7
+        MatchYTD = 8
+        CombinedContribution = 9
+        CombinedContributionYTD = 10
+    End Enum
+
+    Public Enum RpDefaultDates
+        Month = 1
+        Quarter = 2
+        PayDate = 3
+        Range = 4
+        Annual = 5
+        TimeDate = 6
+    End Enum
+
+    Public Enum RpDelimiter As Byte
+        ''' <summary>
+        ''' Tab is 0, so an RpDelimiter left unset means Tab.
+        ''' </summary>
+        Tab = 0
+        Comma = 1
+        Semicolon = 2
+        Space = 3
+    End Enum
+
+    Public Enum RpFormOption
+        None = 0
+        GenerateForm = 1
+        GenerateBlank = 2
+        FillInForm = 3
+        FillInPreaddressed = 4
+        WorkSheet = 5
+        GenerateFacsimile = 6
+    End Enum
+
+    Public Enum RpIdentifier
+        ''' <summary>
+        ''' Values are grouped by prefix (PD_ in the 100s, SM_ 300s, CM_ 400s, MN_ 500s, DP_ 600s,
+        ''' TX_ from 1000, TS_ from 10001, CN_ from 11000). Lines are not in numeric order
+        ''' (PD_Overview at 109 comes after the 110s), so check a new number against the whole list,
+        ''' not just the neighbouring lines.
+        ''' </summary>
+        None = 0
+        DefaultReport = 1
+        PreviewReport = 2
+        PD_PayDates = 100
+        PD_Totals = 101
+        PD_Deposit = 102
+        PD_GeneralLedger = 103
+        PD_Summary = 104
+        PD_Details = 105
+        PD_Records = 106
+        PD_CheckRegister = 107
+        PD_GeneralLedger_Dept = 108
+        PD_PayDates_1099 = 110
+        PD_Totals_1099 = 111
+        PD_Deposit_1099 = 112
+        PD_Summary_1099 = 114
+        PD_Details_1099 = 115
+        PD_Records_1099 = 116
+        PD_Overview = 109
+        PD_Overview_1099 = 110
+        SM_Overview = 300
+        SM_Income = 301
+        SM_TaxDed = 302
+        SM_User0 = 310
+        SM_User1 = 311
+        SM_User2 = 312
+        SM_User3 = 313
+        SM_User4 = 314
+        SM_User5 = 315
+        SM_ByEmployee0 = 320
+        SM_ByEmployee1 = 321
+        SM_Overview_1099 = 350
+        SM_User0_1099 = 360
+        SM_User1_1099 = 361
+        SM_User2_1099 = 362
+        SM_User3_1099 = 363
+        SM_ByRecipient0 = 370
+        SM_ByRecipient1 = 371
+        CM_Overview = 400
+        CM_Income = 401
+        CM_TaxDed = 402
+        CM_User0 = 410
+        CM_User1 = 411
+        CM_User2 = 412
+        CM_User3 = 413
+        CM_User4 = 414
+        CM_User5 = 415
+        CM_Overview_1099 = 450
+        CM_User0_1099 = 460
+        CM_User1_1099 = 461
+        CM_User2_1099 = 462
+        CM_User3_1099 = 463
+        MN_AddressList = 500
+        MN_BirthDayList = 501
+        MN_LastRaise = 502
+        MN_NewHire = 503
+        MN_Terminated = 504
+        MN_Education = 505
+        MN_User0 = 510
+        MN_User1 = 511
+        MN_User2 = 512
+        MN_User3 = 513
+        MN_User4 = 514
+        MN_User5 = 515
+        MN_AddressList_1099 = 550
+        MN_BirthDayList_1099 = 551
+        MN_Terminated_1099 = 552
+        MN_User0_1099 = 560
+        MN_User1_1099 = 561
+        MN_User2_1099 = 562
+        MN_User3_1099 = 563
+        DP_DepartmentOverview = 600
+        DP_JobCodeOverview = 601
+        DP_User0 = 610
+        DP_User1 = 611
+        DP_User2 = 612
+        DP_User3 = 613
+        DP_User4 = 614
+        DP_User5 = 615
+        DP_Supplemental0 = 616
+        DP_Supplemental1 = 617
+        DP_DepartmentOverview_1099 = 650
+        DP_JobCodeOverview_1099 = 651
+        DP_User0_1099 = 660
+        DP_User1_1099 = 661
+        DP_User2_1099 = 662
+        DP_User3_1099 = 663
+        DP_User4_1099 = 664
+        DP_User5_1099 = 665
+        DP_Supplemental0_1099 = 666
+        DP_Supplemental1_1099 = 667
+        TX_Status = 1000
+        TX_Status_1099 = 1001
+        TX_LiabilityByDpo = 1002
+        TX_LiabilityByDpo_1099 = 1003
+        TX_LiabilityByTax = 1004
+        TX_LiabilityByTax_1099 = 1005
+        TX_US_FUTA = 1100
+        TX_US_Form940 = 1101
+        TX_US_Form940_ExemptList = 1103
+        TX_US_Form940_WageList = 1104
+        TX_US_Form941 = 1105
+        TX_US_Form943 = 1106
+        TX_US_Form944 = 1109
+        TX_US_Form945 = 1107
+        TX_US_ScheduleH = 1108
+        TX_US_FormW2 = 1120
+        TX_US_FormW3 = 1121
+        TX_US_Form1099MISC = 1130
+        TX_US_Form1099INT = 1131
+        TX_US_Form1099DIV = 1132
+        TX_US_Form1099R = 1133
+        TX_US_Form1096 = 1136
+        TX_AuxReports = 1140
+        TX_Aux_FICARecap = 1141
+        TX_Aux_SubjectWages = 1142
+        TX_Aux_SubjectWagesByEmployee = 1143
+        TX_Aux_ExcessTips = 1144
+        TX_StateReports = 1200
+        TX_XX_UI = 1201
+        TX_XX_WageList = 21202
+        TX_XX_WH = 1203
+        TX_AK_TQ01C = 1210
+        TX_AL_UCCR4 = 1215
+        TX_AR_209B = 1220
+        TX_AZ_UC018 = 1225
+        TX_CA_DE6 = 1230
+        TX_CA_DE7 = 1231
+        TX_CA_DE88 = 1232
+        TX_CO_UITR1 = 1235
+        TX_CT_941 = 1240
+        TX_CT_UC2 = 1241
+        TX_DC_UC30 = 1245
+        TX_DE_UC8 = 1250
+        TX_FL_UCT6 = 21255
+        TX_GA_DOL4NI = 1260
+        TX_GA_DOL4NII = 1261
+        TX_HI_UCB6 = 1265
+        TX_IA_655300 = 1270
+        TX_ID_TAX020 = 1275
+        TX_IL_UI340 = 1280
+        TX_IN_UC1 = 1285
+        TX_IN_UC5 = 1286
+        TX_KS_CNS100 = 1290
+        TX_KY_UI3 = 1295
+        TX_LA_ES4 = 1300
+        TX_MA_Form1 = 1305
+        TX_MA_1700HI = 1306
+        TX_MA_HIList = 1307
+        TX_MA_WR1 = 1308
+        TX_MD_UI15 = 1310
+        TX_MD_MW508 = 1311
+        TX_ME_941C1 = 1316
+        TX_MI_UIA1020 = 1321
+        TX_MN_MDES1 = 1325
+        TX_MO_MODES47 = 1330
+        TX_MS_UI2 = 1335
+        TX_MT_UI5 = 1340
+        TX_NC_UI101 = 1345
+        TX_ND_SFN41263 = 1350
+        TX_NE_UI11T = 1355
+        TX_NH_DES200 = 1360
+        TX_NJ_927 = 1365
+        TX_NJ_WR30 = 1366
+        TX_NM_ES903 = 1370
+        TX_NY_NYS45 = 1375
+        TX_NV_NUCS4072 = 1380
+        TX_OH_JFS66113 = 1385
+        TX_OH_JFS66111 = 1386
+        TX_OK_OES3 = 1390
+        TX_OR_FormOQ = 1395
+        TX_PA_UC2 = 1400
+        TX_PA_UC2A = 1401
+        TX_PA_UC2A_PrintOnForm = 1402
+        TX_RI_TX17 = 1410
+        TX_SC_UCE120 = 1415
+        TX_SD_UID21 = 1420
+        TX_TN_LB0456 = 1425
+        TX_TX_C3 = 1430
+        TX_UT_UI3 = 1435
+        TX_VA_FC20 = 1440
+        TX_VT_C101 = 1450
+        TX_WA_5208 = 1455
+        TX_WA_IIF = 1457
+        TX_WI_UC101 = 1460
+        TX_WV_WVUCA154 = 1465
+        TX_LocalCombined = 1601
+        TX_LocalWH = 1602
+        TX_LocalByEmployee = 1603
+        TX_LocalByEmployeeWithAddress = 1604
+        DN_Status = 1800
+        DN_LiabilityByDpo = 1802
+        DN_LiabilityByDed = 1804
+        DN_Retirement = 1806
+        OT_CoList = 1901
+        OT_CoNotes = 1902
+        OT_Abbreviations = 1903
+        OT_CoAddress = 1904
+        OT_CoSetup = 1905
+        OT_EmSetup = 1910
+        OT_EmNotes = 1911
+        OT_RcSetup = 1920
+        OT_RcNotes = 1921
+        OT_Invoicing = 1930
+        MC_CoLabels = 2001
+        MC_EmLabels = 2002
+        MC_RcLabels = 2003
+        MC_EmWorksheet = 2004
+        MC_RcWorksheet = 2005
+        MC_PmtList = 2006
+        MC_DDLog = 2007
+        MC_DDJournal = 2008
+        MC_DDIntercept = 2009
+        MC_PyBatch = 2010
+        MC_PaBatch = 2011
+        MC_ExLog = 2012
+        MC_ExSetup = 2013
+        MC_MMLabels = 2016
+        MC_ImLog = 2017
+        MC_EFTPSBatchLog = 2018
+        MC_EFTPSBatchJournal = 2019
+        MC_TmLog = 2020
+        MC_TmType2 = 2021
+        MC_MM1099Log = 2030
+        MC_MM1099Journal = 2031
+        MC_EFile94xLog = 2040
+        MC_GLSetup = 2050
+        MC_Stack = 2100
+        MC_StackCover = 2101
+        MC_StackSet = 2102
+        MC_ExExpand = 2105
+        MC_Payroll = 2110
+        MC_Form1099 = 2111
+        MC_RmPyProcess = 2120
+        MC_RmBilling = 2121
+        MC_RmClientBatch = 2122
+        MC_RmPyNotes = 2123
+        MC_SummaryEmailLog = 2130
+        CK_Check = 2200
+        CK_Summary = 2201
+        CK_Email = 2203
+        LV_SummaryReports = 2300
+        LV_Summary = 2301
+        LV_Balances = 2302
+        LV_Details = 2303
+        TM_Dates = 2400
+        TM_Detail_Daily = 2401
+        TM_Detail_Employee = 2402
+        TM_Summary = 2403
+        TM_CertifiedPayroll = 2450
+        MMx_Log = 2600
+        MMx_Journal = 2601
+        MMx_EFile_Journal = 2602
+        MMx_Labels = 2603
+        MMx_VA_VECMM001 = 2614
+        MMx_SC_ControlSheet = 2615
+        MMx_AL_XmitForm = 2616
+        MMx_MD_XmitForm = 2617
+        MMx_KS_XmitForm = 2618
+        MMx_NV_XmitForm = 2619
+        MMx_DC_XmitForm = 2620
+        MMx_TN_XmitForm = 2621
+        MMx_TX_XmitForm = 2622
+        MMx_CT_XmitForm = 2623
+        MMx_CA_DE166 = 2624
+        MMx_NY_NYS202 = 2625
+        MMx_NC_UI101 = 2626
+        MMx_GA_XmitForm = 2627
+        MMx_OR_XmitForm = 2628
+        MMx_MT_XmitForm = 2629
+        MMx_VT_XmitForm = 2630
+        MMx_NH_XmitForm = 2631
+        MMx_ND_XmitForm = 2632
+        MMx_US_4804 = 2690
+        MMx_US_W2_Journal = 2691
+        IN_Invoice = 2700
+        TL_LogOnSummary = 2800
+        TS_CoIncList = 10001
+        TS_CoDedList = 10002
+        TS_CoCmpList = 10003
+        TS_CoTaxList = 10004
+        TS_CoDpoList = 10005
+        TS_CoLvList = 10006
+        TS_EmIncList = 10020
+        TS_EmDedList = 10021
+        TS_RcCmpList = 10040
+        TS_RcTaxList = 10041
+        TS_PyRecord = 10100
+        TS_PaRecord = 10101
+        TS_RemoteGUID = 10200
+        CN_US_Form940 = 11000
+        CN_US_Form941 = 11002
+        CN_XX_UI = 12000
+        CN_XX_WageList = 12001
+        CN_XX_WH = 12002
+    End Enum
+
+    Public Enum RpItemFamily
+        None = 0
+        Predefined = 1
+        CustomEm = 2
+        Income = 3
+        IncomeHours = 4
+        Tax = 5
+        Deduction = 6
+        LeaveEarned = 7
+        LeaveUsed = 8
+        LeaveType = 9
+        CustomRc = 10
+        Pot = 11
+        Management = 12
+        Label = 13
+        PredefinedText = 14
+        Blank = 15
+        Compensation = 50
+        CompensationHours = 51
+        Tax1099 = 52
+        Deduction1099 = 53
+        Box1099 = 54
+        Contribution = 60
+        WSIncome = 100
+        WSIncomeRate = 101
+        WSDeduction = 102
+        WSDeductionRate = 103
+        WSLeaveEarned = 104
+        WSLeaveUsed = 105
+        WSLeaveRate = 106
+        WSOther = 107
+        WSOtherRate = 108
+        WSCompensation = 109
+        WSCompensationRate = 110
+        WSTax = 111
+        WSTaxRate = 112
+        WSCustomEm = 113
+        WSCustomEmRate = 114
+        WSCustomRc = 115
+        WSCustomRcRate = 116
+        BatchIncomeAmount = 200
+        BatchIncomeHours = 201
+        BatchIncomeRate = 202
+        BatchCompensationAmount = 203
+        BatchCompensationHours = 204
+        BatchCompensationRate = 205
+        BatchLeaveEarned = 206
+        BatchLeaveUsed = 207
+        BatchTaxAmount = 208
+        BatchTaxRate = 209
+        BatchDeductionAmount = 210
+        BatchDeductionRate = 211
+        BatchIncomePieces = 212
+        BatchIncomeSales = 213
+        CertBlank = 300
+        CertDeduction = 301
+        CertCombined = 302
+    End Enum
+
+    Public Enum RpLabelItem As Short
+        Blank = 0
+        AddressFull = 1
+    End Enum
+
+    Public Enum RpManagementItem As Short
+        Id = 1
+        Name = 2
+        SSAN = 3
+        EmNumber = 4
+        Status = 5
+        FederalEIN = 6
+        Form1099Type = 7
+        SSAN4 = 8
+        Street1 = 10
+        Street2 = 11
+        City = 12
+        State = 13
+        PostalCode = 14
+        Country = 15
+        StreetCombined = 16
+        DateOfBirth = 20
+        Age = 21
+        BirthdayReminder = 22
+        BirthDay = 23
+        Title = 24
+        Suffix = 25
+        FirstName = 26
+        MIddleName = 27
+        LastName = 28
+        HomePhone = 30
+        EmergencyPhone = 31
+        SpouseName = 32
+        ContactName = 33
+        MobilePhone = 34
+        EmailAddress = 35
+        Race = 36
+        Sex = 37
+        JobTitle = 40
+        Badge = 41
+        DateHired = 42
+        DateRehired = 43
+        DateRaise = 44
+        DateEval = 45
+        DateTerminated = 46
+        TerminationReason = 47
+        PeriodSinceRaise = 48
+        PeriodSinceEval = 49
+        Seniority = 50
+        Frequency = 60
+        DefaultDepartment = 61
+        DefaultJobCode = 62
+        DefaultJobClass = 63
+        DefaultJobCategory = 64
+        NoPay = 65
+        RetireAccount = 70
+        RetireDateEligible = 71
+        RetireDateEnrollment = 72
+        Contract = 80
+        Account = 81
+        DateStart = 82
+        DistributionCodes = 83
+        TelephoneNumber = 100
+        FaxNumber = 101
+        LegalName = 102
+        Blank = 103
+    End Enum
+
+    Public Enum RpPredefinedItem As Short
+        TotalIncome = 1
+        TotalIncomeLessFringe = 2
+        TotalIncomeLessReimbursemnts = 3
+        NetPay = 4
+        TotalHours = 5
+        TotalPieces = 6
+        TotalSales = 7
+        TotalTaxes = 8
+        TotalDeductions = 9
+        TotalTaxesAndDeductions = 10
+        TotalLeaveEarned = 11
+        TotalLeaveUsed = 12
+        CheckAmount = 13
+        DirectDepositAmount = 14
+        TotalCompensation = 15
+        TotalCompensationMISC = 16
+        TotalCompensationDIV = 17
+        TotalCompensationINT = 18
+        TotalCompensationR = 19
+        TotalTaxes_Employee = 20
+        TotalTaxes_Company = 21
+        Weeks = 22
+        CheckNumber = 100
+        PayDate = 101
+        BeginDate = 102
+        EndDate = 103
+    End Enum
+
+    Public Enum RpTitleStyle
+        Box = 1
+        BoxDouble = 2
+        BoxShadow = 3
+        GrayBox = 4
+        GrayBoxDouble = 5
+        GrayBoxShadow = 6
+        Classic = 7
+        ClassicLine = 8
+        ClassicDoubleLine = 9
+    End Enum
+
+    Public Enum StackCoverOptions As Short
+        IncludeCompanyName = 1
+        IncludeStackName = 2
+        IncludePeriod = 3
+        IncludeListOfReorts = 4
+        IncludeCompanyAddress = 5
+    End Enum
+
+#End Region
+
+#Region " License "
+
+    Public Enum ProgramFeature
+        ''' <summary>
+        ''' The members after this one take implicit values: Form1099Mode is 2 and the count runs to
+        ''' ReportHeader at 21. The blank lines skip no numbers, and a line inserted anywhere above
+        ''' ReportHeader shifts every later feature up by one.
+        ''' </summary>
+        MultipleUsers = 1
+        Form1099Mode
+        Departments
+        DirectDeposit
+        ShiftDifferential
+        MagMediaW2
+        MagMedia1099
+        Invoicing
+        MICRChecks
+        TimeSheet
+        CertifiedPayroll
+
+        ConsolidatedReports
+
+        Prophet21
+        CustomFields
+        EducationData
+
+        ArchiveCompanies
+        CompanyLabels
+        ThirdPartyDesignee
+        TaxFormPreparer
+
+        ReportStackSets
+        ReportHeader
+
+        ' ******** *************************************************************** ********
+        ' Plans    ********** Items Below Intended For Future Versions ONLY ********  Plans
+        MultipleCompanies = 30
+        ''' <summary>
+        ''' MultipleCompanies restarts the count at 30, so this run is ExportData 31 through
+        ''' WorkSheets 35. Features appended after ReportHeader can use 22 to 29 before they reach
+        ''' this range.
+        ''' </summary>
+        ExportData
+        ImportData
+        CombinedReports
+        ReportStacks
+        WorkSheets
+    End Enum
+
+    Public Enum EmployeeLimit
+        ''' <summary>
+        ''' The value is a tier code, not the cap: Max100 is 4 and Unlimited is 7. The employee
+        ''' count for a tier has to be mapped from the member and never read from its number.
+        ''' </summary>
+        None = 0
+        Max10 = 1
+        Max25 = 2
+        Max50 = 3
+        Max100 = 4
+        Max250 = 5
+        Max500 = 6
+        Unlimited = 7
+    End Enum
+
+    Public Enum ProgramMode
+        ''' <summary>
+        ''' All is 10, not Payroll Or Form1099 (which would be 3), so All has to be tested by
+        ''' equality, not by bits.
+        ''' </summary>
+        None = 0
+        Payroll = 1
+        Form1099 = 2
+        All = 10
+    End Enum
+
+#End Region
+
+#End Region
+
+
+End Class

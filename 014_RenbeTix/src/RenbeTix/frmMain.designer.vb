@@ -1,0 +1,71 @@
+Namespace RenbeTix
+Partial Class frmMain
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents mnuHelp_Contents As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuHelp_Index As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuHelp_Search As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuAboutSeparator As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuHelp_TipOfWeekSeparator As System.Windows.Forms.MenuItem
+	Friend WithEvents prg As System.Windows.Forms.ProgressBar
+	Friend WithEvents lblProgress As System.Windows.Forms.Label
+	Friend WithEvents mnuSetupEmSelection As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupEmGroups As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupEmCustom As System.Windows.Forms.MenuItem
+	Friend WithEvents btnTool1099Checks As System.Windows.Forms.Button
+	Friend WithEvents btnTool1099Deposits As System.Windows.Forms.Button
+	Friend WithEvents btnTool1099Reports As System.Windows.Forms.Button
+	Friend WithEvents btnTool1099Export As System.Windows.Forms.Button
+	Friend WithEvents btnTool1099Backup As System.Windows.Forms.Button
+	Friend WithEvents lblMode As System.Windows.Forms.Label
+	Friend WithEvents btnTool1099Recipients As System.Windows.Forms.Button
+	Friend WithEvents mnuSetupCoSetup As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupInc As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupTax As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupDed As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupLv As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetup1099MISCCmp As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetup1099DIVCmp As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetup1099INTCmp As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetup1099Tax As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetup1099Ded As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupEmSettings As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuActLabels As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuActWorksheets As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupCoDpoList As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupDDOrg As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuActDD As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuActSep As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuActCk As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpPD As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpPD_Totals As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpPD_PayDates As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupCheckEditor As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuActivities As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuReports As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpPD_Details As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_Overview As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_Income As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_TaxDed As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_User0 As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_User1 As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_User2 As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_User3 As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_User4 As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_User5 As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_ByEmployee0 As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpSM_ByEmployee1 As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpPD_Summary As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpPD_Records As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuDatabaseOption As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuEmailSetup As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuTechSeperator As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuRpPD_CheckRegister As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuActReconcile As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupCo As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupEm As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupRc As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupRcSelection As System.Windows.Forms.MenuItem
+	Friend WithEvents mnuSetupRcGroups As System.Windows.Forms.MenuItem
+End Class
+End Namespace

@@ -1,0 +1,16 @@
+Imports Microsoft.VisualBasic
+Imports Microsoft.Win32
+Imports System.diagnostics
+Imports System.data.SqlClient
+Imports registry = Microsoft.Win32.Registry
+
+Namespace RenbeTix
+Partial Public Class frmRxTX_XX_Setup
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+End Class
+End Namespace
