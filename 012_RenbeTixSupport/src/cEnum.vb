@@ -301,6 +301,9 @@ Public Class cEnum
         Variable = 3
         Fixed = 4
         PercentOfSales = 5
+        Amount_Hours = Hourly
+        Pieces = Piece
+        SalesOnly = PercentOfSales
     End Enum
 
     Public Enum CoOpt
@@ -545,6 +548,68 @@ Public Class cEnum
         Percent_J1 = 211
         Percent_J2 = 212
         Percent_J3 = 213
+        ' The same calculations under the names the labels and the setup forms use.
+        FederalFormula = Federal
+        StateFormula = State
+        PercentOfIncome = Percent
+        ComPctCom = CoPercent
+        VariableAmount = Variable
+        FixedAmount = Fixed
+        HourlyRate = Hourly
+        HourlyComSetup = CoHourly
+        EICSingleFormula = EIC_Single
+        EICMarriedFormula = EIC_Married
+        EICDoubleTaxFormula = EIC_Dual
+        AnnualAmount = Annual
+        PieceRate = Piece
+        AggregateRate = AgPercent
+        PercentOfDeduction = PercentDeduction
+        PercentOfTakeHome = PercentAfterTax
+        IndianaCountyFormula = IN_County
+        OhioSchoolDistrictFormula = OH_School
+        NewYorkCityResidentFormula = NY_NewYorkResident
+        YonkersResidentFormula = NY_YonkersResident
+        YonkersNonResidentFormula = NY_YonkersNonResident
+        MnMultnomahCountyFormula = OR_Multnomah
+        DedHourlyDepartment = Hourly_Dp
+        DedHourlyJobCode = Hourly_J1
+        DedHourlyJobClass = Hourly_J2
+        DedHourlyJobCategory = Hourly_J3
+        DedPercentDepartment = Percent_Dp
+        DedPercentJobCode = Percent_J1
+        DedPercentJobClass = Percent_J2
+        DedPercentJobCategory = Percent_J3
+        ' A PreDeduct calculation is its plain calculation plus 1000.
+        PreDeductTAXFed = 1001
+        PreDeductTAXst = 1002
+        PreDeductPctInc = 1003
+        PreDeductPerNoEIC = 1004
+        PreDeductAmtQ = 1005
+        PreDeductAmtVar = 1006
+        PreDeductMatchTips = 1007
+        PreDeductHR = 1008
+        PreDeductComHR = 1009
+        PreDeductEICSingle = 1010
+        PreDeductEICMarried = 1011
+        PreDeductEICDouble = 1012
+        PreDeductAmt = 1013
+        PreDeductPR = 1014
+        PreDeductPer = 1015
+        PreDeductPctDed = 1016
+        PreDeductComp = 1017
+        PreDeductTAXInCnty = 1100
+        PreDeductTAXOnScl = 1101
+        PreDeductTAXNYCity = 1102
+        PreDeductTAXYona = 1103
+        PreDeductTAXYonNR = 1104
+        PreDeductHRDept = 1200
+        PreDeductHRJobCode = 1201
+        PreDeductHRJobClass = 1202
+        PreDeductHRJobCategory = 1203
+        PreDeductPctDepartment = 1210
+        PreDeductPctJobCode = 1211
+        PreDeductPctJobClass = 1212
+        PreDeductPctJobCategory = 1213
     End Enum
 
     Public Enum DedModCodeC
@@ -946,6 +1011,10 @@ Public Class cEnum
         HoursSales = 5
         PiecesSales = 6
         HoursPiecesSales = 7
+        NoHours = None
+        HoursOnly = Hours
+        PiecesOnly = Pieces
+        SalesOnly = Sales
     End Enum
 
     Public Enum ImExistingRecordOption
@@ -1045,6 +1114,11 @@ Public Class cEnum
         PercentOfSales = 6
         HourlyNoCount = 7
         HoursAndAmount = 8
+        AmountRate = Hourly
+        AmountRep = HourlyNoCount
+        Amount = HoursAndAmount
+        Pieces = Piece
+        SalesOnly = PercentOfSales
     End Enum
 
     Public Enum InputMode As Byte
@@ -1170,6 +1244,7 @@ Public Class cEnum
         ByHour = 1
         ByAmount = 2
         Added = 3
+        PreDeductHrs = 1001
     End Enum
 
     Public Enum LvUseEarn As Byte
@@ -1395,6 +1470,12 @@ Public Class cEnum
         Variable = 4
         Fixed = 5
         Hourly = 6
+        FederalFormula = Federal
+        StateFormula = State
+        PercentOfCompensation = Percent
+        VariableAmount = Variable
+        FixedAmount = Fixed
+        HourlyRate = Hourly
     End Enum
 
     Public Enum TaxDed
@@ -2184,6 +2265,75 @@ Public Class cEnum
         PayDate = 101
         BeginDate = 102
         EndDate = 103
+    End Enum
+
+    ''' <summary>
+    ''' The predefined report totals (RpPredefinedItem) under the names the report items use.
+    ''' </summary>
+    Public Enum RpBase As Short
+        Income = RpPredefinedItem.TotalIncome
+        IncomeFrgBnf = RpPredefinedItem.TotalIncomeLessFringe
+        IncomeFringe = RpPredefinedItem.TotalIncomeLessReimbursemnts
+        NetPay = RpPredefinedItem.NetPay
+        Hours = RpPredefinedItem.TotalHours
+        Pieces = RpPredefinedItem.TotalPieces
+        Sales = RpPredefinedItem.TotalSales
+        Tax = RpPredefinedItem.TotalTaxes
+        Deduction = RpPredefinedItem.TotalDeductions
+        TaxDeduction = RpPredefinedItem.TotalTaxesAndDeductions
+        LeaveEarned = RpPredefinedItem.TotalLeaveEarned
+        LeaveUsed = RpPredefinedItem.TotalLeaveUsed
+        CmpTotal = RpPredefinedItem.TotalCompensation
+        CmpMisc = RpPredefinedItem.TotalCompensationMISC
+        CmpDiv = RpPredefinedItem.TotalCompensationDIV
+        CmpInt = RpPredefinedItem.TotalCompensationINT
+        CmpR = RpPredefinedItem.TotalCompensationR
+        TaxEm = RpPredefinedItem.TotalTaxes_Employee
+        TaxCo = RpPredefinedItem.TotalTaxes_Company
+        WeekCounter = RpPredefinedItem.Weeks
+    End Enum
+
+    Public Enum RpBaseText As Short
+        CheckNumber = RpPredefinedItem.CheckNumber
+        PayDate = RpPredefinedItem.PayDate
+        CurBegin = RpPredefinedItem.BeginDate
+        CurEnd = RpPredefinedItem.EndDate
+    End Enum
+
+    ''' <summary>
+    ''' Worksheet "other" items, stored with the value of the matching RpManagementItem.
+    ''' </summary>
+    Public Enum ManagementItem As Short
+        ShortSSAN = RpManagementItem.SSAN
+        EmployeeNumber = RpManagementItem.EmNumber
+        CompanyEIN = RpManagementItem.FederalEIN
+        Badge = RpManagementItem.Badge
+        HireDate = RpManagementItem.DateHired
+        Frequency = RpManagementItem.Frequency
+        DefaultDepartment = RpManagementItem.DefaultDepartment
+        DefaultJobCode = RpManagementItem.DefaultJobCode
+        DefaultJobClass = RpManagementItem.DefaultJobClass
+        DefaultJobCategory = RpManagementItem.DefaultJobCategory
+        HasNoPay = RpManagementItem.NoPay
+        Blank = RpManagementItem.Blank
+    End Enum
+
+    ''' <summary>
+    ''' The EmRc value of aCoCustom rows: employee fields, and the recipients' (company side) fields.
+    ''' </summary>
+    Public Enum CustomEmRc
+        Employee = EmRc.Employee
+        Company = EmRc.Recipient
+    End Enum
+
+    ''' <summary>
+    ''' Quarter numbers count from 0 (1st = 0, 2nd = 1 …), as cGen.Quarter returns them.
+    ''' </summary>
+    Public Enum Quarter As Byte
+        First = 0
+        Second = 1
+        Third = 2
+        Fourth = 3
     End Enum
 
     Public Enum RpTitleStyle

@@ -8,7 +8,7 @@ Imports cyrebex.dataconnect
 Public Class CoCompensation
 
 #Region "Declarations"
-    Private mo_CoCmp As cyrebex.dataconnect.clsCoCmp
+    Private mo_CoCmp As clsCoCmp
 #End Region
 
 #Region "New Functions"

@@ -8,7 +8,7 @@ Imports cyrebex.dataconnect
 Public Class CoIncome
 
 #Region "Declarations"
-    Private mo_CoInc As cyrebex.dataconnect.clsCoInc
+    Private mo_CoInc As clsCoInc
 #End Region
 
 #Region "New Functions"

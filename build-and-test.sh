@@ -1,0 +1,14 @@
+#!/usr/bin/env bash
+# Builds every part listed in RenbeTix.slnf into bin/ and runs the xunit tests under Mono and Xvfb.
+set -euo pipefail
+cd "$(dirname "$0")"
+dotnet build RenbeTix.slnf -nologo -v q -clp:ErrorsOnly
+runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+status=0
+MONO_IOMAP=all xvfb-run -a mono "$runner" bin/tests/RenbeTix.Tests.dll -noshadow -parallel none -xml bin/tests/results.xml || status=$?
+python3 - <<'PY'
+import xml.etree.ElementTree as ET
+a = ET.parse("bin/tests/results.xml").getroot().find("assembly")
+print(f"tests: {int(a.get('passed'))} passed, {int(a.get('failed')) + int(a.get('errors', 0))} failed")
+PY
+exit $status
