@@ -2,7 +2,7 @@ Option Explicit On
 
 Option Strict On
 
-Public Class CompanyInfo
+Public Class cCo
    Private is_Name As String
    Private ioc_Cmd As Data.OleDb.OleDbCommand
    Private is_DateFormat As String

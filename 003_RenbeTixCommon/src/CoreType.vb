@@ -14,7 +14,28 @@ Public Structure CoreType
     Public Program As RenbeTix.Common.cProgram
     Public Company As RenbeTix.Company.cCo
     Public fPrimary As System.Windows.Forms.Form
-    Public FormStack As RenbeTix.Common.cFormStack
+    Public FormStack As RenbeTix.Support.cFormStack
     Public User As RenbeTix.Common.cUser
     Public Permissions As RenbeTix.Common.cPermissions
+
+    ''' <summary>
+    ''' Co and Pg are the names callers use for Company and Program: the same fields.
+    ''' </summary>
+    Public Property Co() As RenbeTix.Company.cCo
+        Get
+            Return Company
+        End Get
+        Set(ByVal value As RenbeTix.Company.cCo)
+            Company = value
+        End Set
+    End Property
+
+    Public Property Pg() As RenbeTix.Common.cProgram
+        Get
+            Return Program
+        End Get
+        Set(ByVal value As RenbeTix.Common.cProgram)
+            Program = value
+        End Set
+    End Property
 End Structure

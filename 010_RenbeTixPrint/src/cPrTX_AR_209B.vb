@@ -192,7 +192,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
 
                 sXPos = XPosOffset + 532.0
                 sYPos = YPosOffset + 291.0
-                .FillRectangle(achFillColor, sXPos, sYPos, 256.0, 19.0)
+                .FillRectangle(achFillColor, sXPos, sYPos, 256.0F, 19.0F)
 
                 sXPos = XPosOffset + 787.0
                 sYPos = YPosOffset + 292.0
@@ -616,7 +616,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
 
                 sXPos = XPosOffset + 431.0
                 sYPos = YPosOffset + 612.0
-                .DrawRectangle(pnNormal, sXPos, sYPos, 259.0, 119.0)
+                .DrawRectangle(pnNormal, sXPos, sYPos, 259.0F, 119.0F)
 
                 sXPos = XPosOffset + 515.0
                 sYPos = YPosOffset + 612.0
@@ -941,7 +941,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                     ' place at the same top-left corner. Nothing encodes the account on this page.
                     sXPos = XPosOffset + 64
                     sYPos = YPosOffset + 35
-                    .DrawRectangle(Pen_Black, sXPos, sYPos, 750, 74.0)
+                    .DrawRectangle(Pen_Black, sXPos, sYPos, 750, 74.0F)
 
 
                     srFntA = New Font("Courier New", 10, FontStyle.Bold)
@@ -1587,7 +1587,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
 
                     sXPos = XPosOffset + 64
                     sYPos = YPosOffset + 35
-                    .DrawRectangle(Pen_Black, sXPos, sYPos, 750, 74.0)
+                    .DrawRectangle(Pen_Black, sXPos, sYPos, 750, 74.0F)
 
                     srFntA = New Font("Courier New", 10, FontStyle.Bold)
                     sXPos = XPosOffset + 273

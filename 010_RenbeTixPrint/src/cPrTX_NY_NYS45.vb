@@ -2733,7 +2733,7 @@ Public Class cPrTX_NY_NYS45
             lsngTempX = mf_PrMasterX + 6
             lsngTempY = mf_PrMasterY + 919
             lcolGfx.FillEllipse(lbrsBlack, lsngTempX, lsngTempY, 13, 13)
-            lcolGfx.DrawRectangle(lcolPen, mf_PrMasterX + 50, mf_PrMasterY + 907, 705, 33.5)
+            lcolGfx.DrawRectangle(lcolPen, mf_PrMasterX + 50, mf_PrMasterY + 907, 705, 33.5F)
             lfntCourier10 = New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular)
             lsngTempX = mf_PrMasterX + 50
             lsngTempY = mf_PrMasterY + 914

@@ -25,6 +25,32 @@ Public Class cEnum
 #Region " General Enums "
 
     ''' <summary>
+    ''' Kinds of coded field values a grid cell translates for display (005 cGridCell); None shows
+    ''' the value as stored.
+    ''' </summary>
+    Public Enum ComboBox
+        None = 0
+        Status = 1
+        Frequency = 2
+        State = 3
+        Sex = 4
+    End Enum
+
+    ''' <summary>
+    ''' Sections and keys of the settings CoreType.Ini reads and writes (005 cCore).
+    ''' </summary>
+    Public Enum Section
+        General = 0
+        User = 1
+    End Enum
+
+    Public Enum Key
+        Rx4WInput = 0
+        Site = 1
+        SiteRevision = 2
+    End Enum
+
+    ''' <summary>
     ''' Undetermined is 0, so an unset edition reads as Undetermined; 6 to 8 are unused and Lite is
     ''' 9.
     ''' </summary>
@@ -36,6 +62,14 @@ Public Class cEnum
         Platinum = 4
         Accounting = 5
         Lite = 9
+        ' The editions cProgram.ValidateActivation gives; [Nothing] is Undetermined.
+        [Nothing] = 0
+        PowerPayroll = 10
+        PenRenbeTix = 11
+        PowerPayrollFS = 12
+        GScale = 13
+        SensPayroll = 14
+        CyberRenbeTix = 15
     End Enum
 
     ''' <remarks>Do Not Change Order Of These Enums</remarks>
@@ -62,6 +96,29 @@ Public Class cEnum
         Unconverted_Active = 15
         Unconverted_Archive = 16
         Blank = 17
+        ' Names the invoice files (008) give Active and Deleted.
+        Current = Active
+        nNormal = Active
+        Delete = Deleted
+        nDeleted = Deleted
+        ' A check block or element in use (005 cCkBlock, cCkElement, frmCkEdit_BlockLayout).
+        Enabled = Active
+        Exists = Active
+        Valid = Active
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        ACTIVE_CURRENT = Active
+        cStatus_Active = Active
+    End Enum
+
+    ''' <summary>
+    ''' Employee and recipient status names over the Status values aEm and aRc rows hold;
+    ''' Suspended takes 18, the next Status number.
+    ''' </summary>
+    Public Enum EmployeeStatus
+        Active = Status.Active
+        Inactive = Status.Inactive
+        Archived = Status.Archive
+        Suspended = 18
     End Enum
 
     Public Enum RecordType
@@ -72,6 +129,30 @@ Public Class cEnum
         PermanentHidden = 1
         Permanent
         Normal
+        ' cUser's name for a user added by hand: an ordinary record.
+        Personal = Normal
+        ' Check styles and accounts (005, 007): Standard styles are predefined (stored as 4, see
+        ' cDbCompany.10), User styles are the user's own; NotSet is a style not yet saved; a new
+        ' account (Name) is a Normal one.
+        NotSet = 0
+        Standard = 4
+        User = 5
+        Custom = User
+        Template = User
+        Name = Normal
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        CMP = 6
+        Defined = 7
+        FactoryGenerated = 8
+        Fixed = 9
+        Income = 10
+        Line = 11
+        Master = 12
+        Preset = 13
+        Regular = 14
+        Title = 15
+        UserDefined = 16
+        cRecordType_System = 17
     End Enum
 
     Public Enum AddSuffix
@@ -91,11 +172,16 @@ Public Class cEnum
         JobCode = 4
         JobClass = 5
         JobCategory = 6
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Company = 7
+        Division = 8
     End Enum
 
     Public Enum BreakoutFamily
         Report = 1
         Export = 2
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        HQ = 3
     End Enum
 
     Public Enum CheckNum As Short
@@ -129,6 +215,43 @@ Public Class cEnum
         Data = 9
         CheckHandwritten = 10
         StubHandwritten = 11
+        ' Other names the check editor (005) uses for the blocks above.
+        CheckFolded = ZCheck
+        StubFolded = ZStub
+        AddressFolded = ZAddress
+        Setup = Data
+        CheckNoStub = CheckHandwritten
+        StubNoCheck = StubHandwritten
+        PERF_LN = Check
+        ELEC_JNL_LN = ZCheck
+        CHK_BLK = CheckHandwritten
+        ' Blocks of the editor's other layouts, from 20; aNone is no block.
+        aNone = 0
+        Executed = 20
+        PCH = 21
+        dot_oo1 = 22
+        dot_o1 = 23
+        dot_io2 = 24
+        Inkless = 25
+        NewStyle1 = 26
+        NewStyle2 = 27
+        BLANK = 28
+        MSG_BLK = 29
+        SIG_LN = 30
+        ART_BLK = 31
+        LTR_BLK = 32
+        STUB_LN = 33
+        BND_LN = 34
+        FLD_BOX = 35
+        CHK_BLK_RT = 36
+        STUB_BLK = 37
+        ELEC_JNL_BLK = 38
+        BND_LN_RT = 39
+        BND_LN_LT = 40
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        ZFoldCheckBottom = 41
+        ZFoldCheckTop = 42
+        ZFoldStub = ZStub
     End Enum
 
     Public Enum CkElement
@@ -230,6 +353,283 @@ Public Class cEnum
         SETUP_StateStatus = 1072
         SETUP_StateExemptionsA = 1073
         SETUP_StateExemptionsB = 1074
+        ' Other names the check editor (005) and the style seeds (007) use for the members above.
+        AmountAsWords = CHECK_AmountInWords
+        AmountWithLeadingAsteriks = CHECK_AmountWithDollarSign_Leading
+        AmountWithTrailingAsteriks = CHECK_AmountWithDollarSign_Trailing
+        AmountWithoutSign = CHECK_AmountWithoutDollarSign
+        CheckNo = CHECK_CheckNumber
+        CheckNoWithLabel = CHECK_CheckNumberWithLabel
+        CompanyAndAddress = CHECK_CompanyNameAndAddress
+        [Date] = CHECK_DateOfCheck
+        Memo = CHECK_Memo
+        Payee = CHECK_Payee
+        PayeeAndAddress = CHECK_PayeeNameAndAddress
+        SignatureBlock = CHECK_SignatureBlock
+        AmountAsWordsUpper = CHECK_AmountInWords_UpperCase
+        DetailAmount = CHECKMICR_Amount
+        DetailBankName = CHECKMICR_BankNameAndAddress
+        DetailCheckNo = CHECKMICR_CheckNumber
+        DetailDate = CHECKMICR_Date
+        DetailDollars = CHECKMICR_Dollars
+        DetailMemo = CHECKMICR_Memo
+        DetailPayToTheOrderOf2Lines = CHECKMICR_PayTo2Lines
+        DetailPayToTheOrderOf4Lines = CHECKMICR_PayTo4Lines
+        DetailSignatureLine = CHECKMICR_SignatureLine
+        DetailDateLine = CHECKMICR_Line_Date
+        DetailPayToLine = CHECKMICR_Line_PayTo
+        DetailAmountLine01 = CHECKMICR_Line_AmountNumber
+        DetailAmountLine02 = CHECKMICR_Line_AmountScript
+        DetailMemoLine = CHECKMICR_Line_Memo
+        DetailDollarSign = CHECKMICR_DollarSign
+        AppChkNo_CheckNo = STUB_CheckNumber
+        AppChkNo_Date = STUB_Date
+        AppChkNo_TaxDeductSummaryList = STUB_DedList
+        AppChkNo_EmployeeNo = STUB_EmNumber
+        AppChkNo_IncomeLeaveCompensationList = STUB_IncList
+        AppChkNo_Payee = STUB_Payee
+        AppChkNo_SSAN = STUB_SSAN
+        AppChkNo_Fed_Status = STUB_FedStatus
+        AppChkNo_Fed_Exemptions = STUB_FedExemptions
+        AppChkNo_State_Status = STUB_StateStatus
+        AppChkNo_State_Exemptions = STUB_StateExemptionsA
+        AppChkNo_State_Allowances = STUB_StateExemptionsB
+        AppChkNo_Department = STUB_Department
+        AppChkNo_SSAN_LastFour = STUB_SSAN_LastFour
+        CompanyName = STUBMICR_CompanyName
+        CompanyNameAndAddress = STUBMICR_CompanyNameAndAddress
+        CompanyFEIN = STUBMICR_CompanyFEIN
+        AppxEnvChkNo_Date = STUBMICR_Date
+        AppxEnvChkNo_To = STUBMICR_To
+        AppxEnvChkNo_Amount = STUBMICR_Amount
+        AppxEnvChkNo_Memo = STUBMICR_Memo
+        AppxEnvChkStu_CompanyAndAddress = ZFOLD_CompanyNameAndAddress
+        AppxEnvChkStu_PayeeAndAddress = ZFOLD_PayeeNameAndAddress
+        MessageBox = MSG_StandardMessage
+        EmployeeProfile_Payee = SETUP_Payee
+        EmployeeProfile_PayeeAndAddress = SETUP_PayeeNameAndAddress
+        EmployeeProfile_LabeledEmployeeNumber = SETUP_EmNumber
+        EmployeeProfile_LabeledSocialSecurity = SETUP_SSAN
+        EmployeeProfile_LabeledDateOfBirth = SETUP_DateOfBirth
+        EmployeeProfile_LabeledSex = SETUP_Sex
+        EmployeeProfile_LabeledRace = SETUP_Race
+        EmployeeProfile_LabeledHomePhone = SETUP_HomePhone
+        EmployeeProfile_LabeledSpouse = SETUP_SpouseName
+        EmployeeProfile_LabeledEmergencyPhone = SETUP_EmergencyPhone
+        EmployeeProfile_LabeledContactName = SETUP_ContactName
+        EmployeeProfile_LabeledMobilePhone = SETUP_MobilePhone
+        EmployeeProfile_LabeledEmailAddress = SETUP_EMailAddress
+        EmployeeProfile_LabeledNr1 = SETUP_Custom0
+        EmployeeProfile_LabeledNr2 = SETUP_Custom1
+        EmployeeProfile_LabeledNr3 = SETUP_Custom2
+        EmployeeProfile_LabeledNr4 = SETUP_Custom3
+        EmployeeProfile_LabeledNr5 = SETUP_Custom4
+        EmployeeProfile_LabeledNr6 = SETUP_Custom5
+        EmployeeProfile_LabeledNr7 = SETUP_Custom6
+        EmployeeProfile_LabeledNr8 = SETUP_Custom7
+        EmployeeProfile_LabeledDepartment = SETUP_Dp
+        EmployeeProfile_LabeledDefaultJobCode = SETUP_J1
+        EmployeeProfile_LabeledDefaultJobClass = SETUP_J2
+        EmployeeProfile_LabeledDefaultJobCategory = SETUP_J3
+        EmployeeProfile_LabeledJobTitle = SETUP_JobTitle
+        EmployeeProfile_LabeledBadgeNumber = SETUP_Badge
+        EmployeeProfile_LabeledDateHired = SETUP_DateHired
+        EmployeeProfile_LabeledDateRehired = SETUP_DateRehired
+        EmployeeProfile_LabeledEvaluationDate = SETUP_DateEval
+        EmployeeProfile_LabeledDateOfLastRaise = SETUP_DateRaise
+        EmployeeProfile_LabeledFrequency = SETUP_Frequency
+        EmployeeProfile_LabeledCheckMemo = SETUP_CkMemo
+        EmployeeProfile_LabeledRetirementAccountNo = SETUP_RetireAccount
+        EmployeeProfile_LabeledEligibilityDate = SETUP_RetireDateEligible
+        EmployeeProfile_LabeledEnrollmentDate = SETUP_RetireDateEnrolled
+        EmployeeProfile_LabeledFederalStatus = SETUP_FedStatus
+        EmployeeProfile_LabeledFederalExemptions = SETUP_FedExemptions
+        EmployeeProfile_LabeledStateStatus = SETUP_StateStatus
+        EmployeeProfile_LabeledStateExemptions = SETUP_StateExemptionsA
+        EmployeeProfile_LabeledStateAllowances = SETUP_StateExemptionsB
+        ' Elements of the block editors (frmCkEdit_BlockEdit, frmCkSF_BlockEdit) and of the style
+        ' seeds (cDbCommon) with no member above, from 2000.
+        AcctNum = 2000
+        AcctNumMICR = 2001
+        AddEarrowLine = 2002
+        AddEarrowText = 2003
+        AddrLn = 2004
+        AlignText = 2005
+        Amount = 2006
+        AmountBottom = 2007
+        AmountBottomCaption = 2008
+        AmountMICR = 2009
+        AmtLine = 2010
+        ArtAcctNumMICR = 2011
+        ArtBnkNumMICR = 2012
+        ArtBrnchAddrMICR = 2013
+        ArtChkNumMICR = 2014
+        AuthSigX = 2015
+        Authorize = 2016
+        AuthorizeLine = 2017
+        BCTPClip = 2018
+        BindBottom = 2019
+        BindDraw = 2020
+        BindLogo = 2021
+        BindMrk = 2022
+        BindOpNum = 2023
+        BindText = 2024
+        BindTop = 2025
+        BnkAddr = 2026
+        BnkName = 2027
+        BnkNumMICR = 2028
+        BrnchAddr = 2029
+        BrnchAddrMICR = 2030
+        CheckLine = 2031
+        ChkAmt = 2032
+        ChkAmtTic = 2033
+        ChkNum = 2034
+        ChkNumCheck = 2035
+        ChkNumMICR = 2036
+        CkNum = 2037
+        ComName = 2038
+        ComNameBottom = 2039
+        ComNameBottomCaption = 2040
+        ComNameBottomLine2 = 2041
+        ComNameTop = 2042
+        CstmrField = 2043
+        Custom01 = 2044
+        Custom01MICR = 2045
+        Cutout = 2046
+        DateBottom = 2047
+        DateBox = 2048
+        DateCheck = 2049
+        DateLine = 2050
+        DatePaid = 2051
+        DatePaidRC = 2052
+        DateText = 2053
+        Digits = 2054
+        DigitsRC = 2055
+        DigitsX = 2056
+        DollarsBox = 2057
+        ELEC_JNL_Name = 2058
+        Envlp = 2059
+        FldBoxBotMICR = 2060
+        FldBoxCstmrField = 2061
+        FldBoxLeft = 2062
+        FldBoxLeftMICR = 2063
+        FldBoxMICR = 2064
+        FldBoxRight = 2065
+        FldBoxRightMICR = 2066
+        FldBoxTic = 2067
+        FldBoxTopMICR = 2068
+        ForEmployerOnlyLine = 2069
+        FromLine = 2070
+        GLCodeCheck = 2071
+        Img = 2072
+        Left = 2073
+        LeftDash = 2074
+        LeftTitle = 2075
+        LegalCopy = 2076
+        Logo = 2077
+        MFGLogo = 2078
+        MICR = 2079
+        MICRLine = 2080
+        MICRTopLeft = 2081
+        Memo1Check = 2082
+        Memo2Check = 2083
+        Memo3Check = 2084
+        MemoLine = 2085
+        MemoX = 2086
+        Message = 2087
+        MessageLine = 2088
+        MsgLine = 2089
+        NumberLine = 2090
+        ObjectOf = 2091
+        ObjectOfLine = 2092
+        OrdAuth = 2093
+        PayTo = 2094
+        PayToBottom = 2095
+        PerfHorizMICR = 2096
+        PerfThruMICR = 2097
+        PerfVertMICR = 2098
+        Pointer = 2099
+        Right = 2100
+        RightDash = 2101
+        RightTitle = 2102
+        STTicSymb = 2103
+        SecDocHeader = 2104
+        SecDocIcon = 2105
+        SecDocName = 2106
+        SecDocOPNum = 2107
+        SecFeat = 2108
+        SecLine = 2109
+        SecondCopyLine = 2110
+        SeqNum = 2111
+        SerialMICR = 2112
+        ShipAddr = 2113
+        SignLine = 2114
+        SpecHdlg = 2115
+        StubAdData1 = 2116
+        StubAdData2 = 2117
+        StubAdData3 = 2118
+        StubAdData4 = 2119
+        StubAmt = 2120
+        StubCheckAmt = 2121
+        StubData01 = 2122
+        StubData02 = 2123
+        StubData03 = 2124
+        StubData04 = 2125
+        StubData05 = 2126
+        StubData06 = 2127
+        StubDataHeader = 2128
+        StubDataSubtotal = 2129
+        StubDate = 2130
+        StubDesc = 2131
+        StubElecJnl01 = 2132
+        StubElecJnl02 = 2133
+        StubElecJnl03 = 2134
+        StubElecJnl04 = 2135
+        StubElecJnl05 = 2136
+        StubElecJnl06 = 2137
+        StubElecJnl07 = 2138
+        StubElecJnl08 = 2139
+        StubElectronicCheckNumber = 2140
+        StubFoldMrk = 2141
+        StubFoldText = 2142
+        StubInv = 2143
+        StubManual01 = 2144
+        StubManual02 = 2145
+        StubManual03 = 2146
+        StubManual04 = 2147
+        StubName = 2148
+        StubPayNum = 2149
+        StubSubtotal01 = 2150
+        StubSubtotal02 = 2151
+        StubSubtotal03 = 2152
+        StubTax = 2153
+        StubTotal01 = 2154
+        StubTotal02 = 2155
+        StubTotal03 = 2156
+        StubTotal04 = 2157
+        StubTotal05 = 2158
+        StubUnitPrice = 2159
+        TCBPClip = 2160
+        [To] = 2161
+        ToLine = 2162
+        TopRight = 2163
+        TransitRouting = 2164
+        VNSB = 2165
+        VendAddrCheck = 2166
+        VendNameCheck = 2167
+        VendNumCheck = 2168
+        VoidAfterLine = 2169
+        VoidCheckNum = 2170
+        VoidDate = 2171
+        VoidDayPay = 2172
+        VoidText = 2173
+        WinExtraLine = 2174
+        WinGroupLine = 2175
+        WinWarrantyLine = 2176
+        Words1 = 2177
+        Words1RC = 2178
+        Words2 = 2179
+        Words3RC = 2180
     End Enum
 
     Public Enum CkFamily
@@ -257,6 +657,16 @@ Public Class cEnum
         PDS_MICR = 8
         PDS_Standard = 9
         StubOnly = 10
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Fold31StubMICR = No880_ZFold
+        MICR3rdStubOnly = No879_MICR
+        One3rdStubMICR = No878_MICR
+        OneThreeStub = No876
+        PDS = PDS_Standard
+        PDSMICR = PDS_MICR
+        Stub = StubOnly
+        ThreeOneStub = No877
+        ThreeStubOnly = No877_1Stub
     End Enum
 
     Public Enum CmpAnchor
@@ -293,6 +703,40 @@ Public Class cEnum
         CapitalGain = 51
         UnrealizedAppreciation = 52
         UserDefined = 1000
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Address = 1001
+        BinderDist = 1002
+        CROP = 1003
+        CashLiq = 1004
+        City = 1005
+        DOUBLE_TIME_CMP = 1006
+        Dist = 1007
+        FISH = 1008
+        FirstName = 1009
+        IN_LIEU_INT = 1010
+        Interest = 1011
+        L28Rate = 1012
+        NONE_CMP = 1013
+        Name = 1014
+        NoncashLiq = 1015
+        OTHER_INCOME = OtherIncome
+        OVERTIME_CMP = 1016
+        OrdinaryDiv = 1017
+        PAT_DOUBLE_TIME = 1018
+        PAT_HOURLY_SAL = 1019
+        PAT_NONEMPLOYEE_COMP = 1020
+        PAT_OTHER_INCOME = 1021
+        PAT_OVERTIME = 1022
+        PAT_PAY_WH = 1023
+        PAT_PIECE_WORK = 1024
+        PAT_RENT = 1025
+        PAT_ROYALTY = 1026
+        PAT_TAX = 1027
+        PIECE_WORK = PieceWork
+        REGULAR_CMP = 1028
+        U1202 = 1029
+        U1250 = 1030
+        US_Bond_Int = 1031
     End Enum
 
     Public Enum CmpCalculation
@@ -304,6 +748,11 @@ Public Class cEnum
         Amount_Hours = Hourly
         Pieces = Piece
         SalesOnly = PercentOfSales
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Actual = 6
+        ENTERED_AMOUNT = 7
+        PATTERN = 8
+        TIMESRATE = 9
     End Enum
 
     Public Enum CoOpt
@@ -390,6 +839,11 @@ Public Class cEnum
         SavingsPaymentPrenote = 38
         GeneralLedgerPayment = 47
         GeneralLedgerPaymentPrenote = 48
+        ' The default of a new checking account (005 cCkAct).
+        PPD = CheckingDeposit
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Disabled = 54
+        FederalTaxPayment = 55
     End Enum
 
     Public Enum DataSource
@@ -513,6 +967,231 @@ Public Class cEnum
         UnionDues = 941
         Charity = 942
         UserDefined = 1000
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        AK1 = 1001
+        AL1 = 1002
+        AMisc1 = 1003
+        Adds = 1004
+        AdvTips = 1005
+        AdvWages = 1006
+        BonusUicME = 1007
+        CafePlan = 1008
+        CafePlanAlt = 1009
+        ConstructionFund = 1010
+        Contributed = 1011
+        DC1 = 1012
+        DED401a = 1013
+        DED401k_C = 1014
+        DED401k_E = 1015
+        DED403b = 1016
+        DED457b = 1017
+        DEDSarsep_C = 1018
+        DEDSarsep_E = 1019
+        DEDSimple401k_C = 1020
+        DEDSimple401k_E = 1021
+        DEDSimple_C = 1022
+        DEDSimple_E = 1023
+        Description = 1024
+        DisabilityEE = 1025
+        DisabilityER = 1026
+        EICDul = 1027
+        EICMar = 1028
+        EICSng = 1029
+        ERAD = 1030
+        ErUicsMandatory = 1031
+        ErUicsOptional = 1032
+        ErUnemployment = 1033
+        ErUnemploymentR = 1034
+        FLUTax = 1035
+        FPSAllianzVZP = 1036
+        FPSAllianzVZPSluz = 1037
+        FPSAllianzVZPVetek = 1038
+        FPSICZU = 1039
+        FPSICZUVS = 1040
+        FPSOZavod = 1041
+        FPSOpavia = 1042
+        FPSPMB = 1043
+        FPSPMB_UP = 1044
+        FPSPredDuchod = 1045
+        FPSVPS = 1046
+        FSA_DepCare = 1047
+        GA1 = 1048
+        HSA_Cpy = 1049
+        HSA_Emp = 1050
+        HTDF = 1051
+        HealthCare = 1052
+        IA1 = 1053
+        IA2 = 1054
+        ID1 = 1055
+        ID2 = 1056
+        IdCdlHire = 1057
+        IdCdlRehire = 1058
+        Invested = 1059
+        Invoicee = 1060
+        MELifeNetOfAdmin = 1061
+        MSTermLife = 1062
+        MT1 = 1063
+        MdIncome = 1064
+        Misc = 1065
+        NE1 = 1066
+        NH1 = 1067
+        NJ1 = 1068
+        NJ2 = 1069
+        NJ3 = 1070
+        NJ4 = 1071
+        NJ5 = 1072
+        NJ6 = 1073
+        NJ7 = 1074
+        NJ8 = 1075
+        NM1 = 1076
+        NV1 = 1077
+        NY1 = 1078
+        NY2 = 1079
+        NY3 = 1080
+        NY4 = 1081
+        NY6 = 1082
+        NY7 = 1083
+        NY8 = 1084
+        NbrAction = 1085
+        NetCSP = 1086
+        NumDef = 1087
+        OR1 = 1088
+        OR2 = 1089
+        OR3 = 1090
+        OR4 = 1091
+        OR5 = 1092
+        OR_KICKER = 1093
+        OSSCSSZKontrola = 1094
+        OSSCSSZPojistne = 1095
+        OSSCSSZPreplatek = 1096
+        OSSCSSZRuzne = 1097
+        OSSKraj = 1098
+        OSSMPSV = 1099
+        OSSObec = 1100
+        OSSUradPrace = 1101
+        OnCallState = 1102
+        P2Axa = 1103
+        P2Generali = 1104
+        P2Kooperativa = 1105
+        PA1 = 1106
+        POST_TAX = 1107
+        PR1 = 1108
+        PR2 = 1109
+        PR3 = 1110
+        PollutionRemovalTax = 1111
+        PreTax = 1112
+        PreTaxFederalIncomeTax = 1113
+        PreTaxStateIncomeTax = 1114
+        PriceNot = 1115
+        RI1 = 1116
+        RI3 = 1117
+        Reference = 1118
+        SC1 = 1119
+        SD1 = 1120
+        SUTA = 1121
+        SUTARA = 1122
+        Simple401kCo = 1123
+        Simple401kEmpl = 1124
+        SimpleCoIra = 1125
+        SimpleEmplIra = 1126
+        StateAddTax = 1127
+        TDI = 1128
+        TN1 = 1129
+        TX1 = 1130
+        TX2 = 1131
+        TaxFICA_C = 1132
+        TaxFICA_E = 1133
+        TaxFUTA = 1134
+        TaxFed = 1135
+        TaxFedAdd = 1136
+        TaxFedFix = 1137
+        TaxMed_C = 1138
+        TaxMed_E = 1139
+        TxInc = 1140
+        TxIncAdd = 1141
+        TxIncFix = 1142
+        Ui = 1143
+        Value = 1144
+        WA1 = 1145
+        WA2 = 1146
+        WA4 = 1147
+        WY1 = 1148
+        WorkersComp = 1149
+        WvUnemploymentComp = 1150
+        WyWorkersCompensation = 1151
+        ZPBrigg = 1152
+        ZPCKP = 1153
+        ZPCPZP = 1154
+        ZPCesko = 1155
+        ZPMetalB = 1156
+        ZPOZP = 1157
+        ZPRBP = 1158
+        ZPVOZP = 1159
+        ZPVOZPS = 1160
+        ZPVZP = 1161
+        ZPVerejna = 1162
+        cDedAnchor_Ak_250 = 1163
+        cDedAnchor_Al_100 = 1164
+        cDedAnchor_Az_240 = 1165
+        cDedAnchor_Ca_550 = 1166
+        cDedAnchor_Ca_570 = 1167
+        cDedAnchor_Dc_400 = 1168
+        cDedAnchor_Ga_500 = 1169
+        cDedAnchor_Hi_510 = 1170
+        cDedAnchor_Hi_511 = 1171
+        cDedAnchor_Hi_512 = 1172
+        cDedAnchor_Ia_540 = 1173
+        cDedAnchor_Ia_541 = 1174
+        cDedAnchor_Id_530 = 1175
+        cDedAnchor_Id_531 = 1176
+        cDedAnchor_In_550 = 1177
+        cDedAnchor_Ma_590 = 1178
+        cDedAnchor_Ma_591 = 1179
+        cDedAnchor_Me_610 = 1180
+        cDedAnchor_Mn_630 = 1181
+        cDedAnchor_Mo_640 = 1182
+        cDedAnchor_Ms_650 = 1183
+        cDedAnchor_Mt_660 = 1184
+        cDedAnchor_Ne_690 = 1185
+        cDedAnchor_Nh_710 = 1186
+        cDedAnchor_Nj_720 = 1187
+        cDedAnchor_Nj_721 = 1188
+        cDedAnchor_Nj_722 = 1189
+        cDedAnchor_Nj_723 = 1190
+        cDedAnchor_Nj_724 = 1191
+        cDedAnchor_Nj_725 = 1192
+        cDedAnchor_Nj_726 = 1193
+        cDedAnchor_Nj_727 = 1194
+        cDedAnchor_Nm_760 = 1195
+        cDedAnchor_Nv_700 = 1196
+        cDedAnchor_Ny_790 = 1197
+        cDedAnchor_Ny_791 = 1198
+        cDedAnchor_Ny_792 = 1199
+        cDedAnchor_Ny_793 = 1200
+        cDedAnchor_Ny_800 = 1201
+        cDedAnchor_Ny_810 = 1202
+        cDedAnchor_Ny_811 = 1203
+        cDedAnchor_Or_510 = 1204
+        cDedAnchor_Or_511 = 1205
+        cDedAnchor_Or_512 = 1206
+        cDedAnchor_Or_513 = 1207
+        cDedAnchor_Or_520 = 1208
+        cDedAnchor_Or_525 = 1209
+        cDedAnchor_Pa_550 = 1210
+        cDedAnchor_Pr_650 = 1211
+        cDedAnchor_Pr_651 = 1212
+        cDedAnchor_Pr_652 = 1213
+        cDedAnchor_Ri_700 = 1214
+        cDedAnchor_Ri_701 = 1215
+        cDedAnchor_Sc_930 = 1216
+        cDedAnchor_Sd_940 = 1217
+        cDedAnchor_Tn_950 = 1218
+        cDedAnchor_Tx_970 = 1219
+        cDedAnchor_Tx_971 = 1220
+        cDedAnchor_Wa_1010 = 1221
+        cDedAnchor_Wa_1011 = 1222
+        cDedAnchor_Wa_1012 = 1223
+        cDedAnchor_Wy_1050 = 1224
     End Enum
 
     Public Enum DedCalculation
@@ -610,6 +1289,31 @@ Public Class cEnum
         PreDeductPctJobCode = 1211
         PreDeductPctJobClass = 1212
         PreDeductPctJobCategory = 1213
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Amount = 1214
+        Both = 1215
+        Computer = 1216
+        CourtOrder = 1217
+        EIC = 1218
+        FixedMatch = 1219
+        FromRate0 = 1220
+        FromW2 = 1221
+        NumUnitsTimesRate2 = 1222
+        NumUnitsTimesRate3 = 1223
+        PayrollHours = 1224
+        STaxDed = 1225
+        SalaryPercent = 1226
+        UI = 1227
+        UserAmount = 1228
+        cDedCalculation_Pr_Et_Manual_Taxing_Entity = 1229
+        cDedCalculation_Pr_Et_Percent_Each_Subject_Table = 1230
+        cDedCalculation_Pr_Et_Percent_Each_Subject_Table_Override = 1231
+        cDedCalculation_Pr_Et_Percent_Tax = 1232
+        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_10 = 1233
+        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_4 = 1234
+        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_5 = 1235
+        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_9 = 1236
+        cDedCalculation_Pr_Gross_Percent_Each_Subject_Table = 1237
     End Enum
 
     Public Enum DedModCodeC
@@ -624,6 +1328,20 @@ Public Class cEnum
         ModifyW2Other = 8
         ModifyCalculation = 16
         ModifyCoRate = 64
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Amt_Default = 128
+        CALCCL = 256
+        CALCLL = 512
+        CALCNP = 1024
+        CustomEuEr = 2048
+        None_Ess = 4096
+        Standard = 8192
+        _401k_Simple_IRA = 16384
+        cDedModCodeC_Local_Code_County = 32768
+        cDedModCodeC_Local_Code_K = 65536
+        cDedModCodeC_State_Code_B = 131072
+        cDedModCodeC_State_Code_J = 262144
+        cDedModCodeC_State_Code_X = 524288
     End Enum
 
     Public Enum DedModCodeE
@@ -635,6 +1353,17 @@ Public Class cEnum
         NoModification = 2
         ModifyRate = 4
         ModifyCoRate = 8
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        DAToAnchor = 16
+        EE_CL = 32
+        EE_NP = 64
+        IRA = 128
+        Nbr_IN = 256
+        NotApplicable = 512
+        Standard = 1024
+        StandardNoEdit = 2048
+        cDedModCodeE_Manual_Flat = 4096
+        cDedModCodeE_Manual_Taxing_Entity = 8192
     End Enum
 
     Public Enum DedPatternType
@@ -662,18 +1391,54 @@ Public Class cEnum
         StateNoRetire = 32768
         StateNJ = 65536
         StateNJAux = 131072
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        ByCoCpy = 262144
+        ByEePre = 524288
+        Company = 1048576
+        Compensation = 2097152
+        Contributions = 4194304
+        Employee = 8388608
+        Match = 16777216
+        NA = 33554432
+        Public_Enterprise = 67108864
+        Simple = 134217728
+        SimpleMatch = 268435456
+        cDedPatternType_Hold_Tc = 536870912
+        cDedPatternType_Limit_Ic = 1073741824
+        cDedPatternType_Limit_Sc = 1073741825
+        cDedPatternType_Null = 1073741826
+        cDedPatternType_Perm_Au = 1073741827
+        cDedPatternType_Perm_Su = 1073741828
     End Enum
 
     Public Enum DedPayer
         None = 0
         Employee = 1
         Company = 2
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Comp = Company
+        Cpy = Company
+        Emp = Employee
+        Empl = Employee
+        Employer = Company
+        cDedPayer_Company = Company
+        cDedPayer_Employee = Employee
     End Enum
 
     Public Enum DedPriority
         Always = 1
         ByState = 2
         Never = 3
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Add = 4
+        Normal = 5
+        Post_Param_Ded_Adv = 6
+        Pre_Tax_Deduction = 7
+        Standard = 8
+        TaxDeferredEmployeeContribution = 9
+        Third = 10
+        cDedPriority_Second = 11
+        cDedPriority_Third = 12
     End Enum
 
     Public Enum DedSwitches
@@ -697,6 +1462,50 @@ Public Class cEnum
         WA_IIF = 103
         OR_Multnomah = 104
         UserDefined = 1000
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        BusinessActivitesBASMonthly = 1001
+        CountyTax = 1002
+        DisabilityTax = 1003
+        Flfed = 1004
+        Flstatei = 1005
+        Flstatep = 1006
+        Form1099Tax = 1007
+        Form1099TaxForeign = 1008
+        Form941Tax = 1009
+        Form945Tax = 1010
+        FutaTax = 1011
+        GrossPayroll = 1012
+        HealthCare = 1013
+        HealthTax = 1014
+        InfoForOurQuotes = 1015
+        MultnomahTax = 1016
+        NJ_UITaxDeposits = 1017
+        NetPayOnCall = 1018
+        NetPayroll = 1019
+        OARL = 1020
+        OR_KICKER = 1021
+        PRPayroll = 1022
+        Purchases = 1023
+        ReportsOption = 1024
+        Sales = 1025
+        State100 = 1026
+        State101 = 1027
+        State102 = 1028
+        State103 = 1029
+        State104 = 1030
+        StateIncomeTax = 1031
+        StateTax = 1032
+        StateWithholding = 1033
+        TheDeposit = 1034
+        UicOptions = 1035
+        UnemploymentTax = 1036
+        WorkersCompensationTax = 1037
+        WyDeptEmplSecurity = 1038
+        frm941 = 1039
+        frm941fed = 1040
+        frm941s = 1041
+        frm941si = 1042
+        frmUc = 1043
     End Enum
 
     Public Enum DpoLineAnchor
@@ -774,17 +1583,211 @@ Public Class cEnum
         WA_EAF = 591
         WY_ESF = 580
         UserDefined = 1000
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        AL1 = 1001
+        BankInfo = 1002
+        ChkAndForms = 1003
+        Comments = 1004
+        ConstructionFund = 1005
+        CreditsAndAdjustments = 1006
+        DC1 = 1007
+        Deduction = 1008
+        DepositFUTAWages = 1009
+        DepositSUIWages = 1010
+        DepositSUTAWages = 1011
+        DepositStateWages = 1012
+        DeptL_AndI_Wyoming = 1013
+        DisabilityWagesEE = 1014
+        DisabilityWagesER = 1015
+        Edpo5 = 1016
+        Edpo6 = 1017
+        ErUicrZones = 1018
+        ErUicsMandatory = 1019
+        ErUicsOptional = 1020
+        FUTAWages = 1021
+        Fed = 1022
+        FedTax = 1023
+        Flfed = 1024
+        Flstatei = 1025
+        Flstatep = 1026
+        Frm941al = 1027
+        Frm941az = 1028
+        Frm941ca = 1029
+        Frm941ca1 = 1030
+        Frm941ccobra = 1031
+        Frm941credot = 1032
+        Frm941dc = 1033
+        Frm941f17ret = 1034
+        Frm941fed = 1035
+        Frm941fmed = 1036
+        Frm941ga = 1037
+        Frm941hi = 1038
+        Frm941ia = 1039
+        Frm941ia1 = 1040
+        Frm941id = 1041
+        Frm941id1 = 1042
+        Frm941in = 1043
+        Frm941ma = 1044
+        Frm941ma1 = 1045
+        Frm941me = 1046
+        Frm941mn = 1047
+        Frm941mo = 1048
+        Frm941ms = 1049
+        Frm941mt = 1050
+        Frm941ne = 1051
+        Frm941nh = 1052
+        Frm941nj = 1053
+        Frm941nm = 1054
+        Frm941nv = 1055
+        Frm941nv1 = 1056
+        Frm941ny = 1057
+        Frm941or = 1058
+        Frm941or1 = 1059
+        Frm941or2 = 1060
+        Frm941oregon_municipal_rules = 1061
+        Frm941pr = 1062
+        Frm941pr1 = 1063
+        Frm941ri = 1064
+        Frm941ri1 = 1065
+        Frm941sc = 1066
+        Frm941scbra = 1067
+        Frm941scredot = 1068
+        Frm941sd = 1069
+        Frm941sifed = 1070
+        Frm941slctfed = 1071
+        Frm941sres = 1072
+        Frm941tn = 1073
+        Frm941tx = 1074
+        Frm941tx1 = 1075
+        Frm941wa = 1076
+        Frm941wa1 = 1077
+        Frm941wy = 1078
+        FrmHd = 1079
+        FrmUCccr = 1080
+        FrmUCcredot = 1081
+        FrmUCdhr = 1082
+        FrmUCei = 1083
+        FrmUCes = 1084
+        FrmUCudol = 1085
+        FrmUCui = 1086
+        GA1 = 1087
+        HealthCare = 1088
+        IA1 = 1089
+        IA2 = 1090
+        ID1 = 1091
+        ID2 = 1092
+        Intfancy = 1093
+        MELifeNetOfAdmin = 1094
+        MICRAndSignature = 1095
+        MSTermLife = 1096
+        MT1 = 1097
+        MassachusettsUCTax = 1098
+        NE1 = 1099
+        NH1 = 1100
+        NJ1 = 1101
+        NJ_UITax = 1102
+        NM1 = 1103
+        NV1 = 1104
+        NY1 = 1105
+        NetCSP = 1106
+        NetPayroll = 1107
+        NoneOrNotApplicable = 1108
+        OR1 = 1109
+        OR2 = 1110
+        OR3 = 1111
+        OR_KICKER = 1112
+        OnCallState = 1113
+        Options = 1114
+        PR1 = 1115
+        PR2 = 1116
+        Paid = 1117
+        Purchases = 1118
+        RI1 = 1119
+        RI2 = 1120
+        SC1 = 1121
+        SD1 = 1122
+        SUIWages = 1123
+        SUTAWages = 1124
+        Sales = 1125
+        StateAddTax = 1126
+        StateWages = 1127
+        StateWithholding = 1128
+        State_Tax_TxBl = 1129
+        TDI = 1130
+        TN1 = 1131
+        TX1 = 1132
+        TX2 = 1133
+        TaxESSI = 1134
+        TaxFUTA = 1135
+        TaxFed = 1136
+        TaxMed = 1137
+        TheDeposit = 1138
+        UicMeBonusRate = 1139
+        WA1 = 1140
+        WA2 = 1141
+        WY1 = 1142
+        cDpoLineAnchor_Al_200 = 1143
+        cDpoLineAnchor_Az_820 = 1144
+        cDpoLineAnchor_Ca_980 = 1145
+        cDpoLineAnchor_Ca_990 = 1146
+        cDpoLineAnchor_Dc_1400 = 1147
+        cDpoLineAnchor_Ga_1450 = 1148
+        cDpoLineAnchor_Hi_1800 = 1149
+        cDpoLineAnchor_Ia_2250 = 1150
+        cDpoLineAnchor_Ia_2251 = 1151
+        cDpoLineAnchor_Id_2150 = 1152
+        cDpoLineAnchor_Id_2151 = 1153
+        cDpoLineAnchor_In_2650 = 1154
+        cDpoLineAnchor_LocalTax = 1155
+        cDpoLineAnchor_Ma_2900 = 1156
+        cDpoLineAnchor_Ma_2910 = 1157
+        cDpoLineAnchor_Me_3100 = 1158
+        cDpoLineAnchor_Mn_3300 = 1159
+        cDpoLineAnchor_Mo_3400 = 1160
+        cDpoLineAnchor_Ms_3500 = 1161
+        cDpoLineAnchor_Mt_3600 = 1162
+        cDpoLineAnchor_Ne_3900 = 1163
+        cDpoLineAnchor_Nh_4000 = 1164
+        cDpoLineAnchor_Nj_4120 = 1165
+        cDpoLineAnchor_Nm_4300 = 1166
+        cDpoLineAnchor_Null = 1167
+        cDpoLineAnchor_Nv_4400 = 1168
+        cDpoLineAnchor_Ny_4300 = 1169
+        cDpoLineAnchor_Or_470 = 1170
+        cDpoLineAnchor_Or_471 = 1171
+        cDpoLineAnchor_Or_472 = 1172
+        cDpoLineAnchor_Or_473 = 1173
+        cDpoLineAnchor_Pr_490 = 1174
+        cDpoLineAnchor_Ri_500 = 1175
+        cDpoLineAnchor_Ri_501 = 1176
+        cDpoLineAnchor_Sc_510 = 1177
+        cDpoLineAnchor_Sd_520 = 1178
+        cDpoLineAnchor_StateUnemployment = 1179
+        cDpoLineAnchor_Tn_530 = 1180
+        cDpoLineAnchor_Tx_540 = 1181
+        cDpoLineAnchor_Tx_541 = 1182
+        cDpoLineAnchor_Wa_590 = 1183
+        cDpoLineAnchor_Wa_591 = 1184
+        cDpoLineAnchor_Wy_580 = 1185
     End Enum
 
     Public Enum EditStatus As Byte
         Never = 0
         Possible = 1
         Always = 2
+        NonEditable = Never
+        KeyedUnchanged = Possible
+        KeyedChanged = Always
+        ' Names the invoice entry grid (008) uses: Keyboard opens a cell to typing.
+        None = Never
+        Keyboard = KeyedUnchanged
     End Enum
 
     Public Enum EmRc
         Employee = 1
         Recipient = 2
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Resource = 3
     End Enum
 
     Public Enum EmSwitches
@@ -933,6 +1936,21 @@ Public Class cEnum
         DED_EarlyWithdrawal = 70
         DED_InvestmentExpenses = 71
         NONE = 100
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        CashLiq = 101
+        Dist = 102
+        Distr = 103
+        Early_Withdraw_Penalty = 104
+        Expense = 105
+        Interest = 106
+        L28Rate = 107
+        NoncashLiq = 108
+        OrdinaryDiv = 109
+        OtherTax = 110
+        Sec1202 = 111
+        Sec1250 = 112
+        StateTax = 113
+        USBondInt = 114
     End Enum
 
     Public Enum Form1099Option
@@ -962,6 +1980,13 @@ Public Class cEnum
         DIV = 2
         INT = 4
         R = 8
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Form_1099_DSf = 16
+        Form_1099_Dist = 32
+        Form_1099_Div = 64
+        Form_1099_Int = 128
+        Form_1099_Misc = 256
+        Form_1099_Oid = 512
     End Enum
 
     Public Enum FormW2Option
@@ -1068,6 +2093,154 @@ Public Class cEnum
         EmployeeHoursZeroAmount = 101
         EmployeeTitleOnly = 102
         Individual = 99999
+        ' The invoice files (008) name these kinds in several ways; each name below stands for the kind
+        ' its file treats it as. None is an item not yet given a kind.
+        None = 0
+        LineValue = None
+        ' Master items seeded and converted by cInvoice.
+        NoCalc = Period
+        ItemBsBeginningPeriodMdy = PeriodBeginningDate
+        ItemBsEndingPeriodMdy = PeriodEndingDate
+        Previous = BalanceForward
+        ItemBsHourlyRate = Hourly
+        ItemBsBasicFee = Fixed
+        Blank = BlankLine
+        PrAllExceptEx = AmountPerPayrollRecord
+        PrChkManOnly = AmountPerPayrollCheck
+        PrDdOnly = AmountPerPayrollDD
+        Pr9AllExceptEx = AmountPer1099Record
+        Pr9ChkManOnly = AmountPer1099Check
+        Pr9DdOnly = AmountPer1099DD
+        PrChkOnUseFixed = AmountPerPayrollCheck
+        PrChkFixed = FixedCountAndRate
+        ' Old date kinds the conversion drops; they match no kind in use.
+        ItemBsBeginningPeriodMdyEd = 40
+        ItemBsEndingPeriodMdyEd = 41
+        ItemBsOrigEndingPeriodMdyEd = 42
+        ' InvoiceRecord (totals and the printed page).
+        Standard = FixedCountAndRate
+        Media = ManualCount
+        Transactions = Hourly
+        Fees = FixedCountAndAmount
+        Payments = AmountPerPayrollRecord
+        Checks = AmountPerPayrollCheck
+        Splits = AmountPerPayrollDD
+        Deposits = AmountPer1099Record
+        CheckDeposits = AmountPer1099Check
+        DepositSplits = AmountPer1099DD
+        Spacer = BlankLine
+        PreviousTotal = BalanceForward
+        Balance = PreviousDebit
+        StatusBalance = PreviousRemainder
+        StatusBalanceDate = DescriptionOnly
+        PeriodBalance = Period
+        BeginningBalance = PeriodBeginningDate
+        EndingBalance = PeriodEndingDate
+        ' InvoiceEntryForm (which cells take typing).
+        L_BeginningSvcDt = PeriodBeginningDate
+        L_EndingSvcDt = PeriodEndingDate
+        Desc = DescriptionOnly
+        Space = BlankLine
+        G_ReadingNote = Variable
+        Amount = Variable
+        G_ReadingQuantity = FixedCountAndAmount
+        CreditAmount = Fixed
+        G_Minimum = BalanceForward
+        G_NewScheme = PreviousCredit
+        G_PrevScheme = PreviousDebit
+        Quantity = ManualCount
+        Rate = FixedCountAndRate
+        HoursRate = Hourly
+        Hours = AmountPerPayrollRecord
+        Installments = AmountPerPayrollCheck
+        G_TieredDollar = AmountPerPayrollDD
+        G_TieredPercent = AmountPer1099Record
+        G_FixedItems = AmountPer1099Check
+        AccountCharge = AmountPer1099DD
+        ' Entry-grid kinds no invoice item is given (each keeps its own number).
+        G_BalanceAdjust = 200
+        G_Discount = 201
+        G_NSF = 202
+        G_ReadingMinimum = 203
+        G_ReadingPer = 204
+        G_TieredDollarRate = 205
+        G_TieredPercentRate = 206
+        ' frmInMasterItemSel (figure shown in the list).
+        Gallons = PeriodBeginningDate
+        Haps = PeriodEndingDate
+        Manual = Variable
+        MaxAmount = BlankLine
+        PerHour = DescriptionOnly
+        Flat = Fixed
+        MaxFlat = FixedCountAndAmount
+        ProRateMonth = PreviousCredit
+        ProRateYear = PreviousDebit
+        PrevBalPercent = Hourly
+        PercentTotal = PreviousRemainder
+        ' frmInDefaultSetup (figure shown in the list).
+        nClientDue = Period
+        nClientResponsible = PeriodBeginningDate
+        nDueBySep = PeriodEndingDate
+        nSpaceHolder = BlankLine
+        nUnbillableHours = DescriptionOnly
+        nAmountPerPageNew = Variable
+        nFirstClientResponsible = BalanceForward
+        nAmount = Fixed
+        nAmountPerObject = FixedCountAndAmount
+        nAmountPerObjectCurrent = PreviousCredit
+        nAmountPerSetCurrent = PreviousDebit
+        nSubAmountPer = Hourly
+        nSubDiscount = PreviousRemainder
+        ' InvoiceSetupForm (figure shown in the list).
+        SubtotalTitle = Period
+        TotalTitle = PeriodBeginningDate
+        StartInvoices = PeriodEndingDate
+        StartCredits = BlankLine
+        Split = DescriptionOnly
+        ShipVendor = Variable
+        BarCodeGroup = BalanceForward
+        JobHours = Fixed
+        JobMinutes = FixedCountAndAmount
+        Carat = PreviousCredit
+        CreditHours = PreviousDebit
+        Cost = Hourly
+        NonTax = PreviousRemainder
+        ' frmInMasterItemMod (which boxes a kind uses).
+        flat_amount = BlankLine
+        flat_quantity = DescriptionOnly
+        minutes_to_amount_direct = Period
+        hundredths_to_amount_direct = PeriodBeginningDate
+        days_to_amount_direct = PeriodEndingDate
+        fixed_fee = Fixed
+        fixed_fee_add_to_sub_total = PreviousCredit
+        specific_percentage_amount = PreviousDebit
+        specific_percentage_amount_add_to_sub_total = PreviousRemainder
+        specific_rate_quantity_summary = FixedCountAndRate
+        amount_specific_quantity = FixedCountAndAmount
+        percentage_admin_fee = Variable
+        asked_when_billed_add_percentage_to_total = BalanceForward
+        rate_multiplied_by_quantity = Hourly
+        percentage_of_total = ManualCount
+        minutes_to_hundredths_conversion_direct = AmountPerPayrollRecord
+        minutes_to_days_conversion_direct = AmountPerPayrollCheck
+        minutes_to_units_conversion_direct = AmountPerPayrollDD
+        percentage_of_firstname_only = AmountPer1099Record
+        percentage_of_firstname_only_flat_minimum = AmountPer1099Check
+        amount_of_transaction_number = AmountPer1099DD
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        BasicService = 100000
+        Credit = 100001
+        FormCheck = 100002
+        FormDirectDeposit = 100003
+        FormRecord = 100004
+        HourlyRate = 100005
+        PayrollCheck = 100006
+        PayrollDirectDeposit = 100007
+        PayrollRecord = 100008
+        PeriodBegining = 100009
+        PeriodCaption = 100010
+        PeriodEnding = 100011
+        PreviousBalance = 100012
     End Enum
 
     Public Enum InSort
@@ -1078,6 +2251,13 @@ Public Class cEnum
         Date_Descending = 4
         Total_Ascending = 5
         Total_Descending = 6
+        ' Names the invoice list (008) uses.
+        NumberAscending = Number_Ascending
+        NumberDescending = Number_Descending
+        DateAscending = Date_Ascending
+        DateDescending = Date_Descending
+        TotalAscending = Total_Ascending
+        TotalDescending = Total_Descending
     End Enum
 
     Public Enum IncAnchor
@@ -1103,6 +2283,20 @@ Public Class cEnum
         Sick = 16
         Personal = 17
         UserDefined = 1000
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Code = 1001
+        FirstName = 1002
+        Initials = 1003
+        LifeInsuranceOver50k = 1004
+        MealsFurnished = 1005
+        Name = 1006
+        NonTaxedReimbursements = 1007
+        PayRate = 1008
+        PayRate2 = 1009
+        PayRate3 = 1010
+        ShortName = 1011
+        ThirdPartySickPay = 1012
+        ThirdPartySickPayNT = 1013
     End Enum
 
     Public Enum IncCalculation
@@ -1119,11 +2313,19 @@ Public Class cEnum
         Amount = HoursAndAmount
         Pieces = Piece
         SalesOnly = PercentOfSales
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        FixedAmount = 9
+        Leave = 10
+        Other = 11
+        PieceWork = 12
     End Enum
 
     Public Enum InputMode As Byte
         AlphaNumeric = 0
         DatePicker = 1
+        DateMode = DatePicker
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Text = 2
     End Enum
 
     Public Enum InvActivity
@@ -1174,6 +2376,8 @@ Public Class cEnum
         Inv_GlbPrintInvNum = 35005
         Inv_CoPrintInvNum = 35006
         Inv_PrintNote = 35007
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Invoice = 35008
     End Enum
 
     Public Enum InvLevel
@@ -1218,6 +2422,8 @@ Public Class cEnum
         TimeCalc = 1
         NumberCalc = 2
         TimeOrNumber = 3
+        LoadCalculator_TotalBox = TimeCalc
+        LoadCalculator_Numeric = NumberCalc
     End Enum
 
     Public Enum LvAnchor As Short
@@ -1229,6 +2435,10 @@ Public Class cEnum
         Sick = 2
         Personal = 3
         UserDefined = 1000
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Number = 1001
+        OpenDate = 1002
+        [Type] = 1003
     End Enum
 
     Public Enum LvEarnCalculation As Short
@@ -1237,6 +2447,8 @@ Public Class cEnum
         ByHour = 2
         ByPercentageOfIncome = 3
         OnAnniversary = 4
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        EveryHour = 5
     End Enum
 
     Public Enum LvUseCalculation As Short
@@ -1245,6 +2457,8 @@ Public Class cEnum
         ByAmount = 2
         Added = 3
         PreDeductHrs = 1001
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        HoursOnCheck = 1002
     End Enum
 
     Public Enum LvUseEarn As Byte
@@ -1290,6 +2504,13 @@ Public Class cEnum
         UnanticipatedError = 10
         InvalidDBName = 11
         DBExists = 12
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        COMPANY_MANDATORY = 13
+        DONE = 14
+        FILE_ERROR = 15
+        FILE_EXISTS = FileExists
+        FILE_INVALID = 16
+        FILE_MANDATORY = 17
     End Enum
 
     Public Enum OpenCoCaller
@@ -1322,6 +2543,8 @@ Public Class cEnum
         Down = 2
         Left = 3
         Right = 4
+        nUp = Up
+        nDown = Down
     End Enum
 
     Public Enum PasswordOption
@@ -1422,6 +2645,19 @@ Public Class cEnum
         F1099QualifiedDividend = 4096
         F1099PostMay5 = 8192
         F1099IRASEPSIMPLE = 16384
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        DepCare = 32768
+        E1 = 65536
+        E2 = 131072
+        NonTaxed = 262144
+        Regular = 524288
+        ThirteenQ = 1048576
+        USE_CkHr = 2097152
+        USE_Reimb = 4194304
+        USE_W2_Unique = 8388608
+        Unknown = 16777216
+        cW2Code_Null = 33554432
+        cW2Code_StateDisabilityInsEmployee = 67108864
     End Enum
 
     Public Enum SelectFrom As Byte
@@ -1461,6 +2697,18 @@ Public Class cEnum
         EarlyWithdrawal = 300
         InvestmentExpenses = 301
         UserDefined = 1000
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        AdditionalWithholding = 1001
+        Binder = 1002
+        Code = 1003
+        Early_Penalty = 1004
+        Fed_Tax = 1005
+        Fed_Tax_Addl = 1006
+        Invest_Expense = 1007
+        Rate = 1008
+        State_Tax_Addl_TxBl = 1009
+        State_Tax_TxBl = 1010
+        WithholdingExMedicare = 1011
     End Enum
 
     Public Enum TaxCalculation
@@ -1476,6 +2724,10 @@ Public Class cEnum
         VariableAmount = Variable
         FixedAmount = Fixed
         HourlyRate = Hourly
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        DefaultCalculation = 7
+        ManualCalculation = 8
+        NA_Use_Ded_Id = 9
     End Enum
 
     Public Enum TaxDed
@@ -1483,6 +2735,12 @@ Public Class cEnum
         Tax = 1
         Deduction = 2
         Other = 3
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Ded = Deduction
+        Expense = 4
+        IsDed = Deduction
+        Unused = 5
+        cTaxDed_StateUnemployment = 6
     End Enum
 
     ''' <summary>
@@ -1545,6 +2803,8 @@ Public Class cEnum
         AccountNumber = 8
         MICRAccountNumber = 9
         PTIN = 10
+        nPostalCode = PostalCode
+        PhoneNumber = Telephone
     End Enum
 
     Public Enum ppExpandExport
@@ -1664,6 +2924,11 @@ Public Class cEnum
         IncludeCanada = 2
         IncludeUSPlusMU = 3
         IncludeAll = 100
+        All = IncludeAll
+        ' Names 008's state pickers use.
+        UsaOnly = IncludeUS
+        USAPlus = IncludeUSPlusMU
+        StatesAndProvinces = IncludeCanada
     End Enum
 
 #End Region
@@ -1717,6 +2982,8 @@ Public Class cEnum
         LastFM_NoPunc
         LastFirst_NoPunc
         FLast_NoPunc
+        ' cUser's name for "Last, First Middle".
+        LastFirst_Middle = LastFirstMiddle
     End Enum
 
 #End Region
@@ -1776,6 +3043,13 @@ Public Class cEnum
         MatchYTD = 8
         CombinedContribution = 9
         CombinedContributionYTD = 10
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Title_MontantInvestir = 11
+        Title_PU = 12
+        TotalFunded1 = 13
+        TotalFunded2 = 14
+        _FundedA1 = 15
+        _FundedP1 = 16
     End Enum
 
     Public Enum RpDefaultDates
@@ -1805,6 +3079,10 @@ Public Class cEnum
         FillInPreaddressed = 4
         WorkSheet = 5
         GenerateFacsimile = 6
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Both = 7
+        ContinuousPrint = 8
+        Printed = 9
     End Enum
 
     Public Enum RpIdentifier
@@ -2109,6 +3387,181 @@ Public Class cEnum
         CN_XX_UI = 12000
         CN_XX_WageList = 12001
         CN_XX_WH = 12002
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Abstr_101 = 21256
+        Abstr_101_NoCo = 21257
+        AppreciationAsset = 21258
+        AppreciationLiquidity = 21259
+        Asset = 21260
+        Asset3 = 21261
+        AssetCmp = 21262
+        AssetsCAI = 21263
+        AssetsCAICmp = 21264
+        AssetsDotationExtra = 21265
+        AssetsDotationGenera = 21266
+        AssetsKA = 21267
+        AssetsKACmp = 21268
+        AssetsPM = 21269
+        AssetsPMCmp = 21270
+        AssetsPrestat = 21271
+        AssetsPrestatCmp = 21272
+        Bank = 21273
+        BankExtra = 21274
+        BankTransferDone = 21275
+        Batch = 21276
+        BenefeciaryBeneficiary = 21277
+        BenefeciaryBeneficiary2 = 21278
+        BenefeciaryFiscalYear = 21279
+        CheckBook = 21280
+        Company = 21281
+        CompanyCmp = 21282
+        Company_ = 21283
+        CompteSums = 21284
+        CompteSums2 = 21285
+        CompteSums2Cmp = 21286
+        CompteSums3 = 21287
+        CompteSums4 = 21288
+        CompteSums5 = 21289
+        CompteSums5Cmp = 21290
+        CompteSumsCmp = 21291
+        Costs = 21292
+        CurrentTaxPayable = 21293
+        DedPayMethod = 21294
+        DedicateSummary = 21295
+        DedicateSummary2 = 21296
+        DelinTaxPayable = 21297
+        DpoPayMethod = 21298
+        EmplExpRptMastheadCo = 21299
+        EmplExpRptMastheadDiv = 21300
+        EmplExpRptMastheadJob = 21301
+        Employee = 21302
+        EmployeeSummary = 21303
+        EmployeeSummary2 = 21304
+        EmployeeSummary3 = 21305
+        EmployeeTitle = 21306
+        EmployeeTitleCmp = 21307
+        ExpenseAccount = 21308
+        ExpenseBudget = 21309
+        HQMastheadCo = 21310
+        HQMastheadDiv = 21311
+        HQMastheadJob = 21312
+        IN_Master = 21313
+        IQTaxPayable = 21314
+        Income = 21315
+        Income2 = 21316
+        Income3 = 21317
+        IncomeCmp = 21318
+        IncomeTax = 21319
+        InterestExpense = 21320
+        Invested = 21321
+        InvestedCmp = 21322
+        Invoice = 21323
+        InvoiceCmp = 21324
+        LbCost = 21325
+        LbTime = 21326
+        LiabilityAccount = 21327
+        Liquidative = 21328
+        LiquidativeAccount = 21329
+        LiquidativeCmp = 21330
+        Livret = 21331
+        LongCompany = 21332
+        LongEmployee = 21333
+        PayDate = 21334
+        Payroll = 21335
+        Payroll2021 = 21336
+        PenaltyExpense = 21337
+        PensionDistributed = 21338
+        PensionDistributedCmp = 21339
+        PensionNonDistributed = 21340
+        PensionNonDistributedCmp = 21341
+        PurchaseExtra = 21342
+        PurchaseExtraCmp = 21343
+        QuantinizedMini = 21344
+        QuantinizedMiniCmp = 21345
+        Quotation = 21346
+        RpAddressList = 21347
+        RpBirthday = 21348
+        RpCombined1099Overview = 21349
+        RpCombined1099Supplemental = 21350
+        RpCombined1099Supplemental_1 = 21351
+        RpCombined1099Supplemental_2 = 21352
+        RpCombined1099Supplemental_3 = 21353
+        RpCombinedIncome = 21354
+        RpCombinedOverview = 21355
+        RpCombinedSupplemental = 21356
+        RpCombinedSupplemental_1 = 21357
+        RpCombinedSupplemental_2 = 21358
+        RpCombinedSupplemental_3 = 21359
+        RpCombinedSupplemental_4 = 21360
+        RpCombinedSupplemental_5 = 21361
+        RpCombinedTax = 21362
+        RpCustomList_1 = 21363
+        RpCustomList_2 = 21364
+        RpDepartment = 21365
+        RpDepartment_1 = 21366
+        RpDepartment_2 = 21367
+        RpDepartment_3 = 21368
+        RpDepartment_4 = 21369
+        RpDepartment_5 = 21370
+        RpDepartment_Ext_1 = 21371
+        RpDepartment_Ext_2 = 21372
+        RpDeptOverview = 21373
+        RpF1099Overview = 21374
+        RpF1099SummaryRec = 21375
+        RpF1099SummaryTranDate = 21376
+        RpF1099SummaryTranRec = 21377
+        RpF1099Supplemental = 21378
+        RpF1099Supplemental_1 = 21379
+        RpF1099Supplemental_2 = 21380
+        RpF1099Supplemental_3 = 21381
+        RpF1099_AddressList = 21382
+        RpF1099_Birthday = 21383
+        RpF1099_Department = 21384
+        RpF1099_Department_1 = 21385
+        RpF1099_Department_2 = 21386
+        RpF1099_Department_3 = 21387
+        RpF1099_Department_4 = 21388
+        RpF1099_Department_5 = 21389
+        RpF1099_Department_Ext_1 = 21390
+        RpF1099_Department_Ext_2 = 21391
+        RpF1099_DeptOverview = 21392
+        RpF1099_JobOverview = 21393
+        RpF1099_Supplemental = 21394
+        RpF1099_Supplemental_1 = 21395
+        RpF1099_Supplemental_2 = 21396
+        RpF1099_Supplemental_3 = 21397
+        RpF1099_Terminated = 21398
+        RpJobOverview = 21399
+        RpLastRaise = 21400
+        RpNewHire = 21401
+        RpPayrollIncome = 21402
+        RpPayrollOverview = 21403
+        RpPayrollSubjectWages = 21404
+        RpPayrollSubjectWagesByEmp = 21405
+        RpPayrollSummaryEmp = 21406
+        RpPayrollSummaryTranDate = 21407
+        RpPayrollSummaryTranEmp = 21408
+        RpPayrollSupplemental = 21409
+        RpPayrollSupplemental_1 = 21410
+        RpPayrollSupplemental_2 = 21411
+        RpPayrollSupplemental_3 = 21412
+        RpPayrollSupplemental_4 = 21413
+        RpPayrollSupplemental_5 = 21414
+        RpPayrollTax = 21415
+        RpSupplemental = 21416
+        RpSupplemental_1 = 21417
+        RpSupplemental_2 = 21418
+        RpSupplemental_3 = 21419
+        RpSupplemental_4 = 21420
+        RpSupplemental_5 = 21421
+        RpTerminated = 21422
+        SumDedicated = 21423
+        SumDedicatedCmp = 21424
+        TaxPayMethod = 21425
+        Template = 21426
+        TitleExtra = 21427
+        TitleExtraCmp = 21428
+        Year = 21429
     End Enum
 
     Public Enum RpItemFamily
@@ -2168,11 +3621,37 @@ Public Class cEnum
         CertBlank = 300
         CertDeduction = 301
         CertCombined = 302
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Anchor = 303
+        Anchor2 = 304
+        CmpInclude = 305
+        CmpInclude2 = 306
+        Contributed = 307
+        Dedicate = 308
+        Dedicate2 = 309
+        EmployeeAnchor = 310
+        Equation = 311
+        Include = 312
+        Investor = 313
+        Lapse = 314
+        Livret = 315
+        LongCompanyAnchor = 316
+        LongEmployeeAnchor = 317
+        Purchase = 318
+        Report = 319
+        System = 320
+        Textual = 321
+        Titles = 322
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Format = 323
     End Enum
 
     Public Enum RpLabelItem As Short
         Blank = 0
         AddressFull = 1
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Total = 2
+        Year = 3
     End Enum
 
     Public Enum RpManagementItem As Short
@@ -2236,6 +3715,24 @@ Public Class cEnum
         FaxNumber = 101
         LegalName = 102
         Blank = 103
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Acquired = 104
+        Assets = 105
+        AveragePlus = 106
+        Borrowing = 107
+        Classification = 108
+        Company = 109
+        Contribution = 110
+        Description1 = 111
+        Income = 112
+        Interests = 113
+        Lapse = 114
+        Mortgage = 115
+        Regularization = 116
+        Sum = 117
+        Valuation = 118
+        Year = 119
+        Year3 = 120
     End Enum
 
     Public Enum RpPredefinedItem As Short
@@ -2265,6 +3762,18 @@ Public Class cEnum
         PayDate = 101
         BeginDate = 102
         EndDate = 103
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Address = 104
+        Amount = 105
+        Comment = 106
+        Fax = 107
+        Fax2 = 108
+        HeadQuarter = 109
+        PhoneNumber = 110
+        PhoneNumber2 = 111
+        Quantity = 112
+        SeparatorFull = 113
+        Text = 114
     End Enum
 
     ''' <summary>
@@ -2405,6 +3914,50 @@ Public Class cEnum
         CombinedReports
         ReportStacks
         WorkSheets
+
+        ' The features cProgram.Feature switches on by edition. Department, Import and Export are
+        ' the same features as Departments, ImportData and ExportData; the rest run from 40.
+        Department = Departments
+        Import = ImportData
+        Export = ExportData
+        Report = 40
+        Backup = 41
+        Restore = 42
+        Utility = 43
+        Absence = 44
+        AccrueManual = 45
+        Accrue = 46
+        Benefit = 47
+        Compensation = 48
+        DisabledAmerican = 49
+        GarnishmentFee = 50
+        Division = 51
+        Employee = 52
+        Loan = 53
+        Process = 54
+        ProcessLoad = 55
+        Quarter = 56
+        Setup = 57
+        MonetaryTable = 58
+        ProcessExport = 59
+        SchoolDistrict = 60
+        SickLeave = 61
+        Salary = 62
+        State = 63
+        ' Check-editor features (005); MICR is MICRChecks.
+        MICR = MICRChecks
+        HandWriting = 80
+        ImagePayWaveI = 81
+        ElectronicJournal = 82
+        DesignerGeneral = 83
+        Source_File_Edit = 84
+    End Enum
+
+    ''' <summary>
+    ''' The state of an aCompany row in N09.cmn, on the Status values.
+    ''' </summary>
+    Public Enum DataState
+        Active = Status.Active
     End Enum
 
     Public Enum EmployeeLimit
@@ -2420,6 +3973,21 @@ Public Class cEnum
         Max250 = 5
         Max500 = 6
         Unlimited = 7
+        ' The names cProgram and cCo use: the same tiers, plus 200, 1000 and 2000.
+        [Nothing] = 0
+        Ten = 1
+        TwentyFive = 2
+        Fifty = 3
+        OneHundred = 4
+        TwoHundredFifty = 5
+        FiveHundred = 6
+        Limit_10 = 1
+        Limit_100 = 4
+        Limit_500 = 6
+        Limit_Unlimited = 7
+        Limit_200 = 8
+        Limit_1000 = 9
+        Limit_2000 = 10
     End Enum
 
     Public Enum ProgramMode
@@ -2431,6 +3999,12 @@ Public Class cEnum
         Payroll = 1
         Form1099 = 2
         All = 10
+        ' [Nothing] is None; Recruiting is the Form 1099 (recipient, aRc) mode.
+        [Nothing] = 0
+        Recruiting = 2
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        Basic = 11
+        Business = 12
     End Enum
 
 #End Region

@@ -29,7 +29,7 @@ Namespace My
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://services.example/94x/Service.asmx"),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8402/94x/Service.asmx"),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)>  _
         Public ReadOnly Property N09_Ab_PS94x_Service() As String
             Get
@@ -39,7 +39,7 @@ Namespace My
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://beta-server.example/Service.asmx"),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8403/Service.asmx"),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)>  _
         Public ReadOnly Property N09_Ab_VALSANEX_Service() As String
             Get

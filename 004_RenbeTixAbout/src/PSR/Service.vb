@@ -176,7 +176,7 @@ Namespace PSR
             MyBase.New
             ' This assignment goes through the shadowed Url setter, so the credential check there
             ' already runs during construction.
-            Me.Url = "https://www.renbetix.example/PayrollPlusRemoteClientService/Service.asmx"
+            Me.Url = "http://127.0.0.1:8401/PayrollPlusRemoteClientService/Service.asmx"
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 ' The shadowed UseDefaultCredentials setter marks the choice as explicit, so the
                 ' flag has to be cleared on the next line. Swapping these two lines would leave it

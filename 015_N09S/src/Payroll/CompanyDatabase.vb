@@ -943,5 +943,18 @@ Friend Class CompanyDatabase
 #End Region
 #End Region
 
+    ' The names ExportProfile and EmployeeIncentiveList give GetSetting and SaveSetting.
+    Public Function ReadPreference(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
+        Return GetSetting(section, key, defaultValue)
+    End Function
+
+    Public Function br(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
+        Return GetSetting(section, key, defaultValue)
+    End Function
+
+    Public Sub aas(ByVal section As String, ByVal key As String, ByVal settingValue As String)
+        SaveSetting(section, key, settingValue)
+    End Sub
+
 End Class
 End Namespace

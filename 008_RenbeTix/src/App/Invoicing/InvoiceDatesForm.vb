@@ -197,7 +197,7 @@ Friend Class InvoiceDatesForm
         If rdoRange.Checked Then
             Dim dt_Set As Date
             ' Today's month and day in the fixed year. On Feb 29 this rolls to Mar 1, 2009.
-            dt_Set = DateSerial("2009", Month(Today), Day(Today))
+            dt_Set = DateSerial("2009", Month(Today), DateAndTime.Day(Today))
             dtpStart.Value = dt_Set
             dtpEnd.Value = dt_Set
         Else

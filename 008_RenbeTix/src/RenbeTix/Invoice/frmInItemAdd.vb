@@ -45,7 +45,7 @@ Public Class frmInItemAdd
     lst.Items.Clear()
     lst.DisplayMember = "Display"
     Do While lrdr_Temp.Read
-      lst.Items.Add(New cListItem(lrdr_Temp("Description"), lrdr_Temp("Id")))
+      lst.Items.Add(New cListItem(CStr(lrdr_Temp("Description")), CInt(lrdr_Temp("Id"))))
     Loop
     lrdr_Temp.Close()
     lcmd_Temp.Connection.Close()

@@ -32,6 +32,7 @@ Namespace RenbeTix.Support
       Unconverted_Active = 15
       Unconverted_Archive = 16
       Blank = 17
+      Void = Voided
     End Enum
   End Class
 #End Region
@@ -98,6 +99,7 @@ Namespace RenbeTix.Support
       CheckPrinted = 0
       DDProcessed = 1
       Exported = 2
+      Reversal = 3
     End Enum
   End Class
 #End Region
@@ -116,6 +118,7 @@ Namespace RenbeTix.Support
       PermanentHidden = 1
       Permanent = 2
       Normal = 3
+      TrueBalance = PermanentHidden
     End Enum
   End Class
 #End Region
@@ -693,6 +696,7 @@ Namespace RenbeTix.Support
       [Variable] = 3  'to be calculated
       [Fixed] = 4
       [PercentOfSales] = 5
+      Salary = [Fixed]
     End Enum
   End Class
 #End Region
@@ -740,6 +744,11 @@ Namespace RenbeTix.Support
       Percent_J1 = 211
       Percent_J2 = 212
       Percent_J3 = 213
+      PercentOfGross = Percent
+      PercentOfTaxGross = CoPercent
+      PercentOfTaxable = AgPercent
+      PercentOfTax = PercentDeduction
+      PercentOfNet = PercentAfterTax
     End Enum
   End Class
 #End Region
@@ -852,6 +861,9 @@ Namespace RenbeTix.Support
       EarlyWithdrawal = 300
       InvestmentExpenses = 301
       UserDefined = 1000
+      FED_EXC = Fed
+      FED_SET = FedFixed
+      FED_PRES = FedBackup
     End Enum
   End Class
 
@@ -874,6 +886,13 @@ Namespace RenbeTix.Support
       [Variable] = 4
       [Fixed] = 5
       [Hourly] = 6
+      FedFed = Federal
+      FedState = State
+      FlatPercent = Percent
+      FreeStyle = [Variable]
+      Cutoff = [Fixed]
+      FlatHours = [Variable]
+      PiecesAmount = [Hourly]
     End Enum
   End Class
 #End Region
@@ -1002,6 +1021,13 @@ Namespace RenbeTix.Support
       UnionDues = 941
       Charity = 942
       UserDefined = 1000
+      FICA = FICA_E
+      Medicare = Medicare_E
+      FED_EMP = FICA_C
+      FED_EMR = Medicare_C
+      RR_EMP = NJ_UI_E
+      RR_GVT = PA_UI_E
+      FED_CA = AK_UI_E
     End Enum
   End Class
 #End Region
@@ -1140,6 +1166,7 @@ Namespace RenbeTix.Support
       F1099QualifiedDividend = 4096
       F1099PostMay5 = 8192
       F1099IRASEPSIMPLE = 16384
+      Tip = Tips
     End Enum
   End Class
 #End Region

@@ -1,0 +1,90 @@
+' The names cPrTX_FL_UCT6.vb uses for cPrBase's members (print arguments, margins, brushes, fonts,
+' title and fit routines), each joined to the member it stands for.
+Partial Class cPrTX_FL_UCT6
+
+    Private Property cBrush() As Brush
+        Get
+            Return BodyBrush
+        End Get
+        Set(ByVal value As Brush)
+            BodyBrush = value
+        End Set
+    End Property
+
+    Private Property cPen() As Pen
+        Get
+            Return BorderPen
+        End Get
+        Set(ByVal value As Pen)
+            BorderPen = value
+        End Set
+    End Property
+
+    Private ReadOnly Property cPrFontCourier() As Font
+        Get
+            Return CourierFont
+        End Get
+    End Property
+
+    Private Property PrFormEPLeft() As Single
+        Get
+            Return LPos
+        End Get
+        Set(ByVal value As Single)
+            LPos = value
+        End Set
+    End Property
+
+    Private Property PrFormEPTop() As Single
+        Get
+            Return TPos
+        End Get
+        Set(ByVal value As Single)
+            TPos = value
+        End Set
+    End Property
+
+    Private Property PrFormPartIsEnabled() As Boolean
+        Get
+            Return Permission
+        End Get
+        Set(ByVal value As Boolean)
+            Permission = value
+        End Set
+    End Property
+
+    Private Function PrintEasyPrint(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
+        Return Header(ab_CompanyName, ab_Title, ab_Period)
+    End Function
+
+    Private Sub PrintEasyPrint(ByVal ab_X As Single, ByVal ab_Y As Single)
+        NoPermission(ab_X, ab_Y)
+    End Sub
+
+    Private Sub PrintMatrixHorizontal(ByVal f As Font, ByVal b As Brush, ByVal ab_S As String, ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Pitch As Single)
+        PrPrintRight(f, b, ab_S, ab_X, ab_Y, ab_Pitch)
+    End Sub
+
+    Private Sub PrintPrimaryPage()
+        Prepare()
+    End Sub
+
+    Private Property PrPageLineLeft() As Single
+        Get
+            Return LMargin
+        End Get
+        Set(ByVal value As Single)
+            LMargin = value
+        End Set
+    End Property
+
+    Private Property PrPageLineTop() As Single
+        Get
+            Return TMargin
+        End Get
+        Set(ByVal value As Single)
+            TMargin = value
+        End Set
+    End Property
+
+End Class

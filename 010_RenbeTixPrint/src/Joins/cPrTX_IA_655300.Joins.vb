@@ -1,0 +1,110 @@
+' The names cPrTX_IA_655300.vb uses for cPrBase's members (print arguments, margins, brushes, fonts,
+' title and fit routines), each joined to the member it stands for.
+Partial Class cPrTX_IA_655300
+
+    Private Property bin_fnt() As Font
+        Get
+            Return BodyFont
+        End Get
+        Set(ByVal value As Font)
+            BodyFont = value
+        End Set
+    End Property
+
+    Private Property Bin_X() As Single
+        Get
+            Return LPos
+        End Get
+        Set(ByVal value As Single)
+            LPos = value
+        End Set
+    End Property
+
+    Private Property Bin_Y() As Single
+        Get
+            Return TPos
+        End Get
+        Set(ByVal value As Single)
+            TPos = value
+        End Set
+    End Property
+
+    Private Property bl_BrStd() As Brush
+        Get
+            Return BodyBrush
+        End Get
+        Set(ByVal value As Brush)
+            BodyBrush = value
+        End Set
+    End Property
+
+    Private Property bl_PnStd() As Pen
+        Get
+            Return BorderPen
+        End Get
+        Set(ByVal value As Pen)
+            BorderPen = value
+        End Set
+    End Property
+
+    Private Property bm_PrintFormData() As Boolean
+        Get
+            Return Permission
+        End Get
+        Set(ByVal value As Boolean)
+            Permission = value
+        End Set
+    End Property
+
+    Private Property cf_ChunkHeight() As Single
+        Get
+            Return BodyHeight
+        End Get
+        Set(ByVal value As Single)
+            BodyHeight = CInt(value)
+        End Set
+    End Property
+
+    Private Function FitText(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
+        Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
+    End Function
+
+    Private Sub PrInit()
+        Prepare()
+    End Sub
+
+    Private Function PrintSetup(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
+        Return Header(ab_CompanyName, ab_Title, ab_Period)
+    End Function
+
+    Private Sub PrintSetup(ByVal ab_X As Single, ByVal ab_Y As Single)
+        NoPermission(ab_X, ab_Y)
+    End Sub
+
+    Private Function PrintVariables(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
+        Return Header(ab_CompanyName, ab_Title, ab_Period)
+    End Function
+
+    Private Sub PrintVariables(ByVal ab_X As Single, ByVal ab_Y As Single)
+        NoPermission(ab_X, ab_Y)
+    End Sub
+
+    Private Property X() As Single
+        Get
+            Return LMargin
+        End Get
+        Set(ByVal value As Single)
+            LMargin = value
+        End Set
+    End Property
+
+    Private Property Y() As Single
+        Get
+            Return TMargin
+        End Get
+        Set(ByVal value As Single)
+            TMargin = value
+        End Set
+    End Property
+
+End Class

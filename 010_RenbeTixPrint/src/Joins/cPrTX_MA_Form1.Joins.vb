@@ -1,0 +1,107 @@
+' The names cPrTX_MA_Form1.vb uses for cPrBase's members (print arguments, margins, brushes, fonts,
+' title and fit routines), each joined to the member it stands for.
+Partial Class cPrTX_MA_Form1
+
+    Private Property gclsPrPrnBowlRegionCX() As Single
+        Get
+            Return LPos
+        End Get
+        Set(ByVal value As Single)
+            LPos = value
+        End Set
+    End Property
+
+    Private Property gclsPrPrnBowlRegionCY() As Single
+        Get
+            Return TPos
+        End Get
+        Set(ByVal value As Single)
+            TPos = value
+        End Set
+    End Property
+
+    Private Property gcReportFont() As Font
+        Get
+            Return BodyFont
+        End Get
+        Set(ByVal value As Font)
+            BodyFont = value
+        End Set
+    End Property
+
+    Private Property moPrArgs() As PrArgsType
+        Get
+            Return Pr
+        End Get
+        Set(ByVal value As PrArgsType)
+            Pr = value
+        End Set
+    End Property
+
+    Private Property pbPrintPage() As Boolean
+        Get
+            Return Permission
+        End Get
+        Set(ByVal value As Boolean)
+            Permission = value
+        End Set
+    End Property
+
+    Private Function PrTruncate(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
+        Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
+    End Function
+
+    Private Property sglMarginX() As Single
+        Get
+            Return LMargin
+        End Get
+        Set(ByVal value As Single)
+            LMargin = value
+        End Set
+    End Property
+
+    Private Property sglMarginY() As Single
+        Get
+            Return TMargin
+        End Get
+        Set(ByVal value As Single)
+            TMargin = value
+        End Set
+    End Property
+
+    Private Sub subInitPrintObject()
+        Prepare()
+    End Sub
+
+    Private Sub subPrintBox(ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Size As Single, ByVal ab_Angle As Single)
+        DrawScissors(ab_X, ab_Y, ab_Size, ab_Angle)
+    End Sub
+
+    Private Function subPrintCompLine(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
+        Return Header(ab_CompanyName, ab_Title, ab_Period)
+    End Function
+
+    Private Sub subPrintCompLine(ByVal ab_X As Single, ByVal ab_Y As Single)
+        NoPermission(ab_X, ab_Y)
+    End Sub
+
+    Private Function subPrintMailLine(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
+        Return Header(ab_CompanyName, ab_Title, ab_Period)
+    End Function
+
+    Private Sub subPrintMailLine(ByVal ab_X As Single, ByVal ab_Y As Single)
+        NoPermission(ab_X, ab_Y)
+    End Sub
+
+    ''' <summary>Holds the OutputType values this layout tells apart.</summary>
+    Private NotInheritable Class cPrintB
+        ''' <summary>The OutputType values this layout tells apart, in the order its Select Case takes them.</summary>
+        Public Enum eOutputType
+                All = 1
+                CompanyMail = 2
+                MailOnly = 3
+        End Enum
+
+    End Class
+
+End Class

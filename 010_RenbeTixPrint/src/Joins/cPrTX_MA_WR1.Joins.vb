@@ -1,0 +1,97 @@
+' The names cPrTX_MA_WR1.vb uses for cPrBase's members (print arguments, margins, brushes, fonts,
+' title and fit routines), each joined to the member it stands for.
+Partial Class cPrTX_MA_WR1
+
+    Private Sub pr_Init()
+        Prepare()
+    End Sub
+
+    Private Function pr_PreprintLine(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
+        Return Header(ab_CompanyName, ab_Title, ab_Period)
+    End Function
+
+    Private Sub pr_PreprintLine(ByVal ab_X As Single, ByVal ab_Y As Single)
+        NoPermission(ab_X, ab_Y)
+    End Sub
+
+    Private Function pr_ProcessEnd(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
+        Return Header(ab_CompanyName, ab_Title, ab_Period)
+    End Function
+
+    Private Sub pr_ProcessEnd(ByVal ab_X As Single, ByVal ab_Y As Single)
+        NoPermission(ab_X, ab_Y)
+    End Sub
+
+    Private Property xg_Brush() As Brush
+        Get
+            Return BodyBrush
+        End Get
+        Set(ByVal value As Brush)
+            BodyBrush = value
+        End Set
+    End Property
+
+    Private Property xg_OrigX() As Single
+        Get
+            Return LMargin
+        End Get
+        Set(ByVal value As Single)
+            LMargin = value
+        End Set
+    End Property
+
+    Private Property xg_OrigX_Plus() As Single
+        Get
+            Return LPos
+        End Get
+        Set(ByVal value As Single)
+            LPos = value
+        End Set
+    End Property
+
+    Private Property xg_OrigY() As Single
+        Get
+            Return LPos
+        End Get
+        Set(ByVal value As Single)
+            LPos = value
+        End Set
+    End Property
+
+    Private Property xg_OrigY_Plus() As Single
+        Get
+            Return LPos
+        End Get
+        Set(ByVal value As Single)
+            LPos = value
+        End Set
+    End Property
+
+    Private Property xg_PrArgs() As PrArgsType
+        Get
+            Return Pr
+        End Get
+        Set(ByVal value As PrArgsType)
+            Pr = value
+        End Set
+    End Property
+
+    Private Property xg_PrintNeeded() As Boolean
+        Get
+            Return Permission
+        End Get
+        Set(ByVal value As Boolean)
+            Permission = value
+        End Set
+    End Property
+
+    Private Property xg_TextFont() As Font
+        Get
+            Return BodyFont
+        End Get
+        Set(ByVal value As Font)
+            BodyFont = value
+        End Set
+    End Property
+
+End Class

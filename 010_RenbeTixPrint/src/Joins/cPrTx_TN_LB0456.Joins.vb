@@ -1,0 +1,83 @@
+' The names cPrTx_TN_LB0456.vb uses for cPrBase's members (print arguments, margins, brushes, fonts,
+' title and fit routines), each joined to the member it stands for.
+Partial Class cPrTx_TN_LB0456
+
+    Private Property CPR_NORMAL_BRUSH() As Brush
+        Get
+            Return BodyBrush
+        End Get
+        Set(ByVal value As Brush)
+            BodyBrush = value
+        End Set
+    End Property
+
+    Private Property CPR_NORMAL_FONT() As Font
+        Get
+            Return BodyFont
+        End Get
+        Set(ByVal value As Font)
+            BodyFont = value
+        End Set
+    End Property
+
+    Private Function PrCtr(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
+        Return Header(ab_CompanyName, ab_Title, ab_Period)
+    End Function
+
+    Private Sub PrCtr(ByVal ab_X As Single, ByVal ab_Y As Single)
+        NoPermission(ab_X, ab_Y)
+    End Sub
+
+    Private Function PrCtrVar(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
+        Return Header(ab_CompanyName, ab_Title, ab_Period)
+    End Function
+
+    Private Sub PrCtrVar(ByVal ab_X As Single, ByVal ab_Y As Single)
+        NoPermission(ab_X, ab_Y)
+    End Sub
+
+    Private Sub PrInitialize()
+        Prepare()
+    End Sub
+
+    Private Function PrTrunc(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
+        Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
+    End Function
+
+    Private Property X_DrawingArea_Left() As Single
+        Get
+            Return LPos
+        End Get
+        Set(ByVal value As Single)
+            LPos = value
+        End Set
+    End Property
+
+    Private Property X_DrawingArea_Top() As Single
+        Get
+            Return LPos
+        End Get
+        Set(ByVal value As Single)
+            LPos = value
+        End Set
+    End Property
+
+    Private Property X_Header_Left() As Single
+        Get
+            Return LMargin
+        End Get
+        Set(ByVal value As Single)
+            LMargin = value
+        End Set
+    End Property
+
+    Private Property X_Header_Top() As Single
+        Get
+            Return LPos
+        End Get
+        Set(ByVal value As Single)
+            LPos = value
+        End Set
+    End Property
+
+End Class

@@ -1,0 +1,126 @@
+Imports RenbeTix.Common
+Imports RenbeTix.Support
+
+Namespace Payroll
+''' <summary>
+''' What the setup program holds for its whole run: the program settings, the company being
+''' converted, the operator and the main form. The files name each one in several ways; the
+''' short names below are the same objects as the mo_ fields.
+''' </summary>
+Friend Module AppSession
+    Public mo_Application As cProgram
+    Public mo_Company As CompanyDatabase
+    Public mo_OperatorLogin As cUser
+    Public mo_Operator As CoreType
+    Public mo_MainForm As Form
+    Public mo_FormStack As New cFormStack
+
+    Public ReadOnly Property pro() As cProgram
+        Get
+            Return mo_Application
+        End Get
+    End Property
+
+    Public ReadOnly Property pnApplication() As cProgram
+        Get
+            Return mo_Application
+        End Get
+    End Property
+
+    Public ReadOnly Property un() As cProgram
+        Get
+            Return mo_Application
+        End Get
+    End Property
+
+    Public ReadOnly Property up() As CompanyDatabase
+        Get
+            Return mo_Company
+        End Get
+    End Property
+
+    Public ReadOnly Property pnCompany() As CompanyDatabase
+        Get
+            Return mo_Company
+        End Get
+    End Property
+
+    Public ReadOnly Property AppCompany() As CompanyDatabase
+        Get
+            Return mo_Company
+        End Get
+    End Property
+
+    Public ReadOnly Property Database() As CompanyDatabase
+        Get
+            Return mo_Company
+        End Get
+    End Property
+
+    Public ReadOnly Property uq() As cUser
+        Get
+            Return mo_OperatorLogin
+        End Get
+    End Property
+
+    Public ReadOnly Property CurrentUser() As cUser
+        Get
+            Return mo_OperatorLogin
+        End Get
+    End Property
+
+    Public ReadOnly Property UM() As CoreType
+        Get
+            Return mo_Operator
+        End Get
+    End Property
+
+    Public ReadOnly Property AppMain() As CoreType
+        Get
+            Return mo_Operator
+        End Get
+    End Property
+
+    Public ReadOnly Property MainForm() As Form
+        Get
+            Return mo_MainForm
+        End Get
+    End Property
+
+    Public ReadOnly Property us() As Form
+        Get
+            Return mo_MainForm
+        End Get
+    End Property
+
+    Public ReadOnly Property sty() As Form
+        Get
+            Return mo_MainForm
+        End Get
+    End Property
+
+    Public ReadOnly Property cProg() As cFormStack
+        Get
+            Return mo_FormStack
+        End Get
+    End Property
+End Module
+
+''' <summary>
+''' The company database under the names EmployeeEducation and EmployeeIncentiveList use. Inside
+''' Payroll this module is found before System.AppContext.
+''' </summary>
+Friend Module AppContext
+    Public ReadOnly Property up() As CompanyDatabase
+        Get
+            Return AppSession.mo_Company
+        End Get
+    End Property
+
+    Public ReadOnly Property gDatabase() As CompanyDatabase
+        Get
+            Return AppSession.mo_Company
+        End Get
+    End Property
+End Module
+End Namespace

@@ -1,0 +1,87 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports Microsoft.Win32
+Imports Xunit
+
+' 016_PrivaDex: the data API other programs call. Each test works on a common file (N09.cmn) and a
+' company file that RenbeTix's own database code (007 cDbCommon.CreateJET, cDbCompany.CreateJet)
+' makes in a temporary folder; PrivaDex finds that folder through the registry value
+' HKLM\SOFTWARE\RenbeTix\2009 "JET Folder" (Mono keeps its own registry), restored afterwards.
+Public Class PrivaDexTests
+    Implements IDisposable
+
+    Private Const RegKey As String = "SOFTWARE\RenbeTix\2009"
+    Private ReadOnly ms_Folder As String
+    Private ReadOnly mo_OldFolder As Object
+
+    Public Sub New()
+        ms_Folder = Path.Combine(Path.GetTempPath(), "PrivaDexTests_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(ms_Folder)
+        Dim lo_Key As RegistryKey = Registry.LocalMachine.CreateSubKey(RegKey)
+        mo_OldFolder = lo_Key.GetValue("JET Folder")
+        lo_Key.SetValue("JET Folder", ms_Folder)
+        lo_Key.Close()
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
+    End Sub
+
+    ''' <summary>
+    ''' Makes a company file through cDbCompany and lists it in aCompany, as the New Company form does.
+    ''' </summary>
+    Private Function NewCompany(ByVal as_Name As String) As String
+        Dim ls_File As String = Path.Combine(ms_Folder, as_Name & ".D09")
+        Assert.Equal(RenbeTix.Support.cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet(as_Name, "3.09.2.04", ls_File))
+        Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & Path.Combine(ms_Folder, "N09.cmn"))
+            lo_Cnn.Open()
+            Dim lo_Cmd As New OleDbCommand("INSERT INTO aCompany (ListPosition, Status, Name, FileSpec, CoGUID) VALUES (1, ?, ?, ?, ?)", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@Status", 1)
+            lo_Cmd.Parameters.AddWithValue("@Name", as_Name)
+            lo_Cmd.Parameters.AddWithValue("@FileSpec", ls_File)
+            lo_Cmd.Parameters.AddWithValue("@CoGUID", Guid.NewGuid.ToString)
+            lo_Cmd.ExecuteNonQuery()
+        End Using
+        Return ls_File
+    End Function
+
+    <Fact>
+    Public Sub AnEmployeeSavedThroughPrivaDexIsReadBackAfterReopening()
+        NewCompany("Acme")
+        Dim lo_Co As New PrivaDex.Company("Acme", True)
+        Dim lo_Em As New PrivaDex.Employee()
+        lo_Em.LastName = "Doe"
+        lo_Em.FirstName = "Jane"
+        lo_Em.SSAN = "123456789"
+        lo_Em.Save()
+        lo_Co.Close()
+
+        lo_Co = New PrivaDex.Company("Acme", True)
+        Dim lo_Rows As DataRowCollection = PrivaDex.Employee.GetEmployees().Tables("Employee").Rows
+        Assert.Equal(1, lo_Rows.Count)
+        Dim lo_Back As New PrivaDex.Employee(CInt(lo_Rows(0)("Id")))
+        Assert.Equal("Doe", lo_Back.LastName)
+        Assert.Equal("Jane", lo_Back.FirstName)
+        Assert.Equal(lo_Em.EmGUID, lo_Back.EmGUID)
+        lo_Co.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AClosedCompanyRefusesDataCallsWithCompanyNotOpen()
+        NewCompany("Closed Co")
+        Dim lo_Co As New PrivaDex.Company("Closed Co", True)
+        Assert.True(lo_Co.IsOpen)
+        lo_Co.Close()
+        Assert.Throws(Of PrivaDex.CompanyNotOpenException)(Sub() PrivaDex.Employee.GetEmployees())
+        Assert.Throws(Of PrivaDex.CompanyNotOpenException)(Sub() lo_Co.GetEmployeeCount())
+        Assert.Throws(Of PrivaDex.CompanyCouldNotBeOpenedException)(Sub() lo_Co = New PrivaDex.Company("No Such Co", True))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim lo_Key As RegistryKey = Registry.LocalMachine.CreateSubKey(RegKey)
+        If mo_OldFolder Is Nothing Then lo_Key.DeleteValue("JET Folder", False) Else lo_Key.SetValue("JET Folder", mo_OldFolder)
+        lo_Key.Close()
+        Try
+            Directory.Delete(ms_Folder, True)
+        Catch
+        End Try
+    End Sub
+
+End Class
