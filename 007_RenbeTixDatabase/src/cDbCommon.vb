@@ -25,6 +25,15 @@ Public Class cDbCommon
         NoAccess
         DBDoesNotExist
         DeleteFailed
+        ' The names the program's callers (014 frmMainStartWizard, frmMainDatabaseOption) test.
+        Success = OK
+        Successful = OK
+        ExistingDatabase = DBAlreadyExists
+        CommonDatabaseAlreadyExists = DBAlreadyExists
+        ComponentMissing = NoCmnFile
+        CannotCreateTemplate = NoCmnFile
+        InitializationFailed = DBNotInitialized
+        CannotCreateCommonDatabase = DBNotInitialized
     End Enum
 
 #Region "Properties"

@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Xml
 Imports RenbeTix.Print
 
-Partial Public Class Form941Printer
+Partial Public Class cPsTX_US_941
 Inherits cPsBase
 #Region " CUSTOM VARIABLES "
     Dim m_Color As Boolean, m_Black As Boolean, m_Bitmap As Boolean
@@ -70,7 +70,7 @@ Inherits cPsBase
 #End Region
 End Class
 
-Partial Public Class Form943Printer
+Partial Public Class cPsTX_US_943
 Inherits cPsBase
 #Region " CUSTOM VARIABLES "
     Dim m_Color As Boolean, m_Black As Boolean, m_Bitmap As Boolean
@@ -135,7 +135,7 @@ Inherits cPsBase
 #End Region
 End Class
 
-Partial Public Class Form944Printer
+Partial Public Class cPsTX_US_944
 Inherits cPsBase
 #Region " CUSTOM VARIABLES "
     Dim m_Color As Boolean, m_Black As Boolean, m_Bitmap As Boolean
@@ -193,7 +193,7 @@ Inherits cPsBase
 #End Region
 End Class
 
-Partial Public Class Form945Printer
+Partial Public Class cPsTX_US_945
 Inherits cPsBase
 #Region " CUSTOM VARIABLES "
     Dim m_Color As Boolean, m_Black As Boolean, m_Bitmap As Boolean
@@ -308,7 +308,7 @@ Inherits cPsBase
 #End Region
 End Class
 
-Partial Public Class W2Printer
+Partial Public Class cPsTX_US_W2
 Inherits cPsBase
 #Region " CUSTOM VARIABLES "
 #End Region
@@ -604,7 +604,7 @@ Inherits cPsBase
 #End Region
 End Class
 
-Public Class W3Printer
+Public Class cPsTX_US_W3
 Inherits cPsBase
 #Region " CUSTOM VARIABLES "
     Dim m_NoData As Boolean, m_Black As Boolean, m_Color As Boolean

@@ -51,6 +51,20 @@ Public Class cEnum
     End Enum
 
     ''' <summary>
+    ''' Quarter of a report setting (aRpSetting.Quarter); company-wide settings hold none (007).
+    ''' </summary>
+    Public Enum RpQuarter
+        NotApplicable = 0
+    End Enum
+
+    ''' <summary>
+    ''' TaxAnchor under the name cDbCompany.20 (007) uses.
+    ''' </summary>
+    Public Enum TxAnchor
+        MdIncome = TaxAnchor.MdIncome
+    End Enum
+
+    ''' <summary>
     ''' Undetermined is 0, so an unset edition reads as Undetermined; 6 to 8 are unused and Lite is
     ''' 9.
     ''' </summary>
@@ -70,6 +84,8 @@ Public Class cEnum
         GScale = 13
         SensPayroll = 14
         CyberRenbeTix = 15
+        ' Names the setup program (015) uses; None is no edition.
+        None = [Nothing]
     End Enum
 
     ''' <remarks>Do Not Change Order Of These Enums</remarks>
@@ -108,6 +124,17 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         ACTIVE_CURRENT = Active
         cStatus_Active = Active
+        ' Names the setup program (015) uses; Add, Chg and Del are a record's edit state,
+        ' Add2/Chg2 the company status the conversion leaves, OutOfBusiness a row not carried
+        ' forward, _Missing a record that is not found (no row holds it).
+        Ok = Active
+        Add = IsNew
+        Chg = Modified
+        Del = Deleted
+        Add2 = Active
+        Chg2 = Active
+        OutOfBusiness = Deleted
+        _Missing = -1
     End Enum
 
     ''' <summary>
@@ -780,6 +807,8 @@ Public Class cEnum
     Public Enum DDCalculation
         Amount = 0
         Percent = 1
+        ' Names the setup program (015) uses.
+        CheckAmount = Amount
     End Enum
 
     Public Enum DDCoOption
@@ -801,6 +830,8 @@ Public Class cEnum
     Public Enum DDEntryClassType
         PPD = 1
         CCD = 2
+        ' Names the setup program (015) uses.
+        Normal = PPD
     End Enum
 
     Public Enum DDFileBalanceOption As Byte
@@ -844,6 +875,8 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         Disabled = 54
         FederalTaxPayment = 55
+        ' Names the setup program (015) uses.
+        CheckingDepositWithNoPrenote = CheckingDeposit
     End Enum
 
     Public Enum DataSource
@@ -1192,6 +1225,105 @@ Public Class cEnum
         cDedAnchor_Wa_1011 = 1222
         cDedAnchor_Wa_1012 = 1223
         cDedAnchor_Wy_1050 = 1224
+        ' Names the setup program (015) uses; the federal ones are the anchors whose
+        ' rates clsConUpdate sets (supplemental 25%, social security, Medicare, FUTA). The state and
+        ' InAb (Colombian works) names match no deduction the database seeds.
+        FUIFed = Fed
+        MediFed = FICA_C
+        SocFed = FICA_E
+        WCompFed = Medicare_C
+        MediOnly = FUTA
+        EIC = EIC_Single
+        AL_Med = 2001
+        AL_Hosp = 2002
+        AR_MedHosp = 2003
+        AR_Multi = 2004
+        AR_Multi2 = 2005
+        AZ_Fam = 2006
+        AZ_Crime = 2007
+        CA_OESC = 2008
+        CA_Voluntary = 2009
+        DE_Admin = 2010
+        DE_Technology = 2011
+        ME_Intergovernmental = 2012
+        ME_Surcharge = 2013
+        Multi_Tax_State = 2014
+        MD_Supplemental = 2015
+        WV_PEIA = 2016
+        Special1 = 2017
+        MO_Surcharge = 2018
+        NorthDakota = 2019
+        Alaska_TVEP = 2020
+        Montana_State = 2021
+        Montana_Local = 2022
+        Montana_Empl_Plan = 2023
+        NE_Fund = 2024
+        ID_UI = 2025
+        ID_Det = 2026
+        IA_Rep = 2027
+        IA_Re = 2028
+        KY_Maintenance = 2029
+        ME_Health = 2030
+        ME_Employment = 2031
+        MN_Special = 2032
+        MS_Maint = 2033
+        MO_Admin = 2034
+        MT_Special = 2035
+        NV_Special = 2036
+        NH_Admin = 2037
+        NJ_Health_Fund = 2038
+        NJ_EdSupp = 2039
+        NJ_SerSupp = 2040
+        NJ_Health = 2041
+        NJ_Sup_Emp_Bene = 2042
+        NJ_Class_Support = 2043
+        NJ_Workforce = 2044
+        NJ_Oth_Comp = 2045
+        NM_Special_Admin = 2046
+        NY_Admin = 2047
+        NY_State_Dis = 2048
+        NY_State_Unemp = 2049
+        NC_Hire = 2050
+        NC_Voluntary = 2051
+        NC_Childsupt = 2052
+        NC_Medical = 2053
+        OH_Disability = 2054
+        OH_Admin = 2055
+        OH_SierraClub = 2056
+        OH_Texas = 2057
+        OH_Fund_Mulch = 2058
+        OR_LocalTransit = 2059
+        RI_Legacy = 2060
+        SD_Law = 2061
+        Texas_Special = 2062
+        VT_Re = 2063
+        Virgin_Islands = 2064
+        WI_Admin = 2065
+        RetIcaObra = 2066
+        RetIcaServ = 2067
+        RetFte = 2068
+        RetIva = 2069
+        RetEtc = 2070
+        Return5Percent = 2071
+        Other = 2072
+        FonGarantia = 2073
+        cxpAs = 2074
+        cxpLb = 2075
+        cxpSd = 2076
+        InvAccAs = 2077
+        InvAccLb = 2078
+        InvAccSd = 2079
+        CxcAccAs = 2080
+        CxcAccLb = 2081
+        CxcAccSd = 2082
+        CxcAccPr = 2083
+        CxcAccEm = 2084
+        CxcAccOt = 2085
+        CxcAccSu = 2086
+        Per_mem_can_mas = 2087
+        Per_men_can_men = 2088
+        Per_men_subco = 2089
+        Per_men_otro = 2090
     End Enum
 
     Public Enum DedCalculation
@@ -1439,6 +1571,9 @@ Public Class cEnum
         Third = 10
         cDedPriority_Second = 11
         cDedPriority_Third = 12
+        ' Names the setup program (015) uses.
+        Mandatory = Always
+        MandatoryState = ByState
     End Enum
 
     Public Enum DedSwitches
@@ -1824,6 +1959,12 @@ Public Class cEnum
         TaxDeposit = 2
         DeductionPayment = 3
         Form1099 = 4
+        ' Names the setup program (015) uses; Cash is the employee payroll accounts, Check
+        ' the tax deposits and DedLiab the deduction payments; Budget is the InAb export's.
+        Cash = 5
+        Check = TaxDeposit
+        DedLiab = DeductionPayment
+        Budget = 6
     End Enum
 
     Public Enum ExFamily
@@ -1849,6 +1990,26 @@ Public Class cEnum
         JobCategory = 403
         RoundingDebit = 500
         RoundingCredit = 501
+        ' Names the setup program (015) uses; the No* families are the placeholder lines
+        ' for items with no department or job, Aiu/Legalization/Direct the InAb export's.
+        EmpComp = Compensation
+        EmpTax = Tax
+        DedCmp = CoDeduction
+        Dedution = Deduction
+        SubTotal = Totals
+        Adjustment = RoundingDebit
+        AdjustmentCredit = RoundingCredit
+        DepositAmount = DpoAmount
+        DpoRefund = DpoLineRefund
+        DpoTitle = 502
+        NoDepartment = 503
+        NoJobCode = 504
+        NoJobClass = 505
+        NoJobCategory = 506
+        Aiu = 507
+        Legalization = 508
+        Direct = 509
+        NoAccount = Blank
     End Enum
 
     Public Enum ExIdentifier
@@ -1878,6 +2039,16 @@ Public Class cEnum
         LegacyRecipientComp = 103
         LegacyEmployeeLtd = 104
         LegacyRecipientLtd = 105
+        ' Names the setup program (015) uses; InAb is the Colombian works export.
+        GLDepartment = GeneralLedger_Dept
+        Money = MicrosoftMoney
+        Prophet21_Acclaim = P21_Acclaim
+        ComputFloor = CompUFloor
+        CustomExport = Custom
+        ExportCaltaNorSolutions = CaltaNorSolutions
+        Expand = 19
+        ExportExpand = Expand
+        InAb = 20
     End Enum
 
     Public Enum ExModifier
@@ -1889,6 +2060,15 @@ Public Class cEnum
         UseJ1Title = 6
         UseJ2Title = 7
         UseJ3Title = 8
+        ' Names the setup program (015) uses.
+        Account = Full
+        ClassDepartment = Full
+        [Class] = NetOnly
+        Department = NetByDepartment
+        DepartmentCode = UseDpTitle
+        JobCode = UseJ1Title
+        JobClass = UseJ2Title
+        JobCategory = UseJ3Title
     End Enum
 
     Public Enum ExResult
@@ -1987,6 +2167,13 @@ Public Class cEnum
         Form_1099_Int = 128
         Form_1099_Misc = 256
         Form_1099_Oid = 512
+        ' Names the setup program (015) uses; None is no form.
+        None = 0
+        F1099MISC = MISC
+        F1099R = R
+        F1099NEC = 1024
+        NEC = F1099NEC
+        F945SS = 2048
     End Enum
 
     Public Enum FormW2Option
@@ -2297,6 +2484,25 @@ Public Class cEnum
         ShortName = 1011
         ThirdPartySickPay = 1012
         ThirdPartySickPayNT = 1013
+        ' Names the setup program (015) uses; the InAb (Colombian works) export's anchors
+        ' match no item the database seeds.
+        Running = RegularWages
+        Overtime50 = OvertimeWages
+        Overtime100 = DoubletimeWages
+        Aiu_a = 2001
+        Aiu_d = 2002
+        Aiu_l = 2003
+        Imprev = 2004
+        Invtec = 2005
+        Other = 2006
+        RetEtc = 2007
+        RetFte = 2008
+        RetIva = 2009
+        RetPartial = 2010
+        Vac_amor = 2011
+        Vac_pe = 2012
+        Vac_rea = 2013
+        Rend = 2014
     End Enum
 
     Public Enum IncCalculation
@@ -2681,9 +2887,33 @@ Public Class cEnum
         ByJobCategory = 6
     End Enum
 
+    ''' <summary>
+    ''' The setup program's (015) names: aCoCmp anchors a recipient's 1099 form takes (SS is no
+    ''' anchor the database seeds), aCoDpo.TaxDed, and the payer of a deposit line.
+    ''' </summary>
+    Public Enum Distributable
+        Income = CmpAnchor.OtherIncome
+        Expense = CmpAnchor.Rent
+        Retirement = CmpAnchor.Distribution
+        NEC = CmpAnchor.NonEmployee
+        SS = 60
+    End Enum
+
+    Public Enum PaTaxDed
+        Tax = TaxDed.Tax
+        Ded = TaxDed.Deduction
+    End Enum
+
+    Public Enum PaTaxDedPayer
+        Employee = DedPayer.Employee
+        Company = DedPayer.Company
+    End Enum
+
     Public Enum ShiftMethod
         Multiply = 1
         Add = 2
+        ' Names the setup program (015) uses.
+        Percent = Multiply
     End Enum
 
     Public Enum TaxAnchor
@@ -2709,6 +2939,11 @@ Public Class cEnum
         State_Tax_Addl_TxBl = 1009
         State_Tax_TxBl = 1010
         WithholdingExMedicare = 1011
+        ' Names the setup program (015) uses.
+        FederalTax = Fed
+        StateTax = State
+        ' Names the database part (007) uses; new ones numbered after the members above.
+        MdIncome = 1012
     End Enum
 
     Public Enum TaxCalculation
@@ -2728,6 +2963,9 @@ Public Class cEnum
         DefaultCalculation = 7
         ManualCalculation = 8
         NA_Use_Ded_Id = 9
+        ' Names the setup program (015) uses.
+        Amount = Fixed
+        Rate = Percent
     End Enum
 
     Public Enum TaxDed
@@ -2984,6 +3222,9 @@ Public Class cEnum
         FLast_NoPunc
         ' cUser's name for "Last, First Middle".
         LastFirst_Middle = LastFirstMiddle
+        ' Names the setup program (015) uses.
+        MiFmLFm_FL = FirstMiddleLast
+        LastFirstMidPre = LastFirstMiddle
     End Enum
 
 #End Region
@@ -3951,6 +4192,9 @@ Public Class cEnum
         ElectronicJournal = 82
         DesignerGeneral = 83
         Source_File_Edit = 84
+        ' Names the setup program (015) uses; MultipleTax is no edition's feature.
+        MultiCompany = MultipleCompanies
+        id09_MultipleTax = 85
     End Enum
 
     ''' <summary>
@@ -4005,6 +4249,13 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         Basic = 11
         Business = 12
+        ' Names the setup program (015) uses.
+        Em = Payroll
+        Employee = Payroll
+        N09 = Payroll
+        id09_Payroll = Payroll
+        Rc = Form1099
+        Recipent = Form1099
     End Enum
 
 #End Region

@@ -112,7 +112,7 @@ Namespace System.Data.OleDb
                 ' Jet's counter keeps giving new numbers; text compares without case.
                 ls_Sql = Regex.Replace(ls_Sql, "\b(INT|INTEGER|LONG)\s+IDENTITY(\s*\(\s*\d+\s*,\s*\d+\s*\))?\s+PRIMARY\s+KEY\b", _
                     "INTEGER PRIMARY KEY AUTOINCREMENT", Opts)
-                ls_Sql = Regex.Replace(ls_Sql, "\b(VARCHAR|CHAR|NVARCHAR|NCHAR|TEXT|MEMO|LONGTEXT)\b(\s*\(\s*\d+\s*\))?", _
+                ls_Sql = Regex.Replace(ls_Sql, "(?<=[\w\x02]\s+)(VARCHAR|CHAR|NVARCHAR|NCHAR|TEXT|MEMO|LONGTEXT)\b(\s*\(\s*\d+\s*\))?", _
                     "$0 COLLATE NOCASE", Opts)
             End If
             ls_Sql = TopToLimit(ls_Sql)

@@ -29,10 +29,14 @@ Public Class ControlsAboutTests
     <Fact>
     Public Sub SplashOpensSizedToItsPicture()
         Using frm As New RenbeTix.About.frmSplash
+            ' The picture sizes itself to its image; the window is fitted to it, not left at the
+            ' designer's 569 by 350.
+            Dim lo_Pic As System.Windows.Forms.PictureBox = CType(frm.Controls("pic"), System.Windows.Forms.PictureBox)
+            Assert.NotNull(lo_Pic.Image)
+            Assert.Equal(lo_Pic.Size, frm.ClientSize)
+            Assert.NotEqual(New System.Drawing.Size(569, 350), frm.ClientSize)
             frm.Show()
             Assert.True(frm.Visible)
-            ' The picture sizes itself to the image plus its padding; the window fits it.
-            Assert.Equal(New System.Drawing.Size(493, 310), frm.ClientSize)
             frm.Close()
         End Using
     End Sub

@@ -2,10 +2,6 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_AL_UCCR4
 
-    Private Function ConvTwipsX(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub ConvTwipsX(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
@@ -17,10 +13,6 @@ Partial Class cPrTX_AL_UCCR4
     Private Function ConvTwipsY(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
-
-    Private Sub ConvTwipsY(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
 
     Private Property FntBrush() As Brush
         Get

@@ -24,10 +24,6 @@ Partial Class cPrTX_AR_209B
         Prepare()
     End Sub
 
-    Private Function LeftStr(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub LeftStr(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
@@ -62,10 +58,6 @@ Partial Class cPrTX_AR_209B
     Private Function RiteStr(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
-
-    Private Sub RiteStr(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
 
     Private Property SpaceMode() As Font
         Get

@@ -22,10 +22,10 @@ Partial Class cPrTX_CA_DE6
 
     Private Property fl_MarginRight() As Single
         Get
-            Return BodyHeight
+            Return LPos
         End Get
         Set(ByVal value As Single)
-            BodyHeight = CInt(value)
+            LPos = value
         End Set
     End Property
 

@@ -69,14 +69,6 @@ Partial Class cPrTX_CO_UITR1
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub PrintCheck(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function PrintVoid(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub PrintVoid(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub

@@ -42,14 +42,6 @@ Partial Class cPrTX_CT_UC2
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub DrawPreprint(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function DrawText(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub DrawText(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub

@@ -65,8 +65,12 @@ Partial Class cPrTX_FL_UCT6
         PrPrintRight(f, b, ab_S, ab_X, ab_Y, ab_Pitch)
     End Sub
 
-    Private Sub PrintPrimaryPage()
-        Prepare()
+    ''' <summary>
+    ''' The primary page: the employee rows, page totals and report totals of this page's node,
+    ''' drawn on the same layout as a continuation sheet.
+    ''' </summary>
+    Friend Sub PrintPrimaryPage()
+        PrintContinuedPage(PrArgs.RpXML.SelectSingleNode("//Page[@Number=" & PrArgs.Page & "]"))
     End Sub
 
     Private Property PrPageLineLeft() As Single

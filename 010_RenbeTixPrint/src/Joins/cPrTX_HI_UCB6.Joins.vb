@@ -6,10 +6,6 @@ Partial Class cPrTX_HI_UCB6
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub GetPrintSetting(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Property pb_Print() As Boolean
         Get
             Return Permission
@@ -90,10 +86,6 @@ Partial Class cPrTX_HI_UCB6
             TPos = value
         End Set
     End Property
-
-    Private Function PrintNotAvailable(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
 
     Private Sub PrintNotAvailable(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)

@@ -77,14 +77,6 @@ Partial Class cPrTX_IA_655300
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub PrintSetup(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function PrintVariables(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub PrintVariables(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub

@@ -40,10 +40,10 @@ Partial Class cPrTX_IL_UI340
 
     Private Property dbPrnBtmEnd() As Single
         Get
-            Return LineWidth
+            Return LineHeight
         End Get
         Set(ByVal value As Single)
-            LineWidth = value
+            LineHeight = value
         End Set
     End Property
 
@@ -87,10 +87,6 @@ Partial Class cPrTX_IL_UI340
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub DrawTextBoxString(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Function DrawTextBoxString(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
         Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
     End Function
@@ -111,10 +107,6 @@ Partial Class cPrTX_IL_UI340
     Private Sub InitBaseLocals()
         Prepare()
     End Sub
-
-    Private Function RowRestore(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
 
     Private Sub RowRestore(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)

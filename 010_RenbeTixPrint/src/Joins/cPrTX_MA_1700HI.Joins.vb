@@ -11,10 +11,6 @@ Partial Class cPrTX_MA_1700HI
         End Set
     End Property
 
-    Private Function CheckPage(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub CheckPage(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
@@ -26,10 +22,6 @@ Partial Class cPrTX_MA_1700HI
     Private Function MoveTo(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
-
-    Private Sub MoveTo(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
 
     Private Property pIsShowBox() As Boolean
         Get

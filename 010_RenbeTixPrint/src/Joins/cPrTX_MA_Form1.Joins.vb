@@ -81,14 +81,6 @@ Partial Class cPrTX_MA_Form1
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub subPrintCompLine(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function subPrintMailLine(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub subPrintMailLine(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub

@@ -10,14 +10,6 @@ Partial Class cPrTX_MA_WR1
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub pr_PreprintLine(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function pr_ProcessEnd(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub pr_ProcessEnd(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
@@ -51,19 +43,19 @@ Partial Class cPrTX_MA_WR1
 
     Private Property xg_OrigY() As Single
         Get
-            Return LPos
+            Return TMargin
         End Get
         Set(ByVal value As Single)
-            LPos = value
+            TMargin = value
         End Set
     End Property
 
     Private Property xg_OrigY_Plus() As Single
         Get
-            Return LPos
+            Return TPos
         End Get
         Set(ByVal value As Single)
-            LPos = value
+            TPos = value
         End Set
     End Property
 

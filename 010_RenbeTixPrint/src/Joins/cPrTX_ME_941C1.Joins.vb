@@ -37,14 +37,6 @@ Partial Class cPrTX_ME_941C1
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub DrawFormFrame(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function DrawFormID(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub DrawFormID(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub

@@ -82,10 +82,6 @@ Partial Class cPrTX_MI_UIA1020
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub PrintAddress(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Sub PrintFrank(ByVal f As Font, ByVal b As Brush, ByVal ab_S As String, ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Pitch As Single)
         PrPrintRight(f, b, ab_S, ab_X, ab_Y, ab_Pitch)
     End Sub

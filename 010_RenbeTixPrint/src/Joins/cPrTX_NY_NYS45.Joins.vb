@@ -13,10 +13,10 @@ Partial Class cPrTX_NY_NYS45
 
     Private Property mf_PrMasterY() As Single
         Get
-            Return TPos
+            Return TMargin
         End Get
         Set(ByVal value As Single)
-            TPos = value
+            TMargin = value
         End Set
     End Property
 
@@ -73,10 +73,6 @@ Partial Class cPrTX_NY_NYS45
             BodyFont = value
         End Set
     End Property
-
-    Private Function PrintNullError(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
 
     Private Sub PrintNullError(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)

@@ -6,10 +6,6 @@ Partial Class cPrTX_OK_OES3
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub GetEmptyPageY(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Property PrArgsVar() As PrArgsType
         Get
             Return Pr
@@ -36,10 +32,6 @@ Partial Class cPrTX_OK_OES3
             TMargin = value
         End Set
     End Property
-
-    Private Function PrintEmptyPage(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
 
     Private Sub PrintEmptyPage(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)

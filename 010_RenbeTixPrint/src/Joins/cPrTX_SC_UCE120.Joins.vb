@@ -95,10 +95,6 @@ Partial Class cPrTX_SC_UCE120
         PrPrintLeft(f, b, ab_S, ab_X, ab_Y, ab_Pitch)
     End Sub
 
-    Private Function PrintPageBreak(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub PrintPageBreak(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
@@ -106,10 +102,6 @@ Partial Class cPrTX_SC_UCE120
     Private Function PrintString(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
-
-    Private Sub PrintString(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
 
     Private Function PrintStringFitToWidth(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
         Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)

@@ -4,10 +4,10 @@ Partial Class cPrTX_SD_UID21
 
     Private Property BottomMargin() As Single
         Get
-            Return TMargin
+            Return TPos
         End Get
         Set(ByVal value As Single)
-            TMargin = value
+            TPos = value
         End Set
     End Property
 
@@ -35,19 +35,19 @@ Partial Class cPrTX_SD_UID21
 
     Private Property LeftMargin() As Single
         Get
-            Return LPos
+            Return LMargin
         End Get
         Set(ByVal value As Single)
-            LPos = value
+            LMargin = value
         End Set
     End Property
 
     Private Property RightMargin() As Single
         Get
-            Return LMargin
+            Return LPos
         End Get
         Set(ByVal value As Single)
-            LMargin = value
+            LPos = value
         End Set
     End Property
 
@@ -61,14 +61,6 @@ Partial Class cPrTX_SD_UID21
     End Property
 
     Private Function ShowHeader(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub ShowHeader(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function ShowNoData(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
@@ -105,10 +97,10 @@ Partial Class cPrTX_SD_UID21
 
     Private Property TopMargin() As Single
         Get
-            Return TPos
+            Return TMargin
         End Get
         Set(ByVal value As Single)
-            TPos = value
+            TMargin = value
         End Set
     End Property
 

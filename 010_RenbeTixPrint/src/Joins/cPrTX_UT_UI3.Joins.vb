@@ -17,10 +17,10 @@ Partial Class cPrTX_UT_UI3
 
     Private Property lnYindex() As Single
         Get
-            Return LPos
+            Return BodyHeight
         End Get
         Set(ByVal value As Single)
-            LPos = value
+            BodyHeight = CInt(value)
         End Set
     End Property
 

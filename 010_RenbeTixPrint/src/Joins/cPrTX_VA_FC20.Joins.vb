@@ -95,8 +95,4 @@ Partial Class cPrTX_VA_FC20
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub PrintX(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
 End Class

@@ -31,10 +31,10 @@ Partial Class cPrTX_WA_5208
 
     Private Property podY() As Single
         Get
-            Return BodyHeight
+            Return TPos
         End Get
         Set(ByVal value As Single)
-            BodyHeight = CInt(value)
+            TPos = value
         End Set
     End Property
 
@@ -73,10 +73,6 @@ Partial Class cPrTX_WA_5208
         DrawScissors(ab_X, ab_Y, ab_Size, ab_Angle)
     End Sub
 
-    Private Function PrDataPageNumber(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub PrDataPageNumber(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
@@ -93,10 +89,6 @@ Partial Class cPrTX_WA_5208
     Private Function PrintLogo(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
-
-    Private Sub PrintLogo(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
 
     Private Sub SetVariables()
         Prepare()

@@ -24,10 +24,6 @@ Partial Class cPrTX_WI_UCT101
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub clearPage(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Property DefaultFont() As Font
         Get
             Return BodyFont
@@ -72,10 +68,6 @@ Partial Class cPrTX_WI_UCT101
         End Set
     End Property
 
-    Private Function printEmptyPage(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub printEmptyPage(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
@@ -99,10 +91,10 @@ Partial Class cPrTX_WI_UCT101
 
     Private Property TX_DeltaY1() As Single
         Get
-            Return LPos
+            Return TPos
         End Get
         Set(ByVal value As Single)
-            LPos = value
+            TPos = value
         End Set
     End Property
 

@@ -50,10 +50,6 @@ Partial Class cPrTX_WV_WVUCA154
         End Set
     End Property
 
-    Private Function PrintFooter(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub PrintFooter(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
@@ -61,10 +57,6 @@ Partial Class cPrTX_WV_WVUCA154
     Private Function PrintNoOutputMessage(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
-
-    Private Sub PrintNoOutputMessage(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
 
     Private Property PrLeftMargin() As Single
         Get

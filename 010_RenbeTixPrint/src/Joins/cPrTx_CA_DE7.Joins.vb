@@ -82,14 +82,6 @@ Partial Class cPrTx_CA_DE7
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub NoPayroll(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function PrintLine3(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub PrintLine3(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub

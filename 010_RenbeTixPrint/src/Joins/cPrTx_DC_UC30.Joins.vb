@@ -82,10 +82,6 @@ Partial Class cPrTx_DC_UC30
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub PrintArea(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Sub SetupInit()
         Prepare()
     End Sub

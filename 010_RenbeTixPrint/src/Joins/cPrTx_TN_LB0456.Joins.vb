@@ -24,14 +24,6 @@ Partial Class cPrTx_TN_LB0456
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Private Sub PrCtr(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function PrCtrVar(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub PrCtrVar(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
@@ -46,24 +38,6 @@ Partial Class cPrTx_TN_LB0456
 
     Private Property X_DrawingArea_Left() As Single
         Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Private Property X_DrawingArea_Top() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Private Property X_Header_Left() As Single
-        Get
             Return LMargin
         End Get
         Set(ByVal value As Single)
@@ -71,12 +45,30 @@ Partial Class cPrTx_TN_LB0456
         End Set
     End Property
 
-    Private Property X_Header_Top() As Single
+    Private Property X_DrawingArea_Top() As Single
+        Get
+            Return TMargin
+        End Get
+        Set(ByVal value As Single)
+            TMargin = value
+        End Set
+    End Property
+
+    Private Property X_Header_Left() As Single
         Get
             Return LPos
         End Get
         Set(ByVal value As Single)
             LPos = value
+        End Set
+    End Property
+
+    Private Property X_Header_Top() As Single
+        Get
+            Return TPos
+        End Get
+        Set(ByVal value As Single)
+            TPos = value
         End Set
     End Property
 

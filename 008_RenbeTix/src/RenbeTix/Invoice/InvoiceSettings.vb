@@ -64,26 +64,36 @@ Public Class InvoiceSettings
     ' A company with no lines of its own starts from the default lines. They are new (Id 0), so
     ' Save stores them for this company.
     If mo_ItemList.Count = 0 Then
-      For Each d As cInDefaultItem In New cInDefault().ItemList
-        m = New cInCoItem
-        m.IdMaster = d.IdMaster
-        m.Description = d.Description
-        m.ListPosition = d.ListPosition
-        m.Calculation = d.Calculation
-        m.Quantity = d.Quantity
-        m.Rate = d.Rate
-        m.Amount = d.Amount
-        m.IncludeIfZero = d.IncludeIfZero
-        m.IncludeQuantity = d.IncludeQuantity
-        m.IncludeRate = d.IncludeRate
-        m.ApplyAsCredit = d.ApplyAsCredit
-        m.CanEditDescription = d.CanEditDescription
-        m.ApplyToTotal = d.ApplyToTotal
-        mi_MaxIndex += 1
-        m.Index = mi_MaxIndex
-        m.Status = cEnum.Status.Active
-        mo_ItemList.Add(m)
-      Next
+      Dim lo_Default As cInDefault
+      Try
+        lo_Default = New cInDefault
+      Catch
+        ' No default lines in the common file (its invoice tables not made yet): start empty.
+        lo_Default = Nothing
+        If InvoiceCommon.fu_Core.Pg.Connection.State = ConnectionState.Open Then InvoiceCommon.fu_Core.Pg.Connection.Close()
+      End Try
+      If lo_Default IsNot Nothing Then
+        For Each d As cInDefaultItem In lo_Default.ItemList
+          m = New cInCoItem
+          m.IdMaster = d.IdMaster
+          m.Description = d.Description
+          m.ListPosition = d.ListPosition
+          m.Calculation = d.Calculation
+          m.Quantity = d.Quantity
+          m.Rate = d.Rate
+          m.Amount = d.Amount
+          m.IncludeIfZero = d.IncludeIfZero
+          m.IncludeQuantity = d.IncludeQuantity
+          m.IncludeRate = d.IncludeRate
+          m.ApplyAsCredit = d.ApplyAsCredit
+          m.CanEditDescription = d.CanEditDescription
+          m.ApplyToTotal = d.ApplyToTotal
+          mi_MaxIndex += 1
+          m.Index = mi_MaxIndex
+          m.Status = cEnum.Status.Active
+          mo_ItemList.Add(m)
+        Next
+      End If
     End If
   End Sub
   #End Region

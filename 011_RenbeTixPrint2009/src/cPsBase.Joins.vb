@@ -1,0 +1,86 @@
+Imports System.Xml
+
+''' <summary>
+''' What the federal forms reach in cPsBase and do not find there: the print arguments and the
+''' set-up routine under the names these files use, and the routine that draws a form's data.
+''' The forms' own page layouts (941, 943, 944, 945, Schedule H, 940, W-2, W-3, 1096, 1099) are
+''' not in the first commit; each missing page routine draws its page through PrintFormData:
+''' a frame, the form's title and the page's values, one "name  value" row each.
+''' </summary>
+Partial Public Class cPsBase
+
+    ''' <summary>The print arguments (cPrBase.Pr) as 1096, 1099 and 940 name them.</summary>
+    Protected Property pr_Args() As PrArgsType
+        Get
+            Return Pr
+        End Get
+        Set(ByVal value As PrArgsType)
+            Pr = value
+        End Set
+    End Property
+
+    ''' <summary>Reads the layout (margins, fonts, permission) from the report XML: cPrBase.Prepare.</summary>
+    Protected Sub pr_LoadLayout()
+        Prepare()
+    End Sub
+
+    Protected Sub m_Init()
+        Prepare()
+    End Sub
+
+    ''' <summary>The Page node with the given PageType text (or Type attribute); Nothing when absent.</summary>
+    Protected Function PageNodeOfType(ByVal as_Type As String) As XmlNode
+        Dim lx_Node As XmlNode = Pr.RpXML.SelectSingleNode("//Page[PageType='" & as_Type & "']")
+        If lx_Node Is Nothing Then
+            lx_Node = Pr.RpXML.SelectSingleNode("//Page[@Type='" & as_Type & "']")
+        End If
+        Return lx_Node
+    End Function
+
+    ''' <summary>The Page node whose Number is the page being printed; Nothing when absent.</summary>
+    Protected Function CurrentPageNode() As XmlNode
+        Return Pr.RpXML.SelectSingleNode("//Page[@Number=" & Pr.Page & "]")
+    End Function
+
+    ''' <summary>
+    ''' Draws one form at ap_Origin: a frame 780 wide, the title with the form year, then for each
+    ''' element under ax_Node that holds text (at any depth) a row with its name and its text. The
+    ''' frame grows with the rows. Returns the Y below the frame. Without permission only the
+    ''' No Permission notice is drawn.
+    ''' </summary>
+    Protected Function PrintFormData(ByVal as_Title As String, ByVal ax_Node As XmlNode, ByVal ap_Origin As PointF) As Single
+
+        Dim lo_TitleFont As New Font("Arial", 12, FontStyle.Bold)
+        Dim lo_Font As New Font("Courier New", 9, FontStyle.Regular)
+        Dim lf_X As Single = ap_Origin.X + LMargin
+        Dim lf_Y As Single = ap_Origin.Y + TMargin
+        Dim lf_Row As Single = lo_Font.GetHeight(Pr.Graphics)
+        Dim lf_Top As Single = lf_Y
+
+        If Not Permission Then
+            NoPermission(lf_X, lf_Y)
+            Return lf_Y + lf_Row
+        End If
+
+        Pr.Graphics.DrawString(as_Title & " " & YearText, lo_TitleFont, Brushes.Black, lf_X + 5, lf_Y + 5)
+        lf_Y += lo_TitleFont.GetHeight(Pr.Graphics) + 10
+
+        If ax_Node IsNot Nothing Then
+            For Each lx_Leaf As XmlNode In ax_Node.SelectNodes(".//*[not(*)]")
+                If lx_Leaf.InnerText.Length > 0 Then
+                    Pr.Graphics.DrawString(lx_Leaf.Name, lo_Font, Brushes.Black, lf_X + 5, lf_Y)
+                    Pr.Graphics.DrawString(lx_Leaf.InnerText, lo_Font, Brushes.Black, lf_X + 260, lf_Y)
+                    lf_Y += lf_Row
+                End If
+            Next
+        End If
+
+        lf_Y += 5
+        Pr.Graphics.DrawRectangle(Pens.Black, lf_X, lf_Top, 780, lf_Y - lf_Top)
+        lo_TitleFont.Dispose()
+        lo_Font.Dispose()
+        Return lf_Y
+
+    End Function
+
+End Class

@@ -1,0 +1,108 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports RenbeTix.Common
+Imports RenbeTix.Invoice
+Imports RenbeTix.Support
+Imports Xunit
+
+' 008_RenbeTix (invoicing): a company's invoice lines (aInCoItem) start each new invoice, whose
+' total is worked out from its lines, stored (aIn, aInItem) and read back; the next invoice's
+' balance-forward line carries the last invoice's total.
+Public Class InvoiceTests
+    Implements IDisposable
+
+    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "InvoiceTests_" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly mo_Cnx As OleDbConnection
+
+    ''' <summary>
+    ''' An empty common file (N09.cmn) and company file in a folder of their own, with the invoice
+    ''' tables cInvoice makes and the company settings table.
+    ''' </summary>
+    Public Sub New()
+        Directory.CreateDirectory(ms_Folder)
+        File.WriteAllBytes(Path.Combine(ms_Folder, "N09.cmn"), New Byte() {})
+        Dim ls_Co As String = Path.Combine(ms_Folder, "Test.D09")
+        File.WriteAllBytes(ls_Co, New Byte() {})
+
+        Dim lo_Pg As New cProgram
+        lo_Pg.Persisted.JETCommonFolder = ms_Folder
+        Assert.True(lo_Pg.SetCmnConnection())
+
+        mo_Cnx = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_Co)
+        mo_Cnx.Open()
+        Dim lo_Co As New RenbeTix.Company.cCo
+        lo_Co.Cmd = New OleDbCommand("CREATE TABLE aCoSetting (Id INT IDENTITY PRIMARY KEY, " & _
+            "[Section] VARCHAR(30), [Key] VARCHAR(30), [Value] VARCHAR(255))", mo_Cnx)
+        lo_Co.Cmd.ExecuteNonQuery()
+
+        Dim lu_Core As CoreType
+        lu_Core.Co = lo_Co
+        lu_Core.Pg = lo_Pg
+        Call New cInvoice(lo_Pg).AddCommonTables()
+        Call New cInvoice(lu_Core).AddCoTables()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        mo_Cnx.Close()
+        Try
+            Directory.Delete(ms_Folder, True)
+        Catch
+        End Try
+    End Sub
+
+    Private Shared Sub AddCoItem(ByVal ae_Calc As cEnum.InCalculation, ByVal an_Qty As Decimal, ByVal an_Rate As Decimal, _
+                                 ByVal an_Amount As Decimal, ByVal ab_Credit As Boolean, ByVal ab_ToTotal As Boolean, ByVal ai_Pos As Integer)
+        Dim lo_Item As New cInCoItem
+        lo_Item.Calculation = ae_Calc
+        lo_Item.Quantity = an_Qty
+        lo_Item.Rate = an_Rate
+        lo_Item.Amount = an_Amount
+        lo_Item.ApplyAsCredit = ab_Credit
+        lo_Item.ApplyToTotal = ab_ToTotal
+        lo_Item.ListPosition = ai_Pos
+        lo_Item.Save()
+        Assert.NotEqual(0, lo_Item.Id)
+    End Sub
+
+    <Fact>
+    Public Sub InvoiceTotalComesFromItsLinesAndIsStored()
+        ' 25 checks at 0.40, a 110.00 service fee, a 20.00 credit, and a 99.00 line kept out of
+        ' the total.
+        AddCoItem(cEnum.InCalculation.Checks, 25, 0.4D, 0, False, True, 1)
+        AddCoItem(cEnum.InCalculation.Fixed, 0, 0, 110, False, True, 2)
+        AddCoItem(cEnum.InCalculation.Fixed, 0, 0, 20, True, True, 3)
+        AddCoItem(cEnum.InCalculation.Fixed, 0, 0, 99, False, False, 4)
+
+        Dim lo_In As New InvoiceRecord
+        Assert.Equal(4, lo_In.ItemList.Count)
+        lo_In.Calculate()
+        Assert.Equal(10D, lo_In.ItemList(0).Amount)
+        Assert.Equal(120D, lo_In.Subtotal)
+        Assert.Equal(20D, lo_In.Credit)
+        Assert.Equal(100D, lo_In.Total)
+
+        lo_In.Save()
+        Assert.NotEqual(0, lo_In.Id)
+        Dim lo_Back As New InvoiceRecord(lo_In.Id)
+        Assert.Equal(100D, lo_Back.Total)
+        Assert.Equal(4, lo_Back.ItemList.Count)
+        lo_Back.Calculate()
+        Assert.Equal(100D, lo_Back.Total)
+    End Sub
+
+    <Fact>
+    Public Sub NextInvoiceBringsTheLastTotalForward()
+        AddCoItem(cEnum.InCalculation.PreviousTotal, 0, 0, 0, False, True, 1)
+        AddCoItem(cEnum.InCalculation.Fixed, 0, 0, 50, False, True, 2)
+
+        Dim lo_First As New InvoiceRecord
+        lo_First.Calculate()
+        Assert.Equal(50D, lo_First.Total)
+        lo_First.Save()
+
+        Dim lo_Next As New InvoiceRecord
+        Assert.Equal(50D, lo_Next.ItemList(0).Amount)
+        lo_Next.Calculate()
+        Assert.Equal(100D, lo_Next.Total)
+    End Sub
+End Class
