@@ -392,14 +392,6 @@ Partial Public Class cPrBase
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function
 
-    Protected Sub GetTitle(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Protected Function NewPageStart(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Protected Sub NewPageStart(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
@@ -411,10 +403,6 @@ Partial Public Class cPrBase
     Protected Sub WriteLine(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)
     End Sub
-
-    Protected Function PrintAreaBreak(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
 
     Protected Sub PrintAreaBreak(ByVal ab_X As Single, ByVal ab_Y As Single)
         NoPermission(ab_X, ab_Y)

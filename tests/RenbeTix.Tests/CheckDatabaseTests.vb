@@ -1,0 +1,71 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports Xunit
+
+' 005_RenbeTixCheck and 007_RenbeTixDatabase: the common file (N09.cmn) that cDbCommon.CreateJET
+' makes, and a checking account (cCkAct) kept in a company file that cDbCompany.CreateJet makes,
+' each in a temporary folder.
+Public Class CheckDatabaseTests
+    Implements IDisposable
+
+    Private ReadOnly ms_Folder As String
+
+    Public Sub New()
+        ms_Folder = Path.Combine(Path.GetTempPath(), "CheckDatabaseTests_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(ms_Folder)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            Directory.Delete(ms_Folder, True)
+        Catch
+        End Try
+    End Sub
+
+    Private Function Scalar(ByVal as_File As String, ByVal as_Sql As String) As Object
+        Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & as_File)
+            lo_Cnn.Open()
+            Return New OleDbCommand(as_Sql, lo_Cnn).ExecuteScalar()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub CreateJETMakesACommonDatabaseWithItsFirstSettingAndUser()
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
+        Dim ls_File As String = Path.Combine(ms_Folder, "N09.cmn")
+        Assert.Equal("1", CStr(Scalar(ls_File, "SELECT [Value] FROM aSetting WHERE [Section] = 'Program' AND [Key] = 'Authorization'")))
+        Assert.Equal("Administrator", CStr(Scalar(ls_File, "SELECT LogonName FROM aUser")))
+    End Sub
+
+    <Fact>
+    Public Sub CreateJETLeavesAnExistingCommonDatabaseAlone()
+        Dim lo_Db As New RenbeTix.Database.cDbCommon()
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, lo_Db.CreateJET(ms_Folder))
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.DBAlreadyExists, lo_Db.CreateJET(ms_Folder & "\"))
+        Assert.Equal(1, CInt(Scalar(Path.Combine(ms_Folder, "N09.cmn"), "SELECT Count(*) FROM aUser")))
+    End Sub
+
+    <Fact>
+    Public Sub ACheckingAccountIsSavedAndLoadedBack()
+        Dim ls_File As String = Path.Combine(ms_Folder, "Acme.D09")
+        Assert.Equal(RenbeTix.Support.cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_File))
+        Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_File)
+            lo_Cnn.Open()
+            Dim lo_Act As New RenbeTix.Check.cCkAct(lo_Cnn)
+            lo_Act.Title = "Payroll Account"
+            lo_Act.BankACH = "123456789"
+            lo_Act.Account = "000111222"
+            lo_Act.LastCheckNumber = 1041
+            lo_Act.Save()
+            Assert.NotEqual(0, lo_Act.Id)
+
+            Dim lo_Back As New RenbeTix.Check.cCkAct(lo_Cnn, lo_Act.Id)
+            Assert.Equal("Payroll Account", lo_Back.Title)
+            Assert.Equal("123456789", lo_Back.BankACH)
+            Assert.Equal("000111222", lo_Back.Account)
+            Assert.Equal(1041, lo_Back.LastCheckNumber)
+            Assert.Equal(RenbeTix.Support.cEnum.DDTransactionCode.CheckingDeposit, lo_Back.TransactionCode)
+        End Using
+    End Sub
+
+End Class

@@ -1,0 +1,171 @@
+Imports System.Drawing
+Imports System.Xml
+Imports RenbeTix.Print
+Imports Xunit
+
+' 009/010 RenbeTixPrint: a state wage report (California DE 6) and the check layout draw their
+' page onto a Graphics from the print arguments, with the report's amounts where the form puts
+' them. Each test draws the page twice, with two different amounts, and compares the pixels
+' where the amount goes.
+Public Class PrintTests
+
+    Private Const LayoutXml As String =
+        "<Permission>{0}</Permission>" &
+        "<Layout><PaperSize>Letter</PaperSize><PageWidth>850</PageWidth><PageHeight>1100</PageHeight>" &
+        "<LeftMargin>25</LeftMargin><RightMargin>25</RightMargin><TopMargin>25</TopMargin><BottomMargin>25</BottomMargin>" &
+        "<FontName_Title>Arial</FontName_Title><FontSize_Title>12</FontSize_Title><FontStyle_Title>1</FontStyle_Title>" &
+        "<FontName_Heading>Arial</FontName_Heading><FontSize_Heading>10</FontSize_Heading><FontStyle_Heading>1</FontStyle_Heading>" &
+        "<FontName_Body>Arial</FontName_Body><FontSize_Body>9</FontSize_Body><FontStyle_Body>0</FontStyle_Body>" &
+        "<DateFormat>MM/dd/yyyy</DateFormat><TitleStyle>0</TitleStyle><IncludePageNumber>False</IncludePageNumber>" &
+        "<IncludeDateStamp>False</IncludeDateStamp></Layout>" &
+        "<Title>DE 6</Title><ReportPeriod><Display>2nd Quarter 2009</Display>" &
+        "<DateEnd>6/30/2009</DateEnd><DateDue>7/1/2009</DateDue><DelinquentDate>7/31/2009</DelinquentDate>" &
+        "<Year>2009</Year><Quarter>2</Quarter></ReportPeriod>"
+
+    ''' <summary>A one-employee DE 6 report: the employee's UI wages, and the page and report totals (the same unless given).</summary>
+    Private Shared Function De6Xml(ByVal as_Permission As String, ByVal as_UIWages As String, Optional ByVal as_TotalUIWages As String = Nothing) As XmlDocument
+        If as_TotalUIWages Is Nothing Then as_TotalUIWages = as_UIWages
+        Dim lo_Doc As New XmlDocument()
+        lo_Doc.LoadXml("<Report>" & String.Format(LayoutXml, as_Permission) &
+            "<Company><Name>Sample Payroll Co</Name><DoingBusinessAs></DoingBusinessAs><Street1>1 Main St</Street1>" &
+            "<Street2></Street2><City>Fresno</City><State>CA</State><PostalCode>93701</PostalCode>" &
+            "<StateAccountUI>123-4567-8</StateAccountUI></Company>" &
+            "<WageList><LastPage>1</LastPage><UIWages>" & as_TotalUIWages & "</UIWages><WHWages>900.00</WHWages>" &
+            "<WHAmount>45.00</WHAmount></WageList>" &
+            "<Options><ExemptReligious>0</ExemptReligious><ExemptStockHolder>0</ExemptStockHolder>" &
+            "<ExemptSickPay>0</ExemptSickPay><VoluntaryDI>0</VoluntaryDI><NoPayroll>0</NoPayroll>" &
+            "<Final>0</Final><FinalDate></FinalDate></Options>" &
+            "<EmployeeCount><Month1>1</Month1><Month2>1</Month2><Month3>1</Month3></EmployeeCount>" &
+            "<Preparer><Title>Owner</Title><Telephone>559-555-0100</Telephone></Preparer>" &
+            "<Page Number=""1""><PageType>Primary</PageType>" &
+            "<Employee><SSAN>123-45-6789</SSAN><FirstName>Ann</FirstName><MiddleName>B</MiddleName>" &
+            "<LastName>Cole</LastName><UIWages>" & as_UIWages & "</UIWages><WHWages>900.00</WHWages>" &
+            "<WHAmount>45.00</WHAmount></Employee>" &
+            "<UIWages>" & as_TotalUIWages & "</UIWages><WHWages>900.00</WHWages><WHAmount>45.00</WHAmount></Page>" &
+            "</Report>")
+        Return lo_Doc
+    End Function
+
+    ''' <summary>Draws page 1 of the DE 6 on a white 850 x 1100 bitmap and returns it.</summary>
+    Private Shared Function DrawDe6(ByVal ax_Doc As XmlDocument, ByVal ai_OutputType As Integer, ByVal ab_Displayed As Boolean) As Bitmap
+        Dim lo_Bitmap As New Bitmap(850, 1100)
+        Using lo_Graphics As Graphics = Graphics.FromImage(lo_Bitmap)
+            lo_Graphics.Clear(Color.White)
+            Dim lu_Args As New cPrBase.PrArgsType
+            lu_Args.Graphics = lo_Graphics
+            lu_Args.RpXML = ax_Doc.DocumentElement
+            lu_Args.Page = 1
+            lu_Args.IsDisplayed = ab_Displayed
+            lu_Args.OutputType = ai_OutputType
+            Dim lo_Form As New cPrTX_CA_DE6(lu_Args)
+            lo_Form.Print()
+        End Using
+        Return lo_Bitmap
+    End Function
+
+    ''' <summary>Whether the two bitmaps differ anywhere inside the rectangle.</summary>
+    Private Shared Function DiffersIn(ByVal a As Bitmap, ByVal b As Bitmap, ByVal r As Rectangle) As Boolean
+        For x As Integer = r.Left To r.Right - 1
+            For y As Integer = r.Top To r.Bottom - 1
+                If a.GetPixel(x, y).ToArgb() <> b.GetPixel(x, y).ToArgb() Then Return True
+            Next
+        Next
+        Return False
+    End Function
+
+    Private Shared Function InkIn(ByVal a As Bitmap, ByVal r As Rectangle) As Boolean
+        For x As Integer = r.Left To r.Right - 1
+            For y As Integer = r.Top To r.Bottom - 1
+                If a.GetPixel(x, y).ToArgb() <> Color.White.ToArgb() Then Return True
+            Next
+        Next
+        Return False
+    End Function
+
+    ' The data origin is LeftMargin/TopMargin (25) less the form's own shift (16 and 24): the
+    ' employee's UI wages are drawn at X 9 + 130 - 14 and Y 1 + 27 rows of 16.67 - 17.
+    Private Shared ReadOnly EmployeeUIWages As New Rectangle(110, 425, 160, 25)
+    ' The page's UI wages total sits on row 54.
+    Private Shared ReadOnly PageUIWages As New Rectangle(110, 875, 160, 25)
+
+    <Fact>
+    Public Sub De6DrawsTheEmployeeAndPageWagesItIsGiven()
+        Using lo_A As Bitmap = DrawDe6(De6Xml("True", "1234.56"), 1, True),
+              lo_B As Bitmap = DrawDe6(De6Xml("True", "7777.77"), 1, True)
+            Assert.True(InkIn(lo_A, New Rectangle(0, 0, 850, 1100)))
+            Assert.True(DiffersIn(lo_A, lo_B, EmployeeUIWages))
+            Assert.True(DiffersIn(lo_A, lo_B, PageUIWages))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub De6WithoutPermissionDrawsNoAmounts()
+        ' Permission False: only the title block and the No Permission notice are drawn.
+        Using lo_A As Bitmap = DrawDe6(De6Xml("False", "1234.56"), 1, True),
+              lo_B As Bitmap = DrawDe6(De6Xml("False", "7777.77"), 1, True)
+            Assert.True(InkIn(lo_A, New Rectangle(0, 0, 850, 1100)))
+            Assert.False(DiffersIn(lo_A, lo_B, New Rectangle(0, 0, 850, 1100)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub De6PrintedLastPageOnlyLeavesOutTheFormDetail()
+        ' Printed output type 3 leaves out the form detail (the form number, agency code and
+        ' barcode across the top); type 1 draws it.
+        Dim lr_Top As New Rectangle(0, 0, 850, 55)
+        Using lo_Full As Bitmap = DrawDe6(De6Xml("True", "1234.56"), 1, False),
+              lo_Last As Bitmap = DrawDe6(De6Xml("True", "1234.56"), 3, False)
+            Assert.True(InkIn(lo_Full, lr_Top))
+            Assert.False(InkIn(lo_Last, lr_Top))
+            Assert.True(InkIn(lo_Last, New Rectangle(0, 0, 850, 1100)))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A check page: one check-body block holding the amount field (element code 4) at X 700. The
+    ''' layout's Style comes first: the check takes the first //Style in the document.
+    ''' </summary>
+    Private Shared Function CheckXml(ByVal as_Amount As String) As XmlDocument
+        Dim lo_Doc As New XmlDocument()
+        Dim ls_Font As String = "<Name>Arial</Name><Size>10</Size><Style>0</Style>"
+        lo_Doc.LoadXml("<Report>" &
+            "<Style IsMICR=""False"">" &
+            "<Block Type=""1"" Slot=""0"" SlotTop=""0"" BaseLeft=""25"" BaseTop=""25"" BaseWidth=""800"" BaseHeight=""300"" BaseRight=""825"">" &
+            "<Element X=""700"" Y=""100"">4</Element></Block></Style>" &
+            "<Fonts><FontData>" & ls_Font & "</FontData><FontCoNm>" & ls_Font & "</FontCoNm>" &
+            "<FontCoAd>" & ls_Font & "</FontCoAd><FontBkAd>" & ls_Font & "</FontBkAd><FontLbls>" & ls_Font & "</FontLbls></Fonts>" &
+            "<Checks><Check Page=""1"" Number=""1050"" Family=""1""><Data_4>" & as_Amount & "</Data_4></Check></Checks>" &
+            "</Report>")
+        Return lo_Doc
+    End Function
+
+    Private Shared Function DrawCheck(ByVal ax_Doc As XmlDocument) As Bitmap
+        Dim lo_Bitmap As New Bitmap(850, 400)
+        Using lo_Graphics As Graphics = Graphics.FromImage(lo_Bitmap)
+            lo_Graphics.Clear(Color.White)
+            Dim lu_Args As New cPrBase.PrArgsType
+            lu_Args.Graphics = lo_Graphics
+            lu_Args.RpXML = ax_Doc.DocumentElement
+            lu_Args.Page = 1
+            lu_Args.IsDisplayed = False
+            Dim lo_Check As New cPrCK_Check(lu_Args, New XmlDocument())
+            lo_Check.Print(1052)
+        End Using
+        Return lo_Bitmap
+    End Function
+
+    <Fact>
+    Public Sub CheckDrawsItsAmountRightAlignedAtTheAmountField()
+        ' Printed, the block moves 25 left and up from its place in the layout (25, 25), so the
+        ' amount ends at X 700 on row 100.
+        Using lo_A As Bitmap = DrawCheck(CheckXml("***1,234.56")),
+              lo_B As Bitmap = DrawCheck(CheckXml("***9,876.54"))
+            Dim lr_Left As New Rectangle(575, 95, 125, 25)
+            Dim lr_Right As New Rectangle(702, 95, 100, 25)
+            Assert.True(InkIn(lo_A, lr_Left))
+            Assert.True(DiffersIn(lo_A, lo_B, lr_Left))
+            Assert.False(InkIn(lo_A, lr_Right))
+        End Using
+    End Sub
+
+End Class
