@@ -70,15 +70,6 @@ Partial Class cPrTX_AR_209B
 
     Private Property XPos() As Single
         Get
-            Return LMargin
-        End Get
-        Set(ByVal value As Single)
-            LMargin = value
-        End Set
-    End Property
-
-    Private Property XPosOffset() As Single
-        Get
             Return LPos
         End Get
         Set(ByVal value As Single)
@@ -86,21 +77,30 @@ Partial Class cPrTX_AR_209B
         End Set
     End Property
 
-    Private Property YPos() As Single
+    Private Property XPosOffset() As Single
         Get
-            Return TMargin
+            Return LMargin
         End Get
         Set(ByVal value As Single)
-            TMargin = value
+            LMargin = value
         End Set
     End Property
 
-    Private Property YPosOffset() As Single
+    Private Property YPos() As Single
         Get
             Return TPos
         End Get
         Set(ByVal value As Single)
             TPos = value
+        End Set
+    End Property
+
+    Private Property YPosOffset() As Single
+        Get
+            Return TMargin
+        End Get
+        Set(ByVal value As Single)
+            TMargin = value
         End Set
     End Property
 

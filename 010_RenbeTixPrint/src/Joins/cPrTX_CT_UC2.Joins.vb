@@ -48,10 +48,10 @@ Partial Class cPrTX_CT_UC2
 
     Private Property HeaderPreprint() As Boolean
         Get
-            Return HeaderVisible
+            Return Permission
         End Get
         Set(ByVal value As Boolean)
-            HeaderVisible = value
+            Permission = value
         End Set
     End Property
 

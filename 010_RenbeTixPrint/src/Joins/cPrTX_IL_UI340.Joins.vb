@@ -40,10 +40,10 @@ Partial Class cPrTX_IL_UI340
 
     Private Property dbPrnBtmEnd() As Single
         Get
-            Return LineHeight
+            Return TPos
         End Get
         Set(ByVal value As Single)
-            LineHeight = value
+            TPos = value
         End Set
     End Property
 
@@ -67,10 +67,10 @@ Partial Class cPrTX_IL_UI340
 
     Private Property dbPrnRghtEnd() As Single
         Get
-            Return LineWidth
+            Return LPos
         End Get
         Set(ByVal value As Single)
-            LineWidth = value
+            LPos = value
         End Set
     End Property
 

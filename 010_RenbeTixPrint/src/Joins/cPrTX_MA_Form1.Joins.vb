@@ -89,9 +89,9 @@ Partial Class cPrTX_MA_Form1
     Private NotInheritable Class cPrintB
         ''' <summary>The OutputType values this layout tells apart, in the order its Select Case takes them.</summary>
         Public Enum eOutputType
-                All = 1
-                CompanyMail = 2
-                MailOnly = 3
+            All = 1
+            CompanyMail = 2
+            MailOnly = 3
         End Enum
 
     End Class

@@ -43,15 +43,6 @@ Partial Class cPrTX_ME_941C1
 
     Private Property f_X() As Single
         Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Private Property f_X_PC() As Single
-        Get
             Return LMargin
         End Get
         Set(ByVal value As Single)
@@ -59,21 +50,30 @@ Partial Class cPrTX_ME_941C1
         End Set
     End Property
 
-    Private Property f_Y() As Single
+    Private Property f_X_PC() As Single
         Get
-            Return TPos
+            Return LPos
         End Get
         Set(ByVal value As Single)
-            TPos = value
+            LPos = value
         End Set
     End Property
 
-    Private Property f_Y_PC() As Single
+    Private Property f_Y() As Single
         Get
             Return TMargin
         End Get
         Set(ByVal value As Single)
             TMargin = value
+        End Set
+    End Property
+
+    Private Property f_Y_PC() As Single
+        Get
+            Return TPos
+        End Get
+        Set(ByVal value As Single)
+            TPos = value
         End Set
     End Property
 

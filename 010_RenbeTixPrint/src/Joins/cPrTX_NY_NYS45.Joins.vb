@@ -95,7 +95,7 @@ Partial Class cPrTX_NY_NYS45
     Private NotInheritable Class PrBase
         ''' <summary>The OutputType values this layout tells apart, in the order its Select Case takes them.</summary>
         Public Enum PrintTypes
-                ptInkTwoPage = 1
+            ptInkTwoPage = 1
         End Enum
 
     End Class

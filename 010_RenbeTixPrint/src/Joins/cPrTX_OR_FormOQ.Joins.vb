@@ -87,10 +87,10 @@ Partial Class cPrTX_OR_FormOQ
     Private NotInheritable Class ENO_Global
         ''' <summary>The OutputType values this layout tells apart, in the order its Select Case takes them.</summary>
         Public Enum NorwinOutputType
-                norwinCorrect = 1
-                norwinPrefileWithData = 2
-                norwinPrefileBlank = 3
-                norwinBlank = 4
+            norwinCorrect = 1
+            norwinPrefileWithData = 2
+            norwinPrefileBlank = 3
+            norwinBlank = 4
         End Enum
 
     End Class

@@ -37,15 +37,6 @@ Partial Class cPrTX_TX_C3
 
     Private Property Pall() As Single
         Get
-            Return LMargin
-        End Get
-        Set(ByVal value As Single)
-            LMargin = value
-        End Set
-    End Property
-
-    Private Property PallLM() As Single
-        Get
             Return LPos
         End Get
         Set(ByVal value As Single)
@@ -53,21 +44,30 @@ Partial Class cPrTX_TX_C3
         End Set
     End Property
 
-    Private Property PallY() As Single
+    Private Property PallLM() As Single
         Get
-            Return TMargin
+            Return LMargin
         End Get
         Set(ByVal value As Single)
-            TMargin = value
+            LMargin = value
         End Set
     End Property
 
-    Private Property PallY2() As Single
+    Private Property PallY() As Single
         Get
             Return TPos
         End Get
         Set(ByVal value As Single)
             TPos = value
+        End Set
+    End Property
+
+    Private Property PallY2() As Single
+        Get
+            Return TMargin
+        End Get
+        Set(ByVal value As Single)
+            TMargin = value
         End Set
     End Property
 

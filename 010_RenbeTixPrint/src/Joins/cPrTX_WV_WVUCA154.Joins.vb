@@ -60,24 +60,6 @@ Partial Class cPrTX_WV_WVUCA154
 
     Private Property PrLeftMargin() As Single
         Get
-            Return LMargin
-        End Get
-        Set(ByVal value As Single)
-            LMargin = value
-        End Set
-    End Property
-
-    Private Property PrTopMargin() As Single
-        Get
-            Return TMargin
-        End Get
-        Set(ByVal value As Single)
-            TMargin = value
-        End Set
-    End Property
-
-    Private Property PrXposition() As Single
-        Get
             Return LPos
         End Get
         Set(ByVal value As Single)
@@ -85,12 +67,30 @@ Partial Class cPrTX_WV_WVUCA154
         End Set
     End Property
 
-    Private Property PrYposition() As Single
+    Private Property PrTopMargin() As Single
         Get
             Return TPos
         End Get
         Set(ByVal value As Single)
             TPos = value
+        End Set
+    End Property
+
+    Private Property PrXposition() As Single
+        Get
+            Return LMargin
+        End Get
+        Set(ByVal value As Single)
+            LMargin = value
+        End Set
+    End Property
+
+    Private Property PrYposition() As Single
+        Get
+            Return TMargin
+        End Get
+        Set(ByVal value As Single)
+            TMargin = value
         End Set
     End Property
 
