@@ -4,6 +4,7 @@ Module Check
     Console.WriteLine(If(o Is Nothing, "Nothing", o.GetType().Name & ": " & o.ToString()))
   End Sub
   Sub Main()
+    If Environment.GetEnvironmentVariable("SQLS") = "1" Then Check4.Run() : Exit Sub
     Check2.Run() : Check3.Run()
     Dim cx As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source = C:\tmp\OLEDBcheck\SUBDIR\mixed.D09") : cx.Open() : Show(New OleDbCommand("SELECT COUNT(*) FROM aEm", cx).ExecuteScalar()) : cx.Close()
     Dim f = "/tmp/oledbcheck/Test.cmn"

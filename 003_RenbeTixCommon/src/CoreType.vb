@@ -38,4 +38,34 @@ Public Structure CoreType
             Program = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' CompanyFormats, SettingsStore and Ds are more names (N09P) for Company and Program.
+    ''' </summary>
+    Public Property CompanyFormats() As RenbeTix.Company.cCo
+        Get
+            Return Company
+        End Get
+        Set(ByVal value As RenbeTix.Company.cCo)
+            Company = value
+        End Set
+    End Property
+
+    Public Property SettingsStore() As RenbeTix.Common.cProgram
+        Get
+            Return Program
+        End Get
+        Set(ByVal value As RenbeTix.Common.cProgram)
+            Program = value
+        End Set
+    End Property
+
+    Public Property Ds() As RenbeTix.Common.cProgram
+        Get
+            Return Program
+        End Get
+        Set(ByVal value As RenbeTix.Common.cProgram)
+            Program = value
+        End Set
+    End Property
 End Structure

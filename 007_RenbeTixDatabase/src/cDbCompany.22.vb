@@ -21,7 +21,6 @@ Partial Public Class cDbCompany
 
     Private Sub CreateCkActOverrides(ByRef ao_CNN As OleDbConnection)
         InsertAcctsRecords(ao_CNN)
-        InsertOptionsRecords(ao_CNN)
     End Sub
 
     Private Sub CreateCoCustomOverrides(ByRef ao_CNN As OleDbConnection)
@@ -36,8 +35,17 @@ Partial Public Class cDbCompany
         AddIncAnchors(ao_CNN)
     End Sub
 
+    ''' <summary>
+    ''' The government payee every company starts with (Form 941, for all states: "**") and the
+    ''' line items the deduction and tax presets and the updates post to.
+    ''' </summary>
     Private Sub CreateCoLineGovernment(ByRef ao_CNN As OleDbConnection)
-        AddDefaultDpoLine(ao_CNN, cEnum.DpoLineAnchor.Fed, "**")
+        InsertCoDpo(ao_CNN, cEnum.DpoAnchor.Form941, "**")
+        For Each le_Line As cEnum.DpoLineAnchor In New cEnum.DpoLineAnchor() {cEnum.DpoLineAnchor.Fed, _
+                cEnum.DpoLineAnchor.FedTax, cEnum.DpoLineAnchor.Intfancy, cEnum.DpoLineAnchor.Deduction, _
+                cEnum.DpoLineAnchor.NoneOrNotApplicable}
+            InsertCoDpoLine(ao_CNN, le_Line, "**")
+        Next
     End Sub
 
     Private Sub CreateCoDedPresets(ByRef ao_CNN As OleDbConnection)

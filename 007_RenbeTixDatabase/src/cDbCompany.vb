@@ -54,10 +54,11 @@ Partial Public Class cDbCompany
       as_FileSpec = as_FileSpec & ".D09"
     End If
 
-    ' A path without a drive letter or UNC prefix is placed under the startup folder. The D09
-    ' extension guarantees enough characters for Substring.
+    ' A path without a drive letter, UNC prefix or (under Mono) leading slash is placed under the
+    ' startup folder. The D09 extension guarantees enough characters for Substring.
     If as_FileSpec.Substring(1, 1) <> ":" _
-        AndAlso as_FileSpec.Substring(0, 2) <> "\\" Then
+        AndAlso as_FileSpec.Substring(0, 2) <> "\\" _
+        AndAlso Not as_FileSpec.StartsWith("/") Then
       as_FileSpec = Application.StartupPath & "\" & as_FileSpec
     End If
 

@@ -86,6 +86,9 @@ Public Class cEnum
         CyberRenbeTix = 15
         ' Names the setup program (015) uses; None is no edition.
         None = [Nothing]
+        ' ExportSelectionForm's names for the Professional edition and the single-user Lite edition.
+        Pro = Professional
+        Solo = Lite
     End Enum
 
     ''' <remarks>Do Not Change Order Of These Enums</remarks>
@@ -135,6 +138,136 @@ Public Class cEnum
         Chg2 = Active
         OutOfBusiness = Deleted
         _Missing = -1
+        ' Names 014 gives the members above. Report-setup placeholder items (designers) are Blank;
+        ' list items dropped in are IsNew and removed ones Deleted.
+        NotUsed = Blank
+        Busy = Blank
+        Unassigned = Blank
+        NotSet = Blank
+        Undefined = Blank
+        New_Renamed = Blank
+        Unknown = Blank
+        Absent = Blank
+        NoStatus = Blank
+        Total = Blank
+        Pending = Deleted
+        NotActive = Deleted
+        Removed = Deleted
+        aDeleted = Deleted
+        ToDelete = Deleted
+        Cancel = Deleted
+        RecordDelete = Deleted
+        UNUSED = Deleted
+        IsDeleted = Deleted
+        Drag = IsNew
+        Dropped = IsNew
+        NW = IsNew
+        NewRecord = IsNew
+        StartNew = IsNew
+        New_ = IsNew
+        IsUpdated = Modified
+        Modify = Modified
+        AccessModify = Modified
+        ActiveActive = Active
+        aActive = Active
+        sActive = Active
+        stActive = Active
+        OL = Active
+        Inc = Active
+        USED = Active
+        DISPLAY = Active
+        Update = Active
+        Restored = Active
+        SendToXDataFile = Active
+        ToBeProcessed = Active
+        Editable = Active
+        success = Active
+        ' Records: a pay or payment in force is Active (aPy/aPa Status 1); voided ones Voided.
+        Regular = Active
+        Actual = Active
+        Final = Active
+        Paid = Active
+        Passed = Active
+        Posted = Active
+        Added = Active
+        OnHold = Active
+        DDOnly = Active
+        Void = Voided
+        PendingVoid = VoidOnly
+        VoidVerified = VoidOnly
+        CheckOnly = VoidOnly
+        CheckAndDD = VoidAndModify
+        UnVoided = VoidAndModify
+        Retired = VoidAndModify
+        Verified = Modified
+        CheckHold = Modified
+        OnDemand = Deleted
+        Recycled = Deleted
+        ' Employees, recipients and companies: Active, Inactive (2, as aEmLv's "Invalid"), Archive.
+        sInactive = Inactive
+        Inside = Inactive
+        Leave = Inactive
+        Invalid = Inactive
+        Archived = Archive
+        Terminated = Archive
+        ClosedSale = Archive
+        MemoOnly = Archive
+        ' EFTPS batch state of a payment: not batched, created, ready, exported, paid.
+        [New] = None
+        Created = IsNew
+        Ready = Open
+        Exported = Processed
+        ' Timesheet rows (TGeneral.GetOverallStatus ranks Error, Processed, Open, Clear): a time record
+        ' in force is Active, one processed into a check Processed; a row with no record Blank, an
+        ' emptied entry Cleared, bad hours Bad; a record dropped Deleted, a new one IsNew.
+        Closed = Active
+        cEntered = Active
+        A_Active = Active
+        Found = Active
+        Approved = Active
+        ConflictIgnore = Active
+        cNoHoursPosted = Active
+        Staple = Processed
+        A_Complete = Processed
+        xDeleted = Processed
+        Locked = Processed
+        Disabled = Processed
+        Draft = Processed
+        cHoliday = Processed
+        Custom_Readonly = Processed
+        Custom_Readonly1 = Processed
+        cDefault = Blank
+        A_None = Blank
+        aNone = Blank
+        MissingData = Blank
+        NotFound = Blank
+        Clear = Cleared
+        cNoEntry = Cleared
+        A_Blank = Cleared
+        Waiting = Cleared
+        Empty = Cleared
+        xStatusUnknown = Cleared
+        NA = Cleared
+        Editing = Cleared
+        [Error] = Bad
+        Err = Bad
+        cBadHours = Bad
+        A_NotValid = Bad
+        InvalidData = Bad
+        BadHours = Bad
+        xxAddError = Bad
+        A_Inactive = Deleted
+        ToBeDeleted = Deleted
+        ImmediatelyDeleted = Deleted
+        Discarded = Deleted
+        OldVoid = Deleted
+        MarkedForDelete = Deleted
+        RemovedFix = Deleted
+        ToBeAdded = IsNew
+        PunchInOnly = IsNew
+        Custom_PunchInOnly = IsNew
+        ' Bad data that GetOverallStatus passes over, unlike Error; no member above means it.
+        Bad_Data = 18
     End Enum
 
     ''' <summary>
@@ -180,6 +313,16 @@ Public Class cEnum
         Title = 15
         UserDefined = 16
         cRecordType_System = 17
+        ' Names other files (014) use: the default of a new record (an ordinary one), and the hidden
+        ' built-in records the lists leave out.
+        Dpo = Normal
+        LvDefinition = Normal
+        TaxDeb = Normal
+        CoInc = Normal
+        F9996_9CompensationIdSetup = Normal
+        MODIFIABLE = Normal
+        TaxDepositMaster = PermanentHidden
+        CMND_BUTTON = PermanentHidden
     End Enum
 
     Public Enum AddSuffix
@@ -965,6 +1108,41 @@ Public Class cEnum
         MICRAlignment = 5
         Test = 6
         Blank = 7
+        ' Names the check printing and selection files (014) use for the same families.
+        Check = Payroll
+        PyParent = Payroll
+        eCkPayroll = Payroll
+        R = Payroll
+        AP = Form1099
+        PaParent = Form1099
+        Ap1099 = Form1099
+        Tips = Form1099
+        eCk1099 = Form1099
+        VENDOR = Form1099
+        I = Form1099
+        Tax = Deposit
+        Tax_Deposit = Deposit
+        PmOnlineParent = Deposit
+        Employer = Deposit
+        Ap0005 = Deposit
+        POSTING_TAX = Deposit
+        FWD = Deposit
+        RetailSale = Deposit
+        eCkAccountsPayable = Deposit
+        Ded = Payment
+        Deduction_Payment = Payment
+        DedPay = Payment
+        PmBatchParent = Payment
+        Quarterly = Payment
+        Ap00US = Payment
+        POSTING_DEDUCTION = Payment
+        SWD = Payment
+        SvcSale = Payment
+        eCkMiscellaneous = Payment
+        MICR = MICRAlignment
+        Reversal = MICRAlignment
+        BankTransfer = Test
+        Adjustment = Blank
     End Enum
 
     Public Enum CkStyleAnchor
@@ -1062,6 +1240,9 @@ Public Class cEnum
         U1202 = 1029
         U1250 = 1030
         US_Bond_Int = 1031
+        Regular = RegularWages
+        Overtime = OvertimeWages
+        Undefined_1000 = UserDefined
     End Enum
 
     Public Enum CmpCalculation
@@ -1078,6 +1259,62 @@ Public Class cEnum
         ENTERED_AMOUNT = 7
         PATTERN = 8
         TIMESRATE = 9
+        ' Names other files (mostly 014) use, from the groups they stand in: rate-based (Hourly, Piece,
+        ' PercentOfSales; quantities kept in Hours) and amount-based (Variable, Fixed).
+        Hours = Hourly
+        Hour = Hourly
+        Hours_3 = Hourly
+        HrsRate = Hourly
+        Regular = Hourly
+        Hours_Enter = Hourly
+        Percent_Net_Ordinary_with_Boni = Hourly
+        Piecework = Piece
+        Percent_Net = Piece
+        HoursPieceSales = Piece
+        GrossFifty = Piece
+        FlatHrsRate = Piece
+        TaxableHours = Piece
+        Specified = Piece
+        Values = Piece
+        OT = Piece
+        Overtime = Piece
+        Bonus = Piece
+        Hrs_Total = Piece
+        Sales = PercentOfSales
+        Percent = PercentOfSales
+        Sales_Percentage = PercentOfSales
+        Commission = PercentOfSales
+        Percent_Gross_Limited_by_Max = PercentOfSales
+        HoursPlusExtra = PercentOfSales
+        ReasonableComp = PercentOfSales
+        BaseHrsRate = PercentOfSales
+        AddOn = PercentOfSales
+        FringeBenefit = PercentOfSales
+        Wages = PercentOfSales
+        PctBase = PercentOfSales
+        DoubleTime = PercentOfSales
+        Override = PercentOfSales
+        Hours_PerDay = PercentOfSales
+        Amount = Fixed
+        Percent_Gross = Fixed
+        Manual = Fixed
+        SalaryPercent = Fixed
+        CalcAddBack = Fixed
+        FixedPercentage = Fixed
+        Per_Unit = Variable
+        Percentage = Variable
+        AmountPlusExtra = Variable
+        Declined = Variable
+        Miscellaneous = Variable
+        CheckOnly = Variable
+        BasisPercentage = Variable
+        ' The export setup (frmExAccountSetup_CaltaNor) splits wage and tip compensation of programs and
+        ' managers; no calculation above stands for these, so they are numbered after the members above.
+        Income = 20
+        ManagerIncome = 21
+        CalculatedIncome = 22
+        Tips = 24
+        ManagerTips = 25
     End Enum
 
     Public Enum CoOpt
@@ -1100,6 +1337,16 @@ Public Class cEnum
         Agricultural = 1
         Household = 2
         Annual = 3
+        ' frmCoMod.7 (the form each type files) and frmCoModCommon list the four types in order.
+        Form941 = Regular
+        Sole_Proprietor = Regular
+        Individual = Regular
+        Form943 = Agricultural
+        Partnership = Agricultural
+        ScheduleH = Household
+        Employer_LLC = Household
+        Form944 = Annual
+        Corporation = Annual
     End Enum
 
     Public Enum DDCalculation
@@ -1107,17 +1354,24 @@ Public Class cEnum
         Percent = 1
         ' Names the setup program (015) uses.
         CheckAmount = Amount
+        ACalculateOnAmount = Amount
+        Dollar = Amount
+        PeopleDollarAmount = Amount
+        PctOfNet = Percent
+        PeoplePercentAmount = Percent
     End Enum
 
     Public Enum DDCoOption
         One = 1
         Many = 2
+        SingleCompany = One
     End Enum
 
     Public Enum DDCompanyIdOption As Byte
         EIN = 1
         DUNS = 2
         Assigned = 3
+        Federal = EIN
     End Enum
 
     Public Enum DDDiscretionaryField As Byte
@@ -1130,12 +1384,30 @@ Public Class cEnum
         CCD = 2
         ' Names the setup program (015) uses.
         Normal = PPD
+        CashConcentration = CCD
+        PrenoteUsePPD = PPD
     End Enum
 
     Public Enum DDFileBalanceOption As Byte
         Balanced = 1
         CompanyZero = 2
         OmitCompany = 3
+        ' Names frmDDProcess.* and frmCoMod.8 use: the first of each pair picks the 200 (mixed) batch
+        ' with offsets, the second also writes the offset.
+        IatSummaryBalancing = Balanced
+        ebalTotals = Balanced
+        AllEntriesIncludeOffset = Balanced
+        EqualDebitsCredits = Balanced
+        All_Detail_Net_Detail = Balanced
+        CreditBalancing = CompanyZero
+        ebalTotalCredits = CompanyZero
+        AllEntriesOffsetAtEnd = CompanyZero
+        EqualCredits = CompanyZero
+        All_Detail_Net_Total = CompanyZero
+        Credits = CompanyZero
+        BalancedZeroAmount = CompanyZero
+        Zero = CompanyZero
+        Omit = OmitCompany
     End Enum
 
     Public Enum DDOriginatorOption As Byte
@@ -1145,6 +1417,19 @@ Public Class cEnum
         FEIN_RightSpace = 4
         FEIN_Right9 = 5
         FEIN_Right2 = 6
+        ' Names frmDDOrgMod, frmDDProcess.3 and clsDDOrg use, by the text each writes.
+        OriginatorACH = ACH
+        OriginatorIncludesID = ACH
+        LeftSpace = FEIN_LeftSpace
+        FEINLeadingSpace = FEIN_LeftSpace
+        Right1 = FEIN_Right1
+        FEINPrefix1 = FEIN_Right1
+        RightSpace = FEIN_RightSpace
+        FEINTrailingSpace = FEIN_RightSpace
+        Right9 = FEIN_Right9
+        FEINPrefix9 = FEIN_Right9
+        Right2 = FEIN_Right2
+        FEINPrefix2 = FEIN_Right2
     End Enum
 
     Public Enum DDTransactionCode
@@ -1175,6 +1460,102 @@ Public Class cEnum
         FederalTaxPayment = 55
         ' Names the setup program (015) uses.
         CheckingDepositWithNoPrenote = CheckingDeposit
+        ' Names the direct deposit files (014 frmDDProcess.*, the DD setup forms, the pay records) use;
+        ' each is mapped by the NACHA code the same file writes for it.
+        CheckingCredit = CheckingDeposit
+        Credit = CheckingDeposit
+        CheckDeposit = CheckingDeposit
+        Checking = CheckingDeposit
+        ddSavingsDeposit = CheckingDeposit
+        Deposit_Demand_BeginOnPrenote = CheckingDeposit
+        CheckingDeposit_NoPrenote = CheckingDeposit
+        ACP_ACH_CHECKING = CheckingDeposit
+        ChkSavingsEnrollOnlyAuthenticAcctNo = CheckingDeposit
+        CheckingCreditPrenote = CheckingDepositPrenote
+        CheckingPrenote = CheckingDepositPrenote
+        Prenote_Checking_23 = CheckingDepositPrenote
+        ddSavingsDepositPrenote = CheckingDepositPrenote
+        PrenoteForDeposit_Demand = CheckingDepositPrenote
+        CheckingDeposit_WithPrenote = CheckingDepositPrenote
+        PRE_ACH_CHECKING = CheckingDepositPrenote
+        ChkSavingsPrenoteNonEnrollmentCheck = CheckingDepositPrenote
+        SavingsCredit = SavingsDeposit
+        SavingCredit = SavingsDeposit
+        Saving = SavingsDeposit
+        ddCheckingDeposit = SavingsDeposit
+        Deposit_Savings_BeginOnPrenote = SavingsDeposit
+        SavingsDeposit_NoPrenote = SavingsDeposit
+        ACP_ACH_SAVINGS = SavingsDeposit
+        ChkSavingsPayrollSavings = SavingsDeposit
+        SavingsCreditPrenote = SavingsDepositPrenote
+        SavingsPrenote = SavingsDepositPrenote
+        Prenote_Savings_33 = SavingsDepositPrenote
+        ddCheckingDepositPrenote = SavingsDepositPrenote
+        PrenoteForDeposit_Savings = SavingsDepositPrenote
+        SavingsDeposit_WithPrenote = SavingsDepositPrenote
+        PRE_ACH_SAVINGS = SavingsDepositPrenote
+        ChkSavingsPayrollCheckingsCredit = SavingsDepositPrenote
+        GLCredit = GeneralLedgerDeposit
+        LedgerCredit = GeneralLedgerDeposit
+        Gov_Deposit = GeneralLedgerDeposit
+        CheckingPenalty = GeneralLedgerDeposit
+        ddSavingsPayrollCredit = GeneralLedgerDeposit
+        PrenoteWithOffset_Savings_EndOnPrenote = GeneralLedgerDeposit
+        ACP_ACH_GL = GeneralLedgerDeposit
+        PayrollCheckingsCreditReversal = GeneralLedgerDeposit
+        GLCreditPrenote = GeneralLedgerDepositPrenote
+        LedgerCreditPrenote = GeneralLedgerDepositPrenote
+        CheckingPenaltyPrenote = GeneralLedgerDepositPrenote
+        ddSavingsPayrollCreditPrenote = GeneralLedgerDepositPrenote
+        PrenoteWithOffset_Savings_Offset = GeneralLedgerDepositPrenote
+        CheckingWithdrawal_From_WithPrenote = GeneralLedgerDepositPrenote
+        PRE_ACH_GL = GeneralLedgerDepositPrenote
+        PayrollCheckingsCreditReversalPrenote = GeneralLedgerDepositPrenote
+        LoanCredit = LoanAccountDeposit
+        Gov_Savings = LoanAccountDeposit
+        SavingsPenalty = LoanAccountDeposit
+        ddCheckingPayrollCredit = LoanAccountDeposit
+        PrenoteWithOffset_Demand_EndOnPrenote = LoanAccountDeposit
+        Reserved = LoanAccountDeposit
+        LoanCreditPrenote = LoanAccountDepositPrenote
+        Prenote_Loan_53 = LoanAccountDepositPrenote
+        SavingsPenaltyPrenote = LoanAccountDepositPrenote
+        ddCheckingPayrollCreditPrenote = LoanAccountDepositPrenote
+        PrenoteWithOffset_Demand_Offset = LoanAccountDepositPrenote
+        SavingsWithdrawal_From_WithPrenote = LoanAccountDepositPrenote
+        ReservedReversal = LoanAccountDepositPrenote
+        CheckingDebit = CheckingPayment
+        ddSavingsCreditPrenote = CheckingPayment
+        NonCash_Demand_BeginOnPrenote = CheckingPayment
+        CheckingWithdrawal_NoPrenote = CheckingPayment
+        CheckingDebitPrenote = CheckingPaymentPrenote
+        ddSavingsDebitPrenote = CheckingPaymentPrenote
+        PrenoteForNonCash_Demand = CheckingPaymentPrenote
+        CheckingWithdrawal_WithPrenote = CheckingPaymentPrenote
+        SavingsDebit = SavingsPayment
+        ddCheckingCreditPrenote = SavingsPayment
+        NonCash_Savings_BeginOnPrenote = SavingsPayment
+        SavingsWithdrawal_NoPrenote = SavingsPayment
+        SavingsDebitPrenote = SavingsPaymentPrenote
+        ddCheckingDebitPrenote = SavingsPaymentPrenote
+        PrenoteForNonCash_Savings = SavingsPaymentPrenote
+        SavingsWithdrawal_WithPrenote = SavingsPaymentPrenote
+        GLDebit = GeneralLedgerPayment
+        LedgerDebit = GeneralLedgerPayment
+        CheckingPenaltyDebit = GeneralLedgerPayment
+        ddSavingsPayrollDebitPrenote = GeneralLedgerPayment
+        Voluntary_allotment_BeginOnPrenote = GeneralLedgerPayment
+        ControlSavings = GeneralLedgerPayment
+        GLDebitPrenote = GeneralLedgerPaymentPrenote
+        LedgerDebitPrenote = GeneralLedgerPaymentPrenote
+        CheckingPenaltyDebitPrenote = GeneralLedgerPaymentPrenote
+        Prenote_GeneralLedger_48 = GeneralLedgerPaymentPrenote
+        ddSavingsPayrollDebit = GeneralLedgerPaymentPrenote
+        PrenoteForAllotment = GeneralLedgerPaymentPrenote
+        ControlChecking = GeneralLedgerPaymentPrenote
+        ' NACHA's code for a loan account debit; the recipient setup (frmRcDDMod) lists it after the
+        ' other debits.
+        LoanDebit = 55
     End Enum
 
     Public Enum DataSource
@@ -1188,6 +1569,7 @@ Public Class cEnum
         Credit = 1
         Debit = 2
         Both = 3
+        NoDebitOrCredit = Neither
     End Enum
 
     Public Enum DedAnchor
@@ -1622,6 +2004,234 @@ Public Class cEnum
         Per_men_can_men = 2088
         Per_men_subco = 2089
         Per_men_otro = 2090
+        ' Names the reports and forms (014) use for the anchors above, by the place they stand in
+        ' (federal withholding, social security, Medicare, EIC, state taxes of the state they look up).
+        Federal = Fed
+        FederalIncome = Fed
+        RegularTax = Fed
+        Fed_WH = Fed
+        FedWH = Fed
+        CoFederal = Fed
+        DedAnchorFed = Fed
+        Tax_Federal_Withholding = Fed
+        Percent = Fed
+        Gross = Fed
+        TopOrUnique = Fed
+        dgBase = Fed
+        TaxableMedicareOnly = FedAdd
+        OverTime = FedAdd
+        MiscFederal = FedAdd
+        FedWHMarital = FedAdd
+        FedWHEIC = FedAdd
+        Tax_Local_Withholding = FedAdd
+        Flat = FedAdd
+        GrossNoFit = FedAdd
+        OnFlagTotal = FedAdd
+        dgSTFIT = FedAdd
+        dpoSuplTax = FedAdd
+        TaxableGross = FedFixed
+        FLITnoFICA = FedFixed
+        CA = FedFixed
+        FedPenaltyIncomeTax = FedFixed
+        FedWHOS = FedFixed
+        NetPay = FedFixed
+        GrossNoSsc = FedFixed
+        dgFICAEE = FedFixed
+        EmployerPrimary = FICA_C
+        MTMB2SS = FICA_C
+        OASDIEmployer = FICA_C
+        FedSsEr = FICA_C
+        SscGross = FICA_C
+        Commission = FICA_C
+        dgFICAEEMiss = FICA_C
+        FICA = FICA_E
+        SocSec = FICA_E
+        OASDI = FICA_E
+        TaxablePrimary = FICA_E
+        FICA_SS = FICA_E
+        OASDIEmployee = FICA_E
+        FedSsEe = FICA_E
+        Tax_Federal_Fica = FICA_E
+        GrossNoFicaNoFitw = FICA_E
+        YearTransferOnFlag = FICA_E
+        deEICSimple = FICA_E
+        EmployerMedicare = Medicare_C
+        MTMB2Med = Medicare_C
+        MedicareEmployer = Medicare_C
+        FedMedEr = Medicare_C
+        Wagebase = Medicare_C
+        SickFicaM = Medicare_C
+        Bonus = Medicare_C
+        dgDSIInc = Medicare_C
+        Medicare = Medicare_E
+        MedEe = Medicare_E
+        TaxableMedicare = Medicare_E
+        FICA_Med = Medicare_E
+        MedicareEmployee = Medicare_E
+        FedMedEe = Medicare_E
+        Tax_Federal_Medicare = Medicare_E
+        SickFica = Medicare_E
+        OnFlagRemainder = Medicare_E
+        ppSTFITE = Medicare_E
+        FedUC = FUTA
+        Tax_Federal_FUI = FUTA
+        ppFICAEE = FUTA
+        RefundableCredit = EIC_Single
+        AdvanceEIC_Single = EIC_Single
+        AepEic = EIC_Single
+        FedEic = EIC_Single
+        SickFitw = EIC_Single
+        ppFICAEEMiss = EIC_Single
+        dpoEarnedIncomeCredit = EIC_Single
+        StateEITC = EIC_Married
+        RefundableCreditETC = EIC_Married
+        AdvanceEIC_Married = EIC_Married
+        mf_SUIER = EIC_Married
+        FedEic2 = EIC_Married
+        OnRate = EIC_Married
+        ppDSIInc = EIC_Married
+        LocalEITC = EIC_Dual
+        TaxedMedicareOnlyCreditPrimary = EIC_Dual
+        AdvanceEIC_Both = EIC_Dual
+        ER_AEXP = EIC_Dual
+        FedEic3 = EIC_Dual
+        BasedOnDeds = EIC_Dual
+        deMedicareEE = EIC_Dual
+        StateTax = State
+        StateTax1 = State
+        State_WH = State
+        StateIncome = State
+        StateInd = State
+        CoState = State
+        DedAnchorSt = State
+        Tax_State_Withholding = State
+        STW = State
+        Income = State
+        PITWH = State
+        CA_PIT_1705 = State
+        StateWithhold3 = State
+        Wk1Special = State
+        BottomAndFewerFlags = State
+        deMedicareEEAdd = State
+        StateTaxOS = StateAdd
+        Tax_City_Withholding = StateAdd
+        FICESS_W = StateAdd
+        CA_PIT_1111 = StateAdd
+        StateWithhold1 = StateAdd
+        G1 = StateAdd
+        RetireST = StateFixed
+        FICEMC_W = StateFixed
+        CA_PIT_1703 = StateFixed
+        ERTCWH = StateFixed
+        StateWithhold2 = StateFixed
+        G2 = StateFixed
+        StateUnemployment = StateUI
+        StateUc = StateUI
+        Unemployment = StateUI
+        Tax_State_SUI = StateUI
+        UICombined = StateUI
+        UIInd = StateUI
+        SUI_UID = StateUI
+        SUI_NC35 = StateUI
+        SUI = StateUI
+        SUITax = StateUI
+        CA_UI_1703 = StateUI
+        UITax = StateUI
+        ERUIRate = StateUI
+        emp_UI_SUI_Taxable = StateUI
+        OR_STUIRate_GA_OQ = StateUI
+        ReimbursableEmployer = StateUI
+        deSwedishEmployeeTax = StateUI
+        StateUnemploymentEmployee = AK_UI_E
+        UnemployComp = AK_UI_E
+        EmploymentSecurityAssessment = AL_ESA
+        CA_ETT_1705 = CA_ETT
+        ETTTax = CA_ETT
+        SDITax = CA_SDI
+        SDIWH = CA_SDI
+        CA_DI_1702 = CA_SDI
+        StateDisability = CA_SDI
+        Tax_State_SDI = CA_SDI
+        AntUnemployment = DC_AA
+        Anchor_AA = GA_AA
+        Anchor_ETA = HI_ETA
+        UIDeduction = IA_Reserve
+        UISurcharge = IA_Surcharge
+        ARF = ID_AR
+        WFD = ID_WFD
+        MA_PreTax_HealthIns = MA_HLTH
+        MA_WorkforceTrainingFund = MA_WTF
+        WEF_Fund_NEW = MN_WEF
+        emp_UI_SUI_Taxable___Mississippi_Tax_User = MS_TC
+        emp_UI_MT_AF_WAGES = MT_AF
+        deuSuiEr = NE_SUIT
+        CEPInd = NV_CEP
+        deAdmTrainEr = NH_AC
+        UnemploySick = NJ_UI_E
+        DedNJDI = NJ_SDI_E
+        DedNJDIWH = NJ_SDI_E
+        DedNJDISur = NJ_SDI_C
+        DedNJWF = NJ_WFD_E
+        DedNJWFWH = NJ_WFD_E
+        DedNJWFSur = NJ_WFD_C
+        DedNJMAL = NJ_HCS_E
+        DedNJMALWH = NJ_HCS_E
+        DedNJMALSur = NJ_HCS_C
+        DedFLDI = NJ_FLI_E
+        FLFC = NJ_FLI_E
+        UINonSpecialInd = NY_RSF
+        CityInd = NY_NYC_Res
+        NYCWage_Tax = NY_NYC_Res
+        YonkersInd = NY_YNK_Res
+        YWage_Tax = NY_YNK_Res
+        YonkersNonInd = NY_YNK_Non
+        WorkerBenefitFund = OR_WBF_C
+        TriMetBusTxAccount = OR_TriMet
+        OR_LaneCounty = OR_Lane
+        OR_ORFF_PFMLMSAccount_GA_150_303 = OR_Offset
+        EE_SUTA = PA_UI_E
+        ColoUI = PA_UI_E
+        ER_JDF_RI = RI_JDF
+        EE_TDI_RI = RI_TDI
+        UIAdminFund = TX_UIO
+        UIFund = TX_UIO
+        ERETARate = TX_ETA
+        WA_PremHrs = WA_IIF_C
+        WA_PremHrsWkr = WA_IIF_E
+        EAF = WA_EAF
+        RetireBase = Plan401k_E
+        Retirement_Base = Plan401k_E
+        RetireMatch = Plan401k_C
+        Retirement_Match = Plan401k_C
+        dpoDeferred = Plan401k_E
+        SuppRet = Plan457B
+        MedicareGross = Cafe
+        MedicareNet = CafeAlt
+        MedicareFixed = FlexSpendingAcct
+        MedicarePercent = HealthSavings_E
+        MedicareCafeteria = HealthSavings_C
+        dpoBenefit = Cafe
+        dpoGarnishment = Garnishment
+        dpoChildSupport = Garnishment
+        dpoArrears = AdvancedWages
+        dpoUnionUnderFunded = UnionDues
+        dpoUnionOverFunded = SavingsBond
+        dpoFund = Charity
+        dpoDedNonTax = UserDefined
+        ' State anchors the reports look up that the database seeds under no anchor above; numbered
+        ' in the free places of their state's block of ten.
+        Anchor_FTA = 201
+        UIGrossUp = 292
+        DedFLDISur = 428
+        DedFLWFSurcharge = 429
+        Union_City = 444
+        CityNonInd = 448
+        YonkersEmpInd = 449
+        OR_PaidLeave_GA_150_303 = 476
+        PSTUAssessment = 477
+        OR_ORFF_PFMLMSRate_GA_150_303 = 478
+        OR_ExemptWork_GA_150_303 = 479
+        EE_SUTA_JDF_PA = 481
     End Enum
 
     Public Enum DedCalculation
@@ -1744,6 +2354,115 @@ Public Class cEnum
         cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_5 = 1235
         cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_9 = 1236
         cDedCalculation_Pr_Gross_Percent_Each_Subject_Table = 1237
+        ' Names other files (mostly 014) use, mapped from the Select Case groups they stand in: rate
+        ' shown plain (Hourly, Piece), rate shown as percent (Percent, PercentDeduction, AgPercent,
+        ' PercentAfterTax), amount from Basis (Fixed, Variable, Annual), the company's quarterly rate
+        ' (CoPercent, CoHourly), department and job rates, and the formulas.
+        dlTaxGross = Percent
+        dlDedGross = AgPercent
+        dlDedGrossAfterTax = PercentAfterTax
+        dlPercentOfGross = Hourly
+        dlDedGrossBeforePreTax = Piece
+        dlDedGrossBeforePreTaxAddBack = Percent
+        dlDedPercentOfOther = PercentDeduction
+        dlAmount = Variable
+        dlTaxAmount = Fixed
+        dlDedAmount = Annual
+        dlFormula = CoPercent
+        dlMatch = MatchTips
+        dlPercentOfCurrentAmount = CoHourly
+        dlFederalIncomeTax = Federal
+        dlFederalTaxTable = EIC_Single
+        dlOldFederalTaxTable = EIC_Married
+        dlPercentOfTargetNet = EIC_Dual
+        dlPercentOfAmount = NoCalc
+        dlStateTaxTable = State
+        dlDiscretionaryBonus = Hourly_Dp
+        dlDiscretionaryBonusByJob = Hourly_J1
+        dlDiscretionaryBonusByClass = Hourly_J2
+        dlDiscretionaryBonusByCategory = Hourly_J3
+        dlDiscretionaryCommission = Percent_Dp
+        dlDiscretionaryCommissionByJob = Percent_J1
+        dlDiscretionaryCommissionByClass = Percent_J2
+        dlDiscretionaryCommissionByCategory = Percent_J3
+        Tax_State_Grp = State
+        Tax_State_Work_In = IN_County
+        Tax_State_Work_Oh = OH_School
+        Tax_State_City_Or = OR_Multnomah
+        Tax_MTA_Nycd = NY_YonkersNonResident
+        Tax_State_City_Yc = NY_YonkersResident
+        Tax_State_City_Nyc = NY_NewYorkResident
+        ToWages = IN_County
+        Basis = Fixed
+        Formula = Annual
+        Points = CoPercent
+        Seasonal = CoHourly
+        Level = MatchTips
+        Taxable = Percent
+        TaxableC = Hourly
+        TaxableN = Piece
+        NYMCTMT = PercentDeduction
+        WCIFWB = AgPercent
+        Misc = PercentAfterTax
+        BracketU = Federal
+        Bracket = EIC_Single
+        BracketCT = EIC_Married
+        BracketPA = EIC_Dual
+        StateMRA = State
+        calcNone = NoCalc
+        Ignore = NoCalc
+        CalcPercent = PercentDeduction
+        TipPercent = AgPercent
+        NetPercent = PercentAfterTax
+        Whole = Annual
+        Gross = Variable
+        AmtInc = State
+        AmtInc100 = EIC_Single
+        AmtExc = EIC_Married
+        AmtExc100 = EIC_Dual
+        Subtotal = IN_County
+        SubTotalInc = OH_School
+        SubTotalExc = NY_NewYorkResident
+        GrsTips = MatchTips
+        GrsHours = Fixed
+        GrsUnit = Variable
+        GrsPeriod = Annual
+        GrsPercent = Percent
+        GrsWage = PercentDeduction
+        GrsWageQtr = AgPercent
+        Limit = Hourly
+        Smplr = Piece
+        MatchDeptEx = Hourly_Dp
+        MatchDeptIn = Percent_Dp
+        MatchJobClsEx = Hourly_J1
+        MatchJobCl1Ex = Hourly_J2
+        MatchJobCl2Ex = Hourly_J3
+        MatchJobClsIn = Percent_J1
+        MatchJobCl1In = Percent_J2
+        MatchJobCl2In = Percent_J3
+        EmplrContribPerc = CoPercent
+        EmplrUnemployment = CoHourly
+        ExternalAccrued = CoPercent
+        GrossDollarMatch = CoPercent
+        AboveBase = CoHourly
+        EeMaxEerMax = AgPercent
+        PercentOfDeductionTaxable = Hourly
+        AdditionalTax = Piece
+        PercentOfExcessEveryPaycheckA = Percent
+        PercentOfExcessEveryPaycheckB = PercentDeduction
+        PercentOfGrossA = AgPercent
+        PercentOfGrossB = PercentAfterTax
+        FlatAmount = Fixed
+        FlatAmountEveryPaycheck = Variable
+        UptoLimitYTD = Annual
+        DeptRate = Hourly_Dp
+        DeptRateEveryPaycheck = Percent_Dp
+        JobPaycheck14 = Hourly_J1
+        JobPaycheck5 = Hourly_J2
+        JobPaycheck630 = Hourly_J3
+        JobRateEveryPaycheck = Percent_J1
+        JobRange = Percent_J2
+        JobTitleRange = Percent_J3
     End Enum
 
     Public Enum DedModCodeC
@@ -1772,6 +2491,7 @@ Public Class cEnum
         cDedModCodeC_State_Code_B = 131072
         cDedModCodeC_State_Code_J = 262144
         cDedModCodeC_State_Code_X = 524288
+        IsListedAsCode = Unrestricted
     End Enum
 
     Public Enum DedModCodeE
@@ -1794,6 +2514,7 @@ Public Class cEnum
         StandardNoEdit = 2048
         cDedModCodeE_Manual_Flat = 4096
         cDedModCodeE_Manual_Taxing_Entity = 8192
+        Hide = NoModification
     End Enum
 
     Public Enum DedPatternType
@@ -1853,6 +2574,9 @@ Public Class cEnum
         Employer = Company
         cDedPayer_Company = Company
         cDedPayer_Employee = Employee
+        vEmployee = Employee
+        Coded_Employee = Employee
+        EmployerMatch = Company
     End Enum
 
     Public Enum DedPriority
@@ -1872,6 +2596,9 @@ Public Class cEnum
         ' Names the setup program (015) uses.
         Mandatory = Always
         MandatoryState = ByState
+        vAlways = Always
+        vByState = ByState
+        Three = Never
     End Enum
 
     Public Enum DedSwitches
@@ -1939,6 +2666,14 @@ Public Class cEnum
         frm941s = 1041
         frm941si = 1042
         frmUc = 1043
+        ' Names other files (014) use for the deposit anchors.
+        Fed = Form941
+        FormW2 = Form941
+        Window = Form941
+        Form940 = FUTA
+        OR_FormOQ = State
+        Form1096W2 = Form1099_Form945
+        dpoDedNonTax = UserDefined
     End Enum
 
     Public Enum DpoLineAnchor
@@ -2202,6 +2937,19 @@ Public Class cEnum
         cDpoLineAnchor_Wa_590 = 1183
         cDpoLineAnchor_Wa_591 = 1184
         cDpoLineAnchor_Wy_580 = 1185
+        FIT = Form941_FedIncomeTax
+        TaxFederal = Form941_FedIncomeTax
+        SSTax = Form941_SocialSecurity
+        TaxFica = Form941_SocialSecurity
+        MedTax = Form941_Medicare
+        TaxWithholding = Form941_Medicare
+        TaxFirmTotals = Form941_CreditOverpayment
+        AdjFedCOBRA = Form941_CreditCOBRA
+        OR_WithholdingTax = StateWH
+        OR_UnemploymentTax = StateUI
+        OR_WBFAssessment = OR_WBF
+        OR_TaxC = OR_TriMet
+        OR_TaxD = OR_Lane
     End Enum
 
     Public Enum EditStatus As Byte
@@ -2214,6 +2962,44 @@ Public Class cEnum
         ' Names the invoice entry grid (008) uses: Keyboard opens a cell to typing.
         None = Never
         Keyboard = KeyedUnchanged
+        ' Names 014's grids give a cell's edit state: not editable (Never), editable (Possible) or
+        ' edited (Always).
+        Disabled = Never
+        NoEntry = Never
+        Viewable = Never
+        Forbid = Never
+        Locked = Never
+        NoEdit = Never
+        [ReadOnly] = Never
+        aReadOnly = Never
+        cpNoEdit = Never
+        eNoEdit = Never
+        Fixed = Never
+        ProtectSkip = Never
+        SkipProtect = Never
+        Calculated = Never
+        Editable = Possible
+        Edittable = Possible
+        Free = Possible
+        EditOnKeyPress = Possible
+        Edit_Fast = Possible
+        Enabled = Possible
+        Normal = Possible
+        NormalEdit = Possible
+        CanEdit = Possible
+        KeySensitive = Possible
+        EditNumber = Possible
+        NoCellCalculator = Possible
+        Computed = Possible
+        xxxNone = Possible
+        Require = Possible
+        [Optional] = Possible
+        cpRequired = Possible
+        MustEdit = Possible
+        Table = Possible
+        eGetData = Possible
+        IsModified = Always
+        Changed = Always
     End Enum
 
     Public Enum EmRc
@@ -2242,6 +3028,8 @@ Public Class cEnum
         None = 0
         Basic = 1
         NTLM = 2
+        eNoAuthentication = None
+        Anonymous = None
     End Enum
 
     Public Enum Encoding
@@ -2263,6 +3051,80 @@ Public Class cEnum
         Check = TaxDeposit
         DedLiab = DeductionPayment
         Budget = 6
+        ' Names 014's export, ledger and account-setup files use for the four export sections:
+        ' payroll, tax deposits, deduction payments and Form 1099 payments.
+        Py = Payroll
+        PyHdr = Payroll
+        Paycheck = Payroll
+        PAY = Payroll
+        Ipe = Payroll
+        Earnings = Payroll
+        Income = Payroll
+        Emp = Payroll
+        Employee = Payroll
+        Entities = Payroll
+        CheckRegisterReport = Payroll
+        Expense_Payment = Payroll
+        Liability_Accounts = Payroll
+        TabPayroll = Payroll
+        ckAll_Py = Payroll
+        cIncome = Payroll
+        Masterfile = Payroll
+        DpoTax = TaxDeposit
+        Tax = TaxDeposit
+        TaxPayment = TaxDeposit
+        Tax_Deposit = TaxDeposit
+        CoDpo = TaxDeposit
+        CASH_PAY = TaxDeposit
+        Tdp = TaxDeposit
+        DPO = TaxDeposit
+        Depositing = TaxDeposit
+        PmtTaxDed = TaxDeposit
+        Pmt = TaxDeposit
+        CashDisbursementReport = TaxDeposit
+        Deposit_Line_Item = TaxDeposit
+        DepositTaxDed = TaxDeposit
+        TabTaxDeposit = TaxDeposit
+        Expense = DeductionPayment
+        DpoDed = DeductionPayment
+        Deduction = DeductionPayment
+        DedPay = DeductionPayment
+        DED_PAY = DeductionPayment
+        Ddp = DeductionPayment
+        DPD = DeductionPayment
+        DedPayments = DeductionPayment
+        PmtDedDed = DeductionPayment
+        PmtDed = DeductionPayment
+        DeductionPaymentReport = DeductionPayment
+        Payment_Line_Item = DeductionPayment
+        Deduction_Deposit = DeductionPayment
+        DeductionPayments = DeductionPayment
+        DedPayment = DeductionPayment
+        TabDedPayment = DeductionPayment
+        Payables = DeductionPayment
+        Pa = Form1099
+        PaHdr = Form1099
+        Rc = Form1099
+        Compensation = Form1099
+        Cmp = Form1099
+        FORM_1099 = Form1099
+        Ipo = Form1099
+        Form1099s = Form1099
+        Form1099Report = Form1099
+        f1099 = Form1099
+        Post_Compensation = Form1099
+        Company = Form1099
+        COMPANY_REV = Form1099
+        Payment_Adjustments = Form1099
+        TabForm1099 = Form1099
+        ckAll_1099 = Form1099
+        Empower = Form1099
+        Project = Form1099
+        A_Total = Form1099
+        Vendor = Form1099
+        ' Expand's commission rows and the account-balance screen have no section above.
+        Commission = 7
+        Account = 8
     End Enum
 
     Public Enum ExFamily
@@ -2308,6 +3170,221 @@ Public Class cEnum
         Legalization = 508
         Direct = 509
         NoAccount = Blank
+        ' Names 014's export, ledger and account-setup files use, each for the family it plays in its
+        ' file: income debits, company-paid deductions, net pay, withheld deductions, non-monetary
+        ' income, 1099 compensation and tax, deposit lines, deposit amounts and refund lines.
+        Inc = Income
+        Employer_PayrollDeduction = CoDeduction
+        Net = NetPay
+        Ded = Deduction
+        Dp = Department
+        Employee = Compensation
+        Employer = Tax
+        SelfEmployed_Earnings = Totals
+        Co_Dpo = DpoTitle
+        Co_DepositLine = DpoLine
+        Co_DepositAmount = DpoAmount
+        Co_AccountLine = DpoLineRefund
+        Empty = Blank
+        AdjustmentDebit = RoundingDebit
+        AdjustmentNoDepartment = NoDepartment
+        AdjustmentNoJobCode = NoJobCode
+        AdjustmentNoJobClass = NoJobClass
+        AdjustmentNoJobCat = NoJobCategory
+        IncomeProgram = Income
+        DeductionPlan = CoDeduction
+        Company = NetPay
+        Payables = Deduction
+        Summary = NonMonetary
+        CompanyProgram = Compensation
+        RoundingDifference = RoundingDebit
+        AdjustedForRounding = RoundingCredit
+        eDDprtType = NetPay
+        Expense_Payment_Income = Income
+        Expense_Payment_Deduction = Deduction
+        Expense_Payment_Deposit = NetPayByDp
+        Expense_Payment_Pay = NetPay
+        Expense_Payment_AdjustmentNetPay = NetPayOnly
+        Expense_Payment_Adjustment = RoundingDebit
+        Expense_Payment_AdjustmentAmount = RoundingCredit
+        Post_Compensation_Comp = Compensation
+        Post_Compensation_Deduction = Tax
+        Tax_Deposit_Expense = DpoLine
+        Tax_Deposit_Contra_Liability = DpoAmount
+        Tax_Deposit_Contra_Deposit = DpoLineRefund
+        Payroll = Income
+        PAYROLL_DED = CoDeduction
+        PAYROLL_NET_PAY = NetPay
+        PAYROLL_WH = Deduction
+        OTHER_ACCOUNT = NonMonetary
+        PAYROLL_ROUNDED_OFF = RoundingDebit
+        PAYROLL_ROUNDED_ON = RoundingCredit
+        COMPANY_REV = ExCategory.Form1099
+        COMPANY_DED = Compensation
+        COMPANY_WH = Tax
+        PayrollTotal = Totals
+        PayrollAmount = Income
+        PayrollDeduction = Deduction
+        RemittanceDed = CoDeduction
+        FringeAmount = NonMonetary
+        Form1099Amount = Compensation
+        Form1099Deduction = Tax
+        DepositLine = DpoLine
+        DepositPayment = DpoAmount
+        DepositRefund = DpoLineRefund
+        PAINC = Income
+        PADED = CoDeduction
+        [DATE] = NetPay
+        EMPPD = Deduction
+        PAINCEMP = NonMonetary
+        DPONONREFUND = DpoLine
+        CODPOPAYMENT = DpoAmount
+        CMPAMOUNT = Compensation
+        CMPWITHHOLD = Tax
+        pInc = Income
+        pDed = CoDeduction
+        pNet = NetPay
+        pTax = Deduction
+        pCre = NonMonetary
+        E13 = RoundingDebit
+        E14 = RoundingCredit
+        unknown = Blank
+        pDpo = DpoLine
+        pTaxPmt = DpoAmount
+        p1099 = Compensation
+        p1099Tax = Tax
+        None = Blank
+        PayrollBank = Income
+        PayrollLimit = CoDeduction
+        PayrollFringe = NonMonetary
+        LiabilityBank = NetPay
+        LiabilityDEF = Deduction
+        ExpenseBank = DpoLine
+        Wage = Income
+        EmployerDed = CoDeduction
+        Balance = NetPay
+        Total = DpoAmount
+        TaxDedRf = DpoLineRefund
+        Cmp = Compensation
+        Monetary = Income
+        Withholding = Deduction
+        Payable = NetPay
+        Matching = DpoLine
+        CoDpo = DpoAmount
+        Refund = DpoLineRefund
+        Deposit = Department
+        J1 = JobCode
+        J2 = JobClass
+        J3 = JobCategory
+        TotalNet = NetPay
+        EmployeeTax = Deduction
+        NonMon = NonMonetary
+        Calc = DpoLine
+        Owes = DpoAmount
+        Comp = Compensation
+        TaxExc = Tax
+        Earnings = Income
+        CompanyTax = CoDeduction
+        PmtLine = DpoLine
+        PmtTotal = DpoAmount
+        PmtRefund = DpoLineRefund
+        RcPayment = Compensation
+        RcWithholding = Tax
+        Deductions = Deduction
+        ' Expand's own payroll-item families, compared against but set by no code here; each its own value.
+        Vac_Sick = 510
+        Custom_Pay = 511
+        DirMailer = 512
+        Tips = 513
+        EmpExpense = 514
+        Not_CurrentlyUsed56 = 515
+        Fee = 516
+        Benefit_Plan = 517
+        Tips_Distributed = 518
+        Tips_Allocated = 519
+        Additive = Deduction
+        Fringe = CoDeduction
+        Company_Taxes = Tax
+        TaxRate = NetPay
+        TaxCalculated = CoDeduction
+        ee = NonMonetary
+        CompBenefit = Compensation
+        TaxCalculation = Tax
+        EarningCodes = Income
+        TaxDeduction = DpoLine
+        TaxLiabilityGrouped = DpoAmount
+        RefundedTax = DpoLineRefund
+        TaxTermination = Tax
+        IncomeDr = Income
+        TaxDedDr = CoDeduction
+        TaxDedCr = Deduction
+        TaxWd = NonMonetary
+        CmpDr = Compensation
+        TaxCr = Tax
+        Payments = CoDeduction
+        MdatPayments = Deduction
+        Memo = NonMonetary
+        Items = DpoLine
+        DepositTotal = DpoAmount
+        MdatItems = DpoLineRefund
+        MdatCmp = Compensation
+        TotalsTax = Tax
+        EmployerDeduction = CoDeduction
+        Item = NetPay
+        EmployeeDeduction = Deduction
+        RecipientTax = Tax
+        PyInc = Income
+        PyNonMon = NonMonetary
+        PyDedExp = CoDeduction
+        PyDedImp = Deduction
+        PyNet = NetPay
+        PmtTaxDedPmt = DpoLine
+        PmtTaxDedByBank = DpoAmount
+        PmtTaxDedRef = DpoLineRefund
+        PaCmp = Compensation
+        PaDep = Tax
+        PUR_CKACT = NetPay
+        PUR_DP = Department
+        PUR_CO_INC = Income
+        PUR_CO_DED = CoDeduction
+        CASH_CO_DED = Deduction
+        CASH_CO_INC = NonMonetary
+        CASH_CO_DPO = DpoAmount
+        dpo_co_line = DpoLine
+        dpo_refund = DpoLineRefund
+        PUR_CO_CMP = Compensation
+        PUR_CO_TAX = Tax
+        pyt = Income
+        dee = CoDeduction
+        tot = NetPay
+        fri = NonMonetary
+        dln = DpoLine
+        dtt = DpoAmount
+        drf = DpoLineRefund
+        EarnInc = Income
+        EarnGrs = CoDeduction
+        EarnNet = NetPay
+        EarnDed = Deduction
+        EarnNmi = NonMonetary
+        ExpenseInt = DpoLine
+        ExpenseNet = DpoAmount
+        ExpenseRef = DpoLineRefund
+        CmpInvoiced = Compensation
+        CmpWithholdings = Tax
+        Co = Income
+        CoDed = CoDeduction
+        CoDedExpense = Deduction
+        CoDpoLine = DpoLine
+        CoDpoLineRefund = DpoLineRefund
+        CoCmp = Compensation
+        CoTax = Tax
+        Dr_Asset = Income
+        Cr_Asset_Fic_Mn = CoDeduction
+        Dr_Asset_Fic_Mn = Department
+        Dr_Expense = Compensation
+        Pr_Empr_Med_Match = DpoTitle
+        Cr_Asset = DpoLine
+        Dr_Liability = DpoAmountOnly
     End Enum
 
     Public Enum ExIdentifier
@@ -2347,6 +3424,78 @@ Public Class cEnum
         Expand = 19
         ExportExpand = Expand
         InAb = 20
+        ' Names 014's export files use for the export formats above (Conversions.ex lists its targets in
+        ' the same order as frmExSetup's groups; frmExSetup's Ex* names carry each group's settings).
+        NineTen = CaltaNorSolutions
+        CaltaNor = CaltaNorSolutions
+        CaltaNorCStore = CaltaNorSolutions
+        ExMiLLEnium = CaltaNorSolutions
+        Payroll = GeneralLedger
+        Ledger = GeneralLedger
+        PD_GeneralLedger = GeneralLedger
+        C_Works = GeneralLedger
+        GLDept = GeneralLedger_Dept
+        xiGLDept = GeneralLedger_Dept
+        PD_GeneralLedger_Dept = GeneralLedger_Dept
+        C_Works_Bank = GeneralLedger_Dept
+        Department = GeneralLedger_Dept
+        ExReportFormatUniversal = GeneralLedger_Dept
+        imr = GeneralLedger_Dept
+        IdCoInc = CompUFloor
+        CbCompUFloor = CompUFloor
+        ExComputerizedFLOOR = CompUFloor
+        STIDetail = SoftwareTechnology
+        Solomon = SoftwareTechnology
+        STISummary = GenericGLS_Summary
+        GenericGLSDetail = GenericGLS_Detail
+        Infinity = GenericGLS_Detail
+        Infinity_GA = GenericGLS_Summary
+        Infinity_JM = Juris
+        ExportDataMoneyManager = MoneyManager
+        ExReportFormatExpand = Expand
+        ExpandApplications = Expand
+        ExpandExport = Expand
+        DataPlus = Expand
+        doi = Expand
+        glo = CaltaNorSolutions
+        SRP = YesICan
+        Accpac = Business
+        Generic = YesICan
+        ExMoneyWorks = Charter
+        ExInTimeCustom = Custom
+        ExQuickenWinDiskI = MicrosoftMoney
+        QuickenBanking = MicrosoftMoney
+        ExportDataEMS = MicrosoftMoney
+        ExPro21_Acclaim = P21_Acclaim
+        P21Acclaim = P21_Acclaim
+        ExQuickBooksOnline = QuickBooks
+        JournalEntry = QuickBooks
+        ExQuickenWin = Quicken
+        ExportDataRenbeTix40 = Quicken
+        Peasoup = PeachTree
+        Sage_50_Payroll_Database = PeachTree
+        Employees = Employee
+        EmployeeExport = Employee
+        Recipients = Recipient
+        RecipientExport = Recipient
+        ' The items ExportSelectionForm lists (GetTitle gives them no title); their own values.
+        Payees = 200
+        Accounts = 201
+        Categories = 202
+        Transactions = 203
+        Securities = 204
+        Budgets = 205
+        GlobalVars = 206
+        Filters = 207
+        ExternalPrograms = 208
+        AccountBalances = 209
+        FuturePayments = 210
+        Tasks = 211
+        OverviewItems = 212
+        PrimaryCurrencies = 213
+        Currencies = 214
+        SecurityQuotes = 215
+        Version2 = 216
     End Enum
 
     Public Enum ExModifier
@@ -2367,6 +3516,39 @@ Public Class cEnum
         JobCode = UseJ1Title
         JobClass = UseJ2Title
         JobCategory = UseJ3Title
+        ' Names 014's export files use: the "Export Data" choice (whole data, net only, net by
+        ' department) and the department/job title the accounts are kept by.
+        Complete = Full
+        Detailed = Full
+        Standard = Full
+        CoPyDefault = Full
+        Line_Item = Full
+        Dpo = Full
+        Screen = Full
+        Raw = Full
+        EXPENSE_CATEGORIES = Full
+        Simple = NetOnly
+        PAY_FROM = NetOnly
+        CoPy = NetByDepartment
+        PAY_DEPOSIT_TO = NetByDepartment
+        AdjustmentDefault = UseDpTitle
+        UserDefined = UseDpTitle
+        ByDepartment = UseDpTitle
+        Job = UseJ1Title
+        Job1 = UseJ1Title
+        J1 = UseJ1Title
+        ByJob = UseJ1Title
+        AdjustmentJobCode = UseJ1Title
+        Job2 = UseJ2Title
+        J2 = UseJ2Title
+        ByJobClass = UseJ2Title
+        AdjustmentJobClass = UseJ2Title
+        Job3 = UseJ3Title
+        J3 = UseJ3Title
+        ByJobCategory = UseJ3Title
+        AdjustmentJobCat = UseJ3Title
+        ' Expand's expenditure mode, which no other choice above stands for.
+        cAccExpenditures = 9
     End Enum
 
     Public Enum ExResult
@@ -2374,6 +3556,43 @@ Public Class cEnum
         Failed = 2
         Qualified = 3
         FailedHard = 4
+        ' Names the exporters use for the result they log: done, nothing found or failed, done with
+        ' missing accounts (qualified), or stopped by an error.
+        Success = Successful
+        Pass = Successful
+        Clean = Successful
+        Exported = Successful
+        Complete = Successful
+        Fail = Failed
+        Failure = Failed
+        [Error] = Failed
+        Err = Failed
+        Errors = Failed
+        ExportError = Failed
+        NothingFound = Failed
+        NoItems = Failed
+        NoData = Failed
+        Empty = Failed
+        NO_ACTIVITY = Failed
+        None = Failed
+        Other = Failed
+        Warning = Qualified
+        Warnings = Qualified
+        MissingAccount = Qualified
+        CompleteButMissing = Qualified
+        SuccessButMissing = Qualified
+        PassMising = Qualified
+        ExportedWithErrors = Qualified
+        WarningExpectedTransactionsNotFound = Qualified
+        Fatal = FailedHard
+        Fatal_Error = FailedHard
+        FileError = FailedHard
+        Exception = FailedHard
+        Aborted = FailedHard
+        Abort = FailedHard
+        Halted = FailedHard
+        Interupt = FailedHard
+        FailedMyComputer = FailedHard
     End Enum
 
     Public Enum Form1099Box
@@ -2698,6 +3917,25 @@ Public Class cEnum
         F1099NEC = 1024
         NEC = F1099NEC
         F945SS = 2048
+        ' Names other files (014) use for the four forms.
+        F1099_MISC = MISC
+        Form1099MISC = MISC
+        eForm1099MISC = MISC
+        CorpMisc = MISC
+        F1099_DIV = DIV
+        Form1099DIV = DIV
+        Dividend = DIV
+        eFormW2 = DIV
+        F1099_INT = INT
+        Form1099INT = INT
+        eForm1099INT = INT
+        Interest = INT
+        F1099_R = R
+        Form1099R = R
+        eForm1099R = R
+        Radj = R
+        RetirementDistributions = R
+        DE = R
     End Enum
 
     Public Enum FormW2Option
@@ -2731,6 +3969,26 @@ Public Class cEnum
         Quarterly = 4
         Semiannually = 2
         Annually = 1
+        ' Names other files (014) use for the same pay periods a year.
+        Days365 = Daily
+        Days = Daily
+        cDaily = Daily
+        Weekly52 = Weekly
+        Weeks = Weekly
+        cWeekly = Weekly
+        Weekly26 = Biweekly
+        BiWeeks = Biweekly
+        cBiWeekly = Biweekly
+        SemiMonthly24 = Semimonthly
+        cBimonthly = Semimonthly
+        Monthly12 = Monthly
+        cMonthly = Monthly
+        Quarterly4 = Quarterly
+        cQuarterly = Quarterly
+        Semiannually2 = Semiannually
+        cSemiAnnually = Semiannually
+        Yearly = Annually
+        cAnnually = Annually
     End Enum
 
     Public Enum HoursMap As Byte
@@ -2756,6 +4014,9 @@ Public Class cEnum
     Public Enum ImExistingRecordOption
         Skip = 1
         DoubleUp = 2
+        ' The option that builds the record although one exists (the options forms offer Skip and DoubleUp).
+        rOverWriteIfExists = DoubleUp
+        OverWrite = DoubleUp
     End Enum
 
     Public Enum ImIdentifier
@@ -2773,6 +4034,21 @@ Public Class cEnum
         Timesheet_XML_File = 30
         Employee_XML_File = 40
         Recipient_XML_File = 50
+        ImportPayroll = Payroll_XML_File
+        itPayroll = Payroll_XML_File
+        Payroll = Payroll_XML_File
+        ImportPayDataStandard = Legacy_PyStandard
+        imLegacyPayrollStandard = Legacy_PyStandard
+        PayTplusLeg = Legacy_PyStandard
+        ImportPayDataAdvanced = Legacy_PyAdvanced
+        imLegacyPayrollAdvanced = Legacy_PyAdvanced
+        ImportForm1099 = Form1099_XML_File
+        Form1099 = Form1099_XML_File
+        bf_mi1099 = Form1099_XML_File
+        ImportTimesheet = Timesheet_XML_File
+        ImportTimesheets = Timesheet_XML_File
+        Py_Employees = Employee_XML_File
+        Pa_Employees = Recipient_XML_File
     End Enum
 
     Public Enum InCalculation
@@ -2952,6 +4228,24 @@ Public Class cEnum
         PeriodCaption = 100010
         PeriodEnding = 100011
         PreviousBalance = 100012
+        ' Names InvoiceEmailSender (014) uses, by how it prints each line: quantity, rate and amount;
+        ' amount only; heading text; dates.
+        Time = Hourly
+        Custom = ManualCount
+        Custom_Percentage = FixedCountAndRate
+        Transferred_Total_Hours = AmountPerPayrollRecord
+        Transferred_Total_Money = AmountPerPayrollCheck
+        Future = AmountPerPayrollDD
+        WIP_Incurred = AmountPer1099Record
+        WIP_Retainer = AmountPer1099Check
+        WIP_Balance = AmountPer1099DD
+        Normal = Variable
+        Normal_Period = BalanceForward
+        Future_Flat = FixedCountAndAmount
+        Heading = DescriptionOnly
+        Heading_Period = Period
+        Beginning_Date = PeriodBeginningDate
+        Ending_Date = PeriodEndingDate
     End Enum
 
     Public Enum InSort
@@ -3027,6 +4321,27 @@ Public Class cEnum
         Vac_pe = 2012
         Vac_rea = 2013
         Rend = 2014
+        ' Names other files (014) use for the built-in incomes.
+        Regular = RegularWages
+        RegularHours = RegularWages
+        GrsSub = RegularWages
+        BaseRate = RegularWages
+        Overtime = OvertimeWages
+        OvertimeHours = OvertimeWages
+        OverWage = OvertimeWages
+        OverMake = DoubletimeWages
+        Piece = PieceWork
+        Deferred = Salary
+        MedShare = Tips
+        Subtotal = Bonus
+        Making = Commission
+        FB = FringeBenefits
+        Entertainment = Meals
+        FedTax = ThirdPartySick
+        FICA = ThirdPartySickNoTax
+        FUTA = LifeInsurance50000
+        Medicare = Sick
+        StateTax = Personal
     End Enum
 
     Public Enum IncCalculation
@@ -3181,6 +4496,7 @@ Public Class cEnum
         DateMode = DatePicker
         ' Names the database part (007) uses; new ones numbered after the members above.
         Text = 2
+        TextEntry = Text
     End Enum
 
     Public Enum InvActivity
@@ -3279,6 +4595,24 @@ Public Class cEnum
         TimeOrNumber = 3
         LoadCalculator_TotalBox = TimeCalc
         LoadCalculator_Numeric = NumberCalc
+        ' Names 014's grids give a cell's key handling: no calculator, time or number calculator.
+        Disabled = None
+        Normal = None
+        cpNone = None
+        SelectAll = None
+        ClearOnEntry = None
+        ArrowNext = None
+        ArrowVertical = None
+        Time = TimeCalc
+        ForceHours = TimeCalc
+        cpCalcHours = TimeCalc
+        HourlyFunction = TimeCalc
+        Calculator = NumberCalc
+        CalculatorNoDuplicate = NumberCalc
+        cpCalcDollar = NumberCalc
+        MinusKey = NumberCalc
+        OneCalc = NumberCalc
+        TwoCalc = TimeOrNumber
     End Enum
 
     Public Enum LvAnchor As Short
@@ -3304,6 +4638,23 @@ Public Class cEnum
         OnAnniversary = 4
         ' Names the database part (007) uses; new ones numbered after the members above.
         EveryHour = 5
+        ' Names other files (014) use; frmCoLvMod lists the five in order.
+        Standard = None
+        NotAccrued = None
+        Formula = None
+        Pay = ByPeriod
+        PayPeriod = ByPeriod
+        PerPayPeriod = ByPeriod
+        AccrueRate = ByPeriod
+        Certify = ByHour
+        Hour = ByHour
+        PerHour = ByHour
+        AccrueAnchor = ByPercentageOfIncome
+        Percentage = ByPercentageOfIncome
+        WageIncrease = ByPercentageOfIncome
+        Anchor = OnAnniversary
+        Anniversary = OnAnniversary
+        SpecificDate = OnAnniversary
     End Enum
 
     Public Enum LvUseCalculation As Short
@@ -3312,18 +4663,42 @@ Public Class cEnum
         ByAmount = 2
         Added = 3
         PreDeductHrs = 1001
-        ' Names the database part (007) uses; new ones numbered after the members above.
-        HoursOnCheck = 1002
+        ' Names the database part (007) uses (aCoLv.UseCalculation is a TINYINT).
+        HoursOnCheck = 4
+        Never = None
+        Formula = None
+        Standard = ByHour
+        LeaveStart = ByAmount
     End Enum
 
     Public Enum LvUseEarn As Byte
         Earn = 1
         Use = 2
+        ' Names other files (014) use for earning and using leave.
+        Earned = Earn
+        ucc_Earn = Earn
+        LvEarn = Earn
+        UseEarn = Earn
+        Yes = Earn
+        PayMoreEarnings = Earn
+        Used = Use
+        Subtract = Use
+        LvTime = Use
+        useUse = Use
+        UseSetup = Use
+        No = Use
+        PayHourEarnings = Use
+        Taken = Use
     End Enum
 
     Public Enum MMCoOption
         One = 1
         Many = 2
+        CurrentCo = One
+        CurrentCompany = One
+        CheetahFile = One
+        MultipleCo = Many
+        AllCo = Many
     End Enum
 
     Public Enum MMNotification
@@ -3337,6 +4712,11 @@ Public Class cEnum
         ServiceBureau = 3
         ParentCompany = 4
         Other = 5
+        ' frmMMProcess writes A, L, S, P for these (the EFW2 preparer codes).
+        Agent = AccountingFirm
+        Lawfirm = SelfPrepared
+        Standard = ServiceBureau
+        ServiceProvider = ParentCompany
     End Enum
 
     Public Enum MagMediaType
@@ -3381,6 +4761,62 @@ Public Class cEnum
         DirectDeposit = 10
         PreviouslyOpen = 11
         InternalProcess = 12
+        ' Names 014 gives the callers of clsCMain.OpenCompany. It opens by database name for
+        ' AuditReports, AccessChangeBackup, CheckIssue, AccessChangeTemp, ECoRestore and DirectDeposit,
+        ' by id for StartPayroll, BackupCo, Options, UserPermissions, ProgramPermissions and ECoRestart
+        ' (a restart: no checks, the open company is not closed); each caller stands with the group
+        ' its arguments fit. Loops over companies open by id; returning to the starting company is a
+        ' restart.
+        AuditReports = CommandLine
+        CheckIssue = Selection
+        AccessChangeTemp = IsNew
+        AccessChangeBackup = Browse
+        ECoRestore = Restore
+        StartPayroll = LastOpen
+        Options = LastFour
+        BackupCo = Menu
+        UserPermissions = Permission
+        ProgramPermissions = PreviouslyOpen
+        ECoRestart = InternalProcess
+        ccoSelOK = Selection
+        CoArchiveChange = Selection
+        ccoSelAdd = Browse
+        Open = Browse
+        frmCoFind = Browse
+        Utilities = Restore
+        Last4 = LastFour
+        LastCoUsed = LastOpen
+        Login = LastOpen
+        ccuPermissionsSet = Permission
+        MainSysUserModification = Permission
+        PasswordSave = PreviouslyOpen
+        MagneticMedia = PreviouslyOpen
+        cMagneticMedia = PreviouslyOpen
+        N09Reports = PreviouslyOpen
+        CreateCoConsolidation = PreviouslyOpen
+        Compliance_UI = PreviouslyOpen
+        aa_10_Payroll_Report_Wage = PreviouslyOpen
+        DataExchange = PreviouslyOpen
+        Print_ProcessRpt = PreviouslyOpen
+        isRepWriteXML = PreviouslyOpen
+        MMX = PreviouslyOpen
+        SWT = PreviouslyOpen
+        Report = PreviouslyOpen
+        eTaxFiling = PreviouslyOpen
+        EFTPSBatch = PreviouslyOpen
+        MMProcessing = PreviouslyOpen
+        Multi_Company_Magnetic = PreviouslyOpen
+        REM_RpRemoteGuidList = PreviouslyOpen
+        frmRpVw010 = PreviouslyOpen
+        AttachToCoConsolidation = InternalProcess
+        DirectDepositDone = InternalProcess
+        VB6 = InternalProcess
+        RestoreOldCurrentCo = InternalProcess
+        MMProcessingRestore = InternalProcess
+        CompanyBrowser = InternalProcess
+        frmCoVw025 = InternalProcess
+        Password = InternalProcess
+        SysUserModification = InternalProcess
     End Enum
 
     Public Enum OpenCoResults
@@ -3390,6 +4826,50 @@ Public Class cEnum
         OpenFailed = 4
         NoPermission = 5
         VersionConflict = 6
+        ' Names 014 gives the results of clsCMain.OpenCompany, which returns AlreadyOpen, Open (OK),
+        ' FailedToOpen, VersionError, Cancel (PIN not given) and NoPermission; callers that loop over
+        ' companies test a pair of names standing for OK and AlreadyOpen.
+        Open = OK
+        FailedToOpen = OpenFailed
+        VersionError = VersionConflict
+        Cancel = BadPassword
+        Opened = OK
+        Success = OK
+        Successful = OK
+        OpenSuccessfullyForWrite = OK
+        OpenSuccessfullyForRead = AlreadyOpen
+        Opened_NoExisting = OK
+        Opened_OpenExisting = AlreadyOpen
+        OpenCoOK = OK
+        OpenCoMissing = AlreadyOpen
+        bk_openco_completed_ok = OK
+        bn_opened_co = AlreadyOpen
+        caOK = OK
+        caExists = AlreadyOpen
+        OpenedOK = OK
+        A_New_Instance_Started = AlreadyOpen
+        Canceled = OK
+        UserAbort = AlreadyOpen
+        NewData = OK
+        UpdatingData = AlreadyOpen
+        eSuccess = OK
+        eSuccessClosedByUser = AlreadyOpen
+        MismatchCanOpen = AlreadyOpen
+        csOK = OK
+        csNotFound = AlreadyOpen
+        Active = OK
+        [ReadOnly] = AlreadyOpen
+        ReadOnlyPassword = AlreadyOpen
+        SuccessWithBackup = AlreadyOpen
+        AccessGranted = OK
+        DataLoaded = AlreadyOpen
+        Reopened = AlreadyOpen
+        EffectiveDateChange = AlreadyOpen
+        Demoing = AlreadyOpen
+        ccPgFound = OK
+        ccDefault = AlreadyOpen
+        ccInitialized = BadPassword
+        ccNoPgFile = OpenFailed
     End Enum
 
     Public Enum Orientation
@@ -3400,6 +4880,27 @@ Public Class cEnum
         Right = 4
         nUp = Up
         nDown = Down
+        ' Names 014's repeat buttons give their direction.
+        Vertical = Down
+        Horizontal = Up
+        Vertically = Down
+        Horizontally = Up
+        TopToBottom = Up
+        BottomToTop = Down
+        Vertical_Down = Down
+        Vertical_Up = Up
+        Vertical_Bottom = Down
+        Vertical_Top = Up
+        VERTICAL2 = Down
+        VERTICAL1 = Up
+        orDown = Down
+        orUp = Up
+        vbDOWN = Down
+        vbUP = Up
+        South = Down
+        North = Up
+        East = Right
+        West = Left
     End Enum
 
     Public Enum PasswordOption
@@ -3409,6 +4910,10 @@ Public Class cEnum
         None = 1
         Required = 2
         Logon = 3
+        ' The "Authorization" setting: system password (Required) or user logon (Logon).
+        PasswordRequired = Required
+        LogonRequired = Logon
+        SingleGlobal = Logon
     End Enum
 
     Public Enum PasswordType
@@ -3416,6 +4921,14 @@ Public Class cEnum
         Company = 2
         Administrator = 3
         User = 4
+        SystemWide = System
+        PasswordIn = System
+        Login = System
+        CompanyWide = Company
+        Open = Company
+        Initialize = Administrator
+        PasswordNew = User
+        UserNext = User
     End Enum
 
     Public Enum PayrollFactor
@@ -3431,6 +4944,44 @@ Public Class cEnum
         CheckingAccount = 12
         DepositType = 13
         LeaveType = 14
+        ' Names other files (014) use for the same factors.
+        COINC = Income
+        COTAX = Tax
+        CODED = Deduction
+        CKACT = CheckingAccount
+        Check = CheckingAccount
+        COLV = LeaveType
+        Leave = LeaveType
+        OtherPaid = LeaveType
+        COCMP_MISC = CompensationMISC
+        COCMP_DIV = CompensationDIV
+        COCMP_INT = CompensationINT
+        COCMP_R = CompensationR
+        COTAX_1099 = Tax1099
+        CODED_1099 = Deduction1099
+        Misc = CompensationMISC
+        Div = CompensationDIV
+        Int = CompensationINT
+        R = CompensationR
+        FormTax = Tax1099
+        FormDed = Deduction1099
+        pyCpCoCompensation = CompensationMISC
+        pyCpCoDividend = CompensationDIV
+        pyCpCoInterest = CompensationINT
+        pyCpCoRetirement = CompensationR
+        pyCpCoTaxWh = Tax1099
+        pyCpCoTaxEr = Tax1099
+        pyCpCoDeductionCo = Deduction1099
+        pyCpCoDeductionEe = Deduction1099
+        iMiscCmp = CompensationMISC
+        iCmp = CompensationDIV
+        iIntCmp = CompensationINT
+        iRCmp = CompensationR
+        iMTa = Tax1099
+        Compensation = CompensationMISC
+        Pension = CompensationDIV
+        Vacation = CompensationINT
+        Sick_Leave = CompensationR
     End Enum
 
     Public Enum PayrollSequence
@@ -3447,6 +4998,16 @@ Public Class cEnum
         [Continue] = 3
         Void = 4
         Delete = 5
+        ' frmPyMod and frmPaMod's names for the same steps.
+        [Stop] = Cancel
+        Next_Renamed = MoveNext
+        Modify = MoveBack
+        Save = Void
+        Delete_Renamed = Delete
+        Back = MoveBack
+        Proceed = MoveNext
+        GoNext = [Continue]
+        Dlt = Delete
     End Enum
 
     Public Enum PySwitches
@@ -3457,6 +5018,15 @@ Public Class cEnum
         CheckPrinted = 0
         DDProcessed = 1
         Exported = 2
+        ' The export files' names for the bit an export sets on a pay record.
+        Printed = Exported
+        WasExported = Exported
+        IS_EXPORTED = Exported
+        DoNotExport = Exported
+        DontExportPy = Exported
+        NotActivated = Exported
+        ExportToGL = Exported
+        ExportedCaltanorSolutions = Exported
     End Enum
 
     Public Enum RegisterSort
@@ -3500,19 +5070,37 @@ Public Class cEnum
         F1099QualifiedDividend = 4096
         F1099PostMay5 = 8192
         F1099IRASEPSIMPLE = 16384
-        ' Names the database part (007) uses; new ones numbered after the members above.
-        DepCare = 32768
-        E1 = 65536
-        E2 = 131072
-        NonTaxed = 262144
-        Regular = 524288
-        ThirteenQ = 1048576
-        USE_CkHr = 2097152
-        USE_Reimb = 4194304
-        USE_W2_Unique = 8388608
-        Unknown = 16777216
-        cW2Code_Null = 33554432
-        cW2Code_StateDisabilityInsEmployee = 67108864
+        ' Names the database part (007) uses. Incomes (aCoInc.ReportCode, a SMALLINT) have no bit
+        ' left above F1099IRASEPSIMPLE, so their codes are the bits above or None; the codes only
+        ' deductions carry (aCoDed.ReportCode, an INT) take the next free bits.
+        DepCare = DependentCare
+        USE_Reimb = Reimbursement
+        USE_W2_Unique = W2OtherBox
+        USE_CkHr = None
+        Regular = None
+        Unknown = None
+        cW2Code_Null = None
+        E1 = 32768
+        E2 = 65536
+        NonTaxed = 131072
+        ThirteenQ = 262144
+        cW2Code_StateDisabilityInsEmployee = 524288
+        ' Names other files (014) use for the same ReportCode bits.
+        Item941SickPay = SickPay
+        Item941Tips = Tips
+        Item1041NonMonetary = NonMonetary
+        NonMon = NonMonetary
+        NonMonetaryIncome = NonMonetary
+        FB = FringeBenefit
+        Reimb = Reimbursement
+        W2Box = W2OtherBox
+        IRA_SEP_SIMPLE = F1099IRASEPSIMPLE
+        Retirement_Base = RetirementPlanE
+        Retirement_Match = RetirementPlanC
+        IncOvertimeHours = Overtime
+        ' The export setup (frmExAccountSetup_CaltaNor) lists an income again as a summary credit when
+        ' this bit is set; no bit above stands for it, so it takes the next free bit.
+        Summary = 134217728
     End Enum
 
     Public Enum SelectFrom As Byte
@@ -3525,6 +5113,15 @@ Public Class cEnum
         Payments = 6
         EmW2Item = 7
         Checks = 8
+        ' A list row's kind in frmSpSelectForm/frmCkSel_Multiple: pay records, 1099 payments, deposits, payments.
+        Employee = Payroll
+        ARClient = Form1099
+        Message = Deposits
+        Merge = Payments
+        PayRec = Payroll
+        PayArc = Form1099
+        Dpo = Deposits
+        Dpmt = Payments
     End Enum
 
     Public Enum Selection As Byte
@@ -3534,6 +5131,18 @@ Public Class cEnum
         ByJobCode = 4
         ByJobClass = 5
         ByJobCategory = 6
+        Group = ByEmployeeGroup
+        ARGroup = ByRecipientGroup
+        Department = ByDepartment
+        JobCode = ByJobCode
+        JobClass = ByJobClass
+        JobCategory = ByJobCategory
+        seEmployeeGroup = ByEmployeeGroup
+        seRecipientGroup = ByRecipientGroup
+        seDepartment = ByDepartment
+        seJobCode = ByJobCode
+        seJobClass = ByJobClass
+        seJobCategory = ByJobCategory
     End Enum
 
     ''' <summary>
@@ -3593,6 +5202,28 @@ Public Class cEnum
         StateTax = State
         ' Names the database part (007) uses; new ones numbered after the members above.
         MdIncome = 1012
+        ' Names other files (014) use for the recipient (1099) tax anchors.
+        Federal = Fed
+        FT = Fed
+        Status = Fed
+        FIC = Fed
+        USForm941 = Fed
+        Cost = Fed
+        CurrentDeduction = FedAdd
+        USFormW2 = FedAdd
+        SelfEmploymentCost = FedAdd
+        Brackets = FedFixed
+        USForm941TXC = FedFixed
+        USForm1099R = FedBackup
+        SelfEmploymentBase = FedBackup
+        SP = State
+        StateInc = State
+        StateWithholding = State
+        StateIncomeTax = State
+        StateOtherTax = StateAdd
+        StateSDI = StateFixed
+        ' Form945Report compares it with aCoDpo.Anchor, which holds the 945 deposit's anchor.
+        USForm945 = DpoAnchor.Form1099_Form945
     End Enum
 
     Public Enum TaxCalculation
@@ -3615,6 +5246,30 @@ Public Class cEnum
         ' Names the setup program (015) uses.
         Amount = Fixed
         Rate = Percent
+        ' Names other files (014, mostly the 1099 recipient taxes) use, from the groups they stand in.
+        FIT = Federal
+        FIC = Federal
+        Checkbox = Federal
+        EIC_Year = Federal
+        CIT = State
+        StateInc = State
+        TextboxC = State
+        TC_Custom = State
+        PercentBox1 = Percent
+        PercentPaycheck = Percent
+        PctOfPot = Percent
+        Specified = Percent
+        Percent_ECTaxable = Percent
+        OverBox1 = Variable
+        Pay = Variable
+        Wages = Variable
+        PctOfHours = Variable
+        PctOfAmount = Fixed
+        Maximum = Fixed
+        Hours = Hourly
+        PercentBox1Deduct = Hourly
+        PercentWage = Hourly
+        RateLimit = Hourly
     End Enum
 
     Public Enum TaxDed
@@ -3628,6 +5283,9 @@ Public Class cEnum
         IsDed = Deduction
         Unused = 5
         cTaxDed_StateUnemployment = 6
+        ' ReportForm2's summary items 8 (taxes deposited) and 9 (deductions).
+        Taxable_Deposit_TD = Tax
+        Taxable_Deduction_TX = Deduction
     End Enum
 
     ''' <summary>
@@ -3661,6 +5319,173 @@ Public Class cEnum
         PaRecipientReports = 168
         PaAgReports = 176
         PaListReports = 177
+        ' Names 014 gives the rights above (each a bit position of aPermissions.Flags). Tax forms, state
+        ' and federal returns and pay-date summaries are the aggregate reports; lists, setups and notes
+        ' the list reports; per-employee or per-recipient reports the employee/recipient reports.
+        Import = ImportData
+        Export = ExportData
+        PayrollJournals = PyAgReports
+        PayrollReports = PyListReports
+        DollarFiguresOnPayroll = PyEmployeeReports
+        ViewPayroll = PaAgReports
+        ViewGrossPay = PaListReports
+        Rp1099Check = PaRecipientReports
+        PaAggregateReports = PaAgReports
+        Reports = PyAgReports
+        Reports1099 = PaAgReports
+        FormIS_on_Magtek = PyAgReports
+        FL_DE3_Wage = PyAgReports
+        ReportsQuarterly = PyAgReports
+        ACCESS = PyAgReports
+        RpTotals = PyAgReports
+        RpSetLayout = PyAgReports
+        TaxFormsNJ = PyAgReports
+        TaxFormsNM = PyAgReports
+        pDesignerOnly = PyAgReports
+        EmployerQReport = PyAgReports
+        Unemployment = PyAgReports
+        ReportFICARecap = PyAgReports
+        Oregon_OQ = PyAgReports
+        Canned_Gov_State = PyAgReports
+        ReportsStateQuarterly = PyAgReports
+        ReportsStateAnnual = PyAgReports
+        Prnt_StateForms = PyAgReports
+        Reports_AccountingReports = PyAgReports
+        StateTaxReports = PyAgReports
+        StateTaxForms = PyAgReports
+        QuarterlyReports = PyAgReports
+        RpTaxState = PyAgReports
+        rpStateForms = PyAgReports
+        rpStateReturns = PyAgReports
+        SetupOptions = PyAgReports
+        Fed_941 = PyAgReports
+        TaxReports = PyAgReports
+        TaxReportsAR = PyAgReports
+        TaxReportsAK = PyAgReports
+        Tx_MA_Form1 = PyAgReports
+        Tx_MD_MW508 = PyAgReports
+        TX_MD_OUI15 = PyAgReports
+        TX_ME_941C1 = PyAgReports
+        AllTxEfw = PyAgReports
+        PrintTaxForm = PyAgReports
+        Regulatory = PyAgReports
+        RpTX_PA_UC2 = PyAgReports
+        Rp_Tx_US_940 = PyAgReports
+        Rp_Tx_US_FUTAExemptList = PyAgReports
+        Document_FUTA_Report = PyAgReports
+        Payroll_Tax_Reports = PyAgReports
+        Form944Enabled = PyAgReports
+        ReportsPrintEmployer = PyAgReports
+        RpTaxPayrollReg = PyAgReports
+        RpTX_StateWageList = PyAgReports
+        bf_USAdvanced = PyAgReports
+        uaTaxation_Taxation = PyAgReports
+        Sa = PyAgReports
+        Developer = PyAgReports
+        ReportPayrollDeptGL = PyAgReports
+        PayrollOperator = PyAgReports
+        RpPD_Deposit = PyAgReports
+        rp_reports = PyAgReports
+        ReportExportLog = PyAgReports
+        Scheduling = PyAgReports
+        Timekeeping = PyAgReports
+        AccessTimesheets = PyAgReports
+        RpTimesheetSummary = PyAgReports
+        TimesheetProcessLog = PyAgReports
+        TimeOnLine = PyAgReports
+        accPayHasReports = PyAgReports
+        COMPANY_REPORT_USE = PyAgReports
+        EFW2Open = PyAgReports
+        ReportPreview = PyAgReports
+        ReportPrint = PyAgReports
+        RepCompanyLists = PyListReports
+        Reports_Office_Company = PyListReports
+        Reports_Office_CompanyList = PyListReports
+        Reports_OfficeTables = PyListReports
+        RpOT_EmSetup = PyListReports
+        RpCompanySetup = PyListReports
+        EmployeeNotes = PyListReports
+        CompanyNotes = PyListReports
+        fa_EmFd_STm1099_PayDates = PyListReports
+        accHasRemote = PyListReports
+        Invoice = PyListReports
+        Invoicing = PyListReports
+        Checked = PyListReports
+        adm_Checked = PyListReports
+        Payroll = PyEmployeeReports
+        RpTX_W2 = PyEmployeeReports
+        UpdTaxForm = PyEmployeeReports
+        ReportEmployee = PyEmployeeReports
+        Employee_Payroll = PyEmployeeReports
+        ReportPayroll = PyEmployeeReports
+        ReportsPayroll = PyEmployeeReports
+        Pay_Ded_Rcrd_Pay = PyEmployeeReports
+        RpDN_Retirement = PyEmployeeReports
+        paEpWorksheet = PyEmployeeReports
+        PermissionUserReserved = PyEmployeeReports
+        RpSummaryByEmployee = PyEmployeeReports
+        LeaveSummaryReport = PyEmployeeReports
+        Run = PyEmployeeReports
+        Timesheet_Report_Detail_Employee = PyEmployeeReports
+        HumanResources = PyEmployeeReports
+        PayrollProcessing = PyEmployeeReports
+        ReportsOnly = PyEmployeeReports
+        Rp1099s_Create = PaRecipientReports
+        ExRpPayTst1099 = PaRecipientReports
+        IndividualAccess = PaRecipientReports
+        ViewPayments = PaRecipientReports
+        RpPD1099_Deposit = PaAgReports
+        Form1099 = PaAgReports
+        Form1099Reports = PaAgReports
+        Payroll_Cheques = PaAgReports
+        aRp9_PostWageReports = PaAgReports
+        RxTX_US_1096 = PaAgReports
+        RpTX_US_945 = PaAgReports
+        DataMagneticMedia = PaAgReports
+        EmRc_Setup = PaListReports
+        RecipientNotes = PaListReports
+        ViewRecipient = PaViewRecipient
+        Assign1099 = PaModifyRecipient
+        EmployeeReview = PyViewEmployee
+        EmployeeEntry = PyModifyEmployee
+        AcctInfoAssign = PyModifyEmployee
+        MultRptrAssign = PaModifyRecipient
+        PrPayEmployee = PyEnterData
+        PreparePayroll = PyEnterData
+        PyModify = PyEnterData
+        TimeEntryModify = PyEnterData
+        Delete = PyEnterData
+        PaEnter = PaEnterData
+        DoPayroll = PaEnterData
+        PayrollDataEntry = PaEnterData
+        PayrollDelete = PaEnterData
+        FormPayroll = PaEnterData
+        PyCkPrint = PyPrintChecks
+        ckPayCk = PyPrintChecks
+        ckAllowIndivCk = PyPrintChecks
+        PaChPrint = PaPrintChecks
+        ckAllowRcCk = PaPrintChecks
+        ebtnDDPayroll = PyProcessDD
+        Direct_Deposit = PyProcessDD
+        DirectDeposit = PyProcessDD
+        NoDirectDeposit = PyProcessDD
+        WriteChecks = PyProcessDD
+        ebtnDirectDeposit = PaProcessDD
+        ChecksOnly = PaProcessDD
+        DDExport = PaProcessDD
+        ReadCk = PaProcessDD
+        CanAccessTaxCalc = ViewDeposits
+        CanModifyTaxCalc = ModifyDeposits
+        pmtAuthPrintTaxImpoundChecks = ModifyDeposits
+        PrintChecks = PrintDepositChecks
+        pmtAuthPrintTaxChecks = PrintDepositChecks
+        CoCmp_Edit = ModifyCompany
+        EditCompanyIncome = ModifyCompany
+        ChkActMaint = ModifyCompany
+        SetupTaxes = ModifyCompany
+        PARAM = ModifyCompany
+        Modify_Records = ModifyCompany
+        CompanyModifiable = ModifyCompany
     End Enum
 
     Public Enum UserSetting
@@ -3692,6 +5517,32 @@ Public Class cEnum
         PTIN = 10
         nPostalCode = PostalCode
         PhoneNumber = Telephone
+        Zip = PostalCode
+        ZipCode = PostalCode
+        ZIP_Code = PostalCode
+        Phone = Telephone
+        TelephoneNumber = Telephone
+        TelephoneNo = Telephone
+        Social_Security_Number = SSAN
+        Ssn = SSAN
+        SocSecNum = SSAN
+        vdtSsanNone = SSAN
+        FederalEIN = EIN
+        FEIN = EIN
+        FederalEmployerId = EIN
+        FEDERAL_ID_NUMBER = EIN
+        Federal_Identification_Number = EIN
+        FedEmpId = EIN
+        BankRoutingNumber = ACH
+        RoutingTransit = ACH
+        Bank_ACH = ACH
+        Numeric = NumericOnly
+        [Integer] = NumericOnly
+        IsInteger = NumericOnly
+        DoubleOrZero = NumericOnly
+        Dollars = NumericOnly
+        MasterAccount_Pr_MICR = MICRAccountNumber
+        MasterAccount_Pr_NonMICR = AccountNumber
     End Enum
 
     Public Enum ppExpandExport
@@ -3797,6 +5648,251 @@ Public Class cEnum
         DedOnlyDebit = 9016
         DedOnlyCredit = 9017
         NetPay = 9018
+        ' Names 014's Expand export files use for the fields above (frmExFileFormat_Expand.5 lists its
+        ' int* names in this enum's order; clsEx_Expand.3 notes each field's position; clsEx_Expand.5
+        ' gives each column's title).
+        intPayDate = PayDate
+        intPayItem = PayrollItem
+        intHours = Hours
+        intPieces = Pieces
+        intRate = Rate
+        intDebit = Debit
+        intCredit = Credit
+        intNegative = CreditNeg
+        intDebitCredit = Debit_Credit
+        intDeptTitle = Department
+        intDeptAbbrev = DepartAbbreviation
+        intJCodeTitle = JobCode
+        intJCodeAbbrev = JobCodeAbbreviation
+        intJClassTitle = JobClass
+        intJClassAbbrev = JobClassAbbreviation
+        intJCategoryTitle = JobCategory
+        intJCategoryAbbrev = JobCategoryAbbreviation
+        intGlAcount = AccountNo
+        intCheckNumber = CheckNum
+        intFrequency = Frequency
+        intWeeks = Weeks
+        intBeginDate = BeginDate
+        intEndDate = EndDate
+        intExportStartDate = ExportStartDate
+        intExportEndDate = ExportEndDate
+        intSysExpDate = SystemDate
+        intRecordNumber = RecordNumber
+        intFullName = FullName
+        intFirstName = FirstName
+        intMiddle = MiddleName
+        intMiddleInitial = MiddleInitial
+        intLastName = LastName
+        intSuffix = Suffix
+        intAddress1 = Street1
+        intAddress2 = Street2
+        intAddress = AddressCombined
+        intCity = City
+        intState = State
+        intPostalCode = PostalCode
+        intCityStateZip = CityStateZip
+        intCountry = Country
+        intEmployeeNumber = EmNumber
+        intSSN = SSAN
+        intFEIN = FEIN
+        intFormType = FormType
+        intRcAccountCode = RcAccountNo
+        intContractCode = ContractTitle
+        intBadgeNumber = Badge
+        ' intCustom1 to 8 (and ppeEmRcCust1 to 8) read custom slots 0 to 7, items 121 to 128.
+        intCustom1 = Custom0
+        intCustom2 = Custom1
+        intCustom3 = Custom2
+        intCustom4 = Custom3
+        intCustom5 = Custom4
+        intCustom6 = Custom5
+        intCustom7 = Custom6
+        intCustom8 = Custom7
+        intEOR = EOR
+        intSOR = SOR
+        ppcPY_PayDate = PayDate
+        ppeje_TpPa = PayrollItem
+        ppeje_THrsPa = Hours
+        ppeje_TPcsPa = Pieces
+        ppeje_TRtPa = Rate
+        ppePyPay = Debit
+        ppePyDed = Credit
+        ppcPY_Pay = CreditNeg
+        ppcPY_PayDed = Debit_Credit
+        ppcEM_Dept = Department
+        ppcEM_DeptName = DepartAbbreviation
+        ppcEM_CoTx = JobCode
+        ppcEM_CoTxBtCt = JobCodeAbbreviation
+        ppeEmRrCdName = JobClass
+        ppcEM_RC_Code = JobClassAbbreviation
+        ppcEM_CatName = JobCategory
+        ppcEM_CatNum = JobCategoryAbbreviation
+        ppePyAcct = AccountNo
+        ppcPY_ChkNum = CheckNum
+        ppeje_TPerid = Frequency
+        ppeje_TWeeks = Weeks
+        ppcPY_BeginDate = BeginDate
+        ppcPY_EndDate = EndDate
+        ppcPY_JbStDate = ExportStartDate
+        ppcPY_JbEnDate = ExportEndDate
+        ppcGL_SysDate = SystemDate
+        ppeje_TRcds = RecordNumber
+        ppeje_TTail = EOR
+        ppeje_THead = SOR
+        ppcEM_Name = FullName
+        ppcEM_FName = FirstName
+        ppcEM_MName = MiddleName
+        ppcEM_MIn = MiddleInitial
+        ppcEM_LName = LastName
+        ppcEM_Suff = Suffix
+        ppcEM_Add1 = Street1
+        ppcEM_Add2 = Street2
+        ppcEM_Add3 = AddressCombined
+        ppcEM_City = City
+        ppcEM_State = State
+        ppcEM_Postal = PostalCode
+        ppcEM_CtyStZip = CityStateZip
+        ppcEM_Country = Country
+        ppcEM_Em = EmNumber
+        ppcEM_SSAN = SSAN
+        ppcEM_FICA = FEIN
+        ppcEM_W2 = FormType
+        ppeEmRcAcct = RcAccountNo
+        ppeEmRcContract = ContractTitle
+        ppeEmRcBadge = Badge
+        ppeEmRcCust1 = Custom0
+        ppeEmRcCust2 = Custom1
+        ppeEmRcCust3 = Custom2
+        ppeEmRcCust4 = Custom3
+        ppeEmRcCust5 = Custom4
+        ppeEmRcCust6 = Custom5
+        ppeEmRcCust7 = Custom6
+        ppeEmRcCust8 = Custom7
+        ppExpandExportCheckDate = PayDate
+        ppExpandExportCheckTitle = PayrollItem
+        ppExpandExportHours = Hours
+        ppExpandExportHours2 = Pieces
+        ppExpandExportHoursWeights = Rate
+        ppExpandExportEarningsStraight = Debit
+        ppExpandExportExemptions = Credit
+        ppExpandExportDeductions = CreditNeg
+        ppExpandExportPayments = Debit_Credit
+        ppExpandExportAccount = AccountNo
+        ppExpandExportCheckNumber = CheckNum
+        ppExpandExportBeginDate = BeginDate
+        ppExpandExportEndDate = EndDate
+        ppExpandExportFrequency = Frequency
+        ppExpandExportWeekFraction = Weeks
+        ppExpandExportRecNumber = RecordNumber
+        ppExpandExportTransDate = ExportStartDate
+        ppExpandExportReportDate = ExportEndDate
+        ppExpandExportProcessDate = SystemDate
+        ppExpandExportReportTitle = EOR
+        ppExpandExportSubTitle = SOR
+        ppExpandExportName = FullName
+        ppExpandExportFirstName = FirstName
+        ppExpandExportMiddleName = MiddleName
+        ppExpandExportMI = MiddleInitial
+        ppExpandExportLastName = LastName
+        ppExpandExportSuffix = Suffix
+        ppExpandExportAddressLine1 = Street1
+        ppExpandExportAddressLine2 = Street2
+        ppExpandExportAddressFull = AddressCombined
+        ppExpandExportCity = City
+        ppExpandExportState = State
+        ppExpandExportZip = PostalCode
+        ppExpandExportCSZ = CityStateZip
+        ppExpandExportCountry = Country
+        ppExpandExportEmployeeNo = EmNumber
+        ppExpandExportSSA = SSAN
+        ppExpandExportFederalID = FEIN
+        ppExpandExportFormType = FormType
+        ppExpandExportAccountNo = RcAccountNo
+        ppExpandExportContract = ContractTitle
+        ppExpandExportBadge = Badge
+        ppExpandExportCustom0 = Custom0
+        ppExpandExportCustom1 = Custom1
+        ppExpandExportCustom2 = Custom2
+        ppExpandExportCustom3 = Custom3
+        ppExpandExportCustom4 = Custom4
+        ppExpandExportCustom5 = Custom5
+        ppExpandExportCustom6 = Custom6
+        ppExpandExportCustom7 = Custom7
+        ppExpandExportEmployeeDepartment = Department
+        ppExpandExportEmployeeDepartmentCode = DepartAbbreviation
+        ppExpandExportEmployeeJobCode = JobCode
+        ppExpandExportEmployeeJobCodeCode = JobCodeAbbreviation
+        ppExpandExportEmployeeJobClass = JobClass
+        ppExpandExportEmployeeJobClassCode = JobClassAbbreviation
+        ppExpandExportEmployeeJobCategory = JobCategory
+        ppExpandExportEmployeeJobCategoryCode = JobCategoryAbbreviation
+        ' The default column set of frmExFileFormat_Expand.4 is clsEx_Expand.5's default header row.
+        OriginatingCode = JobCode
+        IdentificationCode = AccountNo
+        BatchNumber = PayDate
+        AccountAndGovtCode = Debit
+        DistrictTextField = Credit
+        FreeTextField = PayrollItem
+        Description = CheckNum
+        BlankColumn = FullName
+        ' Blank handling, adjustments and sorting.
+        ppExpandExportNoWhenEmpty = ExportAsIs
+        ppExpandExportNonDefaultNone = ExportAsSelectedText
+        AdjustmentsExcluded = AdjDONot
+        AdjustEach = AdjByEm
+        AdjustTotal = AdjByFile
+        AdjustmentsIncluded = AdjByFile
+        Summary = SortPayrollItems
+        ' Summary/detail kinds: one job, spread over jobs, detail by employee.
+        NoBreakdown = SummaryJobOne
+        OrphanTitleDetail = SummaryJobOne
+        ppeje_TTxPa = SummaryJobOne
+        Breakdown = SummaryJobMulti
+        DataFoundInPenBin = SummaryJobMulti
+        ObjectAsColumn = DetailEm
+        SummaryDataAndStabySalaryData = DetailEm
+        ' The "All" item groups of the detail options (frmExDetailOp_Expand, clsEx_Expand.6 and the
+        ' C-Store account setup test the same families for each).
+        DrId = AllDebits
+        CrId = AllCredits
+        DrIncomeId = IncomeDebit
+        CrIncomeId = IncomeCredit
+        DrTaxDedId = TaxDedDebit
+        CrTaxDedId = TaxDedCredit
+        DrRateIncomeId = RateIncDebit
+        CrRateIncomeId = RateIncCredit
+        DrFlatIncomeId = NonRateIncDebit
+        CrFlatIncomeId = NonRateIncCredit
+        DrTaxId = TaxOnlyDebit
+        CrTaxId = TaxOnlyCredit
+        DrDeductionId = DedOnlyDebit
+        CrDeductionId = DedOnlyCredit
+        MtdAndYtdDollar = AllDebits
+        MtdAndYtdPercent = AllCredits
+        MtdOnly = IncomeDebit
+        YtdOnly = IncomeCredit
+        NoHourNoMtdNoYtd = TaxDedDebit
+        BothMtdYtdNoHr = TaxDedCredit
+        MtdByHour = RateIncDebit
+        YtdByHour = RateIncCredit
+        MtdByDollar = NonRateIncDebit
+        YtdByDollar = NonRateIncCredit
+        ReimbursementRD = TaxOnlyDebit
+        ReimbursementPercent = TaxOnlyCredit
+        VariableRd = DedOnlyDebit
+        RothIRA = DedOnlyCredit
+        AllIncomes = IncomeDebit
+        AllSummaries = IncomeCredit
+        AllEmployerMatch = TaxDedDebit
+        AllDeductionsTaxes = TaxDedCredit
+        WageIncomes = RateIncDebit
+        WageSummaries = RateIncCredit
+        TipIncomes = NonRateIncDebit
+        TipSummaries = NonRateIncCredit
+        EmployerMatchNetPay = TaxOnlyDebit
+        DeductionsTaxesNetPay = TaxOnlyCredit
+        EmployerMatchNonNetPay = DedOnlyDebit
+        DeductionsTaxesNonNetPay = DedOnlyCredit
     End Enum
 
 #End Region
@@ -3816,6 +5912,18 @@ Public Class cEnum
         UsaOnly = IncludeUS
         USAPlus = IncludeUSPlusMU
         StatesAndProvinces = IncludeCanada
+        ' The state pickers' (usrState) styles under the names the 014 forms use.
+        UnitedStates = IncludeUS
+        States = IncludeUS
+        AllStates = IncludeUS
+        StatesAll = IncludeUS
+        abbrev = IncludeUS
+        SetState = IncludeUS
+        TS = IncludeUS
+        State_StateNames = IncludeUS
+        Company = IncludeUSPlusMU
+        AllStatesProvincesAndTerritories = IncludeAll
+        ShipTo = IncludeAll
     End Enum
 
 #End Region
@@ -3891,6 +5999,34 @@ Public Class cEnum
         TruncateToCents = 3
         TruncateToDollars = 4
         Tenth = 5
+        ' Names other files (014) use for the same rounding; a name for 4 decimals has no option above
+        ' and takes the next number, which cGen.Round leaves unrounded.
+        Cent = OneCent
+        Cents = OneCent
+        Penny = OneCent
+        NearestCent = OneCent
+        Normal = OneCent
+        Nearest = OneCent
+        Money = OneCent
+        Standard = OneCent
+        Half_Up = OneCent
+        CentsForcedB = OneCent
+        HundredsOfCents = OneCent
+        RoundHundredth = OneCent
+        HundredthHourRound = OneCent
+        Number = OneCent
+        TenThousandths = OneCent
+        ToNearestDollar = Dollar
+        IntegerRound = Dollar
+        DOWNNEAREST01 = TruncateToCents
+        DOWNNEAREST1 = TruncateToDollars
+        One_Decimal = Tenth
+        TenthHourRound = Tenth
+        DOWNNEAREST0001 = 6
+        Tenths = OneCent
+        Multiply = Dollar
+        ToDollars = Dollar
+        rpTenth = Tenth
     End Enum
 
     Public Enum JobType As Byte
@@ -3904,6 +6040,47 @@ Public Class cEnum
         JobCode
         JobClass
         JobCategory
+        ' Names other files use for the same four job levels.
+        Dept = Department
+        DP = Department
+        cDepartment = Department
+        Services = Department
+        PyEm = Department
+        jtDefault = Department
+        JobTypeDepartment = Department
+        Job1 = JobCode
+        J1 = JobCode
+        Cost = JobCode
+        Code = JobCode
+        Job = JobCode
+        cC1 = JobCode
+        jt1 = JobCode
+        L1 = JobCode
+        OneArea = JobCode
+        JobName = JobCode
+        Project = JobCode
+        JobTypeJobCode = JobCode
+        Job2 = JobClass
+        J2 = JobClass
+        Cat = JobClass
+        [Class] = JobClass
+        cC2 = JobClass
+        jt2 = JobClass
+        L2 = JobClass
+        TwoArea = JobClass
+        Job_Class = JobClass
+        Task = JobClass
+        JobTypeJobClass = JobClass
+        Job3 = JobCategory
+        J3 = JobCategory
+        Sch = JobCategory
+        Category = JobCategory
+        cC3 = JobCategory
+        jt3 = JobCategory
+        L3 = JobCategory
+        ThreeArea = JobCategory
+        Job_Category = JobCategory
+        JobTypeJobCategory = JobCategory
     End Enum
 
 #End Region
@@ -4452,6 +6629,2256 @@ Public Class cEnum
         TitleExtra = 21427
         TitleExtraCmp = 21428
         Year = 21429
+        ' Report-side names used by 014 under other spellings (reports helper). Aliases take the canonical member's value;
+        ' names with no canonical counterpart get new values from 30001 up (one per distinct report/kind).
+        ARClient = 30001
+        W2ListEmployee = 30002
+        W2UnEmployeeListing = 30003
+        W6ListEmployee = 30004
+        W6UnEmployeeListing = 30005
+        W2ARUnEmployeeListing = 30006
+        W2SSNUnEmployeeListing = 30007
+        NY_RS = 30008
+        FY07_OH_XX = 30009
+        rnAllReports = 30010
+        MMProcessing = 30011
+        ExportDDT = 30012
+        MIP = 30013
+        NACLIF = 30014
+        ExportPayDataImport = 30015
+        rpBreakoutUniversal = 30016
+        rpBreakoutGeneral = 30017
+        aCustReport = 30018
+        ' label kinds: frmSpLabels switches on the existing Company / Employee members; keep callers, setup and label reports on the same values
+        Person = 30019
+        ' state UI magnetic media: one new value per state (MagneticMediaReport), labels/transmitter setup alias it
+        AL_UIMagMedia = 30020
+        AR_UIMagMedia = 30021
+        AZ_UIMagMedia = 30022
+        CA_UIMagMedia = 30023
+        CO_UIMagMedia = 30024
+        CT_UIMagMedia = 30025
+        D2_UIMagMedia = 30026
+        DE_UIMagMedia = 30027
+        FL_UIMagMedia = 30028
+        GA_UIMagMedia = 30029
+        HI_UIMagMedia = 30030
+        IA_UIMagMedia = 30031
+        ID_UIMagMedia = 30032
+        IL_UIMagMedia = 30033
+        IN_UIMagMedia = 30034
+        KS_UIMagMedia = 30035
+        KY_UIMagMedia = 30036
+        LA_UIMagMedia = 30037
+        MA_UIMagMedia = 30038
+        MD_UIMagMedia = 30039
+        ME_UIMagMedia = 30040
+        MI_UIMagMedia = 30041
+        MN_UIMagMedia = 30042
+        MO_UIMagMedia = 30043
+        MS_UIMagMedia = 30044
+        MT_UIMagMedia = 30045
+        NC_UIMagMedia = 30046
+        ND_UIMagMedia = 30047
+        NE_UIMagMedia = 30048
+        NH_UIMagMedia = 30049
+        NJ_UIMagMedia = 30050
+        NV_UIMagMedia = 30051
+        NY_UIMagMedia = 30052
+        OH_UIMagMedia = 30053
+        OK_UIMagMedia = 30054
+        OR_UIMagMedia = 30055
+        PA_UIMagMedia = 30056
+        PR_UIMagMedia = 30057
+        RI_UIMagMedia = 30058
+        SC_UIMagMedia = 30059
+        SD_UIMagMedia = 30060
+        TN_UIMagMedia = 30061
+        TX_UIMagMedia = 30062
+        UT_UIMagMedia = 30063
+        VA_UIMagMedia = 30064
+        VT_UIMagMedia = 30065
+        WA_UIMagMedia = 30066
+        WI_UIMagMedia = 30067
+        WV_UIMagMedia = 30068
+        MM_Pennsylvania_Labels_Two_Sided = 30069
+        Paycheck_Legacy_Checks_Ach = 30070
+        Legacy_Tax_Payment_Coupon = 30071
+        Payroll_Tax_Payment_Coupon = 30072
+        ' frmRpStackMod groups with no matching canonical report list (counts differ): new values
+        TX_MultiState_Quarterly = 30073
+        TX_ST_Wth = 30074
+        TX_ST_UnempQ_AL = 30075
+        TX_ST_Unemp = 30076
+        TX_ST_UnempB = 30077
+        TX_ST_GrsWgs = 30078
+        TX_ST_UnempQ = 30079
+        TX_ST_UnempB_WV = 30080
+        TX_ST_UnempA = 30081
+        TX_ST_UnempQ_NC = 30082
+        TX_ST_WthQ = 30083
+        TX_ST_SupWthQ = 30084
+        TX_ST_WthReg = 30085
+        TX_ST_UnempQ_IA = 30086
+        TX_ST_UnempQ_KY = 30087
+        TX_ST_WthM = 30088
+        TX_ST_WthQ_NY = 30089
+        TX_ST_UnempQ_IN = 30090
+        TX_ST_UnempA_NM = 30091
+        TX_ST_UnempB_NM = 30092
+        TX_ST_WthM_IL = 30093
+        TX_ST_WthM_AR = 30094
+        TX_ST_WthM_VA = 30095
+        TX_ST_WthM_DE = 30096
+        TX_ST_WthM_MO = 30097
+        TX_ST_WthM_KY = 30098
+        TX_OutofStateTaxCollector = 30099
+        TX_Surtax = 30100
+        TX_W2_MagMed_PR = 30101
+        TX_AnnualCalc_WageTaxReport = 30102
+        TX_AnnualCalc_Report = 30103
+        SU_PayDistribution = 30104
+        SU_StWthSum = 30105
+        SU_LcTxSum = 30106
+        SU_DeSum = 30107
+        SU_lvSum = 30108
+        SU_PaySum = 30109
+        SU_SalSum = 30110
+        SU_WagSum = 30111
+        CO_ChkSumm = 30112
+        CO_PayDis = 30113
+        CO_LcTxAcct = 30114
+        CO_PostSumm = 30115
+        CO_ApByAccount = 30116
+        CO_EEByAccount = 30117
+        CO_ERByAccount = 30118
+        MG_Employee = 30119
+        MG_EELostYear = 30120
+        MG_EEWgs = 30121
+        MG_EEByAcct = 30122
+        MG_EEPeriod = 30123
+        MG_EELmtBal = 30124
+        MG_Label_byAcct_DAP = 30125
+        MG_EE_WGS = 30126
+        MG_EEBn = 30127
+        DP_EEWgs = 30128
+        DP_EEWgsDsc = 30129
+        DP_EEByAcct = 30130
+        DP_EELmtBal = 30131
+        DP_EEByJob = 30132
+        DP_EEDstByJob = 30133
+        DP_EEDst = 30134
+        DP_EEDst_ACA = 30135
+        DP_EEDstSt = 30136
+        DP_Label_byDept = 30137
+        DP_Label_byDeptJob = 30138
+        DP_Label_bySt = 30139
+        DP_Label_byDept__DAP = 30140
+        DP_Label_byDeptE__DAP = 30141
+        DP_Label_byDeptJob__DAP = 30142
+        DP_Label_byDeptJob__Fenrevex = 30143
+        VE_ChkReg = 30144
+        VE_ChkRegVE = 30145
+        VE_ChkDates = 30146
+        VE_EE = 30147
+        VSU_PayDistribution = 30148
+        VSU_StWthSum = 30149
+        VSU_LcTxSum = 30150
+        VSU_DeSum = 30151
+        VSU_PaySum = 30152
+        VSU_WgsSum = 30153
+        VCO_ChkSum = 30154
+        VCO_PayDis = 30155
+        VCO_PostSumm = 30156
+        VCO_ApByAcct = 30157
+        VCO_ERByAcct = 30158
+        VMG_VE = 30159
+        VMG_VELY = 30160
+        VMG_VEG = 30161
+        VMG_VEbyAcct = 30162
+        VMG_ETbyAcct = 30163
+        VMG_TsTfbyDept = 30164
+        VDP_VED = 30165
+        VDP_VWD = 30166
+        VDP_VEDbyAcct = 30167
+        VDP_VEDLmtBal = 30168
+        VDP_VEDbyJob = 30169
+        VDP_MLEDJ = 30170
+        VDP_MLED = 30171
+        VDP_MLEDN = 30172
+        VDP_MLED1096J_DAP = 30173
+        VDP_MLEDV_DAP = 30174
+        VDP_MLED1096_DAP = 30175
+        VDP_MLED1096J__Fenrevex = 30176
+        VDP_MLED1096_Fenrevex = 30177
+        TimeAwayReport = 30178
+        TimeSheetCompDistReport = 30179
+        HlthPremDedRpt = 30180
+        EE_PayHistory = 30181
+        EE_ManualDeductionList = 30182
+        LV_AccrLeaveCalcWksht = 30183
+        LV_LvTrnReport = 30184
+        LV_VE_LvTrnReportLV = 30185
+        LV_VE_LvTrnReportbyDept = 30186
+        GenericPayForm = 30187
+        GenericPayFormTerminated = 30188
+        VE_GenericPayForm_Standard = 30189
+        VE_GenericPayFormTerminated_Standard = 30190
+        GenericPayFormACA = 30191
+        GenericPayFormTerminatedACA = 30192
+        VDLGenericPayForm_ACA = 30193
+        VDLGenericPayFormTerminated_ACA = 30194
+        DayCarePayHist = 30195
+        DayCarePayInfoHist = 30196
+        MR_MaskPayHist = 30197
+        Composite_VE_Export = 30198
+        Composite_VE_1099_Export = 30199
+        SokoKeijyoJiuch = PD_PayDates
+        SokoKeijyoNaiyu = PD_Totals
+        SokoNyushukoIchiran = PD_Deposit
+        SokoNyushukoMeisai = PD_GeneralLedger
+        SokoKeijyoNouhin = PD_GeneralLedger_Dept
+        SokoZaikoIchiran = PD_Summary
+        SokoMotochoIchiran = PD_Details
+        SokoTouYamaIchiran = PD_Records
+        SokoKarikanjyoIchiran = PD_CheckRegister
+        SokoKurikoshiIchiran = PD_Overview
+        SokoNounyuuList = PD_PayDates_1099
+        SokoSyukkaList = PD_Totals_1099
+        SokoZaikoSasiList = PD_Deposit_1099
+        SokoHikiatekanrendenpyo = PD_Summary_1099
+        SokoGenzaikoHyo = PD_Details_1099
+        SokoLogAnalyze = PD_Records_1099
+        TanaoroshiShitu = TX_Status
+        TanaoroshiZaiko = TX_LiabilityByDpo
+        TanaFusokuIchiran = TX_LiabilityByTax
+        TanaoroshiZaikoJiuch = TX_Status_1099
+        TanaoroshiZaikoMeisai = TX_LiabilityByDpo_1099
+        TanaFusokuMeisaiIchiran = TX_LiabilityByTax_1099
+        Jinji4AChotatsusha = TX_US_Form940
+        Jinji4ASyuseki = TX_US_Form940_WageList
+        Jinji4AKaikinYoteibo = TX_US_Form940_ExemptList
+        Jinji4BNenryou = TX_US_Form941
+        Jinji5ATaishokusha = TX_US_Form943
+        Jinji5BBakyu = TX_US_Form944
+        JinjiMeibo = TX_US_ScheduleH
+        Jinji5BKyugetsu = TX_US_Form945
+        DenpyoList = TX_US_Form1099MISC
+        DenpyoKeiyohinIchiran = TX_US_Form1099INT
+        DenpyoHinmei = TX_US_Form1099DIV
+        DenpyoJuchu = TX_US_Form1099R
+        JunitFunanushi = TX_Aux_FICARecap
+        JunitZaiko = TX_Aux_SubjectWages
+        JunitShitei = TX_Aux_SubjectWagesByEmployee
+        KanbanSasiTsumitomeIchiran = TX_Aux_ExcessTips
+        ShiwakeIchiran = TX_AK_TQ01C
+        ShiwakeKamoku = TX_AL_UCCR4
+        ShiwakeDaicho = TX_AR_209B
+        ' GeneralLedger TX_AZ_UC018 (conflict: StackPrintJob wins)
+        GenkinshuBalance = TX_CA_DE6
+        KeihiShiwakeIchiran = TX_CA_DE7
+        KeihiShiwakeKamoku = TX_CA_DE88
+        KaikeiNenkanHikaku = TX_CO_UITR1
+        KohyoKari = TX_CT_UC2
+        KohyoKashi = TX_CT_941
+        ShisanSeisan = TX_DC_UC30
+        NenjiKeiyohin = TX_DE_UC8
+        ShougoJiuchiIchiran = TX_FL_UCT6
+        ShisanNyushutsuIchiran = TX_GA_DOL4NI
+        ShisanNyushutsuKamoku = TX_GA_DOL4NII
+        UriagoukeList = TX_HI_UCB6
+        ShiharaiYoteiKurikoshiList = TX_IA_655300
+        ShiharaiYoteiIchiran = TX_ID_TAX020
+        AzukarikinKaishu = TX_IL_UI340
+        RuikeiUriage = TX_IN_UC1
+        Tekiyo = TX_IN_UC5
+        ShiharaiUriBetsu = TX_KS_CNS100
+        ShotokuShukei = TX_KY_UI3
+        ChouhyuKanri = TX_LA_ES4
+        ShiharaiIchiran = TX_MA_Form1
+        ShiharaiKarikanjyou = TX_MA_WR1
+        Shiharai = TX_MA_1700HI
+        ShiharaiYoteiOsame = TX_MD_UI15
+        ShiharaiShotokuShukei = TX_MD_MW508
+        UriagoukeUriBetsu = TX_ME_941C1
+        UriageSeikyuIchiran = TX_MI_UIA1020
+        SeikyushoIchiran = TX_MN_MDES1
+        TantoushaBetsuUriageKaishuYoteiIchiran = TX_MO_MODES47
+        KaikakeZandakaIchiran = TX_MS_UI2
+        KoutsuuhiSeisan = TX_MT_UI5
+        TourokuTorihikisakiMeibo = TX_NC_UI101
+        UriageShotokuShukei = TX_ND_SFN41263
+        MitsumoriIchiran = TX_NE_UI11T
+        SeikyukoTorihikisaki = TX_NH_DES200
+        ShukkinHei = TX_NJ_927
+        CashVoucher = TX_NJ_WR30
+        UriDaichou = TX_NM_ES903
+        Kuridaichou = TX_NV_NUCS4072
+        Kaikake = TX_NY_NYS45
+        KaikakeTourokuMeibo = TX_OH_JFS66111
+        UriKakeDaichou = TX_OH_JFS66113
+        TouzaiUriageKakeYoteiIchiran = TX_OK_OES3
+        UriageSeikyuction = TX_OR_FormOQ
+        UriageShukeiSochihin = TX_PA_UC2
+        TourokuMeibo = TX_PA_UC2A
+        KanbanMei = TX_PA_UC2A_PrintOnForm
+        KessanSyoruiHakkouShiji = TX_RI_TX17
+        Denpyo_Kuni = TX_XX_UI
+        Denpyo_Gyo = TX_XX_WageList
+        KeihiDenpyo = TX_XX_WH
+        Kurikoshi = TX_SC_UCE120
+        KanjoKamoku = TX_SD_UID21
+        KanjoKeihi = TX_TN_LB0456
+        ReikinKeigen = TX_TX_C3
+        funshoKaisyuLIST = TX_UT_UI3
+        TorihikisakiKari = TX_VA_FC20
+        TorihikisakiKashi = TX_VT_C101
+        ToukioroshiList = TX_WA_5208
+        ZeiShiwakeJuchuIchiran = TX_WA_IIF
+        ZeiShiwakeListSyouhin = TX_WI_UC101
+        OurikeUriagedaicholist = TX_WV_WVUCA154
+        DaichoPrintList = TX_LocalCombined
+        DaichoKingakuhiPrintList = TX_LocalWH
+        DaichoSuryouhiPrintList = TX_LocalByEmployee
+        DaichoTanaosiKingakuhiPrintList = TX_LocalByEmployeeWithAddress
+        Tumitsumebi = SM_Overview
+        Tumitsumebidenpyo = SM_Income
+        Hatyusyohinbetu = SM_TaxDed
+        UriageNenkan = SM_User0
+        NyushukoNenkan = SM_User1
+        NyushukoGessho = SM_User2
+        NyushukoNenkanMen = SM_User3
+        NyushukoGesshoMen = SM_User4
+        KessanChousei = SM_User5
+        UriageNenkanMen = SM_ByEmployee0
+        KessanChouseiMen = SM_ByEmployee1
+        UriageGessho = SM_Overview_1099
+        UriageGesshoMen = SM_User0_1099
+        NyushukoShukei = SM_User1_1099
+        NyushukoShukeiMen = SM_User2_1099
+        UriageShukeiNenkan = SM_User3_1099
+        UriageShukeiGessho = SM_ByRecipient0
+        KessanChouseiGessho = SM_ByRecipient1
+        N1800List = DN_Status
+        N1802List = DN_LiabilityByDpo
+        N1804List = DN_LiabilityByDed
+        N1806List = DN_Retirement
+        MstMaker = LV_Summary
+        MstHinnmei = LV_Balances
+        MstHinnmeiK = LV_Details
+        MstTokuisaki = MN_Education
+        MstTantoushaTokuisaki = MN_AddressList
+        MstTantoushaTokuisakiJ = MN_BirthDayList
+        MstTantoushaTokuisakiG = MN_LastRaise
+        MstTantoushaMitsumoriTokuisaki = MN_NewHire
+        MstTantoushaMitsumoriTokuisakiJ = MN_Terminated
+        MstTantoushaMitsumoriTokuisakiG = MN_User0
+        MstTantoushaMitsumoriZaikoTokuisaki = MN_User1
+        MstTantoushaMitsumoriZaikoTokuisakiJ = MN_User2
+        MstTantoushaMitsumoriZaikoTokuisakiG = MN_User3
+        MstTantoushaMitsumoriZaikoTokuisakiTJ = MN_User4
+        MstTantoushaMitsumoriZaikoTokuisakiTG = MN_User5
+        MstTantoushaTokuisakiBetsuJ = MN_AddressList_1099
+        MstTantoushaTokuisakiBetsuG = MN_BirthDayList_1099
+        MstTantoushaTokuisakiBetsuTG = MN_Terminated_1099
+        MstTantoushaTokuisakiBetsuK = MN_User0_1099
+        MstTantoushaTokuisakiBetsuKJ = MN_User1_1099
+        MstTantoushaTokuisakiBetsuKG = MN_User2_1099
+        MstTantoushaTokuisakiBetsuKTJ = MN_User3_1099
+        MstTantousha = DP_DepartmentOverview
+        MstTantoushaJ = DP_JobCodeOverview
+        MstTantoushaG = DP_User0
+        MstTantoushaTJ = DP_User1
+        MstTantoushaTG = DP_User2
+        MstTantoushaBuka = DP_User3
+        MstTantoushaBukaJ = DP_User4
+        MstTantoushaBukaG = DP_User5
+        MstTantoushaBukaTJ = DP_Supplemental0
+        MstTantoushaBukaTG = DP_Supplemental1
+        MstTantoushaMitsumoriTokuisakiTougou = DP_DepartmentOverview_1099
+        MstTantoushaMitsumoriTokuisakiTougouJ = DP_JobCodeOverview_1099
+        MstTantoushaMitsumoriTokuisakiTougouG = DP_User0_1099
+        MstTantoushaMitsumoriTokuisakiTougouTJ = DP_User1_1099
+        MstTantoushaMitsumoriTokuisakiTougouTG = DP_User2_1099
+        MstTantoushaMitsumoriTokuisakiBuka = DP_User3_1099
+        MstTantoushaMitsumoriTokuisakiBukaJ = DP_User4_1099
+        MstTantoushaMitsumoriTokuisakiBukaG = DP_User5_1099
+        MstTantoushaMitsumoriTokuisakiBukaTJ = DP_Supplemental0_1099
+        MstTantoushaMitsumoriTokuisakiBukaTG = DP_Supplemental1_1099
+        MstSiirekaku = OT_CoList
+        MstSiharaisakiG = OT_Abbreviations
+        MstSiharaisakiTesuryou = OT_CoAddress
+        MstSyouhinuriagekeiTanka = OT_CoNotes
+        MstTantoushaSiiresaki = OT_EmSetup
+        MstTantoushaSiiresakiJ = OT_EmNotes
+        MstTantoushaTokuisakiBetsuSiiresaki = OT_RcSetup
+        MstTantoushaTokuisakiBetsuSiiresakiJ = OT_RcNotes
+        MstShiharaisaki = OT_CoSetup
+        MstShiharaisakiHS = OT_Invoicing
+        GyoumuJoukyou = MC_RmBilling
+        GaikaRate = CN_US_Form941
+        Kyouiku_SyozaichiTuuchisyo = CN_XX_UI
+        Kyouiku_Seikyuusyo = CN_XX_WageList
+        Kyouiku_SeikyuusyoGoudou = CN_XX_WH
+        KanbanHatyuu_Kuni = CM_Overview
+        KanbanHatyuu_Gyo = CM_Income
+        KanbanHatyuu_Tantousha = CM_TaxDed
+        KanbanSasiCsv = CM_User0
+        KanbanSasiCsv_Matabaro = CM_User1
+        KanbanSasiCsv_MetaroListEx = CM_User2
+        KanbanSasiCsv_EkuseRuLude = CM_User3
+        KanbanSasiCsv_Kuni = CM_User4
+        KanbanSasiCsv_Gyo = CM_User5
+        KanbanHatyuu_Syouhinbetu = CM_Overview_1099
+        HatyuusyoHakkou = CM_User0_1099
+        HatyuusyoSaihattou = CM_User1_1099
+        HatyuusyoTorikeshi = CM_User2_1099
+        HatyuusyoIchiran = CM_User3_1099
+        Tanund_TanaosiHyou = TM_Dates
+        Tanund_ZaikoHyou = TM_Detail_Daily
+        Tanund_TanaVer2HyouROMODOSHI = TM_Detail_Employee
+        Tanund_TanaVer2HyouNyuuryoku = TM_Summary
+        Anzen_TankaIchiran = TM_CertifiedPayroll
+        KaikeiCSV = TS_CoCmpList
+        KaikeiCSV_EE = TS_CoIncList
+        KaikeiCSV_EXED = TS_CoDedList
+        KaikeiCSV_Mikan = TS_CoDpoList
+        KaikeiCSV_SMBCmicro100up = TS_CoLvList
+        KaikeiCSV_Kani = TS_CoTaxList
+        Smbc_voucher_class = TS_EmIncList
+        SmbcTourokuJyouhou = TS_EmDedList
+        SmbcTougouBankCSV = TS_RcCmpList
+        TougouBankCSV = TS_RcTaxList
+        F_GinkoSeikyuuMeisai_Ippan = TS_PaRecord
+        F_GinkoSeikyuuMeisai_Seijyou = TS_PyRecord
+        JinjiCSV10R = MC_PmtList
+        JinjiCSVZM = MC_DDJournal
+        JinjiCSVSmbc = MC_DDLog
+        JinjiCSVSynergy = MC_TmLog
+        JinjiCSVKoujinNinzuu = MC_ExLog
+        JinjiCSVsikinkanri = MC_EmWorksheet
+        JinjiNengaHikakuhyo = MC_RcWorksheet
+        Uriagekeijyou_RibbonCSV = MC_Stack
+        Uriagekeijyou_KeiriCSV = MC_StackSet
+        UriageCSVKeiriTF = MC_MM1099Log
+        UriageCSVRibbonTF = MC_MM1099Journal
+        Tajigyousyodanwoshiharaisakiirai = TL_LogOnSummary
+        RpPayDateList = PD_PayDates
+        RpPayrollTotals = PD_Totals
+        RpDepositRequirement = PD_Deposit
+        RpGeneralLedger = PD_GeneralLedger
+        RpGeneralLedger2 = PD_GeneralLedger_Dept
+        RpPayrollReport104 = PD_Summary
+        RpPayrollDetails = PD_Details
+        RpPayrollRecords = PD_Records
+        RpRegister = PD_CheckRegister
+        RpPayDateOverview = PD_Overview
+        RpPayDate = PD_PayDates_1099
+        RpForm1099Totals = PD_Totals_1099
+        RpDepositRequirement2 = PD_Deposit_1099
+        RpReportForm114 = PD_Summary_1099
+        RpForm1099Details = PD_Details_1099
+        RpForm1099Records = PD_Records_1099
+        RpTaxStatus1000 = TX_Status
+        RpLiability1002 = TX_LiabilityByDpo
+        RpLiability1004 = TX_LiabilityByTax
+        RpTaxStatus1001 = TX_Status_1099
+        RpLiability1003 = TX_LiabilityByDpo_1099
+        RpLiability1005 = TX_LiabilityByTax_1099
+        RpForm941 = TX_US_Form941
+        RpForm943 = TX_US_Form943
+        RpForm944 = TX_US_Form944
+        RpScheduleH = TX_US_ScheduleH
+        RpForm945 = TX_US_Form945
+        RpAlaskaQuarterly = TX_AK_TQ01C
+        RpAlabamaQuarterly = TX_AL_UCCR4
+        RpArkansasQuarterly = TX_AR_209B
+        RpArizonaUi = TX_AZ_UC018
+        RpCaliforniaDe6 = TX_CA_DE6
+        RpCaliforniaDe7 = TX_CA_DE7
+        RpCaDe88Deposit = TX_CA_DE88
+        RpColoradoUitr1 = TX_CO_UITR1
+        RpCtUc2 = TX_CT_UC2
+        RpCtWithholding = TX_CT_941
+        RpDcUc30 = TX_DC_UC30
+        RpDeUc8 = TX_DE_UC8
+        RpFlUct6 = TX_FL_UCT6
+        RpGaDol4NPartI = TX_GA_DOL4NI
+        RpGaDol4NPartII = TX_GA_DOL4NII
+        RpHiUcB6 = TX_HI_UCB6
+        RpIaEmployerContribution = TX_IA_655300
+        RpIdUnemploymentTax = TX_ID_TAX020
+        RpIllinoisUi340 = TX_IL_UI340
+        RpIndianaUc1 = TX_IN_UC1
+        RpIndianaUc5 = TX_IN_UC5
+        RpKansasCns100 = TX_KS_CNS100
+        RpKyUi3WageDetail = TX_KY_UI3
+        RpLaEs4WageTax = TX_LA_ES4
+        RpMaEmployerContribution = TX_MA_Form1
+        RpMaWage = TX_MA_WR1
+        RpMaHealthInsurance = TX_MA_1700HI
+        RpMarylandOui = TX_MD_UI15
+        RpMdWithholdingReconciliation = TX_MD_MW508
+        RpMaineForm941C1 = TX_ME_941C1
+        RpMichiganUia = TX_MI_UIA1020
+        RpMinnesotaUi = TX_MN_MDES1
+        RpMtUi5 = TX_MT_UI5
+        RpMissouriModes = TX_MO_MODES47
+        RpNcUi101 = TX_NC_UI101
+        RpNorthDakotaWage = TX_ND_SFN41263
+        RpNebraskaUi = TX_NE_UI11T
+        RpNewHampshireWage = TX_NH_DES200
+        RpNjQuarterly = TX_NJ_927
+        RpNjWage = TX_NJ_WR30
+        RpNmWageContribution = TX_NM_ES903
+        RpNevadaWageDetail = TX_NV_NUCS4072
+        RpNewYorkCombined = TX_NY_NYS45
+        RpOhioContribution = TX_OH_JFS66111
+        RpOhioWage = TX_OH_JFS66113
+        RpOklahomaOes = TX_OK_OES3
+        RpOregonCombinedPayrollTax = TX_OR_FormOQ
+        RpPaUc2Employer = TX_PA_UC2
+        RpPaUc2FacsimileWage = TX_PA_UC2A
+        RpPaUc2PrintOnFormWage = TX_PA_UC2A_PrintOnForm
+        RpRiTx17Quarterly = TX_RI_TX17
+        RpScUce120 = TX_SC_UCE120
+        RpSdUid21 = TX_SD_UID21
+        RpTnLb0456 = TX_TN_LB0456
+        RpTxC3 = TX_TX_C3
+        RpUtUi3 = TX_UT_UI3
+        RpVaFc20 = TX_VA_FC20
+        RpVtQuarterlyWage = TX_VT_C101
+        RpWaWageDetail = TX_WA_5208
+        RpWaIif = TX_WA_IIF
+        RpWisconsinUc = TX_WI_UC101
+        RpWestVirginiaUc = TX_WV_WVUCA154
+        RpCombinedLocalTax = TX_LocalCombined
+        RpLocalWithholding = TX_LocalWH
+        RpLocalTaxByEmployee = TX_LocalByEmployee
+        RpLocalTaxByEmployeeAddress = TX_LocalByEmployeeWithAddress
+        RpSocialSecurityRecap = TX_Aux_FICARecap
+        RpPayrollReport1142 = TX_Aux_SubjectWages
+        RpPayrollReportForm1143 = TX_Aux_SubjectWagesByEmployee
+        RpExcessTips = TX_Aux_ExcessTips
+        RpPayrollReport300 = SM_Overview
+        RpPayrollReport301 = SM_Income
+        RpPayrollReport302 = SM_TaxDed
+        RpPayrollReport310 = SM_User0
+        RpPayrollReport311 = SM_User1
+        RpPayrollReport312 = SM_User2
+        RpPayrollReport313 = SM_User3
+        RpPayrollReport314 = SM_User4
+        RpPayrollReport315 = SM_User5
+        RpPayrollReportForm320 = SM_ByEmployee0
+        RpPayrollReportForm321 = SM_ByEmployee1
+        RpReportForm350 = SM_Overview_1099
+        RpReportForm360 = SM_User0_1099
+        RpReportForm361 = SM_User1_1099
+        RpReportForm362 = SM_User2_1099
+        RpReportForm363 = SM_User3_1099
+        RpReportController370 = SM_ByRecipient0
+        RpReportController371 = SM_ByRecipient1
+        RpTaxStatus1800 = DN_Status
+        RpLiability1802 = DN_LiabilityByDpo
+        RpLiability1804 = DN_LiabilityByDed
+        RpRetirement = DN_Retirement
+        RpLeaveBalances = LV_Balances
+        RpLeaveSummary = LV_Summary
+        RpLeaveDetails = LV_Details
+        RpEducationTraining = MN_Education
+        RpEmployeeRoster500 = MN_AddressList
+        RpEmployeeRoster501 = MN_BirthDayList
+        RpEmployeeRoster502 = MN_LastRaise
+        RpEmployeeRoster503 = MN_NewHire
+        RpEmployeeRoster504 = MN_Terminated
+        RpEmployeeRoster510 = MN_User0
+        RpEmployeeRoster511 = MN_User1
+        RpEmployeeRoster512 = MN_User2
+        RpEmployeeRoster513 = MN_User3
+        RpEmployeeRoster514 = MN_User4
+        RpEmployeeRoster515 = MN_User5
+        RpForm1099Report550 = MN_AddressList_1099
+        RpForm1099Report551 = MN_BirthDayList_1099
+        RpForm1099Report552 = MN_Terminated_1099
+        RpForm1099Report560 = MN_User0_1099
+        RpForm1099Report561 = MN_User1_1099
+        RpForm1099Report562 = MN_User2_1099
+        RpForm1099Report563 = MN_User3_1099
+        RpPayroll600 = DP_DepartmentOverview
+        RpPayroll601 = DP_JobCodeOverview
+        RpPayroll610 = DP_User0
+        RpPayroll611 = DP_User1
+        RpPayroll612 = DP_User2
+        RpPayroll613 = DP_User3
+        RpPayroll614 = DP_User4
+        RpPayroll615 = DP_User5
+        RpPayroll616 = DP_Supplemental0
+        RpPayroll617 = DP_Supplemental1
+        RpPayroll650 = DP_DepartmentOverview_1099
+        RpPayroll651 = DP_JobCodeOverview_1099
+        RpPayroll660 = DP_User0_1099
+        RpPayroll661 = DP_User1_1099
+        RpPayroll662 = DP_User2_1099
+        RpPayroll663 = DP_User3_1099
+        RpPayroll664 = DP_User4_1099
+        RpPayroll665 = DP_User5_1099
+        RpPayroll666 = DP_Supplemental0_1099
+        RpPayroll667 = DP_Supplemental1_1099
+        RpCompanyList = OT_CoList
+        RpCompanyAddress = OT_CoAddress
+        RpEmployeeSetup = OT_EmSetup
+        RpNotes1911 = OT_EmNotes
+        RpAbbreviations = OT_Abbreviations
+        RpNotes1921 = OT_RcNotes
+        RpNotes1902 = OT_CoNotes
+        RpCompanySetup = OT_CoSetup
+        RpInvoicing = OT_Invoicing
+        RpRemoteBilling = MC_RmBilling
+        RpForm941Report = CN_US_Form941
+        RpReportForm400 = CM_Overview
+        RpReportForm401 = CM_Income
+        RpReportForm402 = CM_TaxDed
+        RpReportForm410 = CM_User0
+        RpReportForm411 = CM_User1
+        RpReportForm412 = CM_User2
+        RpReportForm413 = CM_User3
+        RpReportForm414 = CM_User4
+        RpReportForm415 = CM_User5
+        RpReportForm450 = CM_Overview_1099
+        RpReportForm460 = CM_User0_1099
+        RpReportForm461 = CM_User1_1099
+        RpReportForm462 = CM_User2_1099
+        RpReportForm463 = CM_User3_1099
+        RpTimesheetDateList = TM_Dates
+        RpTimesheetDaily = TM_Detail_Daily
+        RpTimesheetDetail = TM_Detail_Employee
+        RpTimesheetSummary = TM_Summary
+        RpCertifiedPayroll = TM_CertifiedPayroll
+        RpCompanyCompensation = TS_CoCmpList
+        RpIncomeList = TS_CoIncList
+        RpDeductionList = TS_CoDedList
+        RpDepositTypeList = TS_CoDpoList
+        RpLeaveTypeList = TS_CoLvList
+        RpForm1099List = TS_CoTaxList
+        RpIncome = TS_EmIncList
+        RpDeduction = TS_EmDedList
+        RpRecipientCompensation = TS_RcCmpList
+        RpRecipientTax = TS_RcTaxList
+        RpForm1099 = TS_PaRecord
+        RpPayrollRecord = TS_PyRecord
+        RpTaxDeposit = MC_PmtList
+        RpDirectDepositJournal = MC_DDJournal
+        RpProcessingLog = MC_DDLog
+        RpTimesheetLog = MC_TmLog
+        RpExportLog = MC_ExLog
+        RpPayrollWorksheet = MC_EmWorksheet
+        RpForm1099Worksheet = MC_RcWorksheet
+        RpForm1099FilingLog = MC_MM1099Log
+        RpForm1099Journal = MC_MM1099Journal
+        RpLogOnSummary = TL_LogOnSummary
+        rp970_Aged_Trial_Balance = CK_Check
+        rp971_CPA = CK_Summary
+        rp0102_CkList = PD_Deposit
+        rp0103_CkRegister = PD_GeneralLedger
+        rp108_check_register_by_payee = PD_GeneralLedger_Dept
+        rp0105_CkDetail = PD_Details
+        rp0106_CkDepositTicket = PD_Records
+        rp107_DepositTicketRx = PD_CheckRegister
+        rp109_reprint_checks = PD_Overview
+        rp112_checks_in_guaranteed_order = PD_Deposit_1099
+        rp115_reprint_Zero_PayAdvice = PD_Details_1099
+        rp116_reprint_checks_by_number = PD_Records_1099
+        rp1000_Income_Statement = TX_Status
+        rp1002_Balance_Sheet = TX_LiabilityByDpo
+        rp1004_Balance_Sheet_with_CurrentandPrev_Yrs_Bal_R1 = TX_LiabilityByTax
+        rp1001_Income_Statement_1Column = TX_Status_1099
+        rp1003_Balance_Sheet_With_Budget = TX_LiabilityByDpo_1099
+        rp1005_Balance_Sheet_with_YTD_Activity = TX_LiabilityByTax_1099
+        rp1105_Income_Statement_for_3Col_Bud = TX_US_Form941
+        rp1106_Income_Statement_for_2Col_Bud = TX_US_Form943
+        rp1109_Income_Statement_per_Actile_Column = TX_US_Form944
+        rp1108_Income_Statement_for_Columnized_Per_Bud = TX_US_ScheduleH
+        rp1107_Income_Statement_for_Columnized_Budget = TX_US_Form945
+        rp1210_Check_Journal = TX_AK_TQ01C
+        rp1215_Cash_Disbursement_Journal = TX_AL_UCCR4
+        rp1220_Recurring_Journal_Master_List = TX_AR_209B
+        rp1225_Accrual_Reversal_Journal = TX_AZ_UC018
+        rp1230_Recurring_Journal = TX_CA_DE6
+        rp1231_Auto_Adjust_Journal_Master_List = TX_CA_DE7
+        rp1232_Auto_Adjust_Journal = TX_CA_DE88
+        rp1235_Cash_Receipts_Journal = TX_CO_UITR1
+        rp1241_Void_Check_Journal = TX_CT_UC2
+        rp1240_General_Journal = TX_CT_941
+        rp1245_Cash_Flush_Journal = TX_DC_UC30
+        rp1250_General_Ledger = TX_DE_UC8
+        rp21255_General_Ledger_Detail = TX_FL_UCT6
+        rp1260_Dated_Common_Ledger = TX_GA_DOL4NI
+        rp1261_GL_Ledger_Locked = TX_GA_DOL4NII
+        rp1265_Ledger_Summary = TX_HI_UCB6
+        rp1270_Ledger_by_Account = TX_IA_655300
+        rp1275_Ledger_by_Fund = TX_ID_TAX020
+        rp1280_Ledger_by_Date = TX_IL_UI340
+        rp1285_Financial_Statement_Export = TX_IN_UC1
+        rp1286_Financial_Statement_Export_Detail = TX_IN_UC5
+        rp1290_Ledger_Archive = TX_KS_CNS100
+        rp1295_Ledger_Audit_Trail = TX_KY_UI3
+        rp1300_AR_Summary = TX_LA_ES4
+        rp1305_AR_Aging_Analysis = TX_MA_Form1
+        rp1308_Balance_for_Available_MonthlyBudgets = TX_MA_WR1
+        rp1306_CIT_Aging_Analysis = TX_MA_1700HI
+        rp1310_Baddebt_Estimate_by_Balance_Analysis = TX_MD_UI15
+        rp1311_Baddebt_Estimate_by_Accrual_Analysis = TX_MD_MW508
+        rp1316_Customer_List = TX_ME_941C1
+        rp1321_Long_Customer_List = TX_MI_UIA1020
+        rp1325_Missing_Information_Report = TX_MN_MDES1
+        rp1330_Customer_Mailing_Labels = TX_MO_MODES47
+        rp1340_AR_Statements = TX_MT_UI5
+        rp1345_AP_Aging_Analysis_for_date = TX_NC_UI101
+        rp1350_AP_Breakdown_for_Selected_Accounts = TX_ND_SFN41263
+        rp1355_AP_Breakdown_With_Mtd_and_Ytd_Activity = TX_NE_UI11T
+        rp1360_Accountspayable_Monthlyactivity_Report = TX_NH_DES200
+        rp1365_Paid_invoicelisting_bydatepaid = TX_NJ_927
+        rp1366_Open_invoicelisting_by_dateofinvoice = TX_NJ_WR30
+        rp1370_AP_Invoice_List = TX_NM_ES903
+        rp1380_AP_Posted_Voucher_List = TX_NV_NUCS4072
+        rp1375_AP_Unposted_Voucher_List = TX_NY_NYS45
+        rp1386_Missing_Information_Report = TX_OH_JFS66111
+        rp1385_AP_Voucher_Listing_By_Status = TX_OH_JFS66113
+        rp1390_AP_Voucher_Listing_1099 = TX_OK_OES3
+        rp1395_AP_Vendor_List = TX_OR_FormOQ
+        rp1400_Miscellaneous_Income_Statement = TX_PA_UC2
+        rp1401_Miscellaneous_Aggregated_Income_Statement = TX_PA_UC2A
+        rp1402_Miscellaneous_Columnized_Income_Statement = TX_PA_UC2A_PrintOnForm
+        rp1410_Subsidiary_Activity_Statement = TX_RI_TX17
+        rp1415_General_Ledger_Master_list = TX_SC_UCE120
+        rp1420_General_Ledger_Transaction_list = TX_SD_UID21
+        rp1425_Trial_Balance_List = TX_TN_LB0456
+        rp1430_Trial_Balance_for_Two_Periods_List = TX_TX_C3
+        rp1435_GL_Account_List = TX_UT_UI3
+        rp1440_Recurring_Journal_Entries_List = TX_VA_FC20
+        rp1450_Current_Month_Actual_correctingjournalentriesreport = TX_VT_C101
+        rp1455_closing_entries = TX_WA_5208
+        rp1457_Accrual_Reversal_Entries = TX_WA_IIF
+        rp1460_Journal_Activity = TX_WI_UC101
+        rp1465_Fund_Based_Journal_Activity = TX_WV_WVUCA154
+        rp1601_Balance_sheet_by_fund = TX_LocalCombined
+        rp1602_Balance_sheet_by_account = TX_LocalWH
+        rp1603_Income_statement_by_fund = TX_LocalByEmployee
+        rp1604_Income_statement_by_account = TX_LocalByEmployeeWithAddress
+        rp1141_GL_with_Budget_and_Actual = TX_Aux_FICARecap
+        rp1142_GL_with_Prior_Year_Budget_YTD_Activity = TX_Aux_SubjectWages
+        rp1143_GL_with_Transaction_Notes = TX_Aux_SubjectWagesByEmployee
+        rp1144_GL_with_Generic_Columns = TX_Aux_ExcessTips
+        rp320_monthTotals = SM_ByEmployee0
+        rp321_quarterTotals = SM_ByEmployee1
+        rp370_monthAccountsPayDistr = SM_ByRecipient0
+        rp371_quarterAccountsPayDistr = SM_ByRecipient1
+        rp1800_Statement_of_Functional_Activities = DN_Status
+        rp1802_Statement_of_Cash_Flows = DN_LiabilityByDpo
+        rp1804_Statement_of_Cash_Flows_With_MonthAndYR_Columns = DN_LiabilityByDed
+        rp1806_Financial_DashBoard = DN_Retirement
+        rp2302_VendorListingByAlphabetName = LV_Balances
+        rp2301_1099_Misc_Int_Dividend_Report = LV_Summary
+        rp2303_TaxableIncomeStatementReport = LV_Details
+        rp505_cmRecon = MN_Education
+        rp500_PettyCashList = MN_AddressList
+        rp501_petty_cash_register_by_date = MN_BirthDayList
+        rp502_petty_cash_register_by_account_numbe = MN_LastRaise
+        rp503_petty_cash_register_by_account_name = MN_NewHire
+        rp504_petty_cash_register_by_payee_name = MN_Terminated
+        rp510_petty_cash_recon = MN_User0
+        rp511_petty_cash_recon_by_date = MN_User1
+        rp512_petty_cash_recon_by_account_number = MN_User2
+        rp513_petty_cash_recon_by_account_name = MN_User3
+        rp514_petty_cash_recon_by_payee_name = MN_User4
+        rp515_petty_cash_recon_summary = MN_User5
+        rp550_DepositList = MN_AddressList_1099
+        rp551_DepositRegisteredByDate = MN_BirthDayList_1099
+        rp552_DepositRegisteredByLdg = MN_Terminated_1099
+        rp560_wireList = MN_User0_1099
+        rp561_wireByDate = MN_User1_1099
+        rp562_wireByLdg = MN_User2_1099
+        rp563_wireByPayee = MN_User3_1099
+        rp600_tp_monthly_DPL_reconciliation = DP_DepartmentOverview
+        rp601_tp_monthly_reconciliation = DP_JobCodeOverview
+        rp610_tp_monthly_reconciliation_void_check_only = DP_User0
+        rp611_tp_monthly_reconciliation_long_check_only = DP_User1
+        rp612_tp_monthly_reconciliation_DPL_only = DP_User2
+        rp613_tp_monthly_reconciliation_payroll_only = DP_User3
+        rp614_tp_monthly_reconciliation_journal_only = DP_User4
+        rp615_tp_monthly_reconciliation_tax_only = DP_User5
+        rp616_tp_monthly_reconciliation_entries_only = DP_Supplemental0
+        rp617_tp_monthly_reconciliation_transmittal_only = DP_Supplemental1
+        rp650_tp_monthly_wire_reconciliation = DP_DepartmentOverview_1099
+        rp651_tp_monthly_deposit_reconciliation = DP_JobCodeOverview_1099
+        rp660_tp_monthly_reconciliation_with_depandwire_combined = DP_User0_1099
+        rp661_tp_monthly_reconciliation_with_depandwir_comb_with_running_bal = DP_User1_1099
+        rp662_tp_monthly_reconciliation_void_cks_bottom_page = DP_User2_1099
+        rp663_tp_monthly_reconciliation_void_cks_below_checks = DP_User3_1099
+        rp664_tp_monthly_reconciliation_VoidbelowCk_combine_deptandwires = DP_User4_1099
+        rp665_tp_monthly_reconciliation_VoidbelowCk_combine_depandwires_with_running_bal = DP_User5_1099
+        rp666_tp_monthly_reconciliation_void_ck_bottom_page_combine_dep_and_wire_with_running_bal = DP_Supplemental0_1099
+        rp667_tp_monthly_reconciliation_VoidCkBelowCk_depandwir_combwith_rbal = DP_Supplemental1_1099
+        rp1901_Cost_Distribution_ByObject = OT_CoList
+        rp1904_Cost_Distribution_Correction_Report = OT_CoAddress
+        rp1902_Cost_Distribution_By_Prg_Act_Cls = OT_CoNotes
+        rp1903_Cost_Distribution_Obj_Dept_Prj = OT_Abbreviations
+        rp1910_Cost_Distribution_Time_Sheet_by_employee = OT_EmSetup
+        rp1911_Cost_Distribution_Time_Sheet_by_employee_With_approval = OT_EmNotes
+        rp1920_Employee_Tdd_by_employee_and_Prj_Active = OT_RcSetup
+        rp1921_Employee_Tdd_by_employee_and_Prj_Active_with_Approval = OT_RcNotes
+        rp1905_Cost_Distribution_By_Department = OT_CoSetup
+        rp1930_Employee_Time_And_Attendance_By_Employee_By_Date = OT_Invoicing
+        rp401_PurchOrd_Mstr_List = CM_Income
+        rp400_Open_Purchase_Order_list = CM_Overview
+        rp402_PurchaseOrderActualByMCD = CM_TaxDed
+        rp410_Purchase_Order_Maintenance_Form_by_append_wlevelOscardDesc = CM_User0
+        rp411_Purchase_Order_Maintenance_Form_by_append_wlevelOscardDescOresrctotal = CM_User1
+        rp412_Purchase_Order_Maintenance_Form_bypo_wlevelOscard_ascqty = CM_User2
+        rp413_Purchase_Order_Maintenance_Form_bypo_wlevelOscard_ascqty_wsrc_total = CM_User3
+        rp414_Purchase_Order_Maint_Form_bypo_wlevelOscard_descqty = CM_User4
+        rp415_Purchase_Order_Maintenance_Form_bypo_wlevelOscard_descqty_wsrc_total = CM_User5
+        rp450_Purchase_Order_Searching_List = CM_Overview_1099
+        rp460_Purchase_Order_Requested_by_Vnd = CM_User0_1099
+        rp461_Purchase_Order_Requested_by_NO = CM_User1_1099
+        rp462_Purchase_Order_Requested_by_DATE = CM_User2_1099
+        rp463_Purchase_Order_Requested_by_Dept_state = CM_User3_1099
+        rp2400_Item_Master_Phys_Inventory_by_Item_Code = TM_Dates
+        rp2401_Phys_Inventory_Audit_list = TM_Detail_Daily
+        rp2402_Inv_Turnover_Summary = TM_Detail_Employee
+        rp2403_Asset_Registration_Report = TM_Summary
+        rp2450_Property_Mstr_Rcls_byGrp_AND_County_Tn = TM_CertifiedPayroll
+        rp2008_Disbursement_Voucher = MC_DDJournal
+        rp2007_Purchase_Requisition = MC_DDLog
+        rp2020_Mrp_viewListing = MC_TmLog
+        rp2012_Mrp_Bills = MC_ExLog
+        rp2004_CC_Rmt_PO = MC_EmWorksheet
+        rp2005_CC_Rmt_PO_Easy = MC_RcWorksheet
+        rp2030_Purchase_requsition_form_separatepurrequsitiondesc = MC_MM1099Log
+        rp2031_Purchase_requsition_easyview_form_separatepurrequsitiondesc = MC_MM1099Journal
+        FormA = TX_XX_UI
+        FormS = TX_XX_WageList
+        FormR1 = TX_XX_WH
+        FormR0 = TX_AK_TQ01C
+        FormF9 = TX_AL_UCCR4
+        Form08 = TX_AR_209B
+        Form161 = TX_AZ_UC018
+        Form106 = TX_CA_DE6
+        Form110 = TX_CA_DE7
+        Form112 = TX_CA_DE88
+        FormCO106 = TX_CO_UITR1
+        FormCT106 = TX_CT_UC2
+        Form108 = TX_CT_941
+        FP3 = TX_DC_UC30
+        FormVS = TX_DE_UC8
+        Form100294 = TX_FL_UCT6
+        FormGA3 = TX_GA_DOL4NI
+        FormGA4 = TX_GA_DOL4NII
+        FormN6 = TX_HI_UCB6
+        Form38 = TX_IA_655300
+        FormLD5 = TX_ID_TAX020
+        FormIL2 = TX_IL_UI340
+        Form102 = TX_IN_UC1
+        Form103 = TX_IN_UC5
+        FormKSK60 = TX_KS_CNS100
+        Form740 = TX_KY_UI3
+        FormL1 = TX_LA_ES4
+        FormM1 = TX_MA_Form1
+        FormM1AP = TX_MA_WR1
+        Form63 = TX_MA_1700HI
+        FormW6 = TX_MD_UI15
+        Form502 = TX_MD_MW508
+        FormW9ME = TX_ME_941C1
+        MI5141 = TX_MI_UIA1020
+        MNPTE501 = TX_MN_MDES1
+        MS83110 = TX_MS_UI2
+        FormMO1QW1 = TX_MO_MODES47
+        Form901 = TX_MT_UI5
+        NCBD403CP012 = TX_NC_UI101
+        NDDOT4729 = TX_ND_SFN41263
+        NETC25 = TX_NE_UI11T
+        NHDRA12005WWW = TX_NH_DES200
+        NJWRTPA = TX_NJ_927
+        NJWRBA = TX_NJ_WR30
+        NMRPD41072 = TX_NM_ES903
+        NYDTF3022MW = TX_NY_NYS45
+        NVNDWWW = TX_NV_NUCS4072
+        OHIT4708 = TX_OH_JFS66111
+        OHIT4708ES = TX_OH_JFS66113
+        OKTAXFORM512 = TX_OK_OES3
+        ORFORM150102 = TX_OR_FormOQ
+        PAREV1878 = TX_PA_UC2
+        PAREV1878APA = TX_PA_UC2A
+        PAREV1878CP = TX_PA_UC2A_PrintOnForm
+        RIW3 = TX_RI_TX17
+        SCWH1301 = TX_SC_UCE120
+        SDREV1066 = TX_SD_UID21
+        TNSTDCER = TX_TN_LB0456
+        TXAP201 = TX_TX_C3
+        UTTCBCOV = TX_UT_UI3
+        VA814 = TX_VA_FC20
+        VTSD500 = TX_VT_C101
+        WAREV111127 = TX_WA_5208
+        WARevFE0001999WA = TX_WA_IIF
+        WVRBPR3922004 = TX_WV_WVUCA154
+        WIC22REV691 = TX_WI_UC101
+        AddressList = MN_AddressList_1099
+        BirthdayList = MN_BirthDayList_1099
+        ByRecipient0 = SM_ByRecipient0
+        ByRecipient1 = SM_ByRecipient1
+        CoNotes = OT_CoNotes
+        Combined0 = CM_Overview_1099
+        DepOverview = DP_DepartmentOverview_1099
+        Form1099Div = TX_US_Form1099DIV
+        Form1099Int = TX_US_Form1099INT
+        Form1099Misc = TX_US_Form1099MISC
+        Form1099R = TX_US_Form1099R
+        GrossPayCycleSummary = PD_Summary_1099
+        JobCodeOverview = DP_JobCodeOverview_1099
+        PRCheckReconcile = PD_CheckRegister
+        PayDateCycleSummary = PD_Summary_1099
+        RcNotes = OT_RcNotes
+        Rp1099CM_Overview = CM_Overview_1099
+        Rp1099CM_User0 = CM_User0_1099
+        Rp1099CM_User1 = CM_User1_1099
+        Rp1099CM_User2 = CM_User2_1099
+        Rp1099CM_User3 = CM_User3_1099
+        Rp1099DP_Department = DP_DepartmentOverview_1099
+        Rp1099DP_JobCode = DP_JobCodeOverview_1099
+        Rp1099DP_User0 = DP_User0_1099
+        Rp1099DP_User1 = DP_User1_1099
+        rp1099DP_User2 = DP_User2_1099
+        rp1099DP_User3 = DP_User3_1099
+        Rp1099MN_AddressList = MN_AddressList_1099
+        Rp1099MN_BirthdayList = MN_BirthDayList_1099
+        Rp1099MN_Terminated = MN_Terminated_1099
+        Rp1099MN_User0 = MN_User0_1099
+        Rp1099MN_User1 = MN_User1_1099
+        Rp1099MN_User2 = MN_User2_1099
+        Rp1099MN_User3 = MN_User3_1099
+        Rp1099PD_Summary = PD_Summary_1099
+        Rp1099SM_ByRecipient0 = SM_ByRecipient0
+        Rp1099SM_ByRecipient1 = SM_ByRecipient1
+        Rp1099SM_Overview = SM_Overview_1099
+        Rp1099SM_User0 = SM_User0_1099
+        Rp1099SM_User1 = SM_User1_1099
+        Rp1099SM_User2 = SM_User2_1099
+        Rp1099SM_User3 = SM_User3_1099
+        Summary0 = SM_Overview_1099
+        Supplemental0 = DP_Supplemental0_1099
+        Supplemental1 = DP_Supplemental1_1099
+        TaxStatus = TX_Status_1099
+        Terminated = MN_Terminated_1099
+        User_10 = SM_User0_1099
+        User_11 = SM_User1_1099
+        User_12 = SM_User2_1099
+        User_13 = SM_User3_1099
+        User_20 = CM_User0_1099
+        User_21 = CM_User1_1099
+        User_22 = CM_User2_1099
+        User_23 = CM_User3_1099
+        User_30 = MN_User0_1099
+        User_31 = MN_User1_1099
+        User_32 = MN_User2_1099
+        User_33 = MN_User3_1099
+        User_60 = DP_User0_1099
+        User_61 = DP_User1_1099
+        User_62 = DP_User2_1099
+        User_63 = DP_User3_1099
+        User_64 = DP_User4_1099
+        User_65 = DP_User5_1099
+        tax1099depliab = TX_LiabilityByDpo_1099
+        tax1099taxliab = TX_LiabilityByTax_1099
+        TX_MN_UI = TX_MN_MDES1
+        RptQuarterlyODESOES3 = TX_OK_OES3
+        RpDN_Retirement = DN_Retirement
+        rp1144_Taxation_ExcessTips = TX_Aux_ExcessTips
+        CkChecks = CK_Check
+        EmDedList = TS_EmDedList
+        rpIdStateWH = TX_XX_WH
+        CombinedLocal = TX_LocalCombined
+        RpTX_NJ_WR30 = TX_NJ_WR30
+        RpTX_LA_ES4 = TX_LA_ES4
+        RDG_TX_NE_UI11T = TX_NE_UI11T
+        RpTX_NM_ES903 = TX_NM_ES903
+        rnEmWorksheet = MC_EmWorksheet
+        ReportStack = MC_StackSet
+        eSlFICARecap = TX_Aux_FICARecap
+        RpTX_WI_UC101 = TX_WI_UC101
+        Ot1099_RecipientSetup = OT_RcSetup
+        rpPayroll = PD_Details
+        TimesheetProcessingLog = MC_TmLog
+        Form1099PayrollRecordsReport = PD_Records_1099
+        MIVEFEN_NinePass_AZ = TX_AZ_UC018
+        MIVEFEN_NinePass_CA = TX_CA_DE6
+        PayrollRecord = TS_PyRecord
+        PayrollsByRecipient = TS_RcCmpList
+        RpTX_NJ_NJ927 = TX_NJ_927
+        x109_A9PercentTotalByPayDate = PD_Overview
+        x100_PayrollPayDateList = PD_PayDates
+        Report_GA_DOL4N_Part2 = TX_GA_DOL4NII
+        PayLocalWithholdingTax = TX_LocalWH
+        ReportDailys = TM_Detail_Daily
+        RDG_TX_ND_SFN41263 = TX_ND_SFN41263
+        TaxLinesByRecipient = TS_RcTaxList
+        RpTX_CO_UITR1 = TX_CO_UITR1
+        RpPD1099_Deposit = PD_Deposit_1099
+        RpTX_StateWageList = TX_XX_WageList
+        RpTX_CA_DE88 = TX_CA_DE88
+        rpTX_IN_UC5 = TX_IN_UC5
+        RpTX_KY_UI3 = TX_KY_UI3
+        RptQuarterlyODJFSJFS66111 = TX_OH_JFS66111
+        P09ARita = TX_AR_209B
+        GenerateStackCoverSheet = MC_StackCover
+        RemoteBilling = MC_RmBilling
+        CompanyDedList = TS_CoDedList
+        CompanyDpoList = TS_CoDpoList
+        CompanyIncList = TS_CoIncList
+        CompanyLvList = TS_CoLvList
+        CompanyTaxList = TS_CoTaxList
+        VT_C101 = TX_VT_C101
+        EmSetup_01 = OT_EmSetup
+        Timesheet_Report_Detail_Employee = TM_Detail_Employee
+        P09ISA = TX_AK_TQ01C
+        rxOT_CoSetup = OT_CoSetup
+        Report_HI_UCB6 = TX_HI_UCB6
+        TxCT941 = TX_CT_941
+        Form1099Totals = PD_Totals_1099
+        rnDDJournal = MC_DDJournal
+        SC_UCE_120 = TX_SC_UCE120
+        rpTX_IN_UC1 = TX_IN_UC1
+        RpPD_Deposit = PD_Deposit
+        ExportLog = MC_ExLog
+        bf_FormUSMSQuarterly = TX_MS_UI2
+        bf_FormUSMTUI5 = TX_MT_UI5
+        bf_FormUSNCUI101 = TX_NC_UI101
+        P09ALita = TX_AL_UCCR4
+        PayD_Ledger = PD_GeneralLedger
+        Form1099 = PD_Details_1099
+        RpCompany1099Compensation = TS_CoCmpList
+        Tables_Abbreviations = OT_Abbreviations
+        rpTX_IL_UI340 = TX_IL_UI340
+        TX_MD_OUI15 = TX_MD_UI15
+        X1099Worksheet = MC_RcWorksheet
+        TxCT_UC2_UC5 = TX_CT_UC2
+        PayrollRecordsReport = PD_Records
+        RptQuarterlyODJFSJFS66113 = TX_OH_JFS66113
+        RpTX_WV_WVUCA154 = TX_WV_WVUCA154
+        EmIncList = TS_EmIncList
+        Rp_Tx_US_FUTAExemptList = TX_US_Form940_ExemptList
+        TX_PA_UC2AF = TX_PA_UC2A_PrintOnForm
+        Invoicing = OT_Invoicing
+        RpTX_MA_1700HI = TX_MA_1700HI
+        TX_LocalByEmployeeAddress = TX_LocalByEmployeeWithAddress
+        rpTX_KS_CNS100 = TX_KS_CNS100
+        TM_DateList = TM_Dates
+        Report_GA_DOL4N = TX_GA_DOL4NI
+        RDG_TX_NH_DES200 = TX_NH_DES200
+        TX_FUTAWageList = TX_US_Form940_WageList
+        rnSysLog = MC_DDLog
+        RpTX_IA_655300 = TX_IA_655300
+        RpTX_ID_TAX020 = TX_ID_TAX020
+        X1099Processing = MC_MM1099Log
+        X1099Pay = MC_PmtList
+        RpLV_Details = LV_Details
+        TOLLogOn = TL_LogOnSummary
+        RpTX_Form941 = TX_US_Form941
+        RpTM_Certified = TM_CertifiedPayroll
+        RpTX1099_Status = TX_Status_1099
+        RpTX_Status = TX_Status
+        RpDN_Status = DN_Status
+        RpCM1099_Overview = CM_Overview_1099
+        RpTX1099_Form1099MISC = TX_US_Form1099MISC
+        RpTX1099_Form1099DIV = TX_US_Form1099DIV
+        RpTX1099_Form1099INT = TX_US_Form1099INT
+        RpTX1099_Form1099R = TX_US_Form1099R
+        RpPD_Summary = PD_Summary
+        RpTX_DetailsByDeposit = TX_LiabilityByDpo
+        RpTX_DetailsByTaxFiscal = TX_LiabilityByTax
+        RpDN_DetailsByDeposit = DN_LiabilityByDpo
+        RpDN_DetailsByDed = DN_LiabilityByDed
+        RpSM_Overview = SM_Overview
+        RpSM_Income = SM_Income
+        RpSM_TaxDed = SM_TaxDed
+        RpSM_User0 = SM_User0
+        RpSM_User1 = SM_User1
+        RpSM_User2 = SM_User2
+        RpSM_User3 = SM_User3
+        RpSM_User4 = SM_User4
+        RpSM_User5 = SM_User5
+        RpSM_ByEmployee0 = SM_ByEmployee0
+        RpSM_ByEmployee1 = SM_ByEmployee1
+        RpCM_Overview = CM_Overview
+        RpCM_Income = CM_Income
+        RpCM_TaxDed = CM_TaxDed
+        RpCM_User0 = CM_User0
+        RpCM_User1 = CM_User1
+        RpCM_User2 = CM_User2
+        RpCM_User3 = CM_User3
+        RpCM_User4 = CM_User4
+        RpCM_User5 = CM_User5
+        RpMN_AddressList = MN_AddressList
+        RpMN_BirthdayList = MN_BirthDayList
+        RpMN_LastRaise = MN_LastRaise
+        RpMN_User0 = MN_User0
+        RpMN_User1 = MN_User1
+        RpMN_User2 = MN_User2
+        RpMN_User3 = MN_User3
+        RpMN_User4 = MN_User4
+        RpMN_User5 = MN_User5
+        RpMN_AddressListNewHire = MN_NewHire
+        RpMN_Terminated = MN_Terminated
+        RpDP_Department = DP_DepartmentOverview
+        RpDP_JobCode = DP_JobCodeOverview
+        RpDP_User0 = DP_User0
+        RpDP_User1 = DP_User1
+        RpDP_User2 = DP_User2
+        RpDP_User3 = DP_User3
+        RpDP_User4 = DP_User4
+        RpDP_User5 = DP_User5
+        RpDP_Supplemental0 = DP_Supplemental0
+        RpDP_Supplemental1 = DP_Supplemental1
+        RpOT_CoNotes = OT_CoNotes
+        RpOT_EmNotes = OT_EmNotes
+        RpPD1099_Summary = PD_Summary_1099
+        RpTX1099_DetailsByDeposit = TX_LiabilityByDpo_1099
+        RpTX1099_DetailsByTaxFiscal = TX_LiabilityByTax_1099
+        RpSM1099_Overview = SM_Overview_1099
+        RpSM1099_User0 = SM_User0_1099
+        RpSM1099_User1 = SM_User1_1099
+        RpSM1099_User2 = SM_User2_1099
+        RpSM1099_User3 = SM_User3_1099
+        RpSM1099_ByRecipient0 = SM_ByRecipient0
+        RpSM1099_ByRecipient1 = SM_ByRecipient1
+        RpCM1099_User0 = CM_User0_1099
+        RpCM1099_User1 = CM_User1_1099
+        RpCM1099_User2 = CM_User2_1099
+        RpCM1099_User3 = CM_User3_1099
+        RpMN1099_AddressList = MN_AddressList_1099
+        RpMN1099_BirthdayList = MN_BirthDayList_1099
+        RpMN1099_User0 = MN_User0_1099
+        RpMN1099_User1 = MN_User1_1099
+        RpMN1099_User2 = MN_User2_1099
+        RpMN1099_User3 = MN_User3_1099
+        RpMN1099_Terminated = MN_Terminated_1099
+        RpDP1099_Department = DP_DepartmentOverview_1099
+        RpDP1099_JobCode = DP_JobCodeOverview_1099
+        RpDP1099_User0 = DP_User0_1099
+        RpDP1099_User1 = DP_User1_1099
+        prLaborDistributionDepartmentOverview = DP_DepartmentOverview
+        prLaborDistributionJobcodeOverview = DP_JobCodeOverview
+        prLaborDistributionDepartmentOverview1099 = DP_DepartmentOverview_1099
+        prLaborDistributionJobcodeOverview1099 = DP_JobCodeOverview_1099
+        prDepartmentOverviewUserOne = DP_User0
+        prDepartmentOverviewUserTwo = DP_User1
+        prDepartmentOverviewUserThree = DP_User2
+        prDepartmentOverviewUserFour = DP_User3
+        prDepartmentOverviewUserFive = DP_User4
+        prDepartmentOverviewUserSix = DP_User5
+        prDepartmentOverviewSupplemental = DP_Supplemental0
+        prDepartmentOverview1099Supp11 = DP_Supplemental1
+        prDepartmentOverview1099Supplemental = DP_Supplemental0_1099
+        prDepartmentOverview1099Supp10 = DP_Supplemental1_1099
+        prDepartmentOverview1099UserOne = DP_User0_1099
+        prDepartmentOverview1099UserTwo = DP_User1_1099
+        prDepartmentOverview1099UserThree = DP_User2_1099
+        prDepartmentOverview1099UserFour = DP_User3_1099
+        prDepartmentOverview1099UserFive = DP_User4_1099
+        prDepartmentOverview1099UserSix = DP_User5_1099
+        RpCM_PreDefined1 = CM_Overview
+        RpCM_PreDefined2 = CM_Income
+        RpCM_PreDefined3 = CM_TaxDed
+        rpCM_UserDefined1 = CM_User0
+        rpCM_UserDefined2 = CM_User1
+        rpCM_UserDefined3 = CM_User2
+        rpCM_UserDefined4 = CM_User3
+        rpCM_UserDefined5 = CM_User4
+        rpCM_UserDefined6 = CM_User5
+        rpCM1099_UserDefined1 = CM_User0_1099
+        rpCM1099_UserDefined2 = CM_User1_1099
+        rpCM1099_UserDefined3 = CM_User2_1099
+        rpCM1099_UserDefined4 = CM_User3_1099
+        frmRxTX_US_W2 = TX_US_FormW2
+        W2 = TX_US_FormW2
+        W6 = TX_US_Form1099MISC
+        W6Void = TX_US_Form1099DIV
+        W2AR = TX_US_Form1099INT
+        W2ARVoid = TX_US_Form1099R
+        ' list-box tags of frmSpSelectForm: employee / recipient name lists (Employee exists already)
+        Em_Names = Employee
+        Recipient = ARClient
+        TX_NY_NYS_45 = TX_NY_NYS45
+        TX_NV_NUCS_4072_4073 = TX_NV_NUCS4072
+        VA_FC_20 = TX_VA_FC20
+        TX_C3_Employers_QuarterlyW3_Report = TX_TX_C3
+        UT_DWS_UI_3_Employer_Quarterly_Report = TX_UT_UI3
+        RPT_2019_PmtEFTPSBatchFilingJournal = MC_EFTPSBatchJournal
+        RPT_2018_PmtEFTPSBatchFilingLog = MC_EFTPSBatchLog
+        myp = MC_ImLog
+        Efile_94x_Submission_Log = MC_EFile94xLog
+        GenerateSummaryEmailLogReport = MC_SummaryEmailLog
+        CkSm = CK_Summary
+        RpRemoteGuidList = TS_RemoteGUID
+        RemotePayrolProcess = MC_RmPyProcess
+        RemotePayrolNotes = MC_RmPyNotes
+        Intercept = MC_DDIntercept
+        ExportSetup = MC_ExSetup
+        doi = MC_ExSetup
+        imr = MC_GLSetup
+        oaLedger = PD_GeneralLedger
+        LayoutPreview = PreviewReport
+        Rp2200_ChecksPreprinted = CK_Check
+        ReportEFJournal_W2 = MMx_US_W2_Journal
+        RP11_XMLExportPrescreen = MMx_Journal
+        RP11_XMLExportLog = MMx_Log
+        PayrollDeptGL = PD_GeneralLedger_Dept
+        MnNewHire = MN_NewHire
+        Report821 = MMx_MT_XmitForm
+        Report813 = MMx_MD_XmitForm
+        Report818 = MMx_NC_UI101
+        Report823 = MMx_ND_XmitForm
+        Kansas_Magnetic_Media_Form = MMx_KS_XmitForm
+        Georgia_Magnetic_Media_Form = MMx_GA_XmitForm
+        DC_Magnetic_Media_Form = MMx_DC_XmitForm
+        _rwmd = MMx_NH_XmitForm
+        _rwme = MMx_NV_XmitForm
+        _rwmf = MMx_NY_NYS202
+        AL_ListDDXQW = MMx_AL_XmitForm
+        CA_MagMediaListing = MMx_CA_DE166
+        CT_QW45 = MMx_CT_XmitForm
+        Oregon_MM = MMx_OR_XmitForm
+        SouthCarolina = MMx_SC_ControlSheet
+        Tennessee_MM = MMx_TN_XmitForm
+        Texas_MM = MMx_TX_XmitForm
+        ' state mag-media label writers (Identifier2): the state MM labels report
+        MM_Labels = MMx_Labels
+        lab_StateSpecific_MagMedia = MMx_Labels
+        MagMediaLabels = MMx_Labels
+        consMMlabels = MMx_Labels
+        Mag_Media_Labels = MMx_Labels
+        kMagMediaLabels = MMx_Labels
+        AK_WSR = TX_AK_TQ01C
+        DownloadTXProwage = TX_NY_NYS45
+        IL_UIwl_LITE = TX_IL_UI340
+        OH_UIC = TX_OH_JFS66113
+        kAColoradoLabel = CO_UIMagMedia
+        kNevadaQuarterly = CT_UIMagMedia
+        kDistrictOfColumbiaQuarterly = D2_UIMagMedia
+        kDelawareQuarterly = DE_UIMagMedia
+        kGeorgiaQuarterly = GA_UIMagMedia
+        kHawaiiQW = HI_UIMagMedia
+        kIowaQuarterly = IA_UIMagMedia
+        MM_Massachusetts = MA_UIMagMedia
+        lab_Texas_MagMedia_3yr = TX_UIMagMedia
+        lab_Utah_MagMedia_3yr = UT_UIMagMedia
+        MM_Montana = MT_UIMagMedia
+        MM_NorthCarolina = NC_UIMagMedia
+        VirginiaMagMediaLabels = VA_UIMagMedia
+        consMMoh = OH_UIMagMedia
+        WestVirginiaMagMediaLabels = WV_UIMagMedia
+        consMMnv = NV_UIMagMedia
+        AZ_Mag_Media_Label = AZ_UIMagMedia
+        CA_Mag_Media_Label = CA_UIMagMedia
+        consMMok = OK_UIMagMedia
+        WisconsinMagMediaLabels = WI_UIMagMedia
+        lab_RhodeIsland_MagMedia_3yr = RI_UIMagMedia
+        WashingtonMagMediaLabels = WA_UIMagMedia
+        MM_Maryland = MD_UIMagMedia
+        lab_SouthDako_MagMedia_3yr = SD_UIMagMedia
+        consMMnd = ND_UIMagMedia
+        lab_PennMagMedia_3yr = PA_UIMagMedia
+        consMMnj = NJ_UIMagMedia
+        lab_SouthCarolina_MagMedia_3yr = SC_UIMagMedia
+        consMMny = NY_UIMagMedia
+        lab_Tennessee_MagMedia_3yr = TN_UIMagMedia
+        consMMnh = NH_UIMagMedia
+        MM_Missouri = MO_UIMagMedia
+        MM_Mississippi = MS_UIMagMedia
+        AR_Mag_Media_Label = AR_UIMagMedia
+        AL_Mag_Media_Label = AL_UIMagMedia
+        lab_Oregon_MagMedia_3yr = OR_UIMagMedia
+        VermontMagMediaLabels = VT_UIMagMedia
+        MM_AR_UI = AR_UIMagMedia
+        MoUiWageReport = MO_UIMagMedia
+        TimesheetB = TM_Detail_Daily
+        TimesheetO = TM_Detail_Employee
+        TimesheetW = TM_Summary
+        TX1099_LiabByDpo = TX_LiabilityByDpo_1099
+        TX1099_LiabByTax = TX_LiabilityByTax_1099
+        TX_LiabByDpo = TX_LiabilityByDpo
+        TX_LiabByTax = TX_LiabilityByTax
+        DN_LiabByDpo = DN_LiabilityByDpo
+        DN_LiabByDed = DN_LiabilityByDed
+        RP_TX_StateUnemployment = TX_XX_UI
+        RP_CON_StateUnemployment = CN_XX_UI
+        RP_TX_StateWageList = TX_XX_WageList
+        RP_CON_StateWageList = CN_XX_WageList
+        RP_TX_StateWithholding = TX_XX_WH
+        RP_CON_StateWithholding = CN_XX_WH
+        rp1099DP_User4 = DP_User4_1099
+        rp1099DP_User5 = DP_User5_1099
+        rp1099DP_Supplemental0 = DP_Supplemental0_1099
+        rp1099DP_Supplemental1 = DP_Supplemental1_1099
+        rp1099OT_CoNotes = OT_CoNotes
+        rp1099OT_RcNotes = OT_RcNotes
+        AuxiliaryReportEx = TX_Aux_SubjectWages
+        AuxiliaryReportIn = TX_Aux_SubjectWagesByEmployee
+        OverviewReport = SM_Overview
+        QuarterlyMa = PD_Summary
+        W2Form = SM_ByEmployee0
+        W2FormStatePlus = SM_ByEmployee1
+        MnEmployeeCurrent = MN_AddressList
+        MnEmployeeAnniversary = MN_BirthDayList
+        MnEmployeeTraining = MN_LastRaise
+        MnEmployeeTerminated = MN_Terminated
+        MnEmployeeNewHire = MN_NewHire
+        TX_Form1099_MISC = TX_US_Form1099MISC
+        TX_Form1099_INT = TX_US_Form1099INT
+        TX_Form1099_DIV = TX_US_Form1099DIV
+        TX_Form1099_r = TX_US_Form1099R
+        MnAddressList = MN_AddressList
+        MnPhoneList = MN_BirthDayList
+        MnNameList = MN_LastRaise
+        MnTerminated = MN_Terminated
+        ReportDP620ReturnLines1 = DP_Supplemental0
+        ReportDP620ReturnLines2 = DP_Supplemental1
+        ReportDP620EmployerTotals = DP_Supplemental0_1099
+        ReportDP620NoChangeTotals = DP_Supplemental1_1099
+        RpHrW2 = TX_US_FormW2
+        RpHrW3 = TX_US_FormW3
+        RpHr940 = TX_US_Form940
+        RpHr941 = TX_US_Form941
+        e940Q = TX_US_Form940
+        e941Q = TX_US_Form941
+        e944Q = TX_US_Form944
+        rp1099_Mn_SummaryAnnual = MN_AddressList_1099
+        rp1099_Mn_DetailAnnual = MN_BirthDayList_1099
+        rp1099_Mn_Terminated = MN_Terminated_1099
+        LocalSummary = TX_LocalWH
+        LocalByCheck = TX_LocalByEmployee
+        LocalBreakdownbyCheck = TX_LocalByEmployeeWithAddress
+        Us_Form_940 = TX_US_Form940
+        Us_Form_941 = TX_US_Form941
+        Us_Form_941SS = TX_US_Form944
+        ManagementMulti = MN_AddressList_1099
+        ManagementRange = MN_BirthDayList_1099
+        ManagementSingle = MN_Terminated_1099
+        SmSum1099 = PD_Summary_1099
+        SmSUVWPay = SM_ByRecipient0
+        SmSUVWRet = SM_ByRecipient1
+        rp1141_Taxation_ReportedTips = TX_Aux_FICARecap
+        rp1142_Taxation_EarningsSummary = TX_Aux_SubjectWages
+        rp1143_Taxation_EarningsSummaryModified = TX_Aux_SubjectWagesByEmployee
+        Employee_Notes = OT_EmNotes
+        Form1099_Recipient_Notes = OT_RcNotes
+        PD1099_Summary = PD_Summary_1099
+        SM1099_Overview = SM_Overview_1099
+        AnnualW2 = TX_US_FormW3
+        AnnualMagMedia = TX_MD_MW508
+        form940V = TX_US_Form940
+        TX_SubjectWagesByEmployee = TX_Aux_SubjectWagesByEmployee
+        Py_Batch_Processing = MC_PyBatch
+        tx_us_w3 = TX_US_FormW3
+        RpTX_ScheduleH = TX_US_ScheduleH
+        TX_US_945 = TX_US_Form945
+        TX_MultiGa_30 = TX_US_Form941
+        RpTX_LocalWH = TX_LocalWH
+        Summary_1099 = PD_Overview
+        EmTm = MC_TmType2
+        PayrollBatchGrid = MC_RmClientBatch
+        Ex_Options = MC_ExExpand
+        TimePayInclude = MC_TmType2
+        RxTX_US_1096 = TX_US_Form1096
+        PayRoll_ReceiverNotes = OT_RcNotes
+        RxTX_US_945 = TX_US_Form945
+        RecipientWorksheet = MC_RcWorksheet
+        EmWs = MC_EmWorksheet
+        TimesheetData = MC_TmType2
+        PayrollEmNotes = OT_EmNotes
+        ExportBreakouts = MC_ExExpand
+        RpLayout = DefaultReport
+        RpPyBatch = MC_PyBatch
+        PaydateWithDetail = PD_Details
+        rxMN_Education = MN_Education
+        LV_BALANCES_REPORT = LV_Balances
+        RPTX_FormW3 = TX_US_FormW3
+        PayrollBatchSetup = MC_PyBatch
+        RxTX_Retirement_Setup = DN_Retirement
+        MN_Report_New_Hire = MN_NewHire
+        PaBatch1099Entry = MC_PaBatch
+        rxOT_CoList = OT_CoList
+        RpTX_Form944 = TX_US_Form944
+        MagMedia = MC_MMLabels
+        RxTX_Form940 = TX_US_Form940
+        W2_US = TX_US_FormW2
+        PayrollBatch = MC_PaBatch
+        RmPayroll_Batch = MC_RmClientBatch
+        ' designer defaults of report-item controls (siblings use None)
+        Unknown = None
+        UnDefined = None
+        Blank = None
+        NoIdentifier = None
+        RpItem = None
+        idSpCoLB = Company
+        Em = Employee
+        LbRc_Records = Person
+        Record1099Env = Person
+        rpCOLabels = Company
+        rpEELabels = Employee
+        rpVendors1099Labels = Person
+        Label_Company = Company
+        Label_Employee = Employee
+        Form1099Recipient = Person
+        MM_Label_Checks = Company
+        MM_Label_Envelope = Employee
+        MM_Label_Logo = Person
+        MM_Alabama_Labels = AL_UIMagMedia
+        MM_Arizona_Labels = AZ_UIMagMedia
+        MM_Arkansas_Labels = AR_UIMagMedia
+        MM_California_Labels = CA_UIMagMedia
+        MM_Colorado_Labels = CO_UIMagMedia
+        MM_Delaware_Labels = DE_UIMagMedia
+        MM_DistrictOfColumbia_Labels = D2_UIMagMedia
+        MM_Georgia_Labels = GA_UIMagMedia
+        MM_Hawaii_Labels = HI_UIMagMedia
+        MM_Idaho_Labels = ID_UIMagMedia
+        MM_Illinois_Labels = IL_UIMagMedia
+        MM_Indiana_Labels = IN_UIMagMedia
+        MM_Iowa_Labels = IA_UIMagMedia
+        MM_Kansas_Labels = KS_UIMagMedia
+        MM_Kentucky_Labels = KY_UIMagMedia
+        MM_Louisiana_Labels = LA_UIMagMedia
+        MM_Maryland_Labels = MD_UIMagMedia
+        MM_Massachusetts_Labels = MA_UIMagMedia
+        MM_Mississippi_Labels = MS_UIMagMedia
+        MM_Missouri_Labels = MO_UIMagMedia
+        MM_Montana_Labels = MT_UIMagMedia
+        MM_NevadaFederal_Labels = NE_UIMagMedia
+        MM_NevadaWage_Labels = NV_UIMagMedia
+        MM_Nevada_Labels = CT_UIMagMedia
+        MM_NewJersey_Labels = NJ_UIMagMedia
+        MM_NewYork_Labels = NY_UIMagMedia
+        MM_NorthCarolina_Labels = NC_UIMagMedia
+        MM_NorthDakota_Labels = ND_UIMagMedia
+        MM_Ohio_Labels = OH_UIMagMedia
+        MM_Oklahoma_Labels = OK_UIMagMedia
+        MM_Oregon_Labels = OR_UIMagMedia
+        MM_Pennsylvania_Labels = PA_UIMagMedia
+        MM_RhodeIsland_Labels = RI_UIMagMedia
+        MM_SouthCarolina_Labels = SC_UIMagMedia
+        MM_SouthDakota_Labels = SD_UIMagMedia
+        MM_Tennessee_Labels = TN_UIMagMedia
+        MM_Texas_Labels = TX_UIMagMedia
+        MM_Utah_Labels = UT_UIMagMedia
+        MM_Vermont_Labels = VT_UIMagMedia
+        MM_Virginia_Labels = VA_UIMagMedia
+        MM_Washington_Labels = WA_UIMagMedia
+        MM_WestVirginia_Labels = WV_UIMagMedia
+        MM_Wisconsin_Labels = WI_UIMagMedia
+        LM_AL = AL_UIMagMedia
+        LM_DC = D2_UIMagMedia
+        LM_DE = DE_UIMagMedia
+        LM_FL = FL_UIMagMedia
+        LM_GA = GA_UIMagMedia
+        LM_HI = HI_UIMagMedia
+        LM_IA = IA_UIMagMedia
+        LM_IL = IL_UIMagMedia
+        LM_MA = MA_UIMagMedia
+        LM_MD = MD_UIMagMedia
+        LM_MO = MO_UIMagMedia
+        LM_MT = MT_UIMagMedia
+        LM_NC = NC_UIMagMedia
+        LM_ND = ND_UIMagMedia
+        LM_NJ = NJ_UIMagMedia
+        LM_OH = OH_UIMagMedia
+        LM_PA = PA_UIMagMedia
+        LM_PR = PR_UIMagMedia
+        LM_RI = RI_UIMagMedia
+        LM_SC = SC_UIMagMedia
+        LM_TN = TN_UIMagMedia
+        LM_TX = TX_UIMagMedia
+        LM_UT = UT_UIMagMedia
+        LM_VT = VT_UIMagMedia
+        LM_WV = WV_UIMagMedia
+        ' ReportPrinterBase_Print.vb : print class decides
+        Master_Control = PreviewReport
+        Setup_FSET = CK_Check
+        Checks_Summary = CK_Summary
+        Checks_Combined = CM_Overview
+        Checks_Register = CM_Income
+        Checks_Separate = CM_TaxDed
+        Checks_Wells_Type_A = CM_User0
+        Checks_Wells_Type_B = CM_User1
+        Combined_Ckdh = CM_User2
+        Combined_Ckdh_Type_A = CM_User3
+        Combined_Ckdh_Type_B = CM_User4
+        Combined_Ck = CM_User5
+        Combined_Dh = CM_Overview_1099
+        Combined_Mb = CM_User0_1099
+        Combined_Mo = CM_User1_1099
+        Combined_Ck_Type_A = CM_User2_1099
+        Combined_Dh_Type_A = CM_User3_1099
+        ' PayDates PD_PayDates (see override)
+        Totals_Payroll = PD_Totals
+        Totals_Deposit = PD_Deposit
+        General_Ledger = PD_GeneralLedger
+        DepartmentDist_GL = PD_GeneralLedger_Dept
+        Summary = PD_Summary
+        Details = PD_Details
+        Records = PD_Records
+        Register = PD_CheckRegister
+        ' PayDates_1099 PD_PayDates_1099 (see override)
+        Totals_1099 = PD_Totals_1099
+        Deposit_1099 = PD_Deposit_1099
+        Total_1099 = PD_Summary_1099
+        Detail_1099 = PD_Details_1099
+        Records_1099 = PD_Records_1099
+        US_Status = TX_Status
+        US_LiabilityPay = TX_LiabilityByDpo
+        US_LiabilityVouch = TX_LiabilityByTax
+        US_1099Status = TX_Status_1099
+        US_1099LiabilityPay = TX_LiabilityByDpo_1099
+        US_1099LiabilityVouch = TX_LiabilityByTax_1099
+        US_940 = TX_US_Form940
+        US_940WageList = TX_US_Form940_WageList
+        US_940ExemptList = TX_US_Form940_ExemptList
+        US_941 = TX_US_Form941
+        US_943 = TX_US_Form943
+        US_944 = TX_US_Form944
+        US_ScheduleH = TX_US_ScheduleH
+        US_W2 = TX_US_FormW2
+        US_W3 = TX_US_FormW3
+        US_945 = TX_US_Form945
+        US_1096 = TX_US_Form1096
+        US_1099MISC = TX_US_Form1099MISC
+        US_1099DIV = TX_US_Form1099DIV
+        US_1099INT = TX_US_Form1099INT
+        US_1099R = TX_US_Form1099R
+        AK_941 = TX_AK_TQ01C
+        AL_941 = TX_AL_UCCR4
+        AR_941 = TX_AR_209B
+        AZ_941 = TX_AZ_UC018
+        CA_DE6 = TX_CA_DE6
+        CA_DE7 = TX_CA_DE7
+        CA_DE88 = TX_CA_DE88
+        CO_941 = TX_CO_UITR1
+        CT_941 = TX_CT_UC2
+        CT_Contractor_941 = TX_CT_941
+        DC_941 = TX_DC_UC30
+        DE_941 = TX_DE_UC8
+        FL_941 = TX_FL_UCT6
+        GA_941 = TX_GA_DOL4NI
+        GA_941II = TX_GA_DOL4NII
+        HI_941 = TX_HI_UCB6
+        IA_941 = TX_IA_655300
+        ID_941 = TX_ID_TAX020
+        IL_941 = TX_IL_UI340
+        IN_941 = TX_IN_UC1
+        IN_941II = TX_IN_UC5
+        KS_941 = TX_KS_CNS100
+        KY_941 = TX_KY_UI3
+        LA_941 = TX_LA_ES4
+        MA_941 = TX_MA_Form1
+        MA_941WR = TX_MA_WR1
+        MA_941_1700HI = TX_MA_1700HI
+        MD_941 = TX_MD_UI15
+        MD_941_MW508 = TX_MD_MW508
+        ME_941 = TX_ME_941C1
+        MI_941 = TX_MI_UIA1020
+        MN_941 = TX_MN_MDES1
+        MO_941 = TX_MO_MODES47
+        MS_941 = TX_MS_UI2
+        MT_941 = TX_MT_UI5
+        NC_941 = TX_NC_UI101
+        ND_941 = TX_ND_SFN41263
+        NE_941 = TX_NE_UI11T
+        NH_941 = TX_NH_DES200
+        NJ_941 = TX_NJ_927
+        NJ_941WR = TX_NJ_WR30
+        NM_941 = TX_NM_ES903
+        NV_941 = TX_NV_NUCS4072
+        NY_941 = TX_NY_NYS45
+        OH_941 = TX_OH_JFS66111
+        OH_941_bg6 = TX_OH_JFS66113
+        OK_941 = TX_OK_OES3
+        OR_941 = TX_OR_FormOQ
+        PA_941 = TX_PA_UC2
+        PA_941WR = TX_PA_UC2A
+        PA_941WR_Version2 = TX_PA_UC2A_PrintOnForm
+        RI_941 = TX_RI_TX17
+        SC_941 = TX_SC_UCE120
+        SD_941 = TX_SD_UID21
+        TN_941 = TX_TN_LB0456
+        TX_941 = TX_TX_C3
+        UT_941 = TX_UT_UI3
+        VT_941 = TX_VT_C101
+        VA_941 = TX_VA_FC20
+        WA_941 = TX_WA_5208
+        WA_941_B = TX_WA_IIF
+        WI_941 = TX_WI_UC101
+        WV_941 = TX_WV_WVUCA154
+        XX_941 = TX_XX_UI
+        XX_941WageList = TX_XX_WageList
+        XX_941WH = TX_XX_WH
+        Local_Combined = TX_LocalCombined
+        LocalWH = TX_LocalWH
+        Local_ByEmployee = TX_LocalByEmployee
+        Local_ByEmployeeWithAddress = TX_LocalByEmployeeWithAddress
+        US_FICARecap = TX_Aux_FICARecap
+        Summary_TPREP = TX_Aux_SubjectWages
+        Summary_NYTIPS = TX_Aux_SubjectWagesByEmployee
+        US_941XT = TX_Aux_ExcessTips
+        Summary_401K = SM_Overview
+        Summary_401K401A = SM_Income
+        Summary_401K401A9 = SM_TaxDed
+        Summary_401K403B = SM_User0
+        Summary_401K457 = SM_User1
+        Summary_401K501C_9 = SM_User2
+        Summary_401K501C_18 = SM_User3
+        Summary_401K_Hartford = SM_User4
+        Summary_401K_Other = SM_User5
+        Summary_Cafeteria = SM_ByEmployee0
+        Summary_CafeteriaDetail = SM_ByEmployee1
+        Summary_Garnishment = SM_Overview_1099
+        Summary_Garnishment_ChildSupport = SM_User0_1099
+        Summary_Garnishment_Levy = SM_User1_1099
+        Summary_Garnishment_Creditor = SM_User2_1099
+        Summary_Garnishment_StudentLoan = SM_User3_1099
+        Summary_HSA = SM_ByRecipient0
+        Summary_HSA_Employer = SM_ByRecipient1
+        TXX_US_Status = DN_Status
+        CO_UI_LiabilityPay = DN_LiabilityByDpo
+        CO_UI_LiabilityVouch = DN_LiabilityByDed
+        US_RetirementStatus = DN_Retirement
+        Department_Management = DP_DepartmentOverview
+        Department_Date = DP_JobCodeOverview
+        Department_1099 = DP_User0
+        Department_Accrual = DP_User1
+        Department_Utilization = DP_User2
+        Department_ListPlusYTD = DP_User3
+        Department_Leave = DP_User4
+        Department_Tax = DP_User5
+        Department_Management_Detail = DP_DepartmentOverview_1099
+        Department_Date_Detail = DP_JobCodeOverview_1099
+        Department_1099_Detail = DP_User0_1099
+        Department_Accrual_Detail = DP_User1_1099
+        Department_Utilization_Detail = DP_User2_1099
+        Department_ListPlusYTD_Detail = DP_User3_1099
+        Department_Leave_Detail = DP_User4_1099
+        Department_Tax_Detail = DP_User5_1099
+        Department_Supp = DP_Supplemental0
+        Department_ListPlusYTD_Supp = DP_Supplemental1
+        Department_Detail_Supp = DP_Supplemental0_1099
+        Department_ListPlusYTD_Detail_Supp = DP_Supplemental1_1099
+        MN_ECSE = MN_Education
+        MN_Management = MN_AddressList
+        MN_Management_Summary = MN_BirthDayList
+        MN_Management_Individual = MN_LastRaise
+        MN_Management_Bargain = MN_NewHire
+        MN_Management_GrievName = MN_Terminated
+        MN_Management_GrievBarg = MN_User0
+        MN_Management_GrievIssue = MN_User1
+        MN_Management_CalcMethod = MN_User2
+        MN_Management_CalcSick = MN_User3
+        MN_Management_CalcVaca = MN_User4
+        MN_Management_Adjustment = MN_User5
+        PW_GLI = MN_AddressList_1099
+        PW_Hospital = MN_BirthDayList_1099
+        PW_Income = MN_Terminated_1099
+        PW_ReconcileCSI = MN_User0_1099
+        PW_ReconcileFlex = MN_User1_1099
+        PW_ReconcileGLI = MN_User2_1099
+        PW_ReconcileHSA = MN_User3_1099
+        CompanyList = OT_CoList
+        CompanyAddr = OT_CoAddress
+        EmployeeSetup = OT_EmSetup
+        EmployeeNotes = OT_EmNotes
+        RecipientSetup = OT_RcSetup
+        RecipientNotes = OT_RcNotes
+        Abbreviations = OT_Abbreviations
+        CompanyNotes = OT_CoNotes
+        CompanySetup = OT_CoSetup
+        PowerHourAfterHours = OT_Invoicing
+        MM_LogOnSummary = MMx_Log
+        MM_Journal = MMx_Journal
+        MM_eFile_Journal = MMx_EFile_Journal
+        MM_W2_Journal = MMx_US_W2_Journal
+        MM_Label = MMx_Labels
+        MM_VECMM001_Report = MMx_VA_VECMM001
+        MM_Control_Sheet = MMx_SC_ControlSheet
+        MM_XX_Alabama_Xmit_Form = MMx_AL_XmitForm
+        MM_XX_Maryland_Xmit_Form = MMx_MD_XmitForm
+        MM_XX_NewHampshire_Xmit_Form = MMx_NH_XmitForm
+        MM_XX_Nevada_Xmit_Form = MMx_NV_XmitForm
+        MM_XX_Kansas_Xmit_Form = MMx_KS_XmitForm
+        MM_XX_DistrictOfColumbia_Xmit_Form = MMx_DC_XmitForm
+        MM_XX_Tennessee_Xmit_Form = MMx_TN_XmitForm
+        MM_XX_Texas_Xmit_Form = MMx_TX_XmitForm
+        MM_Connecticut_Xmit_Form = MMx_CT_XmitForm
+        MM_CA_DE166 = MMx_CA_DE166
+        MM_XX_NorthCarolina_Xmit_Form = MMx_NC_UI101
+        MM_ND_NorthDakota_Xmit_Form = MMx_ND_XmitForm
+        MM_XX_NewYork_NYS50F = MMx_NY_NYS202
+        MM_XX_Georgia_Xmit_Form = MMx_GA_XmitForm
+        MM_OR_Oregon_Xmit_Form = MMx_OR_XmitForm
+        MM_XX_Montana_Xmit_Form = MMx_MT_XmitForm
+        MM_VT_Vermont_Xmit_Form = MMx_VT_XmitForm
+        Batch_Summary = MC_PyBatch
+        Batch_Detail = MC_PaBatch
+        MC_ChgDateJournal = MC_DDJournal
+        MC_ChgDateLog = MC_DDLog
+        MC_Intercept = MC_DDIntercept
+        RM_PayrollProcess = MC_RmPyProcess
+        RM_Notes = MC_RmPyNotes
+        RM_Billing = MC_RmBilling
+        MC_PBatchEFTPSLog = MC_EFTPSBatchLog
+        MC_PBatchEFTPSJnl = MC_EFTPSBatchJournal
+        SummaryEmailLog = MC_SummaryEmailLog
+        MM_Checks_Stack = MC_StackCover
+        PmtList = MC_PmtList
+        MC_TimeJournal = MC_TmLog
+        MC_Label_Remittance = MC_MMLabels
+        ExLog = MC_ExLog
+        PW_Worksheets = MC_EmWorksheet
+        MC_Worksheet_Deduction_Arrears = MC_RcWorksheet
+        MM_ImportLog = MC_ImLog
+        MM_ExportSetup = MC_ExSetup
+        MM_ExportSetupExpanded = MC_ExExpand
+        TM_Summary_Dates = TM_Dates
+        TM_Summary_Detail = TM_Detail_Daily
+        TM_Deduction_Arrears = TM_Detail_Employee
+        TM_Saved_Summary = TM_Summary
+        MC_Certified = TM_CertifiedPayroll
+        TS_PgGUID = TS_RemoteGUID
+        UT_LogOnSummary = TL_LogOnSummary
+        State_Form_1350 = TX_ND_SFN41263
+        State_Form_1285 = TX_IN_UC1
+        State_Form_1308 = TX_MA_WR1
+        State_Form_1260 = TX_GA_DOL4NI
+        State_Form_1220 = TX_AR_209B
+        State_Form_1366 = TX_NJ_WR30
+        State_Form_1232 = TX_CA_DE88
+        State_Form_1275 = TX_ID_TAX020
+        State_Form_1420 = TX_SD_UID21
+        State_Form_1425 = TX_TN_LB0456
+        State_Form_2629 = MMx_MT_XmitForm
+        State_Form_1241 = TX_CT_UC2
+        State_Form_1306 = TX_MA_1700HI
+        State_Form_2622 = MMx_TX_XmitForm
+        State_Form_2628 = MMx_OR_XmitForm
+        State_Form_2618 = MMx_KS_XmitForm
+        State_Form_1330 = TX_MO_MODES47
+        State_Form_1265 = TX_HI_UCB6
+        State_Form_1250 = TX_DE_UC8
+        State_Form_1230 = TX_CA_DE6
+        State_Form_1305 = TX_MA_Form1
+        State_Form_1335 = TX_MS_UI2
+        State_Form_1380 = TX_NV_NUCS4072
+        State_Form_1225 = TX_AZ_UC018
+        State_Form_1290 = TX_KS_CNS100
+        State_Form_1395 = TX_OR_FormOQ
+        State_Form_1385 = TX_OH_JFS66113
+        State_Form_1375 = TX_NY_NYS45
+        State_Form_1215 = TX_AL_UCCR4
+        State_Form_1465 = TX_WV_WVUCA154
+        State_Form_2624 = MMx_CA_DE166
+        State_Form_1300 = TX_LA_ES4
+        State_Form_2614 = MMx_VA_VECMM001
+        State_Form_1355 = TX_NE_UI11T
+        State_Form_1210 = TX_AK_TQ01C
+        State_Form_1235 = TX_CO_UITR1
+        State_Form_1316 = TX_ME_941C1
+        State_Form_1455 = TX_WA_5208
+        State_Form_1311 = TX_MD_MW508
+        State_Form_1402 = TX_PA_UC2A_PrintOnForm
+        State_Form_1261 = TX_GA_DOL4NII
+        State_Form_1270 = TX_IA_655300
+        State_Form_1345 = TX_NC_UI101
+        State_Form_1450 = TX_VT_C101
+        State_Form_1400 = TX_PA_UC2
+        State_Form_1415 = TX_SC_UCE120
+        State_Form_1280 = TX_IL_UI340
+        State_Form_1435 = TX_UT_UI3
+        State_Form_1245 = TX_DC_UC30
+        State_Form_1295 = TX_KY_UI3
+        State_Form_2621 = MMx_TN_XmitForm
+        State_Form_21255 = TX_FL_UCT6
+        State_Form_2630 = MMx_VT_XmitForm
+        State_Form_2625 = MMx_NY_NYS202
+        State_Form_1457 = TX_WA_IIF
+        State_Form_1410 = TX_RI_TX17
+        State_Form_1340 = TX_MT_UI5
+        State_Form_1390 = TX_OK_OES3
+        State_Form_1430 = TX_TX_C3
+        State_Form_1310 = TX_MD_UI15
+        State_Form_1365 = TX_NJ_927
+        State_Form_1321 = TX_MI_UIA1020
+        State_Form_2617 = MMx_MD_XmitForm
+        State_Form_1360 = TX_NH_DES200
+        State_Form_1401 = TX_PA_UC2A
+        State_Form_2616 = MMx_AL_XmitForm
+        State_Form_1231 = TX_CA_DE7
+        State_Form_1370 = TX_NM_ES903
+        State_Form_1460 = TX_WI_UC101
+        NY3_NYHOME_New12NORM = TX_VA_FC20
+        Fed_W2 = TX_US_FormW2
+        W3 = TX_US_FormW3
+        Fed_1099R = TX_US_Form1099R
+        Federal_Form_1099MISC = TX_US_Form1099MISC
+        Federal_Form_1099DIV = TX_US_Form1099DIV
+        Federal_Form_1099INT = TX_US_Form1099INT
+        Fed_1096 = TX_US_Form1096
+        Aca_1094 = TX_US_Form940
+        Aca_1095 = TX_US_Form941
+        Fed_W2C = TX_US_Form943
+        Fed_W3C = TX_US_Form944
+        Federal_Form_1099NEC = TX_US_Form945
+        Federal_Form_1098 = TX_US_ScheduleH
+        Federal_Form_8027 = CN_US_Form940
+        Payroll_Checks_Ach = CN_US_Form941
+        Combined_Income = CM_Income
+        Combined_Overview = CM_Overview
+        Combined_TaxDed = CM_TaxDed
+        Combined_User0 = CM_User0
+        Combined_User1 = CM_User1
+        Combined_User2 = CM_User2
+        Combined_User3 = CM_User3
+        Combined_User4 = CM_User4
+        Combined_User5 = CM_User5
+        Management_AddressList = MN_AddressList
+        Management_BirthdayList = MN_BirthDayList
+        Management_LastRaise = MN_LastRaise
+        PayrollDeductions_Overview = PD_Overview
+        PayrollDeductions_Summary = PD_Summary
+        SummaryByEmployee_NonYTD = SM_ByEmployee0
+        SummaryByEmployee_YTD = SM_ByEmployee1
+        Summary_Income = SM_Income
+        Summary_Overview = SM_Overview
+        Summary_TaxDed = SM_TaxDed
+        Summary_User0 = SM_User0
+        Summary_User1 = SM_User1
+        Summary_User2 = SM_User2
+        Summary_User3 = SM_User3
+        Summary_User4 = SM_User4
+        Summary_User5 = SM_User5
+        DP_Department = DP_DepartmentOverview
+        DP_JobCode = DP_JobCodeOverview
+        DP_Supp0 = DP_Supplemental0
+        DP_Supp1 = DP_Supplemental1
+        DP_DeptOverview = DP_DepartmentOverview
+        DP_SupplementalClassification1 = DP_Supplemental0
+        DP_SupplementalClassification2 = DP_Supplemental1
+        SM_ByEmployeeOT = SM_ByEmployee0
+        SM_ByEmployeeVI = SM_ByEmployee1
+        PayrollDeductions_CheckRegister = PD_CheckRegister
+        FX_Status = TX_Status
+        FX_LiabilityByDeposit = TX_LiabilityByDpo
+        FX_LiabilityByTax = TX_LiabilityByTax
+        DN_LiabilityByDeposit = DN_LiabilityByDpo
+        TK_DailyDetail = TM_Detail_Daily
+        TK_EmployeeDetail = TM_Detail_Employee
+        TK_Certified = TM_CertifiedPayroll
+        CoNote = OT_CoNotes
+        EmployeeNote = OT_EmNotes
+        PayDateList = PD_PayDates
+        PayrollTotals = PD_Totals
+        DepositRequirement = PD_Deposit
+        GeneralLedger = PD_GeneralLedger
+        GeneralLedger2 = PD_GeneralLedger_Dept
+        PayrollIssued = PD_Summary
+        PayrollDetails = PD_Details
+        PayrollRecords = PD_Records
+        Totals1099 = PD_Totals_1099
+        DepositRequirement2 = PD_Deposit_1099
+        PayrollApplied = PD_Summary_1099
+        Details1099 = PD_Details_1099
+        Records1099 = PD_Records_1099
+        ' TaxStatus TX_Status (conflict: Form1099Selection wins)
+        Liability = TX_LiabilityByDpo
+        LiabilityDetail = TX_LiabilityByTax
+        TaxStatusDetail = TX_Status_1099
+        LiabilitySummary = TX_LiabilityByDpo_1099
+        LiabilitySummaryDetail = TX_LiabilityByTax_1099
+        Form940 = TX_US_Form940
+        FutaWageList = TX_US_Form940_WageList
+        FutaExempt = TX_US_Form940_ExemptList
+        Form941 = TX_US_Form941
+        Form943 = TX_US_Form943
+        Form944 = TX_US_Form944
+        Form945 = TX_US_Form945
+        ScheduleH = TX_US_ScheduleH
+        AK_Quarterly = TX_AK_TQ01C
+        AL_Quarterly = TX_AL_UCCR4
+        AR_Quarterly = TX_AR_209B
+        AZ_UI = TX_AZ_UC018
+        CO_UITR1 = TX_CO_UITR1
+        CT_UC2 = TX_CT_UC2
+        CT_Withholding = TX_CT_941
+        DC_UC30 = TX_DC_UC30
+        DE_UC8 = TX_DE_UC8
+        FL_UCT6 = TX_FL_UCT6
+        GA_DOL4N_PartI = TX_GA_DOL4NI
+        GA_DOL4N_PartII = TX_GA_DOL4NII
+        HI_UCB6 = TX_HI_UCB6
+        IA_Contribution = TX_IA_655300
+        ID_Unemployment = TX_ID_TAX020
+        IN_UC1 = TX_IN_UC1
+        IN_UC5 = TX_IN_UC5
+        IL_UI340 = TX_IL_UI340
+        KS_CNS100 = TX_KS_CNS100
+        KY_UI3 = TX_KY_UI3
+        LA_ES4 = TX_LA_ES4
+        MA_Contribution = TX_MA_Form1
+        MA_Wage = TX_MA_WR1
+        MA_HealthInsurance = TX_MA_1700HI
+        MD_OUI = TX_MD_UI15
+        MD_Withholding = TX_MD_MW508
+        ME_941C1 = TX_ME_941C1
+        MI_UIA = TX_MI_UIA1020
+        MO_MODES = TX_MO_MODES47
+        MN_UI = TX_MN_MDES1
+        MS_UI2 = TX_MS_UI2
+        MT_UI5 = TX_MT_UI5
+        NC_UI101 = TX_NC_UI101
+        ND_Wage = TX_ND_SFN41263
+        NE_UI = TX_NE_UI11T
+        NH_Wage = TX_NH_DES200
+        NJ_Quarterly = TX_NJ_927
+        NJ_Wage = TX_NJ_WR30
+        NV_WageDetail = TX_NV_NUCS4072
+        NY_Combined = TX_NY_NYS45
+        OK_OES = TX_OK_OES3
+        OH_Contribution = TX_OH_JFS66111
+        OH_Wage = TX_OH_JFS66113
+        OR_Combined = TX_OR_FormOQ
+        PA_UC2 = TX_PA_UC2
+        PA_UC2A_Facsimile = TX_PA_UC2A
+        PA_UC2A_PrintOnForm = TX_PA_UC2A_PrintOnForm
+        RI_TX17 = TX_RI_TX17
+        SC_UCE120 = TX_SC_UCE120
+        SD_UID21 = TX_SD_UID21
+        TN_LB0456 = TX_TN_LB0456
+        TX_C3 = TX_TX_C3
+        UT_UI3 = TX_UT_UI3
+        VA_FC20 = TX_VA_FC20
+        VT_Quarterly = TX_VT_C101
+        WA_WageDetail = TX_WA_5208
+        WA_IIF = TX_WA_IIF
+        WI_UC = TX_WI_UC101
+        WV_UC = TX_WV_WVUCA154
+        StateTax = TX_XX_UI
+        StateUnemploymentWageList = TX_XX_WageList
+        StateWithholding = TX_XX_WH
+        LocalCombined = TX_LocalCombined
+        LocalWithholding = TX_LocalWH
+        LocalByEmployee = TX_LocalByEmployee
+        LocalByEmployeeAddress = TX_LocalByEmployeeWithAddress
+        SocialSecurityRecap = TX_Aux_FICARecap
+        TipsPayroll = TX_Aux_SubjectWages
+        TipsPayrollSummary = TX_Aux_SubjectWagesByEmployee
+        ExcessTips = TX_Aux_ExcessTips
+        PayrollSummary = SM_Overview
+        PayrollSummaryByEmployee = SM_Income
+        PayrollSummaryByDepartment = SM_TaxDed
+        PayrollJournal = SM_User0
+        PayrollJournalByEmployee = SM_User1
+        PayrollJournalByDepartment = SM_User2
+        PayrollJournalDetail = SM_User3
+        PayrollJournalTotals = SM_User4
+        PayrollJournalYearToDate = SM_User5
+        PayrollRecap = SM_ByEmployee0
+        PayrollRecapByEmployee = SM_ByEmployee1
+        PaymentSummary = SM_Overview_1099
+        PaymentJournal = SM_User0_1099
+        PaymentJournalByEmployee = SM_User1_1099
+        PaymentJournalByDepartment = SM_User2_1099
+        PaymentJournalDetail = SM_User3_1099
+        PayrollControl = SM_ByRecipient0
+        PayrollControlDetail = SM_ByRecipient1
+        EmployeeRoster = MN_AddressList
+        EmployeeRosterAddress = MN_BirthDayList
+        EmployeeRosterPhone = MN_LastRaise
+        EmployeeRosterPeriod = MN_NewHire
+        EducationTraining = MN_Education
+        EmployeeRosterBirthday = MN_Terminated
+        EmployeeList = MN_User0
+        EmployeeListByDepartment = MN_User1
+        EmployeeListDeductions = MN_User2
+        EmployeeListEarnings = MN_User3
+        EmployeeListLeave = MN_User4
+        EmployeeListLabels = MN_User5
+        Form1099Recipients = MN_AddressList_1099
+        Form1099Summary = MN_BirthDayList_1099
+        Form1099Labels = MN_Terminated_1099
+        ' Form1099Misc MN_User0_1099 (conflict: Form1099Selection wins)
+        Form1099Nec = MN_User1_1099
+        ' Form1099Div MN_User3_1099 (conflict: Form1099Selection wins)
+        LeaveSummary = LV_Summary
+        LeaveBalances = LV_Balances
+        LeaveDetails = LV_Details
+        EarningsSummary = CM_Overview
+        EarningsByEmployee = CM_Income
+        EarningsByDepartment = CM_TaxDed
+        DeductionsSummary = CM_User0
+        DeductionsByEmployee = CM_User1
+        DeductionsByDepartment = CM_User2
+        DeductionsDetail = CM_User3
+        DeductionsTotals = CM_User4
+        DeductionsYearToDate = CM_User5
+        WorkersComp = CM_Overview_1099
+        CostAllocation = CM_User0_1099
+        CostAllocationByEmployee = CM_User1_1099
+        CostAllocationByDepartment = CM_User2_1099
+        CostAllocationDetail = CM_User3_1099
+        Check = DP_DepartmentOverview
+        CheckDetail = DP_JobCodeOverview
+        ' CheckRegister DP_User0 (conflict: RegisterReport wins, see override)
+        CheckRegisterByEmployee = DP_User1
+        CheckRegisterByDepartment = DP_User2
+        CheckRegisterDetail = DP_User3
+        CheckRegisterTotals = DP_User4
+        CheckRegisterYearToDate = DP_User5
+        CheckRegisterVoided = DP_Supplemental0
+        CheckRegisterManual = DP_Supplemental1
+        DirectDeposit = DP_DepartmentOverview_1099
+        DirectDepositDetail = DP_JobCodeOverview_1099
+        DepositRegister = DP_User0_1099
+        DepositRegisterByEmployee = DP_User1_1099
+        DepositRegisterByDepartment = DP_User2_1099
+        DepositRegisterByBank = DP_User3_1099
+        DepositRegisterDetail = DP_User4_1099
+        DepositRegisterTotals = DP_User5_1099
+        DepositRegisterYearToDate = DP_Supplemental0_1099
+        DepositRegisterPrenote = DP_Supplemental1_1099
+        RetirementStatus = DN_Status
+        RetirementLiability = DN_LiabilityByDpo
+        RetirementLiabilityDetail = DN_LiabilityByDed
+        Retirement = DN_Retirement
+        CompanyAddress = OT_CoAddress
+        PayrollWorksheet = MC_EmWorksheet
+        Worksheet1099 = MC_RcWorksheet
+        cmStack = MC_Stack
+        PR_CurrentPeriod = PD_PayDates
+        PR_YTD = PD_Totals
+        PR_MTD_Detail = PD_Deposit
+        PR_YTD_Detail = PD_GeneralLedger
+        PR_YTD_Detail_Zip = PD_GeneralLedger_Dept
+        PR_Summary = PD_Summary
+        PR_FedTxStatus = PD_Details
+        PR_DedStatus = PD_Records
+        PR_CheckRegister = PD_CheckRegister
+        PR_HlthPrem = PD_Overview
+        TX_SUTA_Quarterly = TX_Status
+        TX_SUTA_Quarterly_Expand = TX_LiabilityByDpo
+        TX_SUTA_Quarterly_Ind = TX_LiabilityByTax
+        TX_Fed941_940_Quarterly_Gov = TX_US_Form940
+        TX_Fed941_940_Quarterly_Pvt = TX_US_Form940
+        TX_FedW2_Report = TX_US_Form940_WageList
+        TX_FICA_Report = TX_US_Form940_ExemptList
+        TX_FedW2_Gov_Quarterly_946 = TX_US_Form943
+        TX_FedSumComp = TX_US_Form941
+        TX_FedDep = TX_US_Form944
+        TX_Fed1042Report = TX_US_ScheduleH
+        TX_ST_NonResidencyCreditReport = TX_LocalCombined
+        TX_Loc_W2_byAcct = TX_LocalWH
+        TX_Loc_MonthQtrly_byAcct = TX_LocalByEmployee
+        TX_Loc_Qtrly_byAcct = TX_LocalByEmployeeWithAddress
+        FC_CheckbookReg = DN_Status
+        FC_AcctLedger = DN_LiabilityByDpo
+        FC_EEPrj = DN_LiabilityByDed
+        FC_ERPrj = DN_Retirement
+        LV_LvSum = LV_Summary
+        LV_LvPayoutSum = LV_Balances
+        LV_LvPayoutHireSum = LV_Details
+        VDL_Fed941_Quarterly = TX_Status_1099
+        VDL_FedSumComp = TX_LiabilityByDpo_1099
+        VDL_Fed1096_Quarterly = TX_LiabilityByTax_1099
+        VDL_Fed1042Report = TX_US_Form945
+        StateAK = TX_AK_TQ01C
+        StateAL = TX_AL_UCCR4
+        StateAR = TX_AR_209B
+        StateAZ = TX_AZ_UC018
+        StateCA_DE6 = TX_CA_DE6
+        StateCA_DE7 = TX_CA_DE7
+        StateCA_DE88 = TX_CA_DE88
+        StateCO = TX_CO_UITR1
+        StateCT_UC2 = TX_CT_UC2
+        StateCT_Withholding = TX_CT_941
+        StateDC = TX_DC_UC30
+        StateDE = TX_DE_UC8
+        StateFL = TX_FL_UCT6
+        StateGA_PartI = TX_GA_DOL4NI
+        StateGA_PartII = TX_GA_DOL4NII
+        StateHI = TX_HI_UCB6
+        StateIA = TX_IA_655300
+        StateID = TX_ID_TAX020
+        StateIL = TX_IL_UI340
+        StateIN_UC1 = TX_IN_UC1
+        StateIN_UC5 = TX_IN_UC5
+        StateKS = TX_KS_CNS100
+        StateKY = TX_KY_UI3
+        StateLA = TX_LA_ES4
+        StateMA_Contribution = TX_MA_Form1
+        StateMA_Wage = TX_MA_WR1
+        StateMA_HealthInsurance = TX_MA_1700HI
+        StateMD_UI = TX_MD_UI15
+        StateMD_Withholding = TX_MD_MW508
+        StateME = TX_ME_941C1
+        StateMI = TX_MI_UIA1020
+        StateMN = TX_MN_MDES1
+        StateMO = TX_MO_MODES47
+        StateMS = TX_MS_UI2
+        StateMT = TX_MT_UI5
+        StateNC = TX_NC_UI101
+        StateND = TX_ND_SFN41263
+        StateNE = TX_NE_UI11T
+        StateNH = TX_NH_DES200
+        StateNJ = TX_NJ_927
+        StateNJ_Wage = TX_NJ_WR30
+        StateNM = TX_NM_ES903
+        StateNV = TX_NV_NUCS4072
+        StateNY = TX_NY_NYS45
+        StateOH_Contribution = TX_OH_JFS66111
+        StateOH_Wage = TX_OH_JFS66113
+        StateOK = TX_OK_OES3
+        StateOR = TX_OR_FormOQ
+        StatePA_UC2 = TX_PA_UC2
+        StatePA_UC2A = TX_PA_UC2A
+        StatePA_UC2A_Form = TX_PA_UC2A_PrintOnForm
+        StateRI = TX_RI_TX17
+        StateSC = TX_SC_UCE120
+        StateSD = TX_SD_UID21
+        StateTN = TX_TN_LB0456
+        StateTX = TX_TX_C3
+        StateUT = TX_UT_UI3
+        StateVA = TX_VA_FC20
+        StateVT = TX_VT_C101
+        StateWA = TX_WA_5208
+        StateWA_IIF = TX_WA_IIF
+        StateWI = TX_WI_UC101
+        StateWV = TX_WV_WVUCA154
+        StateGenericUI = TX_XX_UI
+        StateGenericWageList = TX_XX_WageList
+        StateGenericWithholding = TX_XX_WH
+        AL = TX_AL_UCCR4
+        AK = TX_AK_TQ01C
+        AR = TX_AR_209B
+        AZ = TX_AZ_UC018
+        CA = TX_CA_DE6
+        CA9 = TX_CA_DE7
+        CA88 = TX_CA_DE88
+        CO = TX_CO_UITR1
+        CT = TX_CT_UC2
+        CT941 = TX_CT_941
+        DE = TX_DE_UC8
+        DC = TX_DC_UC30
+        FL = TX_FL_UCT6
+        GA = TX_GA_DOL4NII
+        HI = TX_HI_UCB6
+        IA = TX_IA_655300
+        ID = TX_ID_TAX020
+        IL = TX_IL_UI340
+        [IN] = TX_IN_UC1
+        KS = TX_KS_CNS100
+        KY = TX_KY_UI3
+        LA = TX_LA_ES4
+        MA = TX_MA_Form1
+        MA1700HI = TX_MA_1700HI
+        MD = TX_MD_UI15
+        MD508PA = TX_MD_MW508
+        [ME] = TX_ME_941C1
+        MI = TX_MI_UIA1020
+        MN = TX_MN_MDES1
+        MO = TX_MO_MODES47
+        MS = TX_MS_UI2
+        MT = TX_MT_UI5
+        NC = TX_NC_UI101
+        ND = TX_ND_SFN41263
+        NE = TX_NE_UI11T
+        NJ = TX_NJ_927
+        NV = TX_NV_NUCS4072
+        NH = TX_NH_DES200
+        NY = TX_NY_NYS45
+        OH = TX_OH_JFS66111
+        OK = TX_OK_OES3
+        [OR] = TX_OR_FormOQ
+        PA = TX_PA_UC2
+        RI = TX_RI_TX17
+        SC = TX_SC_UCE120
+        SD = TX_SD_UID21
+        TN = TX_TN_LB0456
+        TX = TX_TX_C3
+        UT = TX_UT_UI3
+        VT = TX_VT_C101
+        VA = TX_VA_FC20
+        WA5208 = TX_WA_5208
+        WAIIF = TX_WA_IIF
+        WV = TX_WV_WVUCA154
+        WI = TX_WI_UC101
+        XX_UI = TX_XX_UI
+        State_AL = TX_AL_UCCR4
+        State_AK = TX_AK_TQ01C
+        State_AR = TX_AR_209B
+        State_AZ = TX_AZ_UC018
+        State_CA_DE6 = TX_CA_DE6
+        State_CA_DE7 = TX_CA_DE7
+        State_CA_DE88 = TX_CA_DE88
+        State_CO = TX_CO_UITR1
+        State_CT = TX_CT_UC2
+        State_CT941 = TX_CT_941
+        State_DE = TX_DE_UC8
+        State_DC = TX_DC_UC30
+        State_FL = TX_FL_UCT6
+        State_GA = TX_GA_DOL4NII
+        State_HI = TX_HI_UCB6
+        State_IA = TX_IA_655300
+        State_ID = TX_ID_TAX020
+        State_IL = TX_IL_UI340
+        State_IN = TX_IN_UC1
+        State_IN_UC5 = TX_IN_UC5
+        State_KS = TX_KS_CNS100
+        State_KY = TX_KY_UI3
+        State_LA = TX_LA_ES4
+        State_MA = TX_MA_Form1
+        State_MA_1700HI = TX_MA_1700HI
+        State_MD = TX_MD_UI15
+        State_MD_MW508 = TX_MD_MW508
+        State_ME = TX_ME_941C1
+        State_MI = TX_MI_UIA1020
+        State_MN = TX_MN_MDES1
+        State_MO = TX_MO_MODES47
+        State_MS = TX_MS_UI2
+        State_MT = TX_MT_UI5
+        State_NC = TX_NC_UI101
+        State_ND = TX_ND_SFN41263
+        State_NE = TX_NE_UI11T
+        State_NJ = TX_NJ_927
+        State_NV = TX_NV_NUCS4072
+        State_NH = TX_NH_DES200
+        State_NY = TX_NY_NYS45
+        State_OH = TX_OH_JFS66111
+        State_OK = TX_OK_OES3
+        State_OR = TX_OR_FormOQ
+        State_PA = TX_PA_UC2
+        State_RI = TX_RI_TX17
+        State_SC = TX_SC_UCE120
+        State_SD = TX_SD_UID21
+        State_TN = TX_TN_LB0456
+        State_TX = TX_TX_C3
+        State_UT = TX_UT_UI3
+        State_VT = TX_VT_C101
+        State_VA = TX_VA_FC20
+        State_WA_5208 = TX_WA_5208
+        State_WA_IIF = TX_WA_IIF
+        State_WV = TX_WV_WVUCA154
+        State_WI = TX_WI_UC101
+        State_UI = TX_XX_UI
+        ' PayDateReport (Form 1099 Pay Date List) sets Identifier2 = PayDates; the printer prints both with cPrPD_PayDates
+        PayDates = PD_PayDates_1099
+        PayDates_1099 = PD_PayDates
+        ' RegisterReport reads all its settings under CheckRegister (95 uses)
+        CheckRegister = PD_CheckRegister
+        Rc_Names = ARClient
     End Enum
 
     Public Enum RpItemFamily
@@ -4511,29 +8938,192 @@ Public Class cEnum
         CertBlank = 300
         CertDeduction = 301
         CertCombined = 302
-        ' Names the database part (007) uses; new ones numbered after the members above.
-        Anchor = 303
-        Anchor2 = 304
-        CmpInclude = 305
-        CmpInclude2 = 306
-        Contributed = 307
-        Dedicate = 308
-        Dedicate2 = 309
-        EmployeeAnchor = 310
-        Equation = 311
-        Include = 312
-        Investor = 313
-        Lapse = 314
-        Livret = 315
-        LongCompanyAnchor = 316
-        LongEmployeeAnchor = 317
-        Purchase = 318
-        Report = 319
-        System = 320
-        Textual = 321
-        Titles = 322
-        ' Names the database part (007) uses; new ones numbered after the members above.
-        Format = 323
+        ' Names the database part (007) uses; new ones from 16 (aRpItem.Family is a TINYINT).
+        Anchor = 16
+        Anchor2 = 17
+        CmpInclude = 18
+        CmpInclude2 = 19
+        Contributed = 20
+        Dedicate = 21
+        Dedicate2 = 22
+        EmployeeAnchor = 23
+        Equation = 24
+        Include = 25
+        Investor = 26
+        Lapse = 27
+        Livret = 28
+        LongCompanyAnchor = 29
+        LongEmployeeAnchor = 30
+        Purchase = 31
+        Report = 32
+        System = 33
+        Textual = 34
+        Titles = 35
+        Format = 36
+        ' Report-item families under other spellings in 014 (reports helper): aliases of the family they stand for.
+        OneTimeEarnings = BatchIncomeAmount
+        OneTimeDeductions = BatchCompensationAmount
+        YTDEarnings = BatchLeaveEarned
+        YTDDeductions = BatchLeaveUsed
+        ADPDeductions = BatchTaxAmount
+        GoldKeyDeductions = BatchDeductionAmount
+        RegularEarningsRate = BatchIncomeRate
+        RegularDeductionsRate = BatchCompensationRate
+        YTDEarningsRate = BatchTaxRate
+        YTDDeductionsRate = BatchDeductionRate
+        RegularEarningsHours = BatchIncomeHours
+        YTDEarningsHours = BatchCompensationHours
+        CheckAmount = BatchCompensationAmount
+        TaxAmount = BatchTaxAmount
+        TaxCreditAmount = BatchDeductionAmount
+        CheckRate = BatchCompensationRate
+        TaxRate = BatchTaxRate
+        TaxCreditRate = BatchDeductionRate
+        CheckHours = BatchCompensationHours
+        IncomeAmount = BatchIncomeAmount
+        IncomeRate = BatchIncomeRate
+        DeductionRate = BatchDeductionRate
+        Compensation_HRS = BatchCompensationHours
+        CompRate = BatchCompensationRate
+        DedRate = BatchDeductionRate
+        LeaveEarn = LeaveEarned
+        LeaveUse = LeaveUsed
+        Co1 = Predefined
+        Co5 = Tax
+        Co6 = Deduction
+        Em3 = Income
+        Em2 = CustomEm
+        User = CustomEm
+        ActiveTime = BatchIncomeHours
+        ActiveTmPiece = BatchIncomePieces
+        ActiveTmSales = BatchIncomeSales
+        ActiveTmAmount = BatchIncomeAmount
+        DHourly = BatchIncomeHours
+        DPiece = BatchIncomePieces
+        DSales = BatchIncomeSales
+        Hourlyall = BatchIncomeHours
+        PieceRate = BatchIncomePieces
+        SalesCommission = BatchIncomeSales
+        EmIncome = WSIncome
+        EmIncomeRate = WSIncomeRate
+        EmDed = WSDeduction
+        EmDedRate = WSDeductionRate
+        EmLvEarn = WSLeaveEarned
+        EmLvUsed = WSLeaveUsed
+        EmLvRate = WSLeaveRate
+        ManagementRate = WSOtherRate
+        CustomTitle = WSCustomEm
+        CustomTitleRate = WSCustomEmRate
+        EmPayrollTotals = Management
+        CompanyInformation = WSCustomEm
+        Options = WSCustomEmRate
+        EmCurrentIncomes = WSIncome
+        EmCurrentDeductions = WSDeduction
+        EmLeave = WSLeaveEarned
+        EmPayroll = Management
+        CoCmp = WSCompensation
+        CoCmpRate = WSCompensationRate
+        CoDed = Deduction
+        CoDedRate = WSTaxRate
+        Rate = WSOtherRate
+        Pc = WSOther
+        Hr = WSOther
+        JcHrs = WSCustomRc
+        JcRate = WSCustomRcRate
+        TableCo = WSOther
+        TableRc_name = WSCustomRc
+        TableRc_custom = WSCustomRcRate
+        TableCmParameter = WSCompensation
+        TableCoTax = Deduction
+        TableRc_name_i = WSOther
+        aIncomeDollars = Income
+        aIncomeHours = IncomeHours
+        aTaxDollars = Tax
+        aDedDollars = Deduction
+        aLvEarn = LeaveEarned
+        aLvUse = LeaveUsed
+        aManagementData = Management
+        aCustomField = CustomEm
+        aAmounts = Predefined
+        Employee = Management
+        CmpBase = Compensation
+        HrsAsCmp = CompensationHours
+        TaxBase = Tax1099
+        DedBase = Deduction1099
+        M1099Box = Box1099
+        EmpCustom = CustomRc
+        YtdTotalBalance = Predefined
+        IncomQualifier = IncomeHours
+        Taxes = Tax
+        Potential = Pot
+        ManagementData = Management
+        ManagementCustom = CustomEm
+        PayrollData = PredefinedText
+        Totals = Predefined
+        COMPENSATION_QUANTITY = CompensationHours
+        TAX_FORM = Box1099
+        MGT = Management
+        MGT_EMPLOYEE_CUSTOM = CustomRc
+        OTHER = CertDeduction
+        TOTAL = Predefined
+        Inc = Income
+        IncAux = IncomeHours
+        Ded = Deduction
+        LvE = LeaveEarned
+        LvU = LeaveUsed
+        Oth = Predefined
+        COINC = Income
+        COINCHRS = IncomeHours
+        LV_EARN = LeaveEarned
+        LV_USE = LeaveUsed
+        Cmp_Base = Compensation
+        Cmp_Value = CompensationHours
+        Tax_Base = Tax1099
+        Ded_Base = Deduction1099
+        xDollars = Predefined
+        Units = CompensationHours
+        Form1099 = Box1099
+        TotalHeaders = Predefined
+        NoItem = None
+        AuItem = Management
+        CuItem = CustomEm
+        RtItem = Contribution
+        CoItem = Blank
+        EmployeeCustom = CustomEm
+        EmployeeIncome = Income
+        EmployeeDeduction = Deduction
+        EmployeeLv = LeaveType
+        Custom = CustomEm
+        Info = Income
+        Money = Deduction
+        Space = Blank
+        rpmanItz = Management
+        rpmanCustom = CustomEm
+        rpmanSupplierCustomFields = CustomRc
+        rpLabels = Label
+        Address = Label
+        BlankAddressLines = Label
+        Names = Management
+        Customs = CustomEm
+        Unknown = None
+        ckLine = None
+        Custom_1099 = CustomRc
+        EmRc = CustomEm
+        EmRc_1099 = CustomRc
+        Standard = Management
+        Company = Compensation
+        Withholding = CertCombined
+        LV = LeaveType
+        ManagementItem = Management
+        ClientItem = CustomRc
+        Vendor_Compensation = Compensation
+        Vendor_Tax = Tax1099
+        Client_Tax = Deduction1099
+        Vendor_CustomItem = Blank
+        Undefined = None
+        [Default] = None
+        NoItems = None
+        NoFamily = None
     End Enum
 
     Public Enum RpLabelItem As Short
@@ -4844,6 +9434,75 @@ Public Class cEnum
         ' Names the setup program (015) uses; MultipleTax is no edition's feature.
         MultiCompany = MultipleCompanies
         id09_MultipleTax = 85
+        ' Names 014 gives the features above.
+        VDL50_Form1099 = Form1099Mode
+        Form1099 = Form1099Mode
+        FORM_1099 = Form1099Mode
+        Form_1099_Module = Form1099Mode
+        Form1099Recipients = Form1099Mode
+        Form1099TIN = Form1099Mode
+        TaxWhether1099 = Form1099Mode
+        GrossNetPayBreakdown = Form1099Mode
+        PA = Form1099Mode
+        Timesheeting = TimeSheet
+        Timesheets = TimeSheet
+        UsesTime = TimeSheet
+        TmPayrollInterface = TimeSheet
+        PaidPreparer = TaxFormPreparer
+        Paid_Preparer = TaxFormPreparer
+        Common = TaxFormPreparer
+        Custom = CustomFields
+        Custom_Fields = CustomFields
+        EmRc_Custom = CustomFields
+        CoCustom = CustomFields
+        pfEmCustomFlds = CustomFields
+        aCustomFields = CustomFields
+        ModuleCustom = CustomFields
+        EmployeeCustomFields = CustomFields
+        UserCoFieldNames = CustomFields
+        UserDefinedMgtFields = CustomFields
+        PRCustom = CustomFields
+        AndrCheckRegisterCu = CustomFields
+        PayrollScheduling = CustomFields
+        Payroll = MagMediaW2
+        PayrollClerk = WorkSheets
+        JobAccounting = Departments
+        Job = Departments
+        Jobs = Departments
+        ModuleMultipleJobs = Departments
+        MultipleDepartments = Departments
+        Multiple_Departments = Departments
+        PrintByProjectDepartmentJob_Totals = Departments
+        pfScheduling = Departments
+        pgBrowseToCompanies = MultipleCompanies
+        eFeature_MultipleCompanies = MultipleCompanies
+        pgArchive = ArchiveCompanies
+        pgLabels = CompanyLabels
+        Users = MultipleUsers
+        BLANK_CK = MICRChecks
+        CkStyleCheckPrint = MICRChecks
+        AbaDirectWhether = DirectDeposit
+        ModuleDirectDeposit = DirectDeposit
+        OutSource = DirectDeposit
+        ModuleEmployeeEducation = EducationData
+        EmployeeEducation = EducationData
+        PayrollAccrual = Accrue
+        CombinedMgt = CombinedReports
+        UseStack = ReportStacks
+        TCS = ReportStacks
+        Charter = ExportData
+        ' Features no member above stands for (so no edition has them until cProgram.Feature lists
+        ' them): extra management sort items, extra W-2/W-3 output types, W-2 positions, the company
+        ' status controls, discretionary bonus methods, investment exports, per-piece worksheet items.
+        AndrEmergencyContacts = 86
+        Money2000 = AndrEmergencyContacts
+        AllowMVR = 87
+        DigitalFormProduction = AllowMVR
+        W2Positions = 88
+        AllowImproperAccessClosold = 89
+        DiscretionaryPay = 90
+        Invest = 91
+        LetTalronix = 92
     End Enum
 
     ''' <summary>
@@ -4905,11 +9564,630 @@ Public Class cEnum
         id09_Payroll = Payroll
         Rc = Form1099
         Recipent = Form1099
+        ' Names 014 gives the modes: the Timesheet/PA/1099 names are the Form 1099 (recipient) mode;
+        ' clsSpSelect's pmScheduling offers both groups (All).
+        PY = Payroll
+        PA = Form1099
+        pmPayroll = Payroll
+        pm1099 = Form1099
+        pmAccounts = Form1099
+        pmScheduling = All
+        PayrollMode = Payroll
+        Form1099Mode = Form1099
+        Timesheet = Form1099
+        Recipient = Form1099
+        pyEmploye = Payroll
+        pyRecipie = Form1099
+        MODE_1099 = Form1099
+        vForm1099 = Form1099
+        FORM_1099 = Form1099
+        pmEdit = Payroll
+        pmAdmin = Form1099
+        Edit = Payroll
+        Live = Payroll
+        TaxSummary = Form1099
+        Tips = Form1099
+        General = All
+        Timekeeping = Payroll
+        Demo = Payroll
+        Create = Payroll
+        Graduated = Payroll
+        Standard = Payroll
+        NewHires = Payroll
+        PayablesManager = Form1099
+        PenCom = Form1099
+        View = Payroll
+        ListCheck = Payroll
+        List = Form1099
+        PayrollRecord = Payroll
+        ListAllItems = Payroll
+        Selecting = All
+        Selection = All
+        Display = Form1099
     End Enum
 
 #End Region
 
 #End Region
 
+    Public Enum TaxDeductionKind As Integer
+        ' The TaxDed column (aCoDed, aCoDpo, aPyDed ...) under the names the 014 files use.
+        Tax = TaxDed.Tax
+        Ded = TaxDed.Deduction
+        Deduction = TaxDed.Deduction
+        vTax = TaxDed.Tax
+        dtx_Tax = TaxDed.Tax
+        dlDedTaxTax = TaxDed.Tax
+        dlDedTaxDed = TaxDed.Deduction
+        Post_Tax = TaxDed.Tax
+        PreTax = TaxDed.Deduction
+        Taxable = TaxDed.Tax
+        NonTaxable = TaxDed.Deduction
+        EmployerContribution = TaxDed.Deduction
+        Federal = TaxDed.Tax
+        State = TaxDed.Tax
+        TaxDeposit = TaxDed.Tax
+        No = TaxDed.Deduction
+        AdjustsNetPay = TaxDed.Deduction
+        DoesNotAdjustNetPay = TaxDed.Other
+    End Enum
+
+    Public Enum DpoTaxDed As Integer
+        Tax = TaxDed.Tax
+        Ded = TaxDed.Deduction
+    End Enum
+
+    Public Enum CoTaxDed As Integer
+        Employee = TaxDed.Deduction
+        aTax = TaxDed.Tax
+        aDeduction = TaxDed.Deduction
+    End Enum
+
+    Public Enum CoDedType As Integer
+        Tax = TaxDed.Tax
+        TaxContribution = TaxDed.Tax
+    End Enum
+
+    Public Enum DDCompanyIdType As Byte
+        ' frmDDProcess.8's name for the "Company Id Option" setting.
+        FederalEmployerId = DDCompanyIdOption.EIN
+        DUNS = DDCompanyIdOption.DUNS
+        AssignedByYourBank = DDCompanyIdOption.Assigned
+    End Enum
+
+    Public Enum CompanyIDOption As Byte
+        ' frmDDProcess.6's name for the "Company Id Option" setting.
+        SSA__EIN = DDCompanyIdOption.EIN
+        DUNS_Number = DDCompanyIdOption.DUNS
+        User_Assigned = DDCompanyIdOption.Assigned
+    End Enum
+
+    Public Enum CoIncCalculation As Integer
+        ' aCoInc/aPyInc.Calculation (IncCalculation) under the names some 014 reports use.
+        Income = IncCalculation.Hourly
+        Withholding_GrossUpNet = IncCalculation.HoursAndAmount
+        AnnualHours = IncCalculation.Hourly
+        EveryhourHours = IncCalculation.HourlyNoCount
+        NoIncentiveHours = IncCalculation.HoursAndAmount
+        ProductionPieces = IncCalculation.Piece
+        SalesBased = IncCalculation.PercentOfSales
+        AmountTimesRate = IncCalculation.Hourly
+        AmountPayPeriods = IncCalculation.HourlyNoCount
+        HoursTimesRate = IncCalculation.HoursAndAmount
+        Piecework = IncCalculation.Piece
+        CommissionOnSales = IncCalculation.PercentOfSales
+    End Enum
+
+    Public Enum CoCalculation As Integer
+        ' frmRxCM_Combined_Setup's names for the income calculations it sorts into hours, pieces, sales.
+        DollarsFlatHours = IncCalculation.Hourly
+        DollarsPercentHours = IncCalculation.HourlyNoCount
+        DollarsMinimumHours = IncCalculation.HoursAndAmount
+        InputPieces = IncCalculation.Piece
+        PercentOfSales = IncCalculation.PercentOfSales
+    End Enum
+
+    Public Enum PyCalc As Integer
+        ' PayCheck's names for aPyInc.Calculation.
+        HourlyTime = IncCalculation.Hourly
+        Hours = IncCalculation.HoursAndAmount
+        Pieces = IncCalculation.Piece
+        ByJob = IncCalculation.PercentOfSales
+    End Enum
+
+    Public Enum CoIncReportCode As Integer
+        Overtime = ReportCode.Overtime
+        Tips = ReportCode.Tips
+    End Enum
+
+    Public Enum CmpReportCode As Integer
+        ' A component kept out of gross pay.
+        Zero = ReportCode.NonMonetary
+    End Enum
+
+    Public Enum TaxAnchorLine As Integer
+        ' CtWithholdingReport's names for aCoDpoLine.Anchor.
+        State_Withholding_ReturnPayments = DpoLineAnchor.StateWH
+        State_Withholding_PriorReturnCreditApplied = DpoLineAnchor.StateWH_Credit
+    End Enum
+
+    Public Enum LvCalculation As Integer
+        calcNone = LvUseCalculation.None
+    End Enum
+
+    Public Enum CkActStatus As Integer
+        Active = Status.Active
+        Processed = Status.Processed
+    End Enum
+
+    Public Enum CkActformType As Integer
+        Form1099DIV = Form1099Type.DIV
+    End Enum
+
+    Public Enum DedCalc As Integer
+        ' clsEx_Custom: a deduction whose amount comes from the company's rate for the pay date.
+        YTD = DedCalculation.CoPercent
+    End Enum
+
+    Public Enum DepAnchor As Integer
+        Quarterly = DpoAnchor.State
+    End Enum
+
+    Public Enum CkActRecordType As Integer
+        ' frmPyMod leaves these accounts out of its list.
+        Credit = RecordType.PermanentHidden
+    End Enum
+
+    Public Enum CoCmpAnchor As Integer
+        ' frmCoFacSel leaves this DIV anchor (the 28% rate gain) out of its list.
+        DIV_SH285 = CmpAnchor.Percent28Gain
+    End Enum
+
+    Public Enum Payer As Integer
+        ' The Payer column (DedPayer) under the names ExportReport and frmExDetailOp_Expand use.
+        Employee = DedPayer.Employee
+        Employer = DedPayer.Company
+    End Enum
+
+    Public Enum CoPayer As Integer
+        aCompany = DedPayer.Company
+    End Enum
+
+    Public Enum Household_Payer As Integer
+        ' frmCoModCommon's "Household Payer" setting: the employer pays all the employee's taxes.
+        Employer_Pays_All = 1
+    End Enum
+
+    Public Enum DeductionType As Integer
+        ' The TaxDed column (TaxDed) under the names other 014 files use.
+        Tax = TaxDed.Tax
+        Deduction = TaxDed.Deduction
+    End Enum
+
+    Public Enum DedTax As Integer
+        Deduction = TaxDed.Deduction
+    End Enum
+
+    Public Enum CoDpoTaxDed As Integer
+        Deduct = TaxDed.Deduction
+    End Enum
+
+    Public Enum eCoDpoType As Integer
+        ddDeduction = TaxDed.Deduction
+    End Enum
+
+    Public Enum PaymentType As Integer
+        Deposit = TaxDed.Tax
+        Taxes = TaxDed.Tax
+        Payment = TaxDed.Deduction
+        DedEmployee = TaxDed.Deduction
+    End Enum
+
+    Public Enum CmReportCode As Integer
+        ' FutaWageListReport leaves out compensation with this ReportCode bit; no bit of ReportCode
+        ' stands for it, so it takes a bit above those.
+        Block = 268435456
+    End Enum
+
+    Public Enum QcdReportCode As Integer
+        ' DepositRequirementReport's deposit bit of a deduction's ReportCode; no bit of ReportCode stands
+        ' for it, so it takes a bit above those.
+        dpoDeposit = 536870912
+    End Enum
+
+    Public Enum Form1099Anchor As Integer
+        ' frmRcFacSel leaves this DIV anchor (the 28% rate gain) out of its list.
+        apCoDivOther28 = CmpAnchor.Percent28Gain
+    End Enum
+
+    Public Enum CoLvType As Integer
+        ' aCoLv/aCkAct.RecordType values the lists leave out: the hidden built-in records.
+        aNumeric = RecordType.PermanentHidden
+    End Enum
+
+    Public Enum CoLvRecordType As Integer
+        Calculated = RecordType.PermanentHidden
+    End Enum
+
+    Public Enum LvRecType As Integer
+        System = RecordType.PermanentHidden
+    End Enum
+
+    Public Enum ckAct_RecordType As Integer
+        Check_Detail_Item = RecordType.PermanentHidden
+    End Enum
+
+    Public Enum CoCalculated As Integer
+        ' frmRcWorksheetSet: the compensation calculations kept in Hours as hours, pieces, sales.
+        HoursValue = CmpCalculation.Hourly
+        PiecesValue = CmpCalculation.Piece
+        SalesValue = CmpCalculation.PercentOfSales
+    End Enum
+
+    Public Enum cPay As Integer
+        ' Form1099TotalsReport: aPaCmp.Calculation summed as hours, pieces, sales.
+        FxdHrs = CmpCalculation.Hourly
+        Pcs = CmpCalculation.Piece
+        Day = CmpCalculation.PercentOfSales
+    End Enum
+
+    Public Enum Calculate As Integer
+        ' ReportForm2: the income calculations (IncCalculation) it sums as regular, overtime, vacation hours.
+        RegularHours_Calc = IncCalculation.Hourly
+        OvertimeHours_Calc = IncCalculation.HourlyNoCount
+        VacationHours_Calc = IncCalculation.Piece
+    End Enum
+
+    Public Enum DpoProgram As Integer
+        ' aCoDpo.ProgramMode (ProgramMode).
+        Payroll = ProgramMode.Payroll
+        Check1099 = ProgramMode.Form1099
+    End Enum
+
+    Public Enum CompanyType As Integer
+        ' The "Federal", "Company Type" setting (CoType) under the names ReportSelectForm.5 and
+        ' frmRpStackMod use.
+        Corporation = CoType.Regular
+        Employer = CoType.Regular
+        Agriculture = CoType.Agricultural
+        Government = CoType.Agricultural
+        Household = CoType.Household
+        ForeignEmployer = CoType.Household
+        Notforprofit = CoType.Annual
+        Employer_944 = CoType.Annual
+    End Enum
+
+    Public Enum MMMailMethod As Integer
+        ' frmMMProcess's "Notification" setting (MMNotification).
+        Email = MMNotification.Email
+        Fax = MMNotification.Postal
+    End Enum
+
+    Public Enum TransmitterType As Integer
+        ' frmMMProcess reads it from the "Federal", "Company Type" setting and writes A or H; 0 writes
+        ' neither.
+        NotApparent = 0
+        PayrollAgent = 1
+        PayrollHotel = 2
+    End Enum
+
+    Public Enum CmTax_Anchor As Integer
+        FUTA = DedAnchor.FUTA
+    End Enum
+
+    Public Enum LeaveType As Integer
+        ' frmRpStackMod leaves these aCoLv records (the hidden built-in ones) out.
+        Earned = RecordType.PermanentHidden
+    End Enum
+
+    Public Enum AccountType As Integer
+        ' RegisterReport leaves these aCkAct records (the hidden built-in ones) out.
+        ePayable = RecordType.PermanentHidden
+    End Enum
+
+    Public Enum FormType As Integer
+        ' aRc.FormType (Form1099Type) under frmDDProcess.8's names.
+        Form1099Misc = Form1099Type.MISC
+        Form1099INT = Form1099Type.INT
+    End Enum
+
+    Public Enum CompanyUnit As Integer
+        ' ReportBase's names for the "Federal", "Company Type" setting (CoType); it writes A for
+        ' agricultural, H for household and R for the regular default.
+        Manufacturing = CoType.Regular
+        Farming = CoType.Agricultural
+        NonProfit_501c = CoType.Household
+        Government = CoType.Annual
+    End Enum
+
+    Public Enum MonthlyEmploymentStatus As Integer
+        ' Bit 0 of aEm.MonthlyEmployment: the months follow the hire and termination dates
+        ' (frmEmMonthlyEmployment's Auto box); bits 1 to 12 are the months.
+        Enable = 0
+    End Enum
+
+    Public Enum PyrChgDesc As Integer
+        ' ArkansasQuarterlyReport sums the deposits of this aCoDpo anchor (the state UI deposit).
+        DepositPayment = DpoAnchor.StateUI
+    End Enum
+
+    Public Enum RecordCategory
+        ' The record set of a custom field (aCoCustom.EmRc): employee or recipient.
+        Employee = EmRc.Employee
+        Employees = EmRc.Employee
+        EmployerCustom = EmRc.Employee
+        DescrEm = EmRc.Employee
+        EmCoCustomTitleBusinessActivity = EmRc.Employee
+        Primary = EmRc.Employee
+        aEmRcLongString = EmRc.Employee
+        CustomString = EmRc.Employee
+        EarningDeduction = EmRc.Employee
+        CoCustom = EmRc.Employee
+        Recipient = EmRc.Recipient
+        Recipients = EmRc.Recipient
+        EmpCustomization = EmRc.Recipient
+        Supplier = EmRc.Recipient
+        Rc = EmRc.Recipient
+        Job = EmRc.Recipient
+        FormFields_1099 = EmRc.Recipient
+        Vendor = EmRc.Recipient
+        Form1099 = EmRc.Recipient
+    End Enum
+
+    Public Enum EntryModeId
+        ' aTm.EntryMode: the timesheet entry modes of TGeneral.ppTmMode (A 10 ... L 114). frmTmProcess
+        ' groups them as hours only (A, B, C, E, F, L), income (D, G) and job (H, I, J, K).
+        TmPerIncID = 10
+        TmPerIncPR = 20
+        TmPerIncAlt = 30
+        TmTotIncPyAlt = 50
+        TmTotIncPyPR = 60
+        TmTotIncTmPR = 114
+        TmPerJbIDIncID = 40
+        TmPerJbIDIncPR = 41
+        TmPerJbIDIncAlt = 42
+        TmPerJbIDIncAmt = 43
+        TmPerJbPRIncID = 70
+        TmPerJbPRIncPR = 71
+        TmPerJbPRIncAlt = 72
+        TmPerJbPRIncAmt = 73
+        TmPerIDIncID_DpPy = 80
+        TmPerIDIncID_DpPr = 90
+        TmPerIDIncPR_DpPy = 100
+        TmPerIDIncPR_DpPr = 101
+        TmPerIDIncAlt_DpPy = 102
+        TmPerIDIncAlt_DpPr = 103
+        TmPerJbIDIncID_DpPy = 110
+        TmPerJbIDIncID_DpPr = 111
+        TmPerJbIDIncPR_DpPy = 112
+        TmPerJbIDIncPR_DpPr = 113
+    End Enum
+
+    Public Enum MenuItem
+        ' The legacy export a frmEx_LegacyEmData was opened for (frmMain passes 102 to 105).
+        m_EmLegExpCom = ExIdentifier.LegacyEmployeeComp
+        m_Rc1099LegExpCom = ExIdentifier.LegacyRecipientComp
+        m_EmLegExpLim = ExIdentifier.LegacyEmployeeLtd
+        m_Rc1099LegExpLim = ExIdentifier.LegacyRecipientLtd
+    End Enum
+
+    Public Enum PayStatus
+        ' A record's Status as 014's queries name it; see Status.
+        Actual = Status.Active
+        Active = Status.Active
+        Current = Status.Active
+        Past = Status.Active
+        Stored = Status.Active
+        Posted = Status.Active
+        psPosted = Status.Active
+        Closed = Status.Active
+        Released = Status.Active
+        Retrieved = Status.Inactive
+    End Enum
+
+    Public Enum PyStatus
+        Printed = Status.Active
+        Closed = Status.Active
+        Active = Status.Active
+        Complete = Status.Active
+        Paid = Status.Active
+        Calculated = Status.Active
+        FINALIZED = Status.Active
+    End Enum
+
+    Public Enum PaStatus
+        Posted = Status.Active
+        Stored = Status.Active
+    End Enum
+
+    Public Enum PmtStatus
+        Stored = Status.Active
+        Printed = Status.Active
+        FINALIZED = Status.Active
+        Final = Status.Active
+    End Enum
+
+    Public Enum PaymentStatus
+        Paid = Status.Active
+        Open = Status.Open
+    End Enum
+
+    Public Enum PayrollStatus
+        Reviewed = Status.Active
+        Active = Status.Active
+        Final = Status.Active
+        Reconciled = Status.Active
+        Calculated = Status.Active
+        Modified = Status.Modified
+    End Enum
+
+    Public Enum RecordStatus
+        Active = Status.Active
+        CurrentActive = Status.Active
+        rsActive = Status.Active
+    End Enum
+
+    Public Enum EmStatus
+        ACTIVE = Status.Active
+        INACTIVE = Status.Inactive
+    End Enum
+
+    Public Enum EmpStatus
+        Active = Status.Active
+        Inactive = Status.Inactive
+    End Enum
+
+    Public Enum PySts
+        Checks = Status.Active
+    End Enum
+
+    Public Enum AtmStatus
+        HourAssisted = Status.Active
+        Processed = Status.Processed
+    End Enum
+
+    Public Enum ePmtStatus
+        stPosted = Status.Active
+    End Enum
+
+    Public Enum UserStatus
+        Active = Status.Active
+    End Enum
+
+    Public Enum GenericStatus
+        Active = Status.Active
+    End Enum
+
+    Public Enum AemStatus
+        Active = Status.Active
+    End Enum
+
+    Public Enum BASRecordStatus
+        ACTIVE = Status.Active
+    End Enum
+
+    Public Enum CoStatus
+        Active = Status.Active
+    End Enum
+
+    Public Enum CompanyStatus
+        csActive = Status.Active
+    End Enum
+
+    Public Enum ExStatus
+        Active = Status.Active
+    End Enum
+
+    Public Enum CheckStatus
+        Printed = Status.Active
+    End Enum
+
+    Public Enum PayStatusTypeP
+        Complete = Status.Active
+    End Enum
+
+    Public Enum AcPostStatus
+        PostHard = Status.Active
+    End Enum
+
+    Public Enum LogicalEnum
+        duePost = Status.Active
+    End Enum
+
+    Public Enum ContextPy
+        rStatus_ReadOnly = Status.Active
+    End Enum
+
+    Public Enum ppExport
+        ' The "Sort Items" setting of the Expand export.
+        ItemNone = ppExpandExport.SortEmployee
+        ItemByGroup = ppExpandExport.SortPayrollItems
+    End Enum
+
+    Public Enum ppExpandExportNameFormat
+        cFLMN = FormatName.FirstMiddleLast
+    End Enum
+
+    Public Enum Switch
+        ' Bits of a pay record's Switches (see PySwitches): check printed, direct deposit processed, bit 2.
+        AutoVoid = PySwitches.CheckPrinted
+        AutoDelete = PySwitches.DDProcessed
+        Manual = PySwitches.Exported
+    End Enum
+
+    Public Enum EsSwitch
+        IsStatutory = EmSwitches.IsStatutory
+        WhFed = EmSwitches.WithholdFederal
+        WhSit = EmSwitches.WithholdState
+        WhLoc = EmSwitches.WithholdLocal
+    End Enum
+
+    Public Enum CoProperty
+        eProp_OtherThanSoleProp = CoType.Corporation
+    End Enum
+
+    Public Enum ExDateFormat
+        ' The custom export's "Date Format" choices.
+        MMddyyyy = 0
+        MMddyy = 1
+        MM_dd_yyyy = 2
+    End Enum
+
+    Public Enum ProgramType
+        ' Values of the program's "Authorization" setting (see PasswordOption).
+        Retirement = PasswordOption.None
+        Remittance = PasswordOption.Logon
+    End Enum
+
+    Public Enum AuthorLevel
+        RenbeTixPayroll = PasswordOption.None
+        LORVOTIA = PasswordOption.Logon
+    End Enum
+
+    Public Enum TableRc_name As Short
+        ' Recipient worksheet columns, by their management item ids.
+        Ssan = RpManagementItem.SSAN
+        FedID = RpManagementItem.FederalEIN
+        DpArea = RpManagementItem.DefaultDepartment
+        J1Area = RpManagementItem.DefaultJobCode
+        J2Area = RpManagementItem.DefaultJobClass
+        J3Area = RpManagementItem.DefaultJobCategory
+    End Enum
+
+    Public Enum TableCo As Short
+        Name = RpManagementItem.Name
+    End Enum
+
+    Public Enum Payroll As Short
+        NetPay = RpPredefinedItem.NetPay
+    End Enum
+
+    Public Enum ExDedPaid
+        EMPLOYER = DedPayer.Company
+    End Enum
+
+    Public Enum TriState
+        ' Used as an aCoDed.Payer value: the company pays.
+        Yes = DedPayer.Company
+    End Enum
+
+    Public Enum ExBreak
+        ' A ledger level's default id, the "<None>" row 1 (as frmExAccountSetup_CaltaNor sets it).
+        DEPT = 1
+    End Enum
+
+    Public Enum ExIdLevel
+        ONE = 1
+    End Enum
+
+    Public Enum EmWsSectionId
+        ' WriteSetting's IdRef and quarter for a default report setting, as ReadDefaultSetting reads
+        ' it back (IdRef 0, quarter 6).
+        Setup = 0
+    End Enum
+
+    Public Enum EmWsValueVariableId
+        ColumnsPerPage = 6
+    End Enum
 
 End Class

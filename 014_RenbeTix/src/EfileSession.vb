@@ -3,6 +3,7 @@ Option Explicit On
 Imports Efile94x2.Service
 Imports System.Net
 
+Namespace RenbeTix
 Public Class EfileSession
 
   Public Shared service As Efile94x2.Service
@@ -35,3 +36,4 @@ Public Class EfileSession
     End If
   End Function
 End Class
+End Namespace

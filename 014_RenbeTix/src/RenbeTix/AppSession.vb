@@ -15,7 +15,7 @@ Public Class AppSession
 
   '' Current User related declarations:
   Public Shared CurrentUserValid As Boolean = False
-  Public Shared CurrentUser As PSR.cUser
+  Public Shared CurrentUser As About.PSR.cUser
 
   '' Reconciliation update related declarations:
   Public Shared UpdatePyFlag As Boolean
@@ -68,14 +68,14 @@ Public Class AppSession
     End Select
   End Function
 
-  Public Shared Function AvailabilityAsString(ByVal ae_Availability As PSR.Availability) As String
+  Public Shared Function AvailabilityAsString(ByVal ae_Availability As About.PSR.Availability) As String
     'Translates a Availability enum into its string representation
     Select Case ae_Availability
-      Case PSR.Availability.Unlocked
+      Case About.PSR.Availability.Unlocked
         Return "Unlocked"
-      Case PSR.Availability.LockedByClient
+      Case About.PSR.Availability.LockedByClient
         Return "Locked (Client)"
-      Case PSR.Availability.LockedByProcessor
+      Case About.PSR.Availability.LockedByProcessor
         Return "Locked (Processor)"
       Case Else
         Return "Unknown"

@@ -11,7 +11,6 @@ Partial Public Class frmCoMod
   Private _canModify As Boolean = False
   Private _isFederalSet As Boolean = False
   Private _companyState As clsCoState = New clsCoState()
-  Private _erp As System.Windows.Forms.ErrorProvider = New System.Windows.Forms.ErrorProvider()
   Private _autoFormatEnabled As Boolean = True
   Private _isDisposed As Boolean = False
 

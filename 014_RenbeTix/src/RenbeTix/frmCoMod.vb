@@ -12,7 +12,7 @@ Namespace RenbeTix
         ''' this ErrorProvider or set and clear its messages. As WithEvents, it wires any Handles
         ''' _erp handlers in this class.
         ''' </summary>
-        Private WithEvents _erp As System.Windows.Forms.ErrorProvider
+        Private WithEvents _erp As System.Windows.Forms.ErrorProvider = New System.Windows.Forms.ErrorProvider()
 
         ''' <summary>
         ''' The controls are Friend WithEvents, so any code in the assembly can read or replace

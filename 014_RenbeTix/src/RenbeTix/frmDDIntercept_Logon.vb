@@ -107,7 +107,7 @@ Public Class frmDDIntercept_Logon
         Dim wpProxy As New System.Net.WebProxy
         Dim uProxy As Uri
         Dim response As System.Net.HttpWebResponse = Nothing
-        Dim xmlRTN As Xml.XmlDocument
+        Dim xmlRTN As System.Xml.XmlDocument
 
         Dim errorCode As String
 
@@ -178,7 +178,7 @@ Public Class frmDDIntercept_Logon
             sr = New System.IO.StreamReader(response.GetResponseStream, System.Text.Encoding.GetEncoding(1252))
 
       ' READ RESPONSE INTO AN XML DOCUMENT
-            xmlRTN = New Xml.XmlDocument
+            xmlRTN = New System.Xml.XmlDocument
             ' The reply must be XML with errorcode and errordesc nodes; if one is missing,
             ' InnerText throws and the general handler reports it.
             xmlRTN.LoadXml(sr.ReadToEnd.Trim)

@@ -8,19 +8,6 @@ Partial Public Class frmDDProcess
     Inherits System.Windows.Forms.Form
 
 	''' <summary>
-	''' Per checking account, holds the running amount of one batch's entries so an offset entry can
-	''' be written for that account after the batch's detail lines.
-	''' </summary>
-	Private Structure CkActType
-		Dim InUse As Boolean
-		Dim Id As Integer
-		Dim Amount As Decimal
-		Dim BankACH As String
-		Dim Account As String
-        Dim TransactionCode As Support.cEnum.DDTransactionCode
-	End Structure
-
-	''' <summary>
 	''' Writes one ACH batch (header 5, entries 6, addenda 7, offsets 6, control 8) per distinct
 	''' posted deduction payment date in the range. File-level counters and totals are added to,
 	''' never reset, here.

@@ -1,5 +1,5 @@
 Namespace RenbeTix
-<Global.Microsoft.VisualBasic.CompilerServices.DesignGenerated()> _
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmDDSel
 	Inherits System.Windows.Forms.Form
 

@@ -132,12 +132,12 @@ Partial Public Class frmExFileFormat_Expand
     End Sub
 
     Private Sub DropItem(ByVal cpExpand As Object, ByVal cupayroll As DragEventArgs) Handles _
-        drp00.DragDrop, drp01.DragDrop, drp02.DragDrop, drp03.DragDrop, drp04.DragDrop, drp05.DragDrop, _
-        drp06.DragDrop, drp07.DragDrop, drp08.DragDrop, drp09.DragDrop, drp10.DragDrop, drp11.DragDrop, _
-        drp12.DragDrop, drp13.DragDrop, drp14.DragDrop, drp15.DragDrop, drp16.DragDrop, drp17.DragDrop, _
-        drp18.DragDrop, drp19.DragDrop, drp20.DragDrop, drp21.DragDrop, drp22.DragDrop, drp23.DragDrop, _
-        drp24.DragDrop, drp25.DragDrop, drp26.DragDrop, drp27.DragDrop, drp28.DragDrop, drp29.DragDrop, _
-        drp30.DragDrop, drp31.DragDrop, drp32.DragDrop, drp33.DragDrop, drp34.DragDrop, drp35.DragDrop
+        DropTarget00.DragDrop, ColumnBox01.DragDrop, ColumnBox02.DragDrop, ColumnBox03.DragDrop, ColumnBox04.DragDrop, ColumnBox05.DragDrop, _
+        ColumnBox06.DragDrop, ColumnBox07.DragDrop, ColumnBox08.DragDrop, ColumnBox09.DragDrop, ColumnBox10.DragDrop, DropTarget11.DragDrop, _
+        DropTarget12.DragDrop, DropTarget13.DragDrop, DropTarget14.DragDrop, DropTarget15.DragDrop, DropTarget16.DragDrop, DropTarget17.DragDrop, _
+        DropTarget18.DragDrop, DropTarget19.DragDrop, DropTarget20.DragDrop, DropTarget21.DragDrop, DropTarget22.DragDrop, DropTarget23.DragDrop, _
+        DropTarget24.DragDrop, DropTarget25.DragDrop, DropTarget26.DragDrop, DropTarget27.DragDrop, DropTarget28.DragDrop, DropTarget29.DragDrop, _
+        DropTarget30.DragDrop, DropTarget31.DragDrop, drp32.DragDrop, drp33.DragDrop, drp34.DragDrop, drp35.DragDrop
         ' Items are never removed from _reportItems. A replaced item is only marked Dropped, so
         ' the list grows with each drop.
         Dim struOldUnion As New clsRpItem
@@ -168,12 +168,12 @@ Partial Public Class frmExFileFormat_Expand
     End Sub
 
     Private Sub DragEnterCopy(ByVal cpExpand As Object, ByVal cupayroll As DragEventArgs) Handles _
-        drp00.DragEnter, drp01.DragEnter, drp02.DragEnter, drp03.DragEnter, drp04.DragEnter, drp05.DragEnter, _
-        drp06.DragEnter, drp07.DragEnter, drp08.DragEnter, drp09.DragEnter, drp10.DragEnter, drp11.DragEnter, _
-        drp12.DragEnter, drp13.DragEnter, drp14.DragEnter, drp15.DragEnter, drp16.DragEnter, drp17.DragEnter, _
-        drp18.DragEnter, drp19.DragEnter, drp20.DragEnter, drp21.DragEnter, drp22.DragEnter, drp23.DragEnter, _
-        drp24.DragEnter, drp25.DragEnter, drp26.DragEnter, drp27.DragEnter, drp28.DragEnter, drp29.DragEnter, _
-        drp30.DragEnter, drp31.DragEnter, drp32.DragEnter, drp33.DragEnter, drp34.DragEnter, drp35.DragEnter
+        DropTarget00.DragEnter, ColumnBox01.DragEnter, ColumnBox02.DragEnter, ColumnBox03.DragEnter, ColumnBox04.DragEnter, ColumnBox05.DragEnter, _
+        ColumnBox06.DragEnter, ColumnBox07.DragEnter, ColumnBox08.DragEnter, ColumnBox09.DragEnter, ColumnBox10.DragEnter, DropTarget11.DragEnter, _
+        DropTarget12.DragEnter, DropTarget13.DragEnter, DropTarget14.DragEnter, DropTarget15.DragEnter, DropTarget16.DragEnter, DropTarget17.DragEnter, _
+        DropTarget18.DragEnter, DropTarget19.DragEnter, DropTarget20.DragEnter, DropTarget21.DragEnter, DropTarget22.DragEnter, DropTarget23.DragEnter, _
+        DropTarget24.DragEnter, DropTarget25.DragEnter, DropTarget26.DragEnter, DropTarget27.DragEnter, DropTarget28.DragEnter, DropTarget29.DragEnter, _
+        DropTarget30.DragEnter, DropTarget31.DragEnter, drp32.DragEnter, drp33.DragEnter, drp34.DragEnter, drp35.DragEnter
         cupayroll.Effect = DragDropEffects.Copy
     End Sub
 
@@ -182,12 +182,12 @@ Partial Public Class frmExFileFormat_Expand
     ''' the drag ends outside a drop box, the item is gone from the layout.
     ''' </summary>
     Private Sub StartBoxDrag(ByVal cpExpand As Object, ByVal cupayroll As MouseEventArgs) Handles _
-        drp00.MouseDown, drp01.MouseDown, drp02.MouseDown, drp03.MouseDown, drp04.MouseDown, drp05.MouseDown, _
-        drp06.MouseDown, drp07.MouseDown, drp08.MouseDown, drp09.MouseDown, drp10.MouseDown, drp11.MouseDown, _
-        drp12.MouseDown, drp13.MouseDown, drp14.MouseDown, drp15.MouseDown, drp16.MouseDown, drp17.MouseDown, _
-        drp18.MouseDown, drp19.MouseDown, drp20.MouseDown, drp21.MouseDown, drp22.MouseDown, drp23.MouseDown, _
-        drp24.MouseDown, drp25.MouseDown, drp26.MouseDown, drp27.MouseDown, drp28.MouseDown, drp29.MouseDown, _
-        drp30.MouseDown, drp31.MouseDown, drp32.MouseDown, drp33.MouseDown, drp34.MouseDown, drp35.MouseDown
+        DropTarget00.MouseDown, ColumnBox01.MouseDown, ColumnBox02.MouseDown, ColumnBox03.MouseDown, ColumnBox04.MouseDown, ColumnBox05.MouseDown, _
+        ColumnBox06.MouseDown, ColumnBox07.MouseDown, ColumnBox08.MouseDown, ColumnBox09.MouseDown, ColumnBox10.MouseDown, DropTarget11.MouseDown, _
+        DropTarget12.MouseDown, DropTarget13.MouseDown, DropTarget14.MouseDown, DropTarget15.MouseDown, DropTarget16.MouseDown, DropTarget17.MouseDown, _
+        DropTarget18.MouseDown, DropTarget19.MouseDown, DropTarget20.MouseDown, DropTarget21.MouseDown, DropTarget22.MouseDown, DropTarget23.MouseDown, _
+        DropTarget24.MouseDown, DropTarget25.MouseDown, DropTarget26.MouseDown, DropTarget27.MouseDown, DropTarget28.MouseDown, DropTarget29.MouseDown, _
+        DropTarget30.MouseDown, DropTarget31.MouseDown, drp32.MouseDown, drp33.MouseDown, drp34.MouseDown, drp35.MouseDown
         Dim struSourcePayroll As clsRpItem
         Dim struOldUnion As clsRpItem
         Dim dtobj As DataObject

@@ -431,15 +431,15 @@ Partial Public Class frmRcMod
 #End Region
 
 #Region " Tab - Status "
-    Private Sub MarkFieldChanged() Handles customInput7.ValueChanged, customInput6.ValueChanged, customInput5.ValueChanged, customInput4.ValueChanged, customInput3.ValueChanged, customInput2.ValueChanged, customInput1.ValueChanged, customInput0.ValueChanged
+    Private Sub MarkFieldChanged() Handles customInput7.ValueChanged, customInput6.ValueChanged, CustomInputSlot5.ValueChanged, CustomInputSlot4.ValueChanged, CustomInputSlot3.ValueChanged, CustomInputSlot2.ValueChanged, CustomInputSlot1.ValueChanged, CustomInputSlot0.ValueChanged
         Me._customDirty = True
     End Sub
 
-    Private Sub MoveToNextField() Handles customInput0.EnterPressed, customInput1.EnterPressed, customInput2.EnterPressed, customInput3.EnterPressed, customInput4.EnterPressed, customInput5.EnterPressed, customInput6.EnterPressed, customInput7.EnterPressed
+    Private Sub MoveToNextField() Handles CustomInputSlot0.EnterPressed, CustomInputSlot1.EnterPressed, CustomInputSlot2.EnterPressed, CustomInputSlot3.EnterPressed, CustomInputSlot4.EnterPressed, CustomInputSlot5.EnterPressed, customInput6.EnterPressed, customInput7.EnterPressed
         If AppState.User.Setting_TabOnEnter Then SendTab()
     End Sub
 
-    Private Sub CapitalizeOnValidating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles customInput0.Validating, customInput1.Validating, customInput2.Validating, customInput3.Validating, customInput4.Validating, customInput5.Validating, customInput6.Validating, customInput7.Validating
+    Private Sub CapitalizeOnValidating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles CustomInputSlot0.Validating, CustomInputSlot1.Validating, CustomInputSlot2.Validating, CustomInputSlot3.Validating, CustomInputSlot4.Validating, CustomInputSlot5.Validating, customInput6.Validating, customInput7.Validating
         Dim part As String
         ' Text is replaced only when both the form flag and the user setting are on.
         If Me._capitalizeNames Then

@@ -383,7 +383,7 @@ Public Class frmRmEmployeeSel
         ' Deletion is refused while the set's availability is Unknown or LockedByClient.
         Do
             savAvailability = AppSession.Service.EmSet_GetAvailability(id)
-            If savAvailability = RenbeTix.PSR.Availability.SessionDead Then
+            If savAvailability = RenbeTix.About.PSR.Availability.SessionDead Then
                 AppSession.CurrentUserValid = False
                 If Not (AppSession.CurrentUserIsValid()) Then Exit Sub
             ElseIf (savAvailability = Availability.Unknown Or savAvailability = Availability.LockedByClient) Then

@@ -110,7 +110,7 @@ Public Class frmRmPayrollAdd
     Dim includebatch As Boolean = CType(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Remote Allow Batch", "1"), Boolean)
 
     ' Create pySet
-    Dim pySet As New PSR.cPySet
+    Dim pySet As New About.PSR.cPySet
     ' The Remote GUID setting must hold a valid GUID string, or New Guid throws before anything is
     ' posted.
     pySet.CoGUID = New Guid(AppState.Session2.CompanyFormats.GetSetting("Identification", "Remote GUID", ""))
@@ -120,7 +120,7 @@ Public Class frmRmPayrollAdd
     pySet.CustomerNo = AppSession.CurrentUser.CustomerNo
     pySet.PayDateString = Format(dtpPayDate.Value, "yyyy-MM-dd")
     pySet.Title = txtTitle.Text
-    pySet.Availability = PSR.Availability.Unlocked
+    pySet.Availability = About.PSR.Availability.Unlocked
     pySet.Status = PSR.Status.ReadyForEdit
     pySet.IdVisible = IdVisible
 

@@ -58,7 +58,7 @@ Namespace RenbeTix
             Dim lclsPyJobTx As PayrollJob
             Dim lclsPyJbIncTx As PayrollJobIncrement
             Dim lclsPyDeTx As Deduction2
-            Dim lclsPySet As PSR.cPySet
+            Dim lclsPySet As About.PSR.cPySet
             Dim lclsEmployee As Employee
             Dim lnodItems As System.Xml.XmlNode
             Dim lnodJbInc As System.Xml.XmlNode

@@ -109,7 +109,7 @@ SignIn:
                 li.SubItems.Add(Format(CType(dr.Item("PayDate"), Date), "MM/dd/yyyy"))
             End If
             li.SubItems.Add(CType(dr.Item("Title"), String))
-            li.SubItems.Add(AppSession.AvailabilityAsString(CType(CInt(dr.Item("Availability")), PSR.Availability)))
+            li.SubItems.Add(AppSession.AvailabilityAsString(CType(CInt(dr.Item("Availability")), About.PSR.Availability)))
             li.SubItems.Add(AppSession.StatusAsString(CType(CInt(dr.Item("Status")), PSR.Status)))
             lsvPy.Items.Add(li)
         Next
@@ -150,7 +150,7 @@ SignIn:
         'assume user is admin for now
         For Each dr In dt.Rows
             ' get number of pending employee waiting for approval
-            If CType(dr.Item("Availability"), Integer) = RenbeTix.PSR.Availability.Ready Then
+            If CType(dr.Item("Availability"), Integer) = RenbeTix.About.PSR.Availability.Ready Then
                 If CType(dr.Item("Status"), Integer) = RenbeTix.PSR.Status.ApprovalRequired Then
                     i += 1
                 End If
@@ -212,12 +212,12 @@ SignIn:
         ' can we process the selected payroll
 
         ' check status & sessionID
-        Dim a As PSR.Availability = AppSession.Service.PySet_GetAvailability(pId)
+        Dim a As About.PSR.Availability = AppSession.Service.PySet_GetAvailability(pId)
         Dim s As PSR.Status = AppSession.Service.PySet_GetStatus(pId)
 
         ' Either value coming back SessionDead means the session expired, so both are fetched
         ' again after signing in.
-        If a = PSR.Availability.SessionDead Or s = PSR.Status.SessionDead Then
+        If a = About.PSR.Availability.SessionDead Or s = PSR.Status.SessionDead Then
             ' force one more relogon attempt
             AppSession.CurrentUserValid = False
             If AppSession.CurrentUserIsValid() = True Then GoTo SignIn
@@ -225,7 +225,7 @@ SignIn:
             Exit Sub
         End If
 
-        If a = PSR.Availability.Unknown Or a = PSR.Availability.LockedByClient Then
+        If a = About.PSR.Availability.Unknown Or a = About.PSR.Availability.LockedByClient Then
             ' cannot unless du data
             Dim msg As String = "The payroll data set is not available for processing."
             MessageBox.Show(msg, "Payroll Data Set Locked", _
@@ -269,16 +269,16 @@ SignIn:
 SignIn:
 
         ' check status
-        Dim a As PSR.Availability = AppSession.Service.PySet_GetAvailability(pId)
+        Dim a As About.PSR.Availability = AppSession.Service.PySet_GetAvailability(pId)
         ' Only availability is checked here; status is not consulted for a delete.
-        If a = PSR.Availability.SessionDead Then
+        If a = About.PSR.Availability.SessionDead Then
             ' force one more relogon attempt
             AppSession.CurrentUserValid = False
             If AppSession.CurrentUserIsValid() = True Then GoTo SignIn
             ' should exit by now as we are in error state
             Exit Sub
         End If
-        If a = PSR.Availability.Unknown Or a = PSR.Availability.LockedByClient Then
+        If a = About.PSR.Availability.Unknown Or a = About.PSR.Availability.LockedByClient Then
             ' cannot unless du data
             Dim msg As String = "The payroll data set is not available for deleting."
             MessageBox.Show(msg, "Payroll Data Set Locked", _
@@ -288,7 +288,7 @@ SignIn:
 
         ' now try to lock it during delete
         ' cannot delete an attached payroll
-        AppSession.Service.PySet_SetStatusAndAvailability(pId, PSR.Status.Suspended, PSR.Availability.LockedByProcessor)
+        AppSession.Service.PySet_SetStatusAndAvailability(pId, PSR.Status.Suspended, About.PSR.Availability.LockedByProcessor)
         Dim userName As String = FormatName(Support.cEnum.FormatName.FirstNameSpaceLastName, AppSession.CurrentUser.FirstName, "", AppSession.CurrentUser.LastName, "", "")
 
         ' delete the data
@@ -402,7 +402,7 @@ SignIn:
         Dim pId As Integer = CInt(lsvPy.SelectedItems(0).SubItems(0).Text)
 
         ' open the payroll to export
-        Dim py As PSR.cPySet = AppSession.Service.PySet_GetById(pId)
+        Dim py As About.PSR.cPySet = AppSession.Service.PySet_GetById(pId)
         ' CDate parses PayDateString using the current culture's date rules.
         Dim payDate As Date = CDate(py.PayDateString)
 

@@ -10,13 +10,13 @@ Namespace RenbeTix
 Public Class frmRmUserMod
     Inherits System.Windows.Forms.Form
 
-    Private mew_User As PSR.cUser
+    Private mew_User As About.PSR.cUser
     Private mex_Error As New ErrorProvider
 
 
 #Region " Windows Form Designer generated code "
 
-    Public Sub New(ByVal ao_User As PSR.cUser)
+    Public Sub New(ByVal ao_User As About.PSR.cUser)
         MyBase.New()
 
         'This call is required by the Windows Form Designer.
@@ -62,7 +62,7 @@ Public Class frmRmUserMod
     Handles btnOK.Click
 
         Dim and_Result As PSR.Result
-        Dim ado_User As PSR.cUser = New PSR.cUser
+        Dim ado_User As About.PSR.cUser = New About.PSR.cUser
         Dim ab_Prop As Boolean
 
         If txtUserName.Text.Trim.Length = 0 Then

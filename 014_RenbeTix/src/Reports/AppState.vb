@@ -11,5 +11,45 @@ Namespace Reports
         ''' VB declares the upper bound, so this holds 281 flags, indexes 0 to 280.
         ''' </summary>
         Public PermissionFlags(280) As Boolean
+        ''' <summary>
+        ''' Other names callers use for the fields above: Session2 is Session, RegistrySettings is
+        ''' Program, AppSettings2 is Company, AppSettings is User and MainForm2 is MainForm.
+        ''' </summary>
+        Public ReadOnly Property Session2() As RenbeTix.Common.CoreType
+            Get
+                Return Session
+            End Get
+        End Property
+
+        Public ReadOnly Property RegistrySettings() As RenbeTix.Common.cProgram
+            Get
+                Return Program
+            End Get
+        End Property
+
+        Public ReadOnly Property AppSettings2() As CompanyData
+            Get
+                Return Company
+            End Get
+        End Property
+
+        Public ReadOnly Property AppSettings() As RenbeTix.Common.cUser
+            Get
+                Return User
+            End Get
+        End Property
+
+        Public ReadOnly Property MainForm2() As RenbeTix.frmMain
+            Get
+                Return MainForm
+            End Get
+        End Property
+
+        ''' <summary>
+        ''' True when the current user holds the permission (Form944Report.HasPermission).
+        ''' </summary>
+        Public Function IsFeatureOn(ByVal ae_Permission As RenbeTix.Support.cEnum.UserPermission) As Boolean
+            Return Permissions.Checked(ae_Permission)
+        End Function
     End Module
 End Namespace

@@ -84,7 +84,7 @@ Friend Class ReportController
     ''' <summary>
     ''' The selector must pass at least one id, or the Item(0) lookup throws.
     ''' </summary>
-    Private Sub RcSel_ClickDisplay(ByVal pailNumbers As System.Collections.Generic.List(Of Integer)) Handles bf_RcSel.ClickDisplay
+    Private Sub RcSel_ClickDisplay(ByVal pailNumbers As System.Collections.Generic.List(Of Integer)) Handles RcSelect.ClickDisplay
         '--------
         Me.m_ailIdRc = pailNumbers
         '--------
@@ -109,7 +109,7 @@ Friend Class ReportController
     ''' <summary>
     ''' Each payee is loaded and printed in turn, so every printout holds one payee.
     ''' </summary>
-    Private Sub RcSel_ClickPrint(ByVal pailNumbers As System.Collections.Generic.List(Of Integer)) Handles bf_RcSel.ClickPrint
+    Private Sub RcSel_ClickPrint(ByVal pailNumbers As System.Collections.Generic.List(Of Integer)) Handles RcSelect.ClickPrint
         '--------
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         AppState.MainForm.ProgressStart("Printing Reports", pailNumbers.Count)
@@ -123,7 +123,7 @@ Friend Class ReportController
         '-----------------
     End Sub
 
-    Private Sub RcSel_ClickPost(ByVal pailNumbers As System.Collections.Generic.List(Of Integer)) Handles bf_RcSel.ClickPost
+    Private Sub RcSel_ClickPost(ByVal pailNumbers As System.Collections.Generic.List(Of Integer)) Handles RcSelect.ClickPost
         '--------
         Dim loResult As RenbeTix.PSR.Result
         Dim psMessage As String

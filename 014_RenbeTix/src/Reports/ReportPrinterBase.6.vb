@@ -29,7 +29,7 @@ Partial Friend MustInherit Class ReportPrinterBase
     Protected Function SaveReport() As RenbeTix.PSR.Result
 
         Dim liResult As RenbeTix.PSR.Result
-        Dim loReport As New RenbeTix.PSR.cReport
+        Dim loReport As New RenbeTix.About.PSR.cReport
 
         ' The company's remote GUID setting must hold a valid GUID. New Guid throws on any other
         ' string, and SaveReport has no handler, so the exception reaches the caller.

@@ -189,7 +189,7 @@ Namespace RenbeTix.PSR
             ' This goes through the shadowed Url setter while _credentialsOverridden is still
             ' False. The setter therefore compares against the base class's starting Url before
             ' this value is stored.
-            Me.Url = "https://www.payroll-service.example/PayrollPlusRemoteClientService/Service.asmx"
+            Me.Url = "http://127.0.0.1:8401/PayrollPlusRemoteClientService/Service.asmx"
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 ' This assignment passes through the shadowed UseDefaultCredentials setter, which
                 ' sets _credentialsOverridden to True.
