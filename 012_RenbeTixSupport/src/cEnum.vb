@@ -268,6 +268,8 @@ Public Class cEnum
         Custom_PunchInOnly = IsNew
         ' Bad data that GetOverallStatus passes over, unlike Error; no member above means it.
         Bad_Data = 18
+        ' clsRpStackItem: an item saved while Opened, deleted otherwise.
+        Opened = Active
     End Enum
 
     ''' <summary>
@@ -345,6 +347,37 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         Company = 7
         Division = 8
+        ' Breakout kinds under other spellings in 014 (reports helper).
+        Assign = 9
+        Job = Department
+        Job1 = JobCode
+        Job2 = JobClass
+        Job3 = JobCategory
+        J1 = JobCode
+        J2 = JobClass
+        J3 = JobCategory
+        EmployeeType1 = Employee
+        EmployeeType2 = Recipient
+        aDep = Department
+        aJb1 = JobCode
+        aJb2 = JobClass
+        aJb3 = JobCategory
+        bDepartment = Department
+        bJob1 = JobCode
+        bJob2 = JobClass
+        bJob3 = JobCategory
+        brDepartment = Department
+        brJobCode = JobCode
+        brJobClass = JobClass
+        brJobCategory = JobCategory
+        DivDep = Department
+        Breakout02 = JobClass
+        Breakout03 = JobCategory
+        [Class] = JobClass
+        Category = JobCategory
+        JobCatgory = JobCategory
+        ' no breakout selected (empty slot)
+        unknown = 0
     End Enum
 
     Public Enum BreakoutFamily
@@ -352,6 +385,10 @@ Public Class cEnum
         Export = 2
         ' Names the database part (007) uses; new ones numbered after the members above.
         HQ = 3
+        ' Report date options under other spellings in 014 (reports helper).
+        general = Export
+        Job = Export
+        DeptJobRecipient = Report
     End Enum
 
     Public Enum CheckNum As Short
@@ -5034,6 +5071,16 @@ Public Class cEnum
         ByDate = 2
         ByPayee = 3
         ByType = 4
+        ' Names used in 014 under other spellings (reports helper).
+        [Date] = ByDate
+        Type = ByType
+        Payee = ByPayee
+        ' no sort chosen: account, pay date, type and payee order
+        Empty = 0
+        CheckNumberAsc = ByNumber
+        DateAsc = ByDate
+        PayeeAsc = ByPayee
+        PaymentTypeAsc = ByType
     End Enum
 
     Public Enum RegisterSource
@@ -5047,6 +5094,23 @@ Public Class cEnum
         DeductionPaymentDD = 8
         Account = 100
         Total = 101
+        ' Names used in 014 under other spellings (reports helper).
+        eAll = Account
+        ePyChk = PayrollCheck
+        ePyDD = PayrollDD
+        eCm = TaxDepositCheck
+        eCmDpoEftps = TaxDepositEFTPS
+        eCmDpoDD = DeductionPaymentDD
+        ePmt = DeductionPaymentCheck
+        eTotal = Total
+        Check = PayrollCheck
+        Deduction = PayrollDD
+        Check1099 = Form1099Check
+        Deduction1099 = Form1099DD
+        Payment = DeductionPaymentCheck
+        PaymentDeposit = TaxDepositCheck
+        PaymentDD = DeductionPaymentDD
+        PaymentEftps = TaxDepositEFTPS
     End Enum
 
     Public Enum ReportCode
@@ -5543,6 +5607,7 @@ Public Class cEnum
         Dollars = NumericOnly
         MasterAccount_Pr_MICR = MICRAccountNumber
         MasterAccount_Pr_NonMICR = AccountNumber
+        ISO_ABA = ACH
     End Enum
 
     Public Enum ppExpandExport
@@ -5982,6 +6047,153 @@ Public Class cEnum
         ' Names the setup program (015) uses.
         MiFmLFm_FL = FirstMiddleLast
         LastFirstMidPre = LastFirstMiddle
+        ' Name formats under other spellings in 014 (reports helper); formats with no counterpart get new values from 200.
+        ' company, account, salutation, truncated, export-field and other formats with no counterpart: new values
+        AccountFirstLastMI = 200
+        AddressLine30_CityStateZIP = 201
+        AlphaCode = 202
+        AlphanumericCode = 203
+        AutonumberFirst = 204
+        COMPANY_NAME = 205
+        COMPANY_NAME_IN_CARE_OF_FIRST_MI_LAST = 206
+        COMPANY_NAME_IN_CARE_OF_LAST_FIRST_MI = 207
+        CoLastNameOnly = 208
+        DateMMDDYYYY = 209
+        Date_mm_ddhypjjj = 210
+        DocNameCo = 211
+        DocNameFFMLShortSalute = 212
+        DocNameLShortSalute = 213
+        DocNameSalute = 214
+        Export_CoName = 215
+        Export_FirstLastCommaDegree = 216
+        FAMILY_COMMA_FIRST = 217
+        FAMILY_UNA_MEMBER_COMMA_FIRST = 218
+        FIRST_MI_LAST_NOPUNCT = 219
+        FLF = 220
+        FLM = 221
+        FLMFC = 222
+        FirstThenLastSuffix = 223
+        FirstTruncated_MIPeriod_Last = 224
+        First_Space_Last_Comma_MI = 225
+        FreeFormattedName = 226
+        LastComma_FirstSpace_MI_TruncatedToTINLength = 227
+        Lastname = 228
+        LastThenFirstSuffix = 229
+        LastTruncated_Comma_First_MiTruncated = 230
+        Last_Comma_FirstTruncated_MI_Period = 231
+        Last_Comma_First_MI_Space_Truncated_TIN = 232
+        Last_Comma_First_MI_Spaces_Truncated = 233
+        Last_Comma_First_MiTruncated = 234
+        MEMBER_OF_FAMILY_UNA_FIRST_LAST = 235
+        MICap = 236
+        MICapSuffix = 237
+        NumberWithDecimals = 238
+        NumberWithNegatives = 239
+        NumericCode = 240
+        PAYROLL_ACCOUNT_COMPANY = 241
+        PAYROLL_ACCOUNT_FIRST_LAST_COMPANY = 242
+        PAYROLL_ACCOUNT_LAST_FIRST_COMPANY = 243
+        PrefixFirstLast = 244
+        PrefixFirstLastSuffix = 245
+        _3lfmi = 246
+        _3ltr = 247
+        eln = 248
+        fmtAccount = 249
+        fmtClsCck = 250
+        fmtCoCk = 251
+        fmtCsFnm2LLnm = 252
+        fmtCsFnm2LMinMnmLnm = 253
+        fmtCsLnm2FnmMin = 254
+        fmtCsN1Nnm = 255
+        fmtCsN2Nnm = 256
+        fmtCsNNnm = 257
+        fmtFirstNm1L = 258
+        fmtFolder = 259
+        fmtLastNm = 260
+        ln3fm = 261
+        ln3fmi = 262
+        ln3fmin = 263
+        ln3fni = 264
+        pna3 = 265
+        FirstThenLast = FirstLast
+        FirstNameLastName = FirstLast
+        FirstNameSpaceLastName = FirstLast
+        First_Last = FirstLast
+        First_Space_Last = FirstLast
+        Export_FirstLast = FirstLast
+        fmtFirstNmLastNm = FirstLast
+        fmtCsFnmLnm = FirstLast
+        FL = FirstLast
+        FirstNames_LastName = FirstLast
+        nfl = FirstLast
+        fn_Normal = FirstLast
+        Standard = FirstLast
+        DocNameFullWithoutMiddle = FirstLast
+        First_MI_Last = FirstMLast
+        FirstThenLastMI = FirstMLast
+        FirstMILast = FirstMLast
+        First_MiddleInitial_Last = FirstMLast
+        First_Space_MI_Period_Space_Last = FirstMLast
+        First_Space_MI_Space_Last = FirstMLast
+        FirstNameMiddleInitialLastName = FirstMLast
+        eFirstMiddleInitialLast = FirstMLast
+        Export_FirstMiLast = FirstMLast
+        FML = FirstMLast
+        fmln = FirstMLast
+        FirstMI_LastF = FirstMLast
+        FirstM_MidI_LastF = FirstMLast
+        FirstM_LastF = FirstMLast
+        FirstSpaceMiddleSpaceLast = FirstMiddleLast
+        DocNameFullWithMiddle = FirstMiddleLast
+        FullNoPreSuf = FirstMiddleLast
+        FirstFullMiddleFullLastFullSuffix = FirstMiddleLastSuffix
+        Full = PrefixFirstMiddleLastSuffix
+        Export_FullName = PrefixFirstMiddleLastSuffix
+        Initials_Last = FLast
+        Initials_LastF = FLast
+        fmtCsFnm1LLnm = FLast
+        Initials = FMLast
+        Initials_LastName = FMLast
+        Initials_FirstMI_LastF = FMLast
+        fmtCsFnm1LMinMnmLnm = FMLast
+        LastThenFirst = LastFirst
+        Last_Comma_First = LastFirst
+        LastNameComma_FirstName = LastFirst
+        LastNameComma_space_FirstName = LastFirst
+        Export_LastFirst = LastFirst
+        LastName_FirstNames = LastFirst
+        fnLastFirst = LastFirst
+        Last_co_FirstName = LastFirst
+        LastF_First = LastFirst
+        FullNameReverse = LastFirst
+        LAST_COMMA_FIRST_MI = LastFirstM
+        LastThenFirstMI = LastFirstM
+        LastFirstMI = LastFirstM
+        Last_Comma_First_MI_Period = LastFirstM
+        Last_Comma_First_Space_MI = LastFirstM
+        Export_LastFirstMi = LastFirstM
+        fmtCsLnmFnmMin = LastFirstM
+        LFM = LastFirstM
+        DocNameLFM = LastFirstM
+        FormalInverted = LastFirstM
+        lCf31 = LastFirstM
+        LastF_FirstM = LastFirstM
+        LastF_FirstMI = LastFirstM
+        LastF_First_MidI = LastFirstM
+        LastF_FirstM_MidI = LastFirstM
+        LastF_FirstMI_MidI = LastFirstM
+        LastCommaFirstI_Middle = LastFirstM
+        Last_First_Middle = LastFirstMiddle
+        FullNameReverseMiddle = LastFirstMiddle
+        LastF_First_MidB = LastFirstMiddle
+        LastFirstInitial = LastF
+        LAST_FIRST_MI = LastFirstNoComma
+        LAST_FIRST_MI_NOPUNCT = LastFirstM_NoPunc
+        LastSpaceFirstMI = LastFirstM_NoPunc
+        PrefixFirstMILast = PrefixFirstMLast
+        PrefixFirstMILastSuffix = PrefixFirstMLastSuffix
+        FirstThenLastMISuffix = FirstMLastSuffix
+        LastThenFirstMISuffix = LastSuffixFirstM
     End Enum
 
 #End Region
@@ -6093,6 +6305,67 @@ Public Class cEnum
         UpToQuarter = 5
         QuarterAndAnnual = 6
         TimeDate = 7
+        ' Report date options under other spellings in 014 (reports helper).
+        Any = All
+        MonthOnly = Month
+        QuarterOnly = Quarter
+        PayDateOnly = PayDate
+        PayDateOnlyPY = PayDate
+        AnyForTimekeeping = TimeDate
+        NewJerseyUC = QuarterAndAnnual
+        QtrOnly = Quarter
+        MonthAndQtr = UpToQuarter
+        bf_AllowMonth = Month
+        bf_AllowQuarter = Quarter
+        DateQuarter = Quarter
+        Custom = All
+        YearQuarter = QuarterAndAnnual
+        EndDate = All
+        rdDateRange = All
+        DateRange = All
+        DateRangeQuarterYearMonth = All
+        Flexible = All
+        Qtr = Quarter
+        AnyWeek = All
+        StartAndStopDates = All
+        BeginEndYear = All
+        AllowEndingDate = All
+        SinglePayDate = PayDate
+        StartOrEndDate = All
+        PayYear_AllowQuarters = QuarterAndAnnual
+        pDateBeforeRun = All
+        X1MonthYearDate = All
+        Qtr_Plus = Quarter
+        Frequency_Quarterly = Quarter
+        DateThru = All
+        AllDates = TimeDate
+        Range = All
+        Period = Quarter
+        MonthQtr = UpToQuarter
+        FilingQtrDates = Quarter
+        PayDates = PayDate
+        BegAndEndDatesPlus = All
+        DEU_FullCalendarQuarters_12mos = Quarter
+        rpQuarterly = Quarter
+        anyFromPast = All
+        PeriodEnd = TimeDate
+        MonthsQuartersYears = All
+        Quarterly = Quarter
+        PayDateAllowed = All
+        NoDay = All
+        OnePayDate = PayDate
+        To_ = All
+        Year = All
+        MonthYearSetEndDate = All
+        BeginEndQuarters = Quarter
+        PeriodApplicable = All
+        NoDates = All
+        YearOnly = All
+        MonthQuarterYear = All
+        CalendarYear = QuarterAndAnnual
+        MonthlyAndQuarterly = UpToQuarter
+        DTPeriods = All
+        ThisWeek = TimeDate
     End Enum
 
     Public Enum RpContributionItem As Short
@@ -6117,6 +6390,18 @@ Public Class cEnum
         TotalFunded2 = 14
         _FundedA1 = 15
         _FundedP1 = 16
+        ' Names used in 014 under other spellings (reports helper).
+        ' retirement setup lists the ten contribution items in the enum's order
+        BeginningBalance = Income
+        Employee_Distributions = IncomeYTD
+        Company_Distributions = Hours
+        Employer_Contributions = HoursYTD
+        Company_Heading = Contribution
+        Employee_Heading = ContributionYTD
+        Employee_Total = Match
+        Company_Total = MatchYTD
+        EndingBalance = CombinedContribution
+        Vested_Balance = CombinedContributionYTD
     End Enum
 
     Public Enum RpDefaultDates
@@ -6126,6 +6411,58 @@ Public Class cEnum
         Range = 4
         Annual = 5
         TimeDate = 6
+        ' Report date options under other spellings in 014 (reports helper).
+        DateRange = Range
+        CurrentQuarter = Quarter
+        CurrentMonth = Month
+        CurrentPayDate = PayDate
+        Year = Annual
+        PaydatePY = PayDate
+        EndOfQuarter = Quarter
+        QtrCur = Quarter
+        PrevQuarter = Quarter
+        rdCurrentPeriod = Month
+        FirstQuarterQuartor = Quarter
+        PayrollsLatest = PayDate
+        CurrentQtr = Quarter
+        SemiMonthly = Range
+        PreviousQuarter = Quarter
+        EndingDate = Range
+        TodayPayDate = PayDate
+        StartAndEndOfQuarter = Quarter
+        LastQuarter = Quarter
+        pYear = Annual
+        XFirstDate = Range
+        SecondDate_PreviousFirst = Quarter
+        Frequency_Quarterly = Quarter
+        Today = Range
+        Yesterday = TimeDate
+        YearToDate = Range
+        LastQtr = Quarter
+        PrevFilingQtrDates = Quarter
+        LastPayDate = PayDate
+        PrevMonth = Month
+        DEU_CurrentCalendarQuarter = Quarter
+        rpThisQuarter = Quarter
+        lastMonth = Month
+        PeriodCurrent = TimeDate
+        PrevQuarterAll = Quarter
+        CurrentYear = Annual
+        Pds = PayDate
+        bf_DefaultQuarter = Quarter
+        This_Quarter = Quarter
+        PriorYear = Annual
+        MonthFirstCurrentYear = Month
+        ThisMonth = Month
+        QuarterToDate = Quarter
+        PeriodSiWeek = Range
+        CurrentDate = Range
+        DateQuarterPrevious = Quarter
+        Assigned = Annual
+        TodayLastCalendarQuarter = Quarter
+        Monthly = Month
+        DDPeriods = Quarter
+        ThisWeekToDate = TimeDate
     End Enum
 
     Public Enum RpDelimiter As Byte
@@ -6136,6 +6473,27 @@ Public Class cEnum
         Comma = 1
         Semicolon = 2
         Space = 3
+        ' Names used in 014 under other spellings (reports helper).
+        DelimTab = Tab
+        DelimComma = Comma
+        DelimSemicolon = Semicolon
+        DelimSpace = Space
+        rfTab = Tab
+        rfComma = Comma
+        rfSemicolon = Semicolon
+        rfSpaces = Space
+        rpdTab = Tab
+        rpdComma = Comma
+        rpdSemiColon = Semicolon
+        rpdSpace = Space
+        eTab = Tab
+        eComma = Comma
+        eSemiColon = Semicolon
+        eSpace = Space
+        Semi_Colon = Semicolon
+        SingleSpace = Space
+        Semi = Semicolon
+        COMA = Comma
     End Enum
 
     Public Enum RpFormOption
@@ -9213,6 +9571,251 @@ Public Class cEnum
         Valuation = 118
         Year = 119
         Year3 = 120
+        ' Management items under other spellings in 014 (reports helper); items with no counterpart get new values from 200.
+        ' items with no counterpart in the management list: new values
+        FT_PT_8020 = 200
+        AverageWeeklyHours = 201
+        HourlyRate = 202
+        FreeThree = 203
+        LocalSorting = 204
+        Category = 205
+        FreeFour = 206
+        PensionStatus = 207
+        Adaption = 208
+        FullTime = 209
+        Npl = 210
+        LastIncreaseAmount = 211
+        FreeOne = 212
+        FreeTwo = 213
+        GuaranteeStatus = 214
+        EffectiveGuarantee = 215
+        EndingGuarantee = 216
+        Deductions = 217
+        Dollar = 218
+        manCoQuery = 219
+        manEmAltFld1 = 220
+        manEmAltFld2 = 221
+        manEmLocatorCode = 222
+        PerHour = 223
+        PerOTHour = 224
+        PerPiece = 225
+        SickHours = 226
+        Holiday = 227
+        Hours = 228
+        Pieces = 229
+        EmAverageRate = 230
+        Sales = 231
+        EmSalesGrowthPercentage = 232
+        AnnualLeave = 233
+        LongServiceLeave = 234
+        PerformanceBonus = 235
+        LongServiceLeaveLoading = 236
+        EpTerms = 237
+        EmPayementOption = 238
+        ' summary / combined / 1099 combined / retirement setup management lists renamed beyond recognition: new values
+        Co2 = 239
+        CoId = 240
+        CoState = 241
+        CoTaxCounty = 242
+        CoTaxState = 243
+        CoName = 244
+        EmFullName = 245
+        EmComp = 246
+        EmDepartment = 247
+        EmEid = 248
+        EmNickname = 249
+        DateHire = 250
+        EmAddress1 = 251
+        EmAddress2 = 252
+        EmAddress3 = 253
+        EmCity = 254
+        EmState = 255
+        EmZipCode = 256
+        EmCountry = 257
+        EmFirstName = 258
+        EmLastNameFirst = 259
+        EmLastName = 260
+        Employer_Name = 261
+        Trust_Name = 262
+        RetirementPlan_Name = 263
+        RetirementPlan_Number = 264
+        TrustAccount_Number = 265
+        YearQuarterMonth_and_Date = 266
+        PayPeriod_Number = 267
+        PayPeriod_EndDate = 268
+        ReportDate = 269
+        ReportTime = 270
+        ReportPage = 271
+        PieceRecipientId = 272
+        RecipAnnualNum = 273
+        TaxpayerCode = 274
+        RecipAddressCntry = 275
+        RecipAddressSt = 276
+        RecipAddressCSZ = 277
+        PayerAddressCntry = 278
+        PayerAddressSt = 279
+        PayerAddressCSZ = 280
+        PayerTaxOffice = 281
+        StateTaxNum = 282
+        TransmitControlCode = 283
+        PayerTIN = 284
+        PayerContactName = 285
+        PayerContactPhone = 286
+        RecipNameCorp = 287
+        RecipNameFirst = 288
+        aPayFrequency = 289
+        aHourFrequency = 290
+        aVacationFrequency = 291
+        aPayType = 292
+        aMinimumWageRule = 293
+        aLeaveFrequency = 294
+        aHireDate = 295
+        aRateLastChange = 296
+        aFullPartTime = 297
+        aLevel = 298
+        aReviewDate = 299
+        aReviewFrequency = 300
+        aRaiseFrequency = 301
+        aGroup1 = 302
+        aGroup2 = 303
+        aGroup3 = 304
+        aGroup4 = 305
+        aGroup5 = 306
+        aGroup6 = 307
+        aItemAccrualRateBase = 308
+        aHoursPerPayHoliday = 309
+        aHoursPerPayVacation = 310
+        aHoursPerPaySick = 311
+        Category01 = 312
+        Category23 = 313
+        Registration = 314
+        RegBedgrade = 315
+        RegGrade = 316
+        RegBased = 317
+        RegReason = 318
+        HireRehireDate = 319
+        HireReason = 320
+        BudgeterReviewer = 321
+        Category4 = 322
+        Category5 = 323
+        Category6 = 324
+        Category7 = 325
+        Category8 = 326
+        Category15 = 327
+        Category910 = 328
+        Category1112 = 329
+        Category1314 = 330
+        PenSys = 331
+        AccountingSplit = 332
+        AcctSplitPercent = 333
+        AcctSplitDistrib = 334
+        AcctSplitField1 = 335
+        AcctSplitField2 = 336
+        AcctSplitField3 = 337
+        AcctSplitField4 = 338
+        Amount201314 = 339
+        ManagementLastName = LastName
+        ManagementName = Name
+        ManagementPrefix = Title
+        ManagementFirstName = FirstName
+        ManagementMiddleName = MIddleName
+        ManagementSuffix = Suffix
+        ManagementStreet1 = Street1
+        ManagementStreet2 = Street2
+        ManagementStreet = StreetCombined
+        ManagementCity = City
+        ManagementState = State
+        ManagementPostalCode = PostalCode
+        ManagementCountry = Country
+        ManagementSSAN = SSAN
+        ManagementSSANMasked = SSAN4
+        ManagementNumber = EmNumber
+        ManagementStatus = Status
+        ManagementAge = Age
+        ManagementDateOfBirth = DateOfBirth
+        ManagementLastBirthday = BirthDay
+        ManagementNextBirthday = BirthdayReminder
+        ManagementHomePhone = HomePhone
+        ManagementEmergencyPhone = EmergencyPhone
+        ManagementMobilePhone = MobilePhone
+        ManagementSpouseName = SpouseName
+        ManagementContactName = ContactName
+        ManagementEMailAddress = EmailAddress
+        ManagementRace = Race
+        ManagementSex = Sex
+        ManagementFrequency = Frequency
+        ManagementJobTitle = JobTitle
+        ManagementBadge = Badge
+        ManagementLastRaise = PeriodSinceRaise
+        ManagementDateOfLastRaise = DateRaise
+        ManagementDateHired = Seniority
+        ManagementDateOfHire = DateHired
+        ManagementLastRehired = DateRehired
+        ManagementLastEvaluation = PeriodSinceEval
+        ManagementDateOfLastEvaluation = DateEval
+        ManagementTerminated = DateTerminated
+        ManagementTerminationReason = TerminationReason
+        ManagementRetirementAccount = RetireAccount
+        ManagementRetirementEligible = RetireDateEligible
+        ManagementRetirementEnrolled = RetireDateEnrollment
+        ManagementDepartment = DefaultDepartment
+        ManagementJob1 = DefaultJobCode
+        ManagementJob2 = DefaultJobClass
+        ManagementJob3 = DefaultJobCategory
+        ManagementSpace = Blank
+        FullName = Name
+        Prefix = Title
+        FullAddress = StreetCombined
+        SSANFormatted = SSAN4
+        AgeNext = BirthdayReminder
+        MonthDayOfBirth = BirthDay
+        eMail = EmailAddress
+        FormType1099 = Form1099Type
+        DistributionCodes1099 = DistributionCodes
+        StartDate1099 = DateStart
+        Frequency1099 = Frequency
+        TerminationDate1099 = DateTerminated
+        TerminationReason1099 = TerminationReason
+        DpIdentifier = DefaultDepartment
+        J1Identifier = DefaultJobCode
+        J2Identifier = DefaultJobClass
+        J3Identifier = DefaultJobCategory
+        ' 1099 management setup: items in the order of the 1099 management list (Name, Title, First, Middle, Last, Suffix, Street1, Street2, Street, City, State, Postal, Country ...)
+        PayFrequency1 = Title
+        PayFrequency2 = FirstName
+        PayFrequency3 = MIddleName
+        PayFrequency4 = LastName
+        Template = Suffix
+        Address1 = Street1
+        Address2 = Street2
+        GroupByAddress4All = StreetCombined
+        GroupByAddress5 = State
+        GroupByAddress6 = PostalCode
+        GroupByAddress7 = Country
+        Ssn = SSAN
+        BirthDate = DateOfBirth
+        HireDate = DateHired
+        TerminationDate = DateTerminated
+        EmployeeNumber = EmNumber
+        Department = DefaultDepartment
+        CurrentStatus = Status
+        LastReviewDate = DateEval
+        LastRaiseDate = DateRaise
+        manCoFax = FaxNumber
+        manCoFEIN = FederalEIN
+        manCoName1 = Name
+        manCoName2 = LegalName
+        manCoAddr1 = Street1
+        manCoAddr2 = Street2
+        manEmId = EmNumber
+        manEmAcctNo = Account
+        manEmName = Name
+        manEmDeptName = DefaultDepartment
+        manEmAddress1 = Street1
+        manEmAddress2 = Street2
+        manEmEmergencyContact = ContactName
+        manCoName = Name
+        manCoAddr = StreetCombined
     End Enum
 
     Public Enum RpPredefinedItem As Short
@@ -9335,6 +9938,26 @@ Public Class cEnum
         Classic = 7
         ClassicLine = 8
         ClassicDoubleLine = 9
+        ' Names used in 014 under other spellings (reports helper).
+        ' the layout form's style list and cRxLayout's Select list name the nine styles in the enum's order
+        CenteredOnPageBorderUpper = Box
+        CenteredOnPageBorderTitleCase = BoxDouble
+        CenteredOnPageNoBorderUpper = BoxShadow
+        CenteredOnPageNoBorderTitleCase = GrayBox
+        CenteredOnContentBorderUpper = GrayBoxDouble
+        CenteredOnContentBorderTitleCase = GrayBoxShadow
+        CenteredOnContentNoBorderUpper = Classic
+        CenteredOnContentNoBorderTitleCase = ClassicLine
+        LeftAlignedAboveHeaders = ClassicDoubleLine
+        BankLines = Box
+        BankBullets = BoxDouble
+        BankLines3 = BoxShadow
+        Invoice01 = GrayBox
+        Credit01 = GrayBoxDouble
+        Credit03 = GrayBoxShadow
+        PayoffConf01 = Classic
+        PayoffConf02 = ClassicLine
+        SalesReceipt = ClassicDoubleLine
     End Enum
 
     Public Enum StackCoverOptions As Short
@@ -9503,6 +10126,7 @@ Public Class cEnum
         DiscretionaryPay = 90
         Invest = 91
         LetTalronix = 92
+        ElectronicBanking = DirectDeposit
     End Enum
 
     ''' <summary>
@@ -10188,6 +10812,179 @@ Public Class cEnum
 
     Public Enum EmWsValueVariableId
         ColumnsPerPage = 6
+    End Enum
+
+    ''' <summary>
+    ''' ReportForm2's item ids of the recipient (aRc) columns, by their management item ids, and
+    ''' of the recipient custom fields, by slot 0 to 7. Not an enum: the merge tool cannot add it.
+    ''' </summary>
+    Public Class PayrollDefinitions
+        Public Enum aRc As Short
+            Name = RpManagementItem.Name
+            Prefix = RpManagementItem.Title
+            FirstName = RpManagementItem.FirstName
+            MiddleName = RpManagementItem.MIddleName
+            LastName = RpManagementItem.LastName
+            Suffix = RpManagementItem.Suffix
+            SSAN = RpManagementItem.SSAN
+            Masked_SSAN = RpManagementItem.SSAN4
+            FederalEIN = RpManagementItem.FederalEIN
+            FormType = RpManagementItem.Form1099Type
+            Status = RpManagementItem.Status
+            DateOfBirth = RpManagementItem.DateOfBirth
+            HomePhone = RpManagementItem.HomePhone
+            EmergencyPhone = RpManagementItem.EmergencyPhone
+            SpouseName = RpManagementItem.SpouseName
+            ContactName = RpManagementItem.ContactName
+            MobilePhone = RpManagementItem.MobilePhone
+            Race = RpManagementItem.Race
+            Sex = RpManagementItem.Sex
+            DateTerminated = RpManagementItem.DateTerminated
+            Frequency = RpManagementItem.Frequency
+        End Enum
+        Public Enum aRcCustom As Short
+            Custom0 = 0
+            Custom1 = 1
+            Custom2 = 2
+            Custom3 = 3
+            Custom4 = 4
+            Custom5 = 5
+            Custom6 = 6
+            Custom7 = 7
+        End Enum
+    End Class
+
+    Public Enum CoDetailTotalsSummary As Short
+        ' Total items of the summary report setup (family Predefined): the predefined totals.
+        Income = RpPredefinedItem.TotalIncome
+        IncomeNonReim = RpPredefinedItem.TotalIncomeLessReimbursemnts
+        IncomeNonFringe = RpPredefinedItem.TotalIncomeLessFringe
+        NetPay = RpPredefinedItem.NetPay
+        HoursTotal = RpPredefinedItem.TotalHours
+        Pieces = RpPredefinedItem.TotalPieces
+        Sales = RpPredefinedItem.TotalSales
+        TaxesContrib = RpPredefinedItem.TotalTaxes
+        Deductions = RpPredefinedItem.TotalDeductions
+        TaxesDeductions = RpPredefinedItem.TotalTaxesAndDeductions
+        LeaveEarned = RpPredefinedItem.TotalLeaveEarned
+        LeaveUsed = RpPredefinedItem.TotalLeaveUsed
+        Weeks = RpPredefinedItem.Weeks
+    End Enum
+
+    Public Enum HeaderItem As Short
+        ' Total columns of the 1099 department setup (family Predefined).
+        TotalCompensation = RpPredefinedItem.TotalCompensation
+        Total1099MISC = RpPredefinedItem.TotalCompensationMISC
+        Total1099DIV = RpPredefinedItem.TotalCompensationDIV
+        Total1099INT = RpPredefinedItem.TotalCompensationINT
+        Total1099R = RpPredefinedItem.TotalCompensationR
+        TotalHours = RpPredefinedItem.TotalHours
+        TotalPieces = RpPredefinedItem.TotalPieces
+        TotalSales = RpPredefinedItem.TotalSales
+        TotalTaxes = RpPredefinedItem.TotalTaxes
+        TotalDeductions = RpPredefinedItem.TotalDeductions
+        TotalTaxeDeductions = RpPredefinedItem.TotalTaxesAndDeductions
+        NetPay = RpPredefinedItem.NetPay
+    End Enum
+
+    Public Enum xDollarsType As Short
+        ' Total columns of the 1099 supplemental department setup (family Predefined).
+        CalcGross = RpPredefinedItem.TotalCompensation
+        Calc1099Misc = RpPredefinedItem.TotalCompensationMISC
+        Calc1099Div = RpPredefinedItem.TotalCompensationDIV
+        Calc1099Int = RpPredefinedItem.TotalCompensationINT
+        Calc1099R = RpPredefinedItem.TotalCompensationR
+        Hours = RpPredefinedItem.TotalHours
+        Pieces = RpPredefinedItem.TotalPieces
+        Sales = RpPredefinedItem.TotalSales
+        Taxes = RpPredefinedItem.TotalTaxes
+        Deductions = RpPredefinedItem.TotalDeductions
+        TaxDed = RpPredefinedItem.TotalTaxesAndDeductions
+        NetPay = RpPredefinedItem.NetPay
+    End Enum
+
+    Public Enum RpPayrollData As Short
+        ' Pay-record text items of the summary setup (family PredefinedText).
+        CheckNumber = RpPredefinedItem.CheckNumber
+        PayDate = RpPredefinedItem.PayDate
+        DateBegin = RpPredefinedItem.BeginDate
+        DateEnd = RpPredefinedItem.EndDate
+    End Enum
+
+    Public Enum RpIdLayoutEmPayroll As Short
+        ' Employee items of the payroll worksheet (family Management): the management items.
+        SSAN = RpManagementItem.SSAN
+        EmployeeNumber = RpManagementItem.EmNumber
+        Badge = RpManagementItem.Badge
+        PayFrequency = RpManagementItem.Frequency
+        DateHired = RpManagementItem.DateHired
+        JobDefault = RpManagementItem.DefaultDepartment
+        JobOne = RpManagementItem.DefaultJobCode
+        JobTwo = RpManagementItem.DefaultJobClass
+        JobThree = RpManagementItem.DefaultJobCategory
+    End Enum
+
+    Public Enum RpaHrW2
+        ' Copy of the W-2 blank-form print (tech support forms list): the W-2 form options.
+        Copy_A = FormW2Option.CopyA_2Up
+        Copy_B = FormW2Option.CopyB_2Up
+        Copy_C = FormW2Option.CopyC_2Up
+        Copy_D = FormW2Option.CopyD_2Up
+        Copy_1 = FormW2Option.Copy1_2Up
+        Copy_2 = FormW2Option.Copy2_2Up
+        Copy_B_Rvrs = FormW2Option.CopyB_2Up_Reverse
+        Copy_C_Rvrs = FormW2Option.CopyC_2Up_Reverse
+        Copy_D_Rvrs = FormW2Option.CopyD_2Up_Reverse
+        Copy_2_Rvrs = FormW2Option.Copy2_2Up_Reverse
+        Emp4UpCopy = FormW2Option.Employee_4Up
+        Comp4UpCopy = FormW2Option.Company_4Up
+    End Enum
+
+    Public Enum RpaHrW3
+        ' Page of the W-3 blank-form print.
+        US = 1
+    End Enum
+
+    Public Enum RpaHr940
+        ' Page of the 940 blank-form print.
+        pg1 = 1
+        pg2 = 2
+        sch_A = 3
+        Vchr = 4
+    End Enum
+
+    Public Enum RpaHr941
+        ' Page of the 941 blank-form print.
+        pg1 = 1
+        pg2 = 2
+        sch_B = 3
+        Vchr = 4
+    End Enum
+
+    Public Enum RpStatus
+        ' Record status the local-tax report queries compare with (aPy / aCoDed Status): active.
+        asClosed = Status.Active
+    End Enum
+
+    Public Enum RegisterColumn
+        ' Column of the reconcile-clear list: 0 is the check-box column.
+        Cleared = 0
+    End Enum
+
+    Public Enum RpOtherItem As Short
+        ' Pay-record and total items of the 1099 summary setup: the predefined items (net pay is Cash).
+        CheckNum = RpPredefinedItem.CheckNumber
+        PayDate = RpPredefinedItem.PayDate
+        PayPeriodBeginDate = RpPredefinedItem.BeginDate
+        PayPeriodEndDate = RpPredefinedItem.EndDate
+        TotCmp = RpPredefinedItem.TotalCompensation
+        TotHours = RpPredefinedItem.TotalHours
+        TotPieces = RpPredefinedItem.TotalPieces
+        TotSales = RpPredefinedItem.TotalSales
+        TotTax = RpPredefinedItem.TotalTaxes
+        TotDed = RpPredefinedItem.TotalDeductions
+        TaxDed = RpPredefinedItem.TotalTaxesAndDeductions
+        Cash = RpPredefinedItem.NetPay
     End Enum
 
 End Class

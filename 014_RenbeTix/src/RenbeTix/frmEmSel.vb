@@ -184,6 +184,37 @@ Public Class frmEmSel
 
   End Sub
 
+  '--- Modify Employee
+  Private Sub btnModify_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnModify.Click, lst.DoubleClick
+    If lst.SelectedIndex = -1 Then Exit Sub
+    Me.Cursor = Cursors.WaitCursor
+
+    ' UpdateGrid reselects this employee when the form is shown again.
+    clsPMain.IdSelected = CType(lst.SelectedItem, cListItem).Id
+    AppState.FormStack.Push(Me)
+    Dim frmEmMod As New frmEmMod(New Employee(clsPMain.IdSelected, True))
+    frmEmMod.Show()
+
+    Me.Cursor = Cursors.Default
+  End Sub
+
+  '--- Delete Employee
+  Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+    If lst.SelectedIndex = -1 Then Exit Sub
+    Dim item As cListItem = CType(lst.SelectedItem, cListItem)
+    Dim objEm As New Employee(item.Id, False)
+
+    If Not objEm.HasNoPayments() Then
+      MessageBox.Show("This employee has payroll records and can't be deleted.  Make the employee inactive instead.", "Can't Delete Employee", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+      Exit Sub
+    End If
+
+    If MessageBox.Show("Are you sure you want to delete " & item.Display & "?", "Delete Employee", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+      objEm.Delete()
+      UpdateGrid()
+    End If
+  End Sub
+
   '--- Find Employee
   Private Sub btnFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFind.Click
     AppState.FormStack.Push(Me)

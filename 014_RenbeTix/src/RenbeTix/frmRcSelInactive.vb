@@ -124,6 +124,36 @@ Public Class frmRcSelInactive
 
 #End Region
 
+#Region " Modify / Delete "
+
+    Private Sub EvBtnModifyClick(ByVal pSender As Object, ByVal pEvent As EventArgs) Handles btnModify.Click, lst.DoubleClick
+        If lst.SelectedIndex = -1 Then Exit Sub
+
+        ' SqlSel reselects this recipient when the form is shown again.
+        clsPMain.IdSelected = CType(lst.SelectedItem, cListItem).Id
+        Reports.AppState.FormStack.Push(Me)
+        Dim dlg As New frmRcMod(New Reports.Recipient(clsPMain.IdSelected))
+        dlg.Show()
+    End Sub
+
+    Private Sub EvBtnDeleteClick(ByVal pSender As Object, ByVal pEvent As EventArgs) Handles btnDelete.Click
+        If lst.SelectedIndex = -1 Then Exit Sub
+        Dim item As cListItem = CType(lst.SelectedItem, cListItem)
+        Dim rc As New Reports.Recipient(item.Id)
+
+        If Not rc.IsDeletable() Then
+            MessageBox.Show("This recipient has Form 1099 payroll records and can't be deleted.", "Can't Delete Recipient", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+
+        If MessageBox.Show("Are you sure you want to delete " & item.Display & "?", "Delete Recipient", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            rc.Delete()
+            SqlSel()
+        End If
+    End Sub
+
+#End Region
+
 #Region " Find "
 
     Private Sub EvBtnFindClick(ByVal pSender As Object, ByVal pEvent As EventArgs) Handles btnFind.Click

@@ -553,6 +553,162 @@ Partial Public Class frmRxTX_XX_Setup
         End Select
 
     End Sub
+    Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        SaveStateReportFields()
+        ' Setting DialogResult closes the modal dialog and reports OK to the caller.
+        DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        DialogResult = DialogResult.Cancel
+    End Sub
+
+    Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
+        ShowHelp()
+    End Sub
+
+    Private Sub frmRxTX_XX_Setup_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
+        hlpevent.Handled = True
+        ShowHelp()
+    End Sub
+
+    Private Sub ShowHelp()
+        cGen.ShowHelpTopic(AppState.MainForm, "RpTX_State_Setup")
+    End Sub
+
+    ''' <summary>
+    ''' Enter moves to the next control when the user's Tab-on-Enter setting is on. Every other key
+    ''' goes to the box; txtAmount_Validating checks an amount when focus leaves it.
+    ''' </summary>
+    Private Sub txtControl_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
+    Handles _
+        chkDE_MagMedia.KeyPress, chkIA_Reason1.KeyPress, chkIA_Reason2.KeyPress, chkIA_Reason3.KeyPress, _
+        chkIA_Reason4.KeyPress, chkIA_Reason5.KeyPress, chkIA_Reason6.KeyPress, chkME_FileElectronically.KeyPress, _
+        chkME_Semiweekly.KeyPress, chkME_TestData.KeyPress, rdoIA_CD.KeyPress, txtAK_GeoCode.KeyPress, _
+        txtAR_Credit.KeyPress, txtAR_Interest.KeyPress, txtAR_Penalty.KeyPress, txtAR_PriorAmount.KeyPress, _
+        txtAZ_Credit.KeyPress, txtAZ_Interest.KeyPress, txtAZ_Penalty.KeyPress, txtCA_DE88_Interest.KeyPress, _
+        txtCA_DE88_Penalty.KeyPress, txtCT941_Credit.KeyPress, txtCT941_Interest.KeyPress, txtCT941_Penalty.KeyPress, _
+        txtCT941_Refund.KeyPress, txtCT_Interest.KeyPress, txtCT_LateFee.KeyPress, txtCT_Penalty.KeyPress, _
+        txtDC_Credit.KeyPress, txtDC_Interest.KeyPress, txtDC_Penalty.KeyPress, txtDE_Credit.KeyPress, _
+        txtDE_Interest.KeyPress, txtDE_Penalty.KeyPress, txtGA_Balance.KeyPress, txtGA_Interest.KeyPress, _
+        txtGA_Penalty.KeyPress, txtHI_Interest.KeyPress, txtHI_Overpayment.KeyPress, txtHI_Penalty.KeyPress, _
+        txtHI_Remittance.KeyPress, txtIA_County.KeyPress, txtIA_Exceeding.KeyPress, txtID_Balance.KeyPress, _
+        txtID_Penalty.KeyPress, txtIN_County.KeyPress, txtIN_Credit.KeyPress, txtIN_Interest.KeyPress, _
+        txtIN_Penalty.KeyPress, txtMA_Credit.KeyPress, txtMA_HICredit.KeyPress, txtMA_MaxDef.KeyPress, _
+        txtMA_PrevDef.KeyPress, txtMA_TypeOther.KeyPress, txtMD_Balance.KeyPress, txtMD_Credit.KeyPress, _
+        txtMD_Interest.KeyPress, txtMD_Penalty.KeyPress, txtMI_Balance.KeyPress, txtMI_Enclosed.KeyPress, _
+        txtMN_Interest.KeyPress, txtMN_Penalty.KeyPress, txtMN_PriorQtrs.KeyPress, txtMO_Adjustment.KeyPress, _
+        txtMO_Assessment.KeyPress, txtMO_Interest.KeyPress, txtMO_Outstanding.KeyPress, txtMO_Penalty.KeyPress, _
+        txtMS_Damages.KeyPress, txtMS_Interest.KeyPress, txtMT_Credit.KeyPress, txtMT_Interest.KeyPress, _
+        txtMT_Penalty.KeyPress, txtMT_PriorAdj.KeyPress, txtNC_Interest.KeyPress, txtNC_PenaltyFile.KeyPress, _
+        txtNC_PenaltyPayment.KeyPress, txtND_Balance.KeyPress, txtND_Interest.KeyPress, txtND_Penalty.KeyPress, _
+        txtNH_LatePayment.KeyPress, txtNH_LateReport.KeyPress, txtNH_Line16.KeyPress, txtNV_Credit.KeyPress, _
+        txtNV_Interest.KeyPress, txtNV_LateAddit.KeyPress, txtNV_LateFile.KeyPress, txtNY_Underpaid.KeyPress, _
+        txtOH_Forfeiture.KeyPress, txtOH_Interest.KeyPress, txtOK_Credit.KeyPress, txtOK_Debit.KeyPress, _
+        txtOK_Interest.KeyPress, txtOK_Penalty.KeyPress, txtPA_Interest.KeyPress, txtPA_Penalty.KeyPress, _
+        txtSD_Adjustments.KeyPress, txtSD_Interest.KeyPress, txtSD_LateFiling.KeyPress, txtSD_LatePayment.KeyPress, _
+        txtTN_Credit.KeyPress, txtTN_Debit.KeyPress, txtTN_Interest.KeyPress, txtTN_JSFInterest.KeyPress, _
+        txtTN_Penalty.KeyPress, txtTX_BalanceDue.KeyPress, txtTX_County.KeyPress, txtTX_Interest.KeyPress, _
+        txtTX_Penalty.KeyPress, txtUT_Credit.KeyPress, txtUT_Interest.KeyPress, txtUT_Penalty.KeyPress, _
+        txtVA_Balance.KeyPress, txtVA_Enclosed.KeyPress, txtVA_Interest.KeyPress, txtVA_Penalty.KeyPress, _
+        txtVT_Credit.KeyPress, txtVT_HCContrib.KeyPress, txtVT_UncoveredFTE.KeyPress, txtWI_AcctNum.KeyPress, _
+        txtWI_AfterDueDate.KeyPress, txtWI_AmtEnclosed.KeyPress, txtWI_Credit.KeyPress, txtWI_EFTPayments.KeyPress, _
+        txtWI_ReportLate.KeyPress, txtWV_Balance.KeyPress, txtWV_Credit.KeyPress, txtWV_Interest.KeyPress, _
+        txtWV_Penalty.KeyPress, txt_WA_5208_Balance.KeyPress, txt_WA_5208_ExemptAmount.KeyPress, txt_WA_5208_ExemptCount.KeyPress, _
+        txt_WA_5208_Interest.KeyPress, txt_WA_5208_LatePayment.KeyPress, txt_WA_5208_LateReport.KeyPress, txt_WA_5208_Remit.KeyPress, _
+        txt_WA_IIF_Account.KeyPress, txt_WA_IIF_Balance.KeyPress, txt_WA_IIF_Class.KeyPress, txt_WA_IIF_Interest.KeyPress, _
+        txt_WA_IIF_Penalty.KeyPress, txt_WA_IIF_SubClass.KeyPress, txt_WA_IIF_Work.KeyPress
+
+        If Convert.ToInt32(e.KeyChar) = 13 And AppState.User.Setting_TabOnEnter Then
+            cGen.SendTab()
+            e.Handled = True
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Shared by the amount boxes. It never cancels: "7" becomes "7.00", and text that is not
+    ''' numeric becomes "0.00".
+    ''' </summary>
+    Private Sub txtAmount_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) _
+    Handles _
+        txtAR_Credit.Validating, txtAR_Interest.Validating, txtAR_Penalty.Validating, txtAR_PriorAmount.Validating, _
+        txtAZ_Credit.Validating, txtAZ_Interest.Validating, txtAZ_Penalty.Validating, txtCA_DE88_Interest.Validating, _
+        txtCA_DE88_Penalty.Validating, txtCT941_Credit.Validating, txtCT941_Interest.Validating, txtCT941_Penalty.Validating, _
+        txtCT941_Refund.Validating, txtCT_Interest.Validating, txtCT_LateFee.Validating, txtCT_Penalty.Validating, _
+        txtDC_Credit.Validating, txtDC_Interest.Validating, txtDC_Penalty.Validating, txtDE_Credit.Validating, _
+        txtDE_Interest.Validating, txtDE_Penalty.Validating, txtFL_Interest.Validating, txtFL_Penalty.Validating, _
+        txtGA_Balance.Validating, txtGA_Interest.Validating, txtGA_Penalty.Validating, txtHI_Interest.Validating, _
+        txtHI_Overpayment.Validating, txtHI_Penalty.Validating, txtHI_Remittance.Validating, txtIA_AmountDue.Validating, _
+        txtIA_AmountPaid.Validating, txtIA_CreditDue.Validating, txtIA_Exceeding.Validating, txtIA_Interest.Validating, _
+        txtIA_Penalty.Validating, txtID_Balance.Validating, txtID_Penalty.Validating, txtIL_Interest.Validating, _
+        txtIL_Overpayment.Validating, txtIL_Penalty.Validating, txtIL_Underpayment.Validating, txtIN_Credit.Validating, _
+        txtIN_Interest.Validating, txtIN_Penalty.Validating, txtKS_Interest.Validating, txtKS_Overpayment.Validating, _
+        txtKS_Penalty.Validating, txtKS_PriorAmount.Validating, txtKS_SUTA.Validating, txtKY_Penalty.Validating, _
+        txtKY_PriorAmt.Validating, txtMA_Credit.Validating, txtMA_HICredit.Validating, txtMA_MaxDef.Validating, _
+        txtMA_PrevDef.Validating, txtMD_Balance.Validating, txtMD_Credit.Validating, txtMD_Interest.Validating, _
+        txtMD_Penalty.Validating, txtMI_Balance.Validating, txtMI_Enclosed.Validating, txtMN_Interest.Validating, _
+        txtMN_Penalty.Validating, txtMN_PriorQtrs.Validating, txtMO_Adjustment.Validating, txtMO_Assessment.Validating, _
+        txtMO_Interest.Validating, txtMO_Outstanding.Validating, txtMO_Penalty.Validating, txtMS_Damages.Validating, _
+        txtMS_Interest.Validating, txtMT_Credit.Validating, txtMT_Interest.Validating, txtMT_Penalty.Validating, _
+        txtMT_PriorAdj.Validating, txtNC_Interest.Validating, txtNC_PenaltyFile.Validating, txtNC_PenaltyPayment.Validating, _
+        txtND_Balance.Validating, txtND_Interest.Validating, txtND_Penalty.Validating, txtNE_Adjustment.Validating, _
+        txtNE_Overpayment.Validating, txtNH_LatePayment.Validating, txtNH_LateReport.Validating, txtNH_Line16.Validating, _
+        txtNV_Credit.Validating, txtNV_Interest.Validating, txtNV_LateAddit.Validating, txtNV_LateFile.Validating, _
+        txtNY_Underpaid.Validating, txtOH_Forfeiture.Validating, txtOH_Interest.Validating, txtOK_Credit.Validating, _
+        txtOK_Debit.Validating, txtOK_Interest.Validating, txtOK_Penalty.Validating, txtOR_Penalty.Validating, _
+        txtPA_Interest.Validating, txtPA_Penalty.Validating, txtSC_Credit.Validating, txtSC_Interest.Validating, _
+        txtSC_Penalty.Validating, txtSD_Adjustments.Validating, txtSD_Interest.Validating, txtSD_LateFiling.Validating, _
+        txtSD_LatePayment.Validating, txtTN_Credit.Validating, txtTN_Debit.Validating, txtTN_Interest.Validating, _
+        txtTN_JSFInterest.Validating, txtTN_Penalty.Validating, txtTX_BalanceDue.Validating, txtTX_Interest.Validating, _
+        txtTX_Penalty.Validating, txtUT_Credit.Validating, txtUT_Interest.Validating, txtUT_Penalty.Validating, _
+        txtVA_Balance.Validating, txtVA_Enclosed.Validating, txtVA_Interest.Validating, txtVA_Penalty.Validating, _
+        txtVT_Credit.Validating, txtVT_HCContrib.Validating, txtWI_AfterDueDate.Validating, txtWI_AmtEnclosed.Validating, _
+        txtWI_Credit.Validating, txtWI_EFTPayments.Validating, txtWI_ReportLate.Validating, txtWV_Balance.Validating, _
+        txtWV_Credit.Validating, txtWV_Interest.Validating, txtWV_Penalty.Validating, txt_WA_5208_Balance.Validating, _
+        txt_WA_5208_ExemptAmount.Validating, txt_WA_5208_Interest.Validating, txt_WA_5208_LatePayment.Validating, txt_WA_5208_LateReport.Validating, _
+        txt_WA_5208_Remit.Validating, txt_WA_IIF_Balance.Validating, txt_WA_IIF_Interest.Validating, txt_WA_IIF_Penalty.Validating
+
+        Dim t As TextBox = CType(sender, TextBox)
+        If IsNumeric(t.Text) Then
+            t.Text = Format(CDec(t.Text), "0.00")
+        Else
+            t.Text = "0.00"
+        End If
+
+    End Sub
+
+    Private Sub chkFL_SoleProprietor_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkFL_SoleProprietor.CheckedChanged
+        ' Domestic employment is asked only of a sole proprietor, as in Load.
+        chkFL_Domestic.Enabled = chkFL_SoleProprietor.Checked
+    End Sub
+
+    Private Sub chkRI_MagMedia_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkRI_MagMedia.CheckedChanged
+        lblRI_FilingMethod.Enabled = chkRI_MagMedia.Checked
+        rdoRI_Diskette.Enabled = chkRI_MagMedia.Checked
+        rdoRI_CD.Enabled = chkRI_MagMedia.Checked
+        rdoRI_Internet.Enabled = chkRI_MagMedia.Checked
+    End Sub
+
+    Private Sub chk_CA_DE6_Final_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_CA_DE6_Final.CheckedChanged
+        lbl_CA_DE6_FinalDate.Enabled = chk_CA_DE6_Final.Checked
+        dtp_CA_DE6_FinalDate.Enabled = chk_CA_DE6_Final.Checked
+    End Sub
+
+    Private Sub chk_CA_DE7_Final_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_CA_DE7_Final.CheckedChanged
+        lbl_CA_DE7_FinalDate.Enabled = chk_CA_DE7_Final.Checked
+        dtp_CA_DE7_FinalDate.Enabled = chk_CA_DE7_Final.Checked
+    End Sub
+
+    Private Sub rdoNJ_Private_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoNJ_Private.CheckedChanged
+        ' The worker count is saved as "Private Plan".
+        lblNJ_Workers.Enabled = rdoNJ_Private.Checked
+        txtNJ_Workers.Enabled = rdoNJ_Private.Checked
+    End Sub
+
+    Private Sub rdo_MA_Form1_Other_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdo_MA_Form1_Other.CheckedChanged
+        txtMA_TypeOther.Enabled = rdo_MA_Form1_Other.Checked
+    End Sub
 
 End Class
 End Namespace
