@@ -68,4 +68,9 @@ Public Structure CoreType
             Program = value
         End Set
     End Property
+    Public ReadOnly Property Ini() As RenbeTix.Common.cIni
+        Get
+            Return New RenbeTix.Common.cIni(Program)
+        End Get
+    End Property
 End Structure

@@ -270,6 +270,8 @@ Public Class cEnum
         Bad_Data = 18
         ' clsRpStackItem: an item saved while Opened, deleted otherwise.
         Opened = Active
+        ' frmExSetup: a breakout row not yet saved.
+        NewItem = IsNew
     End Enum
 
     ''' <summary>
@@ -325,6 +327,12 @@ Public Class cEnum
         MODIFIABLE = Normal
         TaxDepositMaster = PermanentHidden
         CMND_BUTTON = PermanentHidden
+        ' frmUserMod's name for a user that can't be changed (the permanent users).
+        [Protected] = Permanent
+        ' frmRxLV_Balances_Setup's name for the hidden built-in leave records its list leaves out (aCoLv.RecordType 1, as frmRxDP_Department_Setup).
+        Ot = PermanentHidden
+        ' frmRmPayrollBatchSetup leaves the hidden built-in leave records (aCoLv.RecordType 1) out.
+        Accrual = PermanentHidden
     End Enum
 
     Public Enum AddSuffix
@@ -378,6 +386,8 @@ Public Class cEnum
         JobCatgory = JobCategory
         ' no breakout selected (empty slot)
         unknown = 0
+        ' frmExSetup: a general ledger report setup row with no breakout.
+        DoNotBreakout = unknown
     End Enum
 
     Public Enum BreakoutFamily
@@ -389,6 +399,8 @@ Public Class cEnum
         general = Export
         Job = Export
         DeptJobRecipient = Report
+        ' frmExSetup: the general ledger report setups' breakout rows.
+        EmployeeData = Report
     End Enum
 
     Public Enum CheckNum As Short
@@ -3162,6 +3174,10 @@ Public Class cEnum
         ' Expand's commission rows and the account-balance screen have no section above.
         Commission = 7
         Account = 8
+        ' clsEX_Juris: the tax deposit, deduction payment and Form 1099 sections.
+        TaxDepo = TaxDeposit
+        DedDepo = DeductionPayment
+        Comp = Form1099
     End Enum
 
     Public Enum ExFamily
@@ -3422,6 +3438,20 @@ Public Class cEnum
         Pr_Empr_Med_Match = DpoTitle
         Cr_Asset = DpoLine
         Dr_Liability = DpoAmountOnly
+        ' Names clsEX_Juris gives the standard families: payroll income, employee deductions (debit)
+        ' and their offset (credit), net pay, non-monetary income; tax deposit and deduction payment
+        ' lines, amounts and refunds; 1099 compensation and tax. clsEx_Custom: employee deductions.
+        Inc_Inc = Income
+        Inc_Ded = CoDeduction
+        Inc_Off = Deduction
+        Inc_Net = NetPay
+        Inc_Buc = NonMonetary
+        Dpo_Dtl = DpoLine
+        Dpo_Acct = DpoAmount
+        Dpo_Ref = DpoLineRefund
+        Cmp_Cmp = Compensation
+        Cmp_Tax = Tax
+        DeductionCodes = Deduction
     End Enum
 
     Public Enum ExIdentifier
@@ -3533,6 +3563,15 @@ Public Class cEnum
         Currencies = 214
         SecurityQuotes = 215
         Version2 = 216
+        ' frmExSetup's names for the export targets: Business/SRP, CompUFloor, CaltaNor (the
+        ' allocation choices), the two general ledger reports, P21 Acclaim (branch number).
+        AccumBook = Business
+        AdvanTage = YesICan
+        Compu_Floor = CompUFloor
+        CheckMate = CaltaNorSolutions
+        General_Ledger = GeneralLedger
+        General_Ledger_HCR = GeneralLedger_Dept
+        Platinum21 = P21_Acclaim
     End Enum
 
     Public Enum ExModifier
@@ -3586,6 +3625,11 @@ Public Class cEnum
         AdjustmentJobCat = UseJ3Title
         ' Expand's expenditure mode, which no other choice above stands for.
         cAccExpenditures = 9
+        ' frmExSetup's defaults: all accounts, detailed data, and CaltaNor's job allocation taken from
+        ' the payroll setup.
+        Accounts = Full
+        Detail = Full
+        RenbeTix_Payroll = UseSetup
     End Enum
 
     Public Enum ExResult
@@ -3630,6 +3674,10 @@ Public Class cEnum
         Halted = FailedHard
         Interupt = FailedHard
         FailedMyComputer = FailedHard
+        ' clsEX_Juris: done, done with missing accounts, stopped by an I/O or other error.
+        Ok = Successful
+        Invalid = Qualified
+        IO = FailedHard
     End Enum
 
     Public Enum Form1099Box
@@ -4086,6 +4134,8 @@ Public Class cEnum
         ImportTimesheets = Timesheet_XML_File
         Py_Employees = Employee_XML_File
         Pa_Employees = Recipient_XML_File
+        ' clsIm_Timesheet's log identifier.
+        p_Timesheet = Timesheet_XML_File
     End Enum
 
     Public Enum InCalculation
@@ -4650,6 +4700,8 @@ Public Class cEnum
         MinusKey = NumberCalc
         OneCalc = NumberCalc
         TwoCalc = TimeOrNumber
+        ' frmPyJbMod's name for a cell with no calculator.
+        [Nothing] = None
     End Enum
 
     Public Enum LvAnchor As Short
@@ -5019,6 +5071,8 @@ Public Class cEnum
         Pension = CompensationDIV
         Vacation = CompensationINT
         Sick_Leave = CompensationR
+        ' frmEmMod's name for the leave types an employee is given.
+        EmployeeLeave = LeaveType
     End Enum
 
     Public Enum PayrollSequence
@@ -6194,6 +6248,17 @@ Public Class cEnum
         PrefixFirstMILastSuffix = PrefixFirstMLastSuffix
         FirstThenLastMISuffix = FirstMLastSuffix
         LastThenFirstMISuffix = LastSuffixFirstM
+        ' frmExSetup's name-format list and clsEx_Custom's default; First_Only and Dr_Last_First_MI
+        ' have no format above.
+        First_Middle_Last = FirstMiddleLast
+        MI_First_Last = FMLast
+        Last_First = LastFirst
+        Last_Only = Lastname
+        Dr_First_Last = PrefixFirstLast
+        Dr_First_MI_Last = PrefixFirstMLast
+        LastCommaFirstMI = LastFirstM
+        First_Only = 266
+        Dr_Last_First_MI = 267
     End Enum
 
 #End Region
@@ -6293,6 +6358,11 @@ Public Class cEnum
         ThreeArea = JobCategory
         Job_Category = JobCategory
         JobTypeJobCategory = JobCategory
+        ' clsIm_Timesheet's names for the four job levels.
+        p_Department = Department
+        p_JobCode = JobCode
+        p_JobClass = JobClass
+        p_JobCategory = JobCategory
     End Enum
 
 #End Region
@@ -9237,6 +9307,11 @@ Public Class cEnum
         ' RegisterReport reads all its settings under CheckRegister (95 uses)
         CheckRegister = PD_CheckRegister
         Rc_Names = ARClient
+        ' frmRxLV_Summary_Setup's name for the leave summary report's settings.
+        RxLVSummary = LV_Summary
+        ' frmExSetup: the breakouts of the general ledger report (by department, and simple).
+        Accnts_ByDepartment = PD_GeneralLedger_Dept
+        Simple_GLCode = PD_GeneralLedger
     End Enum
 
     Public Enum RpItemFamily
@@ -10228,6 +10303,8 @@ Public Class cEnum
         Selecting = All
         Selection = All
         Display = Form1099
+        ' frmExSetup: the Form 1099 (recipient) mode's captions.
+        Association = Form1099
     End Enum
 
 #End Region
@@ -10254,6 +10331,8 @@ Public Class cEnum
         No = TaxDed.Deduction
         AdjustsNetPay = TaxDed.Deduction
         DoesNotAdjustNetPay = TaxDed.Other
+        ' DepositSelectionForm's name for a deduction.
+        Deduct = TaxDed.Deduction
     End Enum
 
     Public Enum DpoTaxDed As Integer
@@ -10985,6 +11064,84 @@ Public Class cEnum
         TotDed = RpPredefinedItem.TotalDeductions
         TaxDed = RpPredefinedItem.TotalTaxesAndDeductions
         Cash = RpPredefinedItem.NetPay
+    End Enum
+
+    Public Enum IncCalc
+        ' frmTmType3_Setup's names for the income calculations its sibling frmTmType1_Setup lists as 1, 7 and 8.
+        Amount = IncCalculation.Hourly
+        Units = IncCalculation.HourlyNoCount
+        UnitsOverride = IncCalculation.HoursAndAmount
+    End Enum
+
+    Public Enum AccountStatus As Integer
+        ' frmRxMN_Management_Setup's name for the Status of an active aCoInc/aCoDed/aCoLv row.
+        Active = Status.Active
+    End Enum
+
+    Public Enum DeductionTaxStatus As Integer
+        ' frmRxMN_Management_Setup's name for aCoDed.TaxDed of a deduction.
+        RegisterDeduction = TaxDed.Deduction
+    End Enum
+
+    Public Enum LeaveRecordType As Integer
+        ' frmRxMN_Management_Setup's name for the hidden built-in leave records (aCoLv.RecordType 1).
+        Hours = RecordType.PermanentHidden
+    End Enum
+
+    Public Enum eActiveStatus As Integer
+        ' frmRxPD_GLDept_Setup*'s name for an active row's Status.
+        asActive = Status.Active
+    End Enum
+
+    Public Enum ckStatus As Integer
+        ' clsEx_GenericGLS_Summary: a pay record in force (aPy.Status).
+        Active = Status.Active
+    End Enum
+
+    Public Enum PyItem As Integer
+        ' clsEx_GenericGLS_Detail: the net pay account's item id (ExportProfile stores it as 1).
+        NetPay = 1
+    End Enum
+
+    Public Enum DedTaxDed As Integer
+        ' The TaxDed column (aCoDpo) under the names clsEx_GenericGLS_Detail uses.
+        Tax = TaxDed.Tax
+        Deduction = TaxDed.Deduction
+    End Enum
+
+    Public Enum ecPmtTaxDed As Integer
+        ' The TaxDed column under clsEx_CaltaNorSolutions' names.
+        Tax = TaxDed.Tax
+        Ded = TaxDed.Deduction
+    End Enum
+
+    Public Enum DedTaxPayment As Integer
+        ' The TaxDed column under clsEx_P21_Acclaim's names.
+        PaymentOfTax = TaxDed.Tax
+        PaymentOfDed = TaxDed.Deduction
+    End Enum
+
+    Public Enum PmtTaxDedStatus As Integer
+        ' clsEx_P21_Acclaim: a deposit or payment in force (aPmt.Status).
+        Reviewed = Status.Active
+    End Enum
+
+    Public Enum Deposit As Integer
+        ' The TaxDed column under clsEx_QuickBooks' names.
+        Tax = TaxDed.Tax
+        NonTax = TaxDed.Deduction
+    End Enum
+
+    Public Enum Calc As Integer
+        ' frmRmPayrollBatchSetup: the employee deductions entered with each remote payroll (variable).
+        GovtMiscTax = DedCalculation.Variable
+    End Enum
+
+    Public Enum RecipientStatus As Integer
+        ' frmTechSupport's names for a recipient's (aRc) status, as EmployeeStatus for employees.
+        Active = Status.Active
+        Inactive = Status.Inactive
+        Archived = Status.Archive
     End Enum
 
 End Class

@@ -2789,39 +2789,33 @@ Public Class cGen
 #Region "Send Keys"
 
     ''' <summary>
-    ''' Simulates one Tab press and release through keybd_event, so it reaches whichever window
-    ''' holds keyboard focus. VkKeyScan's low byte is the virtual-key code and OemKeyScan's low
-    ''' byte is the scan code; the masks drop the higher bits.
+    ''' Acts as one Tab press at whichever control holds keyboard focus: the key goes through
+    ''' that control's dialog-key handling (PreProcessMessage), as a real key press does, so the
+    ''' focus moves to the next control. Mono has no user32 keybd_event.
     ''' </summary>
     Public Shared Sub SendTab()
-        Dim bvk As Short
-        Dim bscan As Short
-        Dim ls_Char As String
-
-        bvk = CType(VkKeyScan(&H9) And &HFF, Short)
-        ls_Char = "  "
-        ' ls_Char gives CharToOem a two-character output buffer.
-        CharToOem(vbTab, ls_Char)
-        bscan = CType(OemKeyScan(CShort(Asc(ls_Char))) And &HFF, Short)
-        keybd_event(CByte(bvk), CByte(bscan), 0, 0)
-        ' &H2 marks this second event as the key release, so the key does not stay down.
-        keybd_event(CByte(bvk), CByte(bscan), &H2, 0)
+        SendDialogKey(Keys.Tab)
     End Sub
 
     ''' <summary>
-    ''' Uses the same press-and-release sequence as SendTab, for Enter.
+    ''' Acts as one Enter press, as SendTab does for Tab.
     ''' </summary>
     Public Shared Sub SendEnter()
-        Dim bvk As Short
-        Dim bscan As Short
-        Dim ls_Char As String
+        SendDialogKey(Keys.Enter)
+    End Sub
 
-        bvk = CType(VkKeyScan(13) And &HFF, Short)
-        ls_Char = "  "
-        CharToOem(vbCr, ls_Char)
-        bscan = CType(OemKeyScan(CShort(Asc(ls_Char))) And &HFF, Short)
-        keybd_event(CByte(bvk), CByte(bscan), 0, 0)
-        keybd_event(CByte(bvk), CByte(bscan), &H2, 0)
+    Private Shared Sub SendDialogKey(ByVal ae_Key As Keys)
+        Dim lo_Control As Control = Nothing
+        ' The last open form holding the focus is the innermost one (a dialog or an MDI child).
+        For Each lo_Form As Form In Application.OpenForms
+            If lo_Form.ContainsFocus Then lo_Control = lo_Form
+        Next
+        If lo_Control Is Nothing Then Exit Sub
+        Do While TypeOf lo_Control Is ContainerControl AndAlso CType(lo_Control, ContainerControl).ActiveControl IsNot Nothing
+            lo_Control = CType(lo_Control, ContainerControl).ActiveControl
+        Loop
+        Dim lo_Msg As Message = Message.Create(lo_Control.Handle, &H100, New IntPtr(ae_Key), IntPtr.Zero)
+        lo_Control.PreProcessMessage(lo_Msg)
     End Sub
 #End Region
 

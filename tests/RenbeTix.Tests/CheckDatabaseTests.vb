@@ -46,6 +46,32 @@ Public Class CheckDatabaseTests
     End Sub
 
     <Fact>
+    Public Sub TheCheckEditorListsTheCheckStylesOfTheCommonDatabase()
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
+        Dim lo_Program As New RenbeTix.Common.cProgram()
+        lo_Program.Persisted.JETCommonFolder = ms_Folder
+        Assert.True(lo_Program.SetCmnConnection())
+        Dim lo_Core As New RenbeTix.Common.CoreType()
+        lo_Core.Program = lo_Program
+        lo_Core.FormStack = New RenbeTix.Support.cFormStack()
+        lo_Core.fPrimary = New Form()
+
+        Call New RenbeTix.Check.cCkEdit(lo_Core, lo_Program).ShowSelection()
+        Dim lo_Form As Form = Application.OpenForms("frmCkEdit_StyleSel")
+        Try
+            Assert.NotNull(lo_Form)
+            Dim lo_List As ListBox = CType(lo_Form.Controls.Find("lst", True)(0), ListBox)
+            ' The ten styles CreateJET seeds, less the four MICR ones: those show only with the
+            ' Source_File_Edit feature, which no edition has.
+            Assert.Equal(10, CInt(Scalar(Path.Combine(ms_Folder, "N09.cmn"), "SELECT Count(*) FROM aCkStyle")))
+            Assert.Equal(6, lo_List.Items.Count)
+            Assert.Equal("No 876 Laser or Ink-Jet", CType(lo_List.SelectedItem, RenbeTix.Support.cListItem).Display)
+        Finally
+            If lo_Form IsNot Nothing Then lo_Form.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ACheckingAccountIsSavedAndLoadedBack()
         Dim ls_File As String = Path.Combine(ms_Folder, "Acme.D09")
         Assert.Equal(RenbeTix.Support.cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_File))

@@ -23,4 +23,25 @@ Public Class SupportTests
         Assert.Equal("Annual", cGen.QuarterAsString(4))
     End Sub
 
+    <Fact>
+    Public Sub SendTabMovesTheFocusAndSendEnterPressesTheDefaultButton()
+        Dim lb_Pressed As Boolean
+        Using lo_Form As New System.Windows.Forms.Form
+            Dim lo_First As New System.Windows.Forms.TextBox
+            Dim lo_Second As New System.Windows.Forms.TextBox With {.Top = 30}
+            Dim lo_OK As New System.Windows.Forms.Button With {.Top = 60}
+            AddHandler lo_OK.Click, Sub() lb_Pressed = True
+            lo_Form.AcceptButton = lo_OK
+            lo_Form.Controls.AddRange(New System.Windows.Forms.Control() {lo_First, lo_Second, lo_OK})
+            lo_Form.Show()
+            lo_First.Focus()
+            System.Windows.Forms.Application.DoEvents()
+
+            cGen.SendTab()
+            Assert.Same(lo_Second, lo_Form.ActiveControl)
+            cGen.SendEnter()
+            Assert.True(lb_Pressed)
+        End Using
+    End Sub
+
 End Class

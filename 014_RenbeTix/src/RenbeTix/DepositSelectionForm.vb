@@ -507,5 +507,16 @@ Public Class DepositSelectionForm
       RefreshListboxes()
    End Sub
 
+    ''' <summary>
+    ''' The outcomes DpoRecord.ResolvePaymentState returns (any other value: the delete failed).
+    ''' </summary>
+    Private NotInheritable Class cEx
+        Friend Enum DeleteAction
+            CanDelete = 0
+            TransactionExists = 1
+            LinkedTypeExists = 2
+        End Enum
+    End Class
+
 End Class
 End Namespace

@@ -98,13 +98,13 @@ Public Class clsSpSelect
     Private moSelectForm As frmSpSelectForm
 
     Private moContextMenu As New ContextMenu
-    Private WithEvents mnuSelectAll As New MenuItem("Select All")
-    Private WithEvents mnuEmGroup As New MenuItem("Select by Employee Group...")
-    Private WithEvents mnuRcGroup As New MenuItem("Select by Recipient Group...")
-    Private WithEvents mnuDepartment As New MenuItem("Select by Department...")
-    Private WithEvents mnuJobCode As New MenuItem("Select by Job Code...")
-    Private WithEvents mnuJobClass As New MenuItem("Select by Job Class...")
-    Private WithEvents mnuJobCategory As New MenuItem("Select by Job Category...")
+    Private WithEvents mnuSelectAll As New System.Windows.Forms.MenuItem("Select All")
+    Private WithEvents mnuEmGroup As New System.Windows.Forms.MenuItem("Select by Employee Group...")
+    Private WithEvents mnuRcGroup As New System.Windows.Forms.MenuItem("Select by Recipient Group...")
+    Private WithEvents mnuDepartment As New System.Windows.Forms.MenuItem("Select by Department...")
+    Private WithEvents mnuJobCode As New System.Windows.Forms.MenuItem("Select by Job Code...")
+    Private WithEvents mnuJobClass As New System.Windows.Forms.MenuItem("Select by Job Class...")
+    Private WithEvents mnuJobCategory As New System.Windows.Forms.MenuItem("Select by Job Category...")
 
     Friend Sub New(ByVal aoControl1 As Control, ByVal aoControl2 As Control, ByVal aePoint As Point, ByVal aeMode As ProgramMode)
         moControl1 = aoControl1

@@ -62,7 +62,7 @@ Public Class PaySelectForm
         ' Default pay date is today's month and day in the program year. DateSerial carries an
         ' overflowing day forward, so 29 February in a non-leap program year becomes 1 March.
         Dim DefPayDate As Date = DateSerial(CInt(Reports.AppState.Program.Year), Month(Today), _
-                                Day(Today))
+                                DateAndTime.Day(Today))
         ' ..get lock states
         chkPayDate.Checked = CType(Reports.AppState.Company.InitGet("Payroll 1099", _
                     "Pay Date Lock", "0"), Boolean)

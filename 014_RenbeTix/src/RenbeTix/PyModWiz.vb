@@ -1,6 +1,7 @@
 Imports System.Data.OleDb
 Imports System.Drawing.Printing
 Imports RenbeTix.Support
+Imports RenbeTix.Support.cGen
 Imports Reports
 
 Namespace RenbeTix

@@ -56,6 +56,15 @@ Public Class TGeneral
         OnePlace = 2
         QuarterHour = 3
         NextQuarterHour = 4
+        ' The names frmTmType3_Setup and frmTmType4_setup use.
+        Hundredths = TwoPlaces
+        Tenths = OnePlace
+        Quarters_Closest = QuarterHour
+        Quarters_Up = NextQuarterHour
+        k2DecimalPlaces = TwoPlaces
+        k1DecimalPlace = OnePlace
+        kNearestQtrHour = QuarterHour
+        kNextQtrHour = NextQuarterHour
     End Enum
 
     Enum ppTmClockOption
@@ -64,6 +73,15 @@ Public Class TGeneral
         DecimalHour12 = 3
         DecimalHour24 = 4
         HoursMinutesSeconds = 5
+        ' The names frmTmType3_Setup and frmTmType4_setup use.
+        MilitaryTime12 = Hour12
+        MilitaryTime24 = Hour24
+        Decimals12 = DecimalHour12
+        Decimals24 = DecimalHour24
+        k12Hour_Clock = Hour12
+        k24Hour_Clock = Hour24
+        kDecimal12Hour_Clock = DecimalHour12
+        kDecimal24Hour_Clock = DecimalHour24
     End Enum
 
     Enum ppTmIncType

@@ -310,7 +310,7 @@ Partial Public Class clsEx_Expand
 			End If
 
 			blnUseFileMarker = CBool(ConfigStore.ReadSetting("Use BOF File Marker", "0"))
-			_recordStart = ConfigStore.ReadSetting("Start of RecordPy", "SOR")
+			_errorText = ConfigStore.ReadSetting("Start of RecordPy", "SOR")
 			_statusMessage = ConfigStore.ReadSetting("End of RecordPy", "EOR")
 			' With BOF Data New Line the marker takes its own line; otherwise no line end follows,
 			' so the first row continues on the marker's line.
@@ -2311,7 +2311,7 @@ Partial Public Class clsEx_Expand
 				End If
 				BuildPaHeaders()
 
-				_recordStart = ConfigStore.ReadSetting("Start of RecordPa", "SOR")
+				_errorText = ConfigStore.ReadSetting("Start of RecordPa", "SOR")
 				_statusMessage = ConfigStore.ReadSetting("End of RecordPa", "EOR")
 
 				Select Case _expandMode

@@ -727,7 +727,8 @@ Partial Public Class clsEx_Expand
             'ppExpandExportReportTitle at position 252
             Case cEnum.ppExpandExport.ppExpandExportReportTitle
 
-                ' The report title and subtitle come from _statusMessage and _subTitle. They are
+                ' The report title and subtitle come from _statusMessage and _errorText (the
+                ' start-of-record text). They are
                 ' the same on every row and do not depend on NoEmInfo.
                 If IsFixedWidth Then
                     LineBuffer.Insert(iColIdx, _statusMessage)
@@ -739,10 +740,10 @@ Partial Public Class clsEx_Expand
             Case cEnum.ppExpandExport.ppExpandExportSubTitle
 
                 If IsFixedWidth Then
-                    LineBuffer.Insert(iColIdx, _subTitle)
+                    LineBuffer.Insert(iColIdx, _errorText)
                 Else
 
-                    OutputWriter.Write(QuoteMark & _subTitle & QuoteMark & Delimiter)
+                    OutputWriter.Write(QuoteMark & _errorText & QuoteMark & Delimiter)
                 End If
 
             'ppExportExportName  at position 100

@@ -288,7 +288,7 @@ Public Class frmCoCmpMod
         ' Local variables
         '
         Dim sTitle As String
-        Dim nFlags As Integer
+        Dim nFlags As String
         Dim nBit As Integer
         Dim nIndex As Integer
 

@@ -169,7 +169,7 @@ Partial Public Class frmCoMod
                     txtAddressPostalCode.Focus()
                     Exit Sub
                 End If
-                Me.ValidateFederalId(y)
+                Me.ValidateFederalIds(y)
                 If y.Cancel Then
                     txtFederalEIN.Focus()
                     Exit Sub

@@ -694,7 +694,7 @@ Partial Public Class frmCoMod
       txtFederalSSAN.Validating, txtFederalEIN.Validating
         ' The EIN and SSAN boxes share this check, which runs only while auto formatting is
         ' enabled.
-        If _autoFormatEnabled Then cmdEinSsn(y)
+        If _autoFormatEnabled Then ValidateFederalIds(y)
     End Sub
 #End Region
 

@@ -1,4 +1,5 @@
 Imports RenbeTix.Support
+Imports RenbeTix.Support.cGen
 
 Namespace RenbeTix
 ''' <summary>

@@ -5,6 +5,13 @@ Public Class frmDDIntercept_Setup
 
 #Region " Form Events "
    
+   ' The Intercept settings are program settings (AppState.Session.SettingsStore).
+   Private ReadOnly Property SettingsStore() As RenbeTix.Common.cProgram
+      Get
+         Return AppState.Session.SettingsStore
+      End Get
+   End Property
+
    Private Sub frmDDIntercept_Setup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
       ' Checked starts False, so CheckedChanged fires only for a stored True; otherwise the proxy
       ' fields keep their designer-set disabled state.

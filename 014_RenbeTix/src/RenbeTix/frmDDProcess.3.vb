@@ -200,11 +200,11 @@ Partial Public Class frmDDProcess
                         WriteFileEntries(cmd, writer)
                         WriteDirectDepositFile(cmd, writer)
                         WriteForm1099IntFile(cmd, writer)
-                        WriteAdditionalEntries(cmd, writer)
+                        WriteForm1099REntries(cmd, writer)
                         WriteDirectDepositFile(cmd, RenbeTix.Support.cEnum.DDEntryClassType.CCD, writer)
                         WriteDirectDepositFile(cmd, RenbeTix.Support.cEnum.DDEntryClassType.PPD, writer)
                         WriteTaxDepositFile(cmd, writer)
-                        WriteFinalEntries(cmd, writer)
+                        CreateDDFile(cmd, writer)
 
                         If Not FileGenerated Then
                             _messageCount += 1

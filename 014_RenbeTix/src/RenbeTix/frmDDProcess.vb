@@ -114,5 +114,20 @@ Partial Public Class frmDDProcess
 
 #End Region
 
+    ''' <summary>
+    ''' The "Authorization" program setting (1 no security, 2 system password, 3 user logon) under
+    ''' the names the processing parts use; Administrator and Memb both mean the user logon.
+    ''' </summary>
+    Private Enum Aut
+        Memb = 3
+    End Enum
+
+    Private NotInheritable Class cmnUI
+        Friend Enum UserAuthorization
+            User = 1
+            Administrator = 3
+        End Enum
+    End Class
+
 End Class 'frmDDProcess
 End Namespace

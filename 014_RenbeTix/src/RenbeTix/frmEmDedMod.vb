@@ -106,7 +106,7 @@ Public Class frmEmDedMod
 
         With cboOther
             .DisplayMember = "Display"
-            Dim d As Deduction
+            Dim d As Reports.Deduction
             For Each d In mCoDedList
                 ' The deduction itself is left out, so it cannot be a percentage of itself.
                 If d.IdCoDed <> mEmDed.IdCoDed Then
@@ -154,7 +154,7 @@ Public Class frmEmDedMod
         ' get the list all set up.
         With lst
             .DisplayMember = "Display"
-            Dim d As Deduction
+            Dim d As Reports.Deduction
             For Each d In mCoDedList
                 ' Only active company deductions are listed.
                 If d.Status = cEnum.Status.stActive Then
@@ -425,9 +425,9 @@ Public Class frmEmDedMod
             Dim dt As New DataTable
             da.Fill(dt)
             Dim r As DataRow
-            Dim EmDedmini As Deduction
+            Dim EmDedmini As Reports.Deduction
             For Each r In dt.Rows
-                EmDedmini = New Deduction(CInt(r("Id")))
+                EmDedmini = New Reports.Deduction(CInt(r("Id")))
                 If chkAllCalculation.Checked Then
                     EmDedmini.Calculation = mEmDed.Calculation
                     ' Basis is copied with the calculation only for percent-of-other, where it

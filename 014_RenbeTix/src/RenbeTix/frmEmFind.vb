@@ -214,6 +214,32 @@ Public Class frmEmFind
         mRefresh = False
     End Sub
 
+    Private Sub btnModify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
+        ' The Id sits in the hidden fifth sub-item; the search runs again when this form is shown.
+        clsPMain.IdSelected = CInt(lsv.SelectedItems(0).SubItems(4).Text)
+        mRefresh = True
+        AppState.FormStack.Push(Me)
+        Dim frm As New frmEmMod(New Employee(clsPMain.IdSelected, True))
+        frm.Show()
+    End Sub
+
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
+        Dim row As ListViewItem = lsv.SelectedItems(0)
+        Dim objEm As New Employee(CInt(row.SubItems(4).Text), False)
+
+        If Not objEm.HasNoPayments() Then
+            MessageBox.Show("This employee has payroll records and can't be deleted.  Make the employee inactive instead.", "Can't Delete Employee", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+
+        If MessageBox.Show("Are you sure you want to delete " & row.SubItems(1).Text & "?", "Delete Employee", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            objEm.Delete()
+            PerformSearch()
+        End If
+    End Sub
+
     Private Sub OpenHelp()
 
         cGen.ShowHelpTopic(AppState.MainForm, "EmFind")

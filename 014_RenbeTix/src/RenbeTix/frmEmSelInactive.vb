@@ -107,6 +107,33 @@ Partial Public Class frmEmSelInactive
     End Sub
 #End Region
 
+#Region "-- MODIFY / DELETE --"
+    Private Sub btnModify_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If lst.SelectedIndex = -1 Then Exit Sub
+        ' FillList reselects this employee when the form is shown again.
+        RenbeTix.clsPMain.IdSelected = CType(lst.SelectedItem, cListItem).Id
+        AppState.FormStack.Push(CType(Me, System.Windows.Forms.Form))
+        Dim xFrm As New frmEmMod(New Employee(RenbeTix.clsPMain.IdSelected, True))
+        xFrm.Show()
+    End Sub
+
+    Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        If lst.SelectedIndex = -1 Then Exit Sub
+        Dim xItem As cListItem = CType(lst.SelectedItem, cListItem)
+        Dim oEm As New Employee(xItem.Id, False)
+
+        If Not oEm.HasNoPayments() Then
+            MessageBox.Show("This employee has payroll records and can't be deleted.", "Can't Delete Employee", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+
+        If MessageBox.Show("Are you sure you want to delete " & xItem.Display & "?", "Delete Employee", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            oEm.Delete()
+            FillList()
+        End If
+    End Sub
+#End Region
+
 #Region "-- SEARCH FOR OBJECT --"
     Private Sub btnFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFind.Click
         ' This form is pushed before Find opens, so it can be returned to.

@@ -1,4 +1,5 @@
 Imports RenbeTix.Support
+Imports RenbeTix.Support.cGen
 Namespace RenbeTix
 Public Class frmEmSettings
 

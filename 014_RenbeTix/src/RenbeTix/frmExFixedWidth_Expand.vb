@@ -41,18 +41,18 @@ Public Class frmExFixedWidth_Expand
     End Sub
 
     Private Sub frmExFixedWidth_Expand_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        grd.Column(0).Alignment() = ContentAlignment.MiddleLeft
-        grd.Column(0).Text() = "Column"
+        grd.Column(0).Alignment = ContentAlignment.MiddleLeft
+        grd.Column(0).Text = "Column"
         ' Widths are fractions of 260, the designer width of the grid. At 260 the columns are 55,
         ' 140 and 55, which leaves 10 pixels spare.
         grd.Column(0).Width = grd.Width * 55 / 260
 
-        grd.Column(1).Alignment() = ContentAlignment.MiddleLeft
+        grd.Column(1).Alignment = ContentAlignment.MiddleLeft
         grd.Column(1).Text = "Field Header Item"
         grd.Column(1).Width = grd.Width * 140 / 260
 
-        grd.Column(2).Alignment() = ContentAlignment.MiddleLeft
-        grd.Column(2).Text() = "Position"
+        grd.Column(2).Alignment = ContentAlignment.MiddleLeft
+        grd.Column(2).Text = "Position"
         grd.Column(2).Width = grd.Width * 55 / 260
 
         grd.ColumnCalc()

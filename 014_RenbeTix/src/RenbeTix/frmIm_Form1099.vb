@@ -111,7 +111,7 @@ Public Class frmIm_Form1099
 
             ' DateSerial rolls an out-of-range day forward, so running on Feb 29 with a non-leap
             ' payroll year gives Mar 1 of that year.
-            dtm = DateSerial(CInt(Reports.AppState.Program.Year), Month(Today), Day(Today))
+            dtm = DateSerial(CInt(Reports.AppState.Program.Year), Month(Today), DateAndTime.Day(Today))
             .Value = dtm
         End With
 

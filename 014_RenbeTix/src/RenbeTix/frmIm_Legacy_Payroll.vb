@@ -49,7 +49,7 @@ Namespace RenbeTix
 
       '//current date
       '//the year MUST be the current year
-      dtDefault = DateSerial(Reports.AppState.Program.Year, Month(Today), Day(Today))
+      dtDefault = DateSerial(Reports.AppState.Program.Year, Month(Today), DateAndTime.Day(Today))
 
       '//current date by default
       dtpPayDate.Value = dtDefault

@@ -66,7 +66,7 @@ Partial Public Class frmIm_Payroll
         dtpPayDate.MaxDate = "12/31/2009"
         ' Uses the program year with today's month and day, e.g. 14 March in program year 2010
         ' gives 14/3/2010; 29 February in a non-leap year rolls over to 1 March.
-        dte = DateSerial(CInt(Reports.AppState.Program.Year), Month(Today), Day(Today))
+        dte = DateSerial(CInt(Reports.AppState.Program.Year), Month(Today), DateAndTime.Day(Today))
         dtpPayDate.Value = dte
         ' Pay date 14 March gives a period of 8 to 14 March.
         dtpBeginning.Value = dte.AddDays(-6) '7 days total

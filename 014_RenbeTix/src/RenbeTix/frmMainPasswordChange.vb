@@ -27,8 +27,8 @@ Public Class frmMainPasswordChange
 				Me.mstrPassword = Program.GetSetting("Program", "Control", "")
 
 			Case RenbeTix.Support.cEnum.PasswordType.Company
-				Me.lblHeading.Text = "Enter the current company password for '" & Company.Name & "', then enter and verify a new company password."
-				Me.mstrPassword = Company.GetSetting("Program", "Control", "")
+				Me.lblHeading.Text = "Enter the current company password for '" & AppState.Company.Name & "', then enter and verify a new company password."
+				Me.mstrPassword = AppState.Company.GetSetting("Program", "Control", "")
 
 			Case RenbeTix.Support.cEnum.PasswordType.User
 				Me.lblHeading.Text = "User name:  " & User.DisplayName & Chr(13) & Chr(10) & "Enter your current password, then enter and verify a new password."
@@ -92,7 +92,7 @@ Public Class frmMainPasswordChange
 					Me.Close()
 
 				Case cEnum.PasswordType.Company
-					Company.SaveSetting("Program", "Control", cGen.EncryptString(strPassword))
+					AppState.Company.SaveSetting("Program", "Control", cGen.EncryptString(strPassword))
 					Me.DialogResult = DialogResult.Yes
 					Me.Close()
 

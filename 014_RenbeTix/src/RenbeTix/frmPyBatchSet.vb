@@ -635,6 +635,14 @@ Partial Public Class frmPyBatchSet
 
 #End Region
 
+    ''' <summary>
+    ''' The record status values this form's item queries name (cEnum.Status).
+    ''' </summary>
+    Private Enum cSys
+        Active = cEnum.Status.Active
+        Deleted = cEnum.Status.Deleted
+    End Enum
+
 End Class
 
 End Namespace

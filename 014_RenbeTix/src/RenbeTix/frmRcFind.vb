@@ -159,6 +159,32 @@ Public Class frmRcFind
     End Sub
 
 
+    Private Sub btnModify_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
+        ' The Id is the hidden fifth subitem; the search runs again when this form is uncovered.
+        clsPMain.IdSelected = CInt(lsv.SelectedItems(0).SubItems(4).Text)
+        pbDataChanged = True
+        AppState.FormStack.Push(Me)
+        Dim frm As New frmRcMod(New Reports.Recipient(clsPMain.IdSelected))
+        frm.Show()
+    End Sub
+
+    Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
+        Dim lstItem As ListViewItem = lsv.SelectedItems(0)
+        Dim rc As New Reports.Recipient(CInt(lstItem.SubItems(4).Text))
+
+        If Not rc.IsDeletable() Then
+            MessageBox.Show("This recipient has Form 1099 payroll records and can't be deleted.", "Can't Delete Recipient", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
+
+        If MessageBox.Show("Are you sure you want to delete " & lstItem.SubItems(1).Text & "?", "Delete Recipient", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+            rc.Delete()
+            SearchIt()
+        End If
+    End Sub
+
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
         ShowHelp()
     End Sub

@@ -159,8 +159,8 @@ Partial Class frmRcMod
         Me.cboJobDp = New System.Windows.Forms.ComboBox
         Me.lblJobDp = New System.Windows.Forms.Label
         Me.tabCustom = New System.Windows.Forms.TabPage
-        Me.inp7 = New RenbeTix.Controls.CustomInput
-        Me.inp6 = New RenbeTix.Controls.CustomInput
+        Me.customInput7 = New RenbeTix.Controls.CustomInput
+        Me.customInput6 = New RenbeTix.Controls.CustomInput
         Me.CustomInputSlot5 = New RenbeTix.Controls.CustomInput
         Me.CustomInputSlot4 = New RenbeTix.Controls.CustomInput
         Me.CustomInputSlot3 = New RenbeTix.Controls.CustomInput
@@ -1353,8 +1353,8 @@ Partial Class frmRcMod
         Me.lblJobDp.TabIndex = 0
         Me.lblJobDp.Text = "Default Department:"
         'tabCustom
-        Me.tabCustom.Controls.Add(Me.inp7)
-        Me.tabCustom.Controls.Add(Me.inp6)
+        Me.tabCustom.Controls.Add(Me.customInput7)
+        Me.tabCustom.Controls.Add(Me.customInput6)
         Me.tabCustom.Controls.Add(Me.CustomInputSlot5)
         Me.tabCustom.Controls.Add(Me.CustomInputSlot4)
         Me.tabCustom.Controls.Add(Me.CustomInputSlot3)
@@ -1376,19 +1376,19 @@ Partial Class frmRcMod
         Me.tabCustom.Text = "Custom Data"
         Me.tabCustom.UseVisualStyleBackColor = True
         'inp7
-        Me.inp7.Location = New System.Drawing.Point(368, 124)
-        Me.inp7.MaxLength = 20
-        Me.inp7.Mode = RenbeTix.Support.cEnum.InputMode.AlphaNumeric
-        Me.inp7.Name = "inp7"
-        Me.inp7.Size = New System.Drawing.Size(116, 20)
-        Me.inp7.TabIndex = 15
+        Me.customInput7.Location = New System.Drawing.Point(368, 124)
+        Me.customInput7.MaxLength = 20
+        Me.customInput7.Mode = RenbeTix.Support.cEnum.InputMode.AlphaNumeric
+        Me.customInput7.Name = "inp7"
+        Me.customInput7.Size = New System.Drawing.Size(116, 20)
+        Me.customInput7.TabIndex = 15
         'inp6
-        Me.inp6.Location = New System.Drawing.Point(368, 92)
-        Me.inp6.MaxLength = 20
-        Me.inp6.Mode = RenbeTix.Support.cEnum.InputMode.AlphaNumeric
-        Me.inp6.Name = "inp6"
-        Me.inp6.Size = New System.Drawing.Size(116, 20)
-        Me.inp6.TabIndex = 13
+        Me.customInput6.Location = New System.Drawing.Point(368, 92)
+        Me.customInput6.MaxLength = 20
+        Me.customInput6.Mode = RenbeTix.Support.cEnum.InputMode.AlphaNumeric
+        Me.customInput6.Name = "inp6"
+        Me.customInput6.Size = New System.Drawing.Size(116, 20)
+        Me.customInput6.TabIndex = 13
         'CustomInputSlot5
         Me.CustomInputSlot5.Location = New System.Drawing.Point(368, 60)
         Me.CustomInputSlot5.MaxLength = 20

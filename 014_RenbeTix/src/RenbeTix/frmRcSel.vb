@@ -205,6 +205,31 @@ Partial Public Class frmRcSel
 
 	End Sub
 
+	Private Sub btnModify_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+		If lst.SelectedIndex = -1 Then Exit Sub
+		' PopulateList reselects this recipient when the form is shown again.
+		clsPMain.IdSelected = CType(lst.SelectedItem, cListItem).Id
+		AppState.FormStack.Push(Me)
+		Dim frmChild As New frmRcMod(New Recipient(clsPMain.IdSelected))
+		frmChild.Show()
+	End Sub
+
+	Private Sub btnDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+		If lst.SelectedIndex = -1 Then Exit Sub
+		Dim item As cListItem = CType(lst.SelectedItem, cListItem)
+		Dim rc As New Recipient(item.Id)
+
+		If Not rc.IsDeletable() Then
+			MessageBox.Show("This recipient has Form 1099 payroll records and can't be deleted.  Make the recipient inactive instead.", "Can't Delete Recipient", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+			Exit Sub
+		End If
+
+		If MessageBox.Show("Are you sure you want to delete " & item.Display & "?", "Delete Recipient", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
+			rc.Delete()
+			PopulateList()
+		End If
+	End Sub
+
 	Private Sub btnFind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFind.Click
 		AppState.FormStack.Push(Me)
 		Dim frmChild As New frmRcFind()

@@ -159,7 +159,7 @@ Public Class frmRcWorksheetSet
         'Job Costing
         If Reports.AppState.Session.Ds.Feature(cEnum.ProgramFeature.LetTalronix) Then
             'Let Column Reports on Job Costing Codes
-            CoCustom = New clsCoCustom(cEnum.RecordCategory.Job)
+            CoCustom = New clsCoCustom(cEnum.RecordCategory.Job, 0)
             'Abbrevated Hours
             Datafill = New clsRpItem
             Datafill.Title = CoCustom.Title

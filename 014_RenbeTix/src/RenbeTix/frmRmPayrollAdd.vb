@@ -22,7 +22,7 @@ Public Class frmRmPayrollAdd
     pic.Image = signIn.LogoPicture.Image
 
     ' Set default date values
-    Dim defaultDate As Date = DateSerial(CInt(AppState.Program.Year), Month(Today), Day(Today))
+    Dim defaultDate As Date = DateSerial(CInt(AppState.Program.Year), Month(Today), DateAndTime.Day(Today))
     dtpPayDate.Value = CType(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Pay Date", Format(defaultDate, "MM/dd/yyyy")), Date)
     dtpBeginDate.Value = CType(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Begin Date", Format(defaultDate, "MM/dd/yyyy")), Date)
     dtpEndDate.Value = CType(AppState.Session2.CompanyFormats.GetSetting("Payroll", "End Date", Format(defaultDate, "MM/dd/yyyy")), Date)

@@ -277,7 +277,7 @@ Public Class frmRmUserMod
     Handles cboPrefix.Validating
 
         If AppState.Session2.User.Setting_AutoCapitals Then
-            CType(sender, ComboBox).Text = ProperNoun(CType(sender, ComboBox).Text)
+            CType(sender, Windows.Forms.ComboBox).Text = ProperNoun(CType(sender, Windows.Forms.ComboBox).Text)
         End If
 
     End Sub

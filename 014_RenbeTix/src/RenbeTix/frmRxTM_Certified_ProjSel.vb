@@ -29,7 +29,7 @@ Public Class frmRxTM_Certified_ProjSel
         ProjectList.Items.Clear()
         ProjectList.DisplayMember = "Display"
         While lo_Reader.Read
-            ProjectList.Items.Add(New cListItem(lo_Reader("Title"), lo_Reader("Id")))
+            ProjectList.Items.Add(New cListItem(CStr(lo_Reader("Title")), CInt(lo_Reader("Id"))))
         End While
         lo_Reader.Close()
         ' Selecting the first item means that SelectedItem is set whenever the list has any

@@ -8,6 +8,14 @@ Namespace Reports
     ''' </summary>
     Friend Class DpoRecord
 
+        ''' <summary>
+        ''' The Status of a pay record or deposit that was issued and is in force (aPy, aPmt), as
+        ''' clsEX_Peachtree selects them.
+        ''' </summary>
+        Friend Enum eCk As Integer
+            Issued = cEnum.Status.Active
+        End Enum
+
 #Region "INSTANCE VARIABLES"
 
         Private ibDpoId As Integer

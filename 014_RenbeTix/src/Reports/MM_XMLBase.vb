@@ -750,6 +750,24 @@ Namespace Reports
         End Sub
 #End Region
 
+        ' The wage files write their log lines as WriteLine, Write, WriteToFilingHistoryLog or pvo:
+        ' each is AddItem.
+        Friend Sub WriteLine(ByVal itemText As String)
+            AddItem(itemText)
+        End Sub
+
+        Friend Sub Write(ByVal itemText As String)
+            AddItem(itemText)
+        End Sub
+
+        Friend Sub WriteToFilingHistoryLog(ByVal itemText As String)
+            AddItem(itemText)
+        End Sub
+
+        Friend Sub pvo(ByVal itemText As String)
+            AddItem(itemText)
+        End Sub
+
 #Region " Friend Sub Complete() "
         Friend Sub Complete()
 

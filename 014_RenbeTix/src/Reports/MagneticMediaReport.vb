@@ -60,8 +60,34 @@ Friend MustInherit Class MagneticMediaReport
     Protected StateReturnsElement As XmlElement
     Protected StateReturnElement As XmlElement
     Protected StateUiElement As XmlElement
-    Protected Const Space As Char = " "c    ' space character
+    Protected Const SpaceChar As Char = " "c    ' space character (subclasses call Strings.Space(n) as Space(n))
     Protected ZeroPad As Char = "0"c        ' numeric padding
+    ' The state files name the numeric padding character in their own ways.
+    Protected ReadOnly Property PadChar As Char
+        Get
+            Return ZeroPad
+        End Get
+    End Property
+    Protected ReadOnly Property has As Char
+        Get
+            Return ZeroPad
+        End Get
+    End Property
+    Protected ReadOnly Property ZeroChar As Char
+        Get
+            Return ZeroPad
+        End Get
+    End Property
+    Protected ReadOnly Property PaddingChar As Char
+        Get
+            Return ZeroPad
+        End Get
+    End Property
+    Protected ReadOnly Property FillerZero As Char
+        Get
+            Return ZeroPad
+        End Get
+    End Property
     Protected DecimalSeparator As Char = "."c   ' numeric unpadding
     ''' <summary>
     ''' 1 is the first file; NextFileName raises it before naming the next one.

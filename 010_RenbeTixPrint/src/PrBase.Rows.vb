@@ -1,0 +1,96 @@
+Imports System.Xml
+
+''' <summary>
+''' The list layout of the reports that have no form of their own (pay dates, totals, summaries,
+''' tax and deduction lists, logs, journals, setup lists...): the title block, then the rows the
+''' report put under this page's node of the report XML. A row is an element whose children are
+''' plain values: they are drawn on one line, spread over the line width, numbers right-aligned.
+''' An element that holds further rows draws its own values as a heading line, then its rows
+''' indented below it.
+''' </summary>
+Partial Public Class cPrBase
+
+    Protected Sub PrintRows()
+
+        Dim lf_Y As Single
+        Dim lx_Page As XmlNode
+
+        If Permission = False Then
+            NoPermission(LPos, TPos)
+            Exit Sub
+        End If
+
+        lf_Y = Header(RowText(Pr.RpXML, "//Company/Name", " "), "", RowText(Pr.RpXML, "//ReportPeriod/Display", "None"))
+
+        ' The reports number their pages either as <Page Number="n">, as <Pagen> or only by order.
+        lx_Page = Pr.RpXML.SelectSingleNode("//Page[@Number=" & Pr.Page & "]")
+        If lx_Page Is Nothing Then lx_Page = Pr.RpXML.SelectSingleNode("//Page" & Pr.Page)
+        If lx_Page Is Nothing Then lx_Page = Pr.RpXML.SelectSingleNode("(//ReportData/Page)[" & Pr.Page & "]")
+        If lx_Page Is Nothing Then Exit Sub
+
+        For Each lx_Node As XmlNode In lx_Page.ChildNodes
+            PrintRow(lx_Node, LPos, lf_Y)
+        Next
+
+    End Sub
+
+    Private Sub PrintRow(ByVal ax_Node As XmlNode, ByVal ab_X As Single, ByRef ab_Y As Single)
+
+        If ax_Node.NodeType <> XmlNodeType.Element Then Exit Sub
+
+        Dim ll_Cells As List(Of String) = RowCells(ax_Node)
+
+        If HasNestedRows(ax_Node) Then
+            If ll_Cells.Count > 0 Then PrintRowLine(ll_Cells, ab_X, ab_Y, HeadFont)
+            For Each lx_Child As XmlNode In ax_Node.ChildNodes
+                If lx_Child.SelectSingleNode("*") IsNot Nothing Then PrintRow(lx_Child, ab_X + 20, ab_Y)
+            Next
+        ElseIf ll_Cells.Count > 0 Then
+            PrintRowLine(ll_Cells, ab_X, ab_Y, BodyFont)
+        ElseIf ax_Node.InnerText <> "" Then
+            PrintRowLine(New List(Of String)(New String() {ax_Node.InnerText}), ab_X, ab_Y, BodyFont)
+        End If
+
+    End Sub
+
+    ''' <summary>The values of a row: the text of its child elements that hold no elements.</summary>
+    Private Shared Function RowCells(ByVal ax_Node As XmlNode) As List(Of String)
+        Dim ll_Cells As New List(Of String)
+        For Each lx_Child As XmlNode In ax_Node.ChildNodes
+            If lx_Child.NodeType = XmlNodeType.Element AndAlso lx_Child.SelectSingleNode("*") Is Nothing Then
+                ll_Cells.Add(lx_Child.InnerText)
+            End If
+        Next
+        Return ll_Cells
+    End Function
+
+    Private Shared Function HasNestedRows(ByVal ax_Node As XmlNode) As Boolean
+        Return ax_Node.SelectSingleNode("*/*") IsNot Nothing
+    End Function
+
+    Private Sub PrintRowLine(ByVal al_Cells As List(Of String), ByVal ab_X As Single, ByRef ab_Y As Single, ByVal af_Font As Font)
+
+        Dim lf_Width As Single = (LPos + LineWidth - ab_X) / al_Cells.Count
+        Dim lf_X As Single = ab_X
+        Dim ls_Text As String
+
+        For Each ls_Cell As String In al_Cells
+            ls_Text = ReduceDataToFitSize(ls_Cell, lf_Width - 4, af_Font)
+            If IsNumeric(ls_Text) Then
+                Pr.Graphics.DrawString(ls_Text, af_Font, BodyBrush, lf_X + lf_Width - 4 - Pr.Graphics.MeasureString(ls_Text, af_Font).Width, ab_Y)
+            Else
+                Pr.Graphics.DrawString(ls_Text, af_Font, BodyBrush, lf_X, ab_Y)
+            End If
+            lf_X += lf_Width
+        Next
+        ab_Y += af_Font.Height
+
+    End Sub
+
+    Private Shared Function RowText(ByVal ax_Xml As XmlNode, ByVal as_Path As String, ByVal as_Missing As String) As String
+        Dim lx_Node As XmlNode = ax_Xml.SelectSingleNode(as_Path)
+        If lx_Node Is Nothing Then Return as_Missing
+        Return lx_Node.InnerText
+    End Function
+
+End Class

@@ -1,0 +1,18 @@
+''' <summary>
+''' Checks / Summary: the list layout (cPrBase.PrintRows) of the report's rows on this page.
+''' N09P prints it for Checks_Summary.
+''' </summary>
+Public Class cPrCK_Summary
+    Inherits cPrBase
+
+    Public Sub New(ByVal au_PrArgs As PrArgsType)
+        ' The arguments are stored before Prepare runs, so they are in place for it.
+        Pr = au_PrArgs
+        Prepare()
+    End Sub
+
+    Public Sub Print()
+        PrintRows()
+    End Sub
+
+End Class

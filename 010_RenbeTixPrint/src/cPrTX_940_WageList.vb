@@ -1,0 +1,18 @@
+''' <summary>
+''' US 940 Wage List: the list layout (cPrBase.PrintRows) of the report's rows on this page.
+''' N09P prints it for US_940WageList.
+''' </summary>
+Public Class cPrTX_940_WageList
+    Inherits cPrBase
+
+    Public Sub New(ByVal au_PrArgs As PrArgsType)
+        ' The arguments are stored before Prepare runs, so they are in place for it.
+        Pr = au_PrArgs
+        Prepare()
+    End Sub
+
+    Public Sub Print()
+        PrintRows()
+    End Sub
+
+End Class

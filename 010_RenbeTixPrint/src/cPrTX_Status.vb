@@ -1,0 +1,18 @@
+''' <summary>
+''' CO Status, US 1099 Status, US Status: the list layout (cPrBase.PrintRows) of the report's rows on this page.
+''' N09P prints it for TXX_US_Status, US_1099Status, US_Status.
+''' </summary>
+Public Class cPrTX_Status
+    Inherits cPrBase
+
+    Public Sub New(ByVal au_PrArgs As PrArgsType)
+        ' The arguments are stored before Prepare runs, so they are in place for it.
+        Pr = au_PrArgs
+        Prepare()
+    End Sub
+
+    Public Sub Print()
+        PrintRows()
+    End Sub
+
+End Class
