@@ -17,6 +17,10 @@ Public Structure CoreType
     Public FormStack As RenbeTix.Support.cFormStack
     Public User As RenbeTix.Common.cUser
     Public Permissions As RenbeTix.Common.cPermissions
+    ''' <summary>
+    ''' The check style open in the check editor (a RenbeTix.Check.cCk; 003 can't name 005's type).
+    ''' </summary>
+    Public Ck_Active As Object
 
     ''' <summary>
     ''' Co and Pg are the names callers use for Company and Program: the same fields.

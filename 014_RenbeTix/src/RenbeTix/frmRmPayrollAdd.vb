@@ -121,7 +121,7 @@ Public Class frmRmPayrollAdd
     pySet.PayDateString = Format(dtpPayDate.Value, "yyyy-MM-dd")
     pySet.Title = txtTitle.Text
     pySet.Availability = About.PSR.Availability.Unlocked
-    pySet.Status = PSR.Status.ReadyForEdit
+    pySet.Status = About.PSR.Status.ReadyForEdit
     pySet.IdVisible = IdVisible
 
     ' Create XML document

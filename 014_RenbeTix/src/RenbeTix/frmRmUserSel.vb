@@ -42,7 +42,7 @@ Public Class frmRmUserSel
         Dim CoGUID As Guid
 
         Do
-            With AppSession.Service()
+            With AppSession.Service
                 ' The company's "Remote GUID" setting must hold a valid GUID string, or the Guid
                 ' constructor throws.
                 CoGUID = New Guid(Reports.AppState.Session.Co.GetSetting("Identification", _

@@ -31,7 +31,7 @@ Public Class frmRmUserSignIn
 
         Try
             user = AppSession.Service.User_SignIn(txtUserName.Text, txtPassword.Text)
-            Select Case user.Result
+            Select Case CType(user.Result, RenbeTix.PSR.Result)
 
                 Case Result.BadSignIn
                     AppSession.CurrentUserValid = False

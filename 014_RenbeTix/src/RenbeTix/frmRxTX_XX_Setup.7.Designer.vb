@@ -946,7 +946,7 @@ Partial Class frmRxTX_XX_Setup
         Me.tabWA.Controls.Add(Me.pnlWA)
         Me.tabWA.Location = New System.Drawing.Point(4, 22)
         Me.tabWA.Name = "tabWA"
-        Me.tabWA.Size = New System.Drawing.Size(384, 326)
+        Me.tabWA.Size = New System.Drawing.Size(384, 290)
         Me.tabWA.Text = "WA"
         Me.tabWA.UseVisualStyleBackColor = True
         '
@@ -964,7 +964,7 @@ Partial Class frmRxTX_XX_Setup
         Me.tabWA_IIF.Controls.Add(Me.pnlWA_IIF)
         Me.tabWA_IIF.Location = New System.Drawing.Point(4, 22)
         Me.tabWA_IIF.Name = "tabWA_IIF"
-        Me.tabWA_IIF.Size = New System.Drawing.Size(384, 448)
+        Me.tabWA_IIF.Size = New System.Drawing.Size(384, 422)
         Me.tabWA_IIF.Text = "WA_IIF"
         Me.tabWA_IIF.UseVisualStyleBackColor = True
         '
@@ -1126,7 +1126,7 @@ Partial Class frmRxTX_XX_Setup
         Me.tabCA_DE6.Controls.Add(Me.pnlCA_DE6)
         Me.tabCA_DE6.Location = New System.Drawing.Point(4, 22)
         Me.tabCA_DE6.Name = "tabCA_DE6"
-        Me.tabCA_DE6.Size = New System.Drawing.Size(384, 252)
+        Me.tabCA_DE6.Size = New System.Drawing.Size(384, 206)
         Me.tabCA_DE6.Text = "CA_DE6"
         Me.tabCA_DE6.UseVisualStyleBackColor = True
         '
@@ -1234,7 +1234,7 @@ Partial Class frmRxTX_XX_Setup
         Me.tabOR.Controls.Add(Me.OrPanel)
         Me.tabOR.Location = New System.Drawing.Point(4, 22)
         Me.tabOR.Name = "tabOR"
-        Me.tabOR.Size = New System.Drawing.Size(384, 214)
+        Me.tabOR.Size = New System.Drawing.Size(384, 154)
         Me.tabOR.Text = "OR"
         Me.tabOR.UseVisualStyleBackColor = True
         '
@@ -1858,7 +1858,7 @@ Partial Class frmRxTX_XX_Setup
         Me.GroupBox3.Size = New System.Drawing.Size(360, 50)
         Me.GroupBox3.TabIndex = 0
         Me.GroupBox3.TabStop = False
-        Me.GroupBox3.Text = "Group Box 3"
+        Me.GroupBox3.Text = ""
         '
         'Label36
         '
@@ -1887,7 +1887,7 @@ Partial Class frmRxTX_XX_Setup
         Me.grp_MA_1700HI.Size = New System.Drawing.Size(360, 68)
         Me.grp_MA_1700HI.TabIndex = 1
         Me.grp_MA_1700HI.TabStop = False
-        Me.grp_MA_1700HI.Text = "1700HI"
+        Me.grp_MA_1700HI.Text = "Health Insurance"
         '
         'rdo_MA_1700HI_No
         '
@@ -1941,7 +1941,7 @@ Partial Class frmRxTX_XX_Setup
         Me.grp_MA_Form1.Size = New System.Drawing.Size(360, 182)
         Me.grp_MA_Form1.TabIndex = 0
         Me.grp_MA_Form1.TabStop = False
-        Me.grp_MA_Form1.Text = "Form 1"
+        Me.grp_MA_Form1.Text = "Type of Employer"
         '
         'txtMA_TypeOther
         '
@@ -2017,7 +2017,7 @@ Partial Class frmRxTX_XX_Setup
         Me.GroupBox2.Size = New System.Drawing.Size(360, 102)
         Me.GroupBox2.TabIndex = 1
         Me.GroupBox2.TabStop = False
-        Me.GroupBox2.Text = "Group Box 2"
+        Me.GroupBox2.Text = ""
         '
         'txtMA_PrevDef
         '
@@ -2770,7 +2770,7 @@ Partial Class frmRxTX_XX_Setup
         Me.pnlWA.Controls.Add(Me.grpAdjustments)
         Me.pnlWA.Location = New System.Drawing.Point(0, 0)
         Me.pnlWA.Name = "pnlWA"
-        Me.pnlWA.Size = New System.Drawing.Size(376, 318)
+        Me.pnlWA.Size = New System.Drawing.Size(376, 282)
         Me.pnlWA.Visible = False
         '
         'grpAdjustments
@@ -2871,7 +2871,7 @@ Partial Class frmRxTX_XX_Setup
         Me.grp_WA_5208_A.Size = New System.Drawing.Size(360, 76)
         Me.grp_WA_5208_A.TabIndex = 1
         Me.grp_WA_5208_A.TabStop = False
-        Me.grp_WA_5208_A.Text = "A"
+        Me.grp_WA_5208_A.Text = "Part A"
         '
         'txt_WA_5208_ExemptCount
         '
@@ -2908,16 +2908,15 @@ Partial Class frmRxTX_XX_Setup
         '
         'grp_WA_5208_B
         '
-        Me.grp_WA_5208_B.Controls.Add(Me.lbl_WA_Org)
         Me.grp_WA_5208_B.Controls.Add(Me.lbl_WA_5208_Remit)
         Me.grp_WA_5208_B.Controls.Add(Me.txt_WA_5208_Remit)
         Me.grp_WA_5208_B.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.grp_WA_5208_B.Location = New System.Drawing.Point(8, 222)
         Me.grp_WA_5208_B.Name = "grp_WA_5208_B"
-        Me.grp_WA_5208_B.Size = New System.Drawing.Size(360, 70)
+        Me.grp_WA_5208_B.Size = New System.Drawing.Size(360, 50)
         Me.grp_WA_5208_B.TabIndex = 2
         Me.grp_WA_5208_B.TabStop = False
-        Me.grp_WA_5208_B.Text = "B"
+        Me.grp_WA_5208_B.Text = "Part B"
         '
         'txt_WA_5208_Remit
         '
@@ -3082,7 +3081,7 @@ Partial Class frmRxTX_XX_Setup
         'rdo_WA_Other
         '
         Me.rdo_WA_Other.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.rdo_WA_Other.Location = New System.Drawing.Point(8, 42)
+        Me.rdo_WA_Other.Location = New System.Drawing.Point(8, 62)
         Me.rdo_WA_Other.Name = "rdo_WA_Other"
         Me.rdo_WA_Other.Size = New System.Drawing.Size(352, 20)
         Me.rdo_WA_Other.TabIndex = 1
@@ -3091,7 +3090,7 @@ Partial Class frmRxTX_XX_Setup
         'rdo_WA_Partnership
         '
         Me.rdo_WA_Partnership.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.rdo_WA_Partnership.Location = New System.Drawing.Point(8, 64)
+        Me.rdo_WA_Partnership.Location = New System.Drawing.Point(8, 84)
         Me.rdo_WA_Partnership.Name = "rdo_WA_Partnership"
         Me.rdo_WA_Partnership.Size = New System.Drawing.Size(352, 20)
         Me.rdo_WA_Partnership.TabIndex = 2
@@ -3100,7 +3099,7 @@ Partial Class frmRxTX_XX_Setup
         'rdo_WA_Individual
         '
         Me.rdo_WA_Individual.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.rdo_WA_Individual.Location = New System.Drawing.Point(8, 86)
+        Me.rdo_WA_Individual.Location = New System.Drawing.Point(8, 106)
         Me.rdo_WA_Individual.Name = "rdo_WA_Individual"
         Me.rdo_WA_Individual.Size = New System.Drawing.Size(352, 20)
         Me.rdo_WA_Individual.TabIndex = 3
@@ -3109,7 +3108,7 @@ Partial Class frmRxTX_XX_Setup
         'rdo_WA_LLC
         '
         Me.rdo_WA_LLC.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.rdo_WA_LLC.Location = New System.Drawing.Point(8, 108)
+        Me.rdo_WA_LLC.Location = New System.Drawing.Point(8, 128)
         Me.rdo_WA_LLC.Name = "rdo_WA_LLC"
         Me.rdo_WA_LLC.Size = New System.Drawing.Size(352, 20)
         Me.rdo_WA_LLC.TabIndex = 4
@@ -3118,7 +3117,7 @@ Partial Class frmRxTX_XX_Setup
         'rdo_WA_Corp
         '
         Me.rdo_WA_Corp.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.rdo_WA_Corp.Location = New System.Drawing.Point(8, 130)
+        Me.rdo_WA_Corp.Location = New System.Drawing.Point(8, 150)
         Me.rdo_WA_Corp.Name = "rdo_WA_Corp"
         Me.rdo_WA_Corp.Size = New System.Drawing.Size(352, 20)
         Me.rdo_WA_Corp.TabIndex = 5
@@ -3127,99 +3126,100 @@ Partial Class frmRxTX_XX_Setup
         'lbl_WA_Org
         '
         Me.lbl_WA_Org.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.lbl_WA_Org.Location = New System.Drawing.Point(8, 46)
+        Me.lbl_WA_Org.Location = New System.Drawing.Point(8, 42)
         Me.lbl_WA_Org.Name = "lbl_WA_Org"
-        Me.lbl_WA_Org.Size = New System.Drawing.Size(344, 16)
-        Me.lbl_WA_Org.TabIndex = 2
+        Me.lbl_WA_Org.Size = New System.Drawing.Size(360, 16)
+        Me.lbl_WA_Org.TabIndex = 6
         Me.lbl_WA_Org.Text = "Organization:"
         '
         'Panel1
         '
-        Me.Panel1.Location = New System.Drawing.Point(8, 298)
+        Me.Panel1.Location = New System.Drawing.Point(8, 278)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(360, 10)
         Me.Panel1.TabIndex = 3
+        Me.Panel1.Visible = False
         '
         'txt_WA_IIF_Work
         '
-        Me.txt_WA_IIF_Work.Location = New System.Drawing.Point(182, 152)
+        Me.txt_WA_IIF_Work.Location = New System.Drawing.Point(182, 172)
         Me.txt_WA_IIF_Work.Name = "txt_WA_IIF_Work"
         Me.txt_WA_IIF_Work.Size = New System.Drawing.Size(160, 20)
-        Me.txt_WA_IIF_Work.TabIndex = 6
+        Me.txt_WA_IIF_Work.TabIndex = 7
         '
         'lbl_WA_IIF_Work
         '
         Me.lbl_WA_IIF_Work.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.lbl_WA_IIF_Work.Location = New System.Drawing.Point(8, 155)
+        Me.lbl_WA_IIF_Work.Location = New System.Drawing.Point(8, 175)
         Me.lbl_WA_IIF_Work.Name = "lbl_WA_IIF_Work"
         Me.lbl_WA_IIF_Work.Size = New System.Drawing.Size(170, 16)
-        Me.lbl_WA_IIF_Work.TabIndex = 7
+        Me.lbl_WA_IIF_Work.TabIndex = 8
         Me.lbl_WA_IIF_Work.Text = "Work:"
         '
         'txt_WA_IIF_SubClass
         '
-        Me.txt_WA_IIF_SubClass.Location = New System.Drawing.Point(182, 178)
+        Me.txt_WA_IIF_SubClass.Location = New System.Drawing.Point(182, 198)
         Me.txt_WA_IIF_SubClass.Name = "txt_WA_IIF_SubClass"
         Me.txt_WA_IIF_SubClass.Size = New System.Drawing.Size(160, 20)
-        Me.txt_WA_IIF_SubClass.TabIndex = 8
+        Me.txt_WA_IIF_SubClass.TabIndex = 9
         '
         'lbl_WA_IIF_SubClass
         '
         Me.lbl_WA_IIF_SubClass.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.lbl_WA_IIF_SubClass.Location = New System.Drawing.Point(8, 181)
+        Me.lbl_WA_IIF_SubClass.Location = New System.Drawing.Point(8, 201)
         Me.lbl_WA_IIF_SubClass.Name = "lbl_WA_IIF_SubClass"
         Me.lbl_WA_IIF_SubClass.Size = New System.Drawing.Size(170, 16)
-        Me.lbl_WA_IIF_SubClass.TabIndex = 9
+        Me.lbl_WA_IIF_SubClass.TabIndex = 10
         Me.lbl_WA_IIF_SubClass.Text = "Sub Class:"
         '
         'txt_WA_IIF_Class
         '
-        Me.txt_WA_IIF_Class.Location = New System.Drawing.Point(182, 204)
+        Me.txt_WA_IIF_Class.Location = New System.Drawing.Point(182, 224)
         Me.txt_WA_IIF_Class.Name = "txt_WA_IIF_Class"
         Me.txt_WA_IIF_Class.Size = New System.Drawing.Size(160, 20)
-        Me.txt_WA_IIF_Class.TabIndex = 10
+        Me.txt_WA_IIF_Class.TabIndex = 11
         '
         'lbl_WA_IIF_Class
         '
         Me.lbl_WA_IIF_Class.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.lbl_WA_IIF_Class.Location = New System.Drawing.Point(8, 207)
+        Me.lbl_WA_IIF_Class.Location = New System.Drawing.Point(8, 227)
         Me.lbl_WA_IIF_Class.Name = "lbl_WA_IIF_Class"
         Me.lbl_WA_IIF_Class.Size = New System.Drawing.Size(170, 16)
-        Me.lbl_WA_IIF_Class.TabIndex = 11
+        Me.lbl_WA_IIF_Class.TabIndex = 12
         Me.lbl_WA_IIF_Class.Text = "Class:"
         '
         'txt_WA_IIF_Account
         '
-        Me.txt_WA_IIF_Account.Location = New System.Drawing.Point(182, 230)
+        Me.txt_WA_IIF_Account.Location = New System.Drawing.Point(182, 250)
         Me.txt_WA_IIF_Account.Name = "txt_WA_IIF_Account"
         Me.txt_WA_IIF_Account.Size = New System.Drawing.Size(160, 20)
-        Me.txt_WA_IIF_Account.TabIndex = 12
+        Me.txt_WA_IIF_Account.TabIndex = 13
         '
         'lbl_WA_IIF_Account
         '
         Me.lbl_WA_IIF_Account.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.lbl_WA_IIF_Account.Location = New System.Drawing.Point(8, 233)
+        Me.lbl_WA_IIF_Account.Location = New System.Drawing.Point(8, 253)
         Me.lbl_WA_IIF_Account.Name = "lbl_WA_IIF_Account"
         Me.lbl_WA_IIF_Account.Size = New System.Drawing.Size(170, 16)
-        Me.lbl_WA_IIF_Account.TabIndex = 13
+        Me.lbl_WA_IIF_Account.TabIndex = 14
         Me.lbl_WA_IIF_Account.Text = "Account:"
         '
         'cbo_WA_IIF_Base
         '
-        Me.cbo_WA_IIF_Base.Location = New System.Drawing.Point(182, 256)
+        Me.cbo_WA_IIF_Base.Location = New System.Drawing.Point(182, 276)
         Me.cbo_WA_IIF_Base.Name = "cbo_WA_IIF_Base"
         Me.cbo_WA_IIF_Base.Size = New System.Drawing.Size(160, 20)
-        Me.cbo_WA_IIF_Base.TabIndex = 14
+        Me.cbo_WA_IIF_Base.TabIndex = 15
         Me.cbo_WA_IIF_Base.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cbo_WA_IIF_Base.Items.AddRange(New Object() {"State Setup", "Departments", "Job Codes", "Job Classes", "Job Categories"})
         '
         'lbl_WA_IIF_Base
         '
         Me.lbl_WA_IIF_Base.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.lbl_WA_IIF_Base.Location = New System.Drawing.Point(8, 259)
+        Me.lbl_WA_IIF_Base.Location = New System.Drawing.Point(8, 279)
         Me.lbl_WA_IIF_Base.Name = "lbl_WA_IIF_Base"
         Me.lbl_WA_IIF_Base.Size = New System.Drawing.Size(170, 16)
-        Me.lbl_WA_IIF_Base.TabIndex = 15
+        Me.lbl_WA_IIF_Base.TabIndex = 16
         Me.lbl_WA_IIF_Base.Text = "Base:"
         '
         'pnlWA_IIF
@@ -3242,30 +3242,33 @@ Partial Class frmRxTX_XX_Setup
         Me.pnlWA_IIF.Controls.Add(Me.rdo_WA_Individual)
         Me.pnlWA_IIF.Controls.Add(Me.rdo_WA_Partnership)
         Me.pnlWA_IIF.Controls.Add(Me.rdo_WA_Other)
+        Me.pnlWA_IIF.Controls.Add(Me.lbl_WA_Org)
         Me.pnlWA_IIF.Controls.Add(Me.chk_WA_Zero)
         Me.pnlWA_IIF.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.pnlWA_IIF.Location = New System.Drawing.Point(0, 0)
         Me.pnlWA_IIF.Name = "pnlWA_IIF"
-        Me.pnlWA_IIF.Size = New System.Drawing.Size(376, 440)
+        Me.pnlWA_IIF.Size = New System.Drawing.Size(376, 414)
         Me.pnlWA_IIF.TabStop = False
         Me.pnlWA_IIF.Visible = False
         '
         'grp_WA_IIF_job
         '
         Me.grp_WA_IIF_job.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.grp_WA_IIF_job.Location = New System.Drawing.Point(8, 282)
+        Me.grp_WA_IIF_job.Location = New System.Drawing.Point(8, 302)
         Me.grp_WA_IIF_job.Name = "grp_WA_IIF_job"
         Me.grp_WA_IIF_job.Size = New System.Drawing.Size(360, 24)
-        Me.grp_WA_IIF_job.TabIndex = 16
+        Me.grp_WA_IIF_job.TabIndex = 17
         Me.grp_WA_IIF_job.TabStop = False
-        Me.grp_WA_IIF_job.Text = "job"
+        Me.grp_WA_IIF_job.Text = "Job"
+        Me.grp_WA_IIF_job.Visible = False
         '
         'Panel2
         '
-        Me.Panel2.Location = New System.Drawing.Point(8, 312)
+        Me.Panel2.Location = New System.Drawing.Point(8, 302)
         Me.Panel2.Name = "Panel2"
         Me.Panel2.Size = New System.Drawing.Size(360, 10)
-        Me.Panel2.TabIndex = 17
+        Me.Panel2.TabIndex = 18
+        Me.Panel2.Visible = False
         '
         'grp_WA_IIF_adj
         '
@@ -3276,12 +3279,12 @@ Partial Class frmRxTX_XX_Setup
         Me.grp_WA_IIF_adj.Controls.Add(Me.txt_WA_IIF_Interest)
         Me.grp_WA_IIF_adj.Controls.Add(Me.txt_WA_IIF_Penalty)
         Me.grp_WA_IIF_adj.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.grp_WA_IIF_adj.Location = New System.Drawing.Point(8, 328)
+        Me.grp_WA_IIF_adj.Location = New System.Drawing.Point(8, 302)
         Me.grp_WA_IIF_adj.Name = "grp_WA_IIF_adj"
         Me.grp_WA_IIF_adj.Size = New System.Drawing.Size(360, 102)
-        Me.grp_WA_IIF_adj.TabIndex = 18
+        Me.grp_WA_IIF_adj.TabIndex = 19
         Me.grp_WA_IIF_adj.TabStop = False
-        Me.grp_WA_IIF_adj.Text = "adj"
+        Me.grp_WA_IIF_adj.Text = "Adjustments"
         '
         'txt_WA_IIF_Penalty
         '
@@ -3532,7 +3535,7 @@ Partial Class frmRxTX_XX_Setup
         Me.GroupBox1.Size = New System.Drawing.Size(360, 128)
         Me.GroupBox1.TabIndex = 0
         Me.GroupBox1.TabStop = False
-        Me.GroupBox1.Text = "Group Box 1"
+        Me.GroupBox1.Text = ""
         '
         'txtIL_Overpayment
         '
@@ -3612,7 +3615,7 @@ Partial Class frmRxTX_XX_Setup
         Me.grp_IL_UI340.Size = New System.Drawing.Size(360, 50)
         Me.grp_IL_UI340.TabIndex = 1
         Me.grp_IL_UI340.TabStop = False
-        Me.grp_IL_UI340.Text = "UI340"
+        Me.grp_IL_UI340.Text = "UI-340"
         '
         'lbl_IL_UI340_Doc
         '
@@ -4030,7 +4033,6 @@ Partial Class frmRxTX_XX_Setup
         '
         Me.pnlMO.Controls.Add(Me.grpMO_Options)
         Me.pnlMO.Controls.Add(Me.grpMO_Adjustments)
-        Me.pnlMO.Controls.Add(Me.chkMO_Sold)
         Me.pnlMO.Location = New System.Drawing.Point(0, 0)
         Me.pnlMO.Name = "pnlMO"
         Me.pnlMO.Size = New System.Drawing.Size(376, 266)
@@ -4039,9 +4041,9 @@ Partial Class frmRxTX_XX_Setup
         'chkMO_Sold
         '
         Me.chkMO_Sold.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.chkMO_Sold.Location = New System.Drawing.Point(8, 6)
+        Me.chkMO_Sold.Location = New System.Drawing.Point(8, 20)
         Me.chkMO_Sold.Name = "chkMO_Sold"
-        Me.chkMO_Sold.Size = New System.Drawing.Size(352, 20)
+        Me.chkMO_Sold.Size = New System.Drawing.Size(336, 20)
         Me.chkMO_Sold.TabIndex = 0
         Me.chkMO_Sold.Text = "Sold"
         '
@@ -4068,7 +4070,7 @@ Partial Class frmRxTX_XX_Setup
         Me.GroupBox4.Size = New System.Drawing.Size(360, 102)
         Me.GroupBox4.TabIndex = 0
         Me.GroupBox4.TabStop = False
-        Me.GroupBox4.Text = "Group Box 4"
+        Me.GroupBox4.Text = ""
         '
         'txtDC_Interest
         '
@@ -4131,7 +4133,7 @@ Partial Class frmRxTX_XX_Setup
         Me.grpDC_UC30.Size = New System.Drawing.Size(360, 68)
         Me.grpDC_UC30.TabIndex = 1
         Me.grpDC_UC30.TabStop = False
-        Me.grpDC_UC30.Text = "UC30"
+        Me.grpDC_UC30.Text = "UC-30"
         '
         'chkDC_SelfInsured
         '
@@ -4222,7 +4224,7 @@ Partial Class frmRxTX_XX_Setup
         Me.GroupBox5.Size = New System.Drawing.Size(360, 154)
         Me.GroupBox5.TabIndex = 0
         Me.GroupBox5.TabStop = False
-        Me.GroupBox5.Text = "Group Box 5"
+        Me.GroupBox5.Text = ""
         '
         'txtTN_Debit
         '
@@ -4546,8 +4548,6 @@ Partial Class frmRxTX_XX_Setup
         '
         'grpMO_Adjustments
         '
-        Me.grpMO_Adjustments.Controls.Add(Me.chkMO_CeasedEmployment)
-        Me.grpMO_Adjustments.Controls.Add(Me.chkMO_AddressChanged)
         Me.grpMO_Adjustments.Controls.Add(Me.lblMO_Adjustment)
         Me.grpMO_Adjustments.Controls.Add(Me.txtMO_Adjustment)
         Me.grpMO_Adjustments.Controls.Add(Me.lblMO_Outstanding)
@@ -4559,10 +4559,10 @@ Partial Class frmRxTX_XX_Setup
         Me.grpMO_Adjustments.Controls.Add(Me.txtMO_Penalty)
         Me.grpMO_Adjustments.Controls.Add(Me.lblMO_Penalty)
         Me.grpMO_Adjustments.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.grpMO_Adjustments.Location = New System.Drawing.Point(8, 28)
+        Me.grpMO_Adjustments.Location = New System.Drawing.Point(8, 6)
         Me.grpMO_Adjustments.Name = "grpMO_Adjustments"
-        Me.grpMO_Adjustments.Size = New System.Drawing.Size(360, 198)
-        Me.grpMO_Adjustments.TabIndex = 1
+        Me.grpMO_Adjustments.Size = New System.Drawing.Size(360, 154)
+        Me.grpMO_Adjustments.TabIndex = 0
         Me.grpMO_Adjustments.TabStop = False
         Me.grpMO_Adjustments.Text = "Adjustments"
         '
@@ -4654,19 +4654,19 @@ Partial Class frmRxTX_XX_Setup
         'chkMO_AddressChanged
         '
         Me.chkMO_AddressChanged.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.chkMO_AddressChanged.Location = New System.Drawing.Point(8, 150)
+        Me.chkMO_AddressChanged.Location = New System.Drawing.Point(8, 42)
         Me.chkMO_AddressChanged.Name = "chkMO_AddressChanged"
         Me.chkMO_AddressChanged.Size = New System.Drawing.Size(336, 20)
-        Me.chkMO_AddressChanged.TabIndex = 10
+        Me.chkMO_AddressChanged.TabIndex = 1
         Me.chkMO_AddressChanged.Text = "Address Changed"
         '
         'chkMO_CeasedEmployment
         '
         Me.chkMO_CeasedEmployment.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.chkMO_CeasedEmployment.Location = New System.Drawing.Point(8, 172)
+        Me.chkMO_CeasedEmployment.Location = New System.Drawing.Point(8, 64)
         Me.chkMO_CeasedEmployment.Name = "chkMO_CeasedEmployment"
         Me.chkMO_CeasedEmployment.Size = New System.Drawing.Size(336, 20)
-        Me.chkMO_CeasedEmployment.TabIndex = 11
+        Me.chkMO_CeasedEmployment.TabIndex = 2
         Me.chkMO_CeasedEmployment.Text = "Ceased Employment"
         '
         'grpFL_Options
@@ -4706,7 +4706,7 @@ Partial Class frmRxTX_XX_Setup
         Me.pnlCA_DE6.Controls.Add(Me.grp_CA_DE6)
         Me.pnlCA_DE6.Location = New System.Drawing.Point(0, 0)
         Me.pnlCA_DE6.Name = "pnlCA_DE6"
-        Me.pnlCA_DE6.Size = New System.Drawing.Size(376, 244)
+        Me.pnlCA_DE6.Size = New System.Drawing.Size(376, 198)
         Me.pnlCA_DE6.Visible = False
         '
         'grp_CA_DE6
@@ -4718,13 +4718,15 @@ Partial Class frmRxTX_XX_Setup
         Me.grp_CA_DE6.TabIndex = 0
         Me.grp_CA_DE6.TabStop = False
         Me.grp_CA_DE6.Text = "DE6"
+        Me.grp_CA_DE6.Visible = False
         '
         'pnl_CA_DE6
         '
-        Me.pnl_CA_DE6.Location = New System.Drawing.Point(8, 36)
+        Me.pnl_CA_DE6.Location = New System.Drawing.Point(8, 6)
         Me.pnl_CA_DE6.Name = "pnl_CA_DE6"
         Me.pnl_CA_DE6.Size = New System.Drawing.Size(360, 10)
         Me.pnl_CA_DE6.TabIndex = 1
+        Me.pnl_CA_DE6.Visible = False
         '
         'grp_CA_DE6_ExemptionStatus
         '
@@ -4737,7 +4739,7 @@ Partial Class frmRxTX_XX_Setup
         Me.grp_CA_DE6_ExemptionStatus.Controls.Add(Me.chk_CA_DE6_Stockholder)
         Me.grp_CA_DE6_ExemptionStatus.Controls.Add(Me.chk_CA_DE6_Sickpay)
         Me.grp_CA_DE6_ExemptionStatus.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.grp_CA_DE6_ExemptionStatus.Location = New System.Drawing.Point(8, 52)
+        Me.grp_CA_DE6_ExemptionStatus.Location = New System.Drawing.Point(8, 6)
         Me.grp_CA_DE6_ExemptionStatus.Name = "grp_CA_DE6_ExemptionStatus"
         Me.grp_CA_DE6_ExemptionStatus.Size = New System.Drawing.Size(360, 182)
         Me.grp_CA_DE6_ExemptionStatus.TabIndex = 2
@@ -4834,7 +4836,7 @@ Partial Class frmRxTX_XX_Setup
         Me.GroupBox6.Size = New System.Drawing.Size(360, 94)
         Me.GroupBox6.TabIndex = 0
         Me.GroupBox6.TabStop = False
-        Me.GroupBox6.Text = "Group Box 6"
+        Me.GroupBox6.Text = ""
         '
         'dtp_CA_DE7_FinalDate
         '
@@ -5033,7 +5035,7 @@ Partial Class frmRxTX_XX_Setup
         Me.grpNJ_Disabilty.Size = New System.Drawing.Size(360, 116)
         Me.grpNJ_Disabilty.TabIndex = 0
         Me.grpNJ_Disabilty.TabStop = False
-        Me.grpNJ_Disabilty.Text = "Disabilty"
+        Me.grpNJ_Disabilty.Text = "Disability"
         '
         'lblNJ_Workers
         '
@@ -5325,9 +5327,9 @@ Partial Class frmRxTX_XX_Setup
         '
         'pnlIA
         '
-        Me.pnlIA.Controls.Add(Me.rdoIA_Paper)
         Me.pnlIA.Controls.Add(Me.grpIA_Adjustments)
         Me.pnlIA.Controls.Add(Me.grpIA_PaymentMethod)
+        Me.pnlIA.Controls.Add(Me.rdoIA_Paper)
         Me.pnlIA.Controls.Add(Me.rdoIA_CD)
         Me.pnlIA.Controls.Add(Me.lblIA_MediaType)
         Me.pnlIA.Controls.Add(Me.grpIA_Reasons)
@@ -5386,12 +5388,12 @@ Partial Class frmRxTX_XX_Setup
         '
         'grpIA_Reasons
         '
-        Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason1)
-        Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason2)
-        Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason3)
-        Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason4)
-        Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason5)
         Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason6)
+        Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason5)
+        Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason4)
+        Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason3)
+        Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason2)
+        Me.grpIA_Reasons.Controls.Add(Me.chkIA_Reason1)
         Me.grpIA_Reasons.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.grpIA_Reasons.Location = New System.Drawing.Point(8, 88)
         Me.grpIA_Reasons.Name = "grpIA_Reasons"
@@ -5403,7 +5405,7 @@ Partial Class frmRxTX_XX_Setup
         'chkIA_Reason6
         '
         Me.chkIA_Reason6.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.chkIA_Reason6.Location = New System.Drawing.Point(8, 20)
+        Me.chkIA_Reason6.Location = New System.Drawing.Point(8, 130)
         Me.chkIA_Reason6.Name = "chkIA_Reason6"
         Me.chkIA_Reason6.Size = New System.Drawing.Size(336, 20)
         Me.chkIA_Reason6.TabIndex = 0
@@ -5412,7 +5414,7 @@ Partial Class frmRxTX_XX_Setup
         'chkIA_Reason5
         '
         Me.chkIA_Reason5.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.chkIA_Reason5.Location = New System.Drawing.Point(8, 42)
+        Me.chkIA_Reason5.Location = New System.Drawing.Point(8, 108)
         Me.chkIA_Reason5.Name = "chkIA_Reason5"
         Me.chkIA_Reason5.Size = New System.Drawing.Size(336, 20)
         Me.chkIA_Reason5.TabIndex = 1
@@ -5421,7 +5423,7 @@ Partial Class frmRxTX_XX_Setup
         'chkIA_Reason4
         '
         Me.chkIA_Reason4.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.chkIA_Reason4.Location = New System.Drawing.Point(8, 64)
+        Me.chkIA_Reason4.Location = New System.Drawing.Point(8, 86)
         Me.chkIA_Reason4.Name = "chkIA_Reason4"
         Me.chkIA_Reason4.Size = New System.Drawing.Size(336, 20)
         Me.chkIA_Reason4.TabIndex = 2
@@ -5430,7 +5432,7 @@ Partial Class frmRxTX_XX_Setup
         'chkIA_Reason3
         '
         Me.chkIA_Reason3.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.chkIA_Reason3.Location = New System.Drawing.Point(8, 86)
+        Me.chkIA_Reason3.Location = New System.Drawing.Point(8, 64)
         Me.chkIA_Reason3.Name = "chkIA_Reason3"
         Me.chkIA_Reason3.Size = New System.Drawing.Size(336, 20)
         Me.chkIA_Reason3.TabIndex = 3
@@ -5439,7 +5441,7 @@ Partial Class frmRxTX_XX_Setup
         'chkIA_Reason2
         '
         Me.chkIA_Reason2.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.chkIA_Reason2.Location = New System.Drawing.Point(8, 108)
+        Me.chkIA_Reason2.Location = New System.Drawing.Point(8, 42)
         Me.chkIA_Reason2.Name = "chkIA_Reason2"
         Me.chkIA_Reason2.Size = New System.Drawing.Size(336, 20)
         Me.chkIA_Reason2.TabIndex = 4
@@ -5448,7 +5450,7 @@ Partial Class frmRxTX_XX_Setup
         'chkIA_Reason1
         '
         Me.chkIA_Reason1.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.chkIA_Reason1.Location = New System.Drawing.Point(8, 130)
+        Me.chkIA_Reason1.Location = New System.Drawing.Point(8, 20)
         Me.chkIA_Reason1.Name = "chkIA_Reason1"
         Me.chkIA_Reason1.Size = New System.Drawing.Size(336, 20)
         Me.chkIA_Reason1.TabIndex = 5
@@ -5484,7 +5486,7 @@ Partial Class frmRxTX_XX_Setup
         Me.grpIA_PaymentMethod.Controls.Add(Me.rdoIA_None)
         Me.grpIA_PaymentMethod.Controls.Add(Me.rdoIA_CreditMemo)
         Me.grpIA_PaymentMethod.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.grpIA_PaymentMethod.Location = New System.Drawing.Point(8, 292)
+        Me.grpIA_PaymentMethod.Location = New System.Drawing.Point(8, 314)
         Me.grpIA_PaymentMethod.Name = "grpIA_PaymentMethod"
         Me.grpIA_PaymentMethod.Size = New System.Drawing.Size(360, 186)
         Me.grpIA_PaymentMethod.TabIndex = 4
@@ -5728,7 +5730,7 @@ Partial Class frmRxTX_XX_Setup
         Me.grpIA_Adjustments.Controls.Add(Me.lblIA_AmountPaid)
         Me.grpIA_Adjustments.Controls.Add(Me.txtIA_AmountPaid)
         Me.grpIA_Adjustments.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.grpIA_Adjustments.Location = New System.Drawing.Point(8, 484)
+        Me.grpIA_Adjustments.Location = New System.Drawing.Point(8, 506)
         Me.grpIA_Adjustments.Name = "grpIA_Adjustments"
         Me.grpIA_Adjustments.Size = New System.Drawing.Size(360, 154)
         Me.grpIA_Adjustments.TabIndex = 5
@@ -5873,7 +5875,7 @@ Partial Class frmRxTX_XX_Setup
         'rdoIA_Paper
         '
         Me.rdoIA_Paper.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.rdoIA_Paper.Location = New System.Drawing.Point(16, 644)
+        Me.rdoIA_Paper.Location = New System.Drawing.Point(16, 292)
         Me.rdoIA_Paper.Name = "rdoIA_Paper"
         Me.rdoIA_Paper.Size = New System.Drawing.Size(352, 20)
         Me.rdoIA_Paper.TabIndex = 6
@@ -5881,11 +5883,14 @@ Partial Class frmRxTX_XX_Setup
         '
         'grpMO_Options
         '
+        Me.grpMO_Options.Controls.Add(Me.chkMO_CeasedEmployment)
+        Me.grpMO_Options.Controls.Add(Me.chkMO_AddressChanged)
+        Me.grpMO_Options.Controls.Add(Me.chkMO_Sold)
         Me.grpMO_Options.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.grpMO_Options.Location = New System.Drawing.Point(8, 232)
+        Me.grpMO_Options.Location = New System.Drawing.Point(8, 166)
         Me.grpMO_Options.Name = "grpMO_Options"
-        Me.grpMO_Options.Size = New System.Drawing.Size(360, 24)
-        Me.grpMO_Options.TabIndex = 2
+        Me.grpMO_Options.Size = New System.Drawing.Size(360, 90)
+        Me.grpMO_Options.TabIndex = 1
         Me.grpMO_Options.TabStop = False
         Me.grpMO_Options.Text = "Options"
         '
@@ -5911,7 +5916,7 @@ Partial Class frmRxTX_XX_Setup
         Me.grpCT941_Schedule.Size = New System.Drawing.Size(360, 116)
         Me.grpCT941_Schedule.TabIndex = 0
         Me.grpCT941_Schedule.TabStop = False
-        Me.grpCT941_Schedule.Text = "Schedule"
+        Me.grpCT941_Schedule.Text = "Remittance Schedule"
         '
         'txtCT941_Penalty
         '
@@ -6037,7 +6042,7 @@ Partial Class frmRxTX_XX_Setup
         Me.OrPanel.Controls.Add(Me.txtOR_Penalty)
         Me.OrPanel.Location = New System.Drawing.Point(0, 0)
         Me.OrPanel.Name = "OrPanel"
-        Me.OrPanel.Size = New System.Drawing.Size(376, 206)
+        Me.OrPanel.Size = New System.Drawing.Size(376, 146)
         Me.OrPanel.Visible = False
         '
         'txtOR_Penalty
@@ -6111,16 +6116,18 @@ Partial Class frmRxTX_XX_Setup
         Me.grpOR_Form132.TabIndex = 7
         Me.grpOR_Form132.TabStop = False
         Me.grpOR_Form132.Text = "Form 132"
+        Me.grpOR_Form132.Visible = False
         '
         'OrOqGroup
         '
         Me.OrOqGroup.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.OrOqGroup.Location = New System.Drawing.Point(8, 172)
+        Me.OrOqGroup.Location = New System.Drawing.Point(8, 142)
         Me.OrOqGroup.Name = "OrOqGroup"
         Me.OrOqGroup.Size = New System.Drawing.Size(360, 24)
         Me.OrOqGroup.TabIndex = 8
         Me.OrOqGroup.TabStop = False
-        Me.OrOqGroup.Text = "Or Oq Group"
+        Me.OrOqGroup.Text = "Form OQ"
+        Me.OrOqGroup.Visible = False
         '
         'RiPanel
         '

@@ -39,6 +39,9 @@ Namespace RenbeTix.PSR
         Stale
         Blank
         SessionDead
+        ' An employee set posted by a client that waits for the processor's approval
+        ' (frmRmPayrollSel counts them); the next value after SessionDead.
+        ApprovalRequired
     End Enum
 
     ''' <summary>
