@@ -11,8 +11,9 @@ Imports Xunit
 ' (ImportController -> clsIm_Payroll), the generic GL summary export writes one line per item for
 ' known pay records (clsEx_GenericGLS_Summary), and a .B09 backup (clsUtilities.BackupCompany)
 ' restored through frmUtRestore's OK path gives back the same company file.
-' Needs N09P to build, a ProjectReference to 014_RenbeTix/src/App.vbproj and
-' <InternalsVisibleTo Include="RenbeTix.Tests" /> in it (AppState, ExportProfile and OpenCompany are Friend).
+' Needs N09P to build, ProjectReferences to 014_RenbeTix/src/App.vbproj and 007's RenbeTixDatabase.vbproj,
+' and <Assembly: InternalsVisibleTo("RenbeTix.Tests")> in N09P (AppState, ExportProfile and OpenCompany are
+' Friend), as 015_N09S/src/My/AssemblyInfo.vb has it.
 Public Class ImportExportTests
     Implements IDisposable
 
@@ -36,7 +37,13 @@ Public Class ImportExportTests
 
         Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN) VALUES (" & _
              CInt(cEnum.Status.Active) & ", 1, 'Ann', '', 'Lee', '', '', '123-45-6789')")
-        Exec("INSERT INTO aCoInc (Status, ListPosition, Title, Abbreviation) VALUES (" & CInt(cEnum.Status.Active) & ", 1, 'Salary', 'Salary')")
+        ' A flat-amount income (calculation Other), in the company's list and the employee's setup.
+        Dim ls_Flags As String = New String("0"c, 70)
+        Exec("INSERT INTO aCoInc (Status, RecordType, ListPosition, Title, Abbreviation, Flags, Calculation, Rate, Basis) VALUES (" & _
+             CInt(cEnum.Status.Active) & ", " & CInt(cEnum.RecordType.Normal) & ", 1, 'Salary', 'Salary', '" & ls_Flags & "', " & _
+             CInt(cEnum.IncCalculation.calcOther) & ", 0, 0)")
+        Exec("INSERT INTO aEmInc (IdCoInc, IdEm, Flags, Calculation, Rate, Basis) SELECT aCoInc.Id, aEm.Id, '" & ls_Flags & "', " & _
+             CInt(cEnum.IncCalculation.calcOther) & ", 0, 0 FROM aCoInc, aEm")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -103,7 +110,7 @@ Public Class ImportExportTests
     Public Sub GeneralLedgerSummaryWritesOneLinePerItemForThePayDate()
         ImportOnePayRecord(1500D)
         Dim ls_Out As String = Path.Combine(ms_Folder, "GLS.csv")
-        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.General_Ledger)
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.GenericGLS_Summary)
         lo_Profile.WriteSetting("Export File", ls_Out)
         lo_Profile.WriteSetting("Include Payroll", "1")
 

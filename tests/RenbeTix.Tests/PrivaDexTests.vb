@@ -10,7 +10,9 @@ Imports Xunit
 Public Class PrivaDexTests
     Implements IDisposable
 
-    Private Const RegKey As String = "SOFTWARE\RenbeTix\2009"
+    ' Spelled as the program writes it (003 cProgram) and PrivaDex reads it: Mono caches a key's
+    ' values under the name it was opened by, so another spelling would not see the change.
+    Private Const RegKey As String = "SOFTWARE\\RenbeTix\\2009\\"
     Private ReadOnly ms_Folder As String
     Private ReadOnly mo_OldFolder As Object
 
@@ -51,6 +53,7 @@ Public Class PrivaDexTests
         lo_Em.FirstName = "Jane"
         lo_Em.SSAN = "123456789"
         lo_Em.Save()
+        Dim lo_Incomes As DataRowCollection = lo_Em.Incomes.Tables("Income").Rows
         lo_Co.Close()
 
         lo_Co = New PrivaDex.Company("Acme", True)
@@ -60,6 +63,11 @@ Public Class PrivaDexTests
         Assert.Equal("Doe", lo_Back.LastName)
         Assert.Equal("Jane", lo_Back.FirstName)
         Assert.Equal(lo_Em.EmGUID, lo_Back.EmGUID)
+        ' The company's regular and overtime incomes, given to every new employee, come back too.
+        Dim lo_IncomesBack As DataRowCollection = lo_Back.Incomes.Tables("Income").Rows
+        Assert.NotEqual(0, lo_IncomesBack.Count)
+        Assert.Equal(lo_Incomes.Count, lo_IncomesBack.Count)
+        Assert.Equal(lo_Incomes(0)("Title"), lo_IncomesBack(0)("Title"))
         lo_Co.Close()
     End Sub
 

@@ -77,21 +77,21 @@ Public Class frmCoIncMod
             .ValueMember = "Id"
 
             'Support.cEnum.IncCalculation.HoursAndRate
-            .Items.Add(New RenbeTix.cListItem("Hourly Rate", 1))
+            .Items.Add(New RenbeTix.Support.cListItem("Hourly Rate", 1))
             'Support.cEnum.IncCalculation.UnitAndRate
-            .Items.Add(New RenbeTix.cListItem("Piece Rate", 2))
+            .Items.Add(New RenbeTix.Support.cListItem("Piece Rate", 2))
             'Support.cEnum.IncCalculation.FixedAnnual
-            .Items.Add(New RenbeTix.cListItem("Annual Salary", 3))
+            .Items.Add(New RenbeTix.Support.cListItem("Annual Salary", 3))
             'Support.cEnum.IncCalculation.VariableAmount
-            .Items.Add(New RenbeTix.cListItem("Variable Amount", 4))
+            .Items.Add(New RenbeTix.Support.cListItem("Variable Amount", 4))
             'Support.cEnum.IncCalculation.FixedAmount
-            .Items.Add(New RenbeTix.cListItem("Fixed Amount", 5))
+            .Items.Add(New RenbeTix.Support.cListItem("Fixed Amount", 5))
             'Support.cEnum.IncCalculation.PercentOfSales
-            .Items.Add(New RenbeTix.cListItem("Percentage of Sales", 6))
+            .Items.Add(New RenbeTix.Support.cListItem("Percentage of Sales", 6))
             'Support.cEnum.IncCalculation.HoursAndRateNoHours
-            .Items.Add(New RenbeTix.cListItem("Hourly Rate, Hours Not Counted", 7))
+            .Items.Add(New RenbeTix.Support.cListItem("Hourly Rate, Hours Not Counted", 7))
             'Support.cEnum.IncCalculation.HourAndAmount
-            .Items.Add(New RenbeTix.cListItem("Hours and Amount", 8))
+            .Items.Add(New RenbeTix.Support.cListItem("Hours and Amount", 8))
         End With
 
         ocmCheck = New OleDb.OleDbCommand
@@ -104,7 +104,7 @@ Public Class frmCoIncMod
 
         With Me.cboLeave
             Do While ordCheck.Read
-                .Items.Add(New RenbeTix.cListItem(CType(ordCheck.Item("Title"), String), CType(ordCheck.Item("Id"), Int32)))
+                .Items.Add(New RenbeTix.Support.cListItem(CType(ordCheck.Item("Title"), String), CType(ordCheck.Item("Id"), Int32)))
             Loop
         End With
         ' The command is reused for the deduction query, and an OleDb connection allows only one
@@ -117,7 +117,7 @@ Public Class frmCoIncMod
         ' If the stored calculation has no matching id, nothing is selected. Later handlers read
         ' SelectedItem.Id from this combo.
         For lnI = 0 To cboCalculation.Items.Count - 1
-            If CType(Me.cboCalculation.Items.Item(lnI), RenbeTix.cListItem).Id = mcoCoInc.Calculation Then
+            If CType(Me.cboCalculation.Items.Item(lnI), RenbeTix.Support.cListItem).Id = mcoCoInc.Calculation Then
                 ' Selecting fires cboCalculation_SelectedIndexChanged, which reformats txtRate
                 ' while it is still empty and shows "0.00". The real rate or amount is written
                 ' afterwards, so this order must stay.
@@ -162,7 +162,7 @@ Public Class frmCoIncMod
         With Me.cboLeave
             .DisplayMember = "Display"
             For lnI = 0 To .Items.Count - 1
-                If CType(.Items(lnI), RenbeTix.cListItem).Id = mcoCoInc.IdCoLv Then
+                If CType(.Items(lnI), RenbeTix.Support.cListItem).Id = mcoCoInc.IdCoLv Then
                     .SelectedIndex = lnI
                     Exit For
                 End If
@@ -178,9 +178,9 @@ Public Class frmCoIncMod
             Do While ordCheck.Read
                 ' A deduction is shown checked when the bit for its id is set in Flags.
                 If Support.cGen.BitCheck(mcoCoInc.Flags, CType(ordCheck.Item("Id"), Int32)) Then
-                    .Items.Add(New RenbeTix.cListItem(CType(ordCheck.Item("Title"), String), CType(ordCheck.Item("Id"), Int32)), True)
+                    .Items.Add(New RenbeTix.Support.cListItem(CType(ordCheck.Item("Title"), String), CType(ordCheck.Item("Id"), Int32)), True)
                 Else
-                    .Items.Add(New RenbeTix.cListItem(CType(ordCheck.Item("Title"), String), CType(ordCheck.Item("Id"), Int32)), False)
+                    .Items.Add(New RenbeTix.Support.cListItem(CType(ordCheck.Item("Title"), String), CType(ordCheck.Item("Id"), Int32)), False)
                 End If
             Loop
         End With
@@ -384,7 +384,7 @@ Public Class frmCoIncMod
 
     Private Sub cboCalculation_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboCalculation.SelectedIndexChanged
 
-        Select Case CType(Me.cboCalculation.SelectedItem, RenbeTix.cListItem).Id
+        Select Case CType(Me.cboCalculation.SelectedItem, RenbeTix.Support.cListItem).Id
             Case Support.cEnum.IncCalculation.HoursAndRate, Support.cEnum.IncCalculation.UnitAndRate, _
                 Support.cEnum.IncCalculation.PercentOfSales, Support.cEnum.IncCalculation.HoursAndRateNoHours
                 Me.lblRate.Text = "Rate:"
@@ -424,7 +424,7 @@ Public Class frmCoIncMod
     ''' </summary>
     Private Sub txtRate_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtRate.Validating
 
-        Select Case CType(Me.cboCalculation.SelectedItem, RenbeTix.cListItem).Id
+        Select Case CType(Me.cboCalculation.SelectedItem, RenbeTix.Support.cListItem).Id
             Case Support.cEnum.IncCalculation.HoursAndRate, Support.cEnum.IncCalculation.UnitAndRate, _
                 Support.cEnum.IncCalculation.PercentOfSales, Support.cEnum.IncCalculation.HoursAndRateNoHours
                 Me.txtRate.Text = Format(Val(Me.txtRate.Text), "0.00####")
@@ -478,7 +478,7 @@ Public Class frmCoIncMod
             mcoCoInc.Abbreviation = Me.txtAbbreviation.Text
         End If
 
-        mcoCoInc.Calculation = CType(Me.cboCalculation.SelectedItem, RenbeTix.cListItem).Id
+        mcoCoInc.Calculation = CType(Me.cboCalculation.SelectedItem, RenbeTix.Support.cListItem).Id
 
         Select Case mcoCoInc.Calculation
             Case Support.cEnum.IncCalculation.HoursAndRate, Support.cEnum.IncCalculation.UnitAndRate, _
@@ -491,7 +491,7 @@ Public Class frmCoIncMod
         End Select
 
         'Leave Hook
-        mcoCoInc.IdCoLv = CType(Me.cboLeave.SelectedItem, RenbeTix.cListItem).Id
+        mcoCoInc.IdCoLv = CType(Me.cboLeave.SelectedItem, RenbeTix.Support.cListItem).Id
 
         mcoCoInc.W2Code = Me.txtW2Code.Text
         mcoCoInc.Status = CType(Me.txtStatus.Text, Support.cEnum.Status)
@@ -505,7 +505,7 @@ Public Class frmCoIncMod
         ' Flags holds one bit per deduction id. Only active deductions appear in the list, so bits
         ' for other ids keep their stored value.
         For lnCheck = 0 To Me.lst.Items.Count - 1
-            lnSupId = CType(lst.Items.Item(lnCheck), RenbeTix.cListItem).Id
+            lnSupId = CType(lst.Items.Item(lnCheck), RenbeTix.Support.cListItem).Id
             If lst.GetItemCheckState(lnCheck) = CheckState.Checked Then
                 lnFlags = Support.cGen.BitSet(lnFlags, lnSupId)
             Else

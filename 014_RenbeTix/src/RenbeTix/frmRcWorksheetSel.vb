@@ -227,7 +227,7 @@ Public Class frmRcWorksheetSel
         'Handles the Click event of the Display button
 
         Dim lo_RcList As New System.Collections.Generic.List(Of cListItem)
-        Dim lo_Item As RenbeTix.cListItem
+        Dim lo_Item As RenbeTix.Support.cListItem
 
         ' Saves the heading choice and tag before the report is built, so the stored settings
         ' match the controls at the moment of generating.
@@ -256,7 +256,7 @@ Public Class frmRcWorksheetSel
         'Handles the Click event of the Print button
 
         Dim lo_RcList As New System.Collections.Generic.List(Of cListItem)
-        Dim lo_Item As RenbeTix.cListItem
+        Dim lo_Item As RenbeTix.Support.cListItem
 
         Call zFormClose()
 
@@ -279,7 +279,7 @@ Public Class frmRcWorksheetSel
         'Handles the Click event of the Post button
 
         Dim lo_RcList As New System.Collections.Generic.List(Of cListItem)
-        Dim lo_Item As RenbeTix.cListItem
+        Dim lo_Item As RenbeTix.Support.cListItem
 
         Call zFormClose()
 
@@ -299,7 +299,7 @@ Public Class frmRcWorksheetSel
 
     Private Sub Click_btnFile(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFile.Click
         Dim lr_RcList As New System.Collections.Generic.List(Of cListItem)
-        Dim lr_Item As RenbeTix.cListItem
+        Dim lr_Item As RenbeTix.Support.cListItem
 
         Call zFormClose()
 

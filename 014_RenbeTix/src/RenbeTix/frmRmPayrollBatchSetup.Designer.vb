@@ -44,18 +44,18 @@ Partial Class frmRmPayrollBatchSetup
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Dim RpItem1 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem2 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem3 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem4 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem5 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem6 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem7 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem8 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem9 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem10 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem11 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim RpItem12 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
+        Dim RpItem1 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem2 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem3 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem4 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem5 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem6 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem7 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem8 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem9 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem10 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem11 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim RpItem12 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
         Me.btnOK = New System.Windows.Forms.Button
         Me.btnClear = New System.Windows.Forms.Button
         Me.btnCancel = New System.Windows.Forms.Button

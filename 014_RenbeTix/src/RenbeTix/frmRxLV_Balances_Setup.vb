@@ -81,10 +81,10 @@ Public Class frmRxLV_Balances_Setup
       If index >= 0 Then
          lst.SetSelected(index, True)
          m_Index += 1
-         Dim rpiFrom As RenbeTix.clsRpItem = CType(lst.Items(index), RenbeTix.clsRpItem)
+         Dim rpiFrom As RenbeTix.Support.clsRpItem = CType(lst.Items(index), RenbeTix.Support.clsRpItem)
          ' Drag a new copy rather than the list entry, so one leave type can sit in several
          ' columns, each with its own Index.
-         Dim rpi As New RenbeTix.clsRpItem
+         Dim rpi As New RenbeTix.Support.clsRpItem
          rpi.Abbreviation = rpiFrom.Abbreviation
          rpi.Family = rpiFrom.Family
          rpi.IdItem = rpiFrom.IdItem
@@ -115,7 +115,7 @@ Public Class frmRxLV_Balances_Setup
          End If
       Next
 
-      rpi = CType(e.Data.GetData(m_format.Name), RenbeTix.clsRpItem)
+      rpi = CType(e.Data.GetData(m_format.Name), RenbeTix.Support.clsRpItem)
       rpi.LinNumber = drp.LinNumber
       rpi.ColNumber = drp.ColNumber
       rpi.Status = Status.NW
@@ -148,7 +148,7 @@ Public Class frmRxLV_Balances_Setup
       ' copies must never share one.
       m_Index += 1
 
-      Dim rpi As New RenbeTix.clsRpItem
+      Dim rpi As New RenbeTix.Support.clsRpItem
       rpi.Family = drp.RpItem.Family
       rpi.IdItem = drp.RpItem.IdItem
       rpi.Title = drp.RpItem.Title
@@ -167,7 +167,7 @@ Public Class frmRxLV_Balances_Setup
 
       ' The original is retired and the box blanked before the drag starts. A drag that ends off
       ' every heading therefore leaves this column empty.
-      drp.RpItem = New RenbeTix.clsRpItem
+      drp.RpItem = New RenbeTix.Support.clsRpItem
       Dim dto As New DataObject(m_format.Name, rpi)
 
       drp.DoDragDrop(dto, DragDropEffects.Copy)
@@ -238,7 +238,7 @@ Public Class frmRxLV_Balances_Setup
       ' its old item.
       For Each ctl In Me.Controls
          If TypeOf ctl Is RenbeTix.Controls.DropBox Then
-            CType(ctl, RenbeTix.Controls.DropBox).RpItem = New RenbeTix.clsRpItem
+            CType(ctl, RenbeTix.Controls.DropBox).RpItem = New RenbeTix.Support.clsRpItem
          End If
       Next
 

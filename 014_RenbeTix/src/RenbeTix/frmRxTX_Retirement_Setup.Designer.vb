@@ -23,21 +23,21 @@ Partial Class frmRxTX_Retirement_Setup
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Dim clsRpItem26 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem27 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem28 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem29 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem30 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem31 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem19 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem20 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem21 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem22 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem23 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem24 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem25 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem32 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
-        Dim clsRpItem33 As RenbeTix.clsRpItem = New RenbeTix.clsRpItem
+        Dim clsRpItem26 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem27 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem28 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem29 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem30 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem31 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem19 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem20 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem21 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem22 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem23 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem24 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem25 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem32 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
+        Dim clsRpItem33 As RenbeTix.Support.clsRpItem = New RenbeTix.Support.clsRpItem
         Me.btnClear = New System.Windows.Forms.Button
         Me.grpCo = New System.Windows.Forms.GroupBox
         Me.chkCoPhone = New System.Windows.Forms.CheckBox

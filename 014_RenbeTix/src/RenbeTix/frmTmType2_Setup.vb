@@ -94,7 +94,7 @@ Partial Public Class frmTmType2_Setup
 
       Dim cmd As OleDb.OleDbCommand
       Dim rd As OleDb.OleDbDataReader
-      Dim item As RenbeTix.clsRpItem
+      Dim item As RenbeTix.Support.clsRpItem
 
       Cursor.Current = Cursors.WaitCursor
 
@@ -253,7 +253,7 @@ Partial Public Class frmTmType2_Setup
    '=========================================================================
    Private Sub Display()
 
-      Dim item As RenbeTix.clsRpItem
+      Dim item As RenbeTix.Support.clsRpItem
 
       ' Every box is blanked first, so a column whose item was removed shows empty.
       For Each Control As Control In Me.Controls
@@ -288,8 +288,8 @@ Partial Public Class frmTmType2_Setup
    ''' </summary>
    Private Sub lstAmount_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstAmount.MouseDown, lstHourly.MouseDown
 
-      Dim ActiveRpItem As RenbeTix.clsRpItem
-      Dim ClickedRpItem As RenbeTix.clsRpItem
+      Dim ActiveRpItem As RenbeTix.Support.clsRpItem
+      Dim ClickedRpItem As RenbeTix.Support.clsRpItem
       Dim Index As Integer
       Dim d As DataObject
 
@@ -300,7 +300,7 @@ Partial Public Class frmTmType2_Setup
 
          mDragIndex += 1
 
-         ClickedRpItem = CType(CType(sender, ListBox).Items(Index), RenbeTix.clsRpItem)
+         ClickedRpItem = CType(CType(sender, ListBox).Items(Index), RenbeTix.Support.clsRpItem)
 
          ActiveRpItem = New clsRpItem()
          ActiveRpItem.Abbreviation = ClickedRpItem.Abbreviation
@@ -334,7 +334,7 @@ Partial Public Class frmTmType2_Setup
    ''' </summary>
    Private Sub ListBox_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles drp7.DragDrop, drp6.DragDrop, drp5.DragDrop, drp4.DragDrop, drp3.DragDrop, drp2.DragDrop, drp1.DragDrop, drp0.DragDrop
 
-      Dim ObsoleteItem As New RenbeTix.clsRpItem
+      Dim ObsoleteItem As New RenbeTix.Support.clsRpItem
       Dim DrpBox As RenbeTix.Controls.DropBox
 
       DrpBox = CType(sender, RenbeTix.Controls.DropBox)
@@ -348,7 +348,7 @@ Partial Public Class frmTmType2_Setup
          End If
       Next
 
-      ObsoleteItem = CType(e.Data.GetData(mRpItemFormat.Name), RenbeTix.clsRpItem)
+      ObsoleteItem = CType(e.Data.GetData(mRpItemFormat.Name), RenbeTix.Support.clsRpItem)
 
       ObsoleteItem.LinNumber = DrpBox.LinNumber
       ObsoleteItem.ColNumber = DrpBox.ColNumber
@@ -367,7 +367,7 @@ Partial Public Class frmTmType2_Setup
    ''' </summary>
    Private Sub dropbox_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles drp0.MouseDown, drp1.MouseDown, drp2.MouseDown, drp3.MouseDown, drp4.MouseDown, drp5.MouseDown, drp6.MouseDown, drp7.MouseDown
 
-      Dim ObsoleteItem As RenbeTix.clsRpItem = Nothing
+      Dim ObsoleteItem As RenbeTix.Support.clsRpItem = Nothing
       Dim DrpBox As RenbeTix.Controls.DropBox
       Dim d As DataObject
 
@@ -398,7 +398,7 @@ Partial Public Class frmTmType2_Setup
                        Handles btnOK.Click
 
       Dim bWarning As Boolean
-      Dim item As RenbeTix.clsRpItem
+      Dim item As RenbeTix.Support.clsRpItem
 
       bWarning = False
 
@@ -451,7 +451,7 @@ Partial Public Class frmTmType2_Setup
                               ByVal e As System.EventArgs) _
                           Handles btnClear.Click
 
-      Dim item As RenbeTix.clsRpItem
+      Dim item As RenbeTix.Support.clsRpItem
 
       ' Nothing is written here; the cleared layout reaches the database only through OK.
       For Each item In mItems

@@ -89,7 +89,7 @@ Partial Friend Class PayCheck
     _frequency = loRe.Item("Frequency")
     loRe.Close
     ' For example, a Frequency value of 26 gives 52 / 26 = 2 weeks per check.
-    _weeks = RenbeTix.Support.cGen.Round(52 / _frequency)
+    _weeks = RenbeTix.Support.cGen.Round(52 / _frequency, RenbeTix.Support.cEnum.Round.OneCent)
     loDbc.CommandText = "SELECT aEmInc.Id FROM aCoInc INNER JOIN aEmInc ON aCoInc.Id = aEmInc.IdCoInc WHERE IdEm = ?" & _
           " ORDER BY aCoInc.ListPosition;"
     ' From here on, this single IdEm parameter serves the leave, deduction and direct deposit
@@ -117,11 +117,11 @@ Partial Friend Class PayCheck
       liIndex += 1
       ' Each active leave policy adds two entries, earned and time, with consecutive indexes. Two
       ' policies give indexes 1 to 4.
-      loGx = new LeavePolicy(lo_dr.Item("Id"), RenbeTix.Support.cEnum.LvUseEarn.LvEarn)
+      loGx = new LeavePolicy(CInt(lo_dr.Item("Id")), RenbeTix.Support.cEnum.LvUseEarn.LvEarn)
       loGx.Index = liIndex
       _earnLevels.Add(loGx)
       liIndex += 1
-      loGx = new LeavePolicy(lo_dr.Item("Id"), RenbeTix.Support.cEnum.LvUseEarn.LvTime)
+      loGx = new LeavePolicy(CInt(lo_dr.Item("Id")), RenbeTix.Support.cEnum.LvUseEarn.LvTime)
       loGx.Index = liIndex
       _earnLevels.Add(loGx)
     Next

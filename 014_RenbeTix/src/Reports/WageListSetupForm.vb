@@ -45,21 +45,21 @@ Friend Class WageListSetupForm
 
         ' Set DisplayMember so the list shows each item's Display text. The Id is what gets saved.
         Me.cboNameFormat.DisplayMember = "Display"
-        Me.cboNameFormat.Items.Add(New Reports.cListItem(cGen.FormatNameAsString(cEnum.FormatName.ln3fm), cEnum.FormatName.ln3fm))
-        Me.cboNameFormat.Items.Add(New Reports.cListItem(cGen.FormatNameAsString(cEnum.FormatName.ln3fmi), cEnum.FormatName.ln3fmi))
-        Me.cboNameFormat.Items.Add(New Reports.cListItem(cGen.FormatNameAsString(cEnum.FormatName.ln3fni), cEnum.FormatName.ln3fni))
-        Me.cboNameFormat.Items.Add(New Reports.cListItem(cGen.FormatNameAsString(cEnum.FormatName.ln3fmin), cEnum.FormatName.ln3fmin))
-        Me.cboNameFormat.Items.Add(New Reports.cListItem(cGen.FormatNameAsString(cEnum.FormatName.pna3), cEnum.FormatName.pna3))
-        Me.cboNameFormat.Items.Add(New Reports.cListItem(cGen.FormatNameAsString(cEnum.FormatName.nfl), cEnum.FormatName.nfl))
-        Me.cboNameFormat.Items.Add(New Reports.cListItem(cGen.FormatNameAsString(cEnum.FormatName.eln), cEnum.FormatName.eln))
-        Me.cboNameFormat.Items.Add(New Reports.cListItem(cGen.FormatNameAsString(cEnum.FormatName.fmln), cEnum.FormatName.fmln))
+        Me.cboNameFormat.Items.Add(New RenbeTix.Support.cListItem(cGen.FormatNameAsString(cEnum.FormatName.ln3fm), cEnum.FormatName.ln3fm))
+        Me.cboNameFormat.Items.Add(New RenbeTix.Support.cListItem(cGen.FormatNameAsString(cEnum.FormatName.ln3fmi), cEnum.FormatName.ln3fmi))
+        Me.cboNameFormat.Items.Add(New RenbeTix.Support.cListItem(cGen.FormatNameAsString(cEnum.FormatName.ln3fni), cEnum.FormatName.ln3fni))
+        Me.cboNameFormat.Items.Add(New RenbeTix.Support.cListItem(cGen.FormatNameAsString(cEnum.FormatName.ln3fmin), cEnum.FormatName.ln3fmin))
+        Me.cboNameFormat.Items.Add(New RenbeTix.Support.cListItem(cGen.FormatNameAsString(cEnum.FormatName.pna3), cEnum.FormatName.pna3))
+        Me.cboNameFormat.Items.Add(New RenbeTix.Support.cListItem(cGen.FormatNameAsString(cEnum.FormatName.nfl), cEnum.FormatName.nfl))
+        Me.cboNameFormat.Items.Add(New RenbeTix.Support.cListItem(cGen.FormatNameAsString(cEnum.FormatName.eln), cEnum.FormatName.eln))
+        Me.cboNameFormat.Items.Add(New RenbeTix.Support.cListItem(cGen.FormatNameAsString(cEnum.FormatName.fmln), cEnum.FormatName.fmln))
         '  Set the combobox to the user's previous choice
         Dim iNameFormat As cEnum.FormatName = CType(CInt(ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Name Format", CStr(cEnum.FormatName.ln3fm))), cEnum.FormatName)
         ' If no item's Id equals the stored value, the loop ends without a match and the combo is
         ' left with no selection.
         Dim x As Int32
         For x = 0 To Me.cboNameFormat.Items.Count - 1
-            If CType(Me.cboNameFormat.Items(x), Reports.cListItem).Id = iNameFormat Then
+            If CType(Me.cboNameFormat.Items(x), RenbeTix.Support.cListItem).Id = iNameFormat Then
                 Me.cboNameFormat.SelectedIndex = x
                 Exit For
             End If
@@ -68,14 +68,14 @@ Friend Class WageListSetupForm
         ' The Ids 1 to 4 are what is saved, so renumbering them would change how existing saved
         ' choices are read.
         Me.cboSortOrder.DisplayMember = "Display"
-        Me.cboSortOrder.Items.Add(New Reports.cListItem("By Last Name", 1))
-        Me.cboSortOrder.Items.Add(New Reports.cListItem("By First Name", 2))
-        Me.cboSortOrder.Items.Add(New Reports.cListItem("By Social Security Number", 3))
-        Me.cboSortOrder.Items.Add(New Reports.cListItem("By User-defined Order", 4))
+        Me.cboSortOrder.Items.Add(New RenbeTix.Support.cListItem("By Last Name", 1))
+        Me.cboSortOrder.Items.Add(New RenbeTix.Support.cListItem("By First Name", 2))
+        Me.cboSortOrder.Items.Add(New RenbeTix.Support.cListItem("By Social Security Number", 3))
+        Me.cboSortOrder.Items.Add(New RenbeTix.Support.cListItem("By User-defined Order", 4))
         '  Set the combobox to the user's previous choice
         Dim iSort As Int32 = CInt(ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Sort Order", "1"))
         For x = 0 To Me.cboSortOrder.Items.Count - 1
-            If CType(Me.cboSortOrder.Items(x), Reports.cListItem).Id = iSort Then
+            If CType(Me.cboSortOrder.Items(x), RenbeTix.Support.cListItem).Id = iSort Then
                 Me.cboSortOrder.SelectedIndex = x
                 Exit For
             End If
@@ -83,13 +83,13 @@ Friend Class WageListSetupForm
 
         ' The default "2" selects double spacing when nothing has been saved for this state.
         Me.cboLineSpacing.DisplayMember = "Display"
-        Me.cboLineSpacing.Items.Add(New Reports.cListItem("Single Line Spacing", 1))
-        Me.cboLineSpacing.Items.Add(New Reports.cListItem("Double Line Spacing", 2))
-        Me.cboLineSpacing.Items.Add(New Reports.cListItem("Triple Line Spacing", 3))
+        Me.cboLineSpacing.Items.Add(New RenbeTix.Support.cListItem("Single Line Spacing", 1))
+        Me.cboLineSpacing.Items.Add(New RenbeTix.Support.cListItem("Double Line Spacing", 2))
+        Me.cboLineSpacing.Items.Add(New RenbeTix.Support.cListItem("Triple Line Spacing", 3))
         '  Set the combobox to the user's previous choice
         Dim iLineSpace As Int32 = CInt(ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Line Spacing", "2"))
         For x = 0 To Me.cboLineSpacing.Items.Count - 1
-            If CType(Me.cboLineSpacing.Items(x), Reports.cListItem).Id = iLineSpace Then
+            If CType(Me.cboLineSpacing.Items(x), RenbeTix.Support.cListItem).Id = iLineSpace Then
                 Me.cboLineSpacing.SelectedIndex = x
                 Exit For
             End If
@@ -119,9 +119,9 @@ Friend Class WageListSetupForm
 
         ' The combos store the item Id, not the display text, so the wording of the list can
         ' change without affecting saved values.
-        ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Name Format", CStr(CType(Me.cboNameFormat.SelectedItem, Reports.cListItem).Id))
-        ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Sort Order", CStr(CType(Me.cboSortOrder.SelectedItem, Reports.cListItem).Id))
-        ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Line Spacing", CStr(CType(Me.cboLineSpacing.SelectedItem, Reports.cListItem).Id))
+        ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Name Format", CStr(CType(Me.cboNameFormat.SelectedItem, RenbeTix.Support.cListItem).Id))
+        ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Sort Order", CStr(CType(Me.cboSortOrder.SelectedItem, RenbeTix.Support.cListItem).Id))
+        ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Line Spacing", CStr(CType(Me.cboLineSpacing.SelectedItem, RenbeTix.Support.cListItem).Id))
 
         ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Include Federal EIN", CStr(Me.chkIncludeFEIN.Checked))
         ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.RpTX_StateWageList, vmStateName, 0, 6, "Include Account Number", CStr(Me.chkIncludeAccountNumber.Checked))

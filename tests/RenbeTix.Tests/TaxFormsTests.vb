@@ -1,0 +1,177 @@
+Imports System.ComponentModel
+Imports System.Data.OleDb
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports RenbeTix
+Imports RenbeTix.Common
+Imports RenbeTix.Support
+Imports Reports
+Imports Xunit
+
+' 014_RenbeTix (N09P) tax forms, e-filing and report stacks: the W-2 e-file employee record (RW)
+' written from an employee's pay records, a report stack's items coming back in their list order
+' (the order StackPrintJob prints them in), and the state form setup's amount boxes.
+' Needs N09P to build, a ProjectReference to 014_RenbeTix/src/App.vbproj and
+' <InternalsVisibleTo Include="RenbeTix.Tests" /> in it (AppState, W2FormController, frmMMProcess's
+' record builder and clsRpStackItem.Identifier are Friend or Private).
+Public Class TaxFormsTests
+    Implements IDisposable
+
+    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "TaxFormsTests_" & Guid.NewGuid.ToString("N"))
+
+    ''' <summary>
+    ''' A common file and one company file "Acme" made by 007, opened the way the program opens one.
+    ''' </summary>
+    Public Sub New()
+        Directory.CreateDirectory(ms_Folder)
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
+        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
+        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
+
+        AppState.Program = New cProgram
+        AppState.Program.Persisted.JETCommonFolder = ms_Folder
+        Assert.True(AppState.Program.SetCmnConnection())
+        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
+        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            AppState.Company.Close(False)
+        Catch
+        End Try
+        Try
+            Directory.Delete(ms_Folder, True)
+        Catch
+        End Try
+    End Sub
+
+    Private Shared Sub Exec(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object)
+        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
+        For Each lo_Value As Object In aa_Values
+            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
+        Next
+        lo_Cmd.ExecuteNonQuery()
+    End Sub
+
+    Private Shared Function Scalar(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object) As Object
+        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
+        For Each lo_Value As Object In aa_Values
+            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
+        Next
+        Return lo_Cmd.ExecuteScalar()
+    End Function
+
+    ''' <summary>
+    ''' The company's federal withholding deduction (anchor FedWH), added when the new company has
+    ''' none.
+    ''' </summary>
+    Private Shared Function FederalWithholding() As Integer
+        Dim lo_Id As Object = Scalar("SELECT MIN(Id) FROM aCoDed WHERE Anchor = ?", CInt(cEnum.DedAnchor.FedWH))
+        If lo_Id Is Nothing OrElse IsDBNull(lo_Id) Then
+            Exec("INSERT INTO aCoDed (Status, ListPosition, Title, Abbreviation, Anchor, TaxDed, TaxState, IsLocalTax, ReportCode, Calculation) " & _
+                 "VALUES (?, 1, 'Federal Withholding', 'FWH', ?, ?, '**', 0, 0, 0)", _
+                 CInt(cEnum.Status.Active), CInt(cEnum.DedAnchor.FedWH), CInt(cEnum.TaxDed.Tax))
+            lo_Id = Scalar("SELECT MAX(Id) FROM aCoDed")
+        End If
+        Return CInt(lo_Id)
+    End Function
+
+    ''' <summary>
+    ''' Two past pay records of one employee: federal wages 1,000.00 and 234.56, withholding 100.00
+    ''' and 23.45.
+    ''' </summary>
+    Private Shared Function AddPaidEmployee() As Integer
+        Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN, EmNumber, Frequency, Switches) " & _
+             "VALUES (?, 1, 'Ann', '', 'Lee', '', '', '123-45-6789', '1', ?, '00')", _
+             CInt(cEnum.Status.Active), CInt(cEnum.Frequency.Weekly))
+        Dim li_IdEm As Integer = CInt(Scalar("SELECT MAX(Id) FROM aEm"))
+        Dim li_IdCoDed As Integer = FederalWithholding()
+        Dim ld_PayDate As New Date(CInt(AppState.Program.Year), 3, 13)
+        For Each lo_Pay As Decimal() In New Decimal()() {New Decimal() {1000D, 100D}, New Decimal() {234.56D, 23.45D}}
+            Exec("INSERT INTO aPy (IdEm, Status, PayDate, BeginDate, EndDate, GrossPay, NetPay, Switches, Frequency) VALUES (?, ?, ?, ?, ?, ?, ?, '00', ?)", _
+                 li_IdEm, CInt(cEnum.PayStatus.Past), ld_PayDate, ld_PayDate.AddDays(-6), ld_PayDate, lo_Pay(0), lo_Pay(0) - lo_Pay(1), CInt(cEnum.Frequency.Weekly))
+            Dim li_IdPy As Integer = CInt(Scalar("SELECT MAX(Id) FROM aPy"))
+            Exec("INSERT INTO aPyDed (IdPy, IdCoDed, Calculation, Pot, Wagebase, Rate, Basis, Amount, Switches) VALUES (?, ?, 0, ?, 0, 0, 0, ?, '0')", _
+                 li_IdPy, li_IdCoDed, lo_Pay(0), lo_Pay(1))
+            ld_PayDate = ld_PayDate.AddDays(7)
+        Next
+        Return li_IdEm
+    End Function
+
+    <Fact>
+    Public Sub TheW2FileRecordOfAnEmployeeCarriesHisWagesFromThePayRecords()
+        Dim lo_List As New W2FormController.W2ListType
+        lo_List.IdEm = AddPaidEmployee()
+        lo_List.IsPrimary = True
+        lo_List.ControlNumber = "1"
+        lo_List.State0 = ""
+        lo_List.State1 = ""
+        Dim lo_W2 As W2FormController.W2Type = W2FormController.BuildW2Record(lo_List)
+
+        Using lo_Form As New frmMMProcess(cEnum.MMCoOption.One)
+            Dim ls_Record As String = CType(GetType(frmMMProcess).GetMethod("gcGetRecRW", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Form, New Object() {lo_W2}), System.Text.StringBuilder).ToString()
+            ' RW, the SSN without dashes, the names in capitals, then the wages and the tax in cents
+            ' from position 188 on, 11 digits each.
+            Assert.StartsWith("RW123456789ANN", ls_Record)
+            Assert.Equal("LEE", ls_Record.Substring(41, 3))
+            Assert.Equal("00000123456", ls_Record.Substring(187, 11))
+            Assert.Equal("00000012345", ls_Record.Substring(198, 11))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AReportStackGivesItsItemsInTheirListOrder()
+        Dim lo_Stack As New clsRpStack
+        lo_Stack.Name = "Quarter end"
+        ' Added in one order and placed in another, as frmRpStackMod's up and down buttons leave them.
+        Dim la_Added() As cEnum.RpIdentifier = {cEnum.RpIdentifier.GeneralLedger, cEnum.RpIdentifier.PayrollTotals, cEnum.RpIdentifier.PayrollIssued}
+        Dim la_Position() As Integer = {3, 1, 2}
+        For i As Integer = 0 To la_Added.Length - 1
+            Dim lo_Item As New clsRpStackItem(0, la_Added(i))
+            lo_Item.ListPosition = la_Position(i)
+            lo_Stack.ItemAL.Add(lo_Item)
+        Next
+        lo_Stack.Save()
+
+        ' StackPrintJob prints the ItemAL of the stack loaded by its Id, item by item.
+        Dim lo_Loaded As New clsRpStack(lo_Stack.Id)
+        Dim lo_Printed As New List(Of cEnum.RpIdentifier)
+        For Each lo_Item As clsRpStackItem In lo_Loaded.ItemAL
+            lo_Printed.Add(lo_Item.Identifier)
+        Next
+        Assert.Equal(New cEnum.RpIdentifier() {cEnum.RpIdentifier.PayrollTotals, cEnum.RpIdentifier.PayrollIssued, cEnum.RpIdentifier.GeneralLedger}, lo_Printed.ToArray())
+    End Sub
+
+    Private Shared Function Box(ByVal ao_Form As Form, ByVal as_Name As String) As TextBox
+        ' The designer's controls are Friend WithEvents, each compiled as a property of that name.
+        Return CType(ao_Form.GetType().GetProperty(as_Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(ao_Form, Nothing), TextBox)
+    End Function
+
+    Private Shared Sub Leave(ByVal ao_Box As TextBox, ByVal as_Typed As String)
+        ao_Box.Text = as_Typed
+        GetType(Control).GetMethod("OnValidating", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ao_Box, New Object() {New CancelEventArgs()})
+    End Sub
+
+    ''' <summary>
+    ''' From the events helper's EventsTests: the form is built but not shown, so its Load does not
+    ''' run; Validating is raised on the box as Windows Forms raises it when focus leaves it.
+    ''' </summary>
+    <Fact>
+    Public Sub StateSetupAmountBoxesRefuseLettersAndFormatTheAmount()
+        Using lo_Form As New frmRxTX_XX_Setup(cEnum.RpIdentifier.State_AR, 1, "1st Quarter")
+            Dim lo_Credit As TextBox = Box(lo_Form, "txtAR_Credit")
+            Leave(lo_Credit, "12abc")
+            Assert.Equal("0.00", lo_Credit.Text)
+            Leave(lo_Credit, "1234.5")
+            Assert.Equal("1234.50", lo_Credit.Text)
+
+            ' One handler serves every amount box, whichever state it belongs to.
+            Dim lo_Balance As TextBox = Box(lo_Form, "txt_WA_5208_Balance")
+            Leave(lo_Balance, "7")
+            Assert.Equal("7.00", lo_Balance.Text)
+        End Using
+    End Sub
+
+End Class
