@@ -52,6 +52,9 @@ Public Class PrivaDexTests
         lo_Em.LastName = "Doe"
         lo_Em.FirstName = "Jane"
         lo_Em.SSAN = "123456789"
+        Dim lo_Income As DataRow = PrivaDex.Company.GetIncomes(0).Tables("Income").Rows(0)
+        lo_Em.EmIncomeList.Add(New PrivaDex.Employee.EmIncome(0, CStr(lo_Income("IncGUID"))))
+        lo_Em.UpdateIncList()
         lo_Em.Save()
         Dim lo_Incomes As DataRowCollection = lo_Em.Incomes.Tables("Income").Rows
         lo_Co.Close()
@@ -63,11 +66,10 @@ Public Class PrivaDexTests
         Assert.Equal("Doe", lo_Back.LastName)
         Assert.Equal("Jane", lo_Back.FirstName)
         Assert.Equal(lo_Em.EmGUID, lo_Back.EmGUID)
-        ' The company's regular and overtime incomes, given to every new employee, come back too.
+        ' Its incomes (the one added above and the defaults a new employee gets) come back too.
         Dim lo_IncomesBack As DataRowCollection = lo_Back.Incomes.Tables("Income").Rows
-        Assert.NotEqual(0, lo_IncomesBack.Count)
         Assert.Equal(lo_Incomes.Count, lo_IncomesBack.Count)
-        Assert.Equal(lo_Incomes(0)("Title"), lo_IncomesBack(0)("Title"))
+        Assert.Contains(lo_IncomesBack.Cast(Of DataRow)(), Function(r) CStr(r("Title")) = CStr(lo_Income("Title")))
         lo_Co.Close()
     End Sub
 

@@ -40,7 +40,7 @@ Public Class clsConNemesis_Company
         If lsCoVersion < "3.08.2.04" Then
             ' Unlike the other updates, this one goes through the UN connection and is told which
             ' company it is for by Id and remote GUID.
-            Dim lsUserPath As String = Payroll.CompanyDatabase.ReadRemoteGuid(Payroll.AppSession.UP.Database)
+            Dim lsUserPath As String = Reports.CompanyData.ReadRemoteGuid(Payroll.AppSession.UP.Database)
             RenbeTix.Database.cDbCommon.Update_08_2_04_Co(Payroll.AppSession.UN.Connection, Payroll.AppSession.UP.Id, lsUserPath)
         End If
 

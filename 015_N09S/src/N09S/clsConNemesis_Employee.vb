@@ -6,7 +6,7 @@ Namespace N09S
 Public Class clsConNemesis_Employee
 
     ' Accrue any available leave
-    Friend Shared Sub RollOverAccruals(ByVal aoEm As Payroll.Employee)
+    Friend Shared Sub RollOverAccruals(ByVal aoEm As Reports.Employee)
 
         Dim lo_Cmd As New OleDb.OleDbCommand
         lo_Cmd.Connection = Payroll.AppSession.UP.Connection
@@ -16,7 +16,7 @@ Public Class clsConNemesis_Employee
         Dim ldc_TotalUsed As Decimal
 
 
-        For Each loLv As Payroll.EmployeeLeave In aoEm.LvAL
+        For Each loLv As Reports.EmployeeLeave In aoEm.LvAL
 
             ' Advance the accrual date forward a year
             Dim ln_Day As Integer = Math.Min(loLv.AccrueDate.Day, Date.DaysInMonth(CInt("2009"), loLv.AccrueDate.Month))
@@ -65,13 +65,13 @@ Public Class clsConNemesis_Employee
 
 
     ' Deduct Amount Used from Payroll Cutoff totals (gross)
-    Friend Shared Sub ApplyDeductionCutoffs(ByVal aoEm As Payroll.Employee)
+    Friend Shared Sub ApplyDeductionCutoffs(ByVal aoEm As Reports.Employee)
 
         Dim lo_Cmd As OleDb.OleDbCommand
         Dim ldc_TotalDeducted As Decimal
 
 
-        For Each loD As Payroll.EmployeeDeduction In aoEm.DedAL
+        For Each loD As Reports.EmployeeDeduction In aoEm.DedAL
 
             ' Only deductions that both use a cutoff and carry it forward are reduced. Every other
             ' deduction is left unsaved.
@@ -112,12 +112,12 @@ Public Class clsConNemesis_Employee
 
 
     ' Deduct Amount Paid to Recipients from 1099 Cutoff totals (gross)
-    Friend Shared Sub ApplyTaxCutoffs(ByVal aoRc As Payroll.Recipient)
+    Friend Shared Sub ApplyTaxCutoffs(ByVal aoRc As Reports.Recipient)
 
         Dim lo_Cmd As OleDb.OleDbCommand
         Dim ldc_TotalDeducted As Decimal
 
-        For Each loCD As Payroll.TaxEntry In aoRc.TaxAL
+        For Each loCD As Reports.TaxItem In aoRc.TaxAL
 
             ' Same rule as for deductions: only tax entries that use a cutoff and carry it forward
             ' are reduced.

@@ -2,7 +2,7 @@ Imports RenbeTix
 Imports RenbeTix.Support
 Imports System.Data.OleDb 'Para Acceder a base de datos OLE DB
 
-Namespace N09S
+Namespace RenbeTix
 ''' <summary>
 ''' One budget item's link to a ledger account code. The key is Identifier, Category, Family and
 ''' IdItem, plus IdDp and IdJ1 to IdJ3. Id 0 means the mapping has not been saved yet.

@@ -952,7 +952,7 @@ Partial Public Class frmWizard
 
                     ' Sets the session company and operator to the new copy before any conversion
                     ' step runs. The steps below receive no company argument.
-                    AppSession.mo_Company = New CompanyDatabase(AppSession.mo_Application.Connection)
+                    AppSession.mo_Company = New CompanyData(AppSession.mo_Application.Connection)
                     AppSession.mo_Company.OpenFile(mo_Converter.NEW_JETCoFileSpec)
                     AppSession.mo_Operator.Co = New cCo
                     AppSession.mo_Operator.Co.Cmd = AppSession.mo_Company.Command
@@ -1091,8 +1091,8 @@ Partial Public Class frmWizard
             ' with its remote GUID.
             If mo_Converter.CoName = "Undetermined" Then
                 mo_Converter.CoName = AppSession.mo_Company.Name
-                sUse = CompanyDatabase.ReadRemoteGuid(mo_Converter.NEW_JETCoFileSpec)
-                CompanyDatabase.SaveCompany(mo_Converter.CoName, mo_Converter.NEW_JETCoFileSpec, mo_Converter.ListPosition, sUse, AppSession.mo_Application.Connection)
+                sUse = CompanyData.ReadRemoteGuid(mo_Converter.NEW_JETCoFileSpec)
+                CompanyData.SaveCompany(mo_Converter.CoName, mo_Converter.NEW_JETCoFileSpec, mo_Converter.ListPosition, sUse, AppSession.mo_Application.Connection)
             End If
 
             If bCompanyTransferred Then

@@ -9,7 +9,7 @@ Namespace Payroll
 ''' </summary>
 Friend Module AppSession
     Public mo_Application As cProgram
-    Public mo_Company As CompanyDatabase
+    Public mo_Company As CompanyData
     Public mo_OperatorLogin As cUser
     Public mo_Operator As CoreType
     Public mo_MainForm As Form
@@ -33,25 +33,25 @@ Friend Module AppSession
         End Get
     End Property
 
-    Public ReadOnly Property up() As CompanyDatabase
+    Public ReadOnly Property up() As CompanyData
         Get
             Return mo_Company
         End Get
     End Property
 
-    Public ReadOnly Property pnCompany() As CompanyDatabase
+    Public ReadOnly Property pnCompany() As CompanyData
         Get
             Return mo_Company
         End Get
     End Property
 
-    Public ReadOnly Property AppCompany() As CompanyDatabase
+    Public ReadOnly Property AppCompany() As CompanyData
         Get
             Return mo_Company
         End Get
     End Property
 
-    Public ReadOnly Property Database() As CompanyDatabase
+    Public ReadOnly Property Database() As CompanyData
         Get
             Return mo_Company
         End Get
@@ -105,19 +105,21 @@ Friend Module AppSession
         End Get
     End Property
 End Module
+End Namespace
 
+Namespace Reports
 ''' <summary>
-''' The company database under the names EmployeeEducation and EmployeeIncentiveList use. Inside
-''' Payroll this module is found before System.AppContext.
+''' The company database under the names EducationRecord and IncomeList use. Inside
+''' Reports this module is found before System.AppContext.
 ''' </summary>
 Friend Module AppContext
-    Public ReadOnly Property up() As CompanyDatabase
+    Public ReadOnly Property up() As CompanyData
         Get
             Return AppSession.mo_Company
         End Get
     End Property
 
-    Public ReadOnly Property gDatabase() As CompanyDatabase
+    Public ReadOnly Property gDatabase() As CompanyData
         Get
             Return AppSession.mo_Company
         End Get

@@ -6,13 +6,13 @@ Imports RenbeTix.Support
 Imports RenbeTix.Support.cEnum
 Imports System.IO
 
-Namespace Payroll
+Namespace Reports
 ''' <summary>
 ''' One instance per company file. mConnection belongs to the company file, and mCommonConnection to
 ''' the shared company list passed in. IsOpen becomes True only after the connection opens and the
 ''' settings load.
 ''' </summary>
-Friend Class CompanyDatabase
+Friend Class CompanyData
 
 #Region " Private Structures, Constants And Class Variables "
 
@@ -943,7 +943,7 @@ Friend Class CompanyDatabase
 #End Region
 #End Region
 
-    ' The names ExportProfile and EmployeeIncentiveList give GetSetting and SaveSetting.
+    ' The names ExportProfile and IncomeList give GetSetting and SaveSetting.
     Public Function ReadPreference(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function

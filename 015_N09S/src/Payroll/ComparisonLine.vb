@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports RenbeTix
 
-Namespace Payroll
+Namespace Reports
     ''' <summary>
     ''' One comparison line of an employee record. It joins an aRcCmp row with the company-defined
     ''' aCoCmp row it points to, and sorts by ListPosition through IComparable.

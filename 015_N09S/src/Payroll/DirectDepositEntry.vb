@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports RenbeTix
 
-Namespace Payroll
+Namespace Reports
     ''' <summary>
     ''' One direct deposit entry of an employee record, stored in aRcDD. Unlike the other entries,
     ''' its Status is also a column of the row.

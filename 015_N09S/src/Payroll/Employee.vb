@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Imports RenbeTix.Support
 Imports RenbeTix.Support.cGen
 
-Namespace Payroll
+Namespace Reports
 ''' <summary>
 ''' An employee header row from aEm, together with its income, deduction, leave, direct-deposit,
 ''' education and custom-field items. Save inserts the employee when Id is 0 and updates it
@@ -71,12 +71,12 @@ Friend Class Employee
 	Private m_RetireDateEligible As Date
 	Private m_RetireDateEnrollment As Date
 
-	Private m_Incentive As EmployeeIncentive
+	Private m_Incentive As Income2
 	Private m_Deduction As EmployeeDeduction
 	Private m_Leave As EmployeeLeave
-	Private m_DirectDeposit As EmployeeDirectDeposit
-	Private m_Education As EmployeeEducation
-	Private m_IncAL As New EmployeeIncentiveList
+	Private m_DirectDeposit As DirectDepositRecord
+	Private m_Education As EducationRecord
+	Private m_IncAL As New IncomeList
 
 	Private m_DedAL As New ArrayList
 	Private m_LvAL As New ArrayList
@@ -301,7 +301,7 @@ Friend Class Employee
 			For Each lr_Dr In ldt_Dt.Rows
 				' m_Id is still 0 here. Save assigns the real IdEm to every item once the header
 				' has been inserted.
-				m_Incentive = New EmployeeIncentive(m_Id, lr_Dr("Id"))
+				m_Incentive = New Income2(m_Id, lr_Dr("Id"))
 				m_IncAL.Add(m_Incentive)
 			Next
 			ldt_Dt.Clear()
@@ -333,7 +333,7 @@ Friend Class Employee
 			For Each lr_Dr In ldt_Dt.Rows
 				' Items are built with this employee's Id (0) and the company income Id, not the
 				' template's row Id, so they are saved as this employee's own rows.
-				m_Incentive = New EmployeeIncentive(m_Id, lr_Dr("IdCoInc"))
+				m_Incentive = New Income2(m_Id, lr_Dr("IdCoInc"))
 				m_Incentive.Calculation = lr_Dr("Calculation")
 				m_Incentive.Title = lr_Dr("Title")
 				m_Incentive.ListPosition = lr_Dr("ListPosition")
@@ -498,7 +498,7 @@ Friend Class Employee
 		lda_Ad.Fill(ldt_Dt)
 		For Each lr_Dr In ldt_Dt.Rows
 			ll_Id = lr_Dr("Id")
-			m_Incentive = New EmployeeIncentive(ll_Id)
+			m_Incentive = New Income2(ll_Id)
 			m_IncAL.Add(m_Incentive)
 		Next
 		m_IncAL.Sort()
@@ -536,7 +536,7 @@ Friend Class Employee
 		lda_Ad.Fill(ldt_Dt)
 		For Each lr_Dr In ldt_Dt.Rows
 			ll_Id = lr_Dr("Id")
-			m_DirectDeposit = New EmployeeDirectDeposit(AppSession.up.Connection, ll_Id)
+			m_DirectDeposit = New DirectDepositRecord(AppSession.up.Connection, ll_Id)
 			m_DDAL.Add(m_DirectDeposit)
 		Next
 
@@ -547,7 +547,7 @@ Friend Class Employee
 		lda_Ad.Fill(ldt_Dt)
 		For Each lr_Dr In ldt_Dt.Rows
 			ll_Id = lr_Dr("Id")
-			m_Education = New EmployeeEducation(ll_Id)
+			m_Education = New EducationRecord(ll_Id)
 			m_EdAL.Add(m_Education)
 		Next
 
@@ -1404,11 +1404,11 @@ aa_Exit:
 	End Property
 
 
-	Friend Property IncAL() As EmployeeIncentiveList
+	Friend Property IncAL() As IncomeList
 		Get
 			Return m_IncAL
 		End Get
-		Set(ByVal Value As EmployeeIncentiveList)
+		Set(ByVal Value As IncomeList)
 			m_IncAL = Value
 		End Set
 	End Property

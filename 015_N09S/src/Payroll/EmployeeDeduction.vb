@@ -1,6 +1,6 @@
 Imports RenbeTix.Support.cEnum
 
-Namespace Payroll
+Namespace Reports
 
 ''' <summary>
 ''' Joins an employee's row in aEmDed with its deduction definition in aCoDed. Title, Abbreviation,

@@ -1,13 +1,13 @@
 Imports RenbeTix.Support.cEnum
 
-Namespace Payroll
+Namespace Reports
 
 ''' <summary>
 ''' Holds one direct-deposit row of aEmDD for the employee IdEm. An Id of 0 marks a row not yet
 ''' stored. Save inserts or updates the row while Status is Active, and deletes it once Status is
 ''' Deleted.
 ''' </summary>
-Class EmployeeDirectDeposit
+Class DirectDepositRecord
     Private mnId As Integer
     Private mnIdEm As Integer
     Private msStatus As Status

@@ -1,13 +1,13 @@
 Imports RenbeTix.Support.cEnum
 
-Namespace Payroll
+Namespace Reports
 
 ''' <summary>
 ''' Holds one training course of the employee IdEm in aEmEd. An Id of 0 marks a course not yet
 ''' stored. SaveEducation inserts or updates the row while Status is Active, and deletes it once
 ''' Status is Deleted.
 ''' </summary>
-Friend Class EmployeeEducation
+Friend Class EducationRecord
     Private mnId As Integer
     Private mnIdTemp As Integer
     Private mnIdEm As Integer

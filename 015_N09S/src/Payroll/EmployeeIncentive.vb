@@ -1,12 +1,12 @@
 Imports RenbeTix
 Imports RenbeTix.Support
 
-Namespace Payroll
+Namespace Reports
   ''' <summary>
   ''' One pay item of one employee. The employee's own settings are kept in aEmInc, while title,
   ''' anchor and list position come from the linked aCoInc row.
   ''' </summary>
-  Friend Class EmployeeIncentive : Implements IComparable
+  Friend Class Income2 : Implements IComparable
 
 #Region " Constructors "
 
@@ -182,7 +182,7 @@ Namespace Payroll
 
 
       '1. Cast the object parameter to the type you are comparing to
-      Dim rTemp As EmployeeIncentive = CType(obj, EmployeeIncentive)
+      Dim rTemp As Income2 = CType(obj, Income2)
 
       '2. Compare the two objects
       If rTemp.ListPosition < mListPosition Then

@@ -1,11 +1,11 @@
 Imports RenbeTix
 Imports RenbeTix.Support
 
-Namespace Payroll
+Namespace Reports
   ''' <summary>
   ''' Pay items of one employee. Items refer to each other by IdCoInc, not by Id.
   ''' </summary>
-  Friend Class EmployeeIncentiveList : Inherits ArrayList
+  Friend Class IncomeList : Inherits ArrayList
 
     ''' <summary>
     ''' If an item's shift chain leads back to that item, its link is cleared and the method returns
@@ -17,7 +17,7 @@ Namespace Payroll
       'remove the shift with no coinc related 
       '(all earns have the inc made reference deleted by user from comapny)
       Dim bExit As Boolean = False
-      For Each oEmInc As EmployeeIncentive In Me
+      For Each oEmInc As Income2 In Me
         Dim iIdCoInc As Integer = oEmInc.IdCoInc
         Dim iIdCoIncShift As Integer = oEmInc.ShiftIdCoInc
 
@@ -25,7 +25,7 @@ Namespace Payroll
         If iIdCoIncShift <> 0 Then
           Do
             Dim iIdCoIncShiftNew As Integer = 0
-            For Each oEmIncX As EmployeeIncentive In Me
+            For Each oEmIncX As Income2 In Me
               If oEmIncX.IdCoInc = iIdCoIncShift Then
                 iIdCoIncShiftNew = oEmIncX.ShiftIdCoInc
                 Exit For
@@ -55,7 +55,7 @@ Namespace Payroll
         'calculating the shift - make a chain calculation
         bRefresh = False
 
-        For Each oEmInc As EmployeeIncentive In Me
+        For Each oEmInc As Income2 In Me
           If oEmInc.ShiftIdCoInc <> 0 And oEmInc.Status <> cEnum.Status.Deleted Then
             If mCalcShifting(oEmInc) = True Then bRefresh = True
           End If
@@ -68,13 +68,13 @@ Namespace Payroll
     ''' 22.50. The result is rounded to at most six decimals both when compared and when stored, so
     ''' repeated passes settle.
     ''' </summary>
-    Private Function mCalcShifting(ByVal aoEmInc As EmployeeIncentive) As Boolean
+    Private Function mCalcShifting(ByVal aoEmInc As Income2) As Boolean
       'calculate the amount of earn based on other earn with a shift% asserted
 
 
       'Search for earn that will have this shift
       Dim bUpdate As Boolean = False
-      For Each oEmIncX As EmployeeIncentive In Me
+      For Each oEmIncX As Income2 In Me
         If oEmIncX IsNot aoEmInc Then
           If aoEmInc.ShiftIdCoInc = oEmIncX.IdCoInc Then
             If aoEmInc.ShiftMethod = cEnum.ShiftMethod.Percent Then
@@ -107,7 +107,7 @@ Namespace Payroll
       Dim bFindSalary As Boolean = False
       Dim oHonorarium As Decimal
 
-      For Each oEmInc As EmployeeIncentive In Me
+      For Each oEmInc As Income2 In Me
         If oEmInc.Anchor = Support.cEnum.IncAnchor.Running Then
           oHonorarium = oEmInc.Rate
           bFindSalary = True
@@ -118,7 +118,7 @@ Namespace Payroll
       If bFindSalary = False Then Exit Sub
 
       If AppContext.gDatabase.ReadPreference("Settings", "Automatic Overtime", "True") Then
-        For Each oEmInc As EmployeeIncentive In Me
+        For Each oEmInc As Income2 In Me
           If oEmInc.Anchor = Support.cEnum.IncAnchor.Overtime50 And _
              oEmInc.Status = cEnum.Status.Ok And oEmInc.ShiftIdCoInc = 0 Then
             oEmInc.Rate = CType(Convert.ToDouble(oHonorarium) * 1.5, Decimal)

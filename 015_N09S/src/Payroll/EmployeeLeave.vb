@@ -1,7 +1,7 @@
 Imports RenbeTix
 Imports RenbeTix.Support
 
-Namespace Payroll
+Namespace Reports
   ''' <summary>
   ''' Leave balance of one employee for one company leave type. Balances and limits are kept in
   ''' aEmLv, while title, abbreviation, anchor, calculation and list position come from aCoLv.

@@ -1,6 +1,6 @@
 Imports RenbeTix.Support
 
-Namespace Payroll
+Namespace Reports
 Class Recipient
 
 #Region " Variable Declarations "
@@ -50,7 +50,7 @@ Class Recipient
   Private m_Notes As String
 
   Private m_Cmp As ComparisonLine
-  Private m_Tax As TaxEntry
+  Private m_Tax As TaxItem
   Private m_DD As DirectDepositEntry
 
   Private m_CmpAL As ArrayList = New ArrayList
@@ -444,7 +444,7 @@ Class Recipient
 
     For Each lc_dr In lc_dt.Rows
       X = CInt(lc_dr("Id"))
-      m_Tax = New TaxEntry(X)
+      m_Tax = New TaxItem(X)
       m_TaxAL.Add(m_Tax)
     Next
     m_TaxAL.Sort()

@@ -1,12 +1,12 @@
 Imports System.Data.OleDb
 Imports RenbeTix
 
-Namespace Payroll
+Namespace Reports
     ''' <summary>
     ''' One tax entry of an employee record. It joins an aRcTax row with the company tax aCoTax row
     ''' it points to, and sorts by ListPosition through IComparable.
     ''' </summary>
-    Friend Class TaxEntry
+    Friend Class TaxItem
         Implements IComparable
 
         ' Private variables holding property values
@@ -212,10 +212,10 @@ Namespace Payroll
 
         ''' <summary>
         ''' Ascending by ListPosition. With this at 3 and the other at 1 it returns 1, so this sorts
-        ''' after. Equal positions return 0. A non-TaxEntry argument makes CType throw.
+        ''' after. Equal positions return 0. A non-TaxItem argument makes CType throw.
         ''' </summary>
         Private Function IComparable_CompareTo(ByVal obj As Object) As Integer Implements System.IComparable.CompareTo
-            Dim compareParamTable As TaxEntry = CType(obj, TaxEntry)
+            Dim compareParamTable As TaxItem = CType(obj, TaxItem)
             If compareParamTable.ListPosition < Me.mi_ListPosition Then
                 Return 1
             ElseIf compareParamTable.ListPosition = Me.mi_ListPosition Then
