@@ -22,6 +22,7 @@ Public Class PrivaDexTests
         Dim lo_Key As RegistryKey = Registry.LocalMachine.CreateSubKey(RegKey)
         mo_OldFolder = lo_Key.GetValue("JET Folder")
         lo_Key.SetValue("JET Folder", ms_Folder)
+        lo_Key.Flush()
         lo_Key.Close()
         Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
     End Sub
