@@ -12,7 +12,13 @@ Public Class PGeneral
         If Reports.AppState.User.Setting_UseSound Then
             ' PlaySound returns zero when it fails, such as when the file is missing or another
             ' sound is playing under SND_NOSTOP, so the user still hears a beep.
-            If PlaySound("complete.wav", 0, &H2011) = 0 Then 'SND_NOWAIT (0x2000) Or SND_NOSTOP (0x10) Or SND_ASYNC (1)
+            Dim li_Played As Integer = 0
+            Try
+                li_Played = PlaySound("complete.wav", 0, &H2011) 'SND_NOWAIT (0x2000) Or SND_NOSTOP (0x10) Or SND_ASYNC (1)
+            Catch ex As DllNotFoundException
+                ' No winmm.dll under Mono: the beep below is heard instead.
+            End Try
+            If li_Played = 0 Then
                 Beep()
             End If
         End If
@@ -52,7 +58,13 @@ Public Class PGeneral
     Public Shared Function GetDiskSpace(ByVal as_Drive As String) As Long
         ' Returns free disk space in bytes on path given in as_Drive.
         ' as_Drive must be in the form "C:" (or whatever).
-        Dim lco_Wmi As New ManagementClass("Win32_LogicalDisk")
+        Dim lco_Wmi As ManagementClass
+        Try
+            lco_Wmi = New ManagementClass("Win32_LogicalDisk")
+        Catch ex As NotImplementedException
+            ' Mono has no WMI: answered as for a drive WMI does not list (below).
+            Return 9999999999
+        End Try
         ' Win32_LogicalDisk names look like "C:", so as_Drive must match that form, in any case.
         Dim lco_Instances As ManagementObjectCollection = lco_Wmi.GetInstances()
 

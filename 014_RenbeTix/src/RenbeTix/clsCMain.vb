@@ -151,6 +151,13 @@ Namespace RenbeTix
         End Sub
 
         ''' <summary>
+        ''' Ends the program after LogOff has called Terminate.
+        ''' </summary>
+        Private Shared Sub EndApp()
+            End
+        End Sub
+
+        ''' <summary>
         ''' Opens a company by database name or by id, depending on the caller. The new company
         ''' becomes current only after the version check, any updates, the PIN prompt and the
         ''' permission check have passed. A failure at any step closes the new database and leaves
@@ -190,6 +197,7 @@ Namespace RenbeTix
 
                     ' Mark as company db open.
                     AppState.Company = cdb_Tmp
+                    clsPMain.ShareSession()
                     AppState.Session.Co = New RenbeTix.Company.cCo
                     AppState.Session.Co.Name = AppState.Company.Name
                     AppState.Session.Co.Cmd = AppState.Company.Command
@@ -258,6 +266,7 @@ Namespace RenbeTix
                         End If
                     End If
                     AppState.Company = cdb_Tmp
+                    clsPMain.ShareSession()
 
                     ' Keeps the four most recent companies, newest in LastFour0, without
                     ' duplicates. With A, B, C, D, opening C gives C, A, B, D; opening a new E

@@ -10,13 +10,13 @@ Public Class frmEmDedMod
     Private WithEvents erp As New ErrorProvider
 
     Private mPermissionToEdit As Boolean
-    Private mEmDed As Deduction
+    Private mEmDed As Reports.EmployeeDeduction
     Private mCoDedList As ArrayList
 
     ''' <summary>
     ''' EmDed is edited in place. datSetup runs last because it reads the fields assigned here.
     ''' </summary>
-    Friend Sub New(ByVal EmployeeAsString As String, ByVal EmDed As Deduction, ByVal CoDedList As ArrayList, ByVal PermissionToEdit As Boolean)
+    Friend Sub New(ByVal EmployeeAsString As String, ByVal EmDed As Reports.EmployeeDeduction, ByVal CoDedList As ArrayList, ByVal PermissionToEdit As Boolean)
         MyBase.New()
         InitializeComponent()
         mPermissionToEdit = PermissionToEdit
@@ -106,7 +106,7 @@ Public Class frmEmDedMod
 
         With cboOther
             .DisplayMember = "Display"
-            Dim d As Reports.Deduction
+            Dim d As Reports.EmployeeDeduction
             For Each d In mCoDedList
                 ' The deduction itself is left out, so it cannot be a percentage of itself.
                 If d.IdCoDed <> mEmDed.IdCoDed Then
@@ -154,7 +154,7 @@ Public Class frmEmDedMod
         ' get the list all set up.
         With lst
             .DisplayMember = "Display"
-            Dim d As Reports.Deduction
+            Dim d As Reports.EmployeeDeduction
             For Each d In mCoDedList
                 ' Only active company deductions are listed.
                 If d.Status = cEnum.Status.stActive Then
@@ -425,9 +425,9 @@ Public Class frmEmDedMod
             Dim dt As New DataTable
             da.Fill(dt)
             Dim r As DataRow
-            Dim EmDedmini As Reports.Deduction
+            Dim EmDedmini As Reports.EmployeeDeduction
             For Each r In dt.Rows
-                EmDedmini = New Reports.Deduction(CInt(r("Id")))
+                EmDedmini = New Reports.EmployeeDeduction(CInt(r("Id")))
                 If chkAllCalculation.Checked Then
                     EmDedmini.Calculation = mEmDed.Calculation
                     ' Basis is copied with the calculation only for percent-of-other, where it

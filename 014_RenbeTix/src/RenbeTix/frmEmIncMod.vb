@@ -157,7 +157,7 @@ Public Class frmEmIncMod
 			' IdCoDed in Flags.
 			.Items.Clear()
 			.DisplayMember = "Display"
-            Dim ed As Reports.Deduction
+            Dim ed As Reports.EmployeeDeduction
             For Each ed In Me.m_collEmDed
 				If ed.Status = 1 Then
                     If RenbeTix.Support.cGen.BitCheck(m_currentEmInc.Flags, ed.IdCoDed) = True Then

@@ -5,7 +5,7 @@ Partial Public Class frmEmMod
 
     Inherits System.Windows.Forms.Form
     Private Sub RefreshTaxList()
-        Dim item As ListViewItem, deduction As Reports.Deduction
+        Dim item As ListViewItem, deduction As Reports.EmployeeDeduction
         lsvTax.Items.Clear()
         For Each deduction In _employee.DedAL
             If deduction.Status = cEnum.Status.Active And deduction.TaxDed = cEnum.TaxDeductionKind.Tax Then
@@ -61,7 +61,7 @@ Partial Public Class frmEmMod
         cboStatusState.DisplayMember = "StateName"
         cboStatusState.Items.Clear()
         Dim hasFederal As Boolean = False
-        For Each deduction As Reports.Deduction In Me._employee.DedAL
+        For Each deduction As Reports.EmployeeDeduction In Me._employee.DedAL
             If deduction.Status = cEnum.Status.Active Then
                 Select Case deduction.Anchor
                     Case cEnum.DedAnchor.DedAnchorFed
@@ -113,7 +113,7 @@ Partial Public Class frmEmMod
     Private Sub RefreshDeductionList()
         Dim item As ListViewItem
         lsvDed.Items.Clear()
-        For Each deduction As Reports.Deduction In Me._employee.DedAL
+        For Each deduction As Reports.EmployeeDeduction In Me._employee.DedAL
             If deduction.Status = cEnum.Status.Active And deduction.TaxDed = cEnum.TaxDeductionKind.Ded Then
                 item = New ListViewItem()
                 item.SubItems(0).Text = deduction.Title
@@ -519,7 +519,7 @@ Partial Public Class frmEmMod
     End Sub
     Private Sub SaveFedStatus()
         'Save Exemption and Filing Info
-        For Each deduction As Reports.Deduction In Me._employee.DedAL
+        For Each deduction As Reports.EmployeeDeduction In Me._employee.DedAL
             If deduction.Anchor = cEnum.DedAnchor.DedAnchorFed Then
                 ' Non-numeric text saves as 0. CInt rounds half to even, so "2.5" saves as 2 and
                 ' "3.5" as 4.

@@ -34,7 +34,7 @@ Partial Public Class frmEmMod
         Dim err_id_1 As Integer
 
         Dim cls_incco As Income2
-        Dim cls_ee As Reports.Deduction
+        Dim cls_ee As Reports.EmployeeDeduction
         Dim dedco_at_pri As Boolean
         Dim dedco_at_sec As Boolean
         Dim dedco_pri As Boolean

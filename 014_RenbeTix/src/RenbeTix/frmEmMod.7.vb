@@ -18,8 +18,8 @@ Partial Public Class frmEmMod
         Dim fFacSelect As New EmployeeSelectForm(Support.cEnum.PayrollFactor.Tax)
         Dim blnAdd As Boolean
         Dim calculation As Support.cEnum.DedCalculation
-        Dim oDedE As Reports.Deduction
-        Dim oDedI As Reports.Deduction
+        Dim oDedE As Reports.EmployeeDeduction
+        Dim oDedI As Reports.EmployeeDeduction
         Dim li As cListItem
         Dim sql As String
         Dim dr As DataRow
@@ -29,7 +29,7 @@ Partial Public Class frmEmMod
             Me.Refresh()
             Cursor.Current = Cursors.WaitCursor
             For Each li In fFacSelect.lst.SelectedItems
-                oDedE = New Reports.Deduction(_employee.Id, li.Id)
+                oDedE = New Reports.EmployeeDeduction(_employee.Id, li.Id)
                 ' A state group tax for IN, OH, OR or NY maps to the same calculation as that
                 ' state's own local tax, so its settings get copied. A NY group tax always meets
                 ' the first NY branch, so it maps to Tax_MTA_Nycd.
@@ -87,7 +87,7 @@ Partial Public Class frmEmMod
                     For Each dr In dt.Rows
                         i = i + 1
                         Reports.AppState.MainForm.ProgressUpdate(i, "")
-                        oDedE = New Reports.Deduction(CInt(dr("Id")), li.Id)
+                        oDedE = New Reports.EmployeeDeduction(CInt(dr("Id")), li.Id)
                         oDedE.dgj()
                         ' This overload builds a fresh Employee for that id rather than using
                         ' oDedE, so dgj is called on oDedE first.
@@ -121,8 +121,8 @@ Partial Public Class frmEmMod
     ''' any tax with TaxState "OH".
     ''' </summary>
     Private Sub CopyTaxValues(ByVal al As ArrayList, ByVal calculation As Support.cEnum.DedCalculation)
-        Dim oDedI As Reports.Deduction
-        Dim oDedE As Reports.Deduction
+        Dim oDedI As Reports.EmployeeDeduction
+        Dim oDedE As Reports.EmployeeDeduction
 
         For Each oDedI In al
             If oDedI.Calculation = calculation Then
@@ -148,7 +148,7 @@ Partial Public Class frmEmMod
     Private Sub EditSelectedTax()
         Dim fDedMod As frmEmDedMod
         Dim idCoDed As Integer
-        Dim oDed As Reports.Deduction = Nothing
+        Dim oDed As Reports.EmployeeDeduction = Nothing
 
         ' Pending basic edits are saved before the tax dialog opens.
         If _basicDirty Then SaveIdentity()
@@ -185,7 +185,7 @@ Partial Public Class frmEmMod
         Dim blnAll As Boolean
         Dim selectedTaxes As Boolean
         Dim idCoDed As Integer
-        Dim oDed As Reports.Deduction
+        Dim oDed As Reports.EmployeeDeduction
         Dim lvi As ListViewItem
         Dim tax As String = ""
 
@@ -273,7 +273,7 @@ Partial Public Class frmEmMod
 #Region " Tax Status "
 
     Private Sub OnStateSelected(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboStatusState.SelectedIndexChanged
-        Dim oDedTax As Reports.Deduction
+        Dim oDedTax As Reports.EmployeeDeduction
         Dim iCount As Integer
 
         ' Selection changes are ignored while _isPayChanged is False.
@@ -377,7 +377,7 @@ Partial Public Class frmEmMod
     ''' lblStatusCurrentState. Non-numeric entries are stored as 0.
     ''' </summary>
     Private Sub SaveStateExemptions()
-        Dim oDedTax As Reports.Deduction
+        Dim oDedTax As Reports.EmployeeDeduction
 
         For Each oDedTax In _employee.DedAL
             If oDedTax.Anchor = Support.cEnum.DedAnchor.Tax_State_Withholding AndAlso oDedTax.TaxState = lblStatusCurrentState.Text Then

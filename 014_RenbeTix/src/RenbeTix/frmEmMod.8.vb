@@ -19,15 +19,15 @@ Partial Public Class frmEmMod
         If fac.ShowDialog(Me) <> DialogResult.OK Then Return
         Me.Refresh()
         Cursor.Current = Cursors.WaitCursor
-        Dim ded As Reports.Deduction
+        Dim ded As Reports.EmployeeDeduction
         Dim m As cListItem
         Dim newded As Boolean
         ' newded is left from the last selected item only, so the list refresh and editor below
         ' run only when that last pick was added.
         For Each m In fac.lst.SelectedItems
-            ded = New Reports.Deduction(_employee.Id, m.Id)
+            ded = New Reports.EmployeeDeduction(_employee.Id, m.Id)
             newded = True
-            For Each d As Reports.Deduction In _employee.DedAL
+            For Each d As Reports.EmployeeDeduction In _employee.DedAL
                 ' Only a Current deduction for the same IdCoDed blocks a duplicate, so a Deleted
                 ' one can be added again. _selectedId is set either way so the existing row gets
                 ' selected.
@@ -64,7 +64,7 @@ Partial Public Class frmEmMod
                 For Each r As DataRow In dta.Rows
                     intCount += 1
                     Reports.AppState.MainForm.ProgressUpdate(intCount, "")
-                    ded = New Reports.Deduction(r("Id"), m.Id)
+                    ded = New Reports.EmployeeDeduction(r("Id"), m.Id)
                     ded.Insert()
                 Next
             End If
@@ -90,7 +90,7 @@ Partial Public Class frmEmMod
         If Me._basicDirty Then Me.SaveIdentity()
         If lsvDed.SelectedItems.Count = 0 Then Exit Sub
         Dim iddis As Integer = lsvDed.SelectedItems(0).SubItems(2).Text
-        Dim ded As Reports.Deduction = Nothing
+        Dim ded As Reports.EmployeeDeduction = Nothing
         For Each ded In _employee.DedAL
             If ded.IdCoDed = iddis Then
                 _selectedId = iddis
@@ -126,7 +126,7 @@ Partial Public Class frmEmMod
         Else
             Dim lvi As ListViewItem = lsvDed.SelectedItems(0)
             Dim iddis As Integer = lvi.SubItems(2).Text
-            Dim ded As Reports.Deduction
+            Dim ded As Reports.EmployeeDeduction
             For Each ded In _employee.DedAL
                 If ded.IdCoDed = iddis Then
                     ps = ded.Title
@@ -148,7 +148,7 @@ Partial Public Class frmEmMod
             End If
             For Each lvi As ListViewItem In lsvDed.SelectedItems
                 Dim iddis As Integer = lvi.SubItems(2).Text
-                Dim dis As Reports.Deduction
+                Dim dis As Reports.EmployeeDeduction
                 For Each dis In _employee.DedAL
                     If dis.IdCoDed = iddis Then
                         dis.Status = Status.Deleted

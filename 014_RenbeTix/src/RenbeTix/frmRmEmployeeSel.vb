@@ -110,7 +110,7 @@ Public Class frmRmEmployeeSel
         Dim autoEmNumDig As String
         Dim state As String
         Dim em As Reports.Employee
-        Dim al As Reports.Deduction
+        Dim al As Reports.EmployeeDeduction
         Dim dd As Reports.DirectDepositRecord
         Dim sssn As String
         Dim nm2 As cName

@@ -23,7 +23,7 @@ Public Class frmRmPayrollAdd_Visibility
             ClientList.Items.Add(New cListItem("All Clients of this Company", 0))
             For Each objRow In objTable.Rows
                 Display = cGen.FormatName(cEnum.FormatName.Last_First_Middle, objRow("FirstName"), "", objRow("LastName"), "", "")
-                ClientList.Items.Add(New cListItem(Display, objRow("Id")))
+                ClientList.Items.Add(New cListItem(Display, CInt(objRow("Id"))))
             Next
 
             ' Preselect the first entry so OK has a selected item whenever the list was filled.

@@ -46,7 +46,7 @@ Public Class frmUtPaDeleteByRecipient
         lstRecipients.Items.Clear()
         Do While dbReader.Read
             psName = cGen.FormatName(AppState.Company.NameFormat, dbReader("FirstName"), dbReader("MiddleName"), dbReader("LastName"), dbReader("Prefix"), dbReader("Suffix"))
-            lstRecipients.Items.Add(New cListItem(psName, True, dbReader("Id"), 0))
+            lstRecipients.Items.Add(New cListItem(psName, True, CInt(dbReader("Id")), 0))
         Loop
         dbReader.Close()
 

@@ -207,7 +207,7 @@ Public Class frmVALSANEX_Manager
                 RenbeTix.Support.cGen.FormatName(Reports.AppState.Session.Co.NameFormat, _
                     oReader.Item("FirstName"), oReader.Item("MiddleName"), oReader.Item("LastName"), _
                     oReader.Item("Prefix"), oReader.Item("Suffix")), _
-                oReader.Item("Id")))
+                CInt(oReader.Item("Id"))))
         Loop
         oReader.Close()
     End Sub
@@ -330,7 +330,7 @@ Public Class frmVALSANEX_Manager
                 RenbeTix.Support.cGen.FormatName(Reports.AppState.Session.Co.NameFormat, _
                     oReader.Item("FirstName"), oReader.Item("MiddleName"), oReader.Item("LastName"), _
                     oReader.Item("Prefix"), oReader.Item("Suffix")), _
-                oReader.Item("Id")))
+                CInt(oReader.Item("Id"))))
         Loop
         oReader.Close()
     End Sub

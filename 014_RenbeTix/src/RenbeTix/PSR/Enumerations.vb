@@ -1,11 +1,13 @@
 Imports System.Xml.Serialization
 
 Namespace RenbeTix.PSR
+    ' The remote service's enums share their XML names with 004's copies (RenbeTix.About.PSR), which the data
+    ' contracts use; distinct type names let one proxy serialize both.
     ''' <summary>
     ''' XmlSerializer writes enums by member name, so renaming a member breaks the service contract.
     ''' A Result left unset is 0, which reads as OK.
     ''' </summary>
-    <Serializable(), XmlTypeAttribute(Namespace:="http://www.renbetix.com/")> _
+    <Serializable(), XmlTypeAttribute(TypeName:="Result014", Namespace:="http://www.renbetix.com/")> _
       <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053")> _
       Public Enum Result
         OK
@@ -23,7 +25,7 @@ Namespace RenbeTix.PSR
     End Enum
 
     <Serializable(), _
-      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053"), XmlTypeAttribute(Namespace:="http://www.renbetix.com/")> _
+      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053"), XmlTypeAttribute(TypeName:="Status014", Namespace:="http://www.renbetix.com/")> _
     Public Enum Status
         Unknown
         Active
@@ -50,7 +52,7 @@ Namespace RenbeTix.PSR
     ''' code.
     ''' </summary>
     <Serializable(), _
-      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053"), XmlTypeAttribute(Namespace:="http://www.renbetix.com/")> _
+      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053"), XmlTypeAttribute(TypeName:="TransactionCode014", Namespace:="http://www.renbetix.com/")> _
     Public Enum TransactionCode
         CheckingDeposit
         CheckingDepositPrenote
@@ -67,7 +69,7 @@ Namespace RenbeTix.PSR
     End Enum
 
     <Serializable(), _
-      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053"), XmlTypeAttribute(Namespace:="http://www.renbetix.com/")> _
+      System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053"), XmlTypeAttribute(TypeName:="UserType014", Namespace:="http://www.renbetix.com/")> _
     Public Enum UserType
         Supervisor = 0
         Administrator = 1
@@ -81,7 +83,7 @@ Namespace RenbeTix.PSR
     ''' member must take the next unused power of two, 128.
     ''' </summary>
     <Serializable(), Flags(), _
-    System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053"), XmlTypeAttribute(Namespace:="http://www.renbetix.com/")> _
+    System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3053"), XmlTypeAttribute(TypeName:="UserPermissionType014", Namespace:="http://www.renbetix.com/")> _
     Public Enum UserPermissionType
         AddUsers = 1
         ModifyUsers = 2

@@ -1,0 +1,172 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports System.Reflection
+Imports System.Xml
+Imports RenbeTix
+Imports RenbeTix.Common
+Imports RenbeTix.Support
+Imports Reports
+Imports Xunit
+
+' 014_RenbeTix (N09P) reports: a check's net pay worked out by PayCheck from its gross, taxes and
+' deductions; the Pay Date Totals report summing the checks PayCheck saved; the California DE 6
+' taking its UI amounts from the quarter's pay records.
+' Needs N09P to build, a ProjectReference to 014_RenbeTix/src/App.vbproj and
+' <InternalsVisibleTo Include="RenbeTix.Tests" /> in it (PayCheck, PayrollTotalsReport,
+' CaliforniaDe6Report and AppState are Friend; the report document is Protected and read by
+' reflection).
+Public Class ReportsTests
+    Implements IDisposable
+
+    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "ReportsTests_" & Guid.NewGuid.ToString("N"))
+
+    ''' <summary>A common file and one company file "Acme" made by 007, opened the way the program opens one.</summary>
+    Public Sub New()
+        Directory.CreateDirectory(ms_Folder)
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
+        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
+        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
+
+        AppState.Program = New cProgram
+        AppState.Program.Persisted.JETCommonFolder = ms_Folder
+        Assert.True(AppState.Program.SetCmnConnection())
+        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
+        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            AppState.Company.Close(False)
+        Catch
+        End Try
+        Try
+            Directory.Delete(ms_Folder, True)
+        Catch
+        End Try
+    End Sub
+
+    Private Shared Sub Exec(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object)
+        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
+        For Each lo_Value As Object In aa_Values
+            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
+        Next
+        lo_Cmd.ExecuteNonQuery()
+    End Sub
+
+    Private Shared Function LastId(ByVal as_Table As String) As Integer
+        Return CInt(New OleDbCommand("SELECT MAX(Id) FROM " & as_Table, AppState.Company.Connection).ExecuteScalar())
+    End Function
+
+    ''' <summary>A company deduction with no flags, withheld from every employee; returns its Id.</summary>
+    Private Shared Function AddCoDed(ByVal as_Title As String, ByVal ae_Anchor As cEnum.DedAnchor, ByVal ae_TaxDed As cEnum.TaxDed, _
+                                     ByVal ae_Calc As cEnum.DedCalculation, ByVal ac_Rate As Decimal, ByVal as_State As String) As Integer
+        Exec("INSERT INTO aCoDed (Status, ListPosition, Title, Abbreviation, Anchor, TaxDed, Payer, TaxState, IsLocalTax, ReportCode, " & _
+             "Calculation, Rate, Rate0, Rate1, Rate2, Rate3, Basis, Wagebase, IdHook, IsPaired, Flags, IdCoDpoLine) " & _
+             "VALUES (?, 1, ?, ?, ?, ?, ?, ?, 0, 0, ?, ?, ?, ?, ?, ?, 0, -1, 0, 0, ?, 0)", _
+             CInt(cEnum.Status.Active), as_Title, as_Title.Substring(0, 3), CInt(ae_Anchor), CInt(ae_TaxDed), CInt(cEnum.DedPayer.Employee), as_State, _
+             CInt(ae_Calc), ac_Rate, ac_Rate, ac_Rate, ac_Rate, ac_Rate, New String("0"c, 70))
+        Return LastId("aCoDed")
+    End Function
+
+    ''' <summary>
+    ''' An hourly employee paid 20.00 an hour, with a 5% state tax on his wages and a fixed 50.00
+    ''' deduction; returns his Id.
+    ''' </summary>
+    Private Shared Function AddHourlyEmployee() As Integer
+        Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN, EmNumber, Frequency, Switches, IdDp, IdCkAct, PayByJob) " & _
+             "VALUES (?, 1, 'Ann', '', 'Lee', '', '', '123-45-6789', '1', ?, '111', 0, 0, 0)", _
+             CInt(cEnum.Status.Active), CInt(cEnum.Frequency.Weekly))
+        Dim li_IdEm As Integer = LastId("aEm")
+        Dim li_IdTax As Integer = AddCoDed("State Tax", cEnum.DedAnchor.UserDefined, cEnum.TaxDed.Tax, cEnum.DedCalculation.Percent, 5D, "CA")
+        Dim li_IdDed As Integer = AddCoDed("Union Dues", cEnum.DedAnchor.UserDefined, cEnum.TaxDed.Deduction, cEnum.DedCalculation.Fixed, 0D, "**")
+
+        ' The income's flags put its amount into the tax's pot (bit IdCoDed), not the dues'.
+        Exec("INSERT INTO aCoInc (Status, ListPosition, Title, Abbreviation, Anchor, ReportCode, IdCoLv, Calculation, Rate, Basis, Flags) " & _
+             "VALUES (?, 1, 'Regular', 'REG', 0, 0, 0, ?, 0, 0, ?)", CInt(cEnum.Status.Active), CInt(cEnum.IncCalculation.Hourly), New String("0"c, 70))
+        Exec("INSERT INTO aEmInc (IdEm, IdCoInc, Calculation, Rate, Basis, Flags) VALUES (?, ?, ?, 20, 0, ?)", _
+             li_IdEm, LastId("aCoInc"), CInt(cEnum.IncCalculation.Hourly), cGen.BitSet(New String("0"c, 70), li_IdTax))
+        For Each lo_Ded As Object() In New Object()() {New Object() {li_IdTax, 5D, 0D}, New Object() {li_IdDed, 0D, 50D}}
+            Exec("INSERT INTO aEmDed (IdEm, IdCoDed, Calculation, Rate, Basis, MaritalStatus, ExemptionsA, ExemptionsB, Flags, UseCutoff, Cutoff) " & _
+                 "VALUES (?, ?, ?, ?, ?, 0, 0, 0, ?, 0, 0)", _
+                 li_IdEm, lo_Ded(0), If(CInt(lo_Ded(0)) = li_IdTax, CInt(cEnum.DedCalculation.Percent), CInt(cEnum.DedCalculation.Fixed)), lo_Ded(1), lo_Ded(2), New String("0"c, 70))
+        Next
+        Return li_IdEm
+    End Function
+
+    ''' <summary>A new check for the employee with the hours worked, calculated as frmPyMod does it.</summary>
+    Private Shared Function NewCheck(ByVal ai_IdEm As Integer, ByVal ad_PayDate As Date, ByVal ac_Hours As Decimal) As PayCheck
+        Dim lo_Check As New PayCheck(ad_PayDate, ad_PayDate.AddDays(-6), ad_PayDate, ai_IdEm)
+        CType(lo_Check.IncAL(0), PayrollIncome).Hours = ac_Hours
+        lo_Check.Calculate(True)
+        Return lo_Check
+    End Function
+
+    Private Shared Function ReportDocument(ByVal ao_Report As Object) As XmlDocument
+        Return CType(GetType(ReportPrinterBase).GetField("Document", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ao_Report), XmlDocument)
+    End Function
+
+    Private Shared Sub SetDates(ByVal ao_Report As Object, ByVal ad_Start As Date, ByVal ad_End As Date, ByVal as_Period As String)
+        GetType(ReportPrinterBase).GetMethod("SetDatesAndPrinter", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ao_Report, _
+            New Object() {ad_Start, ad_End, as_Period, New Drawing.Printing.PrinterSettings()})
+    End Sub
+
+    <Fact>
+    Public Sub ACheckNetPayIsGrossLessItsTaxesAndDeductions()
+        Dim lo_Check As PayCheck = NewCheck(AddHourlyEmployee(), New Date(2009, 3, 13), 40D)
+
+        ' 40 hours at 20.00; 5% state tax on the 800.00 pot; 50.00 dues.
+        Assert.Equal(800D, lo_Check.GrossPay)
+        Dim lc_Withheld As Decimal = 0
+        For Each lo_Ded As Deduction2 In lo_Check.DeductionItems
+            lc_Withheld += lo_Ded.Amount
+        Next
+        Assert.Equal(90D, lc_Withheld)
+        Assert.Equal(710D, lo_Check.NetPay)
+    End Sub
+
+    <Fact>
+    Public Sub ThePayDateTotalsReportSumsTheSavedChecksOfThePeriod()
+        Dim li_IdEm As Integer = AddHourlyEmployee()
+        NewCheck(li_IdEm, New Date(2009, 3, 6), 40D).Save()
+        NewCheck(li_IdEm, New Date(2009, 3, 13), 30D).Save()
+        ' A check after the period stays out of the totals.
+        NewCheck(li_IdEm, New Date(2009, 4, 3), 10D).Save()
+
+        Dim lo_Report As New PayrollTotalsReport()
+        SetDates(lo_Report, New Date(2009, 3, 1), New Date(2009, 3, 31), "March 2009")
+        lo_Report.BuildReportXml7()
+        Dim lx_Doc As XmlDocument = ReportDocument(lo_Report)
+
+        Assert.Equal("1400.00", lx_Doc.SelectSingleNode("//Section[Type='Income']/Total").InnerText)
+        Assert.Equal("70.00", lx_Doc.SelectSingleNode("//Section[Type='Tax']/Total").InnerText)
+        Assert.Equal("100.00", lx_Doc.SelectSingleNode("//Section[Type='Deduction']/Total").InnerText)
+        Assert.Equal("2", lx_Doc.SelectSingleNode("//Section[Type='Summary']/Item[Title='Checks']/Amount").InnerText)
+        Assert.Equal("1230.00", lx_Doc.SelectSingleNode("//Section[Type='Summary']/Item[Title='Net Pay']/Amount").InnerText)
+    End Sub
+
+    <Fact>
+    Public Sub TheCaliforniaDe6TakesItsUiWagesAndTaxFromTheQuartersPayRecords()
+        Dim li_IdUI As Integer = AddCoDed("CA Unemployment", cEnum.DedAnchor.FUTA, cEnum.TaxDed.Tax, cEnum.DedCalculation.Percent, 3.4D, "CA")
+        Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN, EmNumber, Frequency, Switches) " & _
+             "VALUES (?, 1, 'Ann', '', 'Lee', '', '', '123-45-6789', '1', ?, '00')", CInt(cEnum.Status.Active), CInt(cEnum.Frequency.Weekly))
+        Dim li_IdEm As Integer = LastId("aEm")
+        ' Two pays in the first quarter, one in the second.
+        For Each lo_Pay As Object() In New Object()() {New Object() {New Date(2009, 2, 6), 1000D, 34D}, _
+                                                      New Object() {New Date(2009, 3, 6), 234.56D, 7.98D}, _
+                                                      New Object() {New Date(2009, 4, 3), 500D, 17D}}
+            Exec("INSERT INTO aPy (IdEm, Status, PayDate, BeginDate, EndDate, GrossPay, NetPay, Switches, Frequency) VALUES (?, ?, ?, ?, ?, ?, ?, '00', ?)", _
+                 li_IdEm, CInt(cEnum.Status.Active), lo_Pay(0), CDate(lo_Pay(0)).AddDays(-6), lo_Pay(0), lo_Pay(1), lo_Pay(1), CInt(cEnum.Frequency.Weekly))
+            Exec("INSERT INTO aPyDed (IdPy, IdCoDed, Calculation, Pot, Wagebase, Rate, Basis, Amount, Switches) VALUES (?, ?, 0, ?, 0, 3.4, 0, ?, '0')", _
+                 LastId("aPy"), li_IdUI, lo_Pay(1), lo_Pay(2))
+        Next
+
+        Dim lo_Report As New CaliforniaDe6Report()
+        SetDates(lo_Report, New Date(2009, 1, 1), New Date(2009, 3, 31), "1st Quarter 2009")
+        lo_Report.BuildReport()
+        Dim lx_Doc As XmlDocument = ReportDocument(lo_Report)
+
+        Assert.Equal("1234.56", lx_Doc.SelectSingleNode("//UIData/UI_TaxableWages").InnerText)
+        Assert.Equal("41.98", lx_Doc.SelectSingleNode("//UIData/UI_TaxDue").InnerText)
+    End Sub
+
+End Class
