@@ -333,6 +333,9 @@ Public Class cEnum
         Ot = PermanentHidden
         ' frmRmPayrollBatchSetup leaves the hidden built-in leave records (aCoLv.RecordType 1) out.
         Accrual = PermanentHidden
+        ' EmployeeSelectForm leaves the hidden built-in leave and other-paid records out (Detail); a new company deduction (Deduction.vb) is an ordinary record (Anchor).
+        Detail = PermanentHidden
+        Anchor = Normal
     End Enum
 
     Public Enum AddSuffix
@@ -2609,6 +2612,9 @@ Public Class cEnum
         cDedPatternType_Null = 1073741826
         cDedPatternType_Perm_Au = 1073741827
         cDedPatternType_Perm_Su = 1073741828
+        ' Deduction.vb: a new Deduction-kind item is an employee deduction; every other kind is a company-paid benefit.
+        Deduction = DeductionE
+        Benefit = DeductionC
     End Enum
 
     Public Enum DedPayer
@@ -6885,56 +6891,56 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         Abstr_101 = 21256
         Abstr_101_NoCo = 21257
-        AppreciationAsset = 21258
-        AppreciationLiquidity = 21259
-        Asset = 21260
-        Asset3 = 21261
-        AssetCmp = 21262
-        AssetsCAI = 21263
-        AssetsCAICmp = 21264
-        AssetsDotationExtra = 21265
-        AssetsDotationGenera = 21266
-        AssetsKA = 21267
-        AssetsKACmp = 21268
-        AssetsPM = 21269
-        AssetsPMCmp = 21270
-        AssetsPrestat = 21271
-        AssetsPrestatCmp = 21272
-        Bank = 21273
-        BankExtra = 21274
-        BankTransferDone = 21275
+        AppreciationAsset = CM_User4
+        AppreciationLiquidity = CM_User5
+        Asset = SM_Overview
+        Asset3 = SM_Income
+        AssetCmp = SM_Overview_1099
+        AssetsCAI = MN_User1
+        AssetsCAICmp = MN_User1_1099
+        AssetsDotationExtra = MN_User4
+        AssetsDotationGenera = MN_User5
+        AssetsKA = MN_User0
+        AssetsKACmp = MN_User0_1099
+        AssetsPM = MN_User2
+        AssetsPMCmp = MN_User2_1099
+        AssetsPrestat = MN_User3
+        AssetsPrestatCmp = MN_User3_1099
+        Bank = MC_RmClientBatch
+        BankExtra = SM_User5
+        BankTransferDone = MC_TmType2
         Batch = 21276
-        BenefeciaryBeneficiary = 21277
-        BenefeciaryBeneficiary2 = 21278
-        BenefeciaryFiscalYear = 21279
+        BenefeciaryBeneficiary = DP_DepartmentOverview_1099
+        BenefeciaryBeneficiary2 = DP_JobCodeOverview_1099
+        BenefeciaryFiscalYear = DP_Supplemental0_1099
         CheckBook = 21280
         Company = 21281
-        CompanyCmp = 21282
-        Company_ = 21283
-        CompteSums = 21284
-        CompteSums2 = 21285
-        CompteSums2Cmp = 21286
-        CompteSums3 = 21287
-        CompteSums4 = 21288
-        CompteSums5 = 21289
-        CompteSums5Cmp = 21290
-        CompteSumsCmp = 21291
-        Costs = 21292
+        CompanyCmp = SM_ByRecipient0
+        Company_ = SM_ByEmployee0
+        CompteSums = MN_AddressList
+        CompteSums2 = MN_BirthDayList
+        CompteSums2Cmp = MN_BirthDayList_1099
+        CompteSums3 = MN_LastRaise
+        CompteSums4 = MN_NewHire
+        CompteSums5 = MN_Terminated
+        CompteSums5Cmp = MN_Terminated_1099
+        CompteSumsCmp = MN_AddressList_1099
+        Costs = SM_TaxDed
         CurrentTaxPayable = 21293
         DedPayMethod = 21294
-        DedicateSummary = 21295
-        DedicateSummary2 = 21296
+        DedicateSummary = TX_Aux_SubjectWages
+        DedicateSummary2 = TX_Aux_SubjectWagesByEmployee
         DelinTaxPayable = 21297
         DpoPayMethod = 21298
         EmplExpRptMastheadCo = 21299
         EmplExpRptMastheadDiv = 21300
         EmplExpRptMastheadJob = 21301
         Employee = 21302
-        EmployeeSummary = 21303
-        EmployeeSummary2 = 21304
-        EmployeeSummary3 = 21305
-        EmployeeTitle = 21306
-        EmployeeTitleCmp = 21307
+        EmployeeSummary = DP_DepartmentOverview
+        EmployeeSummary2 = DP_JobCodeOverview
+        EmployeeSummary3 = DP_Supplemental0
+        EmployeeTitle = SM_ByEmployee1
+        EmployeeTitleCmp = SM_ByRecipient1
         ExpenseAccount = 21308
         ExpenseBudget = 21309
         HQMastheadCo = 21310
@@ -6942,38 +6948,38 @@ Public Class cEnum
         HQMastheadJob = 21312
         IN_Master = 21313
         IQTaxPayable = 21314
-        Income = 21315
-        Income2 = 21316
-        Income3 = 21317
-        IncomeCmp = 21318
+        Income = CM_Overview
+        Income2 = CM_Income
+        Income3 = CM_TaxDed
+        IncomeCmp = CM_Overview_1099
         IncomeTax = 21319
         InterestExpense = 21320
-        Invested = 21321
-        InvestedCmp = 21322
+        Invested = SM_User2
+        InvestedCmp = SM_User2_1099
         Invoice = 21323
-        InvoiceCmp = 21324
+        InvoiceCmp = PD_Summary_1099
         LbCost = 21325
         LbTime = 21326
         LiabilityAccount = 21327
-        Liquidative = 21328
-        LiquidativeAccount = 21329
-        LiquidativeCmp = 21330
-        Livret = 21331
-        LongCompany = 21332
-        LongEmployee = 21333
+        Liquidative = SM_User3
+        LiquidativeAccount = SM_User4
+        LiquidativeCmp = SM_User3_1099
+        Livret = LV_Balances
+        LongCompany = MC_RcWorksheet
+        LongEmployee = MC_PaBatch
         PayDate = 21334
         Payroll = 21335
         Payroll2021 = 21336
         PenaltyExpense = 21337
-        PensionDistributed = 21338
-        PensionDistributedCmp = 21339
-        PensionNonDistributed = 21340
-        PensionNonDistributedCmp = 21341
-        PurchaseExtra = 21342
-        PurchaseExtraCmp = 21343
-        QuantinizedMini = 21344
-        QuantinizedMiniCmp = 21345
-        Quotation = 21346
+        PensionDistributed = CM_User3
+        PensionDistributedCmp = CM_User3_1099
+        PensionNonDistributed = CM_User2
+        PensionNonDistributedCmp = CM_User2_1099
+        PurchaseExtra = SM_User1
+        PurchaseExtraCmp = SM_User1_1099
+        QuantinizedMini = CM_User0
+        QuantinizedMiniCmp = CM_User0_1099
+        Quotation = DN_Retirement
         RpAddressList = 21347
         RpBirthday = 21348
         RpCombined1099Overview = 21349
@@ -7050,13 +7056,13 @@ Public Class cEnum
         RpSupplemental_4 = 21420
         RpSupplemental_5 = 21421
         RpTerminated = 21422
-        SumDedicated = 21423
-        SumDedicatedCmp = 21424
+        SumDedicated = CM_User1
+        SumDedicatedCmp = CM_User1_1099
         TaxPayMethod = 21425
         Template = 21426
-        TitleExtra = 21427
-        TitleExtraCmp = 21428
-        Year = 21429
+        TitleExtra = SM_User0
+        TitleExtraCmp = SM_User0_1099
+        Year = MC_EmLabels
         ' Report-side names used by 014 under other spellings (reports helper). Aliases take the canonical member's value;
         ' names with no canonical counterpart get new values from 30001 up (one per distinct report/kind).
         ARClient = 30001
@@ -11192,6 +11198,11 @@ Public Class cEnum
         Family = EmSwitches.IsFamily
         Seasonal = EmSwitches.IsSeasonal
         SuffixOnCard = EmSwitches.SuffixOnSSCard
+    End Enum
+
+    Public Enum DedStatus As Integer
+        ' EmployeeSelectForm lists the active company taxes and deductions (aCoDed.Status).
+        Active = Status.Active
     End Enum
 
 End Class

@@ -199,7 +199,7 @@ Public Class frmCkOptionsChecks
     cboBlank_CkAct.DisplayMember = "Display"
     cboBlank_CkAct.Items.Clear()
     While rReader.Read
-      cboBlank_CkAct.Items.Add(New cListItem(rReader("Title"), rReader("Id")))
+      cboBlank_CkAct.Items.Add(New cListItem(CStr(rReader("Title")), CInt(rReader("Id"))))
     End While
     ' The reader is closed before any later command runs, because OleDb allows one open reader per
     ' connection.

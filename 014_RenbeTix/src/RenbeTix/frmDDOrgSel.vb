@@ -26,7 +26,7 @@ Public Class frmDDOrgSel
         OriginatorList.Items.Clear()
         OriginatorList.DisplayMember = "Display"
         While cur.Read
-            li = New cListItem(cur("OriginatorName"), cur("Id"))
+            li = New cListItem(CStr(cur("OriginatorName")), CInt(cur("Id")))
             nItem = OriginatorList.Items.Add(li)
             ' The item whose Id equals vi_ID is reselected, otherwise the first row is.
             If li.Id = vi_ID Then

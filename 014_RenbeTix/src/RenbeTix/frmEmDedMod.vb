@@ -477,7 +477,7 @@ Public Class frmEmDedMod
 
     Private Sub datHelp()
         ' Kinds other than tax or deduction open no help.
-        Select Case mEmDed.TaxDed
+        Select Case CType(mEmDed.TaxDed, cEnum.TaxDeductionKind)
             Case cEnum.TaxDeductionKind.dlDedTaxTax
                 cGen.ShowHelpTopic(AppState.MainForm, "EmTaxMod")
             Case cEnum.TaxDeductionKind.dlDedTaxDed

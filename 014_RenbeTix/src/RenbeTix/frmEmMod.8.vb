@@ -537,7 +537,7 @@ Partial Public Class frmEmMod
         ' combo stays unselected.
         cboJobDp.Items.Clear()
         Do While dtr.Read
-            cboJobDp.Items.Add(New cListItem(dtr("Title"), dtr("Id")))
+            cboJobDp.Items.Add(New cListItem(CStr(dtr("Title")), CInt(dtr("Id"))))
         Loop
         dtr.Close()
         For i = 0 To cboJobDp.Items.Count - 1
@@ -555,7 +555,7 @@ Partial Public Class frmEmMod
         cboJobJ1.DisplayMember = "Display"
         cboJobJ1.Items.Clear()
         Do While dtr.Read
-            cboJobJ1.Items.Add(New cListItem(dtr("Title"), dtr("Id")))
+            cboJobJ1.Items.Add(New cListItem(CStr(dtr("Title")), CInt(dtr("Id"))))
         Loop
         dtr.Close()
         For i = 0 To cboJobJ1.Items.Count - 1
@@ -571,7 +571,7 @@ Partial Public Class frmEmMod
         cboJobJ2.DisplayMember = "Display"
         cboJobJ2.Items.Clear()
         Do While dtr.Read
-            cboJobJ2.Items.Add(New cListItem(dtr("Title"), dtr("Id")))
+            cboJobJ2.Items.Add(New cListItem(CStr(dtr("Title")), CInt(dtr("Id"))))
         Loop
         dtr.Close()
         For i = 0 To cboJobJ2.Items.Count - 1
@@ -587,7 +587,7 @@ Partial Public Class frmEmMod
         cboJobJ3.DisplayMember = "Display"
         cboJobJ3.Items.Clear()
         Do While dtr.Read
-            cboJobJ3.Items.Add(New cListItem(dtr("Title"), dtr("Id")))
+            cboJobJ3.Items.Add(New cListItem(CStr(dtr("Title")), CInt(dtr("Id"))))
         Loop
         dtr.Close()
         For i = 0 To cboJobJ3.Items.Count - 1

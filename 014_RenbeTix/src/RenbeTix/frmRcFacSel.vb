@@ -133,8 +133,8 @@ Partial Public Class frmRcFacSel
 				' If it's a tax or deduction
 				If (CInt(rdr.Item("FormType")) And mForm1099Type) = mForm1099Type Then
 					' Get the next list item
-					clsItem = New cListItem(rdr.Item("Title"), _
-					  rdr.Item("Id"))
+					clsItem = New cListItem(CStr(rdr.Item("Title")), _
+					  CInt(rdr.Item("Id")))
 					' Add it to the list
 					intListIndex = lst.Items.Add(clsItem)
 					' Select the item if it will be the resulting item

@@ -107,7 +107,7 @@ Public Class frmTmModeJ
         DepartmentComboBox.DisplayMember = "Display"
         DepartmentComboBox.Items.Clear()
         Do While lrd_List.Read
-            DepartmentComboBox.Items.Add(New cListItem(lrd_List.Item("Title"), lrd_List.Item("Id")))
+            DepartmentComboBox.Items.Add(New cListItem(CStr(lrd_List.Item("Title")), CInt(lrd_List.Item("Id"))))
         Loop
         lrd_List.Close()
         ' A list with one item or none is disabled, since there is no choice to make.
@@ -124,7 +124,7 @@ Public Class frmTmModeJ
         JobCodeComboBox.DisplayMember = "Display"
         JobCodeComboBox.Items.Clear()
         Do While lrd_List.Read
-            JobCodeComboBox.Items.Add(New cListItem(lrd_List.Item("Title"), lrd_List.Item("Id")))
+            JobCodeComboBox.Items.Add(New cListItem(CStr(lrd_List.Item("Title")), CInt(lrd_List.Item("Id"))))
         Loop
         lrd_List.Close()
         If JobCodeComboBox.Items.Count <= 1 Then
@@ -140,7 +140,7 @@ Public Class frmTmModeJ
         JobClassComboBox.DisplayMember = "Display"
         JobClassComboBox.Items.Clear()
         Do While lrd_List.Read
-            JobClassComboBox.Items.Add(New cListItem(lrd_List.Item("Title"), lrd_List.Item("Id")))
+            JobClassComboBox.Items.Add(New cListItem(CStr(lrd_List.Item("Title")), CInt(lrd_List.Item("Id"))))
         Loop
         lrd_List.Close()
         If JobClassComboBox.Items.Count <= 1 Then
@@ -156,7 +156,7 @@ Public Class frmTmModeJ
         JobCategoryComboBox.DisplayMember = "Display"
         JobCategoryComboBox.Items.Clear()
         Do While lrd_List.Read
-            JobCategoryComboBox.Items.Add(New cListItem(lrd_List.Item("Title"), lrd_List.Item("Id")))
+            JobCategoryComboBox.Items.Add(New cListItem(CStr(lrd_List.Item("Title")), CInt(lrd_List.Item("Id"))))
         Loop
         lrd_List.Close()
         If JobCategoryComboBox.Items.Count <= 1 Then

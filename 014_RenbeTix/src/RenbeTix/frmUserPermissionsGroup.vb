@@ -22,7 +22,7 @@ Public Class frmUserPermissionsGroup
 
 		' The local mUser hides the field: it holds the current company Id, saved before the
 		' selected user's company is opened, while Me.mUser is still the user id.
-		Dim mUser As Integer = AppState.AppState.Company.Id
+		Dim mUser As Integer = AppState.Company.Id
 		Dim pegruser As Support.cEnum.OpenCoResults = clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.MainSysUserModification, Me.mUser, "")
 
 		' On any other result the check boxes keep their empty text.
@@ -35,27 +35,27 @@ Public Class frmUserPermissionsGroup
 
 
                 ' Indexes 0 to 7 map in order to check boxes A to H, so eight names are read.
-                chkGroupA.Text = AppState.AppState.Company(0)
-                chkGroupB.Text = AppState.AppState.Company(1)
-                chkGroupC.Text = AppState.AppState.Company(2)
-                chkGroupD.Text = AppState.AppState.Company(3)
-                chkGroupE.Text = AppState.AppState.Company(4)
-                chkGroupF.Text = AppState.AppState.Company(5)
-                chkGroupG.Text = AppState.AppState.Company(6)
-                chkGroupH.Text = AppState.AppState.Company(7)
+                chkGroupA.Text = AppState.Company(0)
+                chkGroupB.Text = AppState.Company(1)
+                chkGroupC.Text = AppState.Company(2)
+                chkGroupD.Text = AppState.Company(3)
+                chkGroupE.Text = AppState.Company(4)
+                chkGroupF.Text = AppState.Company(5)
+                chkGroupG.Text = AppState.Company(6)
+                chkGroupH.Text = AppState.Company(7)
             Else
 
 				' This is a group of recipients
 				PermissionGroupBox.Text = "Recipient Groups"
 
-                chkGroupA.Text = AppState.AppState.Company.RecipientGroup(0)
-                chkGroupB.Text = AppState.AppState.Company.RecipientGroup(1)
-                chkGroupC.Text = AppState.AppState.Company.RecipientGroup(2)
-                chkGroupD.Text = AppState.AppState.Company.RecipientGroup(3)
-                chkGroupE.Text = AppState.AppState.Company.RecipientGroup(4)
-                chkGroupF.Text = AppState.AppState.Company.RecipientGroup(5)
-                chkGroupG.Text = AppState.AppState.Company.RecipientGroup(6)
-                chkGroupH.Text = AppState.AppState.Company.RecipientGroup(7)
+                chkGroupA.Text = AppState.Company.RecipientGroup(0)
+                chkGroupB.Text = AppState.Company.RecipientGroup(1)
+                chkGroupC.Text = AppState.Company.RecipientGroup(2)
+                chkGroupD.Text = AppState.Company.RecipientGroup(3)
+                chkGroupE.Text = AppState.Company.RecipientGroup(4)
+                chkGroupF.Text = AppState.Company.RecipientGroup(5)
+                chkGroupG.Text = AppState.Company.RecipientGroup(6)
+                chkGroupH.Text = AppState.Company.RecipientGroup(7)
 			End If
 
 		End If
@@ -96,7 +96,7 @@ Public Class frmUserPermissionsGroup
     End Sub
 
     Private Sub ShowHelp()
-        Support.cGen.ShowHelpTopic(AppState.AppState.MainForm, "SysUserMod")
+        Support.cGen.ShowHelpTopic(AppState.MainForm, "SysUserMod")
     End Sub
 
 

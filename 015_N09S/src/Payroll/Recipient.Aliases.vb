@@ -103,5 +103,11 @@ Partial Class Recipient
         LoadCustomFields()
     End Sub
 
+    Public Shared ReadOnly Property Id(ByVal ai_Id As Integer) As Boolean()
+        Get
+            Return GetGroups(ai_Id)
+        End Get
+    End Property
+
 End Class
 End Namespace
