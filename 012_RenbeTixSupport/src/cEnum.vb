@@ -315,7 +315,7 @@ Public Class cEnum
         Preset = 13
         Regular = 14
         Title = 15
-        UserDefined = 16
+        UserDefined = User
         cRecordType_System = 17
         ' Names other files (014) use: the default of a new record (an ordinary one), and the hidden
         ' built-in records the lists leave out.
@@ -1307,10 +1307,10 @@ Public Class cEnum
         Pieces = Piece
         SalesOnly = PercentOfSales
         ' Names the database part (007) uses; new ones numbered after the members above.
-        Actual = 6
-        ENTERED_AMOUNT = 7
+        Actual = Variable
+        ENTERED_AMOUNT = Variable
         PATTERN = 8
-        TIMESRATE = 9
+        TIMESRATE = Hourly
         ' Names other files (mostly 014) use, from the groups they stand in: rate-based (Hourly, Piece,
         ' PercentOfSales; quantities kept in Hours) and amount-based (Variable, Fixed).
         Hours = Hourly
@@ -1784,7 +1784,7 @@ Public Class cEnum
         HSA_Cpy = HealthSavings_C
         HSA_Emp = HealthSavings_E
         HTDF = 1051
-        HealthCare = 1052
+        HealthCare = MA_HLTH
         IA1 = IA_Reserve
         IA2 = IA_Surcharge
         ID1 = ID_AR
@@ -2384,28 +2384,28 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         Amount = 1214
         Both = 1215
-        Computer = 1216
+        Computer = Federal
         CourtOrder = 1217
-        EIC = 1218
-        FixedMatch = 1219
+        EIC = EIC_Single
+        FixedMatch = CoPercent
         FromRate0 = 1220
         FromW2 = 1221
         NumUnitsTimesRate2 = 1222
         NumUnitsTimesRate3 = 1223
         PayrollHours = 1224
         STaxDed = 1225
-        SalaryPercent = 1226
-        UI = 1227
+        SalaryPercent = Percent
+        UI = CoPercent
         UserAmount = 1228
-        cDedCalculation_Pr_Et_Manual_Taxing_Entity = 1229
-        cDedCalculation_Pr_Et_Percent_Each_Subject_Table = 1230
+        cDedCalculation_Pr_Et_Manual_Taxing_Entity = IN_County
+        cDedCalculation_Pr_Et_Percent_Each_Subject_Table = CoPercent
         cDedCalculation_Pr_Et_Percent_Each_Subject_Table_Override = 1231
         cDedCalculation_Pr_Et_Percent_Tax = 1232
-        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_10 = 1233
-        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_4 = 1234
-        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_5 = 1235
-        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_9 = 1236
-        cDedCalculation_Pr_Gross_Percent_Each_Subject_Table = 1237
+        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_10 = NY_YonkersResident
+        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_4 = NY_NewYorkResident
+        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_5 = NY_YonkersNonResident
+        cDedCalculation_Pr_Et_Post_Tax_Stmt_Tax_9 = OR_Multnomah
+        cDedCalculation_Pr_Gross_Percent_Each_Subject_Table = Percent
         ' Names other files (mostly 014) use, mapped from the Select Case groups they stand in: rate
         ' shown plain (Hourly, Piece), rate shown as percent (Percent, PercentDeduction, AgPercent,
         ' PercentAfterTax), amount from Basis (Fixed, Variable, Annual), the company's quarterly rate
@@ -2595,21 +2595,21 @@ Public Class cEnum
         StateNJ = 65536
         StateNJAux = 131072
         ' Names the database part (007) uses; new ones numbered after the members above.
-        ByCoCpy = 262144
-        ByEePre = 524288
-        Company = 1048576
-        Compensation = 2097152
-        Contributions = 4194304
-        Employee = 8388608
-        Match = 16777216
-        NA = 33554432
-        Public_Enterprise = 67108864
-        Simple = 134217728
-        SimpleMatch = 268435456
-        cDedPatternType_Hold_Tc = 536870912
+        ByCoCpy = DeductionC
+        ByEePre = DeductionE
+        Company = FedOtherC
+        Compensation = FedAux
+        Contributions = DeductionE
+        Employee = FedOtherE
+        Match = DeductionC
+        NA = None
+        Public_Enterprise = Federal
+        Simple = DeductionE
+        SimpleMatch = DeductionC
+        cDedPatternType_Hold_Tc = LocalTax
         cDedPatternType_Limit_Ic = 1073741824
         cDedPatternType_Limit_Sc = 1073741825
-        cDedPatternType_Null = 1073741826
+        cDedPatternType_Null = None
         cDedPatternType_Perm_Au = 1073741827
         cDedPatternType_Perm_Su = 1073741828
         ' Deduction.vb: a new Deduction-kind item is an employee deduction; every other kind is a company-paid benefit.
@@ -2645,9 +2645,9 @@ Public Class cEnum
         Pre_Tax_Deduction = 7
         Standard = 8
         TaxDeferredEmployeeContribution = 9
-        Third = 10
-        cDedPriority_Second = 11
-        cDedPriority_Third = 12
+        Third = Never
+        cDedPriority_Second = ByState
+        cDedPriority_Third = Never
         ' Names the setup program (015) uses.
         Mandatory = Always
         MandatoryState = ByState
@@ -2690,7 +2690,7 @@ Public Class cEnum
         Form945Tax = Form1099_Form945
         FutaTax = FUTA
         GrossPayroll = 1012
-        HealthCare = 1013
+        HealthCare = MA_HLTH
         HealthTax = MA_HLTH
         InfoForOurQuotes = 1015
         MultnomahTax = OR_Multnomah
@@ -2894,7 +2894,7 @@ Public Class cEnum
         FrmUCudol = StateUI_Interest
         FrmUCui = StateUI
         GA1 = GA_AA
-        HealthCare = 1088
+        HealthCare = MA_HLTH
         IA1 = IA_Reserve
         IA2 = IA_Surcharge
         ID1 = ID_AR
@@ -4308,19 +4308,19 @@ Public Class cEnum
         percentage_of_firstname_only_flat_minimum = AmountPer1099Check
         amount_of_transaction_number = AmountPer1099DD
         ' Names the database part (007) uses; new ones numbered after the members above.
-        BasicService = 100000
+        BasicService = Fixed
         Credit = 100001
-        FormCheck = 100002
-        FormDirectDeposit = 100003
-        FormRecord = 100004
-        HourlyRate = 100005
-        PayrollCheck = 100006
-        PayrollDirectDeposit = 100007
-        PayrollRecord = 100008
-        PeriodBegining = 100009
-        PeriodCaption = 100010
-        PeriodEnding = 100011
-        PreviousBalance = 100012
+        FormCheck = AmountPer1099Check
+        FormDirectDeposit = AmountPer1099DD
+        FormRecord = AmountPer1099Record
+        HourlyRate = Hourly
+        PayrollCheck = AmountPerPayrollCheck
+        PayrollDirectDeposit = AmountPerPayrollDD
+        PayrollRecord = AmountPerPayrollRecord
+        PeriodBegining = PeriodBeginningDate
+        PeriodCaption = Period
+        PeriodEnding = PeriodEndingDate
+        PreviousBalance = BalanceForward
         ' Names InvoiceEmailSender (014) uses, by how it prints each line: quantity, rate and amount;
         ' amount only; heading text; dates.
         Time = Hourly
@@ -4588,7 +4588,7 @@ Public Class cEnum
         DatePicker = 1
         DateMode = DatePicker
         ' Names the database part (007) uses; new ones numbered after the members above.
-        Text = 2
+        Text = AlphaNumeric
         TextEntry = Text
     End Enum
 
@@ -4732,7 +4732,7 @@ Public Class cEnum
         ByPercentageOfIncome = 3
         OnAnniversary = 4
         ' Names the database part (007) uses; new ones numbered after the members above.
-        EveryHour = 5
+        EveryHour = ByHour
         ' Names other files (014) use; frmCoLvMod lists the five in order.
         Standard = None
         NotAccrued = None
@@ -4759,7 +4759,7 @@ Public Class cEnum
         Added = 3
         PreDeductHrs = 1001
         ' Names the database part (007) uses (aCoLv.UseCalculation is a TINYINT).
-        HoursOnCheck = 4
+        HoursOnCheck = ByHour
         Never = None
         Formula = None
         Standard = ByHour
@@ -4835,12 +4835,12 @@ Public Class cEnum
         InvalidDBName = 11
         DBExists = 12
         ' Names the database part (007) uses; new ones numbered after the members above.
-        COMPANY_MANDATORY = 13
-        DONE = 14
-        FILE_ERROR = 15
+        COMPANY_MANDATORY = NoName
+        DONE = OK
+        FILE_ERROR = CantCreateFile
         FILE_EXISTS = FileExists
-        FILE_INVALID = 16
-        FILE_MANDATORY = 17
+        FILE_INVALID = NewDirFailed
+        FILE_MANDATORY = NoFile
     End Enum
 
     Public Enum OpenCoCaller
@@ -5364,8 +5364,8 @@ Public Class cEnum
         FixedAmount = Fixed
         HourlyRate = Hourly
         ' Names the database part (007) uses; new ones numbered after the members above.
-        DefaultCalculation = 7
-        ManualCalculation = 8
+        DefaultCalculation = Percent
+        ManualCalculation = Variable
         NA_Use_Ded_Id = 9
         ' Names the setup program (015) uses.
         Amount = Fixed
@@ -5405,8 +5405,8 @@ Public Class cEnum
         Ded = Deduction
         Expense = 4
         IsDed = Deduction
-        Unused = 5
-        cTaxDed_StateUnemployment = 6
+        Unused = None
+        cTaxDed_StateUnemployment = Tax
         ' ReportForm2's summary items 8 (taxes deposited) and 9 (deductions).
         Taxable_Deposit_TD = Tax
         Taxable_Deduction_TX = Deduction
@@ -6909,7 +6909,7 @@ Public Class cEnum
         Bank = MC_RmClientBatch
         BankExtra = SM_User5
         BankTransferDone = MC_TmType2
-        Batch = 21276
+        Batch = MC_PyBatch
         BenefeciaryBeneficiary = DP_DepartmentOverview_1099
         BenefeciaryBeneficiary2 = DP_JobCodeOverview_1099
         BenefeciaryFiscalYear = DP_Supplemental0_1099
@@ -6969,7 +6969,7 @@ Public Class cEnum
         LongEmployee = MC_PaBatch
         PayDate = 21334
         Payroll = 21335
-        Payroll2021 = 21336
+        Payroll2021 = MC_TmType2
         PenaltyExpense = 21337
         PensionDistributed = CM_User3
         PensionDistributedCmp = CM_User3_1099
@@ -6980,82 +6980,82 @@ Public Class cEnum
         QuantinizedMini = CM_User0
         QuantinizedMiniCmp = CM_User0_1099
         Quotation = DN_Retirement
-        RpAddressList = 21347
-        RpBirthday = 21348
-        RpCombined1099Overview = 21349
-        RpCombined1099Supplemental = 21350
-        RpCombined1099Supplemental_1 = 21351
-        RpCombined1099Supplemental_2 = 21352
-        RpCombined1099Supplemental_3 = 21353
-        RpCombinedIncome = 21354
-        RpCombinedOverview = 21355
-        RpCombinedSupplemental = 21356
-        RpCombinedSupplemental_1 = 21357
-        RpCombinedSupplemental_2 = 21358
-        RpCombinedSupplemental_3 = 21359
-        RpCombinedSupplemental_4 = 21360
-        RpCombinedSupplemental_5 = 21361
-        RpCombinedTax = 21362
+        RpAddressList = MN_AddressList
+        RpBirthday = MN_BirthDayList
+        RpCombined1099Overview = CM_Overview_1099
+        RpCombined1099Supplemental = CM_User0_1099
+        RpCombined1099Supplemental_1 = CM_User1_1099
+        RpCombined1099Supplemental_2 = CM_User2_1099
+        RpCombined1099Supplemental_3 = CM_User3_1099
+        RpCombinedIncome = CM_Income
+        RpCombinedOverview = CM_Overview
+        RpCombinedSupplemental = CM_User0
+        RpCombinedSupplemental_1 = CM_User1
+        RpCombinedSupplemental_2 = CM_User2
+        RpCombinedSupplemental_3 = CM_User3
+        RpCombinedSupplemental_4 = CM_User4
+        RpCombinedSupplemental_5 = CM_User5
+        RpCombinedTax = CM_TaxDed
         RpCustomList_1 = 21363
         RpCustomList_2 = 21364
-        RpDepartment = 21365
-        RpDepartment_1 = 21366
-        RpDepartment_2 = 21367
-        RpDepartment_3 = 21368
-        RpDepartment_4 = 21369
-        RpDepartment_5 = 21370
-        RpDepartment_Ext_1 = 21371
-        RpDepartment_Ext_2 = 21372
-        RpDeptOverview = 21373
-        RpF1099Overview = 21374
-        RpF1099SummaryRec = 21375
-        RpF1099SummaryTranDate = 21376
-        RpF1099SummaryTranRec = 21377
-        RpF1099Supplemental = 21378
-        RpF1099Supplemental_1 = 21379
-        RpF1099Supplemental_2 = 21380
-        RpF1099Supplemental_3 = 21381
-        RpF1099_AddressList = 21382
-        RpF1099_Birthday = 21383
-        RpF1099_Department = 21384
-        RpF1099_Department_1 = 21385
-        RpF1099_Department_2 = 21386
-        RpF1099_Department_3 = 21387
-        RpF1099_Department_4 = 21388
-        RpF1099_Department_5 = 21389
-        RpF1099_Department_Ext_1 = 21390
-        RpF1099_Department_Ext_2 = 21391
-        RpF1099_DeptOverview = 21392
-        RpF1099_JobOverview = 21393
-        RpF1099_Supplemental = 21394
-        RpF1099_Supplemental_1 = 21395
-        RpF1099_Supplemental_2 = 21396
-        RpF1099_Supplemental_3 = 21397
-        RpF1099_Terminated = 21398
-        RpJobOverview = 21399
-        RpLastRaise = 21400
-        RpNewHire = 21401
-        RpPayrollIncome = 21402
-        RpPayrollOverview = 21403
-        RpPayrollSubjectWages = 21404
-        RpPayrollSubjectWagesByEmp = 21405
-        RpPayrollSummaryEmp = 21406
-        RpPayrollSummaryTranDate = 21407
-        RpPayrollSummaryTranEmp = 21408
-        RpPayrollSupplemental = 21409
-        RpPayrollSupplemental_1 = 21410
-        RpPayrollSupplemental_2 = 21411
-        RpPayrollSupplemental_3 = 21412
-        RpPayrollSupplemental_4 = 21413
-        RpPayrollSupplemental_5 = 21414
-        RpPayrollTax = 21415
-        RpSupplemental = 21416
-        RpSupplemental_1 = 21417
-        RpSupplemental_2 = 21418
-        RpSupplemental_3 = 21419
-        RpSupplemental_4 = 21420
-        RpSupplemental_5 = 21421
-        RpTerminated = 21422
+        RpDepartment = DP_User0
+        RpDepartment_1 = DP_User1
+        RpDepartment_2 = DP_User2
+        RpDepartment_3 = DP_User3
+        RpDepartment_4 = DP_User4
+        RpDepartment_5 = DP_User5
+        RpDepartment_Ext_1 = DP_Supplemental0
+        RpDepartment_Ext_2 = DP_Supplemental1
+        RpDeptOverview = DP_DepartmentOverview
+        RpF1099Overview = SM_Overview_1099
+        RpF1099SummaryRec = SM_ByRecipient1
+        RpF1099SummaryTranDate = PD_Summary_1099
+        RpF1099SummaryTranRec = SM_ByRecipient0
+        RpF1099Supplemental = SM_User0_1099
+        RpF1099Supplemental_1 = SM_User1_1099
+        RpF1099Supplemental_2 = SM_User2_1099
+        RpF1099Supplemental_3 = SM_User3_1099
+        RpF1099_AddressList = MN_AddressList_1099
+        RpF1099_Birthday = MN_BirthDayList_1099
+        RpF1099_Department = DP_User0_1099
+        RpF1099_Department_1 = DP_User1_1099
+        RpF1099_Department_2 = DP_User2_1099
+        RpF1099_Department_3 = DP_User3_1099
+        RpF1099_Department_4 = DP_User4_1099
+        RpF1099_Department_5 = DP_User5_1099
+        RpF1099_Department_Ext_1 = DP_Supplemental0_1099
+        RpF1099_Department_Ext_2 = DP_Supplemental1_1099
+        RpF1099_DeptOverview = DP_DepartmentOverview_1099
+        RpF1099_JobOverview = DP_JobCodeOverview_1099
+        RpF1099_Supplemental = MN_User0_1099
+        RpF1099_Supplemental_1 = MN_User1_1099
+        RpF1099_Supplemental_2 = MN_User2_1099
+        RpF1099_Supplemental_3 = MN_User3_1099
+        RpF1099_Terminated = MN_Terminated_1099
+        RpJobOverview = DP_JobCodeOverview
+        RpLastRaise = MN_LastRaise
+        RpNewHire = MN_NewHire
+        RpPayrollIncome = SM_Income
+        RpPayrollOverview = SM_Overview
+        RpPayrollSubjectWages = TX_Aux_SubjectWages
+        RpPayrollSubjectWagesByEmp = TX_Aux_SubjectWagesByEmployee
+        RpPayrollSummaryEmp = SM_ByEmployee1
+        RpPayrollSummaryTranDate = PD_Summary
+        RpPayrollSummaryTranEmp = SM_ByEmployee0
+        RpPayrollSupplemental = SM_User0
+        RpPayrollSupplemental_1 = SM_User1
+        RpPayrollSupplemental_2 = SM_User2
+        RpPayrollSupplemental_3 = SM_User3
+        RpPayrollSupplemental_4 = SM_User4
+        RpPayrollSupplemental_5 = SM_User5
+        RpPayrollTax = SM_TaxDed
+        RpSupplemental = MN_User0
+        RpSupplemental_1 = MN_User1
+        RpSupplemental_2 = MN_User2
+        RpSupplemental_3 = MN_User3
+        RpSupplemental_4 = MN_User4
+        RpSupplemental_5 = MN_User5
+        RpTerminated = MN_Terminated
         SumDedicated = CM_User1
         SumDedicatedCmp = CM_User1_1099
         TaxPayMethod = 21425
@@ -10260,8 +10260,8 @@ Public Class cEnum
         [Nothing] = 0
         Recruiting = 2
         ' Names the database part (007) uses; new ones numbered after the members above.
-        Basic = 11
-        Business = 12
+        Basic = Payroll
+        Business = Form1099
         ' Names the setup program (015) uses.
         Em = Payroll
         Employee = Payroll
@@ -11203,6 +11203,54 @@ Public Class cEnum
     Public Enum DedStatus As Integer
         ' EmployeeSelectForm lists the active company taxes and deductions (aCoDed.Status).
         Active = Status.Active
+        ' AddupCalculator fills in the setup of the deductions in force (aCoDed.Status active).
+        Eligible = Status.Active
+    End Enum
+
+    Public Enum RtItem
+        ' RetirementReport's items of family Contribution (RpItemFamily.RtItem): the RpContributionItem
+        ' values, period item then its year to date (W2 wages = Income, base = Contribution, both =
+        ' CombinedContribution).
+        ItemW2 = RpContributionItem.Income
+        ItemW2YTD = RpContributionItem.IncomeYTD
+        ItemHrs = RpContributionItem.Hours
+        ItemHrsYTD = RpContributionItem.HoursYTD
+        ItemBaseEmployee = RpContributionItem.Contribution
+        ItemBaseYTDEmployee = RpContributionItem.ContributionYTD
+        ItemMatchEmployee = RpContributionItem.Match
+        ItemMatchYTDEmployee = RpContributionItem.MatchYTD
+        ItemBothEmployee = RpContributionItem.CombinedContribution
+        ItemBothYTDEmployee = RpContributionItem.CombinedContributionYTD
+    End Enum
+
+    Public Enum AuItem
+        ' RetirementReport's items of family Management (RpItemFamily.AuItem): the RpManagementItem values;
+        ' the three retirement fields (aEm.RetireAccount, RetireDateEligible, RetireDateEnrollment) have
+        ' none there and take the next numbers after Frequency.
+        ItemSSAN = RpManagementItem.SSAN
+        ItemEmNumber = RpManagementItem.EmNumber
+        ItemStatus = RpManagementItem.Status
+        ItemDateOfBirth = RpManagementItem.DateOfBirth
+        ItemHomePhone = RpManagementItem.HomePhone
+        ItemDateHired = RpManagementItem.DateHired
+        ItemDateRehired = RpManagementItem.DateRehired
+        ItemDateTerminated = RpManagementItem.DateTerminated
+        ItemRetirementAccount = 61
+        ItemDateEligible = 62
+        ItemDateEnrollment = 63
+    End Enum
+
+    Public Enum CuItem
+        ' RetirementReport's items of family CustomEm (RpItemFamily.CuItem): the custom field slots 0 to 7
+        ' (aEm.Custom0 ... Custom7), as PayrollDefinitions.aRcCustom numbers them.
+        ItemCustom0 = 0
+        ItemCustom1 = 1
+        ItemCustom2 = 2
+        ItemCustom3 = 3
+        ItemCustom4 = 4
+        ItemCustom5 = 5
+        ItemCustom6 = 6
+        ItemCustom7 = 7
     End Enum
 
 End Class

@@ -25,7 +25,7 @@ Public Class clsMain
         ' Finally runs End, so this process always exits here, whether setup started or not.
         If Not AppState.SharedState.ProgramInfo.SetupComplete Then 'if setup is not complete, then let us do that first
             Try
-           p.StartInfo.FileName = Application.StartupPath & "\N09S.exe"
+           p.StartInfo.FileName = IO.Path.Combine(Application.StartupPath, "N09S.exe")
         p.StartInfo.WindowStyle = ProcessWindowStyle.Normal
         If cGen.GetOSVersion = "Windows Vista" Then
             ' Vista gets the runas verb so setup starts elevated.
@@ -50,7 +50,7 @@ Public Class clsMain
     Shared Sub mainRun()
         Try
             Dim p As New Process()
-            p.StartInfo.FileName = Application.StartupPath & "\N09P.exe"
+            p.StartInfo.FileName = IO.Path.Combine(Application.StartupPath, "N09P.exe")
             p.StartInfo.WindowStyle = ProcessWindowStyle.Normal
             p.StartInfo.Arguments = "/NOSPLASH"
             p.Start()

@@ -16,7 +16,7 @@ Public Class frmMainStartWizard
     ' position of first panel
     Dim mo_pPanelStart As Point
 
-	Private WithEvents mo_DBCommon As RenbeTix.Database.cDbCommon
+	Private WithEvents mo_DBCommon As New RenbeTix.Database.cDbCommon
 
 	Private Sub frmMainStartWizard_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Call zzShow_JETCommonFolder()

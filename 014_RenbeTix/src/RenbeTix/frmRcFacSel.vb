@@ -144,8 +144,8 @@ Partial Public Class frmRcFacSel
 				End If
 			Else
 				' Get the next list item
-				clsItem = New cListItem(rdr.Item("Title"), _
-				 rdr.Item("Id"))
+				clsItem = New cListItem(CStr(rdr.Item("Title")), _
+				 CInt(rdr.Item("Id")))
 				' Add it to the list
 				intListIndex = lst.Items.Add(clsItem)
 				' Select the item If it will be resulting compensation item

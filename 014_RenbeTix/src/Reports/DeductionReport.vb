@@ -48,7 +48,7 @@ Friend Class DeductionReport
 #Region "Report Specifics"
 
         Dim msrEx As OleDb.OleDbDataReader
-        Dim rEmDed As Deduction
+        Dim rEmDed As EmployeeDeduction
         Dim DedEx As Xml.XmlElement
         Dim DedXC As Xml.XmlElement = Nothing
 
@@ -103,7 +103,7 @@ Friend Class DeductionReport
                 Position = Layout.StartPosition
             End If
 
-            rEmDed = New Deduction(CInt(xAL.Item(i)))
+            rEmDed = New EmployeeDeduction(CInt(xAL.Item(i)))
             DedEx = Document.CreateElement("Deduction")
 
             With rEmDed

@@ -233,8 +233,8 @@ Friend Class EmployeeSetupReport
     Dim oDD As DirectDepositRecord, oDD1 As DirectDepositRecord
     Dim oLv As EmployeeLeave, oLv1 As EmployeeLeave
     Dim oEd As EducationRecord, oEd1 As EducationRecord
-    Dim oDed As Deduction, oDed1 As Deduction
-    Dim oDedSta As Deduction, oDedSta1 As Deduction
+    Dim oDed As EmployeeDeduction, oDed1 As EmployeeDeduction
+    Dim oDedSta As EmployeeDeduction, oDedSta1 As EmployeeDeduction
 
     '===== get employee
     Em = New Employee(Id, True)
@@ -1124,7 +1124,7 @@ Friend Class EmployeeSetupReport
     Return Income
   End Function
 
-  Private Function private_DeductionStatus(ByVal oInc As Deduction) As XmlElement
+  Private Function private_DeductionStatus(ByVal oInc As EmployeeDeduction) As XmlElement
     Dim Income As XmlElement = Document.CreateElement("Status")
 
     If oInc.Anchor = DedAnchor.Federal Then
@@ -1236,7 +1236,7 @@ Friend Class EmployeeSetupReport
     Return Education
   End Function
 
-  Private Function private_Deduction(ByVal oDed As Deduction) As XmlElement
+  Private Function private_Deduction(ByVal oDed As EmployeeDeduction) As XmlElement
     Dim Name As String = ""
 
     '***** create Deduction node

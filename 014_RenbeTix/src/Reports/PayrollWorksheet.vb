@@ -128,7 +128,7 @@ Namespace Reports
 
             Dim rec As Employee
             Dim i As Income2
-            Dim g As Deduction
+            Dim g As EmployeeDeduction
             Dim v As EmployeeLeave
             Dim j As JobRecord
             Dim struc As cListItem

@@ -228,6 +228,13 @@ Partial Friend MustInherit Class ReportPrinterBase
         End Set
     End Property
 
+    ' The reports call cGen.Quarter(date) as Quarter(date), which the property above hides.
+    Protected Shared ReadOnly Property Quarter(ByVal ad_Date As Date) As Integer
+        Get
+            Return RenbeTix.Support.cGen.Quarter(ad_Date)
+        End Get
+    End Property
+
     Public WriteOnly Property DateStart() As Date
         Set(ByVal value As Date)
             DateStart2 = value

@@ -286,6 +286,10 @@ Partial Class CompanyData
         SaveMemo(section, key, memoValue)
     End Sub
 
+    Public Function RecipientGroup(ByVal index As Integer) As String
+        Return GetRcGroupName(index)
+    End Function
+
     Public Function GetGroupName(ByVal index As Integer) As String
         Return GetRcGroupName(index)
     End Function
