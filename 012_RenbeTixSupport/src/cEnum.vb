@@ -11141,6 +11141,12 @@ Public Class cEnum
     Public Enum Calc As Integer
         ' frmRmPayrollBatchSetup: the employee deductions entered with each remote payroll (variable).
         GovtMiscTax = DedCalculation.Variable
+        ' ReportForm's tests of aPyInc.Calculation for its total hours (item 5: hourly, and hours with
+        ' amount), pieces (item 6, Units) and sales (item 7, Days), as RpPredefinedItem numbers them.
+        Hours = IncCalculation.Hourly
+        SalaryX_Hours = IncCalculation.HoursAndAmount
+        Units = IncCalculation.Piece
+        Days = IncCalculation.PercentOfSales
     End Enum
 
     Public Enum RecipientStatus As Integer

@@ -1046,6 +1046,19 @@ Namespace PSR
 				Me.m_PayDate = value
 			End Set
 		End Property
+		''' <summary>
+		''' The pay date as yyyy-MM-dd text, the form the remote payroll forms (014 frmRm*) set and read;
+		''' it travels as PayDate.
+		''' </summary>
+		<System.Xml.Serialization.XmlIgnore()> _
+		Public Property PayDateString() As String
+			Get
+				Return Format(Me.m_PayDate, "yyyy-MM-dd")
+			End Get
+			Set(ByVal value As String)
+				Me.m_PayDate = Date.ParseExact(value, "yyyy-MM-dd", Globalization.CultureInfo.InvariantCulture)
+			End Set
+		End Property
 		Public Property Availability() As Availability
 			Get
 				Return Me.m_Availability

@@ -46,7 +46,7 @@ Namespace RenbeTix
         Public Sub New(ByVal ai_IdEm As Int32)
             mIdEm = ai_IdEm
             Dim Comm As New OleDb.OleDbCommand
-            Comm.Connection = Company.Connection
+            Comm.Connection = AppState.Company.Connection
             Comm.CommandText = "SELECT * FROM aEmW2 WHERE IdEm = " & ai_IdEm
             ' Every selected column must be non-null. A DBNull cannot be converted to these Int32,
             ' Decimal or String fields, and the conversion throws.
@@ -89,7 +89,7 @@ Namespace RenbeTix
         Public Sub Save()
             Dim Ada As New OleDb.OleDbDataAdapter
             Dim Comm As New OleDb.OleDbCommand
-            Comm.Connection = Company.Connection
+            Comm.Connection = AppState.Company.Connection
             ' With Id 0 this returns no rows but still loads the table schema. NewRow and the
             ' command builder need that schema.
             Comm.CommandText = "SELECT TOP 1 * FROM aEmW2 WHERE Id =" & mId

@@ -391,6 +391,22 @@ Public Class cRxLayout
 
 #Region " Properties "
 
+    ''' <summary>
+    ''' The session's company settings and settings store, which the file's Imports of
+    ''' Reports.AppState.Session2 (a property, not a type) was meant to bring in.
+    ''' </summary>
+    Private Shared ReadOnly Property CompanyFormats() As RenbeTix.Company.cCo
+        Get
+            Return AppState.Session2.CompanyFormats
+        End Get
+    End Property
+
+    Private Shared ReadOnly Property SettingsStore() As RenbeTix.Common.cProgram
+        Get
+            Return AppState.Session2.SettingsStore
+        End Get
+    End Property
+
     Public ReadOnly Property RpIdentifier() As Support.cEnum.RpIdentifier
         Get
             Return mae_Identifier

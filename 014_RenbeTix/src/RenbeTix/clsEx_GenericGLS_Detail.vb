@@ -157,7 +157,7 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""""" & ",")                                  ' Off Set I.D.
                                 sw.Write("""" & Inc.Title & """" & ",")                     ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                                sw.WriteLine("""" & Ern.Name.FormattedAs(FormatName.LastFirst) & """")   ' Not Used 
+                                sw.WriteLine("""" & Ern.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")   ' Not Used 
                             End If
                         Next
                         For Each Ded In Py.DeductionItems
@@ -180,7 +180,7 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""""" & ",")                                  ' Off Set I.D.
                                 sw.Write("""" & Ded.Title & """" & ",")                     ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                                sw.WriteLine("""" & Ern.Name.FormattedAs(FormatName.LastFirst) & """")   ' Not Used 
+                                sw.WriteLine("""" & Ern.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")   ' Not Used 
                             End If
                         Next
                         ' Net Pay:  A calculated field so there is no ID defined if the user wants this printed
@@ -196,7 +196,7 @@ Public Class clsEx_GenericGLS_Detail
                         sw.Write("""" & Format(Py.NetPay, "0.00") & """" & ",")        ' Amount
                         sw.Write("""" & "Net Pay" & """" & ",")                         ' Memo
                         sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                        sw.WriteLine("""" & Ern.Name.FormattedAs(FormatName.LastFirst) & """")   ' Not Used 
+                        sw.WriteLine("""" & Ern.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")   ' Not Used 
 
                         ' Employee Deductions shown in the employee portion of their check
                         For Each Ded In Py.DeductionItems
@@ -216,7 +216,7 @@ Public Class clsEx_GenericGLS_Detail
                             sw.Write("""" & Format(IsDedAmt, "0.00") & """" & ",")         ' Amount
                             sw.Write("""" & Ded.Title & """" & ",")                     ' Memo
                             sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                            sw.WriteLine("""" & Ern.Name.FormattedAs(FormatName.LastFirst) & """")   ' Not Used 
+                            sw.WriteLine("""" & Ern.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")   ' Not Used 
                         Next
 
                         ' Export Non-Monetary Income
@@ -232,7 +232,7 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Inc.Amount, "0.00") & """" & ",")       ' Amount
                                 sw.Write("""" & Inc.Title & """" & ",")                     ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                                sw.WriteLine("""" & Ern.Name.FormattedAs(FormatName.LastFirst) & """")   ' Not Used 
+                                sw.WriteLine("""" & Ern.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")   ' Not Used 
                             End If
                         Next
 
@@ -483,7 +483,7 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""""" & ",")                                  ' Off Set I.D.
                                 sw.Write("""" & Cmp.Title & """" & ",")                     ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                                sw.WriteLine("""" & Rc.Name.FormattedAs(FormatName.LastFirst) & """")    ' Not Used 
+                                sw.WriteLine("""" & Rc.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")    ' Not Used 
                             End If
                         Next
 
@@ -500,7 +500,7 @@ Public Class clsEx_GenericGLS_Detail
                         sw.Write("""" & Format(Pa.NetPay, "0.00") & """" & ",")        ' Amount
                         sw.Write("""" & "Net Pay" & """" & ",")                         ' Memo
                         sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                        sw.WriteLine("""" & Rc.Name.FormattedAs(FormatName.LastFirst) & """")    ' Not Used 
+                        sw.WriteLine("""" & Rc.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")    ' Not Used 
 
                         ' Recipient Taxes
                         For Each Tax In Pa.Taxes
@@ -514,7 +514,7 @@ Public Class clsEx_GenericGLS_Detail
                             sw.Write("""" & Format(Tax.Amount, "0.00") & """" & ",")       ' Amount
                             sw.Write("""" & Tax.Title & """" & ",")                     ' Memo
                             sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                            sw.WriteLine("""" & Rc.Name.FormattedAs(FormatName.LastFirst) & """")    ' Not Used 
+                            sw.WriteLine("""" & Rc.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")    ' Not Used 
                         Next
 
                         ' Export Non-Monetary Income
@@ -530,7 +530,7 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Cmp.Amount, "0.00") & """" & ",")       ' Amount
                                 sw.Write("""" & Cmp.Title & """" & ",")                     ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                                sw.WriteLine("""" & Rc.Name.FormattedAs(FormatName.LastFirst) & """")    ' Not Used 
+                                sw.WriteLine("""" & Rc.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")    ' Not Used 
                             End If
                         Next
 

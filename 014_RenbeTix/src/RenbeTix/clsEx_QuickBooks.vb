@@ -60,7 +60,7 @@ Public Class clsEx_QuickBooks
 		cmd.Connection = Reports.AppState.Company.Connection
 
 		'For names
-		nameFormat = CType(CInt(profile.ReadSetting("Name Format", CStr(FormatName.First_MI_Last))), FormatName)
+		nameFormat = CType(CInt(profile.ReadSetting("Name Format", CStr(cEnum.FormatName.First_MI_Last))), FormatName)
 		reversing = CBool(profile.ReadSetting("Reversing", "0"))
 		includeAll = CBool(profile.ReadSetting("Include All Items", "0"))
 

@@ -25,7 +25,7 @@ Public Class clsEx_Quicken
         ' In every section only records paid from this checking account are selected; the value is
         ' also stored in the log.
         Dim checkingAccount As Integer = profile.ReadSetting("Checking Account", "1")
-        nameFormat = profile.ReadSetting("Name Format", FormatName.FirstMiddleLast)
+        nameFormat = profile.ReadSetting("Name Format", cEnum.FormatName.FirstMiddleLast)
         dateFormat = profile.ReadSetting("Date Format", "1")
         exportData = profile.ReadSetting("Export Data", ExModifier.EXPENSE_CATEGORIES)
         ' When true, items already flagged IS_EXPORTED are exported and counted again instead of

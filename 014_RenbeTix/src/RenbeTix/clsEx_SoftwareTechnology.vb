@@ -201,7 +201,7 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""""" & ",")
                   l_fil_export.Write("""" & l_objExpAccount.Title & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(FormatName.FL) & """")
+                  l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(cEnum.FormatName.FL) & """")
                 End If
               Next
 
@@ -226,7 +226,7 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""""" & ",")
                   l_fil_export.Write("""" & l_objExpDed.Title & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(FormatName.FL) & """")
+                  l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(cEnum.FormatName.FL) & """")
                 End If
               Next
 
@@ -239,7 +239,7 @@ Public Class clsEx_SoftwareTechnology
               l_fil_export.Write("""" & Format(l_objPy.NetPay, "0.00") & """,")
               l_fil_export.Write("""Net Pay""" & ",")
               l_fil_export.Write("""" & l_strCheckNumber & """,")
-              l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(FormatName.FL) & """")
+              l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(cEnum.FormatName.FL) & """")
 
               ' This loop has no zero-amount test, so a deduction with a zero amount still
               ' produces a row.
@@ -257,7 +257,7 @@ Public Class clsEx_SoftwareTechnology
                 l_fil_export.Write("""" & Format(l_decAmount, "0.00") & """,")
                 l_fil_export.Write("""" & l_objExpDed.Title & """,")
                 l_fil_export.Write("""" & l_strCheckNumber & """,")
-                l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(FormatName.FL) & """")
+                l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(cEnum.FormatName.FL) & """")
               Next
 
               For Each l_objExpAccount In l_objPy.IncAL
@@ -274,7 +274,7 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""" & Format(l_objExpAccount.Amount, "0.00") & """,")
                   l_fil_export.Write("""" & l_objExpAccount.Title & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(FormatName.FL) & """")
+                  l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(cEnum.FormatName.FL) & """")
                 End If
 
               Next
@@ -603,7 +603,7 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""""" & ",")
                   l_fil_export.Write("""" & l_objExpPa.Title & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(FormatName.FL) & """")
+                  l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(cEnum.FormatName.FL) & """")
                 End If
               Next
 
@@ -615,7 +615,7 @@ Public Class clsEx_SoftwareTechnology
               l_fil_export.Write("""" & Format(l_objForm1099.NetPay, "0.00") & """,")
               l_fil_export.Write("""Net Pay""" & ",")
               l_fil_export.Write("""" & l_strCheckNumber & """,")
-              l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(FormatName.FL) & """")
+              l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(cEnum.FormatName.FL) & """")
 
               ' Every tax on the 1099 payment is written, including zero amounts, unlike the
               ' component loops.
@@ -628,7 +628,7 @@ Public Class clsEx_SoftwareTechnology
                 l_fil_export.Write("""" & Format(l_objNext.Amount, "0.00") & """,")
                 l_fil_export.Write("""" & l_objNext.Title & """,")
                 l_fil_export.Write("""" & l_strCheckNumber & """,")
-                l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(FormatName.FL) & """")
+                l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(cEnum.FormatName.FL) & """")
               Next
 
               For Each l_objExpPa As Reports.PayrollItem In l_objForm1099.Components
@@ -642,7 +642,7 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""" & Format(l_objExpPa.Amount, "0.00") & """,")
                   l_fil_export.Write("""" & l_objExpPa.Title & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(FormatName.FL) & """")
+                  l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(cEnum.FormatName.FL) & """")
                 End If
 
               Next

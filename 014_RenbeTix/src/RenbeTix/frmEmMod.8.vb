@@ -97,7 +97,7 @@ Partial Public Class frmEmMod
                 Exit For
             End If
         Next
-        Dim fac As New frmEmDedMod(_employee.Name.FormattedAs(FormatName.FullNameReverseMiddle), ded, _employee.DedAL, _canEdit)
+        Dim fac As New frmEmDedMod(_employee.Name.FormattedAs(cEnum.FormatName.FullNameReverseMiddle), ded, _employee.DedAL, _canEdit)
         If fac.ShowDialog(Me) = DialogResult.OK Then
             Application.DoEvents()
             Me._deductionsChanged2 = True
@@ -135,7 +135,7 @@ Partial Public Class frmEmMod
             Next
             multiple = False
         End If
-        Dim fac As New frmEmFacDel(PayrollFactor.Deduction, _employee.Name.FormattedAs(FormatName.FullNameReverseMiddle), ps, multiple)
+        Dim fac As New frmEmFacDel(PayrollFactor.Deduction, _employee.Name.FormattedAs(cEnum.FormatName.FullNameReverseMiddle), ps, multiple)
         If fac.ShowDialog(Me) = DialogResult.OK Then
             If fac.rdoAll.Checked Then
                 ' One DELETE per selected deduction type, limited to other employees by IdEm.
@@ -232,7 +232,7 @@ Partial Public Class frmEmMod
                 Exit For
             End If
         Next
-        Dim fac1 As New frmEmLvMod(_employee.Name.FormattedAs(FormatName.FullNameReverseMiddle), lv, _canEdit)
+        Dim fac1 As New frmEmLvMod(_employee.Name.FormattedAs(cEnum.FormatName.FullNameReverseMiddle), lv, _canEdit)
         If fac1.ShowDialog(Me) = DialogResult.OK Then
             _benefitsPending = True
             Me.RefreshLeaveList() ' reload selected item # to handle potential label change resulting from LeaveState changes
@@ -294,7 +294,7 @@ Partial Public Class frmEmMod
             Next
             multiple = False
         End If
-        Dim fac As New frmEmFacDel(PayrollFactor.EmployeeLeave, _employee.Name.FormattedAs(FormatName.FullNameReverseMiddle), ps, multiple)
+        Dim fac As New frmEmFacDel(PayrollFactor.EmployeeLeave, _employee.Name.FormattedAs(cEnum.FormatName.FullNameReverseMiddle), ps, multiple)
         If fac.ShowDialog(Me) = DialogResult.OK Then
             cmd = New OleDb.OleDbCommand
             cmd.Connection = Reports.AppState.Company.Connection
@@ -363,7 +363,7 @@ Partial Public Class frmEmMod
     Private Sub AddDirectDeposit(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDDAdd.Click
         If Me._basicDirty Then Me.SaveIdentity()
         Dim dep As New Reports.DirectDepositRecord(_employee.Id)
-        Dim fac As New frmEmDDMod(_employee.Name.FormattedAs(FormatName.FullNameReverse), dep, _canEdit)
+        Dim fac As New frmEmDDMod(_employee.Name.FormattedAs(cEnum.FormatName.FullNameReverse), dep, _canEdit)
         If fac.ShowDialog(Me) = DialogResult.OK Then
             ' _currentPage holds the DDAL count from the last RefreshDirectDeposits, deleted
             ' records included.
@@ -391,7 +391,7 @@ Partial Public Class frmEmMod
         For Each dep In _employee.DDAL
             If dep.Index = id Then Exit For
         Next
-        Dim fac As New frmEmDDMod(_employee.Name.FormattedAs(FormatName.FullNameReverse), dep, _canEdit)
+        Dim fac As New frmEmDDMod(_employee.Name.FormattedAs(cEnum.FormatName.FullNameReverse), dep, _canEdit)
         If fac.ShowDialog(Me) = DialogResult.OK Then
             _directDepositDirty = True
             Me.RefreshDirectDeposits()
@@ -674,7 +674,7 @@ Partial Public Class frmEmMod
         If Me._basicDirty Then Me.SaveIdentity()
         Dim edu As New Reports.EducationRecord
         edu.IdEm = _employee.Id
-        Dim fac As New frmEmEdMod(_employee.Name.FormattedAs(FormatName.FullNameReverse), edu, _canEdit)
+        Dim fac As New frmEmEdMod(_employee.Name.FormattedAs(cEnum.FormatName.FullNameReverse), edu, _canEdit)
         If fac.ShowDialog(Me) = DialogResult.OK Then
             _employee.EdAL.Add(edu)
             RefreshEducationList()

@@ -279,7 +279,7 @@ Public Class frmEx_Employees
         ls_FileSpec = mo_Profile.ReadSetting("File Spec", Path.GetDirectoryName _
             (System.Windows.Forms.Application.ExecutablePath) & "\Employees.xml")
         ' Start the XML Employee file.
-        lmXml = New XmlTextWriter(ls_FileSpec, Encoding.UTF8)
+        lmXml = New XmlTextWriter(ls_FileSpec, System.Text.Encoding.UTF8)
         ' Namespaces defaults to True and must stay True, or the prefixed xmlns declaration
         ' written after the root start tag is refused. That declaration only binds the RenbeTix
         ' prefix. The elements are written without a prefix, so they sit in no namespace. The

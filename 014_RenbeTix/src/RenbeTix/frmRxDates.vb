@@ -476,7 +476,7 @@ Public Class frmRxDates
 
         ' DateSerial rolls an out-of-range day forward, so February 29 in a leap year becomes
         ' March 1, 2009.
-        Dim ldyToday As Date = DateSerial(CInt("2009"), Month(Today), Day(Today))
+        Dim ldyToday As Date = DateSerial(CInt("2009"), Month(Today), DateAndTime.Day(Today))
 
         dtpStart.Value = ldyToday
         dtpEnd.Value = ldyToday

@@ -30,10 +30,10 @@ Public Class frmRxLV_SummarySel
         Dim cmd As New OleDbCommand
         cmd.Connection = Global.Reports.AppState.Company.Connection
         ' Status and record type enum values are joined into the SQL as numbers. Only active rows
-        ' that are not title records are listed, in ListPosition order.
+        ' that are not the hidden built-in records are listed, in ListPosition order.
         cmd.CommandText = "SELECT Id, Title FROM aCoLv" & _
             " WHERE Status = " & Status.Active & _
-            " AND RecordType <> " & LayoutRecordTypeCodes.Title & _
+            " AND RecordType <> " & cEnum.CoLvType.aNumeric & _
             " ORDER BY ListPosition"
         Dim dta As OleDbDataReader = cmd.ExecuteReader
         Dim i As cListItem
@@ -45,7 +45,7 @@ Public Class frmRxLV_SummarySel
         While dta.Read
             ' A layout titled "Annual" appears as "Leave Summary Report - Annual".
             s = "Leave Summary Report - " & dta.Item("Title")
-            i = New cListItem(s, dta.Item("Title"), Reports.PayrollLvSummary, dta.Item("Id"))
+            i = New cListItem(s, CStr(dta.Item("Title")), CInt(cEnum.RpIdentifier.LV_Summary), CInt(dta.Item("Id")))
             lst.Items.Add(i)
         End While
         dta.Close()

@@ -30,7 +30,7 @@ Namespace Reports
                     Return GeneralLedgerReport.HasPermission()
 
                 Case cEnum.RpIdentifier.RpGeneralLedger2
-                    Return GeneralLedgerReport2.HasPermission()
+                    Return GeneralLedgerReport2.CheckPermission()
 
                 Case cEnum.RpIdentifier.RpPayrollReport104
                     ' PayrollReport2 serves several identifiers through one method, and the

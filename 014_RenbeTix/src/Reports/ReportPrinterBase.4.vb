@@ -28,7 +28,7 @@ Partial Friend MustInherit Class ReportPrinterBase
             Case RpIdentifier.rp0103_CkRegister '103
                 Return GeneralLedgerReport.GetReportKey()
             Case RpIdentifier.rp108_check_register_by_payee '108
-                Return GeneralLedgerReport2.GetReportKey()
+                Return GeneralLedgerReport2.GetReportCode()
             Case RpIdentifier.rp0105_CkDetail
                 Return PayrollDetailsReport.GetReportId()
             Case RpIdentifier.rp0106_CkDepositTicket

@@ -198,7 +198,7 @@ Friend Class StackPrintJob
                         report.PrintReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.GeneralLedger2
                         Dim report As New GeneralLedgerReport2()
-                        report.PrintReport(dateStart, dateEnd, periodText, settings, preview)
+                        report.RunReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.PayrollIssued
                         Dim report As New PayrollReport2(cEnum.RpIdentifier.PayrollIssued)
                         ' Issued payroll prints for a single day. The latest issued pay date found
