@@ -6442,6 +6442,8 @@ Public Class cEnum
         MonthlyAndQuarterly = UpToQuarter
         DTPeriods = All
         ThisWeek = TimeDate
+        ' UnemploymentWageListReport: a calendar quarter or any custom range.
+        CalendarQuarterAndCustom = All
     End Enum
 
     Public Enum RpContributionItem As Short
@@ -6539,6 +6541,7 @@ Public Class cEnum
         Monthly = Month
         DDPeriods = Quarter
         ThisWeekToDate = TimeDate
+        CalendarQuarter = Quarter
     End Enum
 
     Public Enum RpDelimiter As Byte
@@ -10719,6 +10722,8 @@ Public Class cEnum
     Public Enum PaymentStatus
         Paid = Status.Active
         Open = Status.Open
+        ' CaliforniaDe6Report's deposits (aPmt.Status), as the others: the Status values.
+        Approved = Status.Active
     End Enum
 
     Public Enum PayrollStatus
@@ -10757,6 +10762,8 @@ Public Class cEnum
 
     Public Enum ePmtStatus
         stPosted = Status.Active
+        ' MinnesotaUiReport's deposits (aPmt.Status): the Status values.
+        EFT = Status.Active
     End Enum
 
     Public Enum UserStatus
@@ -11257,6 +11264,99 @@ Public Class cEnum
         ItemCustom5 = 5
         ItemCustom6 = 6
         ItemCustom7 = 7
+    End Enum
+
+    Public Enum sdCodeType
+        ' ReportForm2's (1099 summary) item families: the RpItemFamily values. PayType items are the
+        ' predefined totals (IdItem 4 net, 5 hours, 8 taxes, 15 compensation as RpPredefinedItem numbers
+        ' them), PayCheckNumber the predefined text items (100 check number); compensation amounts and
+        ' hours by IdCoCmp, amounts by 1099 box, taxes and deductions by IdHook.
+        Undefined = RpItemFamily.None
+        Text = RpItemFamily.PredefinedText
+        PayCheckNumber = RpItemFamily.PredefinedText
+        Heading = RpItemFamily.Label
+        Blank = RpItemFamily.Blank
+        PayType = RpItemFamily.Predefined
+        CoCdCmp_CcA = RpItemFamily.Compensation
+        CoCdCmp_Hours_Amt = RpItemFamily.CompensationHours
+        CoCdCmp_Amount = RpItemFamily.Box1099
+        CoTaxCmp_EmployerA = RpItemFamily.Tax1099
+        CoTaxCmp_EmployeeA = RpItemFamily.Deduction1099
+    End Enum
+
+    Public Enum CodeFamily
+        ' ReportController's (1099 pay date summary) item families: the RpItemFamily values, as
+        ' sdCodeType maps ReportForm2's (Payroll = predefined totals, Miscellaneous = predefined text such
+        ' as the pay date 101, Account / Co_Pref = compensation amount / hours, Tax_Oth / DedDb = 1099
+        ' taxes / deductions by IdHook; TeamName cells are blank).
+        Payroll = RpItemFamily.Predefined
+        Miscellaneous = RpItemFamily.PredefinedText
+        Child_BreakType_NotUsed = RpItemFamily.Label
+        SocSec = RpItemFamily.Management
+        TeamName = RpItemFamily.Blank
+        Account = RpItemFamily.Compensation
+        Co_Pref = RpItemFamily.CompensationHours
+        Tax_Oth = RpItemFamily.Tax1099
+        DedDb_ChrityUnion = RpItemFamily.Deduction1099
+    End Enum
+
+    Public Enum ltcSmItemFamily
+        ' PayDateOverviewReport's (YearlyReports.vb) item families: the RpItemFamily values. Text items
+        ' (label, company, employee, pay date) print their text, subtitles print blank; amounts are the
+        ' predefined payroll totals, incomes and their hours, deductions and taxes by IdHook, deduction
+        ' pots, leave earned and used.
+        ItemText = RpItemFamily.Label
+        CoName = RpItemFamily.PredefinedText
+        Employee = RpItemFamily.Management
+        PayDate = RpItemFamily.PredefinedText
+        ItemSubtitle = RpItemFamily.Blank
+        PayrollTotals = RpItemFamily.Predefined
+        Inc = RpItemFamily.Income
+        IncHours = RpItemFamily.IncomeHours
+        BenDed = RpItemFamily.Deduction
+        XDed = RpItemFamily.Tax
+        DedTotals = RpItemFamily.Pot
+        XEarn = RpItemFamily.LeaveEarned
+        XUse = RpItemFamily.LeaveUsed
+    End Enum
+
+    Public Enum SmItemDate
+        ' PayDateOverviewReport's pay date text item: the predefined PayDate.
+        PayDate = RpPredefinedItem.PayDate
+    End Enum
+
+    Public Enum SmItemPayrollTotals
+        ' PayDateOverviewReport's predefined totals: the RpPredefinedItem values where it has one; the
+        ' overtime and double-time hours, social security and federal wages and the taxable / non-taxable
+        ' benefits have none there and take the numbers after Weeks.
+        GrossPay = RpPredefinedItem.TotalIncome
+        NetPay = RpPredefinedItem.NetPay
+        Weeks = RpPredefinedItem.Weeks
+        RegularHours = RpPredefinedItem.TotalHours
+        OtherDeds = RpPredefinedItem.TotalDeductions
+        PaidLeaveEarn = RpPredefinedItem.TotalLeaveEarned
+        PaidLeaveUse = RpPredefinedItem.TotalLeaveUsed
+        OvertimeHours = 23
+        DoubleTimeHours = 24
+        SsWages = 25
+        FitWages = 26
+        BenTaxable = 27
+        BenNonTax = 28
+    End Enum
+
+    Public Enum EnumPa
+        ' Form945Report's deposits (aPmt.Status): the Status values.
+        CashDisbFromTaxOnly = Status.Active
+    End Enum
+
+    Public Enum PayStatusType
+        ' PayrollDetailsReport's pay records (aPy.Status): the Status values.
+        Paid = Status.Active
+    End Enum
+
+    Public Enum CoNameFormat
+        ' FutaWageListReport's company name format (AppState.Session.Co.NameFormat): the FormatName values.
+        FLast = FormatName.FLast
     End Enum
 
 End Class

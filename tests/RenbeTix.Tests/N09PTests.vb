@@ -7,8 +7,8 @@ Imports Xunit
 ' 014_RenbeTix, N09P's core: the Payroll / Form 1099 mode switch (clsPMain.SetProgramMode), opening
 ' a company through clsCMain, and the main window (frmMain) with its menus and toolbars. The tests
 ' begin behind the activation check: they make the program state (Reports.AppState) directly and
-' never run clsPMain.Main. Forms need a display (xvfb-run). The main window is hidden, never
-' closed: closing it ends the program.
+' never run clsPMain.Main. Forms need a display (xvfb-run). The main window shown is disposed,
+' never closed (closing it ends the program), and a fresh one left in its place.
 Public Class N09PTests
     Implements IDisposable
 
@@ -22,7 +22,6 @@ Public Class N09PTests
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Reports.AppState.Company.IsOpen Then Reports.AppState.Company.Close()
-        Reports.AppState.MainForm.Hide()
         Try
             Directory.Delete(ms_Folder, True)
         Catch
@@ -108,20 +107,24 @@ Public Class N09PTests
         lo_Main.Text = Reports.AppState.Program.Name
         clsPMain.SetProgramMode(cEnum.ProgramMode.Payroll, False)
         lo_Main.Show()
-        Application.DoEvents()
+        Try
+            Application.DoEvents()
 
-        Assert.True(lo_Main.Visible)
-        Assert.True(lo_Main.IsMdiContainer)
-        Assert.NotNull(lo_Main.Menu)
-        Assert.Equal(8, lo_Main.Menu.MenuItems.Count)
-        Assert.True(lo_Main.pnlToolbarPayroll.Visible)
-        Assert.False(lo_Main.pnlToolBar1099.Visible)
+            Assert.True(lo_Main.Visible)
+            Assert.True(lo_Main.IsMdiContainer)
+            Assert.NotNull(lo_Main.Menu)
+            Assert.Equal(8, lo_Main.Menu.MenuItems.Count)
+            Assert.True(lo_Main.pnlToolbarPayroll.Visible)
+            Assert.False(lo_Main.pnlToolBar1099.Visible)
 
-        clsPMain.SetProgramMode(cEnum.ProgramMode.Form1099, False)
-        Application.DoEvents()
-        Assert.False(lo_Main.pnlToolbarPayroll.Visible)
-        Assert.True(lo_Main.pnlToolBar1099.Visible)
-        clsPMain.SetProgramMode(cEnum.ProgramMode.Payroll, False)
+            clsPMain.SetProgramMode(cEnum.ProgramMode.Form1099, False)
+            Application.DoEvents()
+            Assert.False(lo_Main.pnlToolbarPayroll.Visible)
+            Assert.True(lo_Main.pnlToolBar1099.Visible)
+        Finally
+            lo_Main.Dispose()
+            Reports.AppState.MainForm = New frmMain
+        End Try
     End Sub
 
 End Class

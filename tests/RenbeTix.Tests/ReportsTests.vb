@@ -107,7 +107,7 @@ Public Class ReportsTests
 
     Private Shared Sub SetDates(ByVal ao_Report As Object, ByVal ad_Start As Date, ByVal ad_End As Date, ByVal as_Period As String)
         GetType(ReportPrinterBase).GetMethod("SetDatesAndPrinter", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ao_Report, _
-            New Object() {ad_Start, ad_End, as_Period, New Drawing.Printing.PrinterSettings()})
+            New Object() {ad_Start, ad_End, as_Period, New System.Drawing.Printing.PrinterSettings()})
     End Sub
 
     <Fact>

@@ -11,6 +11,7 @@ Public Class TGeneral
     ''' L_Mode is 114, not a multiple of ten.
     ''' </summary>
     Enum ppTmMode
+        NoTimesheet = 0 ' no timesheet entry (CertifiedPayrollReport)
         A_Mode = 10
         B_Mode = 20
         C_Mode = 30

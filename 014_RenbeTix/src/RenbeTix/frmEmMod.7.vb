@@ -333,7 +333,7 @@ Partial Public Class frmEmMod
                         cboStatusSpecial.Items.Clear()
                         cboStatusSpecial.DisplayMember = "Display"
                         For iCount = 0 To 25
-                            cboStatusSpecial.Items.Add(New cListItem(.MaritalStatusSpecialText(iCount), iCount))
+                            cboStatusSpecial.Items.Add(New cListItem(.Item(iCount), iCount))
                         Next
                         For iCount = 0 To 25
                             If CType(cboStatusSpecial.Items(iCount), cListItem).Id = oDedTax.ExemptionsB Then

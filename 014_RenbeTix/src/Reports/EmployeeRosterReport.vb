@@ -13,6 +13,24 @@ Namespace Reports
 Friend Class EmployeeRosterReport
     Inherits ReportItemBase
 
+    ' The calculation codes the roster reads from aEmInc/aEmDed, under the names it uses.
+    Private Enum Calculation
+        Hourly = cEnum.IncCalculation.Hourly
+        HourlyLimited = cEnum.IncCalculation.HourlyNoCount
+        OtHoursBank = cEnum.IncCalculation.Piece
+        OtHoursPay = cEnum.IncCalculation.PercentOfSales
+        DeductHours = cEnum.DedCalculation.Hourly
+        DeductCpHours = cEnum.DedCalculation.CoHourly
+        Hours = cEnum.DedCalculation.Piece
+        HoursBank = cEnum.DedCalculation.AgPercent
+        HoursPaid = cEnum.DedCalculation.PercentDeduction
+        Contribution = cEnum.DedCalculation.Percent
+        HoursContribution = cEnum.DedCalculation.CoPercent
+        HoursBankContribution = cEnum.DedCalculation.PercentAfterTax
+        ManualAmount = cEnum.DedCalculation.Variable
+        AutomaticAmount = cEnum.DedCalculation.Fixed
+    End Enum
+
     ''' <summary>
     ''' One permission covers every identifier, so HasReportPermission ignores its argument.
     ''' </summary>
@@ -1161,7 +1179,7 @@ Friend Class EmployeeRosterReport
 
 
                         Case RpManagementItem.ManagementName
-                            SmItemType.Text = FormatName(AppState.Company.NameFormat, CStr(DataRow("FirstName")), CStr(DataRow("MiddleName")), _
+                            SmItemType.Text = cGen.FormatName(AppState.Company.NameFormat, CStr(DataRow("FirstName")), CStr(DataRow("MiddleName")), _
                                                          CStr(DataRow("LastName")), CStr(DataRow("Prefix")), CStr(DataRow("Suffix")))
                         Case RpManagementItem.ManagementPrefix
                             SmItemType.Text = CStr(DataRow("Prefix"))

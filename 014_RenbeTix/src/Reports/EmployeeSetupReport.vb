@@ -270,7 +270,7 @@ Friend Class EmployeeSetupReport
     NameNode = Document.CreateElement("NameFormal")
     ' The formal name always uses the full first, middle, last and suffix order, whatever the
     ' company name format.
-    NameNode.InnerText = Em.Name.FormattedAs(FormatName.FirstFullMiddleFullLastFullSuffix)
+    NameNode.InnerText = Em.Name.FormattedAs(cEnum.FormatName.FirstFullMiddleFullLastFullSuffix)
     ColumnLeft.AppendChild(NameNode)
     iLine += Layout.BodyHeight
 

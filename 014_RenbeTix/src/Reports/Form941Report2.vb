@@ -12,6 +12,7 @@ Imports RenbeTix.Support.cEnum
 Namespace Reports
 
     Friend Class Form941Report2 : Inherits ReturnXmlBuilder
+    Private mid As Boolean ' allow output to file; nothing reads it yet
 
 #Region " Declarations "
 

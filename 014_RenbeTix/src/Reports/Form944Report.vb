@@ -10,6 +10,12 @@ Namespace Reports
 ''' Form 944 Employer's Annual Federal Tax Return
 ''' </summary>
 Friend Class Form944Report : Inherits ReturnXmlBuilder
+	' The payment status the deposit query names (aPmt.Status).
+	Private Class PmtType
+		Friend Enum Status
+			Active = cEnum.Status.Active
+		End Enum
+	End Class
 
 	''' <summary>
 	''' Yearly totals gathered by LoadFormData. The Holder fields keep raw sums, and TotalWages is

@@ -81,6 +81,12 @@ Namespace Reports
             End If
         End Sub
         'Get Employyes List
+        ' The balances are as of today, whatever dates a caller hands in.
+        Private Sub pcd()
+            DateStart2 = Today
+            DateEnd2 = Today
+        End Sub
+
         Private Function GetEmployeeIds() As List(Of Integer)
             Dim vlEmId As New List(Of Integer)                  'New list of Employees
             Dim vlEm As IDataReader                                 'New recordset object to get employee info

@@ -426,6 +426,10 @@ Partial Friend Class LeaveDetailsReport
     ''' holding a Summary section or side-by-side Earned and Used sections. LastPage2 ends as the
     ''' page count.
     ''' </summary>
+    ' The leaves shown are the employee's own (Employee.LvAL, read below); nothing to gather first.
+    Private Sub Rp_Lv_List(ByVal employeeId As Integer)
+    End Sub
+
     Public Sub LoadEmployeeReport(ByVal employeeId As Integer)
 
         '-- declarations.

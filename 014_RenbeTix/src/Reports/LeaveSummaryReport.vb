@@ -104,6 +104,12 @@ Partial Friend Class LeaveSummaryReport
     ''' Returns employee ids in ListPosition order, which becomes the line order of the report.
     ''' Active employees are always included, and inactive ones only with "Include Inactive".
     ''' </summary>
+    ' The balances are as of today, whatever dates a caller hands in.
+    Private Sub SetDefaultValues()
+        DateStart2 = Today
+        DateEnd2 = Today
+    End Sub
+
     Private Function GetEmployeeIds(ByVal Group As Integer) As List(Of Integer)
 
         Dim f_EmIc As New List(Of Integer)

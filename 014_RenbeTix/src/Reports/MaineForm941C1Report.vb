@@ -14,6 +14,8 @@ Namespace Reports
 Friend Class MaineForm941C1Report
 
     Inherits WageListReportBase
+    ' The deposits the return counts: the state withholding deposits (aCoDpo.Anchor).
+    Private Const Deposit As Integer = cEnum.DpoAnchor.StateWH
 
     Private wageListLastPage As Integer
     Private Shared ReportName As String = "ME Form 941/C1 Combined Filing for Income Tax & Unemployment Contributions"
@@ -253,7 +255,7 @@ Friend Class MaineForm941C1Report
                            "AND TaxState = 'ME' AND aPmt.Status = " & PayStatus.Posted & " " & _
                            "AND aPmt.QuarterApply = ?"
             ' MaxRows is bound as the quarter number; ComputeTotals compares it with
-            ' Quarter.SecondQuarter.
+            ' cEnum.Quarter.Second.
             .Parameters.Add("QuarterApply", OleDb.OleDbType.Integer).Value = MaxRows
         End With
         ' SUM returns NULL when no deposit matches, so that case counts as 0.
@@ -544,7 +546,7 @@ Friend Class MaineForm941C1Report
             CStr(CBool(ReadSetting("Test Data", "0")))
 
         ' File Electronically
-        If MaxRows = Quarter.SecondQuarter Then
+        If MaxRows = cEnum.Quarter.Second Then
             Document.SelectSingleNode("//FileElectronically").InnerText = _
                 CStr(CBool(ReadSetting(RpIdentifier.TX_ME_941C1, "ME", 0, 6, "File Electronically", "0")))
         Else

@@ -215,7 +215,7 @@ Friend Class MinnesotaUiReport
     cmd.CommandText = "SELECT Sum([Amount]) AS Total " &
                       "FROM aCoDpoLine INNER JOIN (aCoDpo INNER JOIN (aPmt INNER JOIN aPmtLine " &
                       "ON aPmt.Id = aPmtLine.IdPmt) ON aCoDpo.Id = aPmt.IdCoDpo) ON aCoDpoLine.Id = aPmtLine.IdCoDpoLine " &
-                      "WHERE aPmt.Status = " & ePmtStatus.EFT & " AND aCoDpo.Anchor = " & cEnum.DedAnchor.SUI_NC35 & " " &
+                      "WHERE aPmt.Status = " & cEnum.ePmtStatus.EFT & " AND aCoDpo.Anchor = " & cEnum.DedAnchor.SUI_NC35 & " " &
                       "AND aCoDpo.TaxState = 'MN' AND aPmt.QuarterApply = " & cGen.Quarter(DateEnd2)
 
     ' A Sum over no matching rows returns DBNull, which is shown as a 0.00 credit.

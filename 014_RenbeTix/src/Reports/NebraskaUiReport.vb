@@ -7,6 +7,7 @@ Namespace Reports
 ''' </summary>
 Friend Class NebraskaUiReport
 	Inherits WageListReportBase
+    Private mid As Boolean ' allow output to file; nothing reads it yet
 	
     Private Shared TitleText As String = "NE UI 11T/11W Combined Tax Report and Wage Report"
     Private Shared RequiredPermission As RenbeTix.Support.cEnum.UserPermission = RenbeTix.Support.cEnum.UserPermission.EmployerQReport

@@ -7,6 +7,27 @@ Friend Class NewYorkCombinedReturn
 
     Inherits WageListReportBase
 
+    ' The column values the deposit queries name, by table and column: posted payments, the
+    ' state UI (TxDpo) and withholding (TxFpo) deposits, and their lines.
+    Private Class aPmt
+        Friend Enum Status
+            Posted = cEnum.Status.Active
+        End Enum
+    End Class
+    Private Class CoPmt
+        Friend Enum Anchor
+            TxDpo = cEnum.DpoAnchor.StateUI
+            TxFpo = cEnum.DpoAnchor.StateWH
+        End Enum
+    End Class
+    Private Class aCoDpoLine
+        Friend Enum Anchor
+            NYUIOverpayment = cEnum.DpoLineAnchor.StateUI_Credit
+            NYStateStCredits = cEnum.DpoLineAnchor.StateWH_Credit
+            NYDeposit = cEnum.DpoLineAnchor.StateWH
+        End Enum
+    End Class
+
 #Region " Class Level Elements "
     Private Shared sNM_FormName As String = "NY NYS-45 Quarterly Combined Return"
     Private Shared nmPermission As RenbeTix.Support.cEnum.UserPermission = RenbeTix.Support.cEnum.UserPermission.FL_DE3_Wage

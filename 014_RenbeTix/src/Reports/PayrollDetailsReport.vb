@@ -81,7 +81,7 @@ Friend Class PayrollDetailsReport
             AppState.Session.Co.Cmd.CommandText = _
                 String.Concat("SELECT aPy.Id FROM aEm LEFT JOIN aPy ON aEm.Id = aPy.IdEm ", _
                 "WHERE PayDate BETWEEN ? AND ? ", _
-                "AND aPy.Status =", CStr(PayStatusType.Paid), " ORDER BY ListPosition")
+                "AND aPy.Status =", CStr(cEnum.PayStatusType.Paid), " ORDER BY ListPosition")
             AppState.Session.Co.Cmd.Parameters.Clear()
             ' OleDb parameters are positional, so DateFrom must be added before DateTo to match
             ' the two placeholders. BETWEEN includes both end dates.
@@ -219,7 +219,7 @@ Friend Class PayrollDetailsReport
             Reader.Read()
 
             Xn = Document.CreateElement("Employee")
-            Xn.InnerText = FormatName(AppState.Company.NameFormat, CStr(Reader("FirstName")), _
+            Xn.InnerText = cGen.FormatName(AppState.Company.NameFormat, CStr(Reader("FirstName")), _
                                                   CStr(Reader("MiddleName")), _
                                                   CStr(Reader("LastName")), _
                                                   CStr(Reader("Prefix")), _

@@ -590,6 +590,7 @@ End Class
 Friend Class TexasReport
 
   Inherits ReportBase
+  Private mid As Boolean ' allow output to file; nothing reads it yet
 
   Friend ReportTitle10, PeriodEnd, QuarterYear As String
   Private SourceDocument As XmlDocument

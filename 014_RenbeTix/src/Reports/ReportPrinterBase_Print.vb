@@ -10,6 +10,9 @@ Imports RenbeTix
 Namespace Reports
 Partial Friend MustInherit Class ReportPrinterBase
 
+  ' Generate the form's own lines on plain paper (layouts draw them anyway when displayed).
+  Private GenerateForm As Boolean
+
   ' === Methods ========================================================================================================
 
 #Region " Print Page "

@@ -3,6 +3,7 @@ Namespace Reports
 	''' Iowa IWD 65-5300 employer contribution and payroll report.
 	''' </summary>
 	Friend Class IaEmployerContributionReport : Inherits WageListReportBase
+    Private mid As Boolean ' allow output to file; nothing reads it yet
 		Private Shared FormTitle As String = "IA IWD 65-5300 Employer's Contribution and Payroll Report", _
 			FormPermission As RenbeTix.Support.cEnum.UserPermission = RenbeTix.Support.cEnum.UserPermission.StateTaxForms, _
 			ReportName As String = "RpTX_IA_655300"

@@ -1589,9 +1589,9 @@ Friend Class TaxFormsReport
         ReadOnly Property Display() As String
             Get
                 If PermissionOK = False Then
-                    Return ControlNumber & ControlCharacters.Tab & Name & " (NO PERMISSION)"
+                    Return ControlNumber & ControlChars.Tab & Name & " (NO PERMISSION)"
                 Else
-                    Return ControlNumber & ControlCharacters.Tab & Name
+                    Return ControlNumber & ControlChars.Tab & Name
                 End If
 
             End Get

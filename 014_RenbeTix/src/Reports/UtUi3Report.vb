@@ -8,6 +8,7 @@ Namespace Reports
 ''' </summary>
 Friend Class UtUi3Report
     Inherits WageListReportBase
+    Private mid As Boolean ' allow output to file; nothing reads it yet
 
 #Region "Class identification variables"
     Private Shared Name As String = "UT DWS-UI Form 3 Employer's Contribution Report"

@@ -21,7 +21,7 @@ Friend Class UtahWageFile
         Dim s As String = "XXXXXXXX"
         s &= RenbeTix.clsCoState.GetAccountUI("UT").Replace("-", "")
         s = "D" & s.Substring(s.Length - 7) & "."
-        s &= CStr(Quarter(dtePayEnd) + 1)
+        s &= CStr(cGen.Quarter(dtePayEnd) + 1)
         s &= CStr(dtePayEnd.Year).Substring(2)
         BuildFileName = s
     End Function

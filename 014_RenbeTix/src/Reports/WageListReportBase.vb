@@ -112,6 +112,11 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
     Protected IncludeDateOfBirth As Boolean = False
     Protected IncludeReserved As Boolean = False
     Protected IncludeReservedFlag As Boolean = False
+    ' Settings some reports set and nothing reads yet.
+    Protected IsMultiQuarter As Boolean
+    Protected IsFormLayout As Boolean
+    Protected UsePrePageNumbering As Boolean
+    Protected IsAlwaysAvailable As Boolean
 
     ''' <summary>
     ''' These three stay 0 except for DownloadTXProwage, which fills them in LoadEmployees.

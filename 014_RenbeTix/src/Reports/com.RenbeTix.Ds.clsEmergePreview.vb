@@ -133,7 +133,7 @@ Namespace Reports
                Position = Layout.StartPosition
             End If
 
-            qdCoDed = New Deduction(alIds.Item(i))
+            qdCoDed = New Deduction(CInt(alIds.Item(i)))
 
             xeDeduction = Document.CreateElement("Deduction")
             xeDeduction.SetAttribute("Id", qdCoDed.Id)
@@ -886,7 +886,7 @@ Namespace Reports
                Position = Layout.StartPosition
             End If
 
-            qCoTax = New clsCoTax(alIds.Item(l))
+            qCoTax = New clsCoTax(CInt(alIds.Item(l)))
 
             xeTax = Document.CreateElement("Tax")
             xeTax.SetAttribute("Id", qCoTax.Id)

@@ -103,6 +103,14 @@ Partial Class Recipient
         LoadCustomFields()
     End Sub
 
+    Public Shared Function kxq(ByVal ai_Id As Integer, ByVal ai_Index As Integer) As String
+        Return GetCustomValue(ai_Id, ai_Index)
+    End Function
+
+    Public Shared Function kxq(ByVal ai_Id As Integer) As Integer
+        Return GetListPosition(ai_Id)
+    End Function
+
     Public Shared ReadOnly Property Id(ByVal ai_Id As Integer) As Boolean()
         Get
             Return GetGroups(ai_Id)

@@ -1,0 +1,26 @@
+Imports RenbeTix.Support
+
+Namespace Reports
+
+''' <summary>
+''' The 1099 report for one form: the File menu and the 1099 selection form create it with the
+''' form's report identifier (MISC, DIV, INT or R), which ShowSelector and the setup read as
+''' Identifier2.
+''' </summary>
+Partial Class TaxFormsReport
+    Friend Sub New(ByVal ae_Identifier As cEnum.RpIdentifier)
+        MyBase.New()
+        Identifier2 = ae_Identifier
+    End Sub
+End Class
+
+''' <summary>
+''' RunReport() is what the menus call: ShowReport, the entry with the date prompt.
+''' </summary>
+Partial Class GeneralLedgerReport2
+    Public Sub RunReport()
+        ShowReport()
+    End Sub
+End Class
+
+End Namespace
