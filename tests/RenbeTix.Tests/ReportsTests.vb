@@ -30,8 +30,10 @@ Public Class ReportsTests
         AppState.Program = New cProgram
         AppState.Program.Persisted.JETCommonFolder = ms_Folder
         Assert.True(AppState.Program.SetCmnConnection())
+        AppState.User = New cUser(1, AppState.Program.Connection)
         CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
         Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
+        AppState.Session.User = AppState.User
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -60,11 +62,14 @@ Public Class ReportsTests
     ''' <summary>A company deduction with no flags, withheld from every employee; returns its Id.</summary>
     Private Shared Function AddCoDed(ByVal as_Title As String, ByVal ae_Anchor As cEnum.DedAnchor, ByVal ae_TaxDed As cEnum.TaxDed, _
                                      ByVal ae_Calc As cEnum.DedCalculation, ByVal ac_Rate As Decimal, ByVal as_State As String) As Integer
-        Exec("INSERT INTO aCoDed (Status, ListPosition, Title, Abbreviation, Anchor, TaxDed, Payer, TaxState, IsLocalTax, ReportCode, " & _
-             "Calculation, Rate, Rate0, Rate1, Rate2, Rate3, Basis, Wagebase, IdHook, IsPaired, Flags, IdCoDpoLine) " & _
-             "VALUES (?, 1, ?, ?, ?, ?, ?, ?, 0, 0, ?, ?, ?, ?, ?, ?, 0, -1, 0, 0, ?, 0)", _
-             CInt(cEnum.Status.Active), as_Title, as_Title.Substring(0, 3), CInt(ae_Anchor), CInt(ae_TaxDed), CInt(cEnum.DedPayer.Employee), as_State, _
-             CInt(ae_Calc), ac_Rate, ac_Rate, ac_Rate, ac_Rate, ac_Rate, New String("0"c, 70))
+        ' aCoDed's Id is not an IDENTITY: the next one is given.
+        Dim li_Id As Integer = CInt(New OleDbCommand("SELECT COUNT(*) FROM aCoDed", AppState.Company.Connection).ExecuteScalar())
+        If li_Id > 0 Then li_Id = LastId("aCoDed")
+        Exec("INSERT INTO aCoDed (Id, Status, ListPosition, Title, Abbreviation, Anchor, TaxDed, Payer, TaxState, IsLocalTax, ReportCode, " & _
+             "Calculation, Rate0, Rate1, Rate2, Rate3, Basis, Wagebase, IdHook, IsPaired, Flags, IdCoDpoLine) " & _
+             "VALUES (?, ?, 1, ?, ?, ?, ?, ?, ?, 0, 0, ?, ?, ?, ?, ?, 0, -1, 0, 0, ?, NULL)", _
+             li_Id + 1, CInt(cEnum.Status.Active), as_Title, as_Title.Substring(0, 3), CInt(ae_Anchor), CInt(ae_TaxDed), CInt(cEnum.DedPayer.Employee), as_State, _
+             CInt(ae_Calc), ac_Rate, ac_Rate, ac_Rate, ac_Rate, New String("0"c, 70))
         Return LastId("aCoDed")
     End Function
 
@@ -73,16 +78,18 @@ Public Class ReportsTests
     ''' deduction; returns his Id.
     ''' </summary>
     Private Shared Function AddHourlyEmployee() As Integer
+        ' The employee's department (the one 007 makes) and a check account.
+        Exec("INSERT INTO aCkAct (Status, Title, ListPosition, LastCheckNumber) VALUES (?, 'Checking', 1, 1000)", CInt(cEnum.Status.Active))
         Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN, EmNumber, Frequency, Switches, IdDp, IdCkAct, PayByJob) " & _
-             "VALUES (?, 1, 'Ann', '', 'Lee', '', '', '123-45-6789', '1', ?, '111', 0, 0, 0)", _
-             CInt(cEnum.Status.Active), CInt(cEnum.Frequency.Weekly))
+             "VALUES (?, 1, 'Ann', '', 'Lee', '', '', '123-45-6789', '1', ?, '111', ?, ?, 0)", _
+             CInt(cEnum.Status.Active), CInt(cEnum.Frequency.Weekly), LastId("aDp"), LastId("aCkAct"))
         Dim li_IdEm As Integer = LastId("aEm")
         Dim li_IdTax As Integer = AddCoDed("State Tax", cEnum.DedAnchor.UserDefined, cEnum.TaxDed.Tax, cEnum.DedCalculation.Percent, 5D, "CA")
         Dim li_IdDed As Integer = AddCoDed("Union Dues", cEnum.DedAnchor.UserDefined, cEnum.TaxDed.Deduction, cEnum.DedCalculation.Fixed, 0D, "**")
 
         ' The income's flags put its amount into the tax's pot (bit IdCoDed), not the dues'.
         Exec("INSERT INTO aCoInc (Status, ListPosition, Title, Abbreviation, Anchor, ReportCode, IdCoLv, Calculation, Rate, Basis, Flags) " & _
-             "VALUES (?, 1, 'Regular', 'REG', 0, 0, 0, ?, 0, 0, ?)", CInt(cEnum.Status.Active), CInt(cEnum.IncCalculation.Hourly), New String("0"c, 70))
+             "VALUES (?, 1, 'Regular', 'REG', 0, 0, 1, ?, 0, 0, ?)", CInt(cEnum.Status.Active), CInt(cEnum.IncCalculation.Hourly), New String("0"c, 70))
         Exec("INSERT INTO aEmInc (IdEm, IdCoInc, Calculation, Rate, Basis, Flags) VALUES (?, ?, ?, 20, 0, ?)", _
              li_IdEm, LastId("aCoInc"), CInt(cEnum.IncCalculation.Hourly), cGen.BitSet(New String("0"c, 70), li_IdTax))
         For Each lo_Ded As Object() In New Object()() {New Object() {li_IdTax, 5D, 0D}, New Object() {li_IdDed, 0D, 50D}}
