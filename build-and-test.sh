@@ -3,6 +3,11 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build RenbeTix.slnf -nologo -v q -clp:ErrorsOnly
+# Reports read the printer's paper sizes: a CUPS printer whose pages land as PDF files (cups-pdf).
+if command -v lpadmin >/dev/null; then
+  pgrep -x cupsd >/dev/null || /usr/sbin/cupsd
+  lpstat -p PDF >/dev/null 2>&1 || { lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd -E && lpadmin -d PDF; }
+fi
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 status=0
 MONO_IOMAP=all xvfb-run -a mono "$runner" bin/tests/RenbeTix.Tests.dll -noshadow -parallel none -xml bin/tests/results.xml || status=$?

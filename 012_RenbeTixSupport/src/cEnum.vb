@@ -6971,7 +6971,7 @@ Public Class cEnum
         LongCompany = MC_RcWorksheet
         LongEmployee = MC_PaBatch
         PayDate = 21334
-        Payroll = 21335
+        Payroll = DefaultReport
         Payroll2021 = MC_TmType2
         PenaltyExpense = 21337
         PensionDistributed = CM_User3

@@ -30,16 +30,20 @@ Namespace System.Data.OleDb
             ReDim ms_Names(li_Count - 1)
             ReDim mo_Types(li_Count - 1)
             Dim lo_Schema As DataTable = Nothing
+            Dim la_Names(li_Count - 1) As String
             For li_Col As Integer = 0 To li_Count - 1
-                ms_Names(li_Col) = mo_Inner.GetName(li_Col)
+                ' SQLite names a column taken from a parenthesized join "name:1" when that join holds
+                ' two columns of the name; Jet names it after the column.
+                la_Names(li_Col) = Text.RegularExpressions.Regex.Replace(mo_Inner.GetName(li_Col), ":\d+$", "")
+                ms_Names(li_Col) = la_Names(li_Col)
                 mo_Types(li_Col) = JetSql.TypeOfDeclared(mo_Inner.GetDataTypeName(li_Col))
             Next
             For li_Col As Integer = 0 To li_Count - 1
                 For li_Other As Integer = 0 To li_Count - 1
-                    If li_Other <> li_Col AndAlso String.Equals(mo_Inner.GetName(li_Col), mo_Inner.GetName(li_Other), StringComparison.OrdinalIgnoreCase) Then
+                    If li_Other <> li_Col AndAlso String.Equals(la_Names(li_Col), la_Names(li_Other), StringComparison.OrdinalIgnoreCase) Then
                         If lo_Schema Is Nothing Then lo_Schema = mo_Inner.GetSchemaTable()
                         Dim ls_Table As String = Convert.ToString(lo_Schema.Rows(li_Col)("BaseTableName"))
-                        If ls_Table <> "" Then ms_Names(li_Col) = ls_Table & "." & mo_Inner.GetName(li_Col)
+                        If ls_Table <> "" Then ms_Names(li_Col) = ls_Table & "." & la_Names(li_Col)
                         Exit For
                     End If
                 Next

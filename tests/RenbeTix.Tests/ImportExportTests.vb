@@ -10,7 +10,7 @@ Imports Xunit
 ' 014_RenbeTix (N09P) import, export and backup: an XML payroll import writes its pay records
 ' (ImportController -> clsIm_Payroll), the generic GL summary export writes one line per item for
 ' known pay records (clsEx_GenericGLS_Summary), and a .B09 backup (clsUtilities.BackupCompany)
-' restored through frmUtRestore's OK path gives back the same company file.
+' restored through frmUtRestore's OK path gives back the same company data.
 ' Needs N09P to build, ProjectReferences to 014_RenbeTix/src/App.vbproj and 007's RenbeTixDatabase.vbproj,
 ' and <Assembly: InternalsVisibleTo("RenbeTix.Tests")> in N09P (AppState, ExportProfile and OpenCompany are
 ' Friend), as 015_N09S/src/My/AssemblyInfo.vb has it.
@@ -33,17 +33,22 @@ Public Class ImportExportTests
         AppState.Program = New cProgram
         AppState.Program.Persisted.JETCommonFolder = ms_Folder
         Assert.True(AppState.Program.SetCmnConnection())
+        AppState.User = New cUser(1, AppState.Program.Connection)
         OpenAcme()
+        AppState.Session.User = AppState.User
 
-        Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN) VALUES (" & _
-             CInt(cEnum.Status.Active) & ", 1, 'Ann', '', 'Lee', '', '', '123-45-6789')")
+        ' The employee is paid weekly, in the department 007 makes, from one check account.
+        Exec("INSERT INTO aCkAct (Status, Title, ListPosition, LastCheckNumber) VALUES (" & CInt(cEnum.Status.Active) & ", 'Checking', 1, 1000)")
+        Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN, EmNumber, Frequency, Switches, IdDp, IdCkAct, PayByJob) " & _
+             "VALUES (" & CInt(cEnum.Status.Active) & ", 1, 'Ann', '', 'Lee', '', '', '123-45-6789', '1', " & CInt(cEnum.Frequency.Weekly) & ", '111', " & _
+             "(SELECT MAX(Id) FROM aDp), (SELECT MAX(Id) FROM aCkAct), 0)")
         ' A flat-amount income (calculation Other), in the company's list and the employee's setup.
         Dim ls_Flags As String = New String("0"c, 70)
-        Exec("INSERT INTO aCoInc (Status, RecordType, ListPosition, Title, Abbreviation, Flags, Calculation, Rate, Basis) VALUES (" & _
-             CInt(cEnum.Status.Active) & ", " & CInt(cEnum.RecordType.Normal) & ", 1, 'Salary', 'Salary', '" & ls_Flags & "', " & _
+        Exec("INSERT INTO aCoInc (Status, RecordType, ListPosition, Title, Abbreviation, Anchor, ReportCode, IdCoLv, Flags, Calculation, Rate, Basis) VALUES (" & _
+             CInt(cEnum.Status.Active) & ", " & CInt(cEnum.RecordType.Normal) & ", 1, 'Salary', 'Salary', 0, 0, 1, '" & ls_Flags & "', " & _
              CInt(cEnum.IncCalculation.calcOther) & ", 0, 0)")
         Exec("INSERT INTO aEmInc (IdCoInc, IdEm, Flags, Calculation, Rate, Basis) SELECT aCoInc.Id, aEm.Id, '" & ls_Flags & "', " & _
-             CInt(cEnum.IncCalculation.calcOther) & ", 0, 0 FROM aCoInc, aEm")
+             CInt(cEnum.IncCalculation.calcOther) & ", 0, 0 FROM aCoInc, aEm WHERE aCoInc.Id = (SELECT MAX(Id) FROM aCoInc)")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -99,11 +104,15 @@ Public Class ImportExportTests
         Dim ls_Xml As String = Path.Combine(ms_Folder, "Unknown.xml")
         File.WriteAllText(ls_Xml, _
             "<?xml version=""1.0""?><Payroll><MetaData><Version>1.0</Version></MetaData>" & _
-            "<Payroll_Record><Employee_SSAN>987-65-4321</Employee_SSAN></Payroll_Record></Payroll>")
+            "<Payroll_Record><Employee_SSAN>987-65-4321</Employee_SSAN></Payroll_Record>" & _
+            "<Payroll_Record><Employee_SSAN>123-45-6789</Employee_SSAN><Income_NonHourly><Income_Abbreviation>Salary</Income_Abbreviation>" & _
+            "<Income_Amount>100</Income_Amount></Income_NonHourly></Payroll_Record></Payroll>")
         Dim lo_Im As New ImportController(cEnum.ImIdentifier.ImportPayroll)
         lo_Im.PyImport(ls_Xml, PayDate, PayDate.AddDays(-13), PayDate)
 
-        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM aPy")))
+        ' Only the known employee's record is written.
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aPy")))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aPy WHERE IdEm = (SELECT Id FROM aEm WHERE SSAN = '123-45-6789')")))
     End Sub
 
     <Fact>
@@ -124,7 +133,6 @@ Public Class ImportExportTests
     <Fact>
     Public Sub BackupThenRestoreGivesBackTheSameCompanyFile()
         AppState.Company.Close(False)
-        Dim la_Before() As Byte = File.ReadAllBytes(ms_CoFile)
         Dim ls_Backup As String = Path.Combine(ms_Folder, "Acme.B09")
 
         Assert.True(clsUtilities.BackupCompany("Acme", ms_CoFile, ls_Backup, False, False, False, 0, New ProgressBar, False))
@@ -133,7 +141,9 @@ Public Class ImportExportTests
         ' Restore: the form reads the company name and file from the backup's Backup.xml, then its OK
         ' button unzips the company file back to that name. Its closing messages are dismissed.
         Dim lo_Restore As New frmUtRestore(ls_Backup)
-        lo_Restore.Show()
+        ' Its MDI parent, N09P's main window, is not shown here, so its Load is called as Show would.
+        GetType(frmUtRestore).GetMethod("frmUtRestore_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(lo_Restore, New Object() {Nothing, EventArgs.Empty})
         Assert.Equal("Acme", lo_Restore.txtCoName.Text)
         Assert.Equal(ms_CoFile, lo_Restore.txtCoFile.Text)
         Dim lo_Timer As New Timer With {.Interval = 200}
@@ -146,8 +156,10 @@ Public Class ImportExportTests
         GetType(frmUtRestore).GetMethod("btnOK_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
             .Invoke(lo_Restore, New Object() {Nothing, EventArgs.Empty})
         lo_Timer.Stop()
-        AppState.Company.Close(False)
 
-        Assert.Equal(la_Before, File.ReadAllBytes(ms_CoFile))
+        ' The OK path reopens the restored file (and stamps its settings), so its rows are compared.
+        Assert.Equal(ms_CoFile, AppState.Company.Database)
+        Assert.Equal("123-45-6789", CStr(Scalar("SELECT SSAN FROM aEm WHERE LastName = 'Lee'")))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aEmInc")))
     End Sub
 End Class

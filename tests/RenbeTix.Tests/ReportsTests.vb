@@ -33,7 +33,9 @@ Public Class ReportsTests
         AppState.User = New cUser(1, AppState.Program.Connection)
         CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
         Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
+        ' As clsPMain.Main hands them to the session after opening the company.
         AppState.Session.User = AppState.User
+        AppState.Session.Pg = AppState.Program
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -154,8 +156,13 @@ Public Class ReportsTests
     <Fact>
     Public Sub TheCaliforniaDe6TakesItsUiWagesAndTaxFromTheQuartersPayRecords()
         Dim li_IdUI As Integer = AddCoDed("CA Unemployment", cEnum.DedAnchor.FUTA, cEnum.TaxDed.Tax, cEnum.DedCalculation.Percent, 3.4D, "CA")
-        Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN, EmNumber, Frequency, Switches) " & _
-             "VALUES (?, 1, 'Ann', '', 'Lee', '', '', '123-45-6789', '1', ?, '00')", CInt(cEnum.Status.Active), CInt(cEnum.Frequency.Weekly))
+        ' Saved by the program's own Employee, so the row holds every column the report reads.
+        Dim lo_Em As New Employee()
+        lo_Em.Name.First = "Ann"
+        lo_Em.Name.Last = "Lee"
+        lo_Em.SSAN = "234-56-7890"
+        lo_Em.EmNumber = "1"
+        lo_Em.Save()
         Dim li_IdEm As Integer = LastId("aEm")
         ' Two pays in the first quarter, one in the second.
         For Each lo_Pay As Object() In New Object()() {New Object() {New Date(2009, 2, 6), 1000D, 34D}, _
@@ -163,8 +170,8 @@ Public Class ReportsTests
                                                       New Object() {New Date(2009, 4, 3), 500D, 17D}}
             Exec("INSERT INTO aPy (IdEm, Status, PayDate, BeginDate, EndDate, GrossPay, NetPay, Switches, Frequency) VALUES (?, ?, ?, ?, ?, ?, ?, '00', ?)", _
                  li_IdEm, CInt(cEnum.Status.Active), lo_Pay(0), CDate(lo_Pay(0)).AddDays(-6), lo_Pay(0), lo_Pay(1), lo_Pay(1), CInt(cEnum.Frequency.Weekly))
-            Exec("INSERT INTO aPyDed (IdPy, IdCoDed, Calculation, Pot, Wagebase, Rate, Basis, Amount, Switches) VALUES (?, ?, 0, ?, 0, 3.4, 0, ?, '0')", _
-                 LastId("aPy"), li_IdUI, lo_Pay(1), lo_Pay(2))
+            Exec("INSERT INTO aPyDed (IdPy, IdCoDed, Calculation, Pot, Wagebase, Rate, Basis, Amount, Switches, Flags) VALUES (?, ?, 0, ?, 0, 3.4, 0, ?, '0', ?)", _
+                 LastId("aPy"), li_IdUI, lo_Pay(1), lo_Pay(2), New String("0"c, 70))
         Next
 
         Dim lo_Report As New CaliforniaDe6Report()

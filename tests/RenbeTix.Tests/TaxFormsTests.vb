@@ -32,6 +32,7 @@ Public Class TaxFormsTests
         AppState.Program = New cProgram
         AppState.Program.Persisted.JETCommonFolder = ms_Folder
         Assert.True(AppState.Program.SetCmnConnection())
+        AppState.User = New cUser(1, AppState.Program.Connection)
         CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
         Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
     End Sub
@@ -70,10 +71,12 @@ Public Class TaxFormsTests
     Private Shared Function FederalWithholding() As Integer
         Dim lo_Id As Object = Scalar("SELECT MIN(Id) FROM aCoDed WHERE Anchor = ?", CInt(cEnum.DedAnchor.FedWH))
         If lo_Id Is Nothing OrElse IsDBNull(lo_Id) Then
-            Exec("INSERT INTO aCoDed (Status, ListPosition, Title, Abbreviation, Anchor, TaxDed, TaxState, IsLocalTax, ReportCode, Calculation) " & _
-                 "VALUES (?, 1, 'Federal Withholding', 'FWH', ?, ?, '**', 0, 0, 0)", _
-                 CInt(cEnum.Status.Active), CInt(cEnum.DedAnchor.FedWH), CInt(cEnum.TaxDed.Tax))
-            lo_Id = Scalar("SELECT MAX(Id) FROM aCoDed")
+            ' aCoDed's Id is not an IDENTITY: the next one is given.
+            Dim lo_Last As Object = Scalar("SELECT MAX(Id) FROM aCoDed")
+            lo_Id = If(IsDBNull(lo_Last), 0, CInt(lo_Last)) + 1
+            Exec("INSERT INTO aCoDed (Id, Status, ListPosition, Title, Abbreviation, Anchor, TaxDed, TaxState, IsLocalTax, ReportCode, Calculation, W2Code, TaxEntityCode, TaxTypeCode) " & _
+                 "VALUES (?, ?, 1, 'Federal Withholding', 'FWH', ?, ?, '**', 0, 0, 0, '', '', '')", _
+                 lo_Id, CInt(cEnum.Status.Active), CInt(cEnum.DedAnchor.FedWH), CInt(cEnum.TaxDed.Tax))
         End If
         Return CInt(lo_Id)
     End Function
@@ -83,9 +86,13 @@ Public Class TaxFormsTests
     ''' and 23.45.
     ''' </summary>
     Private Shared Function AddPaidEmployee() As Integer
-        Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN, EmNumber, Frequency, Switches) " & _
-             "VALUES (?, 1, 'Ann', '', 'Lee', '', '', '123-45-6789', '1', ?, '00')", _
-             CInt(cEnum.Status.Active), CInt(cEnum.Frequency.Weekly))
+        ' Saved by the program's own Employee, so the row holds every column its loader reads.
+        Dim lo_Em As New Employee()
+        lo_Em.Name.First = "Ann"
+        lo_Em.Name.Last = "Lee"
+        lo_Em.SSAN = "234-56-7890"
+        lo_Em.EmNumber = "1"
+        lo_Em.Save()
         Dim li_IdEm As Integer = CInt(Scalar("SELECT MAX(Id) FROM aEm"))
         Dim li_IdCoDed As Integer = FederalWithholding()
         Dim ld_PayDate As New Date(CInt(AppState.Program.Year), 3, 13)
@@ -114,7 +121,7 @@ Public Class TaxFormsTests
             Dim ls_Record As String = CType(GetType(frmMMProcess).GetMethod("gcGetRecRW", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Form, New Object() {lo_W2}), System.Text.StringBuilder).ToString()
             ' RW, the SSN without dashes, the names in capitals, then the wages and the tax in cents
             ' from position 188 on, 11 digits each.
-            Assert.StartsWith("RW123456789ANN", ls_Record)
+            Assert.StartsWith("RW234567890ANN", ls_Record)
             Assert.Equal("LEE", ls_Record.Substring(41, 3))
             Assert.Equal("00000123456", ls_Record.Substring(187, 11))
             Assert.Equal("00000012345", ls_Record.Substring(198, 11))

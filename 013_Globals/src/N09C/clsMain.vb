@@ -42,7 +42,7 @@ Public Class clsMain
             ' program is only launched on a later run.
             Try
                 appPath = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath)
-                proc.StartInfo.FileName = appPath & "\N09S.exe"
+                proc.StartInfo.FileName = System.IO.Path.Combine(appPath, "N09S.exe")
                 proc.StartInfo.WindowStyle = ProcessWindowStyle.Normal
                 proc.Start()
                 End
@@ -116,7 +116,7 @@ Public Class clsMain
 
         Try
             appPath = System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath)
-            proc.StartInfo.FileName = appPath & "\N09P.exe"
+            proc.StartInfo.FileName = System.IO.Path.Combine(appPath, "N09P.exe")
             proc.StartInfo.WindowStyle = ProcessWindowStyle.Normal
             proc.StartInfo.Arguments = "/NOSPLASH"
             proc.Start()

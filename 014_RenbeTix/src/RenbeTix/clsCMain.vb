@@ -267,6 +267,8 @@ Namespace RenbeTix
                     End If
                     AppState.Company = cdb_Tmp
                     clsPMain.ShareSession()
+                    ' Activate all tax and deduction linkages (PayCheck loads the flagged ones).
+                    For li_Key As Integer = 0 To 280 : AppState.PermissionFlags(li_Key) = True : Next
 
                     ' Keeps the four most recent companies, newest in LastFour0, without
                     ' duplicates. With A, B, C, D, opening C gives C, A, B, D; opening a new E

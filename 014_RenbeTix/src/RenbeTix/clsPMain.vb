@@ -41,7 +41,7 @@ Partial Public Class clsPMain
         AppState.Program.GetPersistedData()
         If Not AppState.Program.SetupComplete Then
             Try
-                p.StartInfo.FileName = "N09S.exe"
+                p.StartInfo.FileName = System.IO.Path.Combine(Application.StartupPath, "N09S.exe")
                 p.StartInfo.WindowStyle = ProcessWindowStyle.Normal
                 If cGen.GetOSVersion = "Windows Vista" Then
                     p.StartInfo.Verb = "runas"

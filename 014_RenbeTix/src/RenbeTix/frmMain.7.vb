@@ -834,7 +834,7 @@ Partial Public Class frmMain
     Private Sub LaunchStartupProgramClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupActivationCode.Click
         Try
             Dim lo_Process As New System.Diagnostics.Process()
-            lo_Process.StartInfo.FileName = "N09S.exe"
+            lo_Process.StartInfo.FileName = System.IO.Path.Combine(Application.StartupPath, "N09S.exe")
             lo_Process.StartInfo.WindowStyle = ProcessWindowStyle.Normal
             ' The runas verb, which asks for elevation, is used only when GetOSVersion returns
             ' exactly "Windows Vista". Every other value starts the program normally.

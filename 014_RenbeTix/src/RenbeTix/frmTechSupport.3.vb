@@ -996,7 +996,7 @@ Namespace RenbeTix
             Dim p As New Process
             ' The bare file name is resolved from the current directory and the search path, not
             ' from the install folder.
-            p.StartInfo.FileName = "N09U.exe"
+            p.StartInfo.FileName = System.IO.Path.Combine(Application.StartupPath, "N09U.exe")
             p.StartInfo.WindowStyle = ProcessWindowStyle.Normal
             Try
                 ' When Start succeeds, End stops this process at once, without raising the closing

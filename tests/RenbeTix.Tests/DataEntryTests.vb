@@ -11,8 +11,7 @@ Imports Xunit
 ' 014_RenbeTix (N09P) data entry: an employee added through frmEmMod's save path (OK) is written to
 ' aEm with its income and deduction items, a payroll entered in frmPyMod is calculated to the right
 ' net pay, and Delete in frmEmSel removes an employee without payroll records.
-' Needs N09P to build, a ProjectReference to 014_RenbeTix/src/App.vbproj and
-' <InternalsVisibleTo Include="RenbeTix.Tests" /> in it (AppState, PayCheck and OpenCompany are Friend).
+' AppState, PayCheck and OpenCompany are Friend: N09P lets RenbeTix.Tests see them (My/AssemblyInfo.vb).
 Public Class DataEntryTests
     Implements IDisposable
 
@@ -22,7 +21,7 @@ Public Class DataEntryTests
 
     ''' <summary>
     ''' A common file and one company file "Acme" made by 007, opened the way the program opens one,
-    ''' with one hourly income item "Regular".
+    ''' with the program's session set as its start sets it and the company's regular wages paid by the hour.
     ''' </summary>
     Public Sub New()
         Directory.CreateDirectory(ms_Folder)
@@ -33,12 +32,18 @@ Public Class DataEntryTests
         AppState.Program = New cProgram
         AppState.Program.Persisted.JETCommonFolder = ms_Folder
         Assert.True(AppState.Program.SetCmnConnection())
+        AppState.User = New cUser(1, AppState.Program.Connection)
+        ' The form references the program's start sets (clsPMain.Main).
+        AppState.Session.fPrimary = AppState.MainForm
+        AppState.Session.FormStack = AppState.FormStack
+        AppState.Session.User = AppState.User
+        AppState.Session.Pg = AppState.Program
         CompanyData.AddCompanyToDBAlias("Acme", ms_CoFile, 0, CompanyData.BackupFileNameFrmPath(ms_CoFile), AppState.Program.Connection)
         Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ms_CoFile))
 
-        Exec("INSERT INTO aCoInc (Status, ListPosition, Title, Abbreviation, Calculation) VALUES (?, 1, 'Regular', 'Reg', ?)", _
-             CInt(cEnum.Status.Active), CInt(cEnum.IncCalculation.Hours))
-        mi_IdCoInc = CInt(Scalar("SELECT MAX(Id) FROM aCoInc"))
+        ' The company's regular wages (anchor 1, made by 007) paid by the hour at 20.00.
+        mi_IdCoInc = CInt(Scalar("SELECT Id FROM aCoInc WHERE Anchor = ?", CInt(cEnum.IncAnchor.RegularWages)))
+        Exec("UPDATE aCoInc SET Calculation = ?, Rate = 20 WHERE Id = ?", CInt(cEnum.IncCalculation.Hours), mi_IdCoInc)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -69,16 +74,17 @@ Public Class DataEntryTests
     End Function
 
     ''' <summary>
-    ''' An active employee paid 20.00 an hour on "Regular", with no payroll records.
+    ''' An active employee paid 20.00 an hour on the company's regular wages, with no payroll records,
+    ''' no taxes and no deductions.
     ''' </summary>
     Private Function AddHourlyEmployee(ByVal as_Last As String) As Integer
-        Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN, EmNumber, Frequency, Switches) " & _
-             "VALUES (?, 1, 'Ann', '', ?, '', '', '123-45-6789', '1', ?, '00')", _
-             CInt(cEnum.Status.Active), as_Last, CInt(cEnum.Frequency.Weekly))
-        Dim li_IdEm As Integer = CInt(Scalar("SELECT MAX(Id) FROM aEm"))
-        Exec("INSERT INTO aEmInc (IdCoInc, IdEm, Flags, Calculation, Rate, Basis, ShiftIdCoInc, ShiftRate, ShiftMethod) VALUES (?, ?, '0', ?, 20, 0, 0, 0, 0)", _
-             mi_IdCoInc, li_IdEm, CInt(cEnum.IncCalculation.Hours))
-        Return li_IdEm
+        ' Made and saved by the employee class as frmEmMod makes one, then its taxes and deductions removed.
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.Last = as_Last
+        lo_Em.Name.First = "Ann"
+        lo_Em.Save()
+        Exec("DELETE FROM aEmDed WHERE IdEm = ?", lo_Em.Id)
+        Return lo_Em.Id
     End Function
 
     Private Shared Function Invoke(ByVal ao_Target As Object, ByVal as_Method As String, ByVal ParamArray aa_Args() As Object) As Object
@@ -105,6 +111,7 @@ Public Class DataEntryTests
 
         Dim li_IdEm As Integer = CInt(Scalar("SELECT Id FROM aEm WHERE LastName = 'Lee' AND FirstName = 'Ann'"))
         Assert.Equal(li_IdEm, lo_Em.Id)
+        Assert.NotEqual(0, lo_Em.IncAL.Count)
         Assert.Equal(lo_Em.IncAL.Count, CInt(Scalar("SELECT COUNT(*) FROM aEmInc WHERE IdEm = ?", li_IdEm)))
         Assert.Equal(lo_Em.DedAL.Count, CInt(Scalar("SELECT COUNT(*) FROM aEmDed WHERE IdEm = ?", li_IdEm)))
     End Sub
@@ -117,6 +124,8 @@ Public Class DataEntryTests
         lo_ToPay.Add(New cListItem("Lee, Ann", li_IdEm, 0))
 
         Using lo_Form As New frmPyMod(lo_ToPay, ld_PayDate, ld_PayDate.AddDays(-6), ld_PayDate)
+            ' As PaySelectForm2 opens it: shown (its Load fills the lists and lays out the grids), then FirstTry fills it.
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
             lo_Form.Fill()
             ' 40 hours typed in the Regular row's hours cell, then the cell is left.
             Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "grdInc"), RenbeTix.Controls.Grid)
@@ -134,6 +143,8 @@ Public Class DataEntryTests
     Public Sub DeleteInEmployeeSelectionRemovesTheEmployee()
         Dim li_IdEm As Integer = AddHourlyEmployee("Lee")
         Using lo_Form As New frmEmSel()
+            ' Its Load fills the sort orders; the list is then filled as a change of order fills it.
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
             Invoke(lo_Form, "UpdateGrid")
             Dim lo_List As ListBox = CType(Field(lo_Form, "lst"), ListBox)
             For li_Index As Integer = 0 To lo_List.Items.Count - 1
@@ -144,12 +155,13 @@ Public Class DataEntryTests
             ' "Are you sure?" is answered Yes.
             Dim lo_Timer As New Timer With {.Interval = 200}
             AddHandler lo_Timer.Tick, Sub()
-                                          For Each lo_Open As Form In Application.OpenForms
+                                          For Each lo_Open As Form In Application.OpenForms.Cast(Of Form).ToList()
                                               If lo_Open IsNot lo_Form AndAlso lo_Open.Modal Then lo_Open.DialogResult = DialogResult.Yes : Exit For
                                           Next
                                       End Sub
             lo_Timer.Start()
-            CType(Field(lo_Form, "btnDelete"), Button).PerformClick()
+            ' The form is not shown, so PerformClick would skip it; Click is raised as a click raises it.
+            Invoke(Field(lo_Form, "btnDelete"), "OnClick", EventArgs.Empty)
             lo_Timer.Stop()
         End Using
 

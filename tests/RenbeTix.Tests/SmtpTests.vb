@@ -3,32 +3,15 @@ Imports System.Reflection
 Imports RenbeTix.Common
 Imports RenbeTix.Invoice
 Imports RenbeTix.Smtp
+Imports RenbeTix.Support
 Imports Reports
 Imports Xunit
 
-' PENDING (not compiled): 014_RenbeTix (N09P) does not build yet. Rename to SmtpTests.vb once it does.
-' Needs in RenbeTix.Tests.vbproj: ProjectReference to 014_RenbeTix/src/App.vbproj (N09P; AppState and
-' InvoiceEmailSender are Friend, N09P already has InternalsVisibleTo("RenbeTix.Tests")) and to
-' stubs/Smtp/Smtp.vbproj (the SMTP stand-in, started in-process on a free 127.0.0.1 port).
-'
-' Plan: one test through the program's own mail code, InvoiceEmailSender.doEmail (Reports), which
-' reads the "Email" program settings the Email Setup form saves (SMTP Server, Port, Authentication,
-' User Name, Password), builds the invoice message and sends it with SmtpClient:
-'   1. a common file and company "Acme" made by 007 and opened as ReportsTests does; 008's invoice
-'      tables (cInvoice.AddCommonTables / AddCoTables); one company invoice line (cInCoItem, Fixed 110)
-'      and one saved invoice (cIn, Save) whose number goes to doEmail;
-'   2. settings: program "Invoice"/"Bureau Email" = bureau@example.test; company "Invoice"/"Email To"
-'      = "client@example.test; boss@example.test", "Email Subject" = "Text Number", "Email Text" =
-'      "Invoice"; program "Email"/"SMTP Server" = 127.0.0.1, "Port" = the stand-in's port,
-'      "Authentication" = 1 (Basic), "User Name"/"Password" = the stand-in's -user/-password;
-'   3. doEmail (Private, by reflection) returns "Sent OK"; the stand-in's folder holds one .eml with
-'      "Subject: Invoice <number>", both To addresses and X-Envelope-To, the invoice's HTML, and
-'      "with ESMTPA" (the credentials were sent).
-' A second, fault-catching case: the same with "Authentication" = 0 (None) against a stand-in started
-' with -user/-password gives "Failed: 530 5.7.0 Authentication required" (no credentials are sent when
-' the setup says None) and no .eml.
-' The names used below (setting stores, company setup) follow ReportsTests/InvoiceTests; check them
-' against N09P when it builds.
+' 014_RenbeTix (N09P) invoice e-mail: InvoiceEmailSender.doEmail (Reports), as the invoice's Email
+' button calls it, reads the "Email" program settings the Email Setup form saves (SMTP Server, Port,
+' Authentication, User Name, Password), builds the invoice message and sends it with SmtpClient to
+' the SMTP stand-in (stubs/Smtp, run in-process on a free 127.0.0.1 port, taking mail only after
+' AUTH with its -user/-password). With Authentication None no credentials go out and the send fails.
 Public Class SmtpTests
     Implements IDisposable
 
@@ -39,7 +22,28 @@ Public Class SmtpTests
         Directory.CreateDirectory(ms_Folder)
         mo_Smtp = New SmtpServer(Path.Combine(ms_Folder, "Mail"), 0, "bureau", "pw")
         mo_Smtp.Start()
-        ' ... common file, company "Acme", invoice tables and one invoice line, as in the plan (1).
+
+        ' A common file and company "Acme" made by 007, opened as the program opens one, with the
+        ' invoice tables (008) and one company invoice line, a 110.00 fee.
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
+        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
+        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
+        AppState.Program = New cProgram
+        AppState.Program.Persisted.JETCommonFolder = ms_Folder
+        Assert.True(AppState.Program.SetCmnConnection())
+        AppState.User = New cUser(1, AppState.Program.Connection)
+        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
+        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
+        AppState.Session.User = AppState.User
+        AppState.Session.Pg = AppState.Program
+        Call New cInvoice(AppState.Program).AddCommonTables()
+        Call New cInvoice(AppState.Session).AddCoTables()
+        Dim lo_Item As New cInCoItem
+        lo_Item.Calculation = cEnum.InCalculation.Fixed
+        lo_Item.Amount = 110
+        lo_Item.ApplyToTotal = True
+        lo_Item.ListPosition = 1
+        lo_Item.Save()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -69,7 +73,8 @@ Public Class SmtpTests
         lo_In.Save()
         Dim lo_Sender As New InvoiceEmailSender
         Dim lo_Do As MethodInfo = GetType(InvoiceEmailSender).GetMethod("doEmail", BindingFlags.Instance Or BindingFlags.NonPublic)
-        Return CStr(lo_Do.Invoke(lo_Sender, New Object() {lo_In.InvoiceNumber}))
+        ' The invoice menu hands the sender the invoice's Id.
+        Return CStr(lo_Do.Invoke(lo_Sender, New Object() {lo_In.Id}))
     End Function
 
     <Fact>
@@ -85,7 +90,8 @@ Public Class SmtpTests
 
     <Fact>
     Public Sub NoAuthenticationSendsNoCredentials()
-        Assert.Equal("Failed: 530 5.7.0 Authentication required", SendInvoice(0))
+        ' Mono's SmtpClient keeps the reply line's CR in its message.
+        Assert.Equal("Failed: 530 5.7.0 Authentication required", SendInvoice(0).TrimEnd())
         Assert.Empty(Directory.GetFiles(mo_Smtp.MailDir, "*.eml"))
     End Sub
 End Class
