@@ -1,7 +1,10 @@
 Imports System.Data.OleDb
 Imports System.IO
+Imports RenbeTix
+Imports RenbeTix.Common
 Imports RenbeTix.Database
 Imports RenbeTix.Support
+Imports Reports
 Imports Xunit
 
 ' 007_RenbeTixDatabase on the OleDb stand-in (stubs/OleDb, Jet files as SQLite files): the common
@@ -82,15 +85,15 @@ Public Class DatabaseTests
             ' A common file and a company opened as ReportsTests opens them.
             Assert.Equal(cDbCommon.CommonDataReturnCode.OK, New cDbCommon().CreateJET(ls_Dir))
             Assert.Equal(cEnum.NewCoStatus.DONE, New cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
-            RenbeTix.AppState.Program = New RenbeTix.Common.cProgram
-            RenbeTix.AppState.Program.Persisted.JETCommonFolder = ls_Dir
-            Assert.True(RenbeTix.AppState.Program.SetCmnConnection())
-            RenbeTix.AppState.User = New RenbeTix.Common.cUser(1, RenbeTix.AppState.Program.Connection)
-            RenbeTix.CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, RenbeTix.CompanyData.BackupFileNameFrmPath(ls_CoFile), RenbeTix.AppState.Program.Connection)
-            Assert.Equal(cEnum.OpenCoResults.Successful, RenbeTix.clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
-            RenbeTix.AppState.Session.User = RenbeTix.AppState.User
-            RenbeTix.AppState.Session.Pg = RenbeTix.AppState.Program
-            Dim lo_Cnn As OleDbConnection = RenbeTix.AppState.Company.Connection
+            AppState.Program = New cProgram
+            AppState.Program.Persisted.JETCommonFolder = ls_Dir
+            Assert.True(AppState.Program.SetCmnConnection())
+            AppState.User = New cUser(1, AppState.Program.Connection)
+            CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
+            Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
+            AppState.Session.User = AppState.User
+            AppState.Session.Pg = AppState.Program
+            Dim lo_Cnn As OleDbConnection = AppState.Company.Connection
             Dim li_IdCoDed As Integer = CInt(Scalar(lo_Cnn, "SELECT MIN(Id) FROM aCoDed"))
             Dim li_IdCoInc As Integer = CInt(Scalar(lo_Cnn, "SELECT MIN(Id) FROM aCoInc"))
             Dim ls_Flags As String = cGen.BitSet(New String("0"c, 70), li_IdCoDed)
@@ -122,15 +125,16 @@ Public Class DatabaseTests
                 lo_Cmd.ExecuteNonQuery()
             Next
 
-            ' Vermont's report for March: its wage totals for the employee.
-            Dim lo_Report As New Reports.MinnesotaUiReport()
-            Dim lt_Base As Type = GetType(Reports.ReportPrinterBase)
+            ' A wage list report (no VT one exists; its state set to VT, whose branch runs the TOP 1
+            ' query) for March: the employee's wage totals.
+            Dim lo_Report As New MinnesotaUiReport()
+            Dim lt_Base As Type = GetType(ReportPrinterBase)
             Dim lf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
             lt_Base.GetField("State2", lf).SetValue(lo_Report, "VT")
             lt_Base.GetField("DateStart2", lf).SetValue(lo_Report, New Date(2009, 3, 1))
             lt_Base.GetField("DateEnd2", lf).SetValue(lo_Report, New Date(2009, 3, 31))
-            Dim lo_Totals As Reports.WageListReportBase.WageListDataType = CType(GetType(Reports.WageListReportBase).GetMethod("ComputeWageTotals", lf).Invoke(lo_Report, _
-                New Object() {li_IdCoDed, li_IdEm, False, 0, 0, 0, 0}), Reports.WageListReportBase.WageListDataType)
+            Dim lo_Totals As WageListReportBase.WageListDataType = CType(GetType(WageListReportBase).GetMethod("ComputeWageTotals", lf).Invoke(lo_Report, _
+                New Object() {li_IdCoDed, li_IdEm, False, 0, 0, 0, 0}), WageListReportBase.WageListDataType)
 
             ' Only the two March pays (#date# range, both ends inside) ...
             Assert.Equal(40D, lo_Totals.Hours)
@@ -140,7 +144,7 @@ Public Class DatabaseTests
             Assert.Equal(15D, lo_Totals.Rate)
         Finally
             Try
-                RenbeTix.AppState.Company.Close(False)
+                AppState.Company.Close(False)
             Catch
             End Try
             Try
