@@ -1,9 +1,10 @@
 ' STAND-IN for the VALSANEX Time-on-Line web service (Service.asmx), whose server code is not in
 ' the repo and can't be had. Served on 127.0.0.1:8403 for the proxies RenbeTix.VALSANEX.Service
-' (014: payroll sign-in, the company and its employees, the sign-on summary report) and
-' RenbeTix.About.VALSANEX.Service (004, About). Customers, their companies (with their settings)
-' and the employees are kept in the store timeonline.xml. The employees' log-on passwords are kept
-' as sent, because the sign-on summary report hands them back to be printed.
+' (014: payroll sign-in, the company and its employees, the manager's employee and recipient
+' lists, the sign-on summary report) and RenbeTix.About.VALSANEX.Service (004, About). Customers,
+' their companies (with their settings) and the employees are kept in the store timeonline.xml. The
+' employees' log-on passwords are kept as sent, because the sign-on summary report hands them back
+' to be printed.
 Imports System.Xml
 
 Public Class TimeOnLineService
@@ -173,6 +174,26 @@ Public Class TimeOnLineService
                 XmlStore.CopyFields(em, sent, "Id", "IdCompany")
                 mStore.Save()
                 Return SoapReply.Value(If(id = 0, "Added", "Modified"))
+            Case "Employee_GetEmployeeList", "Employee_GetRecipientList"
+                ' The session company's people that Employee_Save marked employee or recipient (the
+                ' manager's two Time-on-Line lists), deleted ones left out, by name.
+                Dim co As XmlElement = SessionCompany(s)
+                Dim flag As String = If(c.Method = "Employee_GetEmployeeList", "IsEmployee", "IsRecipient")
+                Dim list As New List(Of XmlElement)
+                If co IsNot Nothing Then
+                    For Each em As XmlElement In mStore.FindRows("Employees", "IdCompany", CStr(XmlStore.Id(co)))
+                        If XmlStore.Field(em, flag) = "true" AndAlso XmlStore.Field(em, "Status") <> "Deleted" Then list.Add(em)
+                    Next
+                End If
+                list.Sort(Function(a, b) String.Compare(ListName(a), ListName(b), True))
+                Return New SoapReply With {.Content = Sub(w, ns)
+                                                          For Each em As XmlElement In list
+                                                              w.WriteStartElement("cListItem", ns)
+                                                              w.WriteElementString("Id", TypeNs, CStr(XmlStore.Id(em)))
+                                                              w.WriteElementString("Display", TypeNs, ListName(em) & " (" & XmlStore.Field(em, "UserName").Trim & ")")
+                                                              w.WriteEndElement()
+                                                          Next
+                                                      End Sub}
             Case "Report_SignOnSummary"
                 Dim co As XmlElement = SessionCompany(s)
                 Dim list As New List(Of XmlElement)
@@ -211,6 +232,11 @@ Public Class TimeOnLineService
         Dim n As XmlNode = copy.SelectSingleNode("IdCompany")
         If n IsNot Nothing Then copy.RemoveChild(n)
         Return copy
+    End Function
+
+    ''' <summary>"Last, First" of a stored employee.</summary>
+    Private Shared Function ListName(ByVal em As XmlElement) As String
+        Return XmlStore.Field(em, "LastName").Trim & ", " & XmlStore.Field(em, "FirstName").Trim
     End Function
 
     Private Shared Function FieldOf(ByVal sent As XmlElement, ByVal name As String) As String

@@ -39,6 +39,17 @@ Public Class frmVALSANEX_AddCompanyWizard
       Cursor.Current = Cursors.WaitCursor
       loCompany.Id = 0
       loCompany.CompanyName = txtCoName.Text.Trim
+      ' A new company takes the scheme the manager's "save as default" link keeps in the program
+      ' settings (same keys), RenbeTix Blue until one is saved.
+      Dim loColors As cVALSANEX_Support.ColorScheme = cVALSANEX_Support.CreateNavyTheme()
+      loCompany.Color_Header = AppState.Session.Pg.GetSetting("VALSANEX", "Color Header", loColors.Primary)
+      loCompany.Color_HeaderText = AppState.Session.Pg.GetSetting("VALSANEX", "Color Header Text", loColors.PrimaryText)
+      loCompany.Color_Body = AppState.Session.Pg.GetSetting("VALSANEX", "Color Background", loColors.Accent)
+      loCompany.Color_BodyText = AppState.Session.Pg.GetSetting("VALSANEX", "Color Button Text", loColors.Text)
+      loCompany.Color_Border = AppState.Session.Pg.GetSetting("VALSANEX", "Color Border", loColors.Emphasis)
+      loCompany.Color_BorderText = AppState.Session.Pg.GetSetting("VALSANEX", "Color Border Text", loColors.EmphasisText)
+      loCompany.Color_Control = AppState.Session.Pg.GetSetting("VALSANEX", "Color Control", loColors.Background)
+      loCompany.Color_ControlText = AppState.Session.Pg.GetSetting("VALSANEX", "Color Control Text", loColors.Shadow)
       If cVALSANEX.Service.Company_Save(loCompany) <> Result.Added Then
          Cursor.Current = Cursors.Default
          MessageBox.Show("The company could not be added to RenbeTix Time-on-Line.", "Add Company Failed", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
