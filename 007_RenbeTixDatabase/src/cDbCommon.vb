@@ -291,8 +291,9 @@ Public Class cDbCommon
             ' Status
             ls_SQLCmd = ls_SQLCmd + CStr(cEnum.Status.Active) + ", "
 
-            ' RecordType
-            ls_SQLCmd = ls_SQLCmd + CStr(cEnum.RecordType.User) + ", "
+            ' RecordType: the Administrator is a protected system user (frmUserSel deletes only
+            ' User records, frmUserMod locks Protected ones).
+            ls_SQLCmd = ls_SQLCmd + CStr(cEnum.RecordType.Protected) + ", "
 
             ' ControlText
             ls_SQLCmd = ls_SQLCmd + "'" + cGen.EncryptString("Password") + "', "

@@ -163,7 +163,9 @@ Public Class cEnum
         Dropped = IsNew
         NW = IsNew
         NewRecord = IsNew
-        StartNew = IsNew
+        ' TimeEntry (aTm) writes a row only while StartNew, and the timesheet forms and frmTmProcess
+        ' read a saved row as Active (1).
+        StartNew = Active
         New_ = IsNew
         IsUpdated = Modified
         Modify = Modified
@@ -212,11 +214,12 @@ Public Class cEnum
         Terminated = Archive
         ClosedSale = Archive
         MemoOnly = Archive
-        ' EFTPS batch state of a payment: not batched, created, ready, exported, paid.
-        [New] = None
+        ' EFTPS batch state of a payment: created; ready (frmPmtEFTPSBatchPrep's Set, the New that
+        ' Create File selects); exported (the Paid that Create File writes).
+        [New] = Open
         Created = IsNew
         Ready = Open
-        Exported = Processed
+        Exported = Paid
         ' Timesheet rows (TGeneral.GetOverallStatus ranks Error, Processed, Open, Clear): a time record
         ' in force is Active, one processed into a check Processed; a row with no record Blank, an
         ' emptied entry Cleared, bad hours Bad; a record dropped Deleted, a new one IsNew.
@@ -265,7 +268,8 @@ Public Class cEnum
         RemovedFix = Deleted
         ToBeAdded = IsNew
         PunchInOnly = IsNew
-        Custom_PunchInOnly = IsNew
+        ' frmTmModeH: an entry it saves (TimeEntry writes only StartNew).
+        Custom_PunchInOnly = StartNew
         ' Bad data that GetOverallStatus passes over, unlike Error; no member above means it.
         Bad_Data = 18
         ' clsRpStackItem: an item saved while Opened, deleted otherwise.
@@ -296,11 +300,11 @@ Public Class cEnum
         ' cUser's name for a user added by hand: an ordinary record.
         Personal = Normal
         ' Check styles and accounts (005, 007): Standard styles are predefined (stored as 4, see
-        ' cDbCompany.10), User styles are the user's own; NotSet is a style not yet saved; a new
-        ' account (Name) is a Normal one.
+        ' cDbCompany.10), User records (styles, users, incomes) are the user's own, ordinary ones;
+        ' NotSet is a style not yet saved; a new account (Name) is a Normal one.
         NotSet = 0
         Standard = 4
-        User = 5
+        User = Normal
         Custom = User
         Template = User
         Name = Normal
@@ -308,12 +312,14 @@ Public Class cEnum
         CMP = 6
         Defined = 7
         FactoryGenerated = 8
-        Fixed = 9
+        ' The "<None>" account and "No Leave Type" placeholders the lists leave out (Fixed), and the
+        ' accounts and leave types they list (Regular).
+        Fixed = PermanentHidden
         Income = 10
         Line = 11
         Master = 12
         Preset = 13
-        Regular = 14
+        Regular = Normal
         Title = 15
         UserDefined = User
         cRecordType_System = 17
@@ -1392,7 +1398,8 @@ Public Class cEnum
         ' frmCoMod.7 (the form each type files) and frmCoModCommon list the four types in order.
         Form941 = Regular
         Sole_Proprietor = Regular
-        Individual = Regular
+        ' frmPmtEFTPSBatchProcess: the type it files under EFTPS code 09435 (Form 943).
+        Individual = Agricultural
         Form943 = Agricultural
         Partnership = Agricultural
         ScheduleH = Household
@@ -5403,7 +5410,8 @@ Public Class cEnum
         Other = 3
         ' Names the database part (007) uses; new ones numbered after the members above.
         Ded = Deduction
-        Expense = 4
+        ' The 1099 income taxes 007 seeds in aCoTax (the 1099 reports read them as Tax).
+        Expense = Tax
         IsDed = Deduction
         Unused = None
         cTaxDed_StateUnemployment = Tax
@@ -10839,7 +10847,8 @@ Public Class cEnum
     End Enum
 
     Public Enum CoProperty
-        eProp_OtherThanSoleProp = CoType.Corporation
+        ' frmPmtEFTPSBatchProcess's "Company Type" default: a regular (Form 941) company.
+        eProp_OtherThanSoleProp = CoType.Regular
     End Enum
 
     Public Enum ExDateFormat

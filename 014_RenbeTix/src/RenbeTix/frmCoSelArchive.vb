@@ -95,7 +95,7 @@ Public Class frmCoSelArchive
 
 		'===================================================================================================
 		' Populates the "Company List" box from a database query  selecting all records from the aCompany
-		' table where Status = cStatus.Inactive
+		' table where Status = cStatus.Archive
 		'===================================================================================================
 
 		Dim CmdObj As OleDb.OleDbCommand
@@ -108,8 +108,9 @@ Public Class frmCoSelArchive
 		' Setup Command Object
 		CmdObj = New OleDb.OleDbCommand()
 		CmdObj.Connection = AppState.Program.Connection
-		' Only Inactive companies are listed, in name order.
-		CmdObj.CommandText = "SELECT * FROM aCompany WHERE Status = " & Support.cEnum.Status.Inactive & " ORDER BY Name"
+		' Only archived companies (Status 3, as Company Setup saves them and N09U and Find read them)
+		' are listed, in name order.
+		CmdObj.CommandText = "SELECT * FROM aCompany WHERE Status = " & Support.cEnum.Status.Archive & " ORDER BY Name"
 
 		' Execute
 		DrRes = CmdObj.ExecuteReader()
