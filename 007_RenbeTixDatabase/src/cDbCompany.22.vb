@@ -36,14 +36,16 @@ Partial Public Class cDbCompany
     End Sub
 
     ''' <summary>
-    ''' The government payee every company starts with (Form 941, for all states: "**") and the
-    ''' line items the deduction and tax presets and the updates post to.
+    ''' The government payee every company starts with (Form 941, for all states: "**"): the Form 941
+    ''' lines the deposit, liability and EFTPS code read, then the lines the 1099 tax presets and
+    ''' the updates post to.
     ''' </summary>
     Private Sub CreateCoLineGovernment(ByRef ao_CNN As OleDbConnection)
         InsertCoDpo(ao_CNN, cEnum.DpoAnchor.Form941, "**")
-        For Each le_Line As cEnum.DpoLineAnchor In New cEnum.DpoLineAnchor() {cEnum.DpoLineAnchor.Fed, _
-                cEnum.DpoLineAnchor.FedTax, cEnum.DpoLineAnchor.Intfancy, cEnum.DpoLineAnchor.Deduction, _
-                cEnum.DpoLineAnchor.NoneOrNotApplicable}
+        For Each le_Line As cEnum.DpoLineAnchor In New cEnum.DpoLineAnchor() {cEnum.DpoLineAnchor.Form941_FedIncomeTax, _
+                cEnum.DpoLineAnchor.Form941_SocialSecurity, cEnum.DpoLineAnchor.Form941_Medicare, _
+                cEnum.DpoLineAnchor.Form941_CreditOverpayment, cEnum.DpoLineAnchor.Form941_CreditCOBRA, _
+                cEnum.DpoLineAnchor.FedTax, cEnum.DpoLineAnchor.Intfancy, cEnum.DpoLineAnchor.NoneOrNotApplicable}
             InsertCoDpoLine(ao_CNN, le_Line, "**")
         Next
     End Sub
@@ -352,8 +354,13 @@ Partial Public Class cDbCompany
         InsertCoDed(ao_CNN, ae_Anchor, as_State, cEnum.DedPayer.Employee)
     End Sub
 
+    ''' <summary>
+    ''' A state's own deduction: AddStateTaxes adds it after the state's posting rules, so it takes
+    ''' the state of the posting rule added last.
+    ''' </summary>
     Private Shared Sub AddStateDeduction(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
-        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee)
+        Dim lo_State As Object = New OleDbCommand("SELECT TaxState FROM aCoDpo WHERE Id = (SELECT MAX(Id) FROM aCoDpo)", ao_CNN).ExecuteScalar()
+        InsertCoDed(ao_CNN, ae_Anchor, CStr(lo_State), cEnum.DedPayer.Employee)
     End Sub
 
     ''' <summary>

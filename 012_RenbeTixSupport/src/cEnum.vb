@@ -669,27 +669,27 @@ Public Class cEnum
         EmployeeProfile_LabeledStateStatus = SETUP_StateStatus
         EmployeeProfile_LabeledStateExemptions = SETUP_StateExemptionsA
         EmployeeProfile_LabeledStateAllowances = SETUP_StateExemptionsB
-        ' Elements of the block editors (frmCkEdit_BlockEdit, frmCkSF_BlockEdit) and of the style
-        ' seeds (cDbCommon) with no member above, from 2000.
+        ' Elements of the block editors (frmCkEdit_BlockEdit, frmCkSF_BlockEdit) with no member above,
+        ' from 2000; the names the style seeds (cDbCommon) use stand at the element printed there.
         AcctNum = 2000
         AcctNumMICR = 2001
         AddEarrowLine = 2002
         AddEarrowText = 2003
         AddrLn = 2004
         AlignText = 2005
-        Amount = 2006
-        AmountBottom = 2007
-        AmountBottomCaption = 2008
-        AmountMICR = 2009
+        Amount = CHECK_CheckNumber
+        AmountBottom = STUB_EmNumber
+        AmountBottomCaption = STUB_Date
+        AmountMICR = CHECK_CheckNumberWithLabel
         AmtLine = 2010
         ArtAcctNumMICR = 2011
         ArtBnkNumMICR = 2012
         ArtBrnchAddrMICR = 2013
         ArtChkNumMICR = 2014
-        AuthSigX = 2015
+        AuthSigX = CHECK_SignatureBlock
         Authorize = 2016
         AuthorizeLine = 2017
-        BCTPClip = 2018
+        BCTPClip = ZFOLD_PayeeNameAndAddress
         BindBottom = 2019
         BindDraw = 2020
         BindLogo = 2021
@@ -709,25 +709,25 @@ Public Class cEnum
         ChkNumCheck = 2035
         ChkNumMICR = 2036
         CkNum = 2037
-        ComName = 2038
-        ComNameBottom = 2039
-        ComNameBottomCaption = 2040
-        ComNameBottomLine2 = 2041
-        ComNameTop = 2042
+        ComName = CHECK_CompanyNameAndAddress
+        ComNameBottom = STUB_CheckNumber
+        ComNameBottomCaption = STUB_IncList
+        ComNameBottomLine2 = STUB_DedList
+        ComNameTop = STUBMICR_CompanyName
         CstmrField = 2043
         Custom01 = 2044
         Custom01MICR = 2045
         Cutout = 2046
-        DateBottom = 2047
+        DateBottom = STUB_SSAN
         DateBox = 2048
         DateCheck = 2049
         DateLine = 2050
-        DatePaid = 2051
-        DatePaidRC = 2052
+        DatePaid = CHECK_DateOfCheck
+        DatePaidRC = CHECKMICR_Date
         DateText = 2053
-        Digits = 2054
-        DigitsRC = 2055
-        DigitsX = 2056
+        Digits = CHECK_AmountWithDollarSign_Leading
+        DigitsRC = CHECKMICR_Amount
+        DigitsX = CHECK_AmountWithoutDollarSign
         DollarsBox = 2057
         ELEC_JNL_Name = 2058
         Envlp = 2059
@@ -750,14 +750,14 @@ Public Class cEnum
         LegalCopy = 2076
         Logo = 2077
         MFGLogo = 2078
-        MICR = 2079
+        MICR = CHECKMICR_SignatureLine
         MICRLine = 2080
         MICRTopLeft = 2081
         Memo1Check = 2082
         Memo2Check = 2083
         Memo3Check = 2084
         MemoLine = 2085
-        MemoX = 2086
+        MemoX = CHECK_Memo
         Message = 2087
         MessageLine = 2088
         MsgLine = 2089
@@ -765,8 +765,8 @@ Public Class cEnum
         ObjectOf = 2091
         ObjectOfLine = 2092
         OrdAuth = 2093
-        PayTo = 2094
-        PayToBottom = 2095
+        PayTo = CHECK_Payee
+        PayToBottom = STUB_Payee
         PerfHorizMICR = 2096
         PerfThruMICR = 2097
         PerfVertMICR = 2098
@@ -831,11 +831,11 @@ Public Class cEnum
         StubTotal04 = 2157
         StubTotal05 = 2158
         StubUnitPrice = 2159
-        TCBPClip = 2160
+        TCBPClip = ZFOLD_CompanyNameAndAddress
         [To] = 2161
         ToLine = 2162
         TopRight = 2163
-        TransitRouting = 2164
+        TransitRouting = CHECKMICR_BankNameAndAddress
         VNSB = 2165
         VendAddrCheck = 2166
         VendNameCheck = 2167
@@ -848,10 +848,10 @@ Public Class cEnum
         WinExtraLine = 2174
         WinGroupLine = 2175
         WinWarrantyLine = 2176
-        Words1 = 2177
-        Words1RC = 2178
-        Words2 = 2179
-        Words3RC = 2180
+        Words1 = CHECK_AmountInWords
+        Words1RC = CHECKMICR_PayTo2Lines
+        Words2 = CHECK_PayeeNameAndAddress
+        Words3RC = CHECKMICR_Memo
         ' Names the check XML builders (014 CheckXmlBuilder.3/.5/.7, Default.CheckElement) use; each
         ' stands at the place of the same element in CheckXmlBuilder.8's list of cases.
         CheckVoid = CHECK_CheckNumber
@@ -1392,7 +1392,7 @@ Public Class cEnum
         ' frmCoMod.7 (the form each type files) and frmCoModCommon list the four types in order.
         Form941 = Regular
         Sole_Proprietor = Regular
-        Individual = Regular
+        Individual = Agricultural
         Form943 = Agricultural
         Partnership = Agricultural
         ScheduleH = Household
@@ -1839,14 +1839,14 @@ Public Class cEnum
         P2Generali = 1104
         P2Kooperativa = 1105
         PA1 = PA_UI_E
-        POST_TAX = 1107
+        POST_TAX = StateUI
         PR1 = PR_SDI_C
         PR2 = PR_SDI_E
         PR3 = PR_SA
         PollutionRemovalTax = 1111
-        PreTax = 1112
-        PreTaxFederalIncomeTax = 1113
-        PreTaxStateIncomeTax = 1114
+        PreTax = State
+        PreTaxFederalIncomeTax = StateFixed
+        PreTaxStateIncomeTax = StateAdd
         PriceNot = 1115
         RI1 = RI_JDF
         RI3 = RI_TDI
@@ -2188,7 +2188,7 @@ Public Class cEnum
         SUI = StateUI
         SUITax = StateUI
         CA_UI_1703 = StateUI
-        UITax = StateUI
+        UITax = TX_ETA
         ERUIRate = StateUI
         emp_UI_SUI_Taxable = StateUI
         OR_STUIRate_GA_OQ = StateUI
@@ -2257,7 +2257,7 @@ Public Class cEnum
         Retirement_Match = Plan401k_C
         dpoDeferred = Plan401k_E
         SuppRet = Plan457B
-        MedicareGross = Cafe
+        MedicareGross = StateUI
         MedicareNet = CafeAlt
         MedicareFixed = FlexSpendingAcct
         MedicarePercent = HealthSavings_E
@@ -2993,11 +2993,11 @@ Public Class cEnum
         cDpoLineAnchor_Wa_591 = WA_EAF
         cDpoLineAnchor_Wy_580 = WY_ESF
         FIT = Form941_FedIncomeTax
-        TaxFederal = Form941_FedIncomeTax
+        TaxFederal = Form941_Medicare
         SSTax = Form941_SocialSecurity
         TaxFica = Form941_SocialSecurity
         MedTax = Form941_Medicare
-        TaxWithholding = Form941_Medicare
+        TaxWithholding = Form941_FedIncomeTax
         TaxFirmTotals = Form941_CreditOverpayment
         AdjFedCOBRA = Form941_CreditCOBRA
         OR_WithholdingTax = StateWH
@@ -10839,7 +10839,7 @@ Public Class cEnum
     End Enum
 
     Public Enum CoProperty
-        eProp_OtherThanSoleProp = CoType.Corporation
+        eProp_OtherThanSoleProp = CoType.Regular
     End Enum
 
     Public Enum ExDateFormat

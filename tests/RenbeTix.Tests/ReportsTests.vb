@@ -155,7 +155,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub TheCaliforniaDe6TakesItsUiWagesAndTaxFromTheQuartersPayRecords()
-        Dim li_IdUI As Integer = AddCoDed("CA Unemployment", cEnum.DedAnchor.FUTA, cEnum.TaxDed.Tax, cEnum.DedCalculation.Percent, 3.4D, "CA")
+        Dim li_IdUI As Integer = AddCoDed("CA Unemployment", cEnum.DedAnchor.StateUI, cEnum.TaxDed.Tax, cEnum.DedCalculation.Percent, 3.4D, "CA")
         ' Saved by the program's own Employee, so the row holds every column the report reads.
         Dim lo_Em As New Employee()
         lo_Em.Name.First = "Ann"

@@ -132,7 +132,7 @@ Friend Class TaxStateOne
 
     ''' <summary>Works out UIData for the state and the quarter of DateStart to DateEnd.</summary>
     Friend Sub uod()
-        Dim uiId As Integer = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.FUTA, State2)
+        Dim uiId As Integer = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.StateUI, State2)
         Dim emId As Integer = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.StateUnemployment, State2)
         Dim employee As EmItemType
 

@@ -161,20 +161,20 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
         Dim uiDedId As Integer
         Dim item As EmItemType
 
-        ' Report 1307 finds its UI deduction by a different anchor than the FUTA anchor every
+        ' Report 1307 finds its UI deduction by a different anchor than the state UI anchor every
         ' other report uses.
         Select Case Me.Identifier2
             Case 1307
                 uiDedId = RenbeTix.Deduction.FindIdByAnchor(290, Me.State2)
             Case Else
-                uiDedId = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.FUTA, Me.State2)
+                uiDedId = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.StateUI, Me.State2)
         End Select
 
         If Me.Identifier2 = cEnum.RpIdentifier.AK_WSR OrElse Me.Identifier2 = cEnum.RpIdentifier.NY_RS Then
 
             ' When no row matches, ExecuteScalar returns Nothing and CInt turns it into 0, so the
-            ' FICA filter then matches no deduction instead of failing.
-            AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT IdHook FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.FICA) & " AND TaxState = ?"
+            ' withholding filter then matches no deduction instead of failing.
+            AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT IdHook FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.State) & " AND TaxState = ?"
             AppState.Session2.CompanyFormats.Cmd.Parameters.Clear()
             AppState.Session2.CompanyFormats.Cmd.Parameters.AddWithValue("TaxState", If(Me.State2, ""))
             ficaDedId = CInt(AppState.Session2.CompanyFormats.Cmd.ExecuteScalar())
@@ -184,9 +184,9 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
 
         ElseIf Me.Identifier2 = cEnum.RpIdentifier.DownloadTXProwage Then
 
-            ' Same FICA lookup as above. This report also looks up three NY deductions whose Ids
+            ' Same withholding lookup as above. This report also looks up three NY deductions whose Ids
             ' feed both the employee filter and the withholding query.
-            AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT IdHook FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.FICA) & " AND TaxState = ?"
+            AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT IdHook FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.State) & " AND TaxState = ?"
             AppState.Session2.CompanyFormats.Cmd.Parameters.Clear()
             AppState.Session2.CompanyFormats.Cmd.Parameters.AddWithValue("TaxState", If(Me.State2, ""))
             ficaDedId = CInt(AppState.Session2.CompanyFormats.Cmd.ExecuteScalar())
@@ -200,7 +200,7 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
 
         End If
 
-        ' AK_WSR and NY_RS list anyone paid with either the UI or the FICA deduction in the
+        ' AK_WSR and NY_RS list anyone paid with either the UI or the withholding deduction in the
         ' period, in ListPosition order.
         If Me.Identifier2 = cEnum.RpIdentifier.AK_WSR Or Me.Identifier2 = cEnum.RpIdentifier.NY_RS Then
             AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT DISTINCT aEm.Id, " & _
@@ -624,7 +624,7 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
     Protected Sub AddUiData()
 
         Dim amount As Decimal
-        Dim dedId As Integer = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.FUTA, Me.State2)
+        Dim dedId As Integer = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.StateUI, Me.State2)
         Dim uiElement As Xml.XmlElement = Me.Document.CreateElement("UIData")
         Dim element As Xml.XmlElement
         element = Me.Document.CreateElement("UI_Rate")
@@ -691,12 +691,12 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
         Dim element, employeeElement As Xml.XmlElement
         Dim flagText As String
         Dim pageElement As Xml.XmlElement = Nothing
-        uiDedId = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.FUTA, Me.State2)
+        uiDedId = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.StateUI, Me.State2)
         ' withholdingDedId stays 0 when withholding is off, and ComputeWageTotals does not read it
         ' then. WHWages can only be nonzero when IncludeWithholding is also on, because WHPot is
         ' filled only by the withholding query.
         If Me.IncludeWithholding Then
-            withholdingDedId = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.FICA, Me.State2)
+            withholdingDedId = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.State, Me.State2)
         End If
         pageNumber = firstPage - 1
         newPage = True

@@ -576,6 +576,7 @@ Friend Class CompanyData
         state.Save()
 
         cDbCompany.AddStateTaxes(mConnection, abbreviation)
+        Return True
 
     End Function
 
