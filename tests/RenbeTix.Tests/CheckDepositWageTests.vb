@@ -1,0 +1,160 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports System.Reflection
+Imports System.Xml
+Imports RenbeTix
+Imports RenbeTix.Common
+Imports RenbeTix.Support
+Imports Reports
+Imports Xunit
+
+' What 007 seeds, as 014 reads it: a check printed on a seeded check style carries its pay record's
+' payee and amount; the seeded Form 941 deposit type has the lines the EFTPS batch breaks a deposit
+' into; a state added through the program has the UI tax its wage list (the Texas C-3) reads.
+Public Class CheckDepositWageTests
+    Implements IDisposable
+
+    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "CheckDepositWageTests_" & Guid.NewGuid.ToString("N"))
+
+    ''' <summary>A common file and one company file "Acme" made by 007, opened the way the program opens one.</summary>
+    Public Sub New()
+        Directory.CreateDirectory(ms_Folder)
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
+        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
+        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
+        AppState.Program = New cProgram
+        AppState.Program.Persisted.JETCommonFolder = ms_Folder
+        Assert.True(AppState.Program.SetCmnConnection())
+        AppState.User = New cUser(1, AppState.Program.Connection)
+        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
+        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
+        AppState.Session.User = AppState.User
+        AppState.Session.Pg = AppState.Program
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            AppState.Company.Close(False)
+        Catch
+        End Try
+        Try
+            Directory.Delete(ms_Folder, True)
+        Catch
+        End Try
+    End Sub
+
+    Private Shared Function Scalar(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object) As Object
+        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
+        For Each lo_Value As Object In aa_Values
+            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
+        Next
+        Return lo_Cmd.ExecuteScalar()
+    End Function
+
+    Private Shared Sub Exec(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object)
+        Scalar(as_SQL, aa_Values)
+    End Sub
+
+    Private Shared Function LastId(ByVal as_Table As String) As Integer
+        Return CInt(Scalar("SELECT MAX(Id) FROM " & as_Table))
+    End Function
+
+    Private Shared Function ReportDocument(ByVal ao_Report As Object) As XmlDocument
+        Return CType(GetType(ReportPrinterBase).GetField("Document", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ao_Report), XmlDocument)
+    End Function
+
+    ''' <summary>The company's own checking account, given a bank, an account and the printer as its setup saves them.</summary>
+    Private Shared Function CheckingAccount() As Integer
+        Dim li_Id As Integer = CInt(Scalar("SELECT Id FROM aCkAct WHERE Title = 'Payroll Checking Account'"))
+        Exec("UPDATE aCkAct SET BankACH = '071000013', Account = '123456789', PrinterName = 'PDF', IdCkStyle = 1 WHERE Id = ?", li_Id)
+        Return li_Id
+    End Function
+
+    ''' <summary>A saved check of the employee for the hours worked, calculated as frmPyMod does it.</summary>
+    Private Shared Function Pay(ByVal ai_IdEm As Integer, ByVal ad_PayDate As Date, ByVal ac_Hours As Decimal) As PayCheck
+        Dim lo_Check As New PayCheck(ad_PayDate, ad_PayDate.AddDays(-6), ad_PayDate, ai_IdEm)
+        CType(lo_Check.IncAL(0), PayrollIncome).Hours = ac_Hours
+        lo_Check.Calculate(True)
+        lo_Check.Save()
+        Return lo_Check
+    End Function
+
+    <Fact>
+    Public Sub ACheckOnASeededStyleCarriesThePayeeAndAmountOfItsPayRecord()
+        Dim li_IdCkAct As Integer = CheckingAccount()
+        Exec("UPDATE aCoInc SET Calculation = ?, Rate = 20 WHERE Anchor = ?", CInt(cEnum.IncCalculation.Hours), CInt(cEnum.IncAnchor.RegularWages))
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.First = "Ann"
+        lo_Em.Name.Last = "Lee"
+        lo_Em.IdCkAct = li_IdCkAct
+        lo_Em.Save()
+        Dim lo_Pay As PayCheck = Pay(LastId("aEm"), New Date(2009, 3, 13), 40D)
+
+        ' The check as Print Checks builds it on the account's style (the seeded "No 876").
+        Dim lo_Builder As New CheckXmlBuilder(New RenbeTix.Check.cCkAct(AppState.Company.Connection, li_IdCkAct), 1001)
+        Dim lo_Type As New CheckXmlBuilder.CkType
+        lo_Type.IdRecord = LastId("aPy")
+        lo_Type.Family = cEnum.CkFamily.PyParent
+        GetType(CheckXmlBuilder).GetMethod("BuildChecksXml", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Builder, _
+            New Object() {New List(Of CheckXmlBuilder.CkType)(New CheckXmlBuilder.CkType() {lo_Type})})
+        Dim lx_Check As XmlNode = ReportDocument(lo_Builder).SelectSingleNode("//Checks/Check")
+
+        Assert.Equal("Ann Lee", lx_Check.SelectSingleNode("Data_" & CInt(cEnum.CkElement.CHECK_Payee)).InnerText)
+        Assert.EndsWith(Format(lo_Pay.NetPay, "#,##0.00"), lx_Check.SelectSingleNode("Data_" & CInt(cEnum.CkElement.CHECK_AmountWithoutDollarSign)).InnerText)
+        Assert.EndsWith("Cents", lx_Check.SelectSingleNode("Data_" & CInt(cEnum.CkElement.CHECK_AmountInWords) & "/Normal").InnerText)
+    End Sub
+
+    <Fact>
+    Public Sub ASeededForm941DepositHasTheLinesTheEftpsBatchBreaksItInto()
+        ' The deposit type given its checking account, as the Deposit Type List saves one.
+        Exec("UPDATE aCoDpo SET IdCkAct = ?, CheckMemoUI = '', CheckMemoWH = '', DDBankACH = '', DDAccount = '', DDTransactionCode = 22, " & _
+             "DDIdNumber = '', DDRelatedInfo = '', MsgFile = '' WHERE IdCkAct IS NULL", CheckingAccount())
+        Dim lo_Deposit As New TaxDeposit(CInt(Scalar("SELECT Id FROM aCoDpo WHERE Anchor = ? AND TaxState = '**'", CInt(cEnum.DpoAnchor.Form941))))
+        Dim lo_Anchors As New List(Of cEnum.DpoLineAnchor)
+        For Each lo_Line As PaymentLine In lo_Deposit.LineAL
+            lo_Anchors.Add(lo_Line.Anchor)
+        Next
+
+        Assert.Contains(cEnum.DpoLineAnchor.TaxFica, lo_Anchors)
+        Assert.Contains(cEnum.DpoLineAnchor.TaxFederal, lo_Anchors)
+        Assert.Contains(cEnum.DpoLineAnchor.TaxWithholding, lo_Anchors)
+    End Sub
+
+    <Fact>
+    Public Sub TheTexasC3ShowsTheUiWagesAndTaxOfAStateAddedThroughTheProgram()
+        Assert.True(AppState.Company.atz("TX"))
+        ' The UI rate and wage base as Company Setup's state grid saves them.
+        Dim li_IdUI As Integer = RenbeTix.Deduction.FindIdByAnchor(cEnum.DedAnchor.StateUI, "TX")
+        Exec("UPDATE aCoDed SET Calculation = ?, Rate0 = 2.7, Rate1 = 2.7, Rate2 = 2.7, Rate3 = 2.7, Wagebase = 9000 WHERE Id = ?", CInt(cEnum.DedCalculation.Percent), li_IdUI)
+        ' An hourly employee whose wages are subject to the UI tax, in his setup.
+        Exec("INSERT INTO aCoInc (Status, ListPosition, Title, Abbreviation, Anchor, ReportCode, IdCoLv, Calculation, Rate, Basis, Flags) " & _
+             "VALUES (?, 1, 'Regular', 'REG', 0, 0, 1, ?, 0, 0, ?)", CInt(cEnum.Status.Active), CInt(cEnum.IncCalculation.Hourly), New String("0"c, 70))
+        Dim lo_Em As New Employee()
+        lo_Em.Name.First = "Bob"
+        lo_Em.Name.Last = "Ray"
+        lo_Em.SSAN = "345-67-8901"
+        lo_Em.Save()
+        Dim li_IdEm As Integer = LastId("aEm")
+        Exec("UPDATE aEm SET IdCkAct = ?, State = 'TX', Frequency = ? WHERE Id = ?", CheckingAccount(), CInt(cEnum.Frequency.Weekly), li_IdEm)
+        Exec("INSERT INTO aEmInc (IdEm, IdCoInc, Calculation, Rate, Basis, Flags) VALUES (?, ?, ?, 20, 0, ?)", _
+             li_IdEm, LastId("aCoInc"), CInt(cEnum.IncCalculation.Hourly), cGen.BitSet(New String("0"c, 70), li_IdUI))
+        Exec("INSERT INTO aEmDed (IdEm, IdCoDed, Calculation, Rate, Basis, MaritalStatus, ExemptionsA, ExemptionsB, Flags, UseCutoff, Cutoff) " & _
+             "VALUES (?, ?, ?, 2.7, 0, 0, 0, 0, ?, 0, 0)", li_IdEm, li_IdUI, CInt(cEnum.DedCalculation.Percent), New String("0"c, 70))
+        Pay(li_IdEm, New Date(2009, 2, 13), 40D)
+        Pay(li_IdEm, New Date(2009, 3, 20), 30D)
+        Pay(li_IdEm, New Date(2009, 4, 17), 10D)
+
+        Dim lo_Report As New TxC3Report()
+        GetType(ReportPrinterBase).GetMethod("SetDatesAndPrinter", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Report, _
+            New Object() {New Date(2009, 1, 1), New Date(2009, 3, 31), "1st Quarter 2009", New System.Drawing.Printing.PrinterSettings()})
+        lo_Report.BuildXmlOutput()
+        Dim lx_UI As XmlNode = ReportDocument(lo_Report).SelectSingleNode("//UIData")
+
+        Assert.Equal("1400.00", lx_UI.SelectSingleNode("UI_SubjectWages").InnerText)
+        Assert.Equal("1400.00", lx_UI.SelectSingleNode("UI_TaxableWages").InnerText)
+        Assert.Equal("0.00", lx_UI.SelectSingleNode("UI_ExcessWages").InnerText)
+        Assert.Equal(Format(CDec(Scalar("SELECT SUM(aPyDed.Amount) FROM aPyDed INNER JOIN aPy ON aPy.Id = aPyDed.IdPy WHERE IdCoDed = ? AND PayDate < ?", _
+            li_IdUI, New Date(2009, 4, 1))), "0.00"), lx_UI.SelectSingleNode("UI_TaxDue").InnerText)
+    End Sub
+
+End Class
