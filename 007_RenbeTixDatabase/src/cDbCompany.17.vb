@@ -86,7 +86,7 @@ Partial Public Class cDbCompany
 
             '2004 Company
             DrN = CP.NewRow
-            DrN.Item("RpIdentifier") = RpIdentifier.Company
+            DrN.Item("RpIdentifier") = RpIdentifier.MC_EmWorksheet
             DrN.Item("Family") = RpItemFamily.Anchor
             ' The id is fetched through Cnt while the row is built, before Update. Whatever
             ' IncGetIdAnchor returns is stored in IdItem as it comes.
@@ -95,21 +95,21 @@ Partial Public Class cDbCompany
             DrN.Item("ColNumber") = 0
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
-            DrN.Item("RpIdentifier") = RpIdentifier.Company
+            DrN.Item("RpIdentifier") = RpIdentifier.MC_EmWorksheet
             DrN.Item("Family") = RpItemFamily.Anchor
             DrN.Item("IdItem") = IncGetIdAnchor(Cnt, IncAnchor.FirstName)
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 1
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
-            DrN.Item("RpIdentifier") = RpIdentifier.Company
+            DrN.Item("RpIdentifier") = RpIdentifier.MC_EmWorksheet
             DrN.Item("Family") = RpItemFamily.Management
             DrN.Item("IdItem") = RpManagementItem.Company
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 2
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
-            DrN.Item("RpIdentifier") = RpIdentifier.Company
+            DrN.Item("RpIdentifier") = RpIdentifier.MC_EmWorksheet
             DrN.Item("Family") = RpItemFamily.Management
             ' Column 3 repeats the item of column 2, and only the column differs. Dropping either
             ' row leaves that column empty.
@@ -122,14 +122,14 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             ' Employee layout: the same two IncAnchor lookups as Company, Name in column 0 and
             ' FirstName in column 1, filed under the EmployeeAnchor family.
-            DrN.Item("RpIdentifier") = RpIdentifier.Employee
+            DrN.Item("RpIdentifier") = RpIdentifier.MC_PyBatch
             DrN.Item("Family") = RpItemFamily.EmployeeAnchor
             DrN.Item("IdItem") = IncGetIdAnchor(Cnt, IncAnchor.Name)
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 0
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
-            DrN.Item("RpIdentifier") = RpIdentifier.Employee
+            DrN.Item("RpIdentifier") = RpIdentifier.MC_PyBatch
             DrN.Item("Family") = RpItemFamily.EmployeeAnchor
             DrN.Item("IdItem") = IncGetIdAnchor(Cnt, IncAnchor.FirstName)
             DrN.Item("LinNumber") = 0 'Line don't applicable here
@@ -2534,7 +2534,7 @@ Partial Public Class cDbCompany
             ' in column 0 (Title, Year3, AveragePlus) followed by two Titles cells.
             DrN.Item("RpIdentifier") = RpIdentifier.Quotation
             DrN.Item("Family") = RpItemFamily.Format
-            DrN.Item("IdItem") = RpManagementItem.Title
+            DrN.Item("IdItem") = RpManagementItem.EmNumber
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 0
             CP.Rows.Add(DrN)

@@ -437,6 +437,17 @@ Partial Public Class cDbCompany
     End Function
 
     ''' <summary>
+    ''' aCoLv.Id of the leave type (aCoCmp.Id of the compensation) with the anchor, or 0.
+    ''' </summary>
+    Private Shared Function IncGetIdAnchor(ByVal ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.LvAnchor) As Integer
+        Return FindIdByAnchor(ao_CNN, "aCoLv", ae_Anchor, Nothing)
+    End Function
+
+    Private Shared Function IncGetIdAnchor(ByVal ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.CmpAnchor) As Integer
+        Return FindIdByAnchor(ao_CNN, "aCoCmp", ae_Anchor, Nothing)
+    End Function
+
+    ''' <summary>
     ''' aCoTax.Id of the tax with the anchor for the state, or 0 (the tax items of the reports).
     ''' </summary>
     Private Shared Function IncGetIdAnchor(ByVal ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.TaxAnchor, ByVal as_State As String) As Integer

@@ -54,7 +54,7 @@ Public Class cEnum
     ''' Quarter of a report setting (aRpSetting.Quarter); company-wide settings hold none (007).
     ''' </summary>
     Public Enum RpQuarter
-        NotApplicable = 0
+        NotApplicable = 6
     End Enum
 
     ''' <summary>
@@ -356,8 +356,8 @@ Public Class cEnum
         JobClass = 5
         JobCategory = 6
         ' Names the database part (007) uses; new ones numbered after the members above.
-        Company = 7
-        Division = 8
+        Company = Department
+        Division = JobCode
         ' Breakout kinds under other spellings in 014 (reports helper).
         Assign = 9
         Job = Department
@@ -397,7 +397,7 @@ Public Class cEnum
         Report = 1
         Export = 2
         ' Names the database part (007) uses; new ones numbered after the members above.
-        HQ = 3
+        HQ = Report
         ' Report date options under other spellings in 014 (reports helper).
         general = Export
         Job = Export
@@ -1735,7 +1735,7 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         AK1 = AK_UI_E
         AL1 = AL_ESA
-        AMisc1 = 1003
+        AMisc1 = FICA_E
         Adds = 1004
         AdvTips = AdvancedTips
         AdvWages = AdvancedWages
@@ -1743,7 +1743,7 @@ Public Class cEnum
         CafePlan = Cafe
         CafePlanAlt = CafeAlt
         ConstructionFund = 1010
-        Contributed = 1011
+        Contributed = Plan401k_E
         DC1 = DC_AA
         DED401a = Plan401A
         DED401k_C = Plan401k_C
@@ -1756,7 +1756,7 @@ Public Class cEnum
         DEDSimple401k_E = SIMPLE_401k_E
         DEDSimple_C = SIMPLE_IRA_C
         DEDSimple_E = SIMPLE_IRA_E
-        Description = 1024
+        Description = FUTA
         DisabilityEE = CA_SDI
         DisabilityER = 1026
         EICDul = EIC_Dual
@@ -1791,13 +1791,13 @@ Public Class cEnum
         ID2 = ID_WFD
         IdCdlHire = 1057
         IdCdlRehire = 1058
-        Invested = 1059
-        Invoicee = 1060
+        Invested = Medicare_E
+        Invoicee = Fed
         MELifeNetOfAdmin = 1061
         MSTermLife = 1062
         MT1 = MT_AF
         MdIncome = State
-        Misc = 1065
+        Misc = FICA_C
         NE1 = NE_SUIT
         NH1 = NH_AC
         NJ1 = NJ_UI_E
@@ -1817,9 +1817,9 @@ Public Class cEnum
         NY6 = NY_NYC_Res
         NY7 = NY_YNK_Res
         NY8 = NY_YNK_Non
-        NbrAction = 1085
+        NbrAction = Cafe
         NetCSP = 1086
-        NumDef = 1087
+        NumDef = Plan401k_C
         OR1 = OR_WBF_C
         OR2 = OR_WBF_E
         OR3 = OR_TriMet
@@ -1847,10 +1847,10 @@ Public Class cEnum
         PreTax = 1112
         PreTaxFederalIncomeTax = 1113
         PreTaxStateIncomeTax = 1114
-        PriceNot = 1115
+        PriceNot = HealthSavings_E
         RI1 = RI_JDF
         RI3 = RI_TDI
-        Reference = 1118
+        Reference = Medicare_C
         SC1 = SC_CA
         SD1 = SD_IF
         SUTA = StateUI
@@ -1876,7 +1876,7 @@ Public Class cEnum
         TxIncAdd = StateAdd
         TxIncFix = StateFixed
         Ui = StateUI
-        Value = 1144
+        Value = FUTA
         WA1 = WA_IIF_C
         WA2 = WA_IIF_E
         WA4 = WA_EAF
@@ -4382,17 +4382,17 @@ Public Class cEnum
         Personal = 17
         UserDefined = 1000
         ' Names the database part (007) uses; new ones numbered after the members above.
-        Code = 1001
-        FirstName = 1002
-        Initials = 1003
+        Code = DoubletimeWages
+        FirstName = OvertimeWages
+        Initials = Bonus
         LifeInsuranceOver50k = LifeInsurance50000
         MealsFurnished = Meals
-        Name = 1006
+        Name = RegularWages
         NonTaxedReimbursements = Reimbursement
         PayRate = RegularWages
         PayRate2 = OvertimeWages
         PayRate3 = DoubletimeWages
-        ShortName = 1011
+        ShortName = Salary
         ThirdPartySickPay = ThirdPartySick
         ThirdPartySickPayNT = ThirdPartySickNoTax
         ' Names the setup program (015) uses; the InAb (Colombian works) export's anchors
@@ -4720,9 +4720,9 @@ Public Class cEnum
         Personal = 3
         UserDefined = 1000
         ' Names the database part (007) uses; new ones numbered after the members above.
-        Number = 1001
-        OpenDate = 1002
-        [Type] = 1003
+        Number = Vacation
+        OpenDate = Personal
+        [Type] = Sick
     End Enum
 
     Public Enum LvEarnCalculation As Short
@@ -6462,12 +6462,12 @@ Public Class cEnum
         CombinedContribution = 9
         CombinedContributionYTD = 10
         ' Names the database part (007) uses; new ones numbered after the members above.
-        Title_MontantInvestir = 11
-        Title_PU = 12
-        TotalFunded1 = 13
-        TotalFunded2 = 14
-        _FundedA1 = 15
-        _FundedP1 = 16
+        Title_MontantInvestir = IncomeYTD
+        Title_PU = Income
+        TotalFunded1 = CombinedContribution
+        TotalFunded2 = CombinedContributionYTD
+        _FundedA1 = ContributionYTD
+        _FundedP1 = Contribution
         ' Names used in 014 under other spellings (reports helper).
         ' retirement setup lists the ten contribution items in the enum's order
         BeginningBalance = Income
@@ -6935,10 +6935,10 @@ Public Class cEnum
         DedicateSummary2 = TX_Aux_SubjectWagesByEmployee
         DelinTaxPayable = 21297
         DpoPayMethod = 21298
-        EmplExpRptMastheadCo = 21299
-        EmplExpRptMastheadDiv = 21300
-        EmplExpRptMastheadJob = 21301
-        Employee = 21302
+        EmplExpRptMastheadCo = DP_DepartmentOverview_1099
+        EmplExpRptMastheadDiv = DP_JobCodeOverview_1099
+        EmplExpRptMastheadJob = DP_Supplemental0_1099
+        Employee = MC_EmLabels
         EmployeeSummary = DP_DepartmentOverview
         EmployeeSummary2 = DP_JobCodeOverview
         EmployeeSummary3 = DP_Supplemental0
@@ -6946,9 +6946,9 @@ Public Class cEnum
         EmployeeTitleCmp = SM_ByRecipient1
         ExpenseAccount = 21308
         ExpenseBudget = 21309
-        HQMastheadCo = 21310
-        HQMastheadDiv = 21311
-        HQMastheadJob = 21312
+        HQMastheadCo = DP_DepartmentOverview
+        HQMastheadDiv = DP_JobCodeOverview
+        HQMastheadJob = DP_Supplemental0
         IN_Master = 21313
         IQTaxPayable = 21314
         Income = CM_Overview
@@ -9381,27 +9381,27 @@ Public Class cEnum
         CertDeduction = 301
         CertCombined = 302
         ' Names the database part (007) uses; new ones from 16 (aRpItem.Family is a TINYINT).
-        Anchor = 16
-        Anchor2 = 17
+        Anchor = WSIncome
+        Anchor2 = IncomeHours
         CmpInclude = 18
         CmpInclude2 = 19
-        Contributed = 20
-        Dedicate = 21
-        Dedicate2 = 22
-        EmployeeAnchor = 23
+        Contributed = Deduction
+        Dedicate = Tax
+        Dedicate2 = Pot
+        EmployeeAnchor = BatchIncomeHours
         Equation = 24
-        Include = 25
-        Investor = 26
-        Lapse = 27
-        Livret = 28
+        Include = Income
+        Investor = LeaveEarned
+        Lapse = Blank
+        Livret = LeaveType
         LongCompanyAnchor = 29
         LongEmployeeAnchor = 30
-        Purchase = 31
+        Purchase = LeaveUsed
         Report = 32
         System = 33
-        Textual = 34
-        Titles = 35
-        Format = 36
+        Textual = Predefined
+        Titles = Contribution
+        Format = Management
         ' Report-item families under other spellings in 014 (reports helper): aliases of the family they stand for.
         OneTimeEarnings = BatchIncomeAmount
         OneTimeDeductions = BatchCompensationAmount
@@ -9573,7 +9573,7 @@ Public Class cEnum
         AddressFull = 1
         ' Names the database part (007) uses; new ones numbered after the members above.
         Total = 2
-        Year = 3
+        Year = AddressFull
     End Enum
 
     Public Enum RpManagementItem As Short
@@ -9638,23 +9638,23 @@ Public Class cEnum
         LegalName = 102
         Blank = 103
         ' Names the database part (007) uses; new ones numbered after the members above.
-        Acquired = 104
-        Assets = 105
-        AveragePlus = 106
-        Borrowing = 107
-        Classification = 108
-        Company = 109
-        Contribution = 110
+        Acquired = TerminationReason
+        Assets = BirthDay
+        AveragePlus = DateHired
+        Borrowing = PeriodSinceRaise
+        Classification = DateTerminated
+        Company = Blank
+        Contribution = DateOfBirth
         Description1 = 111
-        Income = 112
-        Interests = 113
-        Lapse = 114
-        Mortgage = 115
-        Regularization = 116
-        Sum = 117
+        Income = City
+        Interests = State
+        Lapse = Age
+        Mortgage = DateRaise
+        Regularization = StreetCombined
+        Sum = PostalCode
         Valuation = 118
-        Year = 119
-        Year3 = 120
+        Year = Name
+        Year3 = SSAN
         ' Management items under other spellings in 014 (reports helper); items with no counterpart get new values from 200.
         ' items with no counterpart in the management list: new values
         FT_PT_8020 = 200
@@ -9931,16 +9931,16 @@ Public Class cEnum
         EndDate = 103
         ' Names the database part (007) uses; new ones numbered after the members above.
         Address = 104
-        Amount = 105
-        Comment = 106
+        Amount = NetPay
+        Comment = TotalHours
         Fax = 107
         Fax2 = 108
-        HeadQuarter = 109
+        HeadQuarter = Weeks
         PhoneNumber = 110
         PhoneNumber2 = 111
-        Quantity = 112
-        SeparatorFull = 113
-        Text = 114
+        Quantity = TotalTaxesAndDeductions
+        SeparatorFull = TotalTaxes
+        Text = TotalIncome
     End Enum
 
     ''' <summary>
