@@ -1847,7 +1847,7 @@ Public Class cEnum
         PreTax = 1112
         PreTaxFederalIncomeTax = 1113
         PreTaxStateIncomeTax = 1114
-        PriceNot = HealthSavings_E
+        PriceNot = 1115
         RI1 = RI_JDF
         RI3 = RI_TDI
         Reference = Medicare_C
