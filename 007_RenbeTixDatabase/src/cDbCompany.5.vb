@@ -54,7 +54,7 @@ Partial Public Class cDbCompany
                 dr("SAnchor") = 0
                 dr("Flags") = New String("F"c, 70)
                 dr("Pattern") = Pattern
-                dr("Calculation") = IncCalculation.FixedAmount
+                dr("Calculation") = IncCalculation.Hourly
                 dr("Rate") = 6.55D
                 dr("Basis") = 0
                 dr("W2Code") = " "
@@ -74,7 +74,7 @@ Partial Public Class cDbCompany
                 dr("SAnchor") = 0
                 dr("Flags") = New String("F"c, 70)
                 dr("Pattern") = Pattern
-                dr("Calculation") = IncCalculation.FixedAmount
+                dr("Calculation") = IncCalculation.Hourly
                 ' 9.825 is 1.5 times the regular 6.55, and 13.10 is 2 times it. All three are
                 ' literals, so changing one rate leaves the others as they are.
                 dr("Rate") = 9.825
@@ -94,7 +94,7 @@ Partial Public Class cDbCompany
                 dr("SAnchor") = 0
                 dr("Flags") = New String("F"c, 70)
                 dr("Pattern") = Pattern
-                dr("Calculation") = IncCalculation.FixedAmount
+                dr("Calculation") = IncCalculation.Hourly
                 dr("Rate") = 13.10D
                 dr("Basis") = 0
                 dr("W2Code") = " "

@@ -190,8 +190,9 @@ Public Class cEnum
         Passed = Active
         Posted = Active
         Added = Active
-        OnHold = Active
-        DDOnly = Active
+        ' Delete of a pay record (PayCheck.ToggleHold, PayRecord.ToggleExported) leaves it Deleted.
+        OnHold = Deleted
+        DDOnly = Deleted
         Void = Voided
         PendingVoid = VoidOnly
         VoidVerified = VoidOnly
@@ -1309,13 +1310,13 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         Actual = Variable
         ENTERED_AMOUNT = Variable
-        PATTERN = 8
+        PATTERN = Variable
         TIMESRATE = Hourly
         ' Names other files (mostly 014) use, from the groups they stand in: rate-based (Hourly, Piece,
         ' PercentOfSales; quantities kept in Hours) and amount-based (Variable, Fixed).
         Hours = Hourly
         Hour = Hourly
-        Hours_3 = Hourly
+        Hours_3 = Variable ' a new compensation item (ComparisonRecord): Variable Amount, listed by frmCoCmpMod
         HrsRate = Hourly
         Regular = Hourly
         Hours_Enter = Hourly
@@ -1505,8 +1506,8 @@ Public Class cEnum
         SavingsPaymentPrenote = 38
         GeneralLedgerPayment = 47
         GeneralLedgerPaymentPrenote = 48
-        ' The default of a new checking account (005 cCkAct).
-        PPD = CheckingDeposit
+        ' The default of a new checking account (005 cCkAct), a payment code frmCkActMod lists.
+        PPD = CheckingPayment
         ' Names the database part (007) uses; new ones numbered after the members above.
         Disabled = 54
         FederalTaxPayment = 55
@@ -7077,7 +7078,7 @@ Public Class cEnum
         W2SSNUnEmployeeListing = 30007
         NY_RS = 30008
         FY07_OH_XX = 30009
-        rnAllReports = 30010
+        rnAllReports = RpLayout ' Global Report Layout (AllReports): the default layout frmRxLayoutMod applies to all
         MMProcessing = 30011
         ExportDDT = 30012
         MIP = 30013

@@ -2481,6 +2481,9 @@ Public Class cGen
             Case cEnum.EmployeeLimit.Max100 : Return "100"
             Case cEnum.EmployeeLimit.Max250 : Return "250"
             Case cEnum.EmployeeLimit.Max500 : Return "500"
+            Case cEnum.EmployeeLimit.Limit_200 : Return "200"
+            Case cEnum.EmployeeLimit.Limit_1000 : Return "1000"
+            Case cEnum.EmployeeLimit.Limit_2000 : Return "2000"
             Case cEnum.EmployeeLimit.Unlimited : Return "Unlimited"
             Case Else : Return ""
         End Select
@@ -2497,6 +2500,9 @@ Public Class cGen
             Case cEnum.EmployeeLimit.Max100 : Return 100
             Case cEnum.EmployeeLimit.Max250 : Return 250
             Case cEnum.EmployeeLimit.Max500 : Return 500
+            Case cEnum.EmployeeLimit.Limit_200 : Return 200
+            Case cEnum.EmployeeLimit.Limit_1000 : Return 1000
+            Case cEnum.EmployeeLimit.Limit_2000 : Return 2000
             Case cEnum.EmployeeLimit.Unlimited : Return 999999999
             Case Else : Return 0
         End Select

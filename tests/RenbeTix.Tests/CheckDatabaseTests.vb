@@ -90,7 +90,7 @@ Public Class CheckDatabaseTests
             Assert.Equal("123456789", lo_Back.BankACH)
             Assert.Equal("000111222", lo_Back.Account)
             Assert.Equal(1041, lo_Back.LastCheckNumber)
-            Assert.Equal(RenbeTix.Support.cEnum.DDTransactionCode.CheckingDeposit, lo_Back.TransactionCode)
+            Assert.Equal(RenbeTix.Support.cEnum.DDTransactionCode.CheckingPayment, lo_Back.TransactionCode)
         End Using
     End Sub
 

@@ -51,6 +51,8 @@ Partial Public Class frmTechSupport
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        ' The designer builds the tab control as MainTabs; OnTabSelected handles tbs.Click.
+        tbs = MainTabs
 
         ' Set the parent form of the MDI Container.
         Me.MdiParent = CType(Reports.AppState.MainForm, Form)

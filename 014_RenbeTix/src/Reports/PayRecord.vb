@@ -20,7 +20,7 @@ Namespace Reports
             Dim i_Cnt As Integer
 
             m_Id = 0
-            m_Status = RenbeTix.Support.cEnum.Status.Open
+            m_Status = RenbeTix.Support.cEnum.Status.Active
             m_CheckNumber = -1
             m_Cleared = False
             m_GrossPay = 0
@@ -197,10 +197,10 @@ Namespace Reports
             oleCmd.Connection = AppState.Company.Connection
 
             Dim cmp_PYTD As Reports.ReportFigures = Nothing
-            ' Totals cover every Open record for this IdRc with a PayDate up to and including this
-            ' one's. That includes this record once it is saved as Open. Rows with any other
+            ' Totals cover every Active record for this IdRc with a PayDate up to and including this
+            ' one's. That includes this record once it is saved as Active. Rows with any other
             ' status are left out.
-            oleCmd.CommandText = "SELECT Title, ListPosition, IdCoCmp, NonMonetary, aPaCmp.Calculation, aPaCmp.Amount, aPaCmp.Hours FROM aPa INNER JOIN (aCoCmp INNER JOIN aPaCmp ON aCoCmp.Id = aPaCmp.IdCoCmp) ON aPa.Id = aPaCmp.IdPa WHERE aPa.IdRc = ? AND aPa.PayDate <= ? AND aPa.Status = " & RenbeTix.Support.cEnum.Status.Open & " ORDER BY ListPosition, IdCoCmp "
+            oleCmd.CommandText = "SELECT Title, ListPosition, IdCoCmp, NonMonetary, aPaCmp.Calculation, aPaCmp.Amount, aPaCmp.Hours FROM aPa INNER JOIN (aCoCmp INNER JOIN aPaCmp ON aCoCmp.Id = aPaCmp.IdCoCmp) ON aPa.Id = aPaCmp.IdPa WHERE aPa.IdRc = ? AND aPa.PayDate <= ? AND aPa.Status = " & RenbeTix.Support.cEnum.Status.Active & " ORDER BY ListPosition, IdCoCmp "
             oleCmd.Parameters.AddWithValue("@IdRc", m_IdRc)
             oleCmd.Parameters.Add("@PayDate", System.Data.OleDb.OleDbType.Date).Value = m_PayDate
             Dim oleRdr As System.Data.OleDb.OleDbDataReader = oleCmd.ExecuteReader()
@@ -242,7 +242,7 @@ Namespace Reports
             Dim tax_PYTD As Reports.TaxYtd
             ' The database sums pots and amounts per company tax, so each TaxYtd is already one
             ' total per tax.
-            oleCmd.CommandText = "SELECT Title, ListPosition, IdCoTax, TaxDed, SUM(Pot) AS TotalPot, SUM(Amount) AS TotalAmount FROM aCoTax INNER JOIN (aPa INNER JOIN aPaTax ON aPa.Id = aPaTax.IdPa) ON aCoTax.Id = aPaTax.IdCoTax WHERE aPa.IdRc = ? AND aPa.PayDate <= ? AND aPa.Status = " & RenbeTix.Support.cEnum.Status.Open & " GROUP BY Title, ListPosition, IdCoTax, TaxDed ORDER BY ListPosition"
+            oleCmd.CommandText = "SELECT Title, ListPosition, IdCoTax, TaxDed, SUM(Pot) AS TotalPot, SUM(Amount) AS TotalAmount FROM aCoTax INNER JOIN (aPa INNER JOIN aPaTax ON aPa.Id = aPaTax.IdPa) ON aCoTax.Id = aPaTax.IdCoTax WHERE aPa.IdRc = ? AND aPa.PayDate <= ? AND aPa.Status = " & RenbeTix.Support.cEnum.Status.Active & " GROUP BY Title, ListPosition, IdCoTax, TaxDed ORDER BY ListPosition"
             oleCmd.Parameters.Clear()
             oleCmd.Parameters.AddWithValue("@IdRc", m_IdRc)
             oleCmd.Parameters.Add("@PayDate", System.Data.OleDb.OleDbType.Date).Value = m_PayDate
@@ -306,7 +306,7 @@ Namespace Reports
                 drw_Row("Status") = m_Status
                 oleDad.Update(dt_Table)
 
-                ' reset IDs and Status to Open
+                ' reset IDs and Status to Active
                 m_Id = 0
                 ' Only the copy made from a CheckAndDD request starts with no check number and
                 ' cleared switches. A voided record's copy keeps both.
@@ -314,7 +314,7 @@ Namespace Reports
                     m_CheckNumber = -1
                     m_Switches = "00"
                 End If
-                m_Status = RenbeTix.Support.cEnum.Status.Open
+                m_Status = RenbeTix.Support.cEnum.Status.Active
 
                 For Each cmp_Pa As Reports.PayrollItem In m_Components
                     cmp_Pa.Id = 0
@@ -439,7 +439,7 @@ Namespace Reports
 
         ''' <summary>
         ''' Set VoidCheckNumber and VoidSwitches first, because Save writes them to the stored row.
-        ''' This object then becomes a new Open record, saved as a separate row.
+        ''' This object then becomes a new Active record, saved as a separate row.
         ''' </summary>
         Public Sub RequestVoid()
             m_Status = RenbeTix.Support.cEnum.Status.CheckAndDD
