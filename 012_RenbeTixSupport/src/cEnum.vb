@@ -9422,7 +9422,8 @@ Public Class cEnum
         RegularDeductionsRate = BatchCompensationRate
         YTDEarningsRate = BatchTaxRate
         YTDDeductionsRate = BatchDeductionRate
-        RegularEarningsHours = BatchIncomeHours
+        ' frmPyBatch's hours column: frmPyBatchSet gives an hours income the family Income.
+        RegularEarningsHours = Income
         YTDEarningsHours = BatchCompensationHours
         CheckAmount = BatchCompensationAmount
         TaxAmount = BatchTaxAmount
