@@ -3,11 +3,14 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 dotnet build RenbeTix.slnf -nologo -v q -clp:ErrorsOnly
-# Reports read the printer's paper sizes: a CUPS printer whose pages land as PDF files (cups-pdf).
+# Reports read the printer's paper sizes and sources: a CUPS printer whose pages land as PDF files
+# (cups-pdf), given an office printer's Letter page and paper sources by stubs/Printer/RenbeTixPDF.ppd.
+# A queue PDF with another PPD gets this one in a single lpadmin call (the queue stays in place).
 if command -v lpadmin >/dev/null; then
   pgrep -x cupsd >/dev/null || /usr/sbin/cupsd
   for i in $(seq 20); do lpstat -r >/dev/null 2>&1 && break; sleep 0.5; done
-  lpstat -p PDF >/dev/null 2>&1 || { lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_opt.ppd -E && lpadmin -d PDF; }
+  lpoptions -p PDF 2>/dev/null | grep -q "make-and-model='RenbeTix" ||
+    { lpadmin -p PDF -v cups-pdf:/ -P stubs/Printer/RenbeTixPDF.ppd -E 2>/dev/null && lpadmin -d PDF; }
 fi
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 status=0

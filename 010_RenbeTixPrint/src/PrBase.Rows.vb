@@ -2,11 +2,13 @@ Imports System.Xml
 
 ''' <summary>
 ''' The list layout of the reports that have no form of their own (pay dates, totals, summaries,
-''' tax and deduction lists, logs, journals, setup lists...): the title block, then the rows the
-''' report put under this page's node of the report XML. A row is an element whose children are
+''' tax and deduction lists, logs, journals, setup lists...): the title block, the report's heading
+''' (the Heading elements beside its pages), then the rows the report put under this page's node of
+''' the report XML. A row is an element whose values are its attributes and its children that are
 ''' plain values: they are drawn on one line, spread over the line width, numbers right-aligned.
 ''' An element that holds further rows draws its own values as a heading line, then its rows
-''' indented below it.
+''' indented below it. Attributes that say True or False tell the layout what to include and are
+''' not drawn; an element marked Include="False" is left out.
 ''' </summary>
 Partial Public Class cPrBase
 
@@ -23,10 +25,19 @@ Partial Public Class cPrBase
         lf_Y = Header(RowText(Pr.RpXML, "//Company/Name", " "), "", RowText(Pr.RpXML, "//ReportPeriod/Display", "None"))
 
         ' The reports number their pages either as <Page Number="n">, as <Pagen> or only by order.
+        ' A report that writes no pages (an invoice, an address) has its ReportData as its one page.
         lx_Page = Pr.RpXML.SelectSingleNode("//Page[@Number=" & Pr.Page & "]")
         If lx_Page Is Nothing Then lx_Page = Pr.RpXML.SelectSingleNode("//Page" & Pr.Page)
         If lx_Page Is Nothing Then lx_Page = Pr.RpXML.SelectSingleNode("(//ReportData/Page)[" & Pr.Page & "]")
+        If lx_Page Is Nothing AndAlso Pr.Page = 1 Then lx_Page = Pr.RpXML.SelectSingleNode("//ReportData")
         If lx_Page Is Nothing Then Exit Sub
+
+        ' The heading written beside the pages (a worksheet's pay date and columns) tops each page.
+        If lx_Page.Name <> "ReportData" Then
+            For Each lx_Node As XmlNode In lx_Page.SelectNodes("../*[starts-with(name(), 'Head')]")
+                PrintRow(lx_Node, LPos, lf_Y)
+            Next
+        End If
 
         For Each lx_Node As XmlNode In lx_Page.ChildNodes
             PrintRow(lx_Node, LPos, lf_Y)
@@ -36,36 +47,66 @@ Partial Public Class cPrBase
 
     Private Sub PrintRow(ByVal ax_Node As XmlNode, ByVal ab_X As Single, ByRef ab_Y As Single)
 
-        If ax_Node.NodeType <> XmlNodeType.Element Then Exit Sub
+        If ax_Node.NodeType <> XmlNodeType.Element OrElse IsLeftOut(ax_Node) Then Exit Sub
 
         Dim ll_Cells As List(Of String) = RowCells(ax_Node)
 
         If HasNestedRows(ax_Node) Then
             If ll_Cells.Count > 0 Then PrintRowLine(ll_Cells, ab_X, ab_Y, HeadFont)
             For Each lx_Child As XmlNode In ax_Node.ChildNodes
-                If lx_Child.SelectSingleNode("*") IsNot Nothing Then PrintRow(lx_Child, ab_X + 20, ab_Y)
+                If IsNestedRow(lx_Child) Then PrintRow(lx_Child, ab_X + 20, ab_Y)
             Next
         ElseIf ll_Cells.Count > 0 Then
             PrintRowLine(ll_Cells, ab_X, ab_Y, BodyFont)
-        ElseIf ax_Node.InnerText <> "" Then
-            PrintRowLine(New List(Of String)(New String() {ax_Node.InnerText}), ab_X, ab_Y, BodyFont)
         End If
 
     End Sub
 
-    ''' <summary>The values of a row: the text of its child elements that hold no elements.</summary>
+    ''' <summary>
+    ''' The values of a row: the text of an element that holds no elements, its attributes, then the
+    ''' values of its children that are no rows (a child holding only attributes, such as a column
+    ''' heading, gives them as one value).
+    ''' </summary>
     Private Shared Function RowCells(ByVal ax_Node As XmlNode) As List(Of String)
         Dim ll_Cells As New List(Of String)
+        If ax_Node.SelectSingleNode("*") Is Nothing AndAlso ax_Node.InnerText <> "" Then ll_Cells.Add(ax_Node.InnerText)
+        ll_Cells.AddRange(AttributeValues(ax_Node))
         For Each lx_Child As XmlNode In ax_Node.ChildNodes
-            If lx_Child.NodeType = XmlNodeType.Element AndAlso lx_Child.SelectSingleNode("*") Is Nothing Then
-                ll_Cells.Add(lx_Child.InnerText)
+            If lx_Child.NodeType = XmlNodeType.Element AndAlso Not IsNestedRow(lx_Child) AndAlso Not IsLeftOut(lx_Child) Then
+                If lx_Child.InnerText = "" AndAlso lx_Child.Attributes.Count > 0 Then
+                    ll_Cells.Add(String.Join(" ", AttributeValues(lx_Child).ToArray()))
+                Else
+                    ll_Cells.Add(lx_Child.InnerText)
+                End If
             End If
         Next
         Return ll_Cells
     End Function
 
+    Private Shared Function IsLeftOut(ByVal ax_Node As XmlNode) As Boolean
+        Return CType(ax_Node, XmlElement).GetAttribute("Include") = "False"
+    End Function
+
+    ''' <summary>The attribute values that are drawn: all but the True/False switches.</summary>
+    Private Shared Function AttributeValues(ByVal ax_Node As XmlNode) As List(Of String)
+        Dim ll_Values As New List(Of String)
+        For Each lx_Attribute As XmlAttribute In ax_Node.Attributes
+            If lx_Attribute.Value <> "True" AndAlso lx_Attribute.Value <> "False" Then ll_Values.Add(lx_Attribute.Value)
+        Next
+        Return ll_Values
+    End Function
+
+    ''' <summary>A child that is a row of its own: it holds elements, or a text with attributes (an income with its hours and amount).</summary>
+    Private Shared Function IsNestedRow(ByVal ax_Node As XmlNode) As Boolean
+        If ax_Node.NodeType <> XmlNodeType.Element Then Return False
+        Return ax_Node.SelectSingleNode("*") IsNot Nothing OrElse (ax_Node.InnerText <> "" AndAlso AttributeValues(ax_Node).Count > 0)
+    End Function
+
     Private Shared Function HasNestedRows(ByVal ax_Node As XmlNode) As Boolean
-        Return ax_Node.SelectSingleNode("*/*") IsNot Nothing
+        For Each lx_Child As XmlNode In ax_Node.ChildNodes
+            If IsNestedRow(lx_Child) Then Return True
+        Next
+        Return False
     End Function
 
     Private Sub PrintRowLine(ByVal al_Cells As List(Of String), ByVal ab_X As Single, ByRef ab_Y As Single, ByVal af_Font As Font)

@@ -381,6 +381,8 @@ Partial Friend Class CheckXmlBuilder
             ' The Windows default printer is switched only for this job; Finally restores it even
             ' when printing throws.
             If AppState.User.Setting_SetDefaultPrinter Then SetDefaultPrinter(mPrinterSettings.PrinterName)
+            ' Under Mono the preview and the print dialog leave their own controller on the document.
+            Document2.PrintController = New StandardPrintController
             Try
                 ' Each pass asks for confirmation and then calls Document2.Print(). Cancel stops
                 ' the remaining passes.

@@ -109,6 +109,9 @@ Partial Friend MustInherit Class ReportPrinterBase
 		If AppState.AppSettings.Setting_SetDefaultPrinter Then
 			SetDefaultPrinter(Document2.PrinterSettings.PrinterName)
 		End If
+		' Under Mono the preview (and the print dialog) leave their own controller on the document,
+		' which would print into the preview: the printer's controller is put back.
+		Document2.PrintController = New Drawing.Printing.StandardPrintController
 
 		Try
 			If PrintPagesIndividually Then

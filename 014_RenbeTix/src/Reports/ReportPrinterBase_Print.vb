@@ -25,6 +25,14 @@ Partial Friend MustInherit Class ReportPrinterBase
   ''' </summary>
   Public Sub PrintPage(ByVal b As Object, ByVal c As PrintPageEventArgs)
 
+    ' On a printer's page Mono draws text at coordinates taken as points (1/72 inch) while lines
+    ' follow the page unit (1/100 inch), so text lands 100/72 too far right and down, past the
+    ' page's edge. Points scaled to hundredths put both where the layouts mean them.
+    If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not CType(b, PrintDocument).PrintController.IsPreview Then
+      c.Graphics.PageUnit = Drawing.GraphicsUnit.Point
+      c.Graphics.Transform = New Drawing.Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+    End If
+
     ' A new argument set is built for every page. Each layout sees the values these properties
     ' hold when its page is drawn, not when printing began, so changing a property between pages
     ' affects only later pages.

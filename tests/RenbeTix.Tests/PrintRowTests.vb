@@ -1,0 +1,53 @@
+Imports System.Drawing
+Imports System.Xml
+Imports RenbeTix.Print
+Imports Xunit
+
+' 009/010 RenbeTixPrint: the list layout draws the values a report writes as attributes, as the
+' import log (014 ImportLogReport) writes each line: <Line col0="..." col1="..."/>.
+Public Class PrintRowTests
+
+    ''' <summary>Page 1 of an import log holding one line, drawn by its layout on a white 850 x 1100 bitmap.</summary>
+    Private Shared Function DrawImportLog(ByVal as_Verbiage As String) As Bitmap
+        Dim lo_Doc As New XmlDocument()
+        lo_Doc.LoadXml("<Report><Permission>True</Permission>" &
+            "<Layout><PaperSize>Letter</PaperSize><PageWidth>850</PageWidth><PageHeight>1100</PageHeight>" &
+            "<LeftMargin>25</LeftMargin><RightMargin>25</RightMargin><TopMargin>25</TopMargin><BottomMargin>25</BottomMargin>" &
+            "<FontName_Title>Arial</FontName_Title><FontSize_Title>12</FontSize_Title><FontStyle_Title>1</FontStyle_Title>" &
+            "<FontName_Heading>Arial</FontName_Heading><FontSize_Heading>10</FontSize_Heading><FontStyle_Heading>1</FontStyle_Heading>" &
+            "<FontName_Body>Arial</FontName_Body><FontSize_Body>9</FontSize_Body><FontStyle_Body>0</FontStyle_Body>" &
+            "<DateFormat>MM/dd/yyyy</DateFormat><TitleStyle>0</TitleStyle><IncludePageNumber>False</IncludePageNumber>" &
+            "<IncludeDateStamp>False</IncludeDateStamp></Layout><Title>Import Log</Title>" &
+            "<Company><Name>Acme</Name></Company><ReportData><Page Number=""1"">" &
+            "<Line col0=""Record No: 1"" col1=""" & as_Verbiage & """/></Page></ReportData></Report>")
+        Dim lo_Bitmap As New Bitmap(850, 1100)
+        Using lo_Graphics As Graphics = Graphics.FromImage(lo_Bitmap)
+            lo_Graphics.Clear(Color.White)
+            Dim lu_Args As New cPrBase.PrArgsType
+            lu_Args.Graphics = lo_Graphics
+            lu_Args.RpXML = lo_Doc.DocumentElement
+            lu_Args.Page = 1
+            lu_Args.IsDisplayed = True
+            Dim lo_Log As New cPlMC_ImLog(lu_Args)
+            lo_Log.Print()
+        End Using
+        Return lo_Bitmap
+    End Function
+
+    <Fact>
+    Public Sub ImportLogLineDrawsItsAttributeCells()
+        ' Two logs that differ only in the line's col1 attribute: the pages differ where it is drawn.
+        Using lo_A As Bitmap = DrawImportLog("Employee added"),
+              lo_B As Bitmap = DrawImportLog("Employee skipped: no SSAN")
+            Dim lb_Differs As Boolean = False
+            For x As Integer = 0 To 849
+                For y As Integer = 0 To 1099
+                    If lo_A.GetPixel(x, y).ToArgb() <> lo_B.GetPixel(x, y).ToArgb() Then lb_Differs = True : Exit For
+                Next
+                If lb_Differs Then Exit For
+            Next
+            Assert.True(lb_Differs)
+        End Using
+    End Sub
+
+End Class
