@@ -7,8 +7,9 @@ Imports System.Xml
 ''' the report XML. A row is an element whose values are its attributes and its children that are
 ''' plain values: they are drawn on one line, spread over the line width, numbers right-aligned.
 ''' An element that holds further rows draws its own values as a heading line, then its rows
-''' indented below it. Attributes that say True or False tell the layout what to include and are
-''' not drawn; an element marked Include="False" is left out.
+''' indented below it. Values that say True or False tell the layout what to include, and attributes
+''' that place or class a value (its line, column, quarter, type...) tell it where: neither is drawn.
+''' An element marked Include="False" is left out.
 ''' </summary>
 Partial Public Class cPrBase
 
@@ -69,13 +70,13 @@ Partial Public Class cPrBase
     ''' </summary>
     Private Shared Function RowCells(ByVal ax_Node As XmlNode) As List(Of String)
         Dim ll_Cells As New List(Of String)
-        If ax_Node.SelectSingleNode("*") Is Nothing AndAlso ax_Node.InnerText <> "" Then ll_Cells.Add(ax_Node.InnerText)
+        If ax_Node.SelectSingleNode("*") Is Nothing AndAlso ax_Node.InnerText <> "" AndAlso Not IsSwitch(ax_Node.InnerText) Then ll_Cells.Add(ax_Node.InnerText)
         ll_Cells.AddRange(AttributeValues(ax_Node))
         For Each lx_Child As XmlNode In ax_Node.ChildNodes
             If lx_Child.NodeType = XmlNodeType.Element AndAlso Not IsNestedRow(lx_Child) AndAlso Not IsLeftOut(lx_Child) Then
                 If lx_Child.InnerText = "" AndAlso lx_Child.Attributes.Count > 0 Then
                     ll_Cells.Add(String.Join(" ", AttributeValues(lx_Child).ToArray()))
-                Else
+                ElseIf Not IsSwitch(lx_Child.InnerText) Then
                     ll_Cells.Add(lx_Child.InnerText)
                 End If
             End If
@@ -87,11 +88,17 @@ Partial Public Class cPrBase
         Return CType(ax_Node, XmlElement).GetAttribute("Include") = "False"
     End Function
 
-    ''' <summary>The attribute values that are drawn: all but the True/False switches.</summary>
+    Private Shared Function IsSwitch(ByVal as_Value As String) As Boolean
+        Return as_Value = "True" OrElse as_Value = "False"
+    End Function
+
+    Private Shared ReadOnly ms_PlaceAttributes() As String = {"Type", "Line", "Column", "Quarter", "Side", "Gap", "Indent", "Space", "X", "Y"}
+
+    ''' <summary>The attribute values that are drawn: all but the True/False switches and the places.</summary>
     Private Shared Function AttributeValues(ByVal ax_Node As XmlNode) As List(Of String)
         Dim ll_Values As New List(Of String)
         For Each lx_Attribute As XmlAttribute In ax_Node.Attributes
-            If lx_Attribute.Value <> "True" AndAlso lx_Attribute.Value <> "False" Then ll_Values.Add(lx_Attribute.Value)
+            If Not IsSwitch(lx_Attribute.Value) AndAlso Array.IndexOf(ms_PlaceAttributes, lx_Attribute.Name) < 0 Then ll_Values.Add(lx_Attribute.Value)
         Next
         Return ll_Values
     End Function
