@@ -9,8 +9,10 @@ dotnet build RenbeTix.slnf -nologo -v q -clp:ErrorsOnly
 if command -v lpadmin >/dev/null; then
   pgrep -x cupsd >/dev/null || /usr/sbin/cupsd
   for i in $(seq 20); do lpstat -r >/dev/null 2>&1 && break; sleep 0.5; done
-  lpoptions -p PDF 2>/dev/null | grep -q "make-and-model='RenbeTix" ||
-    { lpadmin -p PDF -v cups-pdf:/ -P stubs/Printer/RenbeTixPDF.ppd -E 2>/dev/null && lpadmin -d PDF; }
+  case "$(lpoptions -p PDF 2>/dev/null || true)" in
+    *"make-and-model='RenbeTix"*) ;;
+    *) lpadmin -p PDF -v cups-pdf:/ -P stubs/Printer/RenbeTixPDF.ppd -E 2>/dev/null && lpadmin -d PDF ;;
+  esac
 fi
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 status=0
