@@ -5,7 +5,7 @@ Imports System.Xml
 ''' set-up routine under the names these files use, and the routine that draws a form's data.
 ''' The forms' own page layouts (941, 943, 944, 945, Schedule H, 940, W-2, W-3, 1096, 1099) are
 ''' not in the first commit; each missing page routine draws its page through PrintFormData:
-''' a frame, the form's title and the page's values, one "name  value" row each.
+''' a frame, the form's title and the report's values, one "name  value" row each.
 ''' </summary>
 Partial Public Class cPsBase
 
@@ -28,18 +28,13 @@ Partial Public Class cPsBase
         Prepare()
     End Sub
 
-    ''' <summary>The Page node with the given PageType text (or Type attribute); Nothing when absent.</summary>
-    Protected Function PageNodeOfType(ByVal as_Type As String) As XmlNode
-        Dim lx_Node As XmlNode = Pr.RpXML.SelectSingleNode("//Page[PageType='" & as_Type & "']")
-        If lx_Node Is Nothing Then
-            lx_Node = Pr.RpXML.SelectSingleNode("//Page[@Type='" & as_Type & "']")
-        End If
-        Return lx_Node
-    End Function
-
-    ''' <summary>The Page node whose Number is the page being printed; Nothing when absent.</summary>
-    Protected Function CurrentPageNode() As XmlNode
-        Return Pr.RpXML.SelectSingleNode("//Page[@Number=" & Pr.Page & "]")
+    ''' <summary>
+    ''' The report's data, which the form's values are drawn from: the ReportData element the
+    ''' report classes write (return header and the form's amounts), or the element as_Path names
+    ''' for a page whose values stand elsewhere. The Page nodes hold only the page type.
+    ''' </summary>
+    Protected Function ReportDataNode(Optional ByVal as_Path As String = "//ReportData") As XmlNode
+        Return Pr.RpXML.SelectSingleNode(as_Path)
     End Function
 
     ''' <summary>

@@ -101,6 +101,8 @@ Namespace System.Data.OleDb
                 Function(m) Keep(lo_Kept, "'" & DateLiteral(m.Groups(1).Value) & "'"))
             ls_Sql = Regex.Replace(ls_Sql, "@@IDENTITY", "last_insert_rowid()", Opts)
             ls_Sql = Regex.Replace(ls_Sql, "@\w+", "?")
+            ' Jet reads a number run into a keyword ("Box = 63AND ...") as two tokens; SQLite does not.
+            ls_Sql = Regex.Replace(ls_Sql, "(?<![\w.\x01])(\d+)(?=(AND|OR)\b)", "$1 ", Opts)
             ls_Sql = Regex.Replace(ls_Sql, "\bTrue\b", "-1", Opts)
             ls_Sql = Regex.Replace(ls_Sql, "\bFalse\b", "0", Opts)
             ' ISNULL is an SQLite keyword, so Jet's IsNull() gets another name.

@@ -1,109 +1,109 @@
 Imports System.Xml
 
 ' The page routines the federal form classes call and the first commit does not hold. Each
-' draws its page's values through cPsBase.PrintFormData.
+' draws the report's data (ReportDataNode) through cPsBase.PrintFormData.
 
 Partial Public Class cPsTX_US_941
     Private Sub PrintPage1()
-        PrintFormData("Form 941", PageNodeOfType("Page1"), PointF.Empty)
+        PrintFormData("Form 941", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintPage2()
-        PrintFormData("Form 941 Page 2", PageNodeOfType("Page2"), PointF.Empty)
+        PrintFormData("Form 941 Page 2", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintScheduleB()
-        PrintFormData("Form 941 Schedule B", PageNodeOfType("ScheduleB"), PointF.Empty)
+        PrintFormData("Form 941 Schedule B", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintVoucher()
-        PrintFormData("Form 941-V", PageNodeOfType("Voucher"), PointF.Empty)
+        PrintFormData("Form 941-V", ReportDataNode(), PointF.Empty)
     End Sub
 End Class
 
 Partial Public Class cPsTX_US_943
     Private Sub PrintPage1()
-        PrintFormData("Form 943", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Form 943", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintPage2()
-        PrintFormData("Form 943 Page 2", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Form 943 Page 2", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintPage3()
-        PrintFormData("Form 943-A", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Form 943-A", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintVoucher()
-        PrintFormData("Form 943-V", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Form 943-V", ReportDataNode(), PointF.Empty)
     End Sub
 End Class
 
 Partial Public Class cPsTX_US_944
     Private Sub PrintPage1()
-        PrintFormData("Form 944", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Form 944", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintPage2()
-        PrintFormData("Form 944 Page 2", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Form 944 Page 2", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintVoucher()
-        PrintFormData("Form 944-V", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Form 944-V", ReportDataNode(), PointF.Empty)
     End Sub
 End Class
 
 Partial Public Class cPsTX_US_945
     Private Sub PrintPrimary()
-        PrintFormData("Form 945", PageNodeOfType("Primary"), PointF.Empty)
+        PrintFormData("Form 945", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintSchedulePage1()
-        PrintFormData("Form 945-A", PageNodeOfType("APage1"), PointF.Empty)
+        PrintFormData("Form 945-A", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintSchedulePage2()
-        PrintFormData("Form 945-A Page 2", PageNodeOfType("APage2"), PointF.Empty)
+        PrintFormData("Form 945-A Page 2", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub PrintVoucher()
-        PrintFormData("Form 945-V", PageNodeOfType("Voucher"), PointF.Empty)
+        PrintFormData("Form 945-V", ReportDataNode(), PointF.Empty)
     End Sub
 End Class
 
 Partial Public Class cPsTX_US_ScheduleH
     Private Sub PrintPage1()
-        PrintFormData("Schedule H (Form 1040)", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Schedule H (Form 1040)", ReportDataNode("//ScheduleH"), PointF.Empty)
     End Sub
     Private Sub PrintPage2()
-        PrintFormData("Schedule H (Form 1040) Page 2", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Schedule H (Form 1040) Page 2", ReportDataNode("//ScheduleH"), PointF.Empty)
     End Sub
     Private Sub PrintPage3()
-        PrintFormData("Schedule H (Form 1040) Page 3", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Schedule H (Form 1040) Page 3", ReportDataNode("//ScheduleH"), PointF.Empty)
     End Sub
 End Class
 
 Partial Public Class cPsTX_US_940
     Private Sub Form_Page1()
-        PrintFormData("Form 940", PageNodeOfType("Page1"), PointF.Empty)
+        PrintFormData("Form 940", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub Form_Page2()
-        PrintFormData("Form 940 Page 2", PageNodeOfType("Page2"), PointF.Empty)
+        PrintFormData("Form 940 Page 2", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub Form_Worksheet_Print()
-        PrintFormData("Form 940 Worksheet", PageNodeOfType("Worksheet"), PointF.Empty)
+        PrintFormData("Form 940 Worksheet", ReportDataNode("//Worksheet"), PointF.Empty)
     End Sub
     Private Sub Print_Continuation()
-        PrintFormData("Form 940 Continuation", PageNodeOfType("Continuation"), PointF.Empty)
+        PrintFormData("Form 940 Continuation", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub Form_ScheduleA_Print()
-        PrintFormData("Form 940 Schedule A", PageNodeOfType("ScheduleA"), PointF.Empty)
+        PrintFormData("Form 940 Schedule A", ReportDataNode(), PointF.Empty)
     End Sub
     Private Sub Form_Voucher()
-        PrintFormData("Form 940-V", PageNodeOfType("Voucher"), PointF.Empty)
+        PrintFormData("Form 940-V", ReportDataNode(), PointF.Empty)
     End Sub
 End Class
 
 Partial Public Class cPsTX_US_1096
-    ''' <summary>The 1096 transmittal: the page's values (company, IRS and state sections as the output type includes them).</summary>
+    ''' <summary>The 1096 transmittal: the report's values (company, IRS and state sections as the output type includes them).</summary>
     Public Sub Print()
-        PrintFormData("Form 1096", CurrentPageNode(), PointF.Empty)
+        PrintFormData("Form 1096", ReportDataNode(), PointF.Empty)
     End Sub
 End Class
 
 Partial Public Class cPsTX_US_W3
-    ''' <summary>The W-3 transmittal: the page's values, or the empty frame when no data is wanted.</summary>
+    ''' <summary>The W-3 transmittal: the report's values, or the empty frame when no data is wanted.</summary>
     Public Sub Print()
-        PrintFormData("Form W-3", If(m_NoData, Nothing, CurrentPageNode()), PointF.Empty)
+        PrintFormData("Form W-3", If(m_NoData, Nothing, ReportDataNode()), PointF.Empty)
     End Sub
 End Class
 

@@ -11,6 +11,13 @@ Partial Class TaxFormsReport
     Friend Sub New(ByVal ae_Identifier As cEnum.RpIdentifier)
         MyBase.New()
         Identifier2 = ae_Identifier
+        ReportTitle = GetFormTitle(ae_Identifier)
+        HelpTopic = prName
+        IsForm = True
+        CanChangeLayout = HasPermission()
+        DateStart2 = cGen.FirstDateOfQuarter(0)
+        DateEnd2 = cGen.LastDateOfQuarter(3)
+        ApplyPrinterSettings(True, False, "**", 0)
     End Sub
 End Class
 

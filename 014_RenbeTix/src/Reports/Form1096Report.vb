@@ -9,6 +9,18 @@ Friend Class Form1096Report
     Private Shared RequiredPermission As RenbeTix.Support.cEnum.UserPermission = RenbeTix.Support.cEnum.UserPermission.RxTX_US_1096
     Private Shared FormTypeId As String = "RpTX1099_Form1096"
 
+    Friend Sub New()
+        MyBase.New()
+        Identifier2 = RenbeTix.Support.cEnum.RpIdentifier.US_1096
+        ReportTitle = PrintsName
+        HelpTopic = FormTypeId
+        IsForm = True
+        CanChangeLayout = HasPermission()
+        DateStart2 = RenbeTix.Support.cGen.FirstDateOfQuarter(0)
+        DateEnd2 = RenbeTix.Support.cGen.LastDateOfQuarter(3)
+        ApplyPrinterSettings(True, False, "**", 0)
+    End Sub
+
 #Region "Shared"
     Friend Shared Function GetTitle() As String
         'Allow other code to obtain the property without having direct access to the property.

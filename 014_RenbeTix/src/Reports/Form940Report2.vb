@@ -26,6 +26,18 @@ Friend Class Form940Report2
     Private Shared menmPermission As UserPermission = UserPermission.Unemployment
     Private Shared mstrRegName As String = "RpTX_Form940"
 
+    Friend Sub New()
+        MyBase.New()
+        Identifier2 = RpIdentifier.Form940
+        ReportTitle = mstrTitle
+        HelpTopic = mstrRegName
+        IsForm = True
+        CanChangeLayout = HasReportPermission()
+        DateStart2 = FirstDateOfQuarter(0)
+        DateEnd2 = LastDateOfQuarter(3)
+        ApplyPrinterSettings(True, False, "**", 0)
+    End Sub
+
     'Define structures
     Friend Structure CreditStateType
         Public State As String

@@ -56,6 +56,18 @@ Class Form943Report
 
    Private Shared ReportIdentifier As String = "RpTX_Form943"
 
+   Friend Sub New()
+      MyBase.New()
+      Identifier2 = cEnum.RpIdentifier.US_943
+      ReportTitle = FormTitle
+      HelpTopic = ReportIdentifier
+      IsForm = True
+      CanChangeLayout = HasReportPermission()
+      DateStart2 = cGen.FirstDateOfQuarter(0)
+      DateEnd2 = cGen.LastDateOfQuarter(3)
+      ApplyPrinterSettings(True, False, "**", 0)
+   End Sub
+
    Friend Shared Function GetFormTitle() As String
       '^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^^
       ' Description:

@@ -54,6 +54,18 @@ Friend Class Form944Report : Inherits ReturnXmlBuilder
 	Private Shared m_Form944Permission As UserPermission = UserPermission.Form944Enabled
 	Private Shared m_ReportName As String = "RpTX_Form944"
 
+	Friend Sub New()
+		MyBase.New()
+		Identifier2 = RpIdentifier.Form944
+		ReportTitle = m_Form944Name
+		HelpTopic = m_ReportName
+		IsForm = True
+		CanChangeLayout = HasPermission()
+		DateStart2 = FirstDateOfQuarter(0)
+		DateEnd2 = LastDateOfQuarter(3)
+		ApplyPrinterSettings(True, False, "**", 0)
+	End Sub
+
 	Friend Shared Function GetReportTitle() As String
 		Return (m_Form944Name)
 	End Function

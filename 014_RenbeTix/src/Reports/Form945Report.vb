@@ -13,6 +13,18 @@ Friend Class Form945Report
     Private Shared ReportName As String = "Form 945 Annual Return of Withheld Federal Income Tax"
     Private Shared UserPermission As RenbeTix.Support.cEnum.UserPermission = RenbeTix.Support.cEnum.UserPermission.RpTX_US_945
     Private Shared ReportDb As String = "RpTX1099_Form945"
+
+    Friend Sub New()
+        MyBase.New()
+        Identifier2 = RpIdentifier.TX_US_945
+        ReportTitle = ReportName
+        HelpTopic = ReportDb
+        IsForm = True
+        CanChangeLayout = HasPermission()
+        DateStart2 = RenbeTix.Support.cGen.FirstDateOfQuarter(0)
+        DateEnd2 = RenbeTix.Support.cGen.LastDateOfQuarter(3)
+        ApplyPrinterSettings(True, False, "**", 0)
+    End Sub
     Private q945 As Form945DataType 'User data for this report
     Private mnyPriorAdj As Decimal 'Save prior tax adjustments
     Private mnyDayDep(,) As Decimal 'Daily collection of deposits

@@ -393,6 +393,19 @@ Class CaliforniaDe7Report
     Private Shared strReportName As String = "CA DE-7 Annual Reconciliation Statement"
     Private Shared ioPermission As RenbeTix.Support.cEnum.UserPermission = RenbeTix.Support.cEnum.UserPermission.ReportsStateAnnual
     Private Shared strHelpTopic As String = "RpTX_CA_DE7"
+    'Constructor
+    Public Sub New()
+        MyBase.New()
+        Me.Identifier2 = RenbeTix.Support.cEnum.RpIdentifier.CA_DE7
+        Me.ReportTitle = strReportName
+        Me.State2 = "CA"
+        Me.HelpTopic = strHelpTopic
+        Me.IsForm = True
+        Me.CanChangeLayout = AppState.Session.Permissions.Checked(ioPermission)
+        Me.DateStart2 = RenbeTix.Support.cGen.FirstDateOfQuarter(0)
+        Me.DateEnd2 = RenbeTix.Support.cGen.LastDateOfQuarter(3)
+        Me.ApplyPrinterSettings(True, False, "**", 0)
+    End Sub
     'General functions/methods used by the class
     Public Shared Function GetTitle() As String
         Return strReportName

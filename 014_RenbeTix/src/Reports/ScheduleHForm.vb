@@ -71,6 +71,18 @@ Friend Class ScheduleHForm
     Private Shared mPermitted As RenbeTix.Support.cEnum.UserPermission = RenbeTix.Support.cEnum.UserPermission.Payroll_Tax_Reports
     Private Shared mWsRecord As String = "RpTX_ScheduleH"
 
+    Friend Sub New()
+        MyBase.New()
+        Me.Identifier2 = cEnum.RpIdentifier.US_ScheduleH
+        Me.ReportTitle = mReportCaption
+        Me.HelpTopic = mWsRecord
+        Me.IsForm = True
+        Me.CanChangeLayout = HasRequiredPermission()
+        Me.DateStart2 = cGen.FirstDateOfQuarter(0)
+        Me.DateEnd2 = cGen.LastDateOfQuarter(3)
+        Me.ApplyPrinterSettings(True, False, "**", 0)
+    End Sub
+
 #Region " FormChild "
     ''' <summary>
     ''' Rebuilds the document from the totals already held, without calling CalculateTotals, so new

@@ -24,6 +24,18 @@ Class W2FormController
     Private Shared mReportPermission As UserPermission = UserPermission.RpTX_W2
     Private Shared mReportKey As String = "RpTX_FormW2"
 
+    Friend Sub New()
+        MyBase.New()
+        Identifier2 = RpIdentifier.US_W2
+        ReportTitle = mReportTitle
+        HelpTopic = mReportKey
+        IsForm = True
+        CanChangeLayout = AppState.Session.Permissions.Checked(mReportPermission)
+        DateStart2 = FirstDateOfQuarter(0)
+        DateEnd2 = LastDateOfQuarter(3)
+        ApplyPrinterSettings(True, False, "**", 0)
+    End Sub
+
     ''' <summary>
     ''' All forms chosen in the selector. mCurrentIndex points into this list for preview.
     ''' </summary>

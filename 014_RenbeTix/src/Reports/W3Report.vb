@@ -19,6 +19,18 @@ Friend Class W3Report
     Private Shared mFormTitle As String = "Form W-3 Transmittal of Wage and Tax Statements"
     Private Shared mPermission As RenbeTix.Support.cEnum.UserPermission = RenbeTix.Support.cEnum.UserPermission.Fed_941
     Private Shared mReportId As String = "RpTX_FormW3"
+
+    Friend Sub New()
+        MyBase.New()
+        Me.Identifier2 = RenbeTix.Support.cEnum.RpIdentifier.US_W3
+        Me.ReportTitle = mFormTitle
+        Me.HelpTopic = mReportId
+        Me.IsForm = True
+        Me.CanChangeLayout = HasPrintPermission()
+        Me.DateStart2 = RenbeTix.Support.cGen.FirstDateOfQuarter(0)
+        Me.DateEnd2 = RenbeTix.Support.cGen.LastDateOfQuarter(3)
+        Me.ApplyPrinterSettings(True, False, "**", 0)
+    End Sub
 #End Region
 
 #Region " Methods - Shared "
