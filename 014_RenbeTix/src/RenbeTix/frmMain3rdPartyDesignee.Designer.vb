@@ -1,4 +1,5 @@
 Namespace RenbeTix
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmMain3rdPartyDesignee
     Inherits System.Windows.Forms.Form
 
