@@ -30,11 +30,20 @@ Partial Public Class cPsBase
 
     ''' <summary>
     ''' The report's data, which the form's values are drawn from: the ReportData element the
-    ''' report classes write (return header and the form's amounts), or the element as_Path names
-    ''' for a page whose values stand elsewhere. The Page nodes hold only the page type.
+    ''' report classes write (return header and the form's amounts), or the element the path
+    ''' names for a page whose values stand elsewhere. With several paths (the filer's Company
+    ''' element and the form's values), one element holding a copy of each that is found. The
+    ''' Page nodes hold only the page type.
     ''' </summary>
-    Protected Function ReportDataNode(Optional ByVal as_Path As String = "//ReportData") As XmlNode
-        Return Pr.RpXML.SelectSingleNode(as_Path)
+    Protected Function ReportDataNode(ByVal ParamArray as_Paths() As String) As XmlNode
+        If as_Paths.Length = 0 Then Return Pr.RpXML.SelectSingleNode("//ReportData")
+        If as_Paths.Length = 1 Then Return Pr.RpXML.SelectSingleNode(as_Paths(0))
+        Dim lx_Form As XmlElement = If(TryCast(Pr.RpXML, XmlDocument), Pr.RpXML.OwnerDocument).CreateElement("Form")
+        For Each ls_Path As String In as_Paths
+            Dim lx_Node As XmlNode = Pr.RpXML.SelectSingleNode(ls_Path)
+            If lx_Node IsNot Nothing Then lx_Form.AppendChild(lx_Node.CloneNode(True))
+        Next
+        Return lx_Form
     End Function
 
     ''' <summary>

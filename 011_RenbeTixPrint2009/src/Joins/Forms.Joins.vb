@@ -62,13 +62,13 @@ End Class
 
 Partial Public Class cPsTX_US_ScheduleH
     Private Sub PrintPage1()
-        PrintFormData("Schedule H (Form 1040)", ReportDataNode("//ScheduleH"), PointF.Empty)
+        PrintFormData("Schedule H (Form 1040)", ReportDataNode("//Company", "//ScheduleH"), PointF.Empty)
     End Sub
     Private Sub PrintPage2()
-        PrintFormData("Schedule H (Form 1040) Page 2", ReportDataNode("//ScheduleH"), PointF.Empty)
+        PrintFormData("Schedule H (Form 1040) Page 2", ReportDataNode("//Company", "//ScheduleH"), PointF.Empty)
     End Sub
     Private Sub PrintPage3()
-        PrintFormData("Schedule H (Form 1040) Page 3", ReportDataNode("//ScheduleH"), PointF.Empty)
+        PrintFormData("Schedule H (Form 1040) Page 3", ReportDataNode("//Company", "//ScheduleH"), PointF.Empty)
     End Sub
 End Class
 
@@ -94,16 +94,16 @@ Partial Public Class cPsTX_US_940
 End Class
 
 Partial Public Class cPsTX_US_1096
-    ''' <summary>The 1096 transmittal: the report's values (company, IRS and state sections as the output type includes them).</summary>
+    ''' <summary>The 1096 transmittal: the report's values, with the filer's company when the output type includes it.</summary>
     Public Sub Print()
-        PrintFormData("Form 1096", ReportDataNode(), PointF.Empty)
+        PrintFormData("Form 1096", If(IncludeCo, ReportDataNode("//Company", "//ReportData"), ReportDataNode()), PointF.Empty)
     End Sub
 End Class
 
 Partial Public Class cPsTX_US_W3
-    ''' <summary>The W-3 transmittal: the report's values, or the empty frame when no data is wanted.</summary>
+    ''' <summary>The W-3 transmittal: the employer's company and the report's values, or the empty frame when no data is wanted.</summary>
     Public Sub Print()
-        PrintFormData("Form W-3", If(m_NoData, Nothing, ReportDataNode()), PointF.Empty)
+        PrintFormData("Form W-3", If(m_NoData, Nothing, ReportDataNode("//Company", "//ReportData")), PointF.Empty)
     End Sub
 End Class
 
