@@ -111,7 +111,7 @@ Partial Public Class cPsTX_US_W2
 
     ''' <summary>Frames one W-2 copy at ap_Point with its caption (no employee data).</summary>
     Private Sub DrawW2Copy(ByVal ap_Point As Point, ByVal as_Copy As String)
-        PrintFormData("Form W-2 Wage and Tax Statement " & as_Copy, Nothing, ap_Point)
+        PrintFormData(("Form W-2 Wage and Tax Statement " & as_Copy).TrimEnd(), Nothing, ap_Point)
     End Sub
 
     Private Sub m_Rotate(ByVal ap_Point As Point)
