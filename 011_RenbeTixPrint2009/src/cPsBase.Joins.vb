@@ -5,7 +5,7 @@ Imports System.Xml
 ''' set-up routine under the names these files use, and the routine that draws a form's data.
 ''' The forms' own page layouts (941, 943, 944, 945, Schedule H, 940, W-2, W-3, 1096, 1099) are
 ''' not in the first commit; each missing page routine draws its page through PrintFormData:
-''' a frame, the form's title and the page's values, one "name  value" row each.
+''' a frame, the form's title and the report's values, one "name  value" row each.
 ''' </summary>
 Partial Public Class cPsBase
 
@@ -28,18 +28,22 @@ Partial Public Class cPsBase
         Prepare()
     End Sub
 
-    ''' <summary>The Page node with the given PageType text (or Type attribute); Nothing when absent.</summary>
-    Protected Function PageNodeOfType(ByVal as_Type As String) As XmlNode
-        Dim lx_Node As XmlNode = Pr.RpXML.SelectSingleNode("//Page[PageType='" & as_Type & "']")
-        If lx_Node Is Nothing Then
-            lx_Node = Pr.RpXML.SelectSingleNode("//Page[@Type='" & as_Type & "']")
-        End If
-        Return lx_Node
-    End Function
-
-    ''' <summary>The Page node whose Number is the page being printed; Nothing when absent.</summary>
-    Protected Function CurrentPageNode() As XmlNode
-        Return Pr.RpXML.SelectSingleNode("//Page[@Number=" & Pr.Page & "]")
+    ''' <summary>
+    ''' The report's data, which the form's values are drawn from: the ReportData element the
+    ''' report classes write (return header and the form's amounts), or the element the path
+    ''' names for a page whose values stand elsewhere. With several paths (the filer's Company
+    ''' element and the form's values), one element holding a copy of each that is found. The
+    ''' Page nodes hold only the page type.
+    ''' </summary>
+    Protected Function ReportDataNode(ByVal ParamArray as_Paths() As String) As XmlNode
+        If as_Paths.Length = 0 Then Return Pr.RpXML.SelectSingleNode("//ReportData")
+        If as_Paths.Length = 1 Then Return Pr.RpXML.SelectSingleNode(as_Paths(0))
+        Dim lx_Form As XmlElement = If(TryCast(Pr.RpXML, XmlDocument), Pr.RpXML.OwnerDocument).CreateElement("Form")
+        For Each ls_Path As String In as_Paths
+            Dim lx_Node As XmlNode = Pr.RpXML.SelectSingleNode(ls_Path)
+            If lx_Node IsNot Nothing Then lx_Form.AppendChild(lx_Node.CloneNode(True))
+        Next
+        Return lx_Form
     End Function
 
     ''' <summary>
