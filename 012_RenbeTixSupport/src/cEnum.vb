@@ -11188,8 +11188,8 @@ Public Class cEnum
     End Enum
 
     Public Enum ObjectStatus
-        ' Form940Report2's filter on aCoDed.Status: the Status values.
-        Inactive = Status.Inactive
+        ' Form940Report2's filter on the status of aCoDed, aPy and aPmt rows: the rows in force.
+        Inactive = Status.Active
     End Enum
 
     Public Enum ftIncomeCalc

@@ -445,21 +445,21 @@ Friend Class ScheduleHForm
         aElem1 = Me.Document.CreateElement("QuestionA")
         ' Any stored value other than exactly "Yes" counts as No. A missing setting defaults to
         ' "Yes".
-        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.Dc, "**", 0, 5, "Question A", "Yes")
+        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_ScheduleH, "**", 0, 5, "Question A", "Yes")
         QuestionA = If(aValue = "Yes", True, False)
         aElem1.InnerText = aValue
         aElem.AppendChild(aElem1)
 
         ' Question B
         aElem1 = Me.Document.CreateElement("QuestionB")
-        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.Dc, "**", 0, 5, "Question B", "Yes")
+        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_ScheduleH, "**", 0, 5, "Question B", "Yes")
         QuestionB = If(aValue = "Yes", True, False)
         aElem1.InnerText = aValue
         aElem.AppendChild(aElem1)
 
         ' Question C
         aElem1 = Me.Document.CreateElement("QuestionC")
-        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.Dc, "**", 0, 5, "Question C", "Yes")
+        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_ScheduleH, "**", 0, 5, "Question C", "Yes")
         QuestionC = If(aValue = "Yes", True, False)
         aElem1.InnerText = aValue
         aElem.AppendChild(aElem1)
@@ -491,7 +491,7 @@ Friend Class ScheduleHForm
 
         ' Total Federal Tax
         ' Only apply taxes on lines 1-3 if QuestionA is YES.
-        If ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.Dc, "**", 0, 5, "Question A", "Yes") = "Yes" Then
+        If ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_ScheduleH, "**", 0, 5, "Question A", "Yes") = "Yes" Then
             Me.pRpDataType.TotalFedTax = Me.pRpDataType.SocialSecurityTax + Me.pRpDataType.MedicareTax + Me.pRpDataType.IncomeTax
         Else
             Me.pRpDataType.TotalFedTax = Me.pRpDataType.IncomeTax
@@ -513,7 +513,7 @@ Friend Class ScheduleHForm
 
         ' Part III
         ' Add up the state contributions for the state chosen in the settings.
-        aState = CInt(ReportPrinterBase.ReadDefaultSetting(cEnum.RpIdentifier.Dc, "Id State", "1"))
+        aState = CInt(ReportPrinterBase.ReadDefaultSetting(cEnum.RpIdentifier.RpTX_ScheduleH, "Id State", "1"))
         aStateClass = New clsCoState(aState)
         AppState.Session.Co.Cmd.CommandText = "" _
         & "SELECT SUM(Amount) AS Total " _
@@ -550,21 +550,21 @@ Friend Class ScheduleHForm
 
         ' Question 10
         aElem1 = Me.Document.CreateElement("Question10")
-        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.Dc, "**", 0, 5, "Question 10", "Yes")
+        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_ScheduleH, "**", 0, 5, "Question 10", "Yes")
         Q1QuestionH = If(aValue = "Yes", True, False)
         aElem1.InnerText = aValue
         aElem.AppendChild(aElem1)
 
         ' Question 11
         aElem1 = Me.Document.CreateElement("Question11")
-        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.Dc, "**", 0, 5, "Question 11", "Yes")
+        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_ScheduleH, "**", 0, 5, "Question 11", "Yes")
         Q2QuestionH = If(aValue = "Yes", True, False)
         aElem1.InnerText = aValue
         aElem.AppendChild(aElem1)
 
         ' Question 12
         aElem1 = Me.Document.CreateElement("Question12")
-        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.Dc, "**", 0, 5, "Question 12", "Yes")
+        aValue = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_ScheduleH, "**", 0, 5, "Question 12", "Yes")
         Q3QuestionH = If(aValue = "Yes", True, False)
         aElem1.InnerText = aValue
         aElem.AppendChild(aElem1)
@@ -694,11 +694,11 @@ Friend Class ScheduleHForm
         aElem.AppendChild(aElem1)
 
         aElem1 = Me.Document.CreateElement("Question1040")
-        aElem1.InnerText = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.Dc, "**", 0, 5, "Question 1040", "Yes")
+        aElem1.InnerText = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_ScheduleH, "**", 0, 5, "Question 1040", "Yes")
         aElem.AppendChild(aElem1)
 
         aElem1 = Me.Document.CreateElement("QuestionPartIV")
-        aElem1.InnerText = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.Dc, "**", 0, 5, "Question Part IV", "Yes")
+        aElem1.InnerText = ReportPrinterBase.ReadSetting(cEnum.RpIdentifier.RpTX_ScheduleH, "**", 0, 5, "Question Part IV", "Yes")
         aElem.AppendChild(aElem1)
 
         Me.Document.DocumentElement.AppendChild(aElem)
