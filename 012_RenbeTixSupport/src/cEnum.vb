@@ -2106,7 +2106,8 @@ Public Class cEnum
         dgFICAEEMiss = FICA_C
         FICA = FICA_E
         SocSec = FICA_E
-        OASDI = FICA_E
+        ' PayCheck's percent-of-pot cap at 4.39 a week (as PrivaDex's clsPy caps HI_SDI).
+        OASDI = HI_SDI
         TaxablePrimary = FICA_E
         FICA_SS = FICA_E
         OASDIEmployee = FICA_E

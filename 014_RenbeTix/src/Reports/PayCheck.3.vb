@@ -48,7 +48,7 @@ Partial Friend Class PayCheck
                 ' Rate is a percent here, e.g. Pot 1000 at Rate 6.2 gives 62.
                 D = deduction.Pot * deduction.Rate / 100
                 Select Case deduction.Anchor
-                    Case DedAnchor.OASDI  ' OASDI
+                    Case DedAnchor.OASDI  ' HAWAII TDI
                         ' When Pot exceeds the per-period wage base, Pot is ignored and a fixed
                         ' annual figure divided by the frequency is used instead.
                         If deduction.Pot > deduction.Wagebase / _frequency Then _
@@ -57,7 +57,7 @@ Partial Friend Class PayCheck
                         ' of 26 the cap is 4.39 * 2 = 8.78.
                         If CDbl(D) > 4.39 * (52 / _frequency) Then _
                          D = CDec(4.39 * (52 / _frequency))
-                    Case DedAnchor.StateUnemployment  ' STATE UNEMPLOYMENT INSURANCE
+                    Case DedAnchor.NY_SDI  ' NEW YORK SDI
                         ' Caps the amount at 0.6 per week, scaled the same way; for a frequency of
                         ' 26 the cap is 1.2.
                         If CDbl(D) > 0.6 * (52 / _frequency) Then _
