@@ -103,6 +103,8 @@ Namespace System.Data.OleDb
             ls_Sql = Regex.Replace(ls_Sql, "@\w+", "?")
             ls_Sql = Regex.Replace(ls_Sql, "\bTrue\b", "-1", Opts)
             ls_Sql = Regex.Replace(ls_Sql, "\bFalse\b", "0", Opts)
+            ' Jet ends a number where a letter starts ("Box = 63AND ..."); SQLite needs a space.
+            ls_Sql = Regex.Replace(ls_Sql, "\b(\d+(?:\.\d+)?)(?![eE][+-]?\d)(?=[A-Za-z_])", "$1 ")
             ' ISNULL is an SQLite keyword, so Jet's IsNull() gets another name.
             ls_Sql = Regex.Replace(ls_Sql, "\bIsNull\s*\(", "JetIsNull(", Opts)
             ls_Sql = Regex.Replace(ls_Sql, "^DELETE\s+\*\s+FROM\b", "DELETE FROM", Opts)
