@@ -12,11 +12,18 @@ Partial Public Class cDbCompany
 #Region " Create Company Record "
 
     ''' <summary>
-    ''' Builds the schema and the seed rows of a new company file (CreatecCreator).
+    ''' Builds the schema and the seed rows of a new company file (CreatecCreator), then the federal
+    ''' taxes (MakeDefaultDed), which also fill the rate tables created after aCoDed.
     ''' </summary>
     Private Function CreateCompanyRecord(ByRef ao_CNN As OleDbConnection, ByVal as_CompanyName As String, _
                                          ByVal as_Version As String) As Boolean
-        Return CreatecCreator(ao_CNN, as_CompanyName, as_Version)
+        If Not CreatecCreator(ao_CNN, as_CompanyName, as_Version) Then Return False
+        For Each le_Anchor As cEnum.DedAnchor In New cEnum.DedAnchor() {cEnum.DedAnchor.TaxFed, cEnum.DedAnchor.TaxFedAdd, _
+                cEnum.DedAnchor.TaxFedFix, cEnum.DedAnchor.TaxFICA_E, cEnum.DedAnchor.TaxFICA_C, cEnum.DedAnchor.TaxMed_E, _
+                cEnum.DedAnchor.TaxMed_C, cEnum.DedAnchor.TaxFUTA, cEnum.DedAnchor.EICSng, cEnum.DedAnchor.EICMar, cEnum.DedAnchor.EICDul}
+            MakeDefaultDed(ao_CNN, le_Anchor)
+        Next
+        Return True
     End Function
 
     Private Sub CreateCkActOverrides(ByRef ao_CNN As OleDbConnection)
@@ -36,16 +43,22 @@ Partial Public Class cDbCompany
     End Sub
 
     ''' <summary>
-    ''' The government payee every company starts with (Form 941, for all states: "**") and the
-    ''' line items the deduction and tax presets and the updates post to.
+    ''' The payees every company starts with, for all states ("**"): "&lt;None&gt;", Form 941 and FUTA
+    ''' with their default lines (AddDefaultDpoLine), and the line items the deduction and tax
+    ''' presets and the updates post to, under Form 941.
     ''' </summary>
     Private Sub CreateCoLineGovernment(ByRef ao_CNN As OleDbConnection)
-        InsertCoDpo(ao_CNN, cEnum.DpoAnchor.Form941, "**")
+        For Each le_Line As cEnum.DpoLineAnchor In New cEnum.DpoLineAnchor() {cEnum.DpoLineAnchor.FrmHd, _
+                cEnum.DpoLineAnchor.Frm941fed, cEnum.DpoLineAnchor.Frm941f17ret, cEnum.DpoLineAnchor.Frm941fmed, _
+                cEnum.DpoLineAnchor.Frm941credot, cEnum.DpoLineAnchor.Frm941ccobra}
+            AddDefaultDpoLine(ao_CNN, le_Line, "**")
+        Next
         For Each le_Line As cEnum.DpoLineAnchor In New cEnum.DpoLineAnchor() {cEnum.DpoLineAnchor.Fed, _
-                cEnum.DpoLineAnchor.FedTax, cEnum.DpoLineAnchor.Intfancy, cEnum.DpoLineAnchor.Deduction, _
-                cEnum.DpoLineAnchor.NoneOrNotApplicable}
+                cEnum.DpoLineAnchor.FedTax, cEnum.DpoLineAnchor.Intfancy, cEnum.DpoLineAnchor.Deduction}
             InsertCoDpoLine(ao_CNN, le_Line, "**")
         Next
+        AddDefaultDpoLine(ao_CNN, cEnum.DpoLineAnchor.FrmUCes, "**")
+        AddDefaultDpoLine(ao_CNN, cEnum.DpoLineAnchor.FrmUCei, "**")
     End Sub
 
     Private Sub CreateCoDedPresets(ByRef ao_CNN As OleDbConnection)
@@ -139,11 +152,13 @@ Partial Public Class cDbCompany
     ''' Adds a tax payee (posting rule) with the anchor for the state and returns its Id.
     ''' </summary>
     Private Shared Function InsertCoDpo(ByVal ao_CNN As OleDbConnection, ByVal ao_Anchor As [Enum], ByVal as_State As String) As Integer
-        Dim lo_Cmd As New OleDbCommand("INSERT INTO aCoDpo (Status, SId, RecordType, Title, ListPosition, Anchor, " & _
+        Dim lo_Cmd As New OleDbCommand("INSERT INTO aCoDpo (IdCkAct, Status, SId, RecordType, Title, ListPosition, Anchor, " & _
             "SAnchor, TaxDed, ProgramMode, TaxState, Payee, Street1, Street2, City, State, PostalCode, " & _
-            "IncludeCountry, Country, EmailAddress, CheckMemoOption, CheckMemo, DDIsActive, DDUseAddenda, MsgOption) " & _
-            "VALUES (?, 0, ?, ?, ?, ?, 0, ?, ?, ?, ?, '', '', '', '', '', ?, '', '', 0, '', ?, ?, 0)", ao_CNN)
+            "IncludeCountry, Country, EmailAddress, CheckMemoOption, CheckMemo, CheckMemoUI, CheckMemoWH, DDBankACH, " & _
+            "DDAccount, DDTransactionCode, DDIdNumber, DDIsActive, DDUseAddenda, DDRelatedInfo, MsgOption, MsgFile) " & _
+            "VALUES (?, ?, 0, ?, ?, ?, ?, 0, ?, ?, ?, ?, '', '', '', '', '', ?, '', '', 0, '', '', '', '', '', ?, '', ?, ?, '', 0, '')", ao_CNN)
         With lo_Cmd.Parameters
+            .AddWithValue("@IdCkAct", cGen.FindCkAct(ao_CNN))
             .AddWithValue("@Status", CInt(cEnum.Status.Active))
             .AddWithValue("@RecordType", CInt(cEnum.RecordType.Standard))
             .AddWithValue("@Title", AnchorTitle(ao_Anchor, 30))
@@ -154,6 +169,7 @@ Partial Public Class cDbCompany
             .AddWithValue("@TaxState", If(as_State, ""))
             .AddWithValue("@Payee", AnchorTitle(ao_Anchor, 30))
             .AddWithValue("@IncludeCountry", False)
+            .AddWithValue("@DDTransactionCode", CInt(cEnum.DDTransactionCode.FederalTaxPayment))
             .AddWithValue("@DDIsActive", False)
             .AddWithValue("@DDUseAddenda", False)
         End With
@@ -284,8 +300,12 @@ Partial Public Class cDbCompany
         AddDpoLineItem(ao_CNN, ae_Anchor, as_State)
     End Sub
 
+    ''' <summary>
+    ''' The Id of the state's payee with the anchor, added first (pPopulateDpos) where it has none.
+    ''' </summary>
     Private Shared Function AddDefaultDpo(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoAnchor, ByVal as_State As String) As Integer
-        Return InsertCoDpo(ao_CNN, ae_Anchor, as_State)
+        If FindIdByAnchor(ao_CNN, "aCoDpo", ae_Anchor, as_State) = 0 Then pPopulateDpos(ao_CNN, ae_Anchor, as_State)
+        Return FindIdByAnchor(ao_CNN, "aCoDpo", ae_Anchor, as_State)
     End Function
 
     Private Shared Sub fOvDpo(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoAnchor, ByVal as_State As String)

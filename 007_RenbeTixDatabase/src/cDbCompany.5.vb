@@ -478,8 +478,8 @@ Partial Public Class cDbCompany
 
     ''' <summary>
     ''' Adds two aCkAct rows: a "&lt;None&gt;" placeholder at ListPosition 0 and the payroll
-    ''' checking account at 1. Only the second row sets the signature, MICR and font columns. The
-    ''' placeholder leaves them DBNull in its insert.
+    ''' checking account at 1. Only the second row sets the signature, MICR and font columns; the
+    ''' placeholder takes them from it before the insert.
     ''' </summary>
     Private Shared Sub InsertAcctsRecords(ByRef cn As OleDbConnection)
         Dim ListPosition As Integer = 0
@@ -606,6 +606,11 @@ Partial Public Class cDbCompany
             dr("PaperSourceName") = ""
 
             ds.Rows.Add(dr)
+            ' The placeholder takes the account's signature, MICR, font and paper defaults, as
+            ' cCkAct reads every column of an account.
+            For Each lo_Col As DataColumn In ds.Columns
+                If IsDBNull(ds.Rows(0)(lo_Col)) Then ds.Rows(0)(lo_Col) = dr(lo_Col)
+            Next
 
             da.Update(ds)
         Catch ex As Exception
