@@ -110,10 +110,11 @@ Public Class DatePicker
     End Sub
 
     Private Sub txt_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txt.Validating
-        ' Text that is not a date, including an empty box, becomes the blank marker.
+        ' Text that is not a date, including an empty box, becomes the blank marker. The picker
+        ' takes only a date in its range, as in Value.
         If IsDate(txt.Text) Then
             mDate = txt.Text
-            dtp.Value = mDate
+            If mDate >= dtp.MinDate And mDate <= dtp.MaxDate Then dtp.Value = mDate
         Else
             mDate = #1/1/1753#
         End If

@@ -24,9 +24,11 @@ Public Class cEFTPSRegistration
     End Sub
     ''' <summary>
     ''' Loads one registration by Id from the common database. If no row matches, it stays new.
+    ''' The common connection is opened and closed around it, as clsDDOrg does.
     ''' </summary>
     Public Sub New(ByVal ao_CNN As OleDb.OleDbConnection, ByVal ai_Id As Integer)
         Me.New()
+        ao_CNN.Open()
         Dim lo_Cmd As New OleDb.OleDbCommand("SELECT * FROM aEFTPSRegistration WHERE Id = ?", ao_CNN)
         lo_Cmd.Parameters.AddWithValue("@Id", ai_Id)
         Dim lo_Reader As OleDb.OleDbDataReader = lo_Cmd.ExecuteReader
@@ -38,6 +40,7 @@ Public Class cEFTPSRegistration
             ms_MasterPIN = lo_Reader("MasterPIN") & ""
         End If
         lo_Reader.Close()
+        ao_CNN.Close()
     End Sub
 #End Region
 #Region "  Methods "
@@ -45,6 +48,7 @@ Public Class cEFTPSRegistration
     ''' Inserts the registration when Id is 0, last in the list, and updates its row otherwise.
     ''' </summary>
     Public Sub Save(ByVal ao_CNN As OleDb.OleDbConnection)
+        ao_CNN.Open()
         Dim lo_Cmd As New OleDb.OleDbCommand
         lo_Cmd.Connection = ao_CNN
         If mi_Id = 0 Then
@@ -69,6 +73,7 @@ Public Class cEFTPSRegistration
             lo_Cmd.Parameters.AddWithValue("@Id", mi_Id)
             lo_Cmd.ExecuteNonQuery()
         End If
+        ao_CNN.Close()
     End Sub
 #End Region
 #Region "  Properties "

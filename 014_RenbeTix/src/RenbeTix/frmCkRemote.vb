@@ -237,10 +237,10 @@ Start:
             For Each N As System.Xml.XmlNode In CkResult.NmXML.SelectNodes("//Check")
                 ' Only checks flagged as printed are applied and counted. Unprinted checks in the
                 ' set are ignored.
-                If CBool(N.Attributes.Item("RmPrinted").Value) Then
-                    RecordType = CInt(N.Attributes.Item("Family").Value)
-                    IdRecord = CInt(N.Attributes.Item("IdRecord").Value)
-                    CkNumber = CInt(N.Attributes.Item("Number").Value)
+                If CBool(N.Attributes.ItemOf("RmPrinted").Value) Then
+                    RecordType = CInt(N.Attributes.ItemOf("Family").Value)
+                    IdRecord = CInt(N.Attributes.ItemOf("IdRecord").Value)
+                    CkNumber = CInt(N.Attributes.ItemOf("Number").Value)
                     Select Case RecordType
                         Case cEnum.CkFamily.Payroll
                             Reports.CheckXmlBuilder.MarkAPyCheckPrinted(IdRecord, CkNumber)

@@ -511,6 +511,9 @@ Partial Public Class frmCoMod
 
     Private Sub ValidateMinWageOnLeave(ByVal x As Object, ByVal y As System.ComponentModel.CancelEventArgs) Handles _
              txtSettingsMinWage.Validating
+        ' Mono validates every child when the form closes, also on a Settings tab never loaded,
+        ' where "0" would mark the settings dirty and SaveSettings find no name format.
+        If Not _isCanceled Then Exit Sub
         ' A blank entry becomes "0" and then "0.00", and "7.5" becomes "7.50". This check runs
         ' whether or not auto formatting is on.
         If txtSettingsMinWage.Text.Trim = "" Then txtSettingsMinWage.Text = "0"

@@ -6,6 +6,7 @@ Namespace RenbeTix
 ''' frmEx_LegacyEmData writes (102 employee complete, 104 employee limited, 103 recipient complete,
 ''' 105 recipient limited) and adds each record, or updates the one with the same social security
 ''' number (recipients: the same number or Federal EIN). The record number column is not used.
+''' Employees are written through the program's Employee class.
 ''' </summary>
 Partial Public Class frmIm_Legacy_EmData
 
@@ -132,6 +133,11 @@ Partial Public Class frmIm_Legacy_EmData
             End If
 
             Dim li_Id As Integer = FindId(ls_Table, ls_SSAN, ls_EIN)
+            If Not IsRecipient Then
+                SaveEmployee(li_Id, lo_Values)
+                If li_Id = 0 Then ai_Added += 1 Else ai_Updated += 1
+                Continue Do
+            End If
             Dim lo_Cmd As New OleDb.OleDbCommand("", AppState.Company.Connection)
             Dim ls_SQL As String
             If li_Id = 0 Then
@@ -180,6 +186,33 @@ Partial Public Class frmIm_Legacy_EmData
         End If
         Return as_Text
     End Function
+
+    ''' <summary>
+    ''' Adds the employee as Employee Selection's Add does (Employee: the default employee's, or the
+    ''' company's mandatory, incomes and deductions) or loads the one with Id ai_Id, sets the
+    ''' layout's columns (a missing date as the program's blank date) and saves it.
+    ''' </summary>
+    Private Shared Sub SaveEmployee(ByVal ai_Id As Integer, ByVal ao_Values As Collections.Specialized.OrderedDictionary)
+        Dim lo_Em As Employee
+        If ai_Id = 0 Then
+            lo_Em = New Employee("", CInt(AppState.Company.ReadPref("Employees", "Id Default", "0")), CStr(ao_Values("State")))
+            lo_Em.ListPosition = NextListPosition("aEm")
+        Else
+            lo_Em = New Employee(ai_Id, True)
+        End If
+        For Each ls_Key As String In ao_Values.Keys
+            Dim lo_Value As Object = FieldValue(ls_Key, CStr(ao_Values(ls_Key)))
+            If IsDBNull(lo_Value) Then lo_Value = #1/1/1753#
+            Select Case ls_Key
+                Case "LastName" : lo_Em.Name.Last = CStr(lo_Value)
+                Case "FirstName" : lo_Em.Name.First = CStr(lo_Value)
+                Case "MiddleName" : lo_Em.Name.Middle = CStr(lo_Value)
+                Case "Street1", "Street2", "City", "State", "PostalCode", "Country" : CallByName(lo_Em.Address, ls_Key, CallType.Let, lo_Value)
+                Case Else : CallByName(lo_Em, ls_Key, CallType.Let, lo_Value)
+            End Select
+        Next
+        lo_Em.Save()
+    End Sub
 
     Private Shared Function FindId(ByVal as_Table As String, ByVal as_SSAN As String, ByVal as_EIN As String) As Integer
         Dim lo_Cmd As New OleDb.OleDbCommand("", AppState.Company.Connection)

@@ -322,10 +322,13 @@ Partial Class CompanyData
     End Sub
 
     ''' <summary>
-    ''' False closes the company (the callers clear the program state next); True changes nothing.
+    ''' False closes the company and clears its Id, name and file, so nothing names or deletes a
+    ''' closed company (the callers save the file name first); True changes nothing.
     ''' </summary>
     Public Sub SetActive(ByVal active As Boolean)
-        If Not active Then Close()
+        If active Then Exit Sub
+        Close()
+        mId = 0 : mName = "" : mDatabase = ""
     End Sub
 
     Public Sub SetWorkUser(ByVal active As Boolean)

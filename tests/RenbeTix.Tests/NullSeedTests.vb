@@ -1,0 +1,89 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports RenbeTix
+Imports RenbeTix.Common
+Imports RenbeTix.Support
+Imports Reports
+Imports Xunit
+
+' A new company's seed rows as 014 reads them: the deposit types (DpoRecord reads every aCoDpo
+' column) and the federal taxes Company Setup's Federal tab sets the payer of; and the Form 1099
+' list's local-tax query, whose SQL runs a number into a keyword ("Box = 63AND ..."), which Jet
+' takes and the OleDb stand-in translates.
+Public Class NullSeedTests
+    Implements IDisposable
+
+    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "NullSeedTests_" & Guid.NewGuid.ToString("N"))
+
+    ''' <summary>A common file and one company file "Acme" made by 007, opened the way the program opens one.</summary>
+    Public Sub New()
+        Directory.CreateDirectory(ms_Folder)
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
+        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
+        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
+        AppState.Program = New cProgram
+        AppState.Program.Persisted.JETCommonFolder = ms_Folder
+        Assert.True(AppState.Program.SetCmnConnection())
+        AppState.User = New cUser(1, AppState.Program.Connection)
+        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
+        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            AppState.Company.Close(False)
+        Catch
+        End Try
+        Try
+            Directory.Delete(ms_Folder, True)
+        Catch
+        End Try
+    End Sub
+
+    Private Shared Function Scalar(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object) As Object
+        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
+        For Each lo_Value As Object In aa_Values
+            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
+        Next
+        Return lo_Cmd.ExecuteScalar()
+    End Function
+
+    <Fact>
+    Public Sub ANewCompanysDepositTypesAndFederalTaxesLoadAsCompanySetupReadsThem()
+        Dim lo_Ids As New DataTable
+        Call New OleDbDataAdapter("SELECT Id FROM aCoDpo", AppState.Company.Connection).Fill(lo_Ids)
+        Assert.NotEmpty(lo_Ids.Rows)
+        For Each lo_Row As DataRow In lo_Ids.Rows
+            Assert.Equal(CInt(lo_Row("Id")), New DpoRecord(CInt(lo_Row("Id"))).Id)
+        Next
+        ' The federal deposit type pays from an account that exists.
+        Dim lo_Form941 As New DpoRecord(DpoRecord.FindIdByAnchorAndState(cEnum.DpoAnchor.Window, "**"))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aCkAct WHERE Id = ?", lo_Form941.IdCkAct)))
+        ' The Federal tab sets the payer of EIC and employee Medicare.
+        For Each le_Anchor As cEnum.DedAnchor In New cEnum.DedAnchor() {cEnum.DedAnchor.EIC, cEnum.DedAnchor.MedEe}
+            Dim li_Id As Integer = Deduction.FindIdByAnchor(le_Anchor, "**")
+            Assert.NotEqual(0, li_Id)
+            Assert.Equal(li_Id, New Deduction(li_Id).Id)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub TheForm1099ListTakesARecipientPaidPastTheMinimum()
+        Dim lo_Rc As New Recipient()
+        lo_Rc.Name.First = "Dan"
+        lo_Rc.Name.Last = "Cole"
+        lo_Rc.SSAN = "345-67-8901"
+        lo_Rc.FormType = cEnum.Form1099Type.MISC
+        lo_Rc.Save()
+        Dim li_IdRc As Integer = CInt(Scalar("SELECT MAX(Id) FROM aRc"))
+        Dim li_IdCoCmp As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoCmp WHERE FormType = ?", CInt(cEnum.Form1099Type.MISC)))
+        Call New OleDbCommand("INSERT INTO aPa (IdRc, FormType, Status, PayDate, GrossPay, NetPay, Switches) VALUES (" & li_IdRc & ", " & _
+            CInt(cEnum.Form1099Type.MISC) & ", " & CInt(cEnum.Status.Active) & ", #3/13/2009#, 700, 700, '00')", AppState.Company.Connection).ExecuteNonQuery()
+        Call New OleDbCommand("INSERT INTO aPaCmp (IdPa, IdCoCmp, Calculation, Amount, Flags) VALUES (" & CInt(Scalar("SELECT MAX(Id) FROM aPa")) & _
+            ", " & li_IdCoCmp & ", 0, 700, '0')", AppState.Company.Connection).ExecuteNonQuery()
+
+        Dim lo_Forms As List(Of TaxFormsReport.F1099ListType) = TaxFormsReport.BuildForms(cEnum.Form1099Type.MISC)
+        Assert.Equal(li_IdRc, Assert.Single(lo_Forms).IdRc)
+    End Sub
+
+End Class
