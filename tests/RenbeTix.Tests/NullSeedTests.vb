@@ -6,10 +6,10 @@ Imports RenbeTix.Support
 Imports Reports
 Imports Xunit
 
-' A new company's seed rows as 014 reads them: the deposit types (DpoRecord reads every aCoDpo
-' column) and the federal taxes Company Setup's Federal tab sets the payer of; and the Form 1099
-' list's local-tax query, whose SQL runs a number into a keyword ("Box = 63AND ..."), which Jet
-' takes and the OleDb stand-in translates.
+' A new company's seed rows as the program reads them: the deposit types (DpoRecord reads every
+' aCoDpo column), the checking accounts (cCkAct) and the federal taxes Company Setup's Federal tab
+' sets the payer of; and the Form 1099 list's local-tax query, whose SQL runs a number into a
+' keyword ("Box = 63AND ..."), which Jet takes and the OleDb stand-in translates.
 Public Class NullSeedTests
     Implements IDisposable
 
@@ -48,13 +48,21 @@ Public Class NullSeedTests
         Return lo_Cmd.ExecuteScalar()
     End Function
 
-    <Fact>
-    Public Sub ANewCompanysDepositTypesAndFederalTaxesLoadAsCompanySetupReadsThem()
+    Private Shared Function Ids(ByVal as_Table As String) As List(Of Integer)
         Dim lo_Ids As New DataTable
-        Call New OleDbDataAdapter("SELECT Id FROM aCoDpo", AppState.Company.Connection).Fill(lo_Ids)
+        Call New OleDbDataAdapter("SELECT Id FROM " & as_Table, AppState.Company.Connection).Fill(lo_Ids)
         Assert.NotEmpty(lo_Ids.Rows)
-        For Each lo_Row As DataRow In lo_Ids.Rows
-            Assert.Equal(CInt(lo_Row("Id")), New DpoRecord(CInt(lo_Row("Id"))).Id)
+        Return lo_Ids.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r("Id"))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub ANewCompanysDepositTypesAccountsAndFederalTaxesLoadAsTheProgramReadsThem()
+        For Each li_Id As Integer In Ids("aCoDpo")
+            Assert.Equal(li_Id, New DpoRecord(li_Id).Id)
+        Next
+        ' cCkAct reads every column of an account, the "<None>" one too.
+        For Each li_Id As Integer In Ids("aCkAct")
+            Assert.Equal(li_Id, New RenbeTix.Check.cCkAct(AppState.Company.Connection, li_Id).Id)
         Next
         ' The federal deposit type pays from an account that exists.
         Dim lo_Form941 As New DpoRecord(DpoRecord.FindIdByAnchorAndState(cEnum.DpoAnchor.Window, "**"))
