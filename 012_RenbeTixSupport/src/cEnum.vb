@@ -319,7 +319,8 @@ Public Class cEnum
         Income = 10
         Line = 11
         Master = 12
-        Preset = 13
+        ' The "<None>" deposit type (pPopulateDpos), which the deposit lists leave out.
+        Preset = PermanentHidden
         Regular = Normal
         Title = 15
         UserDefined = User
@@ -2650,8 +2651,10 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         Add = 4
         Normal = 5
-        Post_Param_Ded_Adv = 6
-        Pre_Tax_Deduction = 7
+        ' MakeDefaultDed's federal taxes: the ones every employee takes (income tax, FICA, Medicare,
+        ' FUTA), and the ones an employee takes only when set (added or fixed income tax, EIC).
+        Post_Param_Ded_Adv = Never
+        Pre_Tax_Deduction = Always
         Standard = 8
         TaxDeferredEmployeeContribution = 9
         Third = Never
