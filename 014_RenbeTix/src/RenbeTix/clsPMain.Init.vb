@@ -10,7 +10,7 @@ Partial Public Class clsPMain
     ''' company is opened, closed or deleted, after log-off, password, folder and identification
     ''' changes, and after the tech-support toggle: the caption, the company's program mode (saved
     ''' as "Program", "Mode" when the company closes), the report stacks, the recent companies, and
-    ''' the menu items that stay hidden unless tech support is on or their feature is enabled.
+    ''' Close and Delete Company, and the menu items that stay hidden unless tech support is on or their feature is enabled.
     ''' </summary>
     Public Shared Sub Init()
         ShareSession()
@@ -25,6 +25,9 @@ Partial Public Class clsPMain
             AppState.MainForm.mnuRpStack.Enabled = False
             AppState.MainForm.mnuRp1099Stack.Enabled = False
         End If
+        ' Close and Delete act on the open company: with none open they have nothing to act on.
+        AppState.MainForm.mnuFileClose.Enabled = AppState.Company.IsOpen
+        AppState.MainForm.mnuFileDelete.Enabled = AppState.Company.IsOpen
         AppState.MainForm.SetLastFour()
 
         Dim bTech As Boolean = AppState.Program.TechSupport

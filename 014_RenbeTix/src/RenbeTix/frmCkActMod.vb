@@ -506,7 +506,7 @@ Public Class frmCkActMod
 
             Dim lr As CheckXmlBuilder.CkType
             lr = New CheckXmlBuilder.CkType
-            lr.Family = cEnum.CkFamily.Check
+            lr.Family = cEnum.CkFamily.Test
             lr.IdRecord = 0
 
             lo.Add(lr)
