@@ -140,12 +140,13 @@ Public Class FormBuildTests
     ''' <summary>
     ''' Each designer (InitializeComponent) that makes a ComponentResourceManager for its form reads
     ''' the resources named after the form's full name; lists the forms whose resources the build
-    ''' does not hold.
+    ''' does not hold. Every part builds to bin/, one folder above the tests (bin/tests): only
+    ''' there stand N09U and N09C as well.
     ''' </summary>
     <Fact>
     Public Sub EveryDesignerFindsTheResourcesItReads()
         Dim lo_Missing As New List(Of String)
-        Dim ls_Folder As String = Path.GetDirectoryName(GetType(AppState).Assembly.Location)
+        Dim ls_Folder As String = Path.GetDirectoryName(Path.GetDirectoryName(GetType(AppState).Assembly.Location))
         For Each ls_File As String In Directory.GetFiles(ls_Folder)
             Dim ls_Name As String = Path.GetFileName(ls_File)
             If Not (ls_Name.StartsWith("RenbeTix.") OrElse ls_Name.StartsWith("N09") OrElse ls_Name.StartsWith("PrivaDex")) OrElse _
