@@ -2210,7 +2210,8 @@ Public Class cEnum
         CA_ETT_1705 = CA_ETT
         ETTTax = CA_ETT
         SDITax = CA_SDI
-        SDIWH = CA_SDI
+        ' The DE 7's second PIT node (as the DE 88 sums State, StateAdd and StateFixed).
+        SDIWH = StateAdd
         CA_DI_1702 = CA_SDI
         StateDisability = CA_SDI
         Tax_State_SDI = CA_SDI
