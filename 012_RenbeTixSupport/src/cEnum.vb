@@ -9418,10 +9418,12 @@ Public Class cEnum
         ' Report-item families under other spellings in 014 (reports helper): aliases of the family they stand for.
         OneTimeEarnings = BatchIncomeAmount
         OneTimeDeductions = BatchCompensationAmount
-        YTDEarnings = BatchLeaveEarned
-        YTDDeductions = BatchLeaveUsed
-        ADPDeductions = BatchTaxAmount
-        GoldKeyDeductions = BatchDeductionAmount
+        ' frmPyBatch and frmPaBatch read leave, tax, deduction and compensation amount columns under the
+        ' families frmPyBatchSet and frmPaBatchSet give them.
+        YTDEarnings = LeaveEarned
+        YTDDeductions = LeaveUsed
+        ADPDeductions = Tax
+        GoldKeyDeductions = Deduction
         RegularEarningsRate = BatchIncomeRate
         RegularDeductionsRate = BatchCompensationRate
         YTDEarningsRate = BatchTaxRate
@@ -9429,9 +9431,9 @@ Public Class cEnum
         ' frmPyBatch's hours column: frmPyBatchSet gives an hours income the family Income.
         RegularEarningsHours = Income
         YTDEarningsHours = BatchCompensationHours
-        CheckAmount = BatchCompensationAmount
-        TaxAmount = BatchTaxAmount
-        TaxCreditAmount = BatchDeductionAmount
+        CheckAmount = Compensation
+        TaxAmount = Tax
+        TaxCreditAmount = Deduction
         CheckRate = BatchCompensationRate
         TaxRate = BatchTaxRate
         TaxCreditRate = BatchDeductionRate

@@ -401,6 +401,9 @@ Public Class frmTmModeA
                     End If
                 End If
                 vp_Tm.Save()
+                ' The row now holds its record's id, so saving again after "stop and fix the data"
+                ' changes that record instead of adding the hours a second time.
+                EntryGrid.Row(vp_Row).Cell(3).Text = CStr(vp_Tm.Id)
             Else
                 vp_Error += 1
             End If

@@ -1,0 +1,102 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports RenbeTix
+Imports RenbeTix.Common
+Imports RenbeTix.Support
+Imports Reports
+Imports Xunit
+
+' Entry screens whose saved values split (issue 20): the batch setups give a column the family the
+' batch forms read back when they process it, and a timesheet row saved twice from the same screen
+' (after "stop and fix the data") stays one time record.
+Public Class BatchTimesheetTests
+    Implements IDisposable
+
+    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "BatchTimesheetTests_" & Guid.NewGuid.ToString("N"))
+
+    ''' <summary>A common file and one company file "Acme" made by 007, opened the way the program opens one.</summary>
+    Public Sub New()
+        Directory.CreateDirectory(ms_Folder)
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
+        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
+        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
+
+        AppState.Program = New cProgram
+        AppState.Program.Persisted.JETCommonFolder = ms_Folder
+        Assert.True(AppState.Program.SetCmnConnection())
+        AppState.User = New cUser(1, AppState.Program.Connection)
+        AppState.Session.User = AppState.User
+        AppState.Session.Pg = AppState.Program
+        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
+        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Try
+            AppState.Company.Close(False)
+        Catch
+        End Try
+        Try
+            Directory.Delete(ms_Folder, True)
+        Catch
+        End Try
+    End Sub
+
+    Private Shared Function Invoke(ByVal ao_Target As Object, ByVal as_Method As String, ByVal ParamArray aa_Args() As Object) As Object
+        Return ao_Target.GetType().GetMethod(as_Method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(ao_Target, aa_Args)
+    End Function
+
+    ''' <summary>A designer control (Friend WithEvents, compiled as a property).</summary>
+    Private Shared Function Field(ByVal ao_Target As Object, ByVal as_Name As String) As Object
+        Return ao_Target.GetType().GetProperty(as_Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(ao_Target, Nothing)
+    End Function
+
+    ''' <summary>The family a batch setup gives the item titled as_Title in its list as_List.</summary>
+    Private Shared Function FamilyOf(ByVal ao_Form As Form, ByVal as_List As String, ByVal as_Title As String) As cEnum.RpItemFamily
+        For Each lo_Item As clsRpItem In CType(Field(ao_Form, as_List), ListBox).Items
+            If lo_Item.Title = as_Title Then Return lo_Item.Family
+        Next
+        Throw New Exception(as_Title & " is not in " & as_List)
+    End Function
+
+    <Fact>
+    Public Sub BatchColumnsCarryTheFamiliesTheBatchFormsProcess()
+        ' Form 1099 batch: frmPaBatch enters a compensation column as CheckAmount, a tax as TaxAmount.
+        Using lo_Form As New frmPaBatchSet()
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Assert.Equal(cEnum.RpItemFamily.CheckAmount, FamilyOf(lo_Form, "lstCmp", "Rent"))
+            Assert.Equal(cEnum.RpItemFamily.TaxAmount, FamilyOf(lo_Form, "lstTax", "Federal Income Tax"))
+        End Using
+        ' Payroll batch: frmPyBatch enters a tax column as ADPDeductions, leave earned as YTDEarnings.
+        Using lo_Form As New frmPyBatchSet()
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Assert.Equal(cEnum.RpItemFamily.ADPDeductions, FamilyOf(lo_Form, "lstTax", "Federal Income Tax"))
+            Assert.Equal(cEnum.RpItemFamily.YTDEarnings, FamilyOf(lo_Form, "lstLvEarn", "Vacation Leave Earned"))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TimesheetRowSavedAgainStaysOneRecord()
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        Dim lo_Employees As New ArrayList
+        lo_Employees.Add(New cListItem("Lee", lo_Em.Id))
+
+        ' Enter Timesheet Data, mode A: 8 hours on 03/09/2009, saved, then saved again from the same screen.
+        Using lo_Form As New frmTmModeA(lo_Employees)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Field(lo_Form, "DateInput").Value = New Date(2009, 3, 9)
+            Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "EntryGrid"), RenbeTix.Controls.Grid)
+            lo_Grid.Row(0).Cell(5).Text = "8"
+            Invoke(lo_Form, "EntryGrid_EditComplete", 0, 5)
+            Assert.True(CBool(Invoke(lo_Form, "SaveData")))
+            Assert.True(CBool(Invoke(lo_Form, "SaveData")))
+        End Using
+        Dim lo_Cmd As New OleDbCommand("SELECT COUNT(*) FROM aTm WHERE IdEm = ?", AppState.Company.Connection)
+        lo_Cmd.Parameters.AddWithValue("@p0", lo_Em.Id)
+        Assert.Equal(1, CInt(lo_Cmd.ExecuteScalar()))
+    End Sub
+End Class
