@@ -12,18 +12,12 @@ Partial Public Class cDbCompany
 #Region " Create Company Record "
 
     ''' <summary>
-    ''' Builds the schema and the seed rows of a new company file (CreatecCreator), then the federal
-    ''' taxes (MakeDefaultDed), which also fill the rate tables created after aCoDed.
+    ''' Builds the schema and the seed rows of a new company file (CreatecCreator); the federal
+    ''' taxes come in its report-item step (CreateRpItems).
     ''' </summary>
     Private Function CreateCompanyRecord(ByRef ao_CNN As OleDbConnection, ByVal as_CompanyName As String, _
                                          ByVal as_Version As String) As Boolean
-        If Not CreatecCreator(ao_CNN, as_CompanyName, as_Version) Then Return False
-        For Each le_Anchor As cEnum.DedAnchor In New cEnum.DedAnchor() {cEnum.DedAnchor.TaxFed, cEnum.DedAnchor.TaxFedAdd, _
-                cEnum.DedAnchor.TaxFedFix, cEnum.DedAnchor.TaxFICA_E, cEnum.DedAnchor.TaxFICA_C, cEnum.DedAnchor.TaxMed_E, _
-                cEnum.DedAnchor.TaxMed_C, cEnum.DedAnchor.TaxFUTA, cEnum.DedAnchor.EICSng, cEnum.DedAnchor.EICMar, cEnum.DedAnchor.EICDul}
-            MakeDefaultDed(ao_CNN, le_Anchor)
-        Next
-        Return True
+        Return CreatecCreator(ao_CNN, as_CompanyName, as_Version)
     End Function
 
     Private Sub CreateCkActOverrides(ByRef ao_CNN As OleDbConnection)
@@ -85,7 +79,16 @@ Partial Public Class cDbCompany
         SystemReportDefaults(ao_CNN)
     End Sub
 
+    ''' <summary>
+    ''' The federal taxes (MakeDefaultDed: the rate tables exist by now), then the report items,
+    ''' whose tax columns name those rows.
+    ''' </summary>
     Private Sub CreateRpItems(ByRef ao_CNN As OleDbConnection)
+        For Each le_Anchor As cEnum.DedAnchor In New cEnum.DedAnchor() {cEnum.DedAnchor.TaxFed, cEnum.DedAnchor.TaxFedAdd, _
+                cEnum.DedAnchor.TaxFedFix, cEnum.DedAnchor.TaxFICA_E, cEnum.DedAnchor.TaxFICA_C, cEnum.DedAnchor.TaxMed_E, _
+                cEnum.DedAnchor.TaxMed_C, cEnum.DedAnchor.TaxFUTA, cEnum.DedAnchor.EICSng, cEnum.DedAnchor.EICMar, cEnum.DedAnchor.EICDul}
+            MakeDefaultDed(ao_CNN, le_Anchor)
+        Next
         CreateComponents(ao_CNN)
     End Sub
 
@@ -210,7 +213,7 @@ Partial Public Class cDbCompany
             "ListPosition, TaxDed, Payer, Anchor, SAnchor, IdHook, IsPaired, Pattern, PatternType, Flags, TaxState, " & _
             "StateSetup, IsLocalTax, Calculation, Rate0, Rate1, Rate2, Rate3, Basis, WageBase, Priority, W2Code, " & _
             "TaxEntityCode, TaxTypeCode, ReportCode, ModCodeC, ModCodeE, DedGUID) " & _
-            "VALUES (?, ?, ?, 0, ?, ?, ?, ?, ?, ?, ?, 0, 0, ?, 0, 0, ?, ?, ?, ?, 0, 0, 0, 0, 0, 0, 0, 0, '', '', '', 0, 0, 0, ?)", ao_CNN)
+            "VALUES (?, ?, ?, 0, ?, ?, ?, ?, ?, ?, ?, 0, ?, ?, 0, 0, ?, ?, ?, ?, 0, 0, 0, 0, 0, 0, 0, 0, '', '', '', 0, 0, 0, ?)", ao_CNN)
         With lo_Cmd.Parameters
             .AddWithValue("@Id", li_Id)
             .AddWithValue("@IdCoDpoLine", IdOrNull(LastIdCoDpoLine(ao_CNN, as_State)))
@@ -222,7 +225,10 @@ Partial Public Class cDbCompany
             .AddWithValue("@TaxDed", CInt(cEnum.TaxDed.Deduction))
             .AddWithValue("@Payer", CInt(ae_Payer))
             .AddWithValue("@Anchor", CInt(ae_Anchor))
-            .AddWithValue("@IsPaired", False)
+            ' Hooked to itself, and the state income tax paired (its pot is the state wages), as
+            ' MakeDefaultDed writes the federal ones: the wage lists sum withholding by IdHook.
+            .AddWithValue("@IdHook", li_Id)
+            .AddWithValue("@IsPaired", ae_Anchor = cEnum.DedAnchor.State)
             .AddWithValue("@Flags", New String("0"c, 70))
             .AddWithValue("@TaxState", If(as_State, ""))
             .AddWithValue("@StateSetup", as_State <> "**")

@@ -82,6 +82,9 @@ Public Class ReportSeedTests
              New Date(2009, 2, 6), New Date(2009, 1, 31), New Date(2009, 2, 6), CInt(cEnum.Frequency.Weekly))
         Exec("INSERT INTO aPyInc (IdPy, IdCoInc, Calculation, NonMonetary, Hours, Rate, Basis, Amount, Flags) VALUES (?, ?, ?, 0, 40, 25, 0, 1000, ?)", _
              Scalar("SELECT MAX(Id) FROM aPy"), Scalar("SELECT Id FROM aCoInc WHERE Anchor = 1"), CInt(cEnum.IncCalculation.Hourly), New String("0"c, 70))
+        ' 100.00 of the federal income tax the new company has (MakeDefaultDed).
+        Exec("INSERT INTO aPyDed (IdPy, IdCoDed, Calculation, Pot, Wagebase, Rate, Basis, Amount, MaritalStatus, ExemptionsA, ExemptionsB, Switches, Flags) " & _
+             "VALUES (?, ?, 1, 1000, 0, 0, 0, 100, 0, 0, 0, '0', ?)", Scalar("SELECT MAX(Id) FROM aPy"), Deduction.FindIdByAnchor(cEnum.DedAnchor.TaxFed, "**"), New String("0"c, 70))
         Dim lo_Dates() As Object = {New Date(2009, 1, 1), New Date(2009, 3, 31), "1st Quarter 2009", New System.Drawing.Printing.PrinterSettings()}
         Dim lo_SetDates As MethodInfo = GetType(ReportPrinterBase).GetMethod("SetDatesAndPrinter", BindingFlags.Instance Or BindingFlags.NonPublic)
 
@@ -95,6 +98,8 @@ Public Class ReportSeedTests
         Assert.Equal("Tot Inc", Text(lx_Doc, "//Heading/Item[@Line='0'][@Column='1']"))
         Assert.Equal("Lee, Ann ", Text(lx_Doc, "//Row[@Type='Data']/Item[@Line='0'][@Column='0']"))
         Assert.Equal("1000.00", Text(lx_Doc, "//Row[@Type='Total']/Item[@Line='0'][@Column='1']"))
+        Assert.Equal("Fed Tax", Text(lx_Doc, "//Heading/Item[@Line='0'][@Column='2']"))
+        Assert.Equal("100.00", Text(lx_Doc, "//Row[@Type='Total']/Item[@Line='0'][@Column='2']"))
         Assert.Equal("742.50", Text(lx_Doc, "//Row[@Type='Total']/Item[@Line='0'][@Column='6']"))
 
         ' Department > Department: broken out by department.
