@@ -455,13 +455,14 @@ Public Class cEnum
         PERF_LN = Check
         ELEC_JNL_LN = ZCheck
         CHK_BLK = CheckHandwritten
-        ' Blocks of the editor's other layouts, from 20; aNone is no block.
+        ' cCkBlock.SetBase's names for the blocks of a 3 1/2 inch slot (its 800 x 325 base); aNone is no block.
         aNone = 0
-        Executed = 20
-        PCH = 21
-        dot_oo1 = 22
-        dot_o1 = 23
-        dot_io2 = 24
+        Executed = Check
+        PCH = Stub
+        dot_oo1 = Message
+        dot_o1 = CheckHandwritten
+        dot_io2 = StubHandwritten
+        ' Blocks of the editor's other layouts, from 25.
         Inkless = 25
         NewStyle1 = 26
         NewStyle2 = 27
