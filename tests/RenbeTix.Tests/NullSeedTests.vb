@@ -9,7 +9,8 @@ Imports Xunit
 ' A new company's seed rows as the program reads them: the deposit types (DpoRecord reads every
 ' aCoDpo column), the checking accounts (cCkAct) and the federal taxes Company Setup's Federal tab
 ' sets the payer of; and the Form 1099 list's local-tax query, whose SQL runs a number into a
-' keyword ("Box = 63AND ..."), which Jet takes and the OleDb stand-in translates.
+' keyword ("Box = 63AND ..."), which Jet takes and the OleDb stand-in translates; and a recipient
+' the legacy import adds, which must load as the program loads one.
 Public Class NullSeedTests
     Implements IDisposable
 
@@ -92,6 +93,20 @@ Public Class NullSeedTests
 
         Dim lo_Forms As List(Of TaxFormsReport.F1099ListType) = TaxFormsReport.BuildForms(cEnum.Form1099Type.MISC)
         Assert.Equal(li_IdRc, Assert.Single(lo_Forms).IdRc)
+    End Sub
+
+    <Fact>
+    Public Sub ALegacyRecipientFileAddsARecipientTheProgramLoads()
+        ' The limited layout frmEx_LegacyEmData writes: number, status, name, street, city, state,
+        ' postal code, two telephones, SSAN, Federal EIN.
+        Dim ls_File As String = Path.Combine(ms_Folder, "Recipient.Dat")
+        File.WriteAllText(ls_File, """0"",""A"",""Carr"",""Dee"","""",""7 Elm St"",""Austin"",""TX"",""78701"","""","""",""456-11-2222"",""""" & vbCrLf)
+        Dim li_Added, li_Updated, li_Skipped As Integer
+        Call New frmIm_Legacy_EmData(cEnum.MenuItem.m_Rc1099LegExpLim).ImportFile(ls_File, ",", False, li_Added, li_Updated, li_Skipped)
+        Assert.Equal(1, li_Added)
+        Dim lo_Rc As New Recipient(CInt(Scalar("SELECT MAX(Id) FROM aRc")))
+        Assert.Equal("Carr", lo_Rc.Name.Last)
+        Assert.Equal("Austin", lo_Rc.Address.City)
     End Sub
 
 End Class

@@ -6,7 +6,7 @@ Namespace RenbeTix
 ''' frmEx_LegacyEmData writes (102 employee complete, 104 employee limited, 103 recipient complete,
 ''' 105 recipient limited) and adds each record, or updates the one with the same social security
 ''' number (recipients: the same number or Federal EIN). The record number column is not used.
-''' Employees are written through the program's Employee class.
+''' Employees and recipients are written through the program's Employee and Recipient classes.
 ''' </summary>
 Partial Public Class frmIm_Legacy_EmData
 
@@ -24,8 +24,8 @@ Partial Public Class frmIm_Legacy_EmData
     Private Shared ReadOnly ma_RcComplete() As String = {"", "Status", "FormType", "LastName", "FirstName", "MiddleName", _
         "Street1", "Street2", "City", "State", "PostalCode", "Country", "Sex", "HomePhone", "EmergencyPhone", "SSAN", _
         "FederalEIN", "DateOfBirth", "Race", "SpouseName", "ContactName", "Contract", "Account", "DateStart", "DateTerminated", "TerminationReason"}
-    Private Shared ReadOnly ma_RcLimited() As String = {"", "Status", "FormType", "LastName", "FirstName", "MiddleName", _
-        "Street1", "City", "State", "PostalCode", "Sex", "HomePhone", "EmergencyPhone", "SSAN", "FederalEIN"}
+    Private Shared ReadOnly ma_RcLimited() As String = {"", "Status", "LastName", "FirstName", "MiddleName", _
+        "Street1", "City", "State", "PostalCode", "HomePhone", "EmergencyPhone", "SSAN", "FederalEIN"}
 
     ''' <summary>
     ''' ai_Identifier is the menu item's layout number (102 to 105).
@@ -133,36 +133,8 @@ Partial Public Class frmIm_Legacy_EmData
             End If
 
             Dim li_Id As Integer = FindId(ls_Table, ls_SSAN, ls_EIN)
-            If Not IsRecipient Then
-                SaveEmployee(li_Id, lo_Values)
-                If li_Id = 0 Then ai_Added += 1 Else ai_Updated += 1
-                Continue Do
-            End If
-            Dim lo_Cmd As New OleDb.OleDbCommand("", AppState.Company.Connection)
-            Dim ls_SQL As String
-            If li_Id = 0 Then
-                Dim ls_Names As String = "ListPosition"
-                Dim ls_Marks As String = "?"
-                lo_Cmd.Parameters.AddWithValue("@ListPosition", NextListPosition(ls_Table))
-                For Each ls_Key As String In lo_Values.Keys
-                    ls_Names &= ", " & ls_Key
-                    ls_Marks &= ", ?"
-                    lo_Cmd.Parameters.AddWithValue("@" & ls_Key, FieldValue(ls_Key, CStr(lo_Values(ls_Key))))
-                Next
-                ls_SQL = "INSERT INTO " & ls_Table & " (" & ls_Names & ") VALUES (" & ls_Marks & ")"
-                ai_Added += 1
-            Else
-                ls_SQL = ""
-                For Each ls_Key As String In lo_Values.Keys
-                    ls_SQL &= If(ls_SQL = "", "", ", ") & ls_Key & " = ?"
-                    lo_Cmd.Parameters.AddWithValue("@" & ls_Key, FieldValue(ls_Key, CStr(lo_Values(ls_Key))))
-                Next
-                ls_SQL = "UPDATE " & ls_Table & " SET " & ls_SQL & " WHERE Id = ?"
-                lo_Cmd.Parameters.AddWithValue("@Id", li_Id)
-                ai_Updated += 1
-            End If
-            lo_Cmd.CommandText = ls_SQL
-            lo_Cmd.ExecuteNonQuery()
+            If IsRecipient Then SaveRecipient(li_Id, lo_Values) Else SaveEmployee(li_Id, lo_Values)
+            If li_Id = 0 Then ai_Added += 1 Else ai_Updated += 1
         Loop
         lo_Parser.Close()
     End Sub
@@ -178,8 +150,6 @@ Partial Public Class frmIm_Legacy_EmData
                 Case "R" : Return CInt(cEnum.Status.Removed)
                 Case Else : Return CInt(cEnum.Status.Active)
             End Select
-        ElseIf as_Column = "FormType" Then
-            Return If(IsNumeric(as_Text), CInt(as_Text), 0)
         ElseIf as_Column.StartsWith("Date") Then
             If IsDate(as_Text) Then Return CDate(as_Text)
             Return DBNull.Value
@@ -212,6 +182,40 @@ Partial Public Class frmIm_Legacy_EmData
             End Select
         Next
         lo_Em.Save()
+    End Sub
+
+    ''' <summary>
+    ''' Adds the recipient as Recipient Selection's Add does (Recipient: the form type the file names as
+    ''' cGen.Form1099TypeAsString writes it, else the type added last, and that type's default recipient)
+    ''' or loads the one with Id ai_Id, sets the layout's columns (a missing date as the blank date) and
+    ''' saves it.
+    ''' </summary>
+    Private Shared Sub SaveRecipient(ByVal ai_Id As Integer, ByVal ao_Values As Collections.Specialized.OrderedDictionary)
+        Dim lo_Rc As Recipient
+        If ai_Id = 0 Then
+            Dim le_Type As cEnum.Form1099Type = CType(CInt(AppState.Company.GetDatSetting("Recipient", "Last Type Added", CStr(CInt(cEnum.Form1099Type.Misc)))), cEnum.Form1099Type)
+            For Each le As cEnum.Form1099Type In New cEnum.Form1099Type() {cEnum.Form1099Type.Misc, cEnum.Form1099Type.Div, cEnum.Form1099Type.Int, cEnum.Form1099Type.Radj}
+                If cGen.Form1099TypeAsString(le) = CStr(ao_Values("FormType")) Then le_Type = le
+            Next
+            lo_Rc = New Recipient(le_Type, CInt(AppState.Company.GetDatSetting("Recipients", "Id Default " & cGen.Form1099TypeAsString(le_Type), "0")), CStr(ao_Values("State")))
+            lo_Rc.ListPosition = NextListPosition("aRc")
+        Else
+            lo_Rc = New Recipient(ai_Id)
+        End If
+        For Each ls_Key As String In ao_Values.Keys
+            Dim lo_Value As Object = FieldValue(ls_Key, CStr(ao_Values(ls_Key)))
+            If IsDBNull(lo_Value) Then lo_Value = #1/1/1753#
+            Select Case ls_Key
+                Case "FormType"
+                Case "Status" : lo_Rc.Status = CType(lo_Value, cEnum.Status)
+                Case "LastName" : lo_Rc.Name.Last = CStr(lo_Value)
+                Case "FirstName" : lo_Rc.Name.First = CStr(lo_Value)
+                Case "MiddleName" : lo_Rc.Name.Middle = CStr(lo_Value)
+                Case "Street1", "Street2", "City", "State", "PostalCode", "Country" : CallByName(lo_Rc.Address, ls_Key, CallType.Let, lo_Value)
+                Case Else : CallByName(lo_Rc, ls_Key, CallType.Let, lo_Value)
+            End Select
+        Next
+        lo_Rc.Save()
     End Sub
 
     Private Shared Function FindId(ByVal as_Table As String, ByVal as_SSAN As String, ByVal as_EIN As String) As Integer
