@@ -45,17 +45,18 @@ Partial Public Class cDbCompany
     ''' <summary>
     ''' The payees every company starts with, for all states ("**"): "&lt;None&gt;", Form 941 and FUTA
     ''' with their default lines (AddDefaultDpoLine), and the line items the deduction and tax
-    ''' presets and the updates post to, under Form 941.
+    ''' presets and the updates post to, under "&lt;None&gt;" (no deposit type, out of the deposits).
     ''' </summary>
     Private Sub CreateCoLineGovernment(ByRef ao_CNN As OleDbConnection)
-        For Each le_Line As cEnum.DpoLineAnchor In New cEnum.DpoLineAnchor() {cEnum.DpoLineAnchor.FrmHd, _
-                cEnum.DpoLineAnchor.Frm941fed, cEnum.DpoLineAnchor.Frm941f17ret, cEnum.DpoLineAnchor.Frm941fmed, _
-                cEnum.DpoLineAnchor.Frm941credot, cEnum.DpoLineAnchor.Frm941ccobra}
-            AddDefaultDpoLine(ao_CNN, le_Line, "**")
-        Next
+        AddDefaultDpoLine(ao_CNN, cEnum.DpoLineAnchor.FrmHd, "**")
         For Each le_Line As cEnum.DpoLineAnchor In New cEnum.DpoLineAnchor() {cEnum.DpoLineAnchor.Fed, _
                 cEnum.DpoLineAnchor.FedTax, cEnum.DpoLineAnchor.Intfancy, cEnum.DpoLineAnchor.Deduction}
             InsertCoDpoLine(ao_CNN, le_Line, "**")
+        Next
+        For Each le_Line As cEnum.DpoLineAnchor In New cEnum.DpoLineAnchor() {cEnum.DpoLineAnchor.Frm941fed, _
+                cEnum.DpoLineAnchor.Frm941f17ret, cEnum.DpoLineAnchor.Frm941fmed, _
+                cEnum.DpoLineAnchor.Frm941credot, cEnum.DpoLineAnchor.Frm941ccobra}
+            AddDefaultDpoLine(ao_CNN, le_Line, "**")
         Next
         AddDefaultDpoLine(ao_CNN, cEnum.DpoLineAnchor.FrmUCes, "**")
         AddDefaultDpoLine(ao_CNN, cEnum.DpoLineAnchor.FrmUCei, "**")
@@ -200,11 +201,12 @@ Partial Public Class cDbCompany
     End Function
 
     ''' <summary>
-    ''' Adds a deduction or company liability with the anchor, posted to the state's last line
-    ''' item, and returns its Id (the lowest free one, as Find_NextIdCoDed gives).
+    ''' Adds a deduction or company liability with the anchor, posted to the line ai_IdCoDpoLine (by
+    ''' default the state's last line item), and returns its Id (the lowest free one, as
+    ''' Find_NextIdCoDed gives).
     ''' </summary>
     Private Shared Function InsertCoDed(ByVal ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String, _
-                                        ByVal ae_Payer As cEnum.DedPayer) As Integer
+                                        ByVal ae_Payer As cEnum.DedPayer, Optional ByVal ai_IdCoDpoLine As Integer = 0) As Integer
         Dim li_Id As Integer = Find_NextIdCoDed(ao_CNN)
         Dim lo_Cmd As New OleDbCommand("INSERT INTO aCoDed (Id, IdCoDpoLine, Status, SId, RecordType, Title, Abbreviation, " & _
             "ListPosition, TaxDed, Payer, Anchor, SAnchor, IdHook, IsPaired, Pattern, PatternType, Flags, TaxState, " & _
@@ -213,7 +215,7 @@ Partial Public Class cDbCompany
             "VALUES (?, ?, ?, 0, ?, ?, ?, ?, ?, ?, ?, 0, 0, ?, 0, 0, ?, ?, ?, ?, 0, 0, 0, 0, 0, 0, 0, 0, '', '', '', 0, 0, 0, ?)", ao_CNN)
         With lo_Cmd.Parameters
             .AddWithValue("@Id", li_Id)
-            .AddWithValue("@IdCoDpoLine", IdOrNull(LastIdCoDpoLine(ao_CNN, as_State)))
+            .AddWithValue("@IdCoDpoLine", IdOrNull(If(ai_IdCoDpoLine = 0, LastIdCoDpoLine(ao_CNN, as_State), ai_IdCoDpoLine)))
             .AddWithValue("@Status", CInt(cEnum.Status.Active))
             .AddWithValue("@RecordType", CInt(cEnum.RecordType.Standard))
             .AddWithValue("@Title", AnchorTitle(ae_Anchor, 30))
@@ -383,22 +385,23 @@ Partial Public Class cDbCompany
 
     ''' <summary>
     ''' The default deductions by group (AddDefaultSetDed): health insurers (DedAdd), pension funds
-    ''' (FpsAdd), social security (OssAdd) and the second pillar (P2Add), all paid by the employee.
+    ''' (FpsAdd), social security (OssAdd) and the second pillar (P2Add), all paid by the employee
+    ''' and posted to the Deduction line (as cDbCompany.10's deductions are).
     ''' </summary>
     Private Shared Sub DedAdd(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
-        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee)
+        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee, Find_IdCoDpoLine(ao_CNN, cEnum.DpoLineAnchor.Deduction, "**"))
     End Sub
 
     Private Shared Sub FpsAdd(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
-        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee)
+        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee, Find_IdCoDpoLine(ao_CNN, cEnum.DpoLineAnchor.Deduction, "**"))
     End Sub
 
     Private Shared Sub OssAdd(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
-        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee)
+        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee, Find_IdCoDpoLine(ao_CNN, cEnum.DpoLineAnchor.Deduction, "**"))
     End Sub
 
     Private Shared Sub P2Add(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
-        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee)
+        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee, Find_IdCoDpoLine(ao_CNN, cEnum.DpoLineAnchor.Deduction, "**"))
     End Sub
 
     Private Shared Sub fCreateCoDed(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
