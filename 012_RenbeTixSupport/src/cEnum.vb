@@ -1519,7 +1519,9 @@ Public Class cEnum
         PPD = CheckingPayment
         ' Names the database part (007) uses; new ones numbered after the members above.
         Disabled = 54
-        FederalTaxPayment = 55
+        ' The seeded deposit types' code: a credit to the agency's checking account, as frmCoDpoMod
+        ' lists the codes and gives a new deposit type.
+        FederalTaxPayment = CheckingDeposit
         ' Names the setup program (015) uses.
         CheckingDepositWithNoPrenote = CheckingDeposit
         ' Names the direct deposit files (014 frmDDProcess.*, the DD setup forms, the pay records) use;
