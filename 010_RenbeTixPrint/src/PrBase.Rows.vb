@@ -36,13 +36,38 @@ Partial Public Class cPrBase
         ' The heading written beside the pages (a worksheet's pay date and columns) tops each page.
         If lx_Page.Name <> "ReportData" Then
             For Each lx_Node As XmlNode In lx_Page.SelectNodes("../*[starts-with(name(), 'Head')]")
-                PrintRow(lx_Node, LPos, lf_Y)
+                PrintHeading(lx_Node, lx_Page, lf_Y)
             Next
         End If
 
         For Each lx_Node As XmlNode In lx_Page.ChildNodes
             PrintRow(lx_Node, LPos, lf_Y)
         Next
+
+    End Sub
+
+    ''' <summary>
+    ''' A heading's own values (a worksheet's pay date) on a line of their own, then its columns
+    ''' over the last columns of the page's rows (the rows begin with their name).
+    ''' </summary>
+    Private Sub PrintHeading(ByVal ax_Heading As XmlNode, ByVal ax_Page As XmlNode, ByRef ab_Y As Single)
+
+        Dim ll_Values As List(Of String) = AttributeValues(ax_Heading)
+        Dim ll_Cells As List(Of String) = RowCells(ax_Heading)
+        Dim lx_Row As XmlNode = ax_Page.SelectSingleNode("*")
+
+        If HasNestedRows(ax_Heading) OrElse lx_Row Is Nothing Then
+            PrintRow(ax_Heading, LPos, ab_Y)
+            Exit Sub
+        End If
+        If ll_Values.Count > 0 AndAlso ll_Cells.Count > ll_Values.Count Then
+            PrintRowLine(ll_Values, LPos, ab_Y, HeadFont)
+            ll_Cells.RemoveRange(0, ll_Values.Count)
+        End If
+        Do While ll_Cells.Count < RowCells(lx_Row).Count
+            ll_Cells.Insert(0, "")
+        Loop
+        If ll_Cells.Count > 0 Then PrintRowLine(ll_Cells, LPos, ab_Y, HeadFont)
 
     End Sub
 
@@ -92,9 +117,9 @@ Partial Public Class cPrBase
         Return as_Value = "True" OrElse as_Value = "False"
     End Function
 
-    Private Shared ReadOnly ms_PlaceAttributes() As String = {"Type", "Line", "Column", "Quarter", "Side", "Gap", "Indent", "Space", "X", "Y"}
+    Private Shared ReadOnly ms_PlaceAttributes() As String = {"Type", "Line", "Column", "Quarter", "Side", "Gap", "Indent", "Space", "X", "Y", "Count"}
 
-    ''' <summary>The attribute values that are drawn: all but the True/False switches and the places.</summary>
+    ''' <summary>The attribute values that are drawn: all but the True/False switches, the places and the counts of columns.</summary>
     Private Shared Function AttributeValues(ByVal ax_Node As XmlNode) As List(Of String)
         Dim ll_Values As New List(Of String)
         For Each lx_Attribute As XmlAttribute In ax_Node.Attributes

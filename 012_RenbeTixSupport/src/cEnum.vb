@@ -455,16 +455,17 @@ Public Class cEnum
         PERF_LN = Check
         ELEC_JNL_LN = ZCheck
         CHK_BLK = CheckHandwritten
-        ' Blocks of the editor's other layouts, from 20; aNone is no block.
+        ' The names cCkBlock.SetBase sizes blocks by (aNone is no block): the standard and
+        ' handwritten blocks on 3.5-inch slots, the Z-fold ones on thirds (3.66 inches) of the page.
         aNone = 0
-        Executed = 20
-        PCH = 21
-        dot_oo1 = 22
-        dot_o1 = 23
-        dot_io2 = 24
-        Inkless = 25
-        NewStyle1 = 26
-        NewStyle2 = 27
+        Executed = Check
+        PCH = Stub
+        dot_oo1 = Message
+        dot_o1 = CheckHandwritten
+        dot_io2 = StubHandwritten
+        Inkless = ZCheck
+        NewStyle1 = ZStub
+        NewStyle2 = ZAddress
         BLANK = 28
         MSG_BLK = 29
         SIG_LN = 30

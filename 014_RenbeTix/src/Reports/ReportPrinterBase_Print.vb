@@ -27,10 +27,13 @@ Partial Friend MustInherit Class ReportPrinterBase
 
     ' On a printer's page Mono draws text at coordinates taken as points (1/72 inch) while lines
     ' follow the page unit (1/100 inch), so text lands 100/72 too far right and down, past the
-    ' page's edge. Points scaled to hundredths put both where the layouts mean them.
+    ' page's edge. Points scaled to hundredths put both where the layouts mean them (and bring
+    ' Mono's text, sized for 96 dots an inch, back near its point size). Mono's page also starts
+    ' at the paper's corner, where Windows starts it at the printable area's (an office printer's
+    ' quarter inch, which the layouts take off when printing): the page is moved by it.
     If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not CType(b, PrintDocument).PrintController.IsPreview Then
       c.Graphics.PageUnit = Drawing.GraphicsUnit.Point
-      c.Graphics.Transform = New Drawing.Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)
+      c.Graphics.Transform = New Drawing.Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 18, 18)
     End If
 
     ' A new argument set is built for every page. Each layout sees the values these properties
