@@ -77,7 +77,9 @@ Partial Public Class cPrBase
 
         Dim ll_Cells As List(Of String) = RowCells(ax_Node)
 
-        If HasNestedRows(ax_Node) Then
+        If ax_Node.SelectSingleNode("self::*[Street1 and Street2 and City and State and PostalCode]") IsNot Nothing AndAlso Not HasNestedRows(ax_Node) Then
+            PrintAddress(ax_Node, ab_X, ab_Y)
+        ElseIf HasNestedRows(ax_Node) Then
             If ll_Cells.Count > 0 Then PrintRowLine(ll_Cells, ab_X, ab_Y, HeadFont)
             For Each lx_Child As XmlNode In ax_Node.ChildNodes
                 If IsNestedRow(lx_Child) Then PrintRow(lx_Child, ab_X + 20, ab_Y)
@@ -85,6 +87,29 @@ Partial Public Class cPrBase
         ElseIf ll_Cells.Count > 0 Then
             PrintRowLine(ll_Cells, ab_X, ab_Y, BodyFont)
         End If
+
+    End Sub
+
+    ''' <summary>
+    ''' An address (an invoice's bureau or client): its name, its street and city lines as an
+    ''' envelope shows them, then its other values (telephone, e-mail...), one a line.
+    ''' </summary>
+    Private Sub PrintAddress(ByVal ax_Node As XmlNode, ByVal ab_X As Single, ByRef ab_Y As Single)
+
+        Dim ll_Lines As New List(Of String)
+        Dim ls_Parts() As String = {"Name", "Street1", "Street2", "City", "State", "PostalCode", "IncludeCountry", "Country"}
+
+        If ax_Node.SelectSingleNode("Name") IsNot Nothing Then ll_Lines.Add(ax_Node.SelectSingleNode("Name").InnerText)
+        ll_Lines.AddRange(New cPrAddress(ax_Node).Lines)
+        For Each lx_Child As XmlNode In ax_Node.SelectNodes("*")
+            If Array.IndexOf(ls_Parts, lx_Child.Name) < 0 AndAlso Not IsSwitch(lx_Child.InnerText) Then ll_Lines.Add(lx_Child.InnerText)
+        Next
+        For Each ls_Line As String In ll_Lines
+            If ls_Line IsNot Nothing AndAlso ls_Line.Trim <> "" Then
+                Pr.Graphics.DrawString(ls_Line, BodyFont, BodyBrush, ab_X, ab_Y)
+                ab_Y += BodyFont.Height
+            End If
+        Next
 
     End Sub
 
@@ -119,11 +144,14 @@ Partial Public Class cPrBase
 
     Private Shared ReadOnly ms_PlaceAttributes() As String = {"Type", "Line", "Column", "Quarter", "Side", "Gap", "Indent", "Space", "X", "Y", "Count"}
 
-    ''' <summary>The attribute values that are drawn: all but the True/False switches, the places and the counts of columns.</summary>
+    ''' <summary>
+    ''' The attribute values that are drawn: all but the True/False switches, the places and the counts
+    ''' of columns (a place or class that is a text of words, a register's "Payroll Check", is drawn).
+    ''' </summary>
     Private Shared Function AttributeValues(ByVal ax_Node As XmlNode) As List(Of String)
         Dim ll_Values As New List(Of String)
         For Each lx_Attribute As XmlAttribute In ax_Node.Attributes
-            If Not IsSwitch(lx_Attribute.Value) AndAlso Array.IndexOf(ms_PlaceAttributes, lx_Attribute.Name) < 0 Then ll_Values.Add(lx_Attribute.Value)
+            If Not IsSwitch(lx_Attribute.Value) AndAlso (Array.IndexOf(ms_PlaceAttributes, lx_Attribute.Name) < 0 OrElse lx_Attribute.Value.Contains(" ")) Then ll_Values.Add(lx_Attribute.Value)
         Next
         Return ll_Values
     End Function
@@ -143,18 +171,31 @@ Partial Public Class cPrBase
 
     Private Sub PrintRowLine(ByVal al_Cells As List(Of String), ByVal ab_X As Single, ByRef ab_Y As Single, ByVal af_Font As Font)
 
-        Dim lf_Width As Single = (LPos + LineWidth - ab_X) / al_Cells.Count
+        Dim lf_Line As Single = LPos + LineWidth - ab_X
+        Dim lf_Widths(al_Cells.Count - 1) As Single
+        Dim lf_Need As Single = 0
         Dim lf_X As Single = ab_X
         Dim ls_Text As String
 
-        For Each ls_Cell As String In al_Cells
-            ls_Text = ReduceDataToFitSize(ls_Cell, lf_Width - 4, af_Font)
+        ' Columns are even while every value fits one; a row with a longer value (an import log's
+        ' message) that fits the line gives it the room the shorter values leave.
+        For li_Cell As Integer = 0 To al_Cells.Count - 1
+            lf_Widths(li_Cell) = Pr.Graphics.MeasureString(al_Cells(li_Cell), af_Font).Width + 8
+            lf_Need += lf_Widths(li_Cell)
+        Next
+        Dim lb_Even As Boolean = lf_Need > lf_Line OrElse Array.TrueForAll(lf_Widths, Function(w) w <= lf_Line / al_Cells.Count)
+        For li_Cell As Integer = 0 To al_Cells.Count - 1
+            If lb_Even Then lf_Widths(li_Cell) = lf_Line / al_Cells.Count Else lf_Widths(li_Cell) += (lf_Line - lf_Need) / al_Cells.Count
+        Next
+
+        For li_Cell As Integer = 0 To al_Cells.Count - 1
+            ls_Text = ReduceDataToFitSize(al_Cells(li_Cell), lf_Widths(li_Cell) - 4, af_Font)
             If IsNumeric(ls_Text) Then
-                Pr.Graphics.DrawString(ls_Text, af_Font, BodyBrush, lf_X + lf_Width - 4 - Pr.Graphics.MeasureString(ls_Text, af_Font).Width, ab_Y)
+                Pr.Graphics.DrawString(ls_Text, af_Font, BodyBrush, lf_X + lf_Widths(li_Cell) - 4 - Pr.Graphics.MeasureString(ls_Text, af_Font).Width, ab_Y)
             Else
                 Pr.Graphics.DrawString(ls_Text, af_Font, BodyBrush, lf_X, ab_Y)
             End If
-            lf_X += lf_Width
+            lf_X += lf_Widths(li_Cell)
         Next
         ab_Y += af_Font.Height
 

@@ -33,6 +33,9 @@ Friend Class CertifiedPayrollReport : Inherits ReportBase
         HelpTopic = ReportKey
         IsForm = True
         IsBusy = True
+        ' The WH-347 has no output options to choose (ReportBase prints only the forms it lists
+        ' with them): Print prints it.
+        AllowPrintOptions = False
         ApplyPrinterSettings(False, True, "**", 0)
 
         ' Landscape page of 1100 by 850 with 25 margins, leaving 1050 by 800 usable; error pages
