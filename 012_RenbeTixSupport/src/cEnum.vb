@@ -455,17 +455,17 @@ Public Class cEnum
         PERF_LN = Check
         ELEC_JNL_LN = ZCheck
         CHK_BLK = CheckHandwritten
-        ' cCkBlock.SetBase's names for the blocks of a 3 1/2 inch slot (its 800 x 325 base); aNone is no block.
+        ' The names cCkBlock.SetBase sizes blocks by (aNone is no block): the standard and
+        ' handwritten blocks on 3.5-inch slots, the Z-fold ones on thirds (3.66 inches) of the page.
         aNone = 0
         Executed = Check
         PCH = Stub
         dot_oo1 = Message
         dot_o1 = CheckHandwritten
         dot_io2 = StubHandwritten
-        ' Blocks of the editor's other layouts, from 25.
-        Inkless = 25
-        NewStyle1 = 26
-        NewStyle2 = 27
+        Inkless = ZCheck
+        NewStyle1 = ZStub
+        NewStyle2 = ZAddress
         BLANK = 28
         MSG_BLK = 29
         SIG_LN = 30
