@@ -332,8 +332,13 @@ Partial Public Class cDbCompany
         InsertCoDpoLine(ao_CNN, ae_Anchor, as_State)
     End Sub
 
+    ''' <summary>
+    ''' The state's line item with the anchor (CoDedPrimaryCreateState posts a levy to it), added
+    ''' under the state's last tax payee where AddStateTaxes gave it none.
+    ''' </summary>
     Private Shared Function CoDpoLineCreateState(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoLineAnchor, ByVal as_State As String) As Integer
-        Return InsertCoDpoLine(ao_CNN, ae_Anchor, as_State)
+        setupRecIdByMatch(ao_CNN, ae_Anchor, as_State)
+        Return Find_IdCoDpoLine(ao_CNN, ae_Anchor, as_State)
     End Function
 
     ''' <summary>
@@ -376,15 +381,23 @@ Partial Public Class cDbCompany
 
 #Region " Deductions and Taxes "
 
+    ''' <summary>
+    ''' A state's income taxes and UI tax, as UpdateTaxData makes them (titled, the UI with its wage
+    ''' base), posted to the state's NetPayroll and DepositSUIWages lines (Edpo5, Edpo6).
+    ''' </summary>
     Private Shared Sub AddDedPostingRule(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String)
-        InsertCoDed(ao_CNN, ae_Anchor, as_State, cEnum.DedPayer.Employee)
+        UpdateTaxData(ao_CNN, ae_Anchor, as_State)
     End Sub
 
     ''' <summary>
-    ''' A state's own deduction: AddStateTaxes adds it after the state's posting rules, so it takes
-    ''' the state of the posting rule added last.
+    ''' A state's own levy: a built-in one (below UserDefined) as CoDedPrimaryCreateState makes it;
+    ''' any other with the state of the posting rule AddStateTaxes added last.
     ''' </summary>
     Private Shared Sub AddStateDeduction(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
+        If ae_Anchor < cEnum.DedAnchor.UserDefined Then
+            CoDedPrimaryCreateState(ao_CNN, ae_Anchor)
+            Exit Sub
+        End If
         Dim lo_State As Object = New OleDbCommand("SELECT TaxState FROM aCoDpo WHERE Id = (SELECT MAX(Id) FROM aCoDpo)", ao_CNN).ExecuteScalar()
         InsertCoDed(ao_CNN, ae_Anchor, CStr(lo_State), cEnum.DedPayer.Employee)
     End Sub

@@ -2838,8 +2838,8 @@ Public Class cEnum
         DeptL_AndI_Wyoming = 1013
         DisabilityWagesEE = CA_SDI
         DisabilityWagesER = 1015
-        Edpo5 = 1016
-        Edpo6 = 1017
+        Edpo5 = NetPayroll
+        Edpo6 = DepositSUIWages
         ErUicrZones = 1018
         ErUicsMandatory = 1019
         ErUicsOptional = 1020
