@@ -98,7 +98,7 @@ Partial Public Class cDbCompany
                     ' never overlap.
                     dRow("ListPosition") = cGen.StatePosition(sState) * 10 + 90
                     dRow("TaxDed") = cEnum.TaxDed.Tax
-                    dRow("Payer") = cEnum.DedPayer.Employer
+                    dRow("Payer") = cEnum.DedPayer.Employee
                     dRow("Anchor") = cEnum.DedAnchor.TxInc
                     dRow("SAnchor") = 0
                     ' The base income tax record hooks to itself; the additional and fixed-rate
@@ -140,7 +140,7 @@ Partial Public Class cDbCompany
                     dRow("Abbreviation") = sState & " TxAdd"
                     dRow("ListPosition") = cGen.StatePosition(sState) * 10 + 91
                     dRow("TaxDed") = cEnum.TaxDed.Tax
-                    dRow("Payer") = cEnum.DedPayer.Employer
+                    dRow("Payer") = cEnum.DedPayer.Employee
                     dRow("Anchor") = cEnum.DedAnchor.TxIncAdd
                     dRow("SAnchor") = 0
                     ' Takes the hook of this state's TxInc record, so the TxInc record must
@@ -181,7 +181,7 @@ Partial Public Class cDbCompany
                     dRow("Abbreviation") = sState & " TxFix"
                     dRow("ListPosition") = cGen.StatePosition(sState) * 10 + 92
                     dRow("TaxDed") = cEnum.TaxDed.Tax
-                    dRow("Payer") = cEnum.DedPayer.Employer
+                    dRow("Payer") = cEnum.DedPayer.Employee
                     dRow("Anchor") = cEnum.DedAnchor.TxIncFix
                     dRow("SAnchor") = 0
                     dRow("IdHook") = Find_IdHook(cn, cEnum.DedAnchor.TxInc, sState)

@@ -10,7 +10,8 @@ Imports Xunit
 
 ' What 007 seeds, as 014 reads it: a check printed on a seeded check style carries its pay record's
 ' payee and amount; the seeded Form 941 deposit type has the lines the EFTPS batch breaks a deposit
-' into; a state added through the program has the UI tax its wage list (the Texas C-3) reads.
+' into; a state added through the program has the UI tax its wage list (the Texas C-3) reads, and
+' the income tax a pay withholds.
 Public Class CheckDepositWageTests
     Implements IDisposable
 
@@ -120,13 +121,12 @@ Public Class CheckDepositWageTests
         Assert.Contains(cEnum.DpoLineAnchor.TaxWithholding, lo_Anchors)
     End Sub
 
-    <Fact>
-    Public Sub TheTexasC3ShowsTheUiWagesAndTaxOfAStateAddedThroughTheProgram()
-        Assert.True(AppState.Company.atz("TX"))
-        ' The UI rate and wage base as Company Setup's state grid saves them.
-        Dim li_IdUI As Integer = RenbeTix.Deduction.FindIdByAnchor(cEnum.DedAnchor.StateUI, "TX")
-        Exec("UPDATE aCoDed SET Calculation = ?, Rate0 = 2.7, Rate1 = 2.7, Rate2 = 2.7, Rate3 = 2.7, Wagebase = 9000 WHERE Id = ?", CInt(cEnum.DedCalculation.Percent), li_IdUI)
-        ' An hourly employee whose wages are subject to the UI tax, in his setup.
+    ''' <summary>
+    ''' An hourly employee (20.00 an hour) of the state, whose wages are subject to the state tax
+    ''' given the percent rate, in the company's tax list and in his setup; returns his Id.
+    ''' </summary>
+    Private Shared Function HourlyEmployee(ByVal as_State As String, ByVal ai_IdCoDed As Integer, ByVal ac_Rate As Decimal) As Integer
+        Exec("UPDATE aCoDed SET Calculation = ?, Rate0 = ?, Rate1 = ?, Rate2 = ?, Rate3 = ? WHERE Id = ?", CInt(cEnum.DedCalculation.Percent), ac_Rate, ac_Rate, ac_Rate, ac_Rate, ai_IdCoDed)
         Exec("INSERT INTO aCoInc (Status, ListPosition, Title, Abbreviation, Anchor, ReportCode, IdCoLv, Calculation, Rate, Basis, Flags) " & _
              "VALUES (?, 1, 'Regular', 'REG', 0, 0, 1, ?, 0, 0, ?)", CInt(cEnum.Status.Active), CInt(cEnum.IncCalculation.Hourly), New String("0"c, 70))
         Dim lo_Em As New Employee()
@@ -135,11 +135,21 @@ Public Class CheckDepositWageTests
         lo_Em.SSAN = "345-67-8901"
         lo_Em.Save()
         Dim li_IdEm As Integer = LastId("aEm")
-        Exec("UPDATE aEm SET IdCkAct = ?, State = 'TX', Frequency = ? WHERE Id = ?", CheckingAccount(), CInt(cEnum.Frequency.Weekly), li_IdEm)
+        Exec("UPDATE aEm SET IdCkAct = ?, State = ?, Frequency = ? WHERE Id = ?", CheckingAccount(), as_State, CInt(cEnum.Frequency.Weekly), li_IdEm)
         Exec("INSERT INTO aEmInc (IdEm, IdCoInc, Calculation, Rate, Basis, Flags) VALUES (?, ?, ?, 20, 0, ?)", _
-             li_IdEm, LastId("aCoInc"), CInt(cEnum.IncCalculation.Hourly), cGen.BitSet(New String("0"c, 70), li_IdUI))
+             li_IdEm, LastId("aCoInc"), CInt(cEnum.IncCalculation.Hourly), cGen.BitSet(New String("0"c, 70), ai_IdCoDed))
         Exec("INSERT INTO aEmDed (IdEm, IdCoDed, Calculation, Rate, Basis, MaritalStatus, ExemptionsA, ExemptionsB, Flags, UseCutoff, Cutoff) " & _
-             "VALUES (?, ?, ?, 2.7, 0, 0, 0, 0, ?, 0, 0)", li_IdEm, li_IdUI, CInt(cEnum.DedCalculation.Percent), New String("0"c, 70))
+             "VALUES (?, ?, ?, ?, 0, 0, 0, 0, ?, 0, 0)", li_IdEm, ai_IdCoDed, CInt(cEnum.DedCalculation.Percent), ac_Rate, New String("0"c, 70))
+        Return li_IdEm
+    End Function
+
+    <Fact>
+    Public Sub TheTexasC3ShowsTheUiWagesAndTaxOfAStateAddedThroughTheProgram()
+        Assert.True(AppState.Company.atz("TX"))
+        ' The UI rate as Company Setup's state grid saves it; the 9000.00 wage base and the
+        ' Employment & Training rate the C-3 prints come with the state.
+        Dim li_IdUI As Integer = RenbeTix.Deduction.FindIdByAnchor(cEnum.DedAnchor.StateUI, "TX")
+        Dim li_IdEm As Integer = HourlyEmployee("TX", li_IdUI, 2.7D)
         Pay(li_IdEm, New Date(2009, 2, 13), 40D)
         Pay(li_IdEm, New Date(2009, 3, 20), 30D)
         Pay(li_IdEm, New Date(2009, 4, 17), 10D)
@@ -153,8 +163,18 @@ Public Class CheckDepositWageTests
         Assert.Equal("1400.00", lx_UI.SelectSingleNode("UI_SubjectWages").InnerText)
         Assert.Equal("1400.00", lx_UI.SelectSingleNode("UI_TaxableWages").InnerText)
         Assert.Equal("0.00", lx_UI.SelectSingleNode("UI_ExcessWages").InnerText)
+        Assert.Equal("0.10", lx_UI.SelectSingleNode("UI_ETARate").InnerText)
         Assert.Equal(Format(CDec(Scalar("SELECT SUM(aPyDed.Amount) FROM aPyDed INNER JOIN aPy ON aPy.Id = aPyDed.IdPy WHERE IdCoDed = ? AND PayDate < ?", _
             li_IdUI, New Date(2009, 4, 1))), "0.00"), lx_UI.SelectSingleNode("UI_TaxDue").InnerText)
+    End Sub
+
+    <Fact>
+    Public Sub AStateAddedThroughTheProgramWithholdsItsIncomeTaxFromNetPay()
+        Assert.True(AppState.Company.atz("OH"))
+        Dim li_IdEm As Integer = HourlyEmployee("OH", RenbeTix.Deduction.FindIdByAnchor(cEnum.DedAnchor.State, "OH"), 2D)
+
+        ' 40 hours at 20.00, less 2% OH income tax.
+        Assert.Equal(784D, Pay(li_IdEm, New Date(2009, 2, 13), 40D).NetPay)
     End Sub
 
 End Class
