@@ -227,10 +227,9 @@ Partial Public Class cDbCompany
             .AddWithValue("@TaxDed", CInt(cEnum.TaxDed.Deduction))
             .AddWithValue("@Payer", CInt(ae_Payer))
             .AddWithValue("@Anchor", CInt(ae_Anchor))
-            ' Hooked to itself, and the state income tax paired (its pot is the state wages), as
-            ' MakeDefaultDed writes the federal ones: the wage lists sum withholding by IdHook.
+            ' Hooked to itself, as MakeDefaultDed writes the federal ones: the wage lists sum by IdHook.
             .AddWithValue("@IdHook", li_Id)
-            .AddWithValue("@IsPaired", ae_Anchor = cEnum.DedAnchor.State)
+            .AddWithValue("@IsPaired", False)
             .AddWithValue("@Flags", New String("0"c, 70))
             .AddWithValue("@TaxState", If(as_State, ""))
             .AddWithValue("@StateSetup", as_State <> "**")
