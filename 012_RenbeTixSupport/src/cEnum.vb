@@ -1748,13 +1748,16 @@ Public Class cEnum
         AK1 = AK_UI_E
         AL1 = AL_ESA
         AMisc1 = FICA_E
-        Adds = 1004
+        ' AddStateTaxes' third Hawaii levy (CoDedPrimaryCreateState's health insurance).
+        Adds = cDedAnchor_Hi_511
         AdvTips = AdvancedTips
         AdvWages = AdvancedWages
         BonusUicME = 1007
         CafePlan = Cafe
         CafePlanAlt = CafeAlt
-        ConstructionFund = 1010
+        ' AddStateTaxes' state levies (AZ, CA, HI, IN, MA, ME, MN, MS, OR) under the anchors
+        ' CoDedPrimaryCreateState creates them with.
+        ConstructionFund = cDedAnchor_Az_240
         Contributed = Plan401k_E
         DC1 = DC_AA
         DED401a = Plan401A
@@ -1770,7 +1773,7 @@ Public Class cEnum
         DEDSimple_E = SIMPLE_IRA_E
         Description = FUTA
         DisabilityEE = CA_SDI
-        DisabilityER = 1026
+        DisabilityER = cDedAnchor_Ca_570
         EICDul = EIC_Dual
         EICMar = EIC_Married
         EICSng = EIC_Single
@@ -1795,7 +1798,7 @@ Public Class cEnum
         GA1 = GA_AA
         HSA_Cpy = HealthSavings_C
         HSA_Emp = HealthSavings_E
-        HTDF = 1051
+        HTDF = cDedAnchor_Hi_510
         HealthCare = MA_HLTH
         IA1 = IA_Reserve
         IA2 = IA_Surcharge
@@ -1805,8 +1808,8 @@ Public Class cEnum
         IdCdlRehire = 1058
         Invested = Medicare_E
         Invoicee = Fed
-        MELifeNetOfAdmin = 1061
-        MSTermLife = 1062
+        MELifeNetOfAdmin = cDedAnchor_Me_610
+        MSTermLife = cDedAnchor_Ms_650
         MT1 = MT_AF
         MdIncome = State
         Misc = FICA_C
@@ -1830,14 +1833,14 @@ Public Class cEnum
         NY7 = NY_YNK_Res
         NY8 = NY_YNK_Non
         NbrAction = Cafe
-        NetCSP = 1086
+        NetCSP = cDedAnchor_Mn_630
         NumDef = Plan401k_C
         OR1 = OR_WBF_C
         OR2 = OR_WBF_E
         OR3 = OR_TriMet
         OR4 = OR_Lane
         OR5 = OR_Offset
-        OR_KICKER = 1093
+        OR_KICKER = cDedAnchor_Or_525
         OSSCSSZKontrola = 1094
         OSSCSSZPojistne = 1095
         OSSCSSZPreplatek = 1096
@@ -1846,7 +1849,7 @@ Public Class cEnum
         OSSMPSV = 1099
         OSSObec = 1100
         OSSUradPrace = 1101
-        OnCallState = 1102
+        OnCallState = cDedAnchor_In_550
         P2Axa = 1103
         P2Generali = 1104
         P2Kooperativa = 1105
@@ -1871,7 +1874,7 @@ Public Class cEnum
         Simple401kEmpl = SIMPLE_401k_E
         SimpleCoIra = SIMPLE_IRA_C
         SimpleEmplIra = SIMPLE_IRA_E
-        StateAddTax = 1127
+        StateAddTax = cDedAnchor_Ma_591
         TDI = HI_SDI
         TN1 = TN_JSF
         TX1 = TX_ETA
@@ -2827,7 +2830,8 @@ Public Class cEnum
         BankInfo = 1002
         ChkAndForms = 1003
         Comments = 1004
-        ConstructionFund = 1005
+        ' The lines of those levies, as CoDedPrimaryCreateState posts them.
+        ConstructionFund = cDpoLineAnchor_Az_820
         CreditsAndAdjustments = 1006
         DC1 = DC_AA
         Deduction = 1008
@@ -2916,9 +2920,9 @@ Public Class cEnum
         ID1 = ID_AR
         ID2 = ID_WFD
         Intfancy = 1093
-        MELifeNetOfAdmin = 1094
+        MELifeNetOfAdmin = cDpoLineAnchor_Me_3100
         MICRAndSignature = 1095
-        MSTermLife = 1096
+        MSTermLife = cDpoLineAnchor_Ms_3500
         MT1 = MT_AF
         MassachusettsUCTax = 1098
         NE1 = NE_SUIT
@@ -2928,14 +2932,14 @@ Public Class cEnum
         NM1 = NM_STF
         NV1 = NV_CEP
         NY1 = NY_RSF
-        NetCSP = 1106
+        NetCSP = cDpoLineAnchor_Mn_3300
         NetPayroll = 1107
         NoneOrNotApplicable = None
         OR1 = OR_WBF
         OR2 = OR_TriMet
         OR3 = OR_Lane
         OR_KICKER = 1112
-        OnCallState = 1113
+        OnCallState = cDpoLineAnchor_In_2650
         Options = 1114
         PR1 = PR_SDI
         PR2 = PR_SA
@@ -2948,7 +2952,7 @@ Public Class cEnum
         SUIWages = 1123
         SUTAWages = 1124
         Sales = 1125
-        StateAddTax = 1126
+        StateAddTax = cDpoLineAnchor_Ma_2910
         StateWages = 1127
         StateWithholding = StateWH
         State_Tax_TxBl = 1129
