@@ -5,13 +5,17 @@ Imports System.Xml
 ''' tax and deduction lists, logs, journals, setup lists...): the title block, the report's heading
 ''' (the Heading elements beside its pages), then the rows the report put under this page's node of
 ''' the report XML. A row is an element whose values are its attributes and its children that are
-''' plain values: they are drawn on one line, spread over the line width, numbers right-aligned.
+''' plain values: they are drawn on one line, spread over the line width, numbers right-aligned
+''' (a row whose items name their Line is drawn on as many lines, its heading likewise).
 ''' An element that holds further rows draws its own values as a heading line, then its rows
 ''' indented below it. Values that say True or False tell the layout what to include, and attributes
 ''' that place or class a value (its line, column, quarter, type...) tell it where: neither is drawn.
 ''' An element marked Include="False" is left out.
 ''' </summary>
 Partial Public Class cPrBase
+
+    ' The share of the line each column takes where the heading defines its columns (a roster's Width).
+    Private mf_Widths() As Single
 
     Protected Sub PrintRows()
 
@@ -33,9 +37,14 @@ Partial Public Class cPrBase
         If lx_Page Is Nothing AndAlso Pr.Page = 1 Then lx_Page = Pr.RpXML.SelectSingleNode("//ReportData")
         If lx_Page Is Nothing Then Exit Sub
 
-        ' The heading written beside the pages (a worksheet's pay date and columns) tops each page.
+        ' The heading written beside the pages (a worksheet's pay date and columns, a retirement plan's
+        ' name and account where its HeadingOptions flags say, its DataHeading) tops each page.
+        mf_Widths = Nothing
         If lx_Page.Name <> "ReportData" Then
-            For Each lx_Node As XmlNode In lx_Page.SelectNodes("../*[starts-with(name(), 'Head')]")
+            For Each lx_Node As XmlNode In lx_Page.SelectNodes("../CompanyHeading/*[position() > 1 and substring(../HeadingOptions, position(), 1) = '1']")
+                PrintRow(lx_Node, LPos, lf_Y)
+            Next
+            For Each lx_Node As XmlNode In lx_Page.SelectNodes("../*[starts-with(name(), 'Head') or name() = 'DataHeading']")
                 PrintHeading(lx_Node, lx_Page, lf_Y)
             Next
         End If
@@ -55,9 +64,29 @@ Partial Public Class cPrBase
         Dim ll_Values As List(Of String) = AttributeValues(ax_Heading)
         Dim ll_Cells As List(Of String) = RowCells(ax_Heading)
         Dim lx_Row As XmlNode = ax_Page.SelectSingleNode("*")
+        Dim lx_Items As XmlNodeList = ax_Heading.SelectNodes("Item[Name and Width]")
 
+
+        ' Column definitions (a roster's): their names head the columns, their widths size them.
+        If lx_Items.Count > 0 Then
+            Dim lf_Total As Single = 0
+            ReDim mf_Widths(lx_Items.Count - 1)
+            ll_Cells.Clear()
+            For li_Item As Integer = 0 To lx_Items.Count - 1
+                ll_Cells.Add(lx_Items(li_Item).SelectSingleNode("Name").InnerText)
+                mf_Widths(li_Item) = Val(lx_Items(li_Item).SelectSingleNode("Width").InnerText)
+                lf_Total += mf_Widths(li_Item)
+            Next
+            mf_Widths = Array.ConvertAll(mf_Widths, Function(w) w / lf_Total)
+            PrintRowLine(ll_Cells, LPos, ab_Y, HeadFont)
+            Exit Sub
+        End If
         If HasNestedRows(ax_Heading) OrElse lx_Row Is Nothing Then
             PrintRow(ax_Heading, LPos, ab_Y)
+            Exit Sub
+        End If
+        If ax_Heading.SelectSingleNode("*[@Line > 0]") IsNot Nothing Then
+            PrintLines(ax_Heading, LineLabels(lx_Row).Count > 0, LPos, ab_Y, HeadFont)
             Exit Sub
         End If
         If ll_Values.Count > 0 AndAlso ll_Cells.Count > ll_Values.Count Then
@@ -79,14 +108,75 @@ Partial Public Class cPrBase
 
         If ax_Node.SelectSingleNode("self::*[Street1 and Street2 and City and State and PostalCode]") IsNot Nothing AndAlso Not HasNestedRows(ax_Node) Then
             PrintAddress(ax_Node, ab_X, ab_Y)
+        ElseIf ax_Node.SelectSingleNode("*[@Column][*]") IsNot Nothing Then
+            PrintValueLines(ax_Node, ab_X, ab_Y)
         ElseIf HasNestedRows(ax_Node) Then
             If ll_Cells.Count > 0 Then PrintRowLine(ll_Cells, ab_X, ab_Y, HeadFont)
             For Each lx_Child As XmlNode In ax_Node.ChildNodes
                 If IsNestedRow(lx_Child) Then PrintRow(lx_Child, ab_X + 20, ab_Y)
             Next
+        ElseIf ax_Node.SelectSingleNode("*[@Line > 0]") IsNot Nothing Then
+            PrintLines(ax_Node, LineLabels(ax_Node).Count > 0, ab_X, ab_Y, BodyFont)
         ElseIf ll_Cells.Count > 0 Then
             PrintRowLine(ll_Cells, ab_X, ab_Y, BodyFont)
         End If
+
+    End Sub
+
+    ''' <summary>
+    ''' A row or heading laid out on several lines (its items' Line, the report's LinesPerRow): a line
+    ''' for each, beginning with the row's label for that line where the rows have labels (a name, then
+    ''' its address lines), then the items of that line.
+    ''' </summary>
+    Private Sub PrintLines(ByVal ax_Node As XmlNode, ByVal ab_Labels As Boolean, ByVal ab_X As Single, ByRef ab_Y As Single, ByVal af_Font As Font)
+
+        Dim ll_Labels As List(Of String) = LineLabels(ax_Node)
+        Dim li_Lines As Integer = 0
+        Dim li_Columns As Integer = 0
+
+        ' Every line has as many columns as the fullest, so the lines' columns stand one under the other.
+        Do While ax_Node.SelectSingleNode("*[@Line = " & li_Lines & "]") IsNot Nothing
+            li_Columns = Math.Max(li_Columns, ax_Node.SelectNodes("*[@Line = " & li_Lines & "]").Count)
+            li_Lines += 1
+        Loop
+        For li_Line As Integer = 0 To li_Lines - 1
+            Dim ll_Cells As New List(Of String)
+            If ab_Labels Then ll_Cells.Add(If(li_Line < ll_Labels.Count, ll_Labels(li_Line), ""))
+            For Each lx_Item As XmlNode In ax_Node.SelectNodes("*[@Line = " & li_Line & "]")
+                ll_Cells.Add(lx_Item.InnerText)
+            Next
+            Do While ll_Cells.Count < li_Columns + If(ab_Labels, 1, 0)
+                ll_Cells.Add("")
+            Loop
+            PrintRowLine(ll_Cells, ab_X, ab_Y, af_Font)
+        Next
+
+    End Sub
+
+    ''' <summary>The values of a row that stand beside its lined-up items (a name, address lines).</summary>
+    Private Shared Function LineLabels(ByVal ax_Node As XmlNode) As List(Of String)
+        Dim ll_Labels As List(Of String) = RowCells(ax_Node)
+        Dim li_Items As Integer = ax_Node.SelectNodes("*[@Line]").Count
+        ll_Labels.RemoveRange(ll_Labels.Count - li_Items, li_Items)
+        Return ll_Labels
+    End Function
+
+    ''' <summary>
+    ''' A row whose columns hold several values each (a combined report's day, month, quarter and year
+    ''' amounts): a line for each value, the row's label for that line (its attributes, in order) then
+    ''' that value of each column, as the report's file export writes them.
+    ''' </summary>
+    Private Sub PrintValueLines(ByVal ax_Node As XmlNode, ByVal ab_X As Single, ByRef ab_Y As Single)
+
+        For li_Line As Integer = 0 To ax_Node.SelectSingleNode("*[@Column][*]").ChildNodes.Count - 1
+            Dim ll_Cells As New List(Of String)
+            ll_Cells.Add(If(li_Line < ax_Node.Attributes.Count, ax_Node.Attributes(li_Line).Value, ""))
+            For Each lx_Column As XmlNode In ax_Node.SelectNodes("*[@Column > 0]")
+                ll_Cells.Add(If(li_Line < lx_Column.ChildNodes.Count, lx_Column.ChildNodes(li_Line).InnerText, ""))
+            Next
+            PrintRowLine(ll_Cells, ab_X, ab_Y, BodyFont)
+        Next
+        ab_Y += BodyFont.Height * 0.7F
 
     End Sub
 
@@ -142,7 +232,7 @@ Partial Public Class cPrBase
         Return as_Value = "True" OrElse as_Value = "False"
     End Function
 
-    Private Shared ReadOnly ms_PlaceAttributes() As String = {"Type", "Line", "Column", "Quarter", "Side", "Gap", "Indent", "Space", "X", "Y", "Count"}
+    Private Shared ReadOnly ms_PlaceAttributes() As String = {"Type", "Line", "Column", "Quarter", "Side", "Gap", "Indent", "Space", "X", "Y", "Count", "Level"}
 
     ''' <summary>
     ''' The attribute values that are drawn: all but the True/False switches, the places and the counts
@@ -187,6 +277,7 @@ Partial Public Class cPrBase
         For li_Cell As Integer = 0 To al_Cells.Count - 1
             If lb_Even Then lf_Widths(li_Cell) = lf_Line / al_Cells.Count Else lf_Widths(li_Cell) += (lf_Line - lf_Need) / al_Cells.Count
         Next
+        If mf_Widths IsNot Nothing AndAlso mf_Widths.Length = al_Cells.Count Then lf_Widths = Array.ConvertAll(mf_Widths, Function(w) w * lf_Line)
 
         For li_Cell As Integer = 0 To al_Cells.Count - 1
             ls_Text = ReduceDataToFitSize(al_Cells(li_Cell), lf_Widths(li_Cell) - 4, af_Font)
@@ -199,6 +290,15 @@ Partial Public Class cPrBase
         Next
         ab_Y += af_Font.Height
 
+    End Sub
+
+    ''' <summary>
+    ''' Amounts a report writes as the database sums them (800, 64.8), made to print as amounts (800.00, 64.80).
+    ''' </summary>
+    Protected Sub FormatAmounts(ByVal as_Path As String)
+        For Each lx_Amount As XmlNode In Pr.RpXML.SelectNodes(as_Path)
+            If IsNumeric(lx_Amount.InnerText) Then lx_Amount.InnerText = Format(CDec(lx_Amount.InnerText), "0.00")
+        Next
     End Sub
 
     Private Shared Function RowText(ByVal ax_Xml As XmlNode, ByVal as_Path As String, ByVal as_Missing As String) As String

@@ -12,6 +12,7 @@ Public Class cPrPD_Records
     End Sub
 
     Public Sub Print()
+        FormatAmounts("//Row/Income | //Row/Taxes | //Row/Deductions | //Row/NetPay")
         PrintRows()
     End Sub
 

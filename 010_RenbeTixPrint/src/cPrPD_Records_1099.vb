@@ -12,6 +12,7 @@ Public Class cPrPD_Records_1099
     End Sub
 
     Public Sub Print()
+        FormatAmounts("//Row/Compensation | //Row/Taxes | //Row/Deductions | //Row/NetPay")
         PrintRows()
     End Sub
 

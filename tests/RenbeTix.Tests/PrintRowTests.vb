@@ -4,11 +4,12 @@ Imports RenbeTix.Print
 Imports Xunit
 
 ' 009/010 RenbeTixPrint: the list layout draws the values a report writes as attributes, as the
-' import log (014 ImportLogReport) writes each line: <Line col0="..." col1="..."/>.
+' import log (014 ImportLogReport) writes each line: <Line col0="..." col1="..."/>, and the
+' headings a report writes beside its pages, as the Retirement Plan Summary writes its DataHeading.
 Public Class PrintRowTests
 
-    ''' <summary>Page 1 of an import log holding one line, drawn by its layout on a white 850 x 1100 bitmap.</summary>
-    Private Shared Function DrawImportLog(ByVal as_Verbiage As String) As Bitmap
+    ''' <summary>Page 1 of a report whose ReportData holds as_Data, drawn by a layout on a white 850 x 1100 bitmap.</summary>
+    Private Shared Function DrawPage(ByVal as_Data As String, ByVal ao_Print As Action(Of cPrBase.PrArgsType)) As Bitmap
         Dim lo_Doc As New XmlDocument()
         lo_Doc.LoadXml("<Report><Permission>True</Permission>" &
             "<Layout><PaperSize>Letter</PaperSize><PageWidth>850</PageWidth><PageHeight>1100</PageHeight>" &
@@ -18,8 +19,7 @@ Public Class PrintRowTests
             "<FontName_Body>Arial</FontName_Body><FontSize_Body>9</FontSize_Body><FontStyle_Body>0</FontStyle_Body>" &
             "<DateFormat>MM/dd/yyyy</DateFormat><TitleStyle>0</TitleStyle><IncludePageNumber>False</IncludePageNumber>" &
             "<IncludeDateStamp>False</IncludeDateStamp></Layout><Title>Import Log</Title>" &
-            "<Company><Name>Acme</Name></Company><ReportData><Page Number=""1"">" &
-            "<Line col0=""Record No: 1"" col1=""" & as_Verbiage & """/></Page></ReportData></Report>")
+            "<Company><Name>Acme</Name></Company><ReportData>" & as_Data & "</ReportData></Report>")
         Dim lo_Bitmap As New Bitmap(850, 1100)
         Using lo_Graphics As Graphics = Graphics.FromImage(lo_Bitmap)
             lo_Graphics.Clear(Color.White)
@@ -28,10 +28,29 @@ Public Class PrintRowTests
             lu_Args.RpXML = lo_Doc.DocumentElement
             lu_Args.Page = 1
             lu_Args.IsDisplayed = True
-            Dim lo_Log As New cPlMC_ImLog(lu_Args)
-            lo_Log.Print()
+            ao_Print(lu_Args)
         End Using
         Return lo_Bitmap
+    End Function
+
+    Private Shared Function DrawImportLog(ByVal as_Verbiage As String) As Bitmap
+        Return DrawPage("<Page Number=""1""><Line col0=""Record No: 1"" col1=""" & as_Verbiage & """/></Page>",
+            Sub(lu_Args) Call New cPlMC_ImLog(lu_Args).Print())
+    End Function
+
+    Private Shared Function DrawRetirement(ByVal as_Heading As String) As Bitmap
+        Return DrawPage("<DataHeading><Item Line=""0"" Column=""0"">" & as_Heading & "</Item></DataHeading>" &
+            "<Page Number=""1""><Row Label=""Lee, Ann""><Item Line=""0"" Column=""0"">800.00</Item></Row></Page>",
+            Sub(lu_Args) Call New cPrTX_Retirement(lu_Args).Print())
+    End Function
+
+    Private Shared Function Differs(ByVal ao_A As Bitmap, ByVal ao_B As Bitmap) As Boolean
+        For x As Integer = 0 To 849
+            For y As Integer = 0 To 1099
+                If ao_A.GetPixel(x, y).ToArgb() <> ao_B.GetPixel(x, y).ToArgb() Then Return True
+            Next
+        Next
+        Return False
     End Function
 
     <Fact>
@@ -39,14 +58,15 @@ Public Class PrintRowTests
         ' Two logs that differ only in the line's col1 attribute: the pages differ where it is drawn.
         Using lo_A As Bitmap = DrawImportLog("Employee added"),
               lo_B As Bitmap = DrawImportLog("Employee skipped: no SSAN")
-            Dim lb_Differs As Boolean = False
-            For x As Integer = 0 To 849
-                For y As Integer = 0 To 1099
-                    If lo_A.GetPixel(x, y).ToArgb() <> lo_B.GetPixel(x, y).ToArgb() Then lb_Differs = True : Exit For
-                Next
-                If lb_Differs Then Exit For
-            Next
-            Assert.True(lb_Differs)
+            Assert.True(Differs(lo_A, lo_B))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RetirementSummaryDrawsItsDataHeading()
+        ' Two summaries that differ only in the DataHeading's column title: the pages differ where it is drawn.
+        Using lo_A As Bitmap = DrawRetirement("Income"), lo_B As Bitmap = DrawRetirement("Cntrib")
+            Assert.True(Differs(lo_A, lo_B))
         End Using
     End Sub
 
