@@ -6980,7 +6980,8 @@ Public Class cEnum
         InterestExpense = 21320
         Invested = SM_User2
         InvestedCmp = SM_User2_1099
-        Invoice = 21323
+        ' 007's layout seeds for the pay-date summaries (104, and 114 for Form 1099).
+        Invoice = PD_Summary
         InvoiceCmp = PD_Summary_1099
         LbCost = 21325
         LbTime = 21326

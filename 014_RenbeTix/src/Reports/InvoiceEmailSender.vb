@@ -19,7 +19,7 @@ Friend Class InvoiceEmailSender
   Friend Sub New()
     MyBase.New()
 
-    Identifier2 = Support.cEnum.RpIdentifier.Invoice
+    Identifier2 = Support.cEnum.RpIdentifier.IN_Invoice
     ReportTitle = ReportName
     CanChangeLayout = AppState.Session.Permissions.Checked(EnterpriseFeature)
     HelpTopic = HelpTopicName

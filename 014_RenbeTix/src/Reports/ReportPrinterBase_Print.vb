@@ -973,7 +973,7 @@ Partial Friend MustInherit Class ReportPrinterBase
         '== Documentation - Paycheck
         Dim rp As New Print.cPlTS_PyRecord(pa)
         rp.Print()
-      Case Support.cEnum.RpIdentifier.Invoice
+      Case Support.cEnum.RpIdentifier.IN_Invoice
         '== Invoice
         Dim rp As New Print.cPrIN_Invoice(pa)
         rp.Print()
