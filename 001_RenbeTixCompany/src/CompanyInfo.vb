@@ -181,12 +181,8 @@ Public Class cCo
             li_Limit = 250
          Case Support.cEnum.EmployeeLimit.FiveHundred
             li_Limit = 500
-         Case Support.cEnum.EmployeeLimit.Limit_200
-            li_Limit = 200
-         Case Support.cEnum.EmployeeLimit.Limit_1000
-            li_Limit = 1000
-         Case Support.cEnum.EmployeeLimit.Limit_2000
-            li_Limit = 2000
+         Case Support.cEnum.EmployeeLimit.Limit_200, Support.cEnum.EmployeeLimit.Limit_1000, Support.cEnum.EmployeeLimit.Limit_2000
+            li_Limit = Support.cGen.EmployeeLimitValue(ae_Limit)
          ' Any other limit value is treated as 500.
          Case Else
             li_Limit = 500
