@@ -12,46 +12,7 @@ Imports Xunit
 ' batch forms read back when they process it, and a timesheet row saved twice from the same screen
 ' (after "stop and fix the data") stays one time record.
 Public Class BatchTimesheetTests
-    Implements IDisposable
-
-    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "BatchTimesheetTests_" & Guid.NewGuid.ToString("N"))
-
-    ''' <summary>A common file and one company file "Acme" made by 007, opened the way the program opens one.</summary>
-    Public Sub New()
-        Directory.CreateDirectory(ms_Folder)
-        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
-        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
-        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
-
-        AppState.Program = New cProgram
-        AppState.Program.Persisted.JETCommonFolder = ms_Folder
-        Assert.True(AppState.Program.SetCmnConnection())
-        AppState.User = New cUser(1, AppState.Program.Connection)
-        AppState.Session.User = AppState.User
-        AppState.Session.Pg = AppState.Program
-        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
-        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            AppState.Company.Close(False)
-        Catch
-        End Try
-        Try
-            Directory.Delete(ms_Folder, True)
-        Catch
-        End Try
-    End Sub
-
-    Private Shared Function Invoke(ByVal ao_Target As Object, ByVal as_Method As String, ByVal ParamArray aa_Args() As Object) As Object
-        Return ao_Target.GetType().GetMethod(as_Method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(ao_Target, aa_Args)
-    End Function
-
-    ''' <summary>A designer control (Friend WithEvents, compiled as a property).</summary>
-    Private Shared Function Field(ByVal ao_Target As Object, ByVal as_Name As String) As Object
-        Return ao_Target.GetType().GetProperty(as_Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(ao_Target, Nothing)
-    End Function
+    Inherits AcmeCompanyTests
 
     ''' <summary>The family a batch setup gives the item titled as_Title in its list as_List.</summary>
     Private Shared Function FamilyOf(ByVal ao_Form As Form, ByVal as_List As String, ByVal as_Title As String) As cEnum.RpItemFamily

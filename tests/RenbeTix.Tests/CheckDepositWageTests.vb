@@ -13,52 +13,7 @@ Imports Xunit
 ' into; a state added through the program has the UI tax its wage list (the Texas C-3) reads, and
 ' the income tax a pay withholds.
 Public Class CheckDepositWageTests
-    Implements IDisposable
-
-    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "CheckDepositWageTests_" & Guid.NewGuid.ToString("N"))
-
-    ''' <summary>A common file and one company file "Acme" made by 007, opened the way the program opens one.</summary>
-    Public Sub New()
-        Directory.CreateDirectory(ms_Folder)
-        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
-        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
-        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
-        AppState.Program = New cProgram
-        AppState.Program.Persisted.JETCommonFolder = ms_Folder
-        Assert.True(AppState.Program.SetCmnConnection())
-        AppState.User = New cUser(1, AppState.Program.Connection)
-        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
-        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
-        AppState.Session.User = AppState.User
-        AppState.Session.Pg = AppState.Program
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            AppState.Company.Close(False)
-        Catch
-        End Try
-        Try
-            Directory.Delete(ms_Folder, True)
-        Catch
-        End Try
-    End Sub
-
-    Private Shared Function Scalar(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object) As Object
-        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
-        For Each lo_Value As Object In aa_Values
-            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
-        Next
-        Return lo_Cmd.ExecuteScalar()
-    End Function
-
-    Private Shared Sub Exec(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object)
-        Scalar(as_SQL, aa_Values)
-    End Sub
-
-    Private Shared Function LastId(ByVal as_Table As String) As Integer
-        Return CInt(Scalar("SELECT MAX(Id) FROM " & as_Table))
-    End Function
+    Inherits AcmeCompanyTests
 
     Private Shared Function ReportDocument(ByVal ao_Report As Object) As XmlDocument
         Return CType(GetType(ReportPrinterBase).GetField("Document", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ao_Report), XmlDocument)

@@ -13,10 +13,8 @@ Imports Xunit
 ' net pay, and Delete in frmEmSel removes an employee without payroll records.
 ' AppState, PayCheck and OpenCompany are Friend: N09P lets RenbeTix.Tests see them (My/AssemblyInfo.vb).
 Public Class DataEntryTests
-    Implements IDisposable
+    Inherits AcmeCompanyTests
 
-    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "DataEntryTests_" & Guid.NewGuid.ToString("N"))
-    Private ReadOnly ms_CoFile As String
     Private ReadOnly mi_IdCoInc As Integer
 
     ''' <summary>
@@ -24,54 +22,14 @@ Public Class DataEntryTests
     ''' with the program's session set as its start sets it and the company's regular wages paid by the hour.
     ''' </summary>
     Public Sub New()
-        Directory.CreateDirectory(ms_Folder)
-        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
-        ms_CoFile = Path.Combine(ms_Folder, "Acme.D09")
-        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ms_CoFile))
-
-        AppState.Program = New cProgram
-        AppState.Program.Persisted.JETCommonFolder = ms_Folder
-        Assert.True(AppState.Program.SetCmnConnection())
-        AppState.User = New cUser(1, AppState.Program.Connection)
         ' The form references the program's start sets (clsPMain.Main).
         AppState.Session.fPrimary = AppState.MainForm
         AppState.Session.FormStack = AppState.FormStack
-        AppState.Session.User = AppState.User
-        AppState.Session.Pg = AppState.Program
-        CompanyData.AddCompanyToDBAlias("Acme", ms_CoFile, 0, CompanyData.BackupFileNameFrmPath(ms_CoFile), AppState.Program.Connection)
-        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ms_CoFile))
 
         ' The company's regular wages (anchor 1, made by 007) paid by the hour at 20.00.
         mi_IdCoInc = CInt(Scalar("SELECT Id FROM aCoInc WHERE Anchor = ?", CInt(cEnum.IncAnchor.RegularWages)))
         Exec("UPDATE aCoInc SET Calculation = ?, Rate = 20 WHERE Id = ?", CInt(cEnum.IncCalculation.Hours), mi_IdCoInc)
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            AppState.Company.Close(False)
-        Catch
-        End Try
-        Try
-            Directory.Delete(ms_Folder, True)
-        Catch
-        End Try
-    End Sub
-
-    Private Shared Sub Exec(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object)
-        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
-        For Each lo_Value As Object In aa_Values
-            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
-        Next
-        lo_Cmd.ExecuteNonQuery()
-    End Sub
-
-    Private Shared Function Scalar(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object) As Object
-        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
-        For Each lo_Value As Object In aa_Values
-            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
-        Next
-        Return lo_Cmd.ExecuteScalar()
-    End Function
 
     ''' <summary>
     ''' An active employee paid 20.00 an hour on the company's regular wages, with no payroll records,
@@ -85,18 +43,6 @@ Public Class DataEntryTests
         lo_Em.Save()
         Exec("DELETE FROM aEmDed WHERE IdEm = ?", lo_Em.Id)
         Return lo_Em.Id
-    End Function
-
-    Private Shared Function Invoke(ByVal ao_Target As Object, ByVal as_Method As String, ByVal ParamArray aa_Args() As Object) As Object
-        Return ao_Target.GetType().GetMethod(as_Method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(ao_Target, aa_Args)
-    End Function
-
-    Private Shared Function Field(ByVal ao_Target As Object, ByVal as_Name As String) As Object
-        Dim lo_Type As Type = ao_Target.GetType()
-        Dim lo_Field As FieldInfo = lo_Type.GetField(as_Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        If lo_Field IsNot Nothing Then Return lo_Field.GetValue(ao_Target)
-        ' The designer's controls are Friend WithEvents, each compiled as a property of that name.
-        Return lo_Type.GetProperty(as_Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(ao_Target, Nothing)
     End Function
 
     <Fact>

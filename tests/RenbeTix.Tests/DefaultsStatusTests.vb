@@ -13,59 +13,13 @@ Imports Xunit
 ' pay what is entered, are found where the pay lists look (status 1) and leave them when deleted.
 ' AppState, PayCheck, PayRecord and the forms are Friend: N09P lets RenbeTix.Tests see them.
 Public Class DefaultsStatusTests
-    Implements IDisposable
+    Inherits AcmeCompanyTests
 
-    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "DefaultsStatusTests_" & Guid.NewGuid.ToString("N"))
-
-    ''' <summary>A common file and one company file "Acme" made by 007, opened the way the program opens one.</summary>
+    ''' <summary>The main window and form stack handed to the session, as clsPMain.Main hands them.</summary>
     Public Sub New()
-        Directory.CreateDirectory(ms_Folder)
-        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
-        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
-        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
-
-        AppState.Program = New cProgram
-        AppState.Program.Persisted.JETCommonFolder = ms_Folder
-        Assert.True(AppState.Program.SetCmnConnection())
-        AppState.User = New cUser(1, AppState.Program.Connection)
         AppState.Session.fPrimary = AppState.MainForm
         AppState.Session.FormStack = AppState.FormStack
-        AppState.Session.User = AppState.User
-        AppState.Session.Pg = AppState.Program
-        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
-        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            AppState.Company.Close(False)
-        Catch
-        End Try
-        Try
-            Directory.Delete(ms_Folder, True)
-        Catch
-        End Try
-    End Sub
-
-    Private Shared Function Scalar(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object) As Object
-        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
-        For Each lo_Value As Object In aa_Values
-            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
-        Next
-        Return lo_Cmd.ExecuteScalar()
-    End Function
-
-    Private Shared Function Invoke(ByVal ao_Target As Object, ByVal as_Method As String, ByVal ParamArray aa_Args() As Object) As Object
-        Return ao_Target.GetType().GetMethod(as_Method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(ao_Target, aa_Args)
-    End Function
-
-    Private Shared Function Field(ByVal ao_Target As Object, ByVal as_Name As String) As Object
-        Dim lo_Type As Type = ao_Target.GetType()
-        Dim lo_Field As FieldInfo = lo_Type.GetField(as_Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
-        If lo_Field IsNot Nothing Then Return lo_Field.GetValue(ao_Target)
-        ' The designer's controls are Friend WithEvents, each compiled as a property of that name.
-        Return lo_Type.GetProperty(as_Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).GetValue(ao_Target, Nothing)
-    End Function
 
     <Fact>
     Public Sub NewAccountAndCompensationStartOnAChoiceTheirFormsList()

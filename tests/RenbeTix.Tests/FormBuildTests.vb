@@ -17,9 +17,7 @@ Imports Xunit
 ' <InternalsVisibleTo Include="RenbeTix.Tests" /> in it (AppState and the menu items are Friend;
 ' the report document is Protected and read by reflection). Forms need a display (xvfb-run).
 Public Class FormBuildTests
-    Implements IDisposable
-
-    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "FormBuildTests_" & Guid.NewGuid.ToString("N"))
+    Inherits AcmeCompanyTests
 
     ''' <summary>
     ''' A common file and one company file "Acme" made by 007, opened the way the program opens
@@ -27,20 +25,7 @@ Public Class FormBuildTests
     ''' 100.00 and 23.45.
     ''' </summary>
     Public Sub New()
-        Directory.CreateDirectory(ms_Folder)
-        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
-        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
-        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
-
-        AppState.Program = New cProgram
-        AppState.Program.Persisted.JETCommonFolder = ms_Folder
-        Assert.True(AppState.Program.SetCmnConnection())
-        AppState.User = New cUser(1, AppState.Program.Connection)
-        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
-        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
         ' As clsPMain.Main hands them to the session: the reports' windows open inside the main one.
-        AppState.Session.User = AppState.User
-        AppState.Session.Pg = AppState.Program
         AppState.Session.fPrimary = AppState.MainForm
         AppState.Session.FormStack = AppState.FormStack
 
@@ -68,33 +53,10 @@ Public Class FormBuildTests
         Next
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         clsCMain.ClearAllForms()
-        Try
-            AppState.Company.Close(False)
-        Catch
-        End Try
-        Try
-            Directory.Delete(ms_Folder, True)
-        Catch
-        End Try
+        MyBase.Dispose()
     End Sub
-
-    Private Shared Function Command(ByVal as_SQL As String, ByVal aa_Values() As Object) As OleDbCommand
-        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
-        For Each lo_Value As Object In aa_Values
-            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
-        Next
-        Return lo_Cmd
-    End Function
-
-    Private Shared Sub Exec(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object)
-        Command(as_SQL, aa_Values).ExecuteNonQuery()
-    End Sub
-
-    Private Shared Function Scalar(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object) As Object
-        Return Command(as_SQL, aa_Values).ExecuteScalar()
-    End Function
 
     <Fact>
     Public Sub TheFormW3FromTheMenuTotalsTheYearsPayRecords()

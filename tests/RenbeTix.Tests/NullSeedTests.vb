@@ -12,42 +12,7 @@ Imports Xunit
 ' keyword ("Box = 63AND ..."), which Jet takes and the OleDb stand-in translates; and a recipient
 ' the legacy import adds, which must load as the program loads one.
 Public Class NullSeedTests
-    Implements IDisposable
-
-    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "NullSeedTests_" & Guid.NewGuid.ToString("N"))
-
-    ''' <summary>A common file and one company file "Acme" made by 007, opened the way the program opens one.</summary>
-    Public Sub New()
-        Directory.CreateDirectory(ms_Folder)
-        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
-        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
-        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
-        AppState.Program = New cProgram
-        AppState.Program.Persisted.JETCommonFolder = ms_Folder
-        Assert.True(AppState.Program.SetCmnConnection())
-        AppState.User = New cUser(1, AppState.Program.Connection)
-        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
-        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            AppState.Company.Close(False)
-        Catch
-        End Try
-        Try
-            Directory.Delete(ms_Folder, True)
-        Catch
-        End Try
-    End Sub
-
-    Private Shared Function Scalar(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object) As Object
-        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
-        For Each lo_Value As Object In aa_Values
-            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
-        Next
-        Return lo_Cmd.ExecuteScalar()
-    End Function
+    Inherits AcmeCompanyTests
 
     Private Shared Function Ids(ByVal as_Table As String) As List(Of Integer)
         Dim lo_Ids As New DataTable

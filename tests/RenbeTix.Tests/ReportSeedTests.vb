@@ -13,26 +13,12 @@ Imports Xunit
 ' and the payroll worksheet. Needs N09P (App.vbproj reference, InternalsVisibleTo) like
 ' ReportsTests; the report document is Protected and read by reflection.
 Public Class ReportSeedTests
-    Implements IDisposable
+    Inherits AcmeCompanyTests
 
-    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "ReportSeedTests_" & Guid.NewGuid.ToString("N"))
     Private ReadOnly mi_IdEm As Integer
 
     ''' <summary>A company made by 007 and opened as the program opens it, with one employee.</summary>
     Public Sub New()
-        Directory.CreateDirectory(ms_Folder)
-        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
-        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
-        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
-        AppState.Program = New cProgram
-        AppState.Program.Persisted.JETCommonFolder = ms_Folder
-        Assert.True(AppState.Program.SetCmnConnection())
-        AppState.User = New cUser(1, AppState.Program.Connection)
-        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
-        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
-        AppState.Session.User = AppState.User
-        AppState.Session.Pg = AppState.Program
-
         Dim lo_Em As New Employee()
         lo_Em.Name.First = "Ann"
         lo_Em.Name.Last = "Lee"
@@ -41,29 +27,6 @@ Public Class ReportSeedTests
         mi_IdEm = CInt(Scalar("SELECT MAX(Id) FROM aEm"))
         Exec("UPDATE aEm SET Street1 = '1 Oak St', City = 'Fresno', State = 'CA', PostalCode = '93701' WHERE Id = ?", mi_IdEm)
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            AppState.Company.Close(False)
-        Catch
-        End Try
-        Try
-            Directory.Delete(ms_Folder, True)
-        Catch
-        End Try
-    End Sub
-
-    Private Shared Sub Exec(ByVal as_SQL As String, ByVal ParamArray aa_Values() As Object)
-        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
-        For Each lo_Value As Object In aa_Values
-            lo_Cmd.Parameters.AddWithValue("@p" & lo_Cmd.Parameters.Count, lo_Value)
-        Next
-        lo_Cmd.ExecuteNonQuery()
-    End Sub
-
-    Private Shared Function Scalar(ByVal as_SQL As String) As Object
-        Return New OleDbCommand(as_SQL, AppState.Company.Connection).ExecuteScalar()
-    End Function
 
     Private Shared Function Doc(ByVal ao_Report As Object) As XmlDocument
         Return CType(GetType(ReportPrinterBase).GetField("Document", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ao_Report), XmlDocument)

@@ -11,25 +11,12 @@ Imports Xunit
 ' on the service, the manager's Employees tab sends both and lists them back from the service, and
 ' the Appearance tab shows the new company's colours and saves a scheme.
 Public Class TimeOnLineTests
-    Implements IDisposable
+    Inherits AcmeCompanyTests
 
-    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "TimeOnLineTests_" & Guid.NewGuid.ToString("N"))
     Private ReadOnly mo_Services As RenbeTix.WebServices.Services
 
     ''' <summary>A company "Acme" made by 007 and opened as the program opens one; the service with one customer.</summary>
     Public Sub New()
-        Directory.CreateDirectory(ms_Folder)
-        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
-        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
-        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
-        AppState.Program = New cProgram
-        AppState.Program.Persisted.JETCommonFolder = ms_Folder
-        Assert.True(AppState.Program.SetCmnConnection())
-        AppState.User = New cUser(1, AppState.Program.Connection)
-        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
-        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
-        AppState.Session.User = AppState.User
-        AppState.Session.Pg = AppState.Program
         ' No main window here: the wizard and the manager open on their own.
         AppState.Session.fPrimary = Nothing
 
@@ -38,21 +25,14 @@ Public Class TimeOnLineTests
         mo_Services.Start(8401, 8402, 8403)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         For Each lo_Form As Form In Application.OpenForms.Cast(Of Form).ToList()
             lo_Form.Close()
         Next
         cVALSANEX.Service = Nothing
         cVALSANEX.CurrentUserIsValid = False
         mo_Services.Stop()
-        Try
-            AppState.Company.Close(False)
-        Catch
-        End Try
-        Try
-            Directory.Delete(ms_Folder, True)
-        Catch
-        End Try
+        MyBase.Dispose()
     End Sub
 
     <Fact>
