@@ -27,12 +27,13 @@ Public Class EfileSession
     If CurrentCustomerValid Then
       Return True
     Else
-      Dim frm As New frmRxTX_US_94x_Signin
-      If frm.ShowDialog() = DialogResult.OK Then
-        Return True
-      Else
-        Return False
-      End If
+      Using frm As New frmRxTX_US_94x_Signin
+        If frm.ShowDialog() = DialogResult.OK Then
+          Return True
+        Else
+          Return False
+        End If
+      End Using
     End If
   End Function
 End Class

@@ -38,9 +38,10 @@ Public Class AppSession
     ' Verify if the current user is valid
     If CurrentUserValid Then Return True
     ' Ask the user to Sign In
-    Dim x As New frmRmUserSignIn
-    ' Any result other than OK, including closing the dialog, counts as not signed in.
-    If x.ShowDialog = DialogResult.OK Then Return True
+    Using x As New frmRmUserSignIn
+      ' Any result other than OK, including closing the dialog, counts as not signed in.
+      If x.ShowDialog = DialogResult.OK Then Return True
+    End Using
     Return False
   End Function
 

@@ -58,6 +58,7 @@ Public Class frmRmMenu
         ' This sign-in form is created only to borrow its logo image; it is never shown.
         Dim frm As New frmRmUserSignIn
         Picture.Image = frm.LogoPicture.Image
+        frm.Dispose()
         txtCoName.Text = AppState.Session.Co.Name
 
         If Not AppSession.CurrentUserIsValid Then
@@ -77,6 +78,7 @@ Public Class frmRmMenu
         Else
             Dim frm As New frmRmUserSignIn
             frm.ShowDialog()
+            frm.Dispose()
         End If
         InitUsers()
     End Sub
@@ -157,6 +159,7 @@ Public Class frmRmMenu
         AppState.Session.FormStack.Push(Me)
         frm = New frmRmUserMod(oRmUser)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub lnkSignIn_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkSignIn.LinkClicked

@@ -163,6 +163,7 @@ Public Class frmRmUserSel
             If f.ShowDialog() = DialogResult.OK Then
                 Me.UserList_Refresh()
             End If
+            f.Dispose()
 
             Exit Do
         Loop
@@ -206,6 +207,7 @@ Public Class frmRmUserSel
         If f.ShowDialog() = DialogResult.OK Then
             Me.UserList_Refresh()
         End If
+        f.Dispose()
     End Sub
 
 #End Region
