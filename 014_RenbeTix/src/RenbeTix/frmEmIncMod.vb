@@ -15,8 +15,9 @@ Public Class frmEmIncMod
     Private m_collEmInc As Reports.IncomeList
     Private m_collEmDed As System.Collections.ArrayList
     ''' <summary>
-    ''' Cancel sets this to False so that the Validating handlers stop blocking focus changes and
-    ''' the form can close with invalid text.
+    ''' Cancel (and OK, once the data is saved) sets this to False so that the Validating handlers
+    ''' stop blocking focus changes and the form can close with invalid text; Mono validates every
+    ''' box on close.
     ''' </summary>
     Private m_Valid As Boolean = True
 
@@ -190,6 +191,7 @@ Public Class frmEmIncMod
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
         'Save data
         Me.SaveData()
+        m_Valid = False
         Me.DialogResult = DialogResult.OK
         Me.Close()
 	End Sub

@@ -492,6 +492,9 @@ Namespace RenbeTix
         Private Sub txtCkNumMulti_Validating(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCkNumMulti.Validating
             ' The number is written to the profile as soon as the box loses focus, separately from
             ' Save. Text that is not numeric is stored as "0". Validation is never cancelled.
+            ' Mono validates every box on close, also this one while its group is hidden and no
+            ' account is chosen.
+            If Me.cboCkActMulti.SelectedItem Is Nothing Then Exit Sub
             Dim id As Integer = CType(Me.cboCkActMulti.SelectedItem, cListItem).Id
             Dim number As String
             If IsNumeric(Me.txtCkNumMulti.Text) Then
