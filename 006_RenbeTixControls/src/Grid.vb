@@ -131,6 +131,15 @@ Public Class Grid
 
 #Region " Paint maintenance "
 
+    ''' <summary>
+    ''' Mono's Refresh invalidates only the grid's own children, not the heading and grid pictures
+    ''' inside the panel; refreshing the panel too repaints the rows, as Refresh does on Windows.
+    ''' </summary>
+    Public Overrides Sub Refresh()
+        MyBase.Refresh()
+        pnl.Refresh()
+    End Sub
+
     Private Sub picHeading_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picHeading.Paint
         Dim li_i As Int32
         Dim li_Current_X_Pos As Int32 = 0
