@@ -242,6 +242,7 @@ Partial Public Class frmMain
         If lb_Response = True Then
             ' The company is deactivated before the user's company id is cleared and before Init
             ' rebuilds the program state.
+            Reports.AppState.Company.SetCoSetting("Program", "Mode", Reports.AppState.Program.ProgramMode)
             Reports.AppState.Company.SetActive(False) ' clear up program properties
             If Not IsNothing(cVALSANEX.CurrentUser) Then cVALSANEX.CurrentUser.IdCompany = 0
 
