@@ -93,7 +93,7 @@ Public Class frmTechSupport_Email
 
             'Send the message to the SMTP server
             vSMTP = New System.Net.Mail.SmtpClient
-            vSMTP.Host = "mail.vendor-mail.example"
+            vSMTP.Host = AppState.Program.GetSetting("Email", "SMTP Server", "mail.vendor-mail.example")
 
             Dim vAuthentication As Support.cEnum.EmailAuthentication
             Dim vPort As Integer = 25
