@@ -757,7 +757,7 @@ Public Class cDbCommon
         lo_Style = New cCkStyle
         lo_Style.Anchor = cEnum.CkStyleAnchor.OneThreeStub
         lo_Style.Title = "No 876 Laser or Ink-Jet"
-        lo_Style.RecordType = cEnum.RecordType.User
+        lo_Style.RecordType = cEnum.RecordType.Standard
         lo_Style.SStyle = "PR876"
         ' Block Slot values used below are 0, 1 and 2. The styles differ in which slot holds
         ' the check block and which slots hold stubs.
@@ -831,7 +831,7 @@ Public Class cDbCommon
         lo_Style = New cCkStyle
         lo_Style.Anchor = cEnum.CkStyleAnchor.OneThreeStub
         lo_Style.Title = "No 876 One Stub"
-        lo_Style.RecordType = cEnum.RecordType.User
+        lo_Style.RecordType = cEnum.RecordType.Standard
         lo_Style.SStyle = "PS876"
         lo_Style.Slot0 = 0
         lo_Style.Slot1 = 350
@@ -896,7 +896,7 @@ Public Class cDbCommon
         ' check coordinates are repeated in style 4.
         lo_Style.Anchor = cEnum.CkStyleAnchor.ThreeOneStub
         lo_Style.Title = "No 877 Laser or Ink-Jet"
-        lo_Style.RecordType = cEnum.RecordType.User
+        lo_Style.RecordType = cEnum.RecordType.Standard
         lo_Style.SStyle = "PR877"
         lo_Style.Slot0 = 0
         lo_Style.Slot1 = 350
@@ -961,7 +961,7 @@ Public Class cDbCommon
         lo_Style = New cCkStyle
         lo_Style.Anchor = cEnum.CkStyleAnchor.ThreeStubOnly
         lo_Style.Title = "No 877 One Stub"
-        lo_Style.RecordType = cEnum.RecordType.User
+        lo_Style.RecordType = cEnum.RecordType.Standard
         lo_Style.SStyle = "PS876"
         lo_Style.Slot0 = 0
         lo_Style.Slot1 = 350
@@ -1023,7 +1023,7 @@ Public Class cDbCommon
         ' pass True so their stubs also get ComNameTop.
         lo_Style.Anchor = cEnum.CkStyleAnchor.One3rdStubMICR
         lo_Style.Title = "No 878 MICR"
-        lo_Style.RecordType = cEnum.RecordType.User
+        lo_Style.RecordType = cEnum.RecordType.Standard
         lo_Style.SStyle = "PR878"
         lo_Style.Slot0 = 0
         lo_Style.Slot1 = 350
@@ -1114,7 +1114,7 @@ Public Class cDbCommon
         ' and 2.
         lo_Style.Anchor = cEnum.CkStyleAnchor.MICR3rdStubOnly
         lo_Style.Title = "No 879 MICR"
-        lo_Style.RecordType = cEnum.RecordType.User
+        lo_Style.RecordType = cEnum.RecordType.Standard
         lo_Style.SStyle = "PR879"
         lo_Style.Slot0 = 0
         lo_Style.Slot1 = 350
@@ -1202,7 +1202,7 @@ Public Class cDbCommon
         lo_Style = New cCkStyle
         lo_Style.Anchor = cEnum.CkStyleAnchor.Fold31StubMICR
         lo_Style.Title = "No 880 Z-Fold MICR"
-        lo_Style.RecordType = cEnum.RecordType.User
+        lo_Style.RecordType = cEnum.RecordType.Standard
         lo_Style.SStyle = "PR880"
         lo_Style.Slot0 = 0
         ' Z-fold offsets differ from the 350/700 used elsewhere. The three bands are 367, 366
@@ -1350,7 +1350,7 @@ Public Class cDbCommon
         ' The check block coordinates match style 5, with a single stub at slot 1.
         lo_Style.Anchor = cEnum.CkStyleAnchor.PDSMICR
         lo_Style.Title = "PDS MICR"
-        lo_Style.RecordType = cEnum.RecordType.User
+        lo_Style.RecordType = cEnum.RecordType.Standard
         lo_Style.SStyle = "PDSMR"
         lo_Style.Slot0 = 0
         lo_Style.Slot1 = 350
@@ -1433,7 +1433,7 @@ Public Class cDbCommon
         lo_Style = New cCkStyle
         lo_Style.Anchor = cEnum.CkStyleAnchor.PDS
         lo_Style.Title = "PDS Standard"
-        lo_Style.RecordType = cEnum.RecordType.User
+        lo_Style.RecordType = cEnum.RecordType.Standard
         lo_Style.SStyle = "PDSST"
         lo_Style.Slot0 = 0
         lo_Style.Slot1 = 350
@@ -1497,7 +1497,7 @@ Public Class cDbCommon
         ' This layout has no check block, only one stub at slot 0.
         lo_Style.Anchor = cEnum.CkStyleAnchor.Stub
         lo_Style.Title = "Stub Only"
-        lo_Style.RecordType = cEnum.RecordType.User
+        lo_Style.RecordType = cEnum.RecordType.Standard
         lo_Style.SStyle = "CSTUB"
         lo_Style.Slot0 = 0
         lo_Style.Slot1 = 350

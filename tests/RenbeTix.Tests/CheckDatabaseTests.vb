@@ -66,6 +66,8 @@ Public Class CheckDatabaseTests
             Assert.Equal(10, CInt(Scalar(Path.Combine(ms_Folder, "N09.cmn"), "SELECT Count(*) FROM aCkStyle")))
             Assert.Equal(6, lo_List.Items.Count)
             Assert.Equal("No 876 Laser or Ink-Jet", CType(lo_List.SelectedItem, RenbeTix.Support.cListItem).Display)
+            ' A seeded style is a pre-defined one, which Modify and Delete refuse.
+            Assert.Equal(RenbeTix.Support.cEnum.RecordType.Standard, New RenbeTix.Check.cCkStyle(lo_Program.Connection, CType(lo_List.SelectedItem, RenbeTix.Support.cListItem).Id).RecordType)
         Finally
             If lo_Form IsNot Nothing Then lo_Form.Close()
         End Try
