@@ -7107,7 +7107,8 @@ Public Class cEnum
         ExportPayDataImport = 30015
         rpBreakoutUniversal = 30016
         rpBreakoutGeneral = 30017
-        aCustReport = 30018
+        ' company labels: frmSpLabelsSet saves them in the common database, which LoadRpItems reads under this name
+        aCustReport = Company
         ' label kinds: frmSpLabels switches on the existing Company / Employee members; keep callers, setup and label reports on the same values
         Person = 30019
         ' state UI magnetic media: one new value per state (MagneticMediaReport), labels/transmitter setup alias it

@@ -94,11 +94,11 @@ Public Class frmSpLabelsSet
                 lstItems.Items.Add(obj)
 
 
-                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpmanItz, cEnum.RpManagementItem.manCoAddr1)
+                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpLabels, cEnum.RpLabelItem.AddressFull)
                 obj.Title = cGen.ManagementItemAsString(cEnum.RpManagementItem.manCoAddr1)
                 lstItems.Items.Add(obj)
 
-                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpmanItz, cEnum.RpManagementItem.manCoAddr2)
+                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpLabels, cEnum.RpLabelItem.AddressFull)
                 obj.Title = cGen.ManagementItemAsString(cEnum.RpManagementItem.manCoAddr2)
                 lstItems.Items.Add(obj)
                 '20150709 end 
@@ -134,11 +134,11 @@ Public Class frmSpLabelsSet
                 obj.Title = cGen.ManagementItemAsString(cEnum.RpManagementItem.manEmAltFld2)
                 lstItems.Items.Add(obj)
 
-                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpmanItz, cEnum.RpManagementItem.manEmAddress1)
+                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpLabels, cEnum.RpLabelItem.AddressFull)
                 obj.Title = cGen.ManagementItemAsString(cEnum.RpManagementItem.manEmAddress1)
                 lstItems.Items.Add(obj)
 
-                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpmanItz, cEnum.RpManagementItem.manEmAddress2)
+                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpLabels, cEnum.RpLabelItem.AddressFull)
                 obj.Title = cGen.ManagementItemAsString(cEnum.RpManagementItem.manEmAddress2)
                 lstItems.Items.Add(obj)
 
@@ -231,11 +231,11 @@ Public Class frmSpLabelsSet
                 obj.Title = cGen.ManagementItemAsString(cEnum.RpManagementItem.manEmAltFld2)
                 lstItems.Items.Add(obj)
 
-                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpmanItz, cEnum.RpManagementItem.manEmAddress1)
+                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpLabels, cEnum.RpLabelItem.AddressFull)
                 obj.Title = cGen.ManagementItemAsString(cEnum.RpManagementItem.manEmAddress1)
                 lstItems.Items.Add(obj)
 
-                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpmanItz, cEnum.RpManagementItem.manEmAddress2)
+                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpLabels, cEnum.RpLabelItem.AddressFull)
                 obj.Title = cGen.ManagementItemAsString(cEnum.RpManagementItem.manEmAddress2)
                 lstItems.Items.Add(obj)
 
@@ -243,7 +243,7 @@ Public Class frmSpLabelsSet
                 obj.Title = cGen.ManagementItemAsString(cEnum.RpManagementItem.manCoName)
                 lstItems.Items.Add(obj)
 
-                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpmanItz, cEnum.RpManagementItem.manCoAddr)
+                obj = New clsRpItem(_Id, cEnum.RpItemFamily.rpLabels, cEnum.RpLabelItem.AddressFull)
                 obj.Title = cGen.ManagementItemAsString(cEnum.RpManagementItem.manCoAddr)
                 lstItems.Items.Add(obj)
 

@@ -177,7 +177,7 @@ Friend Class Form1099LabelReport
                                 xeLine1.AppendChild(xeLine3)
                         End Select
 
-                    Case RenbeTix.Support.cEnum.RpItemFamily.Customs
+                    Case RenbeTix.Support.cEnum.RpItemFamily.rpmanSupplierCustomFields
                         Select Case ViewRpItem.IdItem
                             Case 0
                                 ' Custom00
