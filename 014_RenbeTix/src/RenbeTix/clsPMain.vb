@@ -173,8 +173,15 @@ FindCommon:
     Friend Shared Sub SetProgramMode(ByVal ProgramMode As ProgramMode, Optional ByVal ClearAllForms As Boolean = True)
         If ClearAllForms Then clsCMain.ClearAllForms()
         AppState.Program.ProgramMode = ProgramMode
+        ' Activities > Print Labels and Print Worksheets open the forms of the mode set below.
+        RemoveHandler AppState.MainForm.mnuActLabels.Click, AddressOf AppState.MainForm.mnuLabelsEm_Click
+        RemoveHandler AppState.MainForm.mnuActLabels.Click, AddressOf AppState.MainForm.mnuLabelsRc_Click
+        RemoveHandler AppState.MainForm.mnuActWorksheets.Click, AddressOf AppState.MainForm.mnuEmWorksheet_Click
+        RemoveHandler AppState.MainForm.mnuActWorksheets.Click, AddressOf AppState.MainForm.mnuRcWorksheet_Click
         If AppState.Program.ProgramMode = cEnum.ProgramMode.Payroll Then
             ' Build Menus
+            AddHandler AppState.MainForm.mnuActLabels.Click, AddressOf AppState.MainForm.mnuLabelsEm_Click
+            AddHandler AppState.MainForm.mnuActWorksheets.Click, AddressOf AppState.MainForm.mnuEmWorksheet_Click
             AppState.MainForm.pnlToolBar1099.Visible = False
             AppState.MainForm.pnlToolbarPayroll.Visible = True
             AppState.MainForm.mnuMode.Text = "Switch to Form 1099 Mode"
@@ -225,6 +232,8 @@ FindCommon:
             AppState.MainForm.mnuUtTmDeleteByEmployee.Visible = AppState.Program.Feature(cEnum.ProgramFeature.Timesheeting)
         Else
             ' Build Menus
+            AddHandler AppState.MainForm.mnuActLabels.Click, AddressOf AppState.MainForm.mnuLabelsRc_Click
+            AddHandler AppState.MainForm.mnuActWorksheets.Click, AddressOf AppState.MainForm.mnuRcWorksheet_Click
             AppState.MainForm.pnlToolbarPayroll.Visible = False
             AppState.MainForm.pnlToolBar1099.Visible = True
             AppState.MainForm.mnuMode.Text = "Switch to Payroll Mode"

@@ -996,7 +996,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub EmployeeLabelsClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuActLabels.Click
+    Private Sub EmployeeLabelsClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim lfrm_Labels As frmSpLabels
 
         If clsCMain.ClearAllForms() = True Then

@@ -20,7 +20,7 @@ Partial Public Class frmMain
     End If
   End Sub
 
-  Private Sub OpenEmWorksheetSelection(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuActWorksheets.Click
+  Private Sub OpenEmWorksheetSelection(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
     If clsCMain.ClearAllForms() = True Then
       Dim fTempForm As New frmEmWorksheetSel
       fTempForm.Show()
