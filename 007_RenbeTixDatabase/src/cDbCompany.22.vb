@@ -292,8 +292,16 @@ Partial Public Class cDbCompany
         InsertCoDpo(ao_CNN, ae_Anchor, as_State)
     End Sub
 
+    ''' <summary>
+    ''' The line item; with the state's withholding line (Edpo5) come the state's income taxes that
+    ''' post to it (UpdateTaxData), which AddStateTaxes asks for before it adds that line.
+    ''' </summary>
     Private Shared Sub AddDpoLineItem(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoLineAnchor, ByVal as_State As String)
         InsertCoDpoLine(ao_CNN, ae_Anchor, as_State)
+        If ae_Anchor <> cEnum.DpoLineAnchor.Edpo5 Then Exit Sub
+        For Each le_Anchor As cEnum.DedAnchor In New cEnum.DedAnchor() {cEnum.DedAnchor.TxInc, cEnum.DedAnchor.TxIncAdd, cEnum.DedAnchor.TxIncFix}
+            UpdateTaxData(ao_CNN, le_Anchor, as_State)
+        Next
     End Sub
 
     ''' <summary>
@@ -382,9 +390,11 @@ Partial Public Class cDbCompany
 
     ''' <summary>
     ''' A state's income taxes and UI tax, as UpdateTaxData makes them (titled, the UI with its wage
-    ''' base), posted to the state's NetPayroll and DepositSUIWages lines (Edpo5, Edpo6).
+    ''' base), posted to the state's StateWithholding and DepositSUIWages lines (Edpo5, Edpo6).
     ''' </summary>
     Private Shared Sub AddDedPostingRule(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String)
+        ' The income taxes wait for their line (AddDpoLineItem).
+        If ae_Anchor = cEnum.DedAnchor.TxInc OrElse ae_Anchor = cEnum.DedAnchor.TxIncAdd OrElse ae_Anchor = cEnum.DedAnchor.TxIncFix Then Exit Sub
         UpdateTaxData(ao_CNN, ae_Anchor, as_State)
     End Sub
 

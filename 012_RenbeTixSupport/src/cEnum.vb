@@ -2655,15 +2655,18 @@ Public Class cEnum
         Always = 1
         ByState = 2
         Never = 3
-        ' Names the database part (007) uses; new ones numbered after the members above.
-        Add = 4
-        Normal = 5
-        ' MakeDefaultDed's federal taxes: the ones every employee takes (income tax, FICA, Medicare,
-        ' FUTA), and the ones an employee takes only when set (added or fixed income tax, EIC).
+        ' Names the database part (007) uses, by what their rows are. MakeDefaultDed's federal taxes:
+        ' income tax, FICA, Medicare and FUTA go to every employee (Pre_Tax_Deduction), added or fixed
+        ' income tax and EIC only when set (Post_Param_Ded_Adv). UpdateTaxData's state income and UI
+        ' taxes go to every employee of the state (Standard), its added and fixed income taxes only
+        ' when set (Add), as do cDbCompany.11's deductions (Normal) and SIMPLE 401k
+        ' (TaxDeferredEmployeeContribution).
+        Add = Never
+        Normal = Never
         Post_Param_Ded_Adv = Never
         Pre_Tax_Deduction = Always
-        Standard = 8
-        TaxDeferredEmployeeContribution = 9
+        Standard = ByState
+        TaxDeferredEmployeeContribution = Never
         Third = Never
         cDedPriority_Second = ByState
         cDedPriority_Third = Never
@@ -2842,7 +2845,9 @@ Public Class cEnum
         DeptL_AndI_Wyoming = 1013
         DisabilityWagesEE = CA_SDI
         DisabilityWagesER = 1015
-        Edpo5 = NetPayroll
+        ' UpdateTaxData's lines: the state income taxes post to its withholding line, the UI tax to
+        ' its deposit's SUI wages line.
+        Edpo5 = StateWH
         Edpo6 = DepositSUIWages
         ErUicrZones = 1018
         ErUicsMandatory = 1019

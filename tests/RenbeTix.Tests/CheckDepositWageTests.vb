@@ -11,7 +11,7 @@ Imports Xunit
 ' What 007 seeds, as 014 reads it: a check printed on a seeded check style carries its pay record's
 ' payee and amount; the seeded Form 941 deposit type has the lines the EFTPS batch breaks a deposit
 ' into; a state added through the program has the UI tax its wage list (the Texas C-3) reads, and
-' the income tax a pay withholds.
+' the income tax a pay withholds; a new employee of that state takes both.
 Public Class CheckDepositWageTests
     Inherits AcmeCompanyTests
 
@@ -130,6 +130,20 @@ Public Class CheckDepositWageTests
 
         ' 40 hours at 20.00, less 2% OH income tax.
         Assert.Equal(784D, Pay(li_IdEm, New Date(2009, 2, 13), 40D).NetPay)
+    End Sub
+
+    <Fact>
+    Public Sub ANewEmployeeOfAStateAddedThroughTheProgramTakesItsIncomeAndUiTaxes()
+        Assert.True(AppState.Company.atz("CA"))
+        ' As Employee Selection's Add makes one, with the company's state.
+        Dim lo_Em As New Employee("1", 0, "CA")
+        lo_Em.Name.First = "Ann"
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+
+        For Each le_Anchor As cEnum.DedAnchor In New cEnum.DedAnchor() {cEnum.DedAnchor.State, cEnum.DedAnchor.StateUI}
+            Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aEmDed WHERE IdEm = ? AND IdCoDed = ?", LastId("aEm"), RenbeTix.Deduction.FindIdByAnchor(le_Anchor, "CA"))))
+        Next
     End Sub
 
 End Class
