@@ -10,7 +10,8 @@ Imports Xunit
 
 ' 014_RenbeTix (N09P) reports: a check's net pay worked out by PayCheck from its gross, taxes and
 ' deductions; the Pay Date Totals report summing the checks PayCheck saved; the California DE 6
-' taking its UI amounts from the quarter's pay records.
+' taking its UI amounts from the quarter's pay records; the 94x e-file submission log drawing the
+' service's answer through the layout the printer picks for it (009 cPlMC_Efile94xLog).
 ' Needs N09P to build, a ProjectReference to 014_RenbeTix/src/App.vbproj and
 ' <InternalsVisibleTo Include="RenbeTix.Tests" /> in it (PayCheck, PayrollTotalsReport,
 ' CaliforniaDe6Report and AppState are Friend; the report document is Protected and read by
@@ -138,6 +139,34 @@ Public Class ReportsTests
 
         Assert.Equal("1234.56", lx_Doc.SelectSingleNode("//UIData/UI_TaxableWages").InnerText)
         Assert.Equal("41.98", lx_Doc.SelectSingleNode("//UIData/UI_TaxDue").InnerText)
+    End Sub
+
+    ''' <summary>Page 1 of a report document drawn by the e-file submission log's layout, as PNG bytes.</summary>
+    Private Shared Function DrawnEfileLog(ByVal ax_Report As XmlElement) As Byte()
+        Using lo_Bitmap As New System.Drawing.Bitmap(850, 1100), lo_Graphics As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(lo_Bitmap), lo_Png As New MemoryStream()
+            Dim lu_Args As New RenbeTix.Print.cPrBase.PrArgsType
+            lu_Args.Graphics = lo_Graphics
+            lu_Args.RpXML = ax_Report
+            lu_Args.Page = 1
+            lu_Args.IsDisplayed = True
+            Call New RenbeTix.Print.cPlMC_Efile94xLog(lu_Args).Print()
+            lo_Bitmap.Save(lo_Png, System.Drawing.Imaging.ImageFormat.Png)
+            Return lo_Png.ToArray()
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub TheEfileSubmissionLogDrawsTheServicesAnswer()
+        Dim lo_Answer As New XmlDocument()
+        lo_Answer.LoadXml("<Submission><Results>Accepted</Results><CompanyName>Acme</CompanyName><Status>Ready</Status></Submission>")
+        Dim lo_Log As New EfileSubmissionLog(lo_Answer.DocumentElement)
+        Invoke(lo_Log, "BuildReportData")
+        Dim lx_Report As XmlElement = ReportDocument(lo_Log).DocumentElement
+
+        ' The same log drawn again once the answer's status is another: the page changes with it.
+        Dim lb_Accepted() As Byte = DrawnEfileLog(lx_Report)
+        lx_Report.SelectSingleNode("//Results").InnerText = "Rejected"
+        Assert.NotEqual(lb_Accepted, DrawnEfileLog(lx_Report))
     End Sub
 
 End Class

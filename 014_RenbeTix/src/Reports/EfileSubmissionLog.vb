@@ -46,7 +46,10 @@ Namespace Reports
             ' Only the submission node's content is copied, not its own element name or
             ' attributes.
             submission.InnerXml = submissionNode.InnerXml
-            Document.DocumentElement.AppendChild(submission)
+            ' The log's layout (009 cPlMC_Efile94xLog) draws the rows under ReportData.
+            Dim reportData As XmlElement = Document.CreateElement("ReportData")
+            reportData.AppendChild(submission)
+            Document.DocumentElement.AppendChild(reportData)
             ' One page, matching IsPageNumbered = False set in the constructor.
             LastPage2 = 1
         End Sub
