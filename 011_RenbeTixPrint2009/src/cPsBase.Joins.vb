@@ -46,6 +46,17 @@ Partial Public Class cPsBase
         Return lx_Form
     End Function
 
+    ''' <summary>The filer's boxes of a W-2 or 1099 (the employer, the payer): its name, address and EIN.</summary>
+    Protected Shared ReadOnly ms_FilerPaths() As String = {"//Company/Name", "//Company/Street1", "//Company/Street2", "//Company/City", "//Company/State", "//Company/PostalCode", "//Company/FEIN"}
+
+    ''' <summary>One form's values (a W2 or F1099 element) after its filer's boxes; Nothing where there is no form.</summary>
+    Protected Function WithFiler(ByVal ax_Data As XmlNode) As XmlNode
+        If ax_Data Is Nothing Then Return Nothing
+        Dim lx_Form As XmlNode = ReportDataNode(ms_FilerPaths)
+        lx_Form.AppendChild(ax_Data.CloneNode(True))
+        Return lx_Form
+    End Function
+
     ''' <summary>
     ''' Draws one form at ap_Origin: a frame 780 wide, the title with the form year, then for each
     ''' element under ax_Node that holds text (at any depth) a row with its name and its text. The

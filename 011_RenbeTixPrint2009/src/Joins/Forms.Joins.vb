@@ -162,7 +162,7 @@ Partial Public Class cPsTX_US_W2
 
     ''' <summary>The employee's W-2 values (au_Rows) at ap_Point; ab_Fax marks the fax copy.</summary>
     Private Sub PrintEmployeeW2(ByVal ap_Point As Point, ByVal au_Rows As XmlNode, Optional ByVal ab_Fax As Boolean = False)
-        PrintFormData("Form W-2 Wage and Tax Statement" & If(ab_Fax, " (fax)", ""), au_Rows, ap_Point)
+        PrintFormData("Form W-2 Wage and Tax Statement" & If(ab_Fax, " (fax)", ""), WithFiler(au_Rows), ap_Point)
     End Sub
 
 End Class
@@ -183,7 +183,7 @@ Partial Public Class cPsTX_US_1099
         PrintFormData("Form 1099", Nothing, ap_Layout)
     End Sub
     Private Sub Payers_Empty(ByVal ap_Layout As Point)
-        PrintFormData("Form 1099-MISC", Nothing, ap_Layout)
+        PrintFormData("Form 1099-MISC", ReportDataNode(ms_FilerPaths), ap_Layout)
     End Sub
     Private Sub PayerFiler_Empty(ByVal ap_Layout As Point)
         PrintFormData("Form 1099-MISC", Nothing, ap_Layout)
@@ -198,7 +198,7 @@ Partial Public Class cPsTX_US_1099
         PrintFormData("Form 1099-MISC", Nothing, ap_Layout)
     End Sub
     Private Sub Payers_Empty_DIV(ByVal ap_Layout As Point)
-        PrintFormData("Form 1099-DIV", Nothing, ap_Layout)
+        PrintFormData("Form 1099-DIV", ReportDataNode(ms_FilerPaths), ap_Layout)
     End Sub
     Private Sub PayerFiler_Empty_DIV(ByVal ap_Layout As Point)
         PrintFormData("Form 1099-DIV", Nothing, ap_Layout)
@@ -210,7 +210,7 @@ Partial Public Class cPsTX_US_1099
         PrintFormData("Form 1099-DIV", Nothing, ap_Layout)
     End Sub
     Private Sub Payers_Empty_INT(ByVal ap_Layout As Point)
-        PrintFormData("Form 1099-INT", Nothing, ap_Layout)
+        PrintFormData("Form 1099-INT", ReportDataNode(ms_FilerPaths), ap_Layout)
     End Sub
     Private Sub PayerFiler_Empty_INT(ByVal ap_Layout As Point)
         PrintFormData("Form 1099-INT", Nothing, ap_Layout)
@@ -222,7 +222,7 @@ Partial Public Class cPsTX_US_1099
         PrintFormData("Form 1099-INT", Nothing, ap_Layout)
     End Sub
     Private Sub Payers_Empty_Common(ByVal ap_Layout As Point)
-        PrintFormData("Form 1099", Nothing, ap_Layout)
+        PrintFormData("Form 1099", ReportDataNode(ms_FilerPaths), ap_Layout)
     End Sub
     Private Sub PayerFiler_Empty_Common(ByVal ap_Layout As Point)
         PrintFormData("Form 1099", Nothing, ap_Layout)
@@ -249,18 +249,18 @@ Partial Public Class cPsTX_US_1099
         PrintFormData("Form 1099-MISC", Nothing, ap_Layout)
     End Sub
 
-    ' The recipient's values (an F1099 node) in the form at ap_Layout.
+    ' The recipient's values (an F1099 node) in the form at ap_Layout, after the payer's.
     Private Sub Payers(ByVal ax_Data As XmlNode, ByVal ap_Layout As Point)
-        PrintFormData("Form 1099-MISC", ax_Data, ap_Layout)
+        PrintFormData("Form 1099-MISC", WithFiler(ax_Data), ap_Layout)
     End Sub
     Private Sub Payers_DIV(ByVal ax_Data As XmlNode, ByVal ap_Layout As Point)
-        PrintFormData("Form 1099-DIV", ax_Data, ap_Layout)
+        PrintFormData("Form 1099-DIV", WithFiler(ax_Data), ap_Layout)
     End Sub
     Private Sub Payers_INT(ByVal ax_Data As XmlNode, ByVal ap_Layout As Point)
-        PrintFormData("Form 1099-INT", ax_Data, ap_Layout)
+        PrintFormData("Form 1099-INT", WithFiler(ax_Data), ap_Layout)
     End Sub
     Private Sub Payers_Common(ByVal ax_Data As XmlNode, ByVal ap_Layout As Point)
-        PrintFormData("Form 1099", ax_Data, ap_Layout)
+        PrintFormData("Form 1099", WithFiler(ax_Data), ap_Layout)
     End Sub
 
     ' The form's control number (the F1099 Number), in its box at the top right of the form or,
