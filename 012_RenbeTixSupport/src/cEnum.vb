@@ -9497,7 +9497,7 @@ Public Class cEnum
         Hr = WSOther
         JcHrs = WSCustomRc
         JcRate = WSCustomRcRate
-        TableCo = WSOther
+        TableCo = Management
         TableRc_name = WSCustomRc
         TableRc_custom = WSCustomRcRate
         TableCmParameter = WSCompensation
@@ -10897,7 +10897,8 @@ Public Class cEnum
     End Enum
 
     Public Enum TableCo As Short
-        Name = RpManagementItem.Name
+        ' The 1099 worksheet's company column, as its setup saves it (Management, Company).
+        Name = RpManagementItem.Company
     End Enum
 
     Public Enum Payroll As Short
