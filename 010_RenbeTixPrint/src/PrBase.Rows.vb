@@ -16,6 +16,8 @@ Partial Public Class cPrBase
 
     ' The share of the line each column takes where the heading defines its columns (a roster's Width).
     Private mf_Widths() As Single
+    ' The page has a heading over its columns (a worksheet's, a summary's).
+    Private mb_Headed As Boolean
 
     Protected Sub PrintRows()
 
@@ -40,6 +42,7 @@ Partial Public Class cPrBase
         ' The heading written beside the pages (a worksheet's pay date and columns, a retirement plan's
         ' name and account where its HeadingOptions flags say, its DataHeading) tops each page.
         mf_Widths = Nothing
+        mb_Headed = lx_Page.Name <> "ReportData" AndAlso lx_Page.SelectSingleNode("../*[starts-with(name(), 'Head') or name() = 'DataHeading']") IsNot Nothing
         If lx_Page.Name <> "ReportData" Then
             For Each lx_Node As XmlNode In lx_Page.SelectNodes("../CompanyHeading/*[position() > 1 and substring(../HeadingOptions, position(), 1) = '1']")
                 PrintRow(lx_Node, LPos, lf_Y)
@@ -117,9 +120,33 @@ Partial Public Class cPrBase
             Next
         ElseIf ax_Node.SelectSingleNode("*[@Line > 0]") IsNot Nothing Then
             PrintLines(ax_Node, LineLabels(ax_Node).Count > 0, ab_X, ab_Y, BodyFont)
+        ElseIf Not mb_Headed AndAlso (ll_Cells.Count > 12 OrElse ll_Cells.Sum(Function(c) Pr.Graphics.MeasureString(c, BodyFont).Width + 8) > LPos + LineWidth - ab_X) Then
+            PrintNamedValues(ax_Node, ab_X, ab_Y)
         ElseIf ll_Cells.Count > 0 Then
             PrintRowLine(ll_Cells, ab_X, ab_Y, BodyFont)
         End If
+
+    End Sub
+
+    ''' <summary>
+    ''' A row with no heading over it and more values than a line holds, or than a line shows readably
+    ''' (over a dozen: an e-file journal's wage and total records): its drawn attributes, then each
+    ''' value after its name, in even columns over as many lines as it takes, so each prints whole.
+    ''' </summary>
+    Private Sub PrintNamedValues(ByVal ax_Node As XmlNode, ByVal ab_X As Single, ByRef ab_Y As Single)
+
+        Dim ll_Cells As List(Of String) = AttributeValues(ax_Node)
+
+        For Each lx_Child As XmlNode In ax_Node.SelectNodes("*[not(*)]")
+            If lx_Child.InnerText.Trim <> "" AndAlso Not IsSwitch(lx_Child.InnerText) AndAlso Not IsLeftOut(lx_Child) Then ll_Cells.Add(lx_Child.Name & ": " & lx_Child.InnerText.Trim)
+        Next
+        Dim li_Columns As Integer = Math.Max(1, CInt(Math.Floor((LPos + LineWidth - ab_X) / ll_Cells.DefaultIfEmpty("").Max(Function(c) Pr.Graphics.MeasureString(c, BodyFont).Width + 8))))
+        Do While ll_Cells.Count Mod li_Columns <> 0
+            ll_Cells.Add("")
+        Loop
+        For li_Cell As Integer = 0 To ll_Cells.Count - 1 Step li_Columns
+            PrintRowLine(ll_Cells.GetRange(li_Cell, li_Columns), ab_X, ab_Y, BodyFont)
+        Next
 
     End Sub
 
@@ -204,14 +231,15 @@ Partial Public Class cPrBase
     End Sub
 
     ''' <summary>
-    ''' The values of a row: the text of an element that holds no elements, its attributes, then the
-    ''' values of its children that are no rows (a child holding only attributes, such as a column
-    ''' heading, gives them as one value).
+    ''' The values of a row: the text of an element that holds no elements (after its attributes where
+    ''' one is its Label, an EFTPS journal's "Filer ID:"), its attributes, then the values of its
+    ''' children that are no rows (a child holding only attributes, such as a column heading, gives
+    ''' them as one value).
     ''' </summary>
     Private Shared Function RowCells(ByVal ax_Node As XmlNode) As List(Of String)
         Dim ll_Cells As New List(Of String)
-        If ax_Node.SelectSingleNode("*") Is Nothing AndAlso ax_Node.InnerText <> "" AndAlso Not IsSwitch(ax_Node.InnerText) Then ll_Cells.Add(ax_Node.InnerText)
         ll_Cells.AddRange(AttributeValues(ax_Node))
+        If ax_Node.SelectSingleNode("*") Is Nothing AndAlso ax_Node.InnerText <> "" AndAlso Not IsSwitch(ax_Node.InnerText) Then ll_Cells.Insert(If(ax_Node.Attributes("Label") Is Nothing, 0, ll_Cells.Count), ax_Node.InnerText)
         For Each lx_Child As XmlNode In ax_Node.ChildNodes
             If lx_Child.NodeType = XmlNodeType.Element AndAlso Not IsNestedRow(lx_Child) AndAlso Not IsLeftOut(lx_Child) Then
                 If lx_Child.InnerText = "" AndAlso lx_Child.Attributes.Count > 0 Then
