@@ -66,6 +66,11 @@ Public MustInherit Class AcmeCompanyTests
         Return ao_Target.GetType().GetMethod(as_Method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(ao_Target, aa_Args)
     End Function
 
+    ''' <summary>The XML a report (a ReportPrinterBase) builds, which its layout prints.</summary>
+    Protected Shared Function ReportDocument(ByVal ao_Report As Object) As System.Xml.XmlDocument
+        Return CType(GetType(ReportPrinterBase).GetField("Document", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ao_Report), System.Xml.XmlDocument)
+    End Function
+
     Protected Shared Function Field(ByVal ao_Target As Object, ByVal as_Name As String) As Object
         Dim lo_Type As Type = ao_Target.GetType()
         Dim lo_Field As FieldInfo = lo_Type.GetField(as_Name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)

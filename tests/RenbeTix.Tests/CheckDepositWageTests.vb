@@ -15,10 +15,6 @@ Imports Xunit
 Public Class CheckDepositWageTests
     Inherits AcmeCompanyTests
 
-    Private Shared Function ReportDocument(ByVal ao_Report As Object) As XmlDocument
-        Return CType(GetType(ReportPrinterBase).GetField("Document", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ao_Report), XmlDocument)
-    End Function
-
     ''' <summary>The company's own checking account, given a bank, an account and the printer as its setup saves them.</summary>
     Private Shared Function CheckingAccount() As Integer
         Dim li_Id As Integer = CInt(Scalar("SELECT Id FROM aCkAct WHERE Title = 'Payroll Checking Account'"))

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports System.Xml
 Imports RenbeTix
 Imports RenbeTix.Support
@@ -22,8 +21,7 @@ Public Class LabelSetupTests
 
     Private Shared Function Lines(ByVal ao_Report As Object, ByVal as_Build As String, ByVal ai_Id As Integer) As String()
         Invoke(ao_Report, as_Build, New List(Of cListItem) From {New cListItem("", ai_Id)})
-        Dim lx_Doc As XmlDocument = CType(GetType(ReportPrinterBase).GetField("Document", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ao_Report), XmlDocument)
-        Return lx_Doc.SelectNodes("//Label/Line").Cast(Of XmlNode)().Select(Function(n) n.InnerText.Trim).ToArray()
+        Return ReportDocument(ao_Report).SelectNodes("//Label/Line").Cast(Of XmlNode)().Select(Function(n) n.InnerText.Trim).ToArray()
     End Function
 
     <Fact>

@@ -68,10 +68,6 @@ Public Class ReportsTests
         Return lo_Check
     End Function
 
-    Private Shared Function ReportDocument(ByVal ao_Report As Object) As XmlDocument
-        Return CType(GetType(ReportPrinterBase).GetField("Document", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ao_Report), XmlDocument)
-    End Function
-
     Private Shared Sub SetDates(ByVal ao_Report As Object, ByVal ad_Start As Date, ByVal ad_End As Date, ByVal as_Period As String)
         GetType(ReportPrinterBase).GetMethod("SetDatesAndPrinter", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ao_Report, _
             New Object() {ad_Start, ad_End, as_Period, New System.Drawing.Printing.PrinterSettings()})
