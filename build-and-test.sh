@@ -15,11 +15,17 @@ if command -v lpadmin >/dev/null; then
   esac
 fi
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
+# The tests run in the runner's own AppDomain (-noappdomain): under Mono, unloading a test domain whose
+# timers still run can hang after the last test. A runner still alive 25 minutes on is stopped; the results
+# file, written after the last test, then decides.
+rm -f bin/tests/results.xml
 status=0
-MONO_IOMAP=all xvfb-run -a mono "$runner" bin/tests/RenbeTix.Tests.dll -noshadow -parallel none -xml bin/tests/results.xml || status=$?
+MONO_IOMAP=all timeout -k 10 1500 xvfb-run -a mono "$runner" bin/tests/RenbeTix.Tests.dll -noshadow -noappdomain -parallel none -xml bin/tests/results.xml || status=$?
+[ -f bin/tests/results.xml ] || exit $(( status ? status : 1 ))
 python3 - <<'PY'
-import xml.etree.ElementTree as ET
+import sys, xml.etree.ElementTree as ET
 a = ET.parse("bin/tests/results.xml").getroot().find("assembly")
-print(f"tests: {int(a.get('passed'))} passed, {int(a.get('failed')) + int(a.get('errors', 0))} failed")
+failed = int(a.get('failed')) + int(a.get('errors', 0))
+print(f"tests: {int(a.get('passed'))} passed, {failed} failed")
+sys.exit(1 if failed else 0)
 PY
-exit $status

@@ -57,7 +57,7 @@ Public Class UtilityTests
     <Fact>
     Public Sub ClearingTheLastFourEmptiesEveryUsersList()
         Scalar("UPDATE aUser SET LastFour0 = 3, LastFour1 = 5, LastFour2 = 7, LastFour3 = 9")
-        Dim lo_N09U As Assembly = Assembly.LoadFrom(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "N09U.exe"))
+        Dim lo_N09U As Assembly = Assembly.LoadFrom(Path.Combine(Path.GetDirectoryName(GetType(UtilityTests).Assembly.Location), "..", "N09U.exe"))
         Using lo_Form As Form = CType(Activator.CreateInstance(lo_N09U.GetType("N09U.frmMain", True)), Form)
             ' The common folder typed into its box; leaving the box connects to that folder.
             Dim lo_Jet As TextBox = CType(lo_Form.Controls.Find("txtJet", True)(0), TextBox)
