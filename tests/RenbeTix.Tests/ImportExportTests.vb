@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 Imports System.IO
 Imports System.Windows.Forms
 Imports RenbeTix
@@ -15,28 +14,13 @@ Imports Xunit
 ' and <Assembly: InternalsVisibleTo("RenbeTix.Tests")> in N09P (AppState, ExportProfile and OpenCompany are
 ' Friend), as 015_N09S/src/My/AssemblyInfo.vb has it.
 Public Class ImportExportTests
-    Implements IDisposable
-
-    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "ImportExportTests_" & Guid.NewGuid.ToString("N"))
-    Private ReadOnly ms_CoFile As String
+    Inherits AcmeCompanyTests
 
     ''' <summary>
-    ''' A common file and one company file "Acme" made by 007, registered in aCompany and opened the
-    ''' way Restore opens one; one employee (SSAN 123-45-6789) and one income item "Salary".
+    ''' Company "Acme" (AcmeCompanyTests), registered in aCompany and opened the way Restore opens one;
+    ''' one employee (SSAN 123-45-6789) and one income item "Salary".
     ''' </summary>
     Public Sub New()
-        Directory.CreateDirectory(ms_Folder)
-        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
-        ms_CoFile = Path.Combine(ms_Folder, "Acme.D09")
-        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ms_CoFile))
-
-        AppState.Program = New cProgram
-        AppState.Program.Persisted.JETCommonFolder = ms_Folder
-        Assert.True(AppState.Program.SetCmnConnection())
-        AppState.User = New cUser(1, AppState.Program.Connection)
-        OpenAcme()
-        AppState.Session.User = AppState.User
-
         ' The employee is paid weekly, in the department 007 makes, from one check account.
         Exec("INSERT INTO aCkAct (Status, Title, ListPosition, LastCheckNumber) VALUES (" & CInt(cEnum.Status.Active) & ", 'Checking', 1, 1000)")
         Exec("INSERT INTO aEm (Status, ListPosition, FirstName, MiddleName, LastName, Prefix, Suffix, SSAN, EmNumber, Frequency, Switches, IdDp, IdCkAct, PayByJob) " & _
@@ -50,31 +34,6 @@ Public Class ImportExportTests
         Exec("INSERT INTO aEmInc (IdCoInc, IdEm, Flags, Calculation, Rate, Basis) SELECT aCoInc.Id, aEm.Id, '" & ls_Flags & "', " & _
              CInt(cEnum.IncCalculation.calcOther) & ", 0, 0 FROM aCoInc, aEm WHERE aCoInc.Id = (SELECT MAX(Id) FROM aCoInc)")
     End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            AppState.Company.Close(False)
-        Catch
-        End Try
-        Try
-            Directory.Delete(ms_Folder, True)
-        Catch
-        End Try
-    End Sub
-
-    Private Sub OpenAcme()
-        CompanyData.AddCompanyToDBAlias("Acme", ms_CoFile, 0, CompanyData.BackupFileNameFrmPath(ms_CoFile), AppState.Program.Connection)
-        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ms_CoFile))
-    End Sub
-
-    Private Shared Sub Exec(ByVal as_SQL As String)
-        Dim lo_Cmd As New OleDbCommand(as_SQL, AppState.Company.Connection)
-        lo_Cmd.ExecuteNonQuery()
-    End Sub
-
-    Private Shared Function Scalar(ByVal as_SQL As String) As Object
-        Return New OleDbCommand(as_SQL, AppState.Company.Connection).ExecuteScalar()
-    End Function
 
     Private Function PayDate() As Date
         Return New Date(CInt(AppState.Program.Year), 3, 13)

@@ -13,29 +13,17 @@ Imports Xunit
 ' the SMTP stand-in (stubs/Smtp, run in-process on a free 127.0.0.1 port, taking mail only after
 ' AUTH with its -user/-password). With Authentication None no credentials go out and the send fails.
 Public Class SmtpTests
-    Implements IDisposable
+    Inherits AcmeCompanyTests
 
-    Private ReadOnly ms_Folder As String = Path.Combine(Path.GetTempPath(), "SmtpTests_" & Guid.NewGuid.ToString("N"))
     Private ReadOnly mo_Smtp As SmtpServer
 
+    ''' <summary>
+    ''' Company "Acme" (AcmeCompanyTests) with the invoice tables (008) and one company invoice line,
+    ''' a 110.00 fee; the SMTP stand-in running.
+    ''' </summary>
     Public Sub New()
-        Directory.CreateDirectory(ms_Folder)
         mo_Smtp = New SmtpServer(Path.Combine(ms_Folder, "Mail"), 0, "bureau", "pw")
         mo_Smtp.Start()
-
-        ' A common file and company "Acme" made by 007, opened as the program opens one, with the
-        ' invoice tables (008) and one company invoice line, a 110.00 fee.
-        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
-        Dim ls_CoFile As String = Path.Combine(ms_Folder, "Acme.D09")
-        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_CoFile))
-        AppState.Program = New cProgram
-        AppState.Program.Persisted.JETCommonFolder = ms_Folder
-        Assert.True(AppState.Program.SetCmnConnection())
-        AppState.User = New cUser(1, AppState.Program.Connection)
-        CompanyData.AddCompanyToDBAlias("Acme", ls_CoFile, 0, CompanyData.BackupFileNameFrmPath(ls_CoFile), AppState.Program.Connection)
-        Assert.Equal(cEnum.OpenCoResults.Successful, clsCMain.OpenCompany(cEnum.OpenCoCaller.Utilities, 0, ls_CoFile))
-        AppState.Session.User = AppState.User
-        AppState.Session.Pg = AppState.Program
         Call New cInvoice(AppState.Program).AddCommonTables()
         Call New cInvoice(AppState.Session).AddCoTables()
         Dim lo_Item As New cInCoItem
@@ -46,16 +34,9 @@ Public Class SmtpTests
         lo_Item.Save()
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         mo_Smtp.Stop()
-        Try
-            AppState.Company.Close(False)
-        Catch
-        End Try
-        Try
-            Directory.Delete(ms_Folder, True)
-        Catch
-        End Try
+        MyBase.Dispose()
     End Sub
 
     Private Function SendInvoice(ByVal ai_Auth As Integer) As String
