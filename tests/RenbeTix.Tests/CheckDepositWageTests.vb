@@ -11,7 +11,9 @@ Imports Xunit
 ' What 007 seeds, as 014 reads it: a check printed on a seeded check style carries its pay record's
 ' payee and amount; the seeded Form 941 deposit type has the lines the EFTPS batch breaks a deposit
 ' into; a state added through the program has the UI tax its wage list (the Texas C-3) reads, and
-' the income tax a pay withholds; a new employee of that state takes both.
+' the income tax a pay withholds; a new employee of that state takes both. A wage list's query
+' (014's WageListReportBase.ComputeWageTotals) totals a period's pays by #date# and takes by TOP 1
+' the rate with the most hours.
 Public Class CheckDepositWageTests
     Inherits AcmeCompanyTests
 
@@ -140,6 +142,59 @@ Public Class CheckDepositWageTests
         For Each le_Anchor As cEnum.DedAnchor In New cEnum.DedAnchor() {cEnum.DedAnchor.State, cEnum.DedAnchor.StateUI}
             Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aEmDed WHERE IdEm = ? AND IdCoDed = ?", LastId("aEm"), RenbeTix.Deduction.FindIdByAnchor(le_Anchor, "CA"))))
         Next
+    End Sub
+
+    <Fact>
+    Public Sub TheWageListTakesThePeriodsPaysByDateAndTheRateWithMostHoursByTop1()
+        Dim lo_Cnn As OleDbConnection = AppState.Company.Connection
+        Dim li_IdCoDed As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoDed"))
+        Dim li_IdCoInc As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoInc"))
+        Dim ls_Flags As String = cGen.BitSet(New String("0"c, 70), li_IdCoDed)
+        Call New OleDbCommand("INSERT INTO aEm (Status, LastName) VALUES (1, 'Lee')", lo_Cnn).ExecuteNonQuery()
+        Dim li_IdEm As Integer = LastId("aEm")
+
+        ' Hourly pays on the first and last day of March and the days either side of it.
+        For Each lo_Pay As Object() In New Object()() {New Object() {New Date(2009, 2, 28), 60D, 25D}, _
+                                                      New Object() {New Date(2009, 3, 1), 10D, 12D}, _
+                                                      New Object() {New Date(2009, 3, 31), 30D, 15D}, _
+                                                      New Object() {New Date(2009, 4, 1), 50D, 20D}}
+            Dim lo_Cmd As New OleDbCommand("INSERT INTO aPy (IdEm, Status, PayDate, Weeks, Switches) VALUES (?, 1, ?, 1, '00')", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@IdEm", li_IdEm)
+            lo_Cmd.Parameters.AddWithValue("@PayDate", lo_Pay(0))
+            lo_Cmd.ExecuteNonQuery()
+            Dim li_IdPy As Integer = LastId("aPy")
+            lo_Cmd = New OleDbCommand("INSERT INTO aPyDed (IdPy, IdCoDed, Pot, Amount, Flags) VALUES (?, ?, 0, 0, ?)", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@IdPy", li_IdPy)
+            lo_Cmd.Parameters.AddWithValue("@IdCoDed", li_IdCoDed)
+            lo_Cmd.Parameters.AddWithValue("@Flags", New String("0"c, 70))
+            lo_Cmd.ExecuteNonQuery()
+            lo_Cmd = New OleDbCommand("INSERT INTO aPyInc (IdPy, IdCoInc, Calculation, Hours, Rate, Amount, Flags) VALUES (?, ?, 1, ?, ?, ?, ?)", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@IdPy", li_IdPy)
+            lo_Cmd.Parameters.AddWithValue("@IdCoInc", li_IdCoInc)
+            lo_Cmd.Parameters.AddWithValue("@Hours", lo_Pay(1))
+            lo_Cmd.Parameters.AddWithValue("@Rate", lo_Pay(2))
+            lo_Cmd.Parameters.AddWithValue("@Amount", CDec(lo_Pay(1)) * CDec(lo_Pay(2)))
+            lo_Cmd.Parameters.AddWithValue("@Flags", ls_Flags)
+            lo_Cmd.ExecuteNonQuery()
+        Next
+
+        ' A wage list report (no VT one exists; its state set to VT, whose branch runs the TOP 1
+        ' query) for March: the employee's wage totals.
+        Dim lo_Report As New MinnesotaUiReport()
+        Dim lt_Base As Type = GetType(ReportPrinterBase)
+        Dim lf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        lt_Base.GetField("State2", lf).SetValue(lo_Report, "VT")
+        lt_Base.GetField("DateStart2", lf).SetValue(lo_Report, New Date(2009, 3, 1))
+        lt_Base.GetField("DateEnd2", lf).SetValue(lo_Report, New Date(2009, 3, 31))
+        Dim lo_Totals As WageListReportBase.WageListDataType = CType(GetType(WageListReportBase).GetMethod("ComputeWageTotals", lf).Invoke(lo_Report, _
+            New Object() {li_IdCoDed, li_IdEm, False, 0, 0, 0, 0}), WageListReportBase.WageListDataType)
+
+        ' Only the two March pays (#date# range, both ends inside) ...
+        Assert.Equal(40D, lo_Totals.Hours)
+        Assert.Equal(570D, lo_Totals.TotalWages)
+        ' ... and of their rates the one with the most hours (TOP 1 ... ORDER BY ... DESC).
+        Assert.False(lo_Totals.IsSalary)
+        Assert.Equal(15D, lo_Totals.Rate)
     End Sub
 
 End Class
