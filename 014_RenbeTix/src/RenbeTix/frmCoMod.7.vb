@@ -67,23 +67,23 @@ Partial Public Class frmCoMod
 
 		'Set the Employer Pays Taxes setting for the company
 		Dim ded As Deduction
-		' The payer setting is "1" for employer and "2" for employee, and the EIC and employee
-		' Medicare deductions always get the same payer as that setting.
+		' The payer setting is "1" when the employee's taxes are withheld and "2" when the company
+		' pays them, and the EIC and employee Medicare deductions get the payer the option names.
 		If rdoFederalEmPays.Checked Then
 			Reports.AppState.Session.Co.SaveSetting("Federal", "Household Payer", "1")
 			ded = New Deduction(Deduction.FindIdByAnchor(cEnum.DedAnchor.EIC, "**"))
-			ded.Payer = cEnum.DedPayer.Employer
+			ded.Payer = cEnum.DedPayer.Employee
 			ded.Save()
 			ded = New Deduction(Deduction.FindIdByAnchor(cEnum.DedAnchor.MedEe, "**"))
-			ded.Payer = cEnum.DedPayer.Employer
+			ded.Payer = cEnum.DedPayer.Employee
 			ded.Save()
 		Else
 			Reports.AppState.Session.Co.SaveSetting("Federal", "Household Payer", "2")
 			ded = New Deduction(Deduction.FindIdByAnchor(cEnum.DedAnchor.EIC, "**"))
-			ded.Payer = cEnum.DedPayer.Employee
+			ded.Payer = cEnum.DedPayer.Employer
 			ded.Save()
 			ded = New Deduction(Deduction.FindIdByAnchor(cEnum.DedAnchor.MedEe, "**"))
-			ded.Payer = cEnum.DedPayer.Employee
+			ded.Payer = cEnum.DedPayer.Employer
 			ded.Save()
 		End If
 		

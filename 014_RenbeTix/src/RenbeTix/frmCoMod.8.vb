@@ -786,7 +786,7 @@ Partial Public Class frmCoMod
         Dim strSave As String
         ' Leading and trailing blank lines and spaces are dropped on save.
         strSave = Me.txtNotes.Text.Trim
-        ' Each apostrophe is doubled before storing, so O'Brien is stored as O''Brien.
+        ' Each apostrophe is doubled, so O'Brien is handed to SetMemo as O''Brien.
         strSave = strSave.Replace("'", "''")
 
         AppState.Company.SetMemo("Company Setup", "Notes", strSave)

@@ -652,7 +652,7 @@ Partial Public Class frmCoMod
         Else
             grpFederal.Visible = False
             ' Only corporations choose who pays. Every other type is forced back to the
-            ' employer-pays option, and its group is hidden.
+            ' withholding option, and its group is hidden.
             rdoFederalEmPays.Checked = True
         End If
         RefreshFederalSsanVisibility()

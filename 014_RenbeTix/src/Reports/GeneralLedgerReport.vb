@@ -207,9 +207,9 @@ Namespace Reports
 
     For lvTest = 1 To lvPyAddupData.DedData.GetUpperBound(0)
      If lvPyAddupData.DedData(lvTest).HasDedData And lvPyAddupData.DedData(lvTest).Amount <> 0D Then
-      ' Only deductions paid by the employee are debited. The credit loop below takes every
+      ' Only deductions paid by the company are debited. The credit loop below takes every
       ' deduction whatever the payer, each under its EMPPD account.
-      If lvPyAddupData.DedData(lvTest).Payer = DedPayer.Employee Then
+      If lvPyAddupData.DedData(lvTest).Payer = DedPayer.Company Then
        If lvAddBuffer Then
         lvPageNum += 1
         CurY = Layout.StartPosition

@@ -282,8 +282,9 @@ Partial Class CompanyData
         Return GetMemo(section, key, defaultValue)
     End Function
 
+    ' frmCoMod hands the notes with each apostrophe doubled, and SaveMemo doubles them itself.
     Public Sub SetMemo(ByVal section As String, ByVal key As String, ByVal memoValue As String)
-        SaveMemo(section, key, memoValue)
+        SaveMemo(section, key, memoValue.Replace("''", "'"))
     End Sub
 
     Public Function RecipientGroup(ByVal index As Integer) As String
