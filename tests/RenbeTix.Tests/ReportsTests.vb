@@ -10,8 +10,10 @@ Imports Xunit
 
 ' 014_RenbeTix (N09P) reports: a check's net pay worked out by PayCheck from its gross, taxes and
 ' deductions; the Pay Date Totals report summing the checks PayCheck saved; the California DE 6
-' taking its UI amounts from the quarter's pay records; the 94x e-file submission log drawing the
-' service's answer through the layout the printer picks for it (009 cPlMC_Efile94xLog).
+' taking its UI amounts from the quarter's pay records; a check withholding the employee's Medicare
+' after Company Setup saved its Federal tab; the General Ledger's debits equalling its credits; the
+' 94x e-file submission log drawing the service's answer through the layout the printer picks for it
+' (009 cPlMC_Efile94xLog).
 ' Needs N09P to build, a ProjectReference to 014_RenbeTix/src/App.vbproj and
 ' <InternalsVisibleTo Include="RenbeTix.Tests" /> in it (PayCheck, PayrollTotalsReport,
 ' CaliforniaDe6Report and AppState are Friend; the report document is Protected and read by
@@ -135,6 +137,50 @@ Public Class ReportsTests
 
         Assert.Equal("1234.56", lx_Doc.SelectSingleNode("//UIData/UI_TaxableWages").InnerText)
         Assert.Equal("41.98", lx_Doc.SelectSingleNode("//UIData/UI_TaxDue").InnerText)
+    End Sub
+
+    <Fact>
+    Public Sub AfterCompanySetupAPayRunWithholdsTheEmployeesMedicare()
+        ' Company Setup's Federal tab saved with its withholding option, the one every company type
+        ' but a corporation is given.
+        Using lo_Form As New frmCoMod()
+            Invoke(lo_Form, "LoadFederal")
+            CType(Field(lo_Form, "rdoFederalEmPays"), System.Windows.Forms.RadioButton).Checked = True
+            Invoke(lo_Form, "SaveFederalSettings")
+        End Using
+
+        ' An employee paid 800.00 whose one tax is the employee's Medicare (1.45%).
+        Dim li_IdEm As Integer = AddHourlyEmployee()
+        Dim li_IdMedEe As Integer = Deduction.FindIdByAnchor(cEnum.DedAnchor.MedEe, "**")
+        Exec("DELETE FROM aEmDed WHERE IdEm = ?", li_IdEm)
+        Exec("INSERT INTO aEmDed (IdEm, IdCoDed, Calculation, Rate, Basis, MaritalStatus, ExemptionsA, ExemptionsB, Flags, UseCutoff, Cutoff) " & _
+             "VALUES (?, ?, ?, 1.45, 0, 0, 0, 0, ?, 0, 0)", li_IdEm, li_IdMedEe, CInt(cEnum.DedCalculation.Percent), New String("0"c, 70))
+        Exec("UPDATE aEmInc SET Flags = ? WHERE IdEm = ?", cGen.BitSet(New String("0"c, 70), li_IdMedEe), li_IdEm)
+
+        Assert.Equal(788.4D, NewCheck(li_IdEm, New Date(2009, 3, 13), 40D).NetPay)
+    End Sub
+
+    <Fact>
+    Public Sub TheGeneralLedgersDebitsEqualItsCredits()
+        ' A check of 800.00 less 90.00 withheld, and a company-paid tax of 2% on the same wages.
+        Dim li_IdEm As Integer = AddHourlyEmployee()
+        Dim li_IdCo As Integer = AddCoDed("Company Tax", cEnum.DedAnchor.UserDefined, cEnum.TaxDed.Tax, cEnum.DedCalculation.Percent, 2D, "**")
+        Exec("UPDATE aCoDed SET Payer = ? WHERE Id = ?", CInt(cEnum.DedPayer.Company), li_IdCo)
+        Exec("INSERT INTO aEmDed (IdEm, IdCoDed, Calculation, Rate, Basis, MaritalStatus, ExemptionsA, ExemptionsB, Flags, UseCutoff, Cutoff) " & _
+             "VALUES (?, ?, ?, 2, 0, 0, 0, 0, ?, 0, 0)", li_IdEm, li_IdCo, CInt(cEnum.DedCalculation.Percent), New String("0"c, 70))
+        Exec("UPDATE aEmInc SET Flags = ? WHERE IdEm = ?", cGen.BitSet(CStr(Scalar("SELECT Flags FROM aEmInc WHERE IdEm = ?", li_IdEm)), li_IdCo), li_IdEm)
+        NewCheck(li_IdEm, New Date(2009, 3, 13), 40D).Save()
+        ' The ledger takes the deductions that have a deposit line, as the deduction list gives each.
+        Exec("UPDATE aCoDed SET IdCoDpoLine = ? WHERE IdCoDpoLine IS NULL", CInt(Scalar("SELECT MIN(Id) FROM aCoDpoLine")))
+
+        Dim lo_Report As New GeneralLedgerReport()
+        SetDates(lo_Report, New Date(2009, 3, 1), New Date(2009, 3, 31), "March 2009")
+        lo_Report.BuildReportData()
+        Dim lx_Total As XmlNode = ReportDocument(lo_Report).SelectSingleNode("//Item[@Type='Total']")
+
+        ' Wages 800.00 and the company's 16.00 against net pay 710.00 and every deduction, 106.00.
+        Assert.Equal("816.00", lx_Total.SelectSingleNode("Debit").InnerText)
+        Assert.Equal("816.00", lx_Total.SelectSingleNode("Credit").InnerText)
     End Sub
 
     ''' <summary>Page 1 of a report document drawn by the e-file submission log's layout, as PNG bytes.</summary>
