@@ -3264,7 +3264,7 @@ Public Class cEnum
         Dp = Department
         Employee = Compensation
         Employer = Tax
-        SelfEmployed_Earnings = Totals
+        SelfEmployed_Earnings = NonMonetary
         Co_Dpo = DpoTitle
         Co_DepositLine = DpoLine
         Co_DepositAmount = DpoAmount
@@ -3346,7 +3346,7 @@ Public Class cEnum
         ExpenseBank = DpoLine
         Wage = Income
         EmployerDed = CoDeduction
-        Balance = NetPay
+        Balance = Deduction
         Total = DpoAmount
         TaxDedRf = DpoLineRefund
         Cmp = Compensation
@@ -3439,7 +3439,7 @@ Public Class cEnum
         PUR_CO_CMP = Compensation
         PUR_CO_TAX = Tax
         pyt = Income
-        dee = CoDeduction
+        dee = Deduction
         tot = NetPay
         fri = NonMonetary
         dln = DpoLine
@@ -3456,8 +3456,8 @@ Public Class cEnum
         CmpInvoiced = Compensation
         CmpWithholdings = Tax
         Co = Income
-        CoDed = CoDeduction
-        CoDedExpense = Deduction
+        CoDed = Deduction
+        CoDedExpense = CoDeduction
         CoDpoLine = DpoLine
         CoDpoLineRefund = DpoLineRefund
         CoCmp = Compensation

@@ -150,9 +150,9 @@ Public Class clsEx_GenericGLS_Summary
               If PyAddup.DedData(DedD).HasDedData And PyAddup.DedData(DedD).Amount <> 0 AndAlso PyAddup.DedData(DedD).Payer = DedPayer.Employer Then
 
                 ' Retreive account
-                AccountNo = pTx.LoadAccountName(pTx.Identifier, ExCategory.Ipe, ExFamily.ded, DedD)
+                AccountNo = pTx.LoadAccountName(pTx.Identifier, ExCategory.Ipe, ExFamily.CoDeduction, DedD)
                 If IsNothing(AccountNo) OrElse AccountNo.Length = 0 Then
-                  pTx.RecordMissingAccount(ExCategory.Ipe, ExFamily.ded, DedD)
+                  pTx.RecordMissingAccount(ExCategory.Ipe, ExFamily.CoDeduction, DedD)
                 End If
 
                 ' Add detail

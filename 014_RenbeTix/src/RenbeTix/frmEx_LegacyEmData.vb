@@ -535,10 +535,10 @@ Partial Public Class frmEx_LegacyEmData
                     oSw.Write(ms_Delimiter)
                 End If
 
-                ' A date equal to 12/30/1899, the zero value of an OLE Automation date, is treated
-                ' as no date and written as an empty field. Every date column in both files uses
-                ' this same test.
-                If oEm.DateOfBirth <> #12/30/1899# Then
+                ' A date equal to 12/30/1899, the zero value of an OLE Automation date, or to the
+                ' program's empty date cConst.NODATE (1/1/1753) is treated as no date and written as
+                ' an empty field. Every date column in both files uses this same test.
+                If oEm.DateOfBirth <> #12/30/1899# AndAlso oEm.DateOfBirth <> cConst.NODATE Then
                     oSw.Write(ms_Quote)
                     oSw.Write(Format(oEm.DateOfBirth, AppState.Company.DateFormat))
                     oSw.Write(ms_Quote)
@@ -557,7 +557,7 @@ Partial Public Class frmEx_LegacyEmData
                 oSw.Write(oEm.JobTitle)
                 oSw.Write(ms_Quote)
                 oSw.Write(ms_Delimiter)
-                If oEm.DateHired <> #12/30/1899# Then
+                If oEm.DateHired <> #12/30/1899# AndAlso oEm.DateHired <> cConst.NODATE Then
                     oSw.Write(ms_Quote)
                     oSw.Write(Format(oEm.DateHired, AppState.Company.DateFormat))
                     oSw.Write(ms_Quote)
@@ -569,7 +569,7 @@ Partial Public Class frmEx_LegacyEmData
                     oSw.Write(ms_Delimiter)
                 End If
 
-                If oEm.DateRaise <> #12/30/1899# Then
+                If oEm.DateRaise <> #12/30/1899# AndAlso oEm.DateRaise <> cConst.NODATE Then
                     oSw.Write(ms_Quote)
                     oSw.Write(Format(oEm.DateRaise, AppState.Company.DateFormat))
                     oSw.Write(ms_Quote)
@@ -581,7 +581,7 @@ Partial Public Class frmEx_LegacyEmData
                     oSw.Write(ms_Delimiter)
                 End If
                 If mi_Identifier = cEnum.MenuItem.m_EmLegExpCom Then
-                    If oEm.DateTerminated <> #12/30/1899# Then
+                    If oEm.DateTerminated <> #12/30/1899# AndAlso oEm.DateTerminated <> cConst.NODATE Then
                         oSw.Write(ms_Quote)
                         oSw.Write(Format(oEm.DateTerminated, AppState.Company.DateFormat))
                         oSw.Write(ms_Quote)
@@ -598,7 +598,7 @@ Partial Public Class frmEx_LegacyEmData
                     oSw.Write(ms_Quote)
                     oSw.Write(ms_Delimiter)
 
-                    If oEm.DateEval <> #12/30/1899# Then
+                    If oEm.DateEval <> #12/30/1899# AndAlso oEm.DateEval <> cConst.NODATE Then
                         oSw.Write(ms_Quote)
                         oSw.Write(Format(oEm.DateEval, AppState.Company.DateFormat))
                         oSw.Write(ms_Quote)
@@ -632,7 +632,7 @@ Partial Public Class frmEx_LegacyEmData
                     oSw.Write(ms_Quote)
 
                 Else
-                    If oEm.DateTerminated <> #12/30/1899# Then
+                    If oEm.DateTerminated <> #12/30/1899# AndAlso oEm.DateTerminated <> cConst.NODATE Then
                         oSw.Write(ms_Quote)
                         oSw.Write(Format(oEm.DateTerminated, AppState.Company.DateFormat))
                         oSw.Write(ms_Quote)
@@ -900,7 +900,7 @@ Partial Public Class frmEx_LegacyEmData
                     oSw.Write(oRc.FederalEIN)
                     oSw.Write(ms_Quote)
                     oSw.Write(ms_Delimiter)
-                    If oRc.DateOfBirth <> #12/30/1899# Then
+                    If oRc.DateOfBirth <> #12/30/1899# AndAlso oRc.DateOfBirth <> cConst.NODATE Then
                         oSw.Write(ms_Quote)
                         oSw.Write(Format(oRc.DateOfBirth, AppState.Company.DateFormat))
                         oSw.Write(ms_Quote)
@@ -936,7 +936,7 @@ Partial Public Class frmEx_LegacyEmData
                     oSw.Write(ms_Quote)
                     oSw.Write(ms_Delimiter)
 
-                    If oRc.DateStart <> #12/30/1899# Then
+                    If oRc.DateStart <> #12/30/1899# AndAlso oRc.DateStart <> cConst.NODATE Then
                         oSw.Write(ms_Quote)
                         oSw.Write(Format(oRc.DateStart, AppState.Company.DateFormat))
                         oSw.Write(ms_Quote)
@@ -948,7 +948,7 @@ Partial Public Class frmEx_LegacyEmData
                         oSw.Write(ms_Delimiter)
                     End If
 
-                    If oRc.DateTerminated <> #12/30/1899# Then
+                    If oRc.DateTerminated <> #12/30/1899# AndAlso oRc.DateTerminated <> cConst.NODATE Then
                         oSw.Write(ms_Quote)
                         oSw.Write(Format(oRc.DateTerminated, AppState.Company.DateFormat))
                         oSw.Write(ms_Quote)

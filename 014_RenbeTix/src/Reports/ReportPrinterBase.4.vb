@@ -412,10 +412,10 @@ Partial Friend MustInherit Class ReportPrinterBase
         ' offered by the printer the document already targets.
         Dim PrtS As PrinterSettings = Document2.PrinterSettings
         ' The paper source that the constructor took from pPaperSrc is always overwritten here.
-        ' The company setting picks either the user's own source or the program-wide one. A
+        ' The program's setting picks either the user's own source or the program-wide one. A
         ' missing setting reads as "User", and any other stored text selects the program-wide
         ' source.
-        If AppState.Session.Co.GetSetting("Program", "Printer Option", "User") = "User" Then 'default
+        If AppState.Program.GetSetting("Program", "Printer Option", "User") = "User" Then 'default
             Layout.PaperSourceKind = AppState.User.PaperSource
             Layout.PaperSourceName = AppState.User.PaperSourceName
         Else
