@@ -92,6 +92,11 @@ Partial Public Class cPrBase
             PrintLines(ax_Heading, LineLabels(lx_Row).Count > 0, LPos, ab_Y, HeadFont)
             Exit Sub
         End If
+        ' A heading that is a text (a log's pay date, with its period and counts) is a line of its own.
+        If ax_Heading.SelectSingleNode("*") Is Nothing AndAlso ax_Heading.InnerText <> "" Then
+            PrintRowLine(ll_Cells, LPos, ab_Y, HeadFont)
+            ll_Cells.Clear()
+        End If
         If ll_Values.Count > 0 AndAlso ll_Cells.Count > ll_Values.Count Then
             PrintRowLine(ll_Values, LPos, ab_Y, HeadFont)
             ll_Cells.RemoveRange(0, ll_Values.Count)
@@ -99,7 +104,8 @@ Partial Public Class cPrBase
         Do While ll_Cells.Count < RowCells(lx_Row).Count
             ll_Cells.Insert(0, "")
         Loop
-        If ll_Cells.Count > 0 Then PrintRowLine(ll_Cells, LPos, ab_Y, HeadFont)
+        mf_Widths = SharedWidths(ll_Cells, ax_Page.SelectNodes("*"), LPos)
+        If ll_Cells.Exists(Function(c) c <> "") Then PrintRowLine(ll_Cells, LPos, ab_Y, HeadFont)
 
     End Sub
 
@@ -108,29 +114,74 @@ Partial Public Class cPrBase
         If ax_Node.NodeType <> XmlNodeType.Element OrElse IsLeftOut(ax_Node) Then Exit Sub
 
         Dim ll_Cells As List(Of String) = RowCells(ax_Node)
+        Dim lx_Next As XmlNode = ax_Node.NextSibling
 
+        Do While lx_Next IsNot Nothing AndAlso lx_Next.SelectSingleNode(ms_SameLine) IsNot Nothing
+            ll_Cells.AddRange(RowCells(lx_Next))
+            lx_Next = lx_Next.NextSibling
+        Loop
         If ax_Node.SelectSingleNode("self::*[Street1 and Street2 and City and State and PostalCode]") IsNot Nothing AndAlso Not HasNestedRows(ax_Node) Then
             PrintAddress(ax_Node, ab_X, ab_Y)
         ElseIf ax_Node.SelectSingleNode("*[@Column][*]") IsNot Nothing Then
             PrintValueLines(ax_Node, ab_X, ab_Y)
         ElseIf HasNestedRows(ax_Node) Then
-            If ll_Cells.Count > 0 Then PrintRowLine(ll_Cells, ab_X, ab_Y, HeadFont)
+            If IsLongRow(ll_Cells, ab_X) Then
+                PrintNamedValues(ax_Node, ab_X, ab_Y)
+            ElseIf ll_Cells.Count > 0 Then
+                PrintRowLine(ll_Cells, ab_X, ab_Y, HeadFont)
+            End If
             For Each lx_Child As XmlNode In ax_Node.ChildNodes
-                If IsNestedRow(lx_Child) Then PrintRow(lx_Child, ab_X + 20, ab_Y)
+                If IsNestedRow(lx_Child) AndAlso lx_Child.SelectSingleNode(ms_SameLine) Is Nothing Then PrintRow(lx_Child, ab_X + 20, ab_Y)
             Next
         ElseIf ax_Node.SelectSingleNode("*[@Line > 0]") IsNot Nothing Then
             PrintLines(ax_Node, LineLabels(ax_Node).Count > 0, ab_X, ab_Y, BodyFont)
-        ElseIf Not mb_Headed AndAlso (ll_Cells.Count > 12 OrElse ll_Cells.Sum(Function(c) Pr.Graphics.MeasureString(c, BodyFont).Width + 8) > LPos + LineWidth - ab_X) Then
+        ElseIf IsLongRow(ll_Cells, ab_X) Then
             PrintNamedValues(ax_Node, ab_X, ab_Y)
         ElseIf ll_Cells.Count > 0 Then
+            ' A page's rows (or a record's) with no heading over them and values no label names: the
+            ' names the report gives their values head the first of them, in columns all of them share.
+            If Not mb_Headed AndAlso ll_Cells.Count > 1 AndAlso ax_Node.Attributes("Label") Is Nothing AndAlso ax_Node.Attributes("Title") Is Nothing AndAlso (ab_X = LPos OrElse IsLongRow(RowCells(ax_Node.ParentNode), ab_X - 20)) Then
+                Dim ll_Names As List(Of String) = RowCells(ax_Node, True)
+                mf_Widths = SharedWidths(ll_Names, ax_Node.SelectNodes("../" & ax_Node.Name), ab_X)
+                If ax_Node.PreviousSibling Is Nothing OrElse ax_Node.PreviousSibling.Name <> ax_Node.Name Then PrintRowLine(ll_Names, ab_X, ab_Y, HeadFont)
+            End If
             PrintRowLine(ll_Cells, ab_X, ab_Y, BodyFont)
+            If Not mb_Headed Then mf_Widths = Nothing
         End If
 
     End Sub
 
+    ''' <summary>A row with no heading over it and more values than a line holds, or over a dozen.</summary>
+    Private Function IsLongRow(ByVal al_Cells As List(Of String), ByVal ab_X As Single) As Boolean
+        Return Not mb_Headed AndAlso (al_Cells.Count > 12 OrElse al_Cells.Sum(Function(c) Pr.Graphics.MeasureString(c, BodyFont).Width + 8) > LPos + LineWidth - ab_X)
+    End Function
+
+    ''' <summary>
+    ''' One set of columns for a heading's cells and the rows under it that have as many: each column
+    ''' as wide as its widest value, the first (the rows' name) taking the rest of the line (Nothing where they don't fit).
+    ''' </summary>
+    Private Function SharedWidths(ByVal al_Heading As List(Of String), ByVal ax_Rows As XmlNodeList, ByVal ab_X As Single) As Single()
+        Dim lf_Line As Single = LPos + LineWidth - ab_X
+        Dim lf_Widths(al_Heading.Count - 1) As Single
+        For li_Cell As Integer = 0 To al_Heading.Count - 1
+            lf_Widths(li_Cell) = Pr.Graphics.MeasureString(al_Heading(li_Cell), HeadFont).Width + 8
+        Next
+        For Each lx_Row As XmlNode In ax_Rows
+            Dim ll_Cells As List(Of String) = RowCells(lx_Row)
+            If ll_Cells.Count = al_Heading.Count Then
+                For li_Cell As Integer = 0 To ll_Cells.Count - 1
+                    lf_Widths(li_Cell) = Math.Max(lf_Widths(li_Cell), Pr.Graphics.MeasureString(ll_Cells(li_Cell), BodyFont).Width + 8)
+                Next
+            End If
+        Next
+        If al_Heading.Count = 0 OrElse lf_Widths.Sum() > lf_Line Then Return Nothing
+        lf_Widths(0) += lf_Line - lf_Widths.Sum()
+        Return Array.ConvertAll(lf_Widths, Function(w) w / lf_Line)
+    End Function
+
     ''' <summary>
     ''' A row with no heading over it and more values than a line holds, or than a line shows readably
-    ''' (over a dozen: an e-file journal's wage and total records): its drawn attributes, then each
+    ''' (over a dozen: an e-file journal's wage and total records; an employee's setup): its drawn attributes, then each
     ''' value after its name, in even columns over as many lines as it takes, so each prints whole.
     ''' </summary>
     Private Sub PrintNamedValues(ByVal ax_Node As XmlNode, ByVal ab_X As Single, ByRef ab_Y As Single)
@@ -190,14 +241,16 @@ Partial Public Class cPrBase
 
     ''' <summary>
     ''' A row whose columns hold several values each (a combined report's day, month, quarter and year
-    ''' amounts): a line for each value, the row's label for that line (its attributes, in order) then
-    ''' that value of each column, as the report's file export writes them.
+    ''' amounts): a line for each value, the value's name (D, M, Q, Y) and the row's label for that line
+    ''' (its attributes, in order), then that value of each column, as the report's file export writes them.
     ''' </summary>
     Private Sub PrintValueLines(ByVal ax_Node As XmlNode, ByVal ab_X As Single, ByRef ab_Y As Single)
 
-        For li_Line As Integer = 0 To ax_Node.SelectSingleNode("*[@Column][*]").ChildNodes.Count - 1
+        Dim lx_Values As XmlNode = ax_Node.SelectSingleNode("*[@Column][*]")
+
+        For li_Line As Integer = 0 To lx_Values.ChildNodes.Count - 1
             Dim ll_Cells As New List(Of String)
-            ll_Cells.Add(If(li_Line < ax_Node.Attributes.Count, ax_Node.Attributes(li_Line).Value, ""))
+            ll_Cells.Add((lx_Values.ChildNodes(li_Line).Name & "  " & If(li_Line < ax_Node.Attributes.Count, ax_Node.Attributes(li_Line).Value, "")).Trim)
             For Each lx_Column As XmlNode In ax_Node.SelectNodes("*[@Column > 0]")
                 ll_Cells.Add(If(li_Line < lx_Column.ChildNodes.Count, lx_Column.ChildNodes(li_Line).InnerText, ""))
             Next
@@ -232,20 +285,20 @@ Partial Public Class cPrBase
 
     ''' <summary>
     ''' The values of a row: the text of an element that holds no elements (after its attributes where
-    ''' one is its Label, an EFTPS journal's "Filer ID:"), its attributes, then the values of its
-    ''' children that are no rows (a child holding only attributes, such as a column heading, gives
-    ''' them as one value).
+    ''' one is its Label or Title, an EFTPS journal's "Filer ID:", a 1099 journal's "Rent:"), its attributes,
+    ''' then the values of its children that are no rows (a child holding only attributes, such as a
+    ''' column heading, gives them as one value). With ab_Names, the names the report gives those values.
     ''' </summary>
-    Private Shared Function RowCells(ByVal ax_Node As XmlNode) As List(Of String)
+    Private Shared Function RowCells(ByVal ax_Node As XmlNode, Optional ByVal ab_Names As Boolean = False) As List(Of String)
         Dim ll_Cells As New List(Of String)
-        ll_Cells.AddRange(AttributeValues(ax_Node))
-        If ax_Node.SelectSingleNode("*") Is Nothing AndAlso ax_Node.InnerText <> "" AndAlso Not IsSwitch(ax_Node.InnerText) Then ll_Cells.Insert(If(ax_Node.Attributes("Label") Is Nothing, 0, ll_Cells.Count), ax_Node.InnerText)
+        ll_Cells.AddRange(AttributeValues(ax_Node, ab_Names))
+        If ax_Node.SelectSingleNode("*") Is Nothing AndAlso ax_Node.InnerText <> "" AndAlso Not IsSwitch(ax_Node.InnerText) Then ll_Cells.Insert(If(ax_Node.Attributes("Label") Is Nothing AndAlso ax_Node.Attributes("Title") Is Nothing, 0, ll_Cells.Count), If(ab_Names, "", ax_Node.InnerText))
         For Each lx_Child As XmlNode In ax_Node.ChildNodes
             If lx_Child.NodeType = XmlNodeType.Element AndAlso Not IsNestedRow(lx_Child) AndAlso Not IsLeftOut(lx_Child) Then
                 If lx_Child.InnerText = "" AndAlso lx_Child.Attributes.Count > 0 Then
-                    ll_Cells.Add(String.Join(" ", AttributeValues(lx_Child).ToArray()))
+                    ll_Cells.Add(If(ab_Names, lx_Child.Name, String.Join(" ", AttributeValues(lx_Child).ToArray())))
                 ElseIf Not IsSwitch(lx_Child.InnerText) Then
-                    ll_Cells.Add(lx_Child.InnerText)
+                    ll_Cells.Add(If(ab_Names, lx_Child.Name, lx_Child.InnerText))
                 End If
             End If
         Next
@@ -260,16 +313,20 @@ Partial Public Class cPrBase
         Return as_Value = "True" OrElse as_Value = "False"
     End Function
 
-    Private Shared ReadOnly ms_PlaceAttributes() As String = {"Type", "Line", "Column", "Quarter", "Side", "Gap", "Indent", "Space", "X", "Y", "Count", "Level"}
+    Private Shared ReadOnly ms_PlaceAttributes() As String = {"Type", "Line", "Column", "Col", "Col1", "Col2", "Quarter", "Side", "Gap", "Indent", "Space", "X", "Y", "Count", "Level"}
+
+    ' An item whose column (Col1) is past the one of the item before it, itself past the first column
+    ' (a journal's amounts, three to a line), stands on that item's line.
+    Private Const ms_SameLine As String = "self::*[@Col1 > preceding-sibling::*[1]/@Col1 and preceding-sibling::*[1]/@Col1 > 0]"
 
     ''' <summary>
     ''' The attribute values that are drawn: all but the True/False switches, the places and the counts
     ''' of columns (a place or class that is a text of words, a register's "Payroll Check", is drawn).
     ''' </summary>
-    Private Shared Function AttributeValues(ByVal ax_Node As XmlNode) As List(Of String)
+    Private Shared Function AttributeValues(ByVal ax_Node As XmlNode, Optional ByVal ab_Names As Boolean = False) As List(Of String)
         Dim ll_Values As New List(Of String)
         For Each lx_Attribute As XmlAttribute In ax_Node.Attributes
-            If Not IsSwitch(lx_Attribute.Value) AndAlso (Array.IndexOf(ms_PlaceAttributes, lx_Attribute.Name) < 0 OrElse lx_Attribute.Value.Contains(" ")) Then ll_Values.Add(lx_Attribute.Value)
+            If Not IsSwitch(lx_Attribute.Value) AndAlso (Array.IndexOf(ms_PlaceAttributes, lx_Attribute.Name) < 0 OrElse lx_Attribute.Value.Contains(" ")) Then ll_Values.Add(If(ab_Names, lx_Attribute.Name, lx_Attribute.Value))
         Next
         Return ll_Values
     End Function
