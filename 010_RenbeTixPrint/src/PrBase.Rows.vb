@@ -40,11 +40,11 @@ Partial Public Class cPrBase
         If lx_Page Is Nothing Then Exit Sub
 
         ' The heading written beside the pages (a worksheet's pay date and columns, a retirement plan's
-        ' name and account where its HeadingOptions flags say, its DataHeading) tops each page.
+        ' name and account where its HeadingOptions flags say, a recap's tax rates, its DataHeading) tops each page.
         mf_Widths = Nothing
         mb_Headed = lx_Page.Name <> "ReportData" AndAlso lx_Page.SelectSingleNode("../*[starts-with(name(), 'Head') or name() = 'DataHeading']") IsNot Nothing
         If lx_Page.Name <> "ReportData" Then
-            For Each lx_Node As XmlNode In lx_Page.SelectNodes("../CompanyHeading/*[position() > 1 and substring(../HeadingOptions, position(), 1) = '1']")
+            For Each lx_Node As XmlNode In lx_Page.SelectNodes("../CompanyHeading/*[position() > 1 and substring(../HeadingOptions, position(), 1) = '1'] | ../Rates")
                 PrintRow(lx_Node, LPos, lf_Y)
             Next
             For Each lx_Node As XmlNode In lx_Page.SelectNodes("../*[starts-with(name(), 'Head') or name() = 'DataHeading']")
