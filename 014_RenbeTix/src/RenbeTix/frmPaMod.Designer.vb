@@ -424,7 +424,7 @@ Partial Class frmPaMod
         '
         Me.lblSumPiecesYTD.Location = New System.Drawing.Point(576, 44)
         Me.lblSumPiecesYTD.Name = "lblSumPiecesYTD"
-        Me.lblSumPiecesYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumPiecesYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumPiecesYTD.TabIndex = 21
         Me.lblSumPiecesYTD.Text = "0.00"
         Me.lblSumPiecesYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -434,7 +434,7 @@ Partial Class frmPaMod
         Me.lblSumPieces.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumPieces.Location = New System.Drawing.Point(384, 44)
         Me.lblSumPieces.Name = "lblSumPieces"
-        Me.lblSumPieces.Size = New System.Drawing.Size(72, 12)
+        Me.lblSumPieces.Size = New System.Drawing.Size(72, 13)
         Me.lblSumPieces.TabIndex = 19
         Me.lblSumPieces.Text = "Pieces:"
         '
@@ -442,7 +442,7 @@ Partial Class frmPaMod
         '
         Me.lblSumPiecesRec.Location = New System.Drawing.Point(464, 44)
         Me.lblSumPiecesRec.Name = "lblSumPiecesRec"
-        Me.lblSumPiecesRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumPiecesRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumPiecesRec.TabIndex = 20
         Me.lblSumPiecesRec.Text = "0.00"
         Me.lblSumPiecesRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -451,7 +451,7 @@ Partial Class frmPaMod
         '
         Me.lblSumNetYTD.Location = New System.Drawing.Point(228, 72)
         Me.lblSumNetYTD.Name = "lblSumNetYTD"
-        Me.lblSumNetYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumNetYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumNetYTD.TabIndex = 13
         Me.lblSumNetYTD.Text = "0.00"
         Me.lblSumNetYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -460,7 +460,7 @@ Partial Class frmPaMod
         '
         Me.lblSumDedYTD.Location = New System.Drawing.Point(228, 57)
         Me.lblSumDedYTD.Name = "lblSumDedYTD"
-        Me.lblSumDedYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumDedYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumDedYTD.TabIndex = 10
         Me.lblSumDedYTD.Text = "0.00"
         Me.lblSumDedYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -469,7 +469,7 @@ Partial Class frmPaMod
         '
         Me.lblSumTaxYTD.Location = New System.Drawing.Point(228, 42)
         Me.lblSumTaxYTD.Name = "lblSumTaxYTD"
-        Me.lblSumTaxYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumTaxYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumTaxYTD.TabIndex = 7
         Me.lblSumTaxYTD.Text = "0.00"
         Me.lblSumTaxYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -478,7 +478,7 @@ Partial Class frmPaMod
         '
         Me.lblSumNetRec.Location = New System.Drawing.Point(116, 72)
         Me.lblSumNetRec.Name = "lblSumNetRec"
-        Me.lblSumNetRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumNetRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumNetRec.TabIndex = 12
         Me.lblSumNetRec.Text = "0.00"
         Me.lblSumNetRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -487,7 +487,7 @@ Partial Class frmPaMod
         '
         Me.lblSumDedRec.Location = New System.Drawing.Point(116, 57)
         Me.lblSumDedRec.Name = "lblSumDedRec"
-        Me.lblSumDedRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumDedRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumDedRec.TabIndex = 9
         Me.lblSumDedRec.Text = "0.00"
         Me.lblSumDedRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -496,7 +496,7 @@ Partial Class frmPaMod
         '
         Me.lblSumTaxRec.Location = New System.Drawing.Point(116, 42)
         Me.lblSumTaxRec.Name = "lblSumTaxRec"
-        Me.lblSumTaxRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumTaxRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumTaxRec.TabIndex = 6
         Me.lblSumTaxRec.Text = "0.00"
         Me.lblSumTaxRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -506,7 +506,7 @@ Partial Class frmPaMod
         Me.lblSumLeftYTD.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSumLeftYTD.Location = New System.Drawing.Point(228, 11)
         Me.lblSumLeftYTD.Name = "lblSumLeftYTD"
-        Me.lblSumLeftYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumLeftYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumLeftYTD.TabIndex = 1
         Me.lblSumLeftYTD.Text = "Year to Date"
         Me.lblSumLeftYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -516,7 +516,7 @@ Partial Class frmPaMod
         Me.lblSumLeftRec.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSumLeftRec.Location = New System.Drawing.Point(116, 11)
         Me.lblSumLeftRec.Name = "lblSumLeftRec"
-        Me.lblSumLeftRec.Size = New System.Drawing.Size(104, 12)
+        Me.lblSumLeftRec.Size = New System.Drawing.Size(104, 13)
         Me.lblSumLeftRec.TabIndex = 0
         Me.lblSumLeftRec.Text = "This Pay Record"
         Me.lblSumLeftRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -535,7 +535,7 @@ Partial Class frmPaMod
         Me.lblSumDed.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumDed.Location = New System.Drawing.Point(12, 57)
         Me.lblSumDed.Name = "lblSumDed"
-        Me.lblSumDed.Size = New System.Drawing.Size(96, 12)
+        Me.lblSumDed.Size = New System.Drawing.Size(96, 13)
         Me.lblSumDed.TabIndex = 8
         Me.lblSumDed.Text = "Deductions:"
         '
@@ -544,7 +544,7 @@ Partial Class frmPaMod
         Me.lblSumTax.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumTax.Location = New System.Drawing.Point(12, 42)
         Me.lblSumTax.Name = "lblSumTax"
-        Me.lblSumTax.Size = New System.Drawing.Size(96, 12)
+        Me.lblSumTax.Size = New System.Drawing.Size(96, 13)
         Me.lblSumTax.TabIndex = 5
         Me.lblSumTax.Text = "Taxes:"
         '
@@ -552,7 +552,7 @@ Partial Class frmPaMod
         '
         Me.lblSumCmpYTD.Location = New System.Drawing.Point(228, 27)
         Me.lblSumCmpYTD.Name = "lblSumCmpYTD"
-        Me.lblSumCmpYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumCmpYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumCmpYTD.TabIndex = 4
         Me.lblSumCmpYTD.Text = "0.00"
         Me.lblSumCmpYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -561,7 +561,7 @@ Partial Class frmPaMod
         '
         Me.lblSumCmpRec.Location = New System.Drawing.Point(116, 27)
         Me.lblSumCmpRec.Name = "lblSumCmpRec"
-        Me.lblSumCmpRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumCmpRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumCmpRec.TabIndex = 3
         Me.lblSumCmpRec.Text = "0.00"
         Me.lblSumCmpRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -571,7 +571,7 @@ Partial Class frmPaMod
         Me.lblSumCmp.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumCmp.Location = New System.Drawing.Point(12, 27)
         Me.lblSumCmp.Name = "lblSumCmp"
-        Me.lblSumCmp.Size = New System.Drawing.Size(96, 12)
+        Me.lblSumCmp.Size = New System.Drawing.Size(96, 13)
         Me.lblSumCmp.TabIndex = 2
         Me.lblSumCmp.Text = "Compensation:"
         '
@@ -580,7 +580,7 @@ Partial Class frmPaMod
         Me.lblSumRightYTD.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSumRightYTD.Location = New System.Drawing.Point(575, 11)
         Me.lblSumRightYTD.Name = "lblSumRightYTD"
-        Me.lblSumRightYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumRightYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumRightYTD.TabIndex = 15
         Me.lblSumRightYTD.Text = "Year to Date"
         Me.lblSumRightYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -589,7 +589,7 @@ Partial Class frmPaMod
         '
         Me.lblSumHoursYTD.Location = New System.Drawing.Point(575, 27)
         Me.lblSumHoursYTD.Name = "lblSumHoursYTD"
-        Me.lblSumHoursYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumHoursYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumHoursYTD.TabIndex = 18
         Me.lblSumHoursYTD.Text = "0.00"
         Me.lblSumHoursYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -599,7 +599,7 @@ Partial Class frmPaMod
         Me.lblSumRightRec.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSumRightRec.Location = New System.Drawing.Point(463, 11)
         Me.lblSumRightRec.Name = "lblSumRightRec"
-        Me.lblSumRightRec.Size = New System.Drawing.Size(104, 12)
+        Me.lblSumRightRec.Size = New System.Drawing.Size(104, 13)
         Me.lblSumRightRec.TabIndex = 14
         Me.lblSumRightRec.Text = "This Pay Record"
         Me.lblSumRightRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -609,7 +609,7 @@ Partial Class frmPaMod
         Me.lblSumHours.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumHours.Location = New System.Drawing.Point(384, 27)
         Me.lblSumHours.Name = "lblSumHours"
-        Me.lblSumHours.Size = New System.Drawing.Size(72, 12)
+        Me.lblSumHours.Size = New System.Drawing.Size(72, 13)
         Me.lblSumHours.TabIndex = 16
         Me.lblSumHours.Text = "Hours:"
         '
@@ -617,7 +617,7 @@ Partial Class frmPaMod
         '
         Me.lblSumHoursRec.Location = New System.Drawing.Point(463, 27)
         Me.lblSumHoursRec.Name = "lblSumHoursRec"
-        Me.lblSumHoursRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumHoursRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumHoursRec.TabIndex = 17
         Me.lblSumHoursRec.Text = "0.00"
         Me.lblSumHoursRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight

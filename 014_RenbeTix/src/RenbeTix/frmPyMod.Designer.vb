@@ -305,7 +305,7 @@ Partial Class frmPyMod
         '
         Me.lblSumCoRec.Location = New System.Drawing.Point(471, 72)
         Me.lblSumCoRec.Name = "lblSumCoRec"
-        Me.lblSumCoRec.Size = New System.Drawing.Size(92, 12)
+        Me.lblSumCoRec.Size = New System.Drawing.Size(92, 13)
         Me.lblSumCoRec.TabIndex = 26
         Me.lblSumCoRec.Text = "0.00"
         Me.lblSumCoRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -323,7 +323,7 @@ Partial Class frmPyMod
         '
         Me.lblSumCoYTD.Location = New System.Drawing.Point(575, 72)
         Me.lblSumCoYTD.Name = "lblSumCoYTD"
-        Me.lblSumCoYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumCoYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumCoYTD.TabIndex = 27
         Me.lblSumCoYTD.Text = "0.00"
         Me.lblSumCoYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -332,7 +332,7 @@ Partial Class frmPyMod
         '
         Me.lblSumLvUsedRec.Location = New System.Drawing.Point(463, 57)
         Me.lblSumLvUsedRec.Name = "lblSumLvUsedRec"
-        Me.lblSumLvUsedRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumLvUsedRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumLvUsedRec.TabIndex = 23
         Me.lblSumLvUsedRec.Text = "0.00"
         Me.lblSumLvUsedRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -342,7 +342,7 @@ Partial Class frmPyMod
         Me.lblSumLvUsed.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumLvUsed.Location = New System.Drawing.Point(359, 57)
         Me.lblSumLvUsed.Name = "lblSumLvUsed"
-        Me.lblSumLvUsed.Size = New System.Drawing.Size(96, 12)
+        Me.lblSumLvUsed.Size = New System.Drawing.Size(96, 13)
         Me.lblSumLvUsed.TabIndex = 22
         Me.lblSumLvUsed.Text = "Leave Used:"
         '
@@ -350,7 +350,7 @@ Partial Class frmPyMod
         '
         Me.lblSumLvUsedYTD.Location = New System.Drawing.Point(575, 57)
         Me.lblSumLvUsedYTD.Name = "lblSumLvUsedYTD"
-        Me.lblSumLvUsedYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumLvUsedYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumLvUsedYTD.TabIndex = 24
         Me.lblSumLvUsedYTD.Text = "0.00"
         Me.lblSumLvUsedYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -359,7 +359,7 @@ Partial Class frmPyMod
         '
         Me.lblSumNetYTD.Location = New System.Drawing.Point(228, 72)
         Me.lblSumNetYTD.Name = "lblSumNetYTD"
-        Me.lblSumNetYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumNetYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumNetYTD.TabIndex = 21
         Me.lblSumNetYTD.Text = "0.00"
         Me.lblSumNetYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -368,7 +368,7 @@ Partial Class frmPyMod
         '
         Me.lblSumDedYTD.Location = New System.Drawing.Point(228, 57)
         Me.lblSumDedYTD.Name = "lblSumDedYTD"
-        Me.lblSumDedYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumDedYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumDedYTD.TabIndex = 18
         Me.lblSumDedYTD.Text = "0.00"
         Me.lblSumDedYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -377,7 +377,7 @@ Partial Class frmPyMod
         '
         Me.lblSumTaxYTD.Location = New System.Drawing.Point(228, 42)
         Me.lblSumTaxYTD.Name = "lblSumTaxYTD"
-        Me.lblSumTaxYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumTaxYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumTaxYTD.TabIndex = 15
         Me.lblSumTaxYTD.Text = "0.00"
         Me.lblSumTaxYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -386,7 +386,7 @@ Partial Class frmPyMod
         '
         Me.lblSumNetRec.Location = New System.Drawing.Point(116, 72)
         Me.lblSumNetRec.Name = "lblSumNetRec"
-        Me.lblSumNetRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumNetRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumNetRec.TabIndex = 20
         Me.lblSumNetRec.Text = "0.00"
         Me.lblSumNetRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -395,7 +395,7 @@ Partial Class frmPyMod
         '
         Me.lblSumDedRec.Location = New System.Drawing.Point(116, 57)
         Me.lblSumDedRec.Name = "lblSumDedRec"
-        Me.lblSumDedRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumDedRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumDedRec.TabIndex = 17
         Me.lblSumDedRec.Text = "0.00"
         Me.lblSumDedRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -404,7 +404,7 @@ Partial Class frmPyMod
         '
         Me.lblSumTaxRec.Location = New System.Drawing.Point(116, 42)
         Me.lblSumTaxRec.Name = "lblSumTaxRec"
-        Me.lblSumTaxRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumTaxRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumTaxRec.TabIndex = 14
         Me.lblSumTaxRec.Text = "0.00"
         Me.lblSumTaxRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -414,7 +414,7 @@ Partial Class frmPyMod
         Me.lblSumLeftYTD.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSumLeftYTD.Location = New System.Drawing.Point(228, 11)
         Me.lblSumLeftYTD.Name = "lblSumLeftYTD"
-        Me.lblSumLeftYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumLeftYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumLeftYTD.TabIndex = 12
         Me.lblSumLeftYTD.Text = "Year to Date"
         Me.lblSumLeftYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -424,7 +424,7 @@ Partial Class frmPyMod
         Me.lblSumLeftRec.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSumLeftRec.Location = New System.Drawing.Point(116, 11)
         Me.lblSumLeftRec.Name = "lblSumLeftRec"
-        Me.lblSumLeftRec.Size = New System.Drawing.Size(104, 12)
+        Me.lblSumLeftRec.Size = New System.Drawing.Size(104, 13)
         Me.lblSumLeftRec.TabIndex = 11
         Me.lblSumLeftRec.Text = "This Pay Record"
         Me.lblSumLeftRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -443,7 +443,7 @@ Partial Class frmPyMod
         Me.lblSumDed.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumDed.Location = New System.Drawing.Point(12, 57)
         Me.lblSumDed.Name = "lblSumDed"
-        Me.lblSumDed.Size = New System.Drawing.Size(96, 12)
+        Me.lblSumDed.Size = New System.Drawing.Size(96, 13)
         Me.lblSumDed.TabIndex = 16
         Me.lblSumDed.Text = "Deductions:"
         '
@@ -452,7 +452,7 @@ Partial Class frmPyMod
         Me.lblSumTax.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumTax.Location = New System.Drawing.Point(12, 42)
         Me.lblSumTax.Name = "lblSumTax"
-        Me.lblSumTax.Size = New System.Drawing.Size(96, 12)
+        Me.lblSumTax.Size = New System.Drawing.Size(96, 13)
         Me.lblSumTax.TabIndex = 13
         Me.lblSumTax.Text = "Taxes:"
         '
@@ -460,7 +460,7 @@ Partial Class frmPyMod
         '
         Me.lblSumIncYTD.Location = New System.Drawing.Point(228, 27)
         Me.lblSumIncYTD.Name = "lblSumIncYTD"
-        Me.lblSumIncYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumIncYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumIncYTD.TabIndex = 7
         Me.lblSumIncYTD.Text = "0.00"
         Me.lblSumIncYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -469,7 +469,7 @@ Partial Class frmPyMod
         '
         Me.lblSumIncRec.Location = New System.Drawing.Point(116, 27)
         Me.lblSumIncRec.Name = "lblSumIncRec"
-        Me.lblSumIncRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumIncRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumIncRec.TabIndex = 6
         Me.lblSumIncRec.Text = "0.00"
         Me.lblSumIncRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -479,7 +479,7 @@ Partial Class frmPyMod
         Me.lblSumInc.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumInc.Location = New System.Drawing.Point(12, 27)
         Me.lblSumInc.Name = "lblSumInc"
-        Me.lblSumInc.Size = New System.Drawing.Size(96, 12)
+        Me.lblSumInc.Size = New System.Drawing.Size(96, 13)
         Me.lblSumInc.TabIndex = 5
         Me.lblSumInc.Text = "Income:"
         '
@@ -488,7 +488,7 @@ Partial Class frmPyMod
         Me.lblSumRightYTD.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSumRightYTD.Location = New System.Drawing.Point(575, 11)
         Me.lblSumRightYTD.Name = "lblSumRightYTD"
-        Me.lblSumRightYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumRightYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumRightYTD.TabIndex = 1
         Me.lblSumRightYTD.Text = "Year to Date"
         Me.lblSumRightYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -497,7 +497,7 @@ Partial Class frmPyMod
         '
         Me.lblSumHoursYTD.Location = New System.Drawing.Point(575, 27)
         Me.lblSumHoursYTD.Name = "lblSumHoursYTD"
-        Me.lblSumHoursYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumHoursYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumHoursYTD.TabIndex = 4
         Me.lblSumHoursYTD.Text = "0.00"
         Me.lblSumHoursYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -507,7 +507,7 @@ Partial Class frmPyMod
         Me.lblSumRightRec.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Underline, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblSumRightRec.Location = New System.Drawing.Point(463, 11)
         Me.lblSumRightRec.Name = "lblSumRightRec"
-        Me.lblSumRightRec.Size = New System.Drawing.Size(104, 12)
+        Me.lblSumRightRec.Size = New System.Drawing.Size(104, 13)
         Me.lblSumRightRec.TabIndex = 0
         Me.lblSumRightRec.Text = "This Pay Record"
         Me.lblSumRightRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -517,7 +517,7 @@ Partial Class frmPyMod
         Me.lblSumHours.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumHours.Location = New System.Drawing.Point(359, 27)
         Me.lblSumHours.Name = "lblSumHours"
-        Me.lblSumHours.Size = New System.Drawing.Size(96, 12)
+        Me.lblSumHours.Size = New System.Drawing.Size(96, 13)
         Me.lblSumHours.TabIndex = 2
         Me.lblSumHours.Text = "Hours/Pieces:"
         '
@@ -525,7 +525,7 @@ Partial Class frmPyMod
         '
         Me.lblSumLvEarnedRec.Location = New System.Drawing.Point(463, 42)
         Me.lblSumLvEarnedRec.Name = "lblSumLvEarnedRec"
-        Me.lblSumLvEarnedRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumLvEarnedRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumLvEarnedRec.TabIndex = 9
         Me.lblSumLvEarnedRec.Text = "0.00"
         Me.lblSumLvEarnedRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -535,7 +535,7 @@ Partial Class frmPyMod
         Me.lblSumLvEarned.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblSumLvEarned.Location = New System.Drawing.Point(359, 42)
         Me.lblSumLvEarned.Name = "lblSumLvEarned"
-        Me.lblSumLvEarned.Size = New System.Drawing.Size(96, 12)
+        Me.lblSumLvEarned.Size = New System.Drawing.Size(96, 13)
         Me.lblSumLvEarned.TabIndex = 8
         Me.lblSumLvEarned.Text = "Leave Earned:"
         '
@@ -543,7 +543,7 @@ Partial Class frmPyMod
         '
         Me.lblSumHoursRec.Location = New System.Drawing.Point(463, 27)
         Me.lblSumHoursRec.Name = "lblSumHoursRec"
-        Me.lblSumHoursRec.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumHoursRec.Size = New System.Drawing.Size(100, 13)
         Me.lblSumHoursRec.TabIndex = 3
         Me.lblSumHoursRec.Text = "0.00"
         Me.lblSumHoursRec.TextAlign = System.Drawing.ContentAlignment.MiddleRight
@@ -552,7 +552,7 @@ Partial Class frmPyMod
         '
         Me.lblSumLvEarnedYTD.Location = New System.Drawing.Point(575, 42)
         Me.lblSumLvEarnedYTD.Name = "lblSumLvEarnedYTD"
-        Me.lblSumLvEarnedYTD.Size = New System.Drawing.Size(100, 12)
+        Me.lblSumLvEarnedYTD.Size = New System.Drawing.Size(100, 13)
         Me.lblSumLvEarnedYTD.TabIndex = 10
         Me.lblSumLvEarnedYTD.Text = "0.00"
         Me.lblSumLvEarnedYTD.TextAlign = System.Drawing.ContentAlignment.MiddleRight
