@@ -52,7 +52,7 @@ Public Class DefaultsStatusTests
         lo_Check.ToggleHold()
         Assert.Equal(0, CInt(Scalar(String.Format(ls_Listed, "aPy"), lo_Check.Id)))
 
-        ' Form 1099: a MISC recipient given 007's compensations, 1500.00 typed as its Rent, then Delete.
+        ' Form 1099: a MISC recipient given 007's compensations, 1500.25 typed as its Rent, then Delete.
         Dim lo_Rc As New Recipient(cEnum.Form1099Type.Misc)
         lo_Rc.Name.Last = "Nash"
         lo_Rc.Name.First = "Carl"
@@ -64,12 +64,12 @@ Public Class DefaultsStatusTests
             lo_Form.FirstTry()
             Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "grdCmp"), RenbeTix.Controls.Grid)
             Assert.Equal("Rent", lo_Grid.Row(0).Cell(0).Text)
-            lo_Grid.Row(0).Cell(3).Text = "1500.00"
+            lo_Grid.Row(0).Cell(3).Text = "1500.25"
             Invoke(lo_Form, "grdCmp_EditComplete", 0, 3)
             Invoke(lo_Form, "Save", True)
 
             Dim lo_Payment As PayRecord = CType(Field(lo_Form, "PayRecord"), PayRecord)
-            Assert.Equal(1500D, CDec(Scalar("SELECT GrossPay FROM aPa WHERE Id = ?", lo_Payment.Id)))
+            Assert.Equal(1500.25D, CDec(Scalar("SELECT GrossPay FROM aPa WHERE Id = ?", lo_Payment.Id)))
             Assert.Equal(1, CInt(Scalar(String.Format(ls_Listed, "aPa"), lo_Payment.Id)))
             lo_Payment.ToggleExported()
             Assert.Equal(0, CInt(Scalar(String.Format(ls_Listed, "aPa"), lo_Payment.Id)))

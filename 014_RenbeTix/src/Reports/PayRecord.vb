@@ -540,7 +540,7 @@ Namespace Reports
                         ' Rate 5 gives 100.
                         If ab_CalcAmounts Then cmp.Amount = cmp.Hours * cmp.Rate / 100
                 End Select
-                cmp.Amount = RenbeTix.Support.cGen.Round(cmp.Amount, RenbeTix.Support.cEnum.Round.Dollar)
+                cmp.Amount = RenbeTix.Support.cGen.Round(cmp.Amount, RenbeTix.Support.cEnum.Round.OneCent)
                 ' Components with the Zero report code stay out of gross pay but still feed the
                 ' tax pots below.
                 If (cmp.ReportCode And RenbeTix.Support.cEnum.CmpReportCode.Zero) <> RenbeTix.Support.cEnum.CmpReportCode.Zero Then
