@@ -296,10 +296,12 @@ Partial Public Class cDbCompany
     ''' The line item; with the state's withholding line (Edpo5) come the state's income taxes that
     ''' post to it (UpdateTaxData), which AddStateTaxes asks for before it adds that line.
     ''' </summary>
+    Private Shared ReadOnly ms_StateIncomeTaxes() As cEnum.DedAnchor = {cEnum.DedAnchor.TxInc, cEnum.DedAnchor.TxIncAdd, cEnum.DedAnchor.TxIncFix}
+
     Private Shared Sub AddDpoLineItem(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoLineAnchor, ByVal as_State As String)
         InsertCoDpoLine(ao_CNN, ae_Anchor, as_State)
         If ae_Anchor <> cEnum.DpoLineAnchor.Edpo5 Then Exit Sub
-        For Each le_Anchor As cEnum.DedAnchor In New cEnum.DedAnchor() {cEnum.DedAnchor.TxInc, cEnum.DedAnchor.TxIncAdd, cEnum.DedAnchor.TxIncFix}
+        For Each le_Anchor As cEnum.DedAnchor In ms_StateIncomeTaxes
             UpdateTaxData(ao_CNN, le_Anchor, as_State)
         Next
     End Sub
@@ -394,7 +396,7 @@ Partial Public Class cDbCompany
     ''' </summary>
     Private Shared Sub AddDedPostingRule(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String)
         ' The income taxes wait for their line (AddDpoLineItem).
-        If ae_Anchor = cEnum.DedAnchor.TxInc OrElse ae_Anchor = cEnum.DedAnchor.TxIncAdd OrElse ae_Anchor = cEnum.DedAnchor.TxIncFix Then Exit Sub
+        If Array.IndexOf(ms_StateIncomeTaxes, ae_Anchor) >= 0 Then Exit Sub
         UpdateTaxData(ao_CNN, ae_Anchor, as_State)
     End Sub
 

@@ -111,7 +111,8 @@ Partial Public Class cPrBase
 
     Private Sub PrintRow(ByVal ax_Node As XmlNode, ByVal ab_X As Single, ByRef ab_Y As Single)
 
-        If ax_Node.NodeType <> XmlNodeType.Element OrElse IsLeftOut(ax_Node) Then Exit Sub
+        ' An item on the line of the one before it is printed with that one.
+        If ax_Node.NodeType <> XmlNodeType.Element OrElse IsLeftOut(ax_Node) OrElse ax_Node.SelectSingleNode(ms_SameLine) IsNot Nothing Then Exit Sub
 
         Dim ll_Cells As List(Of String) = RowCells(ax_Node)
         Dim lx_Next As XmlNode = ax_Node.NextSibling
@@ -131,7 +132,7 @@ Partial Public Class cPrBase
                 PrintRowLine(ll_Cells, ab_X, ab_Y, HeadFont)
             End If
             For Each lx_Child As XmlNode In ax_Node.ChildNodes
-                If IsNestedRow(lx_Child) AndAlso lx_Child.SelectSingleNode(ms_SameLine) Is Nothing Then PrintRow(lx_Child, ab_X + 20, ab_Y)
+                If IsNestedRow(lx_Child) Then PrintRow(lx_Child, ab_X + 20, ab_Y)
             Next
         ElseIf ax_Node.SelectSingleNode("*[@Line > 0]") IsNot Nothing Then
             PrintLines(ax_Node, LineLabels(ax_Node).Count > 0, ab_X, ab_Y, BodyFont)

@@ -146,11 +146,10 @@ Public Class CheckDepositWageTests
 
     <Fact>
     Public Sub TheWageListTakesThePeriodsPaysByDateAndTheRateWithMostHoursByTop1()
-        Dim lo_Cnn As OleDbConnection = AppState.Company.Connection
         Dim li_IdCoDed As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoDed"))
         Dim li_IdCoInc As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoInc"))
         Dim ls_Flags As String = cGen.BitSet(New String("0"c, 70), li_IdCoDed)
-        Call New OleDbCommand("INSERT INTO aEm (Status, LastName) VALUES (1, 'Lee')", lo_Cnn).ExecuteNonQuery()
+        Exec("INSERT INTO aEm (Status, LastName) VALUES (1, 'Lee')")
         Dim li_IdEm As Integer = LastId("aEm")
 
         ' Hourly pays on the first and last day of March and the days either side of it.
@@ -158,24 +157,11 @@ Public Class CheckDepositWageTests
                                                       New Object() {New Date(2009, 3, 1), 10D, 12D}, _
                                                       New Object() {New Date(2009, 3, 31), 30D, 15D}, _
                                                       New Object() {New Date(2009, 4, 1), 50D, 20D}}
-            Dim lo_Cmd As New OleDbCommand("INSERT INTO aPy (IdEm, Status, PayDate, Weeks, Switches) VALUES (?, 1, ?, 1, '00')", lo_Cnn)
-            lo_Cmd.Parameters.AddWithValue("@IdEm", li_IdEm)
-            lo_Cmd.Parameters.AddWithValue("@PayDate", lo_Pay(0))
-            lo_Cmd.ExecuteNonQuery()
+            Exec("INSERT INTO aPy (IdEm, Status, PayDate, Weeks, Switches) VALUES (?, 1, ?, 1, '00')", li_IdEm, lo_Pay(0))
             Dim li_IdPy As Integer = LastId("aPy")
-            lo_Cmd = New OleDbCommand("INSERT INTO aPyDed (IdPy, IdCoDed, Pot, Amount, Flags) VALUES (?, ?, 0, 0, ?)", lo_Cnn)
-            lo_Cmd.Parameters.AddWithValue("@IdPy", li_IdPy)
-            lo_Cmd.Parameters.AddWithValue("@IdCoDed", li_IdCoDed)
-            lo_Cmd.Parameters.AddWithValue("@Flags", New String("0"c, 70))
-            lo_Cmd.ExecuteNonQuery()
-            lo_Cmd = New OleDbCommand("INSERT INTO aPyInc (IdPy, IdCoInc, Calculation, Hours, Rate, Amount, Flags) VALUES (?, ?, 1, ?, ?, ?, ?)", lo_Cnn)
-            lo_Cmd.Parameters.AddWithValue("@IdPy", li_IdPy)
-            lo_Cmd.Parameters.AddWithValue("@IdCoInc", li_IdCoInc)
-            lo_Cmd.Parameters.AddWithValue("@Hours", lo_Pay(1))
-            lo_Cmd.Parameters.AddWithValue("@Rate", lo_Pay(2))
-            lo_Cmd.Parameters.AddWithValue("@Amount", CDec(lo_Pay(1)) * CDec(lo_Pay(2)))
-            lo_Cmd.Parameters.AddWithValue("@Flags", ls_Flags)
-            lo_Cmd.ExecuteNonQuery()
+            Exec("INSERT INTO aPyDed (IdPy, IdCoDed, Pot, Amount, Flags) VALUES (?, ?, 0, 0, ?)", li_IdPy, li_IdCoDed, New String("0"c, 70))
+            Exec("INSERT INTO aPyInc (IdPy, IdCoInc, Calculation, Hours, Rate, Amount, Flags) VALUES (?, ?, 1, ?, ?, ?, ?)", _
+                 li_IdPy, li_IdCoInc, lo_Pay(1), lo_Pay(2), CDec(lo_Pay(1)) * CDec(lo_Pay(2)), ls_Flags)
         Next
 
         ' A wage list report (no VT one exists; its state set to VT, whose branch runs the TOP 1
