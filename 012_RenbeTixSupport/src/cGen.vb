@@ -2797,7 +2797,8 @@ Public Class cGen
     ''' <summary>
     ''' Acts as one Tab press at whichever control holds keyboard focus: the key goes through
     ''' that control's dialog-key handling (PreProcessMessage), as a real key press does, so the
-    ''' focus moves to the next control. Mono has no user32 keybd_event.
+    ''' focus moves to the next control. Like a queued key press, it acts after the calling handler
+    ''' returns, at the control focused then. Mono has no user32 keybd_event.
     ''' </summary>
     Public Shared Sub SendTab()
         SendDialogKey(Keys.Tab)
@@ -2811,6 +2812,10 @@ Public Class cGen
     End Sub
 
     Private Shared Sub SendDialogKey(ByVal ae_Key As Keys)
+        If Application.OpenForms.Count > 0 Then Application.OpenForms(0).BeginInvoke(New Action(Of Keys)(AddressOf PressDialogKey), ae_Key)
+    End Sub
+
+    Private Shared Sub PressDialogKey(ByVal ae_Key As Keys)
         Dim lo_Control As Control = Nothing
         ' The last open form holding the focus is the innermost one (a dialog or an MDI child).
         For Each lo_Form As Form In Application.OpenForms

@@ -37,9 +37,14 @@ Public Class SupportTests
             lo_First.Focus()
             System.Windows.Forms.Application.DoEvents()
 
+            ' The key acts after the caller returns, as a queued key press does.
             cGen.SendTab()
+            Assert.Same(lo_First, lo_Form.ActiveControl)
+            System.Windows.Forms.Application.DoEvents()
             Assert.Same(lo_Second, lo_Form.ActiveControl)
             cGen.SendEnter()
+            Assert.False(lb_Pressed)
+            System.Windows.Forms.Application.DoEvents()
             Assert.True(lb_Pressed)
         End Using
     End Sub
