@@ -1078,14 +1078,6 @@ Partial Public Class frmWizard
                 bCompanyTransferred = True
             End If
 
-            ' Shifts the operator's recent-company slots down by one and puts the new company
-            ' first. For example, slots A,B,C,D become new,A,B,C, and D is dropped.
-            AppSession.mo_OperatorLogin.LastFour3 = AppSession.mo_OperatorLogin.LastFour2
-            AppSession.mo_OperatorLogin.LastFour2 = AppSession.mo_OperatorLogin.LastFour1
-            AppSession.mo_OperatorLogin.LastFour1 = AppSession.mo_OperatorLogin.LastFour0
-            AppSession.mo_OperatorLogin.LastFour0 = AppSession.mo_Company.Id
-            AppSession.mo_OperatorLogin.Save(AppSession.mo_Application.Connection)
-
             ' Only entries added through the file-name link carry this name. The real name is read
             ' from the converted file, and the company is then registered in the common database
             ' with its remote GUID.
@@ -1093,7 +1085,18 @@ Partial Public Class frmWizard
                 mo_Converter.CoName = AppSession.mo_Company.Name
                 sUse = CompanyData.ReadRemoteGuid(mo_Converter.NEW_JETCoFileSpec)
                 CompanyData.SaveCompany(mo_Converter.CoName, mo_Converter.NEW_JETCoFileSpec, mo_Converter.ListPosition, sUse, AppSession.mo_Application.Connection)
+                ' Opening the file again reads the Id the company was just registered under.
+                AppSession.mo_Company.Close()
+                AppSession.mo_Company.OpenFile(mo_Converter.NEW_JETCoFileSpec)
             End If
+
+            ' Shifts the operator's recent-company slots down by one and puts the new company
+            ' first. For example, slots A,B,C,D become new,A,B,C, and D is dropped.
+            AppSession.mo_OperatorLogin.LastFour3 = AppSession.mo_OperatorLogin.LastFour2
+            AppSession.mo_OperatorLogin.LastFour2 = AppSession.mo_OperatorLogin.LastFour1
+            AppSession.mo_OperatorLogin.LastFour1 = AppSession.mo_OperatorLogin.LastFour0
+            AppSession.mo_OperatorLogin.LastFour0 = AppSession.mo_Company.Id
+            AppSession.mo_OperatorLogin.Save(AppSession.mo_Application.Connection)
 
             If bCompanyTransferred Then
                 Update_Conversion_Status("Company Data Transfer was NOT successful!")
