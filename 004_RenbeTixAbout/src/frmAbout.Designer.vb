@@ -82,7 +82,7 @@ Partial Public Class frmAbout
         Me.lnk.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lnk.Location = New System.Drawing.Point(92, 194)
         Me.lnk.Name = "lnk"
-        Me.lnk.Size = New System.Drawing.Size(104, 14)
+        Me.lnk.Size = New System.Drawing.Size(124, 14)
         Me.lnk.TabIndex = 1
         Me.lnk.TabStop = True
         Me.lnk.Text = "www.renbetix.example"
@@ -281,7 +281,7 @@ Partial Public Class frmAbout
         Me.lnkRemote.TabIndex = 20
         Me.lnkRemote.TabStop = True
         Me.lnkRemote.Text = "Check Remote Service"
-        Me.lnkRemote.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkRemote.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'lnk94x
         '
@@ -291,7 +291,7 @@ Partial Public Class frmAbout
         Me.lnk94x.TabIndex = 21
         Me.lnk94x.TabStop = True
         Me.lnk94x.Text = "Check Efile Service"
-        Me.lnk94x.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnk94x.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'lnkVALSANEX
         '
@@ -301,7 +301,7 @@ Partial Public Class frmAbout
         Me.lnkVALSANEX.TabIndex = 22
         Me.lnkVALSANEX.TabStop = True
         Me.lnkVALSANEX.Text = "Check Time-on-Line Service"
-        Me.lnkVALSANEX.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkVALSANEX.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'frmAbout
         '

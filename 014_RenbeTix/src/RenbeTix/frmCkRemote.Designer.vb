@@ -84,7 +84,7 @@ Partial Class frmCkRemote
         Me.lnkRefresh.TabIndex = 3
         Me.lnkRefresh.TabStop = True
         Me.lnkRefresh.Text = "Refresh"
-        Me.lnkRefresh.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkRefresh.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'lblChecks
         '
