@@ -90,6 +90,31 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
+    Public Sub ExportSelectionListsTheTitledFormatsAndOkOpensAndSavesTheChosenOne()
+        Dim lo_Sel As New ExportSelectionForm
+        ' N09P's main window, the MDI parent, is not shown here, so each form's Load is called as Show would.
+        GetType(ExportSelectionForm).GetMethod("ExportSelectionForm_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(lo_Sel, New Object() {Nothing, EventArgs.Empty})
+        ' Every entry is a format under its own GetTitle title.
+        For Each lo_Item As cListItem In lo_Sel.ExportList.Items
+            Assert.NotEqual("", lo_Sel.ExportList.GetItemText(lo_Item))
+            Assert.Equal(ExportProfile.GetTitle(CType(lo_Item.Id, cEnum.ExIdentifier)), lo_Sel.ExportList.GetItemText(lo_Item))
+        Next
+        lo_Sel.ExportList.SelectedIndex = lo_Sel.ExportList.FindStringExact("QuickBooks")
+
+        GetType(ExportSelectionForm).GetMethod("btnOK_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(lo_Sel, New Object() {Nothing, EventArgs.Empty})
+
+        Assert.Equal(CStr(CInt(cEnum.ExIdentifier.QuickBooks)), AppState.Company.GetSetting("Export", "Last Export Type", "0"))
+        Dim lo_File As frmExFile = AppState.MainForm.MdiChildren.OfType(Of frmExFile)().Single()
+        GetType(frmExFile).GetMethod("frmExFile_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(lo_File, New Object() {Nothing, EventArgs.Empty})
+        Assert.Equal(" Export to QuickBooks", lo_File.Text)
+        lo_File.Close()
+        lo_Sel.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub BackupThenRestoreGivesBackTheSameCompanyFile()
         AppState.Company.Close(False)
         Dim ls_Backup As String = Path.Combine(ms_Folder, "Acme.B09")

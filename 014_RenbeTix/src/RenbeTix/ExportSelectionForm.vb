@@ -58,37 +58,10 @@ Public Class ExportSelectionForm
 
     Me.ExportList.DisplayMember = "Display"
 
-    ' The order of these calls is the display order. Payees appear only in the Pro and Solo
-    ' editions, Tasks only in Pro, and both security entries only with the Invest feature.
-    Select Case Reports.AppState.Program.Edition
-      Case ProgramEdition.Pro, ProgramEdition.Solo
-        Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.Payees), ExIdentifier.Payees))
-    End Select
-
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.Accounts), ExIdentifier.Accounts))
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.Categories), ExIdentifier.Categories))
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.Transactions), ExIdentifier.Transactions))
-    If Reports.AppState.Program.Feature(ProgramFeature.Invest) Then
-      Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.Securities), ExIdentifier.Securities))
-    End If
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.Budgets), ExIdentifier.Budgets))
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.GlobalVars), ExIdentifier.GlobalVars))
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.Filters), ExIdentifier.Filters))
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.ExternalPrograms), ExIdentifier.ExternalPrograms))
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.AccountBalances), ExIdentifier.AccountBalances))
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.FuturePayments), ExIdentifier.FuturePayments))
-    Select Case Reports.AppState.Program.Edition
-      Case ProgramEdition.Pro
-        Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.Tasks), ExIdentifier.Tasks))
-    End Select
-
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.OverviewItems), ExIdentifier.OverviewItems))
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.PrimaryCurrencies), ExIdentifier.PrimaryCurrencies))
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.Currencies), ExIdentifier.Currencies))
-    If Reports.AppState.Program.Feature(ProgramFeature.Invest) Then
-      Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.SecurityQuotes), ExIdentifier.SecurityQuotes))
-    End If
-    Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(ExIdentifier.Version2), ExIdentifier.Version2))
+    ' The formats frmExFile writes, in the order and under the titles ExportProfile.GetTitle gives them.
+    For Each id As ExIdentifier In New ExIdentifier() {ExIdentifier.Business, ExIdentifier.Charter, ExIdentifier.CompUFloor, ExIdentifier.Custom, ExIdentifier.CaltaNorSolutions, ExIdentifier.Expand, ExIdentifier.GenericGLSDetail, ExIdentifier.STISummary, ExIdentifier.Juris, ExIdentifier.Money, ExIdentifier.MoneyManager, ExIdentifier.Peachtree, ExIdentifier.P21Acclaim, ExIdentifier.QuickBooks, ExIdentifier.Quicken, ExIdentifier.STIDetail, ExIdentifier.YesICan}
+      Me.ExportList.Items.Add(New cListItem(Reports.ExportProfile.GetTitle(id), id))
+    Next
 
     ' The saved type defaults to "0". If it matches no listed item, for example a type not offered
     ' in this edition, nothing is selected and OK and Setup stay disabled.
