@@ -2812,7 +2812,9 @@ Public Class cGen
     End Sub
 
     Private Shared Sub SendDialogKey(ByVal ae_Key As Keys)
-        If Application.OpenForms.Count > 0 Then Application.OpenForms(0).BeginInvoke(New Action(Of Keys)(AddressOf PressDialogKey), ae_Key)
+        For Each lo_Form As Form In Application.OpenForms
+            If lo_Form.IsHandleCreated Then lo_Form.BeginInvoke(New Action(Of Keys)(AddressOf PressDialogKey), ae_Key) : Exit Sub
+        Next
     End Sub
 
     Private Shared Sub PressDialogKey(ByVal ae_Key As Keys)
