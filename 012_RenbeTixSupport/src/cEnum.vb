@@ -3085,8 +3085,8 @@ Public Class cEnum
     Public Enum EmRc
         Employee = 1
         Recipient = 2
-        ' Names the database part (007) uses; new ones numbered after the members above.
-        Resource = 3
+        ' The name the database part (007) seeds the recipients' custom fields under.
+        Resource = Recipient
     End Enum
 
     Public Enum EmSwitches

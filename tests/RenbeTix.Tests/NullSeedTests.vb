@@ -74,4 +74,29 @@ Public Class NullSeedTests
         Assert.Equal("Austin", lo_Rc.Address.City)
     End Sub
 
+    <Fact>
+    Public Sub ACompensationAddedToARecipientAndSavedIsListedWhenTheRecipientIsOpenedAgain()
+        Dim lo_Rc As New Recipient()
+        lo_Rc.Name.Last = "Dale"
+        lo_Rc.FormType = cEnum.Form1099Type.MISC
+        ' As frmRcMod's Add builds it, with the amount frmRcCmpMod takes.
+        Dim lo_Cmp As New ComparisonLine(0, CInt(Scalar("SELECT Id FROM aCoCmp WHERE Title = 'Rent'")))
+        lo_Cmp.Basis = 450.25D
+        lo_Rc.CmpAL.Add(lo_Cmp)
+        lo_Rc.Save()
+        Using lo_Form As New frmRcMod(New Recipient(lo_Rc.Id))
+            Invoke(lo_Form, "RefreshCompensationList")
+            Dim lo_Row As ListViewItem = Assert.Single(CType(Field(lo_Form, "lsvCmp"), ListView).Items.Cast(Of ListViewItem)())
+            Assert.Equal("Rent", lo_Row.Text)
+            Assert.Equal("450.25", lo_Row.SubItems(1).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TheRecipientsCustomFieldsLoadTheSeededTitles()
+        For li_Field As Integer = 0 To 7
+            Assert.Equal("Custom " & (li_Field + 1), New clsCoCustom(cEnum.RecordCategory.Recipient, li_Field).Title)
+        Next
+    End Sub
+
 End Class

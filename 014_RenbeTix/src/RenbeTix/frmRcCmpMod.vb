@@ -7,11 +7,11 @@ Namespace RenbeTix
     Partial Public Class frmRcCmpMod
 
         Private mblnIsActive As Boolean
-        Private mobjComp As RecipientComponent
+        Private mobjComp As ComparisonLine
         Private malsTaxes As ArrayList
 
         Friend Sub New(ByVal staReciipent As String, _
-                       ByVal objComp As RecipientComponent, _
+                       ByVal objComp As ComparisonLine, _
                        ByVal alsTaxes As ArrayList, _
                        ByVal blnIsActive As Boolean)
             MyBase.New()

@@ -15,7 +15,7 @@ Partial Public Class frmRcMod
     Private Sub RefreshCompensationList()
         lsvCmp.Items.Clear()
         Dim Item As ListViewItem
-        Dim record As RecipientComponent
+        Dim record As ComparisonLine
         ' Only active components are listed. The row whose IdCoCmp equals _lastIndex is selected,
         ' and if none matches, the first row is selected further down.
         For Each record In _recipient.CmpAL

@@ -458,8 +458,8 @@ Partial Public Class frmRcMod
         Dim selectForm As frmRcFacSel
         Dim isNew As Boolean
         Dim item As cListItem
-        Dim existing As RecipientComponent
-        Dim component As RecipientComponent
+        Dim existing As ComparisonLine
+        Dim component As ComparisonLine
         Dim row As DataRow
         Dim table As DataTable
         Dim sql As String
@@ -479,7 +479,7 @@ Partial Public Class frmRcMod
         End Select
         If selectForm.ShowDialog(Me) = DialogResult.OK Then
             For Each item In selectForm.lst.SelectedItems
-                component = New RecipientComponent(Me._recipient.Id, item.Id)
+                component = New ComparisonLine(Me._recipient.Id, item.Id)
                 'See if this id already exists in the collection.
                 isNew = True
                 For Each existing In Me._recipient.CmpAL
@@ -522,7 +522,7 @@ Partial Public Class frmRcMod
                     table = New DataTable
                     adapter.Fill(table)
                     For Each row In table.Rows
-                        component = New RecipientComponent(CType(row("Id"), Integer), item.Id)
+                        component = New ComparisonLine(CType(row("Id"), Integer), item.Id)
                         ' Each component is written to the database at once, for another
                         ' recipient. Cancelling this form does not undo it.
                         component.Save()
@@ -540,8 +540,8 @@ Partial Public Class frmRcMod
     Private Sub EditCompensation(ByVal sender As Object, ByVal e As EventArgs) Handles btnCmpModify.Click, lsvCmp.DoubleClick
         Dim cmpForm As frmRcCmpMod
         Dim cmpId As Integer
-        Dim selected As RecipientComponent = Nothing
-        Dim component As RecipientComponent
+        Dim selected As ComparisonLine = Nothing
+        Dim component As ComparisonLine
         If Me._isPayrollLocked Then Me.ReadNameFields()
         If Me.lsvCmp.SelectedItems.Count = 0 Then Exit Sub
 
@@ -571,7 +571,7 @@ Partial Public Class frmRcMod
         Dim isMultiple As Boolean
         Dim cmpId As Integer
         Dim item As ListViewItem
-        Dim component As RecipientComponent
+        Dim component As ComparisonLine
         If Me._isPayrollLocked Then Me.ReadNameFields()
         If Me.lsvCmp.SelectedItems.Count > 1 Then
             'Multiple selections are not necessarily part of the global compensation list.

@@ -216,7 +216,7 @@ Friend Class RecipientSetupForm : Inherits ReportPrinterBase
 		Dim rc As Recipient
 		Dim custom As RenbeTix.clsCoCustom
 		Dim job As JobRecord
-		Dim compensation As RecipientComponent
+		Dim compensation As ComparisonLine
 		Dim checkAccount As RenbeTix.Check.cCkAct
 		Dim taxStatus As TaxItem
 		' One resumeIndex serves all four sections. It holds how many items of the unfinished
@@ -872,7 +872,7 @@ Friend Class RecipientSetupForm : Inherits ReportPrinterBase
 
 		Return statusElement
 	End Function
-	Private Function BuildCompensationElement(ByVal ca As RecipientComponent) As XmlElement ' Compensation
+	Private Function BuildCompensationElement(ByVal ca As ComparisonLine) As XmlElement ' Compensation
 		Dim element As XmlElement
 
 		element = Me.Document.CreateElement("Compensation")

@@ -119,7 +119,7 @@ Friend Class Form1099WorksheetReport
     Dim repItem As clsRpItem
 
     Dim PageNode, NewItemNode, HeadingNode, NewColumnNode As System.Xml.XmlElement
-    Dim objCoCmp As RecipientComponent
+    Dim objCoCmp As ComparisonLine
     Dim objCoTax As TaxItem
     Dim rcJob As JobRecord
     Dim RxWk As Recipient

@@ -25,7 +25,7 @@ Namespace Reports
         Private mc_Basis As Decimal
 
         ''' <summary>
-        ''' Builds a new line for record ai_IdRc. Id stays 0 and Status is Add, so Save inserts a
+        ''' Builds a new line for record ai_IdRc. Id stays 0 and Status is Active, so Save inserts a
         ''' row. Title, abbreviation, anchor, list position and the starting flags, calculation,
         ''' rate and basis are copied from aCoCmp row ai_IdCoCmp. The company connection must
         ''' already be open for ExecuteReader.
@@ -36,7 +36,7 @@ Namespace Reports
             Dim SqlRead As OleDbDataReader
 
             mi_Id = 0
-            mi_Status = Support.cEnum.Status.Add
+            mi_Status = Support.cEnum.Status.Active
             mi_IdRc = ai_IdRc
             mi_IdCoCmp = ai_IdCoCmp
 
@@ -59,7 +59,7 @@ Namespace Reports
 
         ''' <summary>
         ''' Loads an existing aRcCmp row, then its title, abbreviation and list position from
-        ''' aCoCmp. Status is set to Add with a nonzero Id, so Save updates this row in place.
+        ''' aCoCmp. Status is set to Active with a nonzero Id, so Save updates this row in place.
         ''' Anchor is not read on this path.
         ''' </summary>
         Public Sub New(ByVal ai_Id As Integer)
@@ -73,7 +73,7 @@ Namespace Reports
             SqlRead = SqlCmd.ExecuteReader()
             SqlRead.Read()
             mi_Id = ai_Id
-            mi_Status = Support.cEnum.Status.Add
+            mi_Status = Support.cEnum.Status.Active
             mi_IdRc = SqlRead("IdRc")
             mi_IdCoCmp = SqlRead("IdCoCmp")
             ms_Flags = SqlRead("Flags")
@@ -109,7 +109,7 @@ Namespace Reports
 
             SqlCmd.Connection = AppSession.pnCompany.Connection
 
-            If mi_Status = Support.cEnum.Status.Add Then
+            If mi_Status = Support.cEnum.Status.Active Then
                 SqlAdp = New OleDbDataAdapter
                 ' With Id 0 this returns no rows, but it still gives the table its columns for
                 ' NewRow. It also gives the command builder the SELECT it derives the INSERT and
