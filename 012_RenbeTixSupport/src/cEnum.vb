@@ -86,9 +86,6 @@ Public Class cEnum
         CyberRenbeTix = 15
         ' Names the setup program (015) uses; None is no edition.
         None = [Nothing]
-        ' ExportSelectionForm's names for the Professional edition and the single-user Lite edition.
-        Pro = Professional
-        Solo = Lite
     End Enum
 
     ''' <remarks>Do Not Change Order Of These Enums</remarks>
@@ -3576,24 +3573,8 @@ Public Class cEnum
         EmployeeExport = Employee
         Recipients = Recipient
         RecipientExport = Recipient
-        ' The items ExportSelectionForm lists (GetTitle gives them no title); their own values.
-        Payees = 200
-        Accounts = 201
-        Categories = 202
-        Transactions = 203
-        Securities = 204
-        Budgets = 205
-        GlobalVars = 206
-        Filters = 207
-        ExternalPrograms = 208
+        ' ExportSelectionForm's Setup sets this one up apart; its own value (no format has it).
         AccountBalances = 209
-        FuturePayments = 210
-        Tasks = 211
-        OverviewItems = 212
-        PrimaryCurrencies = 213
-        Currencies = 214
-        SecurityQuotes = 215
-        Version2 = 216
         ' frmExSetup's names for the export targets: Business/SRP, CompUFloor, CaltaNor (the
         ' allocation choices), the two general ledger reports, P21 Acclaim (branch number).
         AccumBook = Business
@@ -10231,7 +10212,7 @@ Public Class cEnum
         Charter = ExportData
         ' Features no member above stands for (so no edition has them until cProgram.Feature lists
         ' them): extra management sort items, extra W-2/W-3 output types, W-2 positions, the company
-        ' status controls, discretionary bonus methods, investment exports, per-piece worksheet items.
+        ' status controls, discretionary bonus methods, per-piece worksheet items.
         AndrEmergencyContacts = 86
         Money2000 = AndrEmergencyContacts
         AllowMVR = 87
@@ -10239,7 +10220,6 @@ Public Class cEnum
         W2Positions = 88
         AllowImproperAccessClosold = 89
         DiscretionaryPay = 90
-        Invest = 91
         LetTalronix = 92
         ElectronicBanking = DirectDeposit
     End Enum
