@@ -40,11 +40,12 @@ Partial Public Class cPrBase
         If lx_Page Is Nothing Then Exit Sub
 
         ' The heading written beside the pages (a worksheet's pay date and columns, a retirement plan's
-        ' name and account where its HeadingOptions flags say, a recap's tax rates, its DataHeading) tops each page.
+        ' name and account where its HeadingOptions flags say, a recap's tax rates, an export log's name, dates,
+        ' status, items and result, its DataHeading) tops each page.
         mf_Widths = Nothing
         mb_Headed = lx_Page.Name <> "ReportData" AndAlso lx_Page.SelectSingleNode("../*[starts-with(name(), 'Head') or name() = 'DataHeading']") IsNot Nothing
         If lx_Page.Name <> "ReportData" Then
-            For Each lx_Node As XmlNode In lx_Page.SelectNodes("../CompanyHeading/*[position() > 1 and substring(../HeadingOptions, position(), 1) = '1'] | ../Rates")
+            For Each lx_Node As XmlNode In lx_Page.SelectNodes("../CompanyHeading/*[position() > 1 and substring(../HeadingOptions, position(), 1) = '1'] | ../Rates | ../ExportName | ../Include | ../FileStatus | ../ExportedItems | ../Result")
                 PrintRow(lx_Node, LPos, lf_Y)
             Next
             For Each lx_Node As XmlNode In lx_Page.SelectNodes("../*[starts-with(name(), 'Head') or name() = 'DataHeading']")
@@ -158,7 +159,7 @@ Partial Public Class cPrBase
     End Function
 
     ''' <summary>
-    ''' One set of columns for a heading's cells and the rows under it that have as many: each column
+    ''' One set of columns for a heading's cells and the rows under it whose lines have as many: each column
     ''' as wide as its widest value, the first (the rows' name) taking the rest of the line (Nothing where they don't fit).
     ''' </summary>
     Private Function SharedWidths(ByVal al_Heading As List(Of String), ByVal ax_Rows As XmlNodeList, ByVal ab_X As Single) As Single()
@@ -168,12 +169,13 @@ Partial Public Class cPrBase
             lf_Widths(li_Cell) = Pr.Graphics.MeasureString(al_Heading(li_Cell), HeadFont).Width + 8
         Next
         For Each lx_Row As XmlNode In ax_Rows
-            Dim ll_Cells As List(Of String) = RowCells(lx_Row)
-            If ll_Cells.Count = al_Heading.Count Then
-                For li_Cell As Integer = 0 To ll_Cells.Count - 1
-                    lf_Widths(li_Cell) = Math.Max(lf_Widths(li_Cell), Pr.Graphics.MeasureString(ll_Cells(li_Cell), BodyFont).Width + 8)
-                Next
-            End If
+            For Each ll_Cells As List(Of String) In ValueLines(lx_Row)
+                If ll_Cells.Count = al_Heading.Count Then
+                    For li_Cell As Integer = 0 To ll_Cells.Count - 1
+                        lf_Widths(li_Cell) = Math.Max(lf_Widths(li_Cell), Pr.Graphics.MeasureString(ll_Cells(li_Cell), BodyFont).Width + 8)
+                    Next
+                End If
+            Next
         Next
         If al_Heading.Count = 0 OrElse lf_Widths.Sum() > lf_Line Then Return Nothing
         lf_Widths(0) += lf_Line - lf_Widths.Sum()
@@ -183,11 +185,15 @@ Partial Public Class cPrBase
     ''' <summary>
     ''' A row with no heading over it and more values than a line holds, or than a line shows readably
     ''' (over a dozen: an e-file journal's wage and total records; an employee's setup): its drawn attributes, then each
-    ''' value after its name, in even columns over as many lines as it takes, so each prints whole.
+    ''' value after its name, in even columns over as many lines as it takes, so each prints whole. A row
+    ''' whose values are all attributes (a payroll record's item) gives its text, then each attribute after its name.
     ''' </summary>
     Private Sub PrintNamedValues(ByVal ax_Node As XmlNode, ByVal ab_X As Single, ByRef ab_Y As Single)
 
         Dim ll_Cells As List(Of String) = AttributeValues(ax_Node)
+        Dim ll_Names As List(Of String) = RowCells(ax_Node, True)
+
+        If ax_Node.SelectSingleNode("*") Is Nothing Then ll_Cells = RowCells(ax_Node).Select(Function(c, i) If(ll_Names(i) = "", c, ll_Names(i) & ": " & c)).ToList()
 
         For Each lx_Child As XmlNode In ax_Node.SelectNodes("*[not(*)]")
             If lx_Child.InnerText.Trim <> "" AndAlso Not IsSwitch(lx_Child.InnerText) AndAlso Not IsLeftOut(lx_Child) Then ll_Cells.Add(lx_Child.Name & ": " & lx_Child.InnerText.Trim)
@@ -247,19 +253,31 @@ Partial Public Class cPrBase
     ''' </summary>
     Private Sub PrintValueLines(ByVal ax_Node As XmlNode, ByVal ab_X As Single, ByRef ab_Y As Single)
 
-        Dim lx_Values As XmlNode = ax_Node.SelectSingleNode("*[@Column][*]")
-
-        For li_Line As Integer = 0 To lx_Values.ChildNodes.Count - 1
-            Dim ll_Cells As New List(Of String)
-            ll_Cells.Add((lx_Values.ChildNodes(li_Line).Name & "  " & If(li_Line < ax_Node.Attributes.Count, ax_Node.Attributes(li_Line).Value, "")).Trim)
-            For Each lx_Column As XmlNode In ax_Node.SelectNodes("*[@Column > 0]")
-                ll_Cells.Add(If(li_Line < lx_Column.ChildNodes.Count, lx_Column.ChildNodes(li_Line).InnerText, ""))
-            Next
+        For Each ll_Cells As List(Of String) In ValueLines(ax_Node)
             PrintRowLine(ll_Cells, ab_X, ab_Y, BodyFont)
         Next
         ab_Y += BodyFont.Height * 0.7F
 
     End Sub
+
+    ''' <summary>The cells of each line a row prints: its value lines where its columns hold several values, else its one line.</summary>
+    Private Shared Function ValueLines(ByVal ax_Node As XmlNode) As List(Of List(Of String))
+
+        Dim lx_Values As XmlNode = ax_Node.SelectSingleNode("*[@Column][*]")
+        Dim ll_Lines As New List(Of List(Of String))
+
+        If lx_Values Is Nothing Then ll_Lines.Add(RowCells(ax_Node))
+        For li_Line As Integer = 0 To If(lx_Values Is Nothing, 0, lx_Values.ChildNodes.Count) - 1
+            Dim ll_Cells As New List(Of String)
+            ll_Cells.Add((lx_Values.ChildNodes(li_Line).Name & "  " & If(li_Line < ax_Node.Attributes.Count, ax_Node.Attributes(li_Line).Value, "")).Trim)
+            For Each lx_Column As XmlNode In ax_Node.SelectNodes("*[@Column > 0]")
+                ll_Cells.Add(If(li_Line < lx_Column.ChildNodes.Count, lx_Column.ChildNodes(li_Line).InnerText, ""))
+            Next
+            ll_Lines.Add(ll_Cells)
+        Next
+        Return ll_Lines
+
+    End Function
 
     ''' <summary>
     ''' An address (an invoice's bureau or client): its name, its street and city lines as an
@@ -303,6 +321,9 @@ Partial Public Class cPrBase
                 End If
             End If
         Next
+        ' A row's kind of a word (a billing line's Payroll, Report, Employee) leads it where its other values are all figures and dates.
+        Dim ls_Kind As String = CType(ax_Node, XmlElement).GetAttribute("Type")
+        If ls_Kind <> "" AndAlso Not IsNumeric(ls_Kind) AndAlso Not ls_Kind.Contains(" ") AndAlso ll_Cells.Count > 0 AndAlso If(ab_Names, RowCells(ax_Node), ll_Cells).TrueForAll(Function(c) IsNumeric(c) OrElse IsDate(c)) Then ll_Cells.Insert(0, If(ab_Names, "Type", ls_Kind))
         Return ll_Cells
     End Function
 

@@ -44,6 +44,15 @@ Public Class PrintRowTests
             Sub(lu_Args) Call New cPrTX_Retirement(lu_Args).Print())
     End Function
 
+    ''' <summary>A Combined report row whose gross (column 1) is as_Gross and whose unnamed column 5 holds as_Other.</summary>
+    Private Shared Function DrawCombined(ByVal as_Gross As String, ByVal as_Other As String) As Bitmap
+        Dim ls_Item As String = "<Item Column=""{0}"" Line=""0""><D>0.00</D><M>0.00</M><Q>{1}</Q><Y>{1}</Y></Item>"
+        Return DrawPage("<Heading><Item Column=""0"">Name</Item><Item Column=""1"">Tot Inc</Item><Item Column=""4"">Med-E</Item><Item Column=""5""></Item></Heading>" &
+            "<Page Number=""1""><Row Label1=""Lee, Ann"" Label2=""234-56-7890""><Item Column=""0"" Line=""0"" />" &
+            String.Format(ls_Item, 1, as_Gross) & String.Format(ls_Item, 4, "1174.50") & String.Format(ls_Item, 5, as_Other) & "</Row></Page>",
+            Sub(lu_Args) Call New cPrCM_Combined(lu_Args).Print())
+    End Function
+
     Private Shared Function Differs(ByVal ao_A As Bitmap, ByVal ao_B As Bitmap) As Boolean
         For x As Integer = 0 To 849
             For y As Integer = 0 To 1099
@@ -67,6 +76,15 @@ Public Class PrintRowTests
         ' Two summaries that differ only in the DataHeading's column title: the pages differ where it is drawn.
         Using lo_A As Bitmap = DrawRetirement("Income"), lo_B As Bitmap = DrawRetirement("Cntrib")
             Assert.True(Differs(lo_A, lo_B))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CombinedPrintsWideAmountsAndItsUnnamedColumn()
+        ' A last digit of 81000.00 and a value of the column with no name change the page: both are drawn.
+        Using lo_A As Bitmap = DrawCombined("81000.00", "0.00"), lo_B As Bitmap = DrawCombined("81000.01", "0.00"), lo_C As Bitmap = DrawCombined("81000.00", "1.00")
+            Assert.True(Differs(lo_A, lo_B))
+            Assert.True(Differs(lo_A, lo_C))
         End Using
     End Sub
 
