@@ -93,12 +93,14 @@ Partial Public Class cPrBase
             PrintLines(ax_Heading, LineLabels(lx_Row).Count > 0, LPos, ab_Y, HeadFont)
             Exit Sub
         End If
-        ' A heading that is a text (a log's pay date, with its period and counts) is a line of its own.
+        ' A heading that is a text (a log's pay date, with its period and counts) is a line of its own, under
+        ' the names the report gives its values; the names of the rows' values then head their columns.
         If ax_Heading.SelectSingleNode("*") Is Nothing AndAlso ax_Heading.InnerText <> "" Then
+            mf_Widths = SharedWidths(RowCells(ax_Heading, True), ax_Heading.SelectNodes("."), LPos)
+            If ll_Cells.Count > 1 Then PrintRowLine(RowCells(ax_Heading, True), LPos, ab_Y, HeadFont)
             PrintRowLine(ll_Cells, LPos, ab_Y, HeadFont)
-            ll_Cells.Clear()
-        End If
-        If ll_Values.Count > 0 AndAlso ll_Cells.Count > ll_Values.Count Then
+            ll_Cells = RowCells(lx_Row, True)
+        ElseIf ll_Values.Count > 0 AndAlso ll_Cells.Count > ll_Values.Count Then
             PrintRowLine(ll_Values, LPos, ab_Y, HeadFont)
             ll_Cells.RemoveRange(0, ll_Values.Count)
         End If
@@ -140,12 +142,13 @@ Partial Public Class cPrBase
         ElseIf IsLongRow(ll_Cells, ab_X) Then
             PrintNamedValues(ax_Node, ab_X, ab_Y)
         ElseIf ll_Cells.Count > 0 Then
-            ' A page's rows (or a record's) with no heading over them and values no label names: the
+            ' A page's rows (or a record's, or those of a group on the page that is no more than its name: a
+            ' ledger's section, a pay summary's incomes) with no heading over them and values no label names: the
             ' names the report gives their values head the first of them, in columns all of them share.
-            If Not mb_Headed AndAlso ll_Cells.Count > 1 AndAlso ax_Node.Attributes("Label") Is Nothing AndAlso ax_Node.Attributes("Title") Is Nothing AndAlso (ab_X = LPos OrElse IsLongRow(RowCells(ax_Node.ParentNode), ab_X - 20)) Then
+            If Not mb_Headed AndAlso ll_Cells.Count > 1 AndAlso ax_Node.Attributes("Label") Is Nothing AndAlso ax_Node.Attributes("Title") Is Nothing AndAlso (ab_X = LPos OrElse IsLongRow(RowCells(ax_Node.ParentNode), ab_X - 20) OrElse (ab_X = LPos + 20 AndAlso RowCells(ax_Node.ParentNode).Count <= 1)) Then
                 Dim ll_Names As List(Of String) = RowCells(ax_Node, True)
                 mf_Widths = SharedWidths(ll_Names, ax_Node.SelectNodes("../" & ax_Node.Name), ab_X)
-                If ax_Node.PreviousSibling Is Nothing OrElse ax_Node.PreviousSibling.Name <> ax_Node.Name Then PrintRowLine(ll_Names, ab_X, ab_Y, HeadFont)
+                If (ax_Node.PreviousSibling Is Nothing OrElse ax_Node.PreviousSibling.Name <> ax_Node.Name) AndAlso ll_Names.Exists(Function(c) c <> "") Then PrintRowLine(ll_Names, ab_X, ab_Y, HeadFont)
             End If
             PrintRowLine(ll_Cells, ab_X, ab_Y, BodyFont)
             If Not mb_Headed Then mf_Widths = Nothing
@@ -160,17 +163,20 @@ Partial Public Class cPrBase
 
     ''' <summary>
     ''' One set of columns for a heading's cells and the rows under it whose lines have as many: each column
-    ''' as wide as its widest value, the first (the rows' name) taking the rest of the line (Nothing where they don't fit).
+    ''' as wide as its widest value, the first (the rows' name) taking the rest of the line, but for a lone row
+    ''' that begins with a figure (an invoice's number, its subtotal), whose values stand under their names (Nothing where they don't fit).
     ''' </summary>
     Private Function SharedWidths(ByVal al_Heading As List(Of String), ByVal ax_Rows As XmlNodeList, ByVal ab_X As Single) As Single()
         Dim lf_Line As Single = LPos + LineWidth - ab_X
         Dim lf_Widths(al_Heading.Count - 1) As Single
+        Dim lb_Figure As Boolean = False
         For li_Cell As Integer = 0 To al_Heading.Count - 1
             lf_Widths(li_Cell) = Pr.Graphics.MeasureString(al_Heading(li_Cell), HeadFont).Width + 8
         Next
         For Each lx_Row As XmlNode In ax_Rows
             For Each ll_Cells As List(Of String) In ValueLines(lx_Row)
                 If ll_Cells.Count = al_Heading.Count Then
+                    lb_Figure = ll_Cells.Count > 0 AndAlso IsNumeric(ll_Cells(0))
                     For li_Cell As Integer = 0 To ll_Cells.Count - 1
                         lf_Widths(li_Cell) = Math.Max(lf_Widths(li_Cell), Pr.Graphics.MeasureString(ll_Cells(li_Cell), BodyFont).Width + 8)
                     Next
@@ -178,7 +184,7 @@ Partial Public Class cPrBase
             Next
         Next
         If al_Heading.Count = 0 OrElse lf_Widths.Sum() > lf_Line Then Return Nothing
-        lf_Widths(0) += lf_Line - lf_Widths.Sum()
+        If ax_Rows.Count > 1 OrElse Not lb_Figure Then lf_Widths(0) += lf_Line - lf_Widths.Sum()
         Return Array.ConvertAll(lf_Widths, Function(w) w / lf_Line)
     End Function
 
@@ -335,7 +341,7 @@ Partial Public Class cPrBase
         Return as_Value = "True" OrElse as_Value = "False"
     End Function
 
-    Private Shared ReadOnly ms_PlaceAttributes() As String = {"Type", "Line", "Column", "Col", "Col1", "Col2", "Quarter", "Side", "Gap", "Indent", "Space", "X", "Y", "Count", "Level"}
+    Private Shared ReadOnly ms_PlaceAttributes() As String = {"Type", "Line", "Column", "Col", "Col1", "Col2", "Quarter", "Side", "Gap", "Indent", "Space", "X", "Y", "Count", "Level", "HoursMap"}
 
     ' An item whose column (Col1) is past the one of the item before it, itself past the first column
     ' (a journal's amounts, three to a line), stands on that item's line.
@@ -343,12 +349,13 @@ Partial Public Class cPrBase
 
     ''' <summary>
     ''' The attribute values that are drawn: all but the True/False switches, the places and the counts
-    ''' of columns (a place or class that is a text of words, a register's "Payroll Check", is drawn).
+    ''' of columns (a place or class that is a text of words, a register's "Payroll Check", is drawn). With ab_Names
+    ''' their names, but none for a column's number standing as a name (an import log's col0, col1).
     ''' </summary>
     Private Shared Function AttributeValues(ByVal ax_Node As XmlNode, Optional ByVal ab_Names As Boolean = False) As List(Of String)
         Dim ll_Values As New List(Of String)
         For Each lx_Attribute As XmlAttribute In ax_Node.Attributes
-            If Not IsSwitch(lx_Attribute.Value) AndAlso (Array.IndexOf(ms_PlaceAttributes, lx_Attribute.Name) < 0 OrElse lx_Attribute.Value.Contains(" ")) Then ll_Values.Add(If(ab_Names, lx_Attribute.Name, lx_Attribute.Value))
+            If Not IsSwitch(lx_Attribute.Value) AndAlso (Array.IndexOf(ms_PlaceAttributes, lx_Attribute.Name) < 0 OrElse lx_Attribute.Value.Contains(" ")) Then ll_Values.Add(If(ab_Names, If(Char.IsDigit(lx_Attribute.Name.Last()) AndAlso Array.IndexOf(ms_PlaceAttributes, StrConv(lx_Attribute.Name.TrimEnd("0123456789".ToCharArray()), VbStrConv.ProperCase)) >= 0, "", lx_Attribute.Name), lx_Attribute.Value))
         Next
         Return ll_Values
     End Function
