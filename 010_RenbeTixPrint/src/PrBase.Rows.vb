@@ -94,12 +94,13 @@ Partial Public Class cPrBase
             Exit Sub
         End If
         ' A heading that is a text (a log's pay date, with its period and counts) is a line of its own, under
-        ' the names the report gives its values; the names of the rows' values then head their columns.
+        ' the names the report gives its values; the names of the rows' values then head their columns, where
+        ' a row holds more than its name and one value (a title and its amount is a labelled value).
         If ax_Heading.SelectSingleNode("*") Is Nothing AndAlso ax_Heading.InnerText <> "" Then
             mf_Widths = SharedWidths(RowCells(ax_Heading, True), ax_Heading.SelectNodes("."), LPos)
             If ll_Cells.Count > 1 Then PrintRowLine(RowCells(ax_Heading, True), LPos, ab_Y, HeadFont)
             PrintRowLine(ll_Cells, LPos, ab_Y, HeadFont)
-            ll_Cells = RowCells(lx_Row, True)
+            ll_Cells = If(RowCells(lx_Row).Count > 2, RowCells(lx_Row, True), New List(Of String))
         ElseIf ll_Values.Count > 0 AndAlso ll_Cells.Count > ll_Values.Count Then
             PrintRowLine(ll_Values, LPos, ab_Y, HeadFont)
             ll_Cells.RemoveRange(0, ll_Values.Count)
@@ -142,10 +143,11 @@ Partial Public Class cPrBase
         ElseIf IsLongRow(ll_Cells, ab_X) Then
             PrintNamedValues(ax_Node, ab_X, ab_Y)
         ElseIf ll_Cells.Count > 0 Then
-            ' A page's rows (or a record's, or those of a group on the page that is no more than its name: a
-            ' ledger's section, a pay summary's incomes) with no heading over them and values no label names: the
-            ' names the report gives their values head the first of them, in columns all of them share.
-            If Not mb_Headed AndAlso ll_Cells.Count > 1 AndAlso ax_Node.Attributes("Label") Is Nothing AndAlso ax_Node.Attributes("Title") Is Nothing AndAlso (ab_X = LPos OrElse IsLongRow(RowCells(ax_Node.ParentNode), ab_X - 20) OrElse (ab_X = LPos + 20 AndAlso RowCells(ax_Node.ParentNode).Count <= 1)) Then
+            ' A page's rows (or a record's, or those of a group on the page that is no more than its name and whose
+            ' rows hold more than a name and one value: a ledger's section, a pay summary's incomes) with no heading
+            ' over them and values no label names: the names the report gives their values head the first of them,
+            ' in columns all of them share.
+            If Not mb_Headed AndAlso ll_Cells.Count > 1 AndAlso ax_Node.Attributes("Label") Is Nothing AndAlso ax_Node.Attributes("Title") Is Nothing AndAlso (ab_X = LPos OrElse IsLongRow(RowCells(ax_Node.ParentNode), ab_X - 20) OrElse (ab_X = LPos + 20 AndAlso RowCells(ax_Node.ParentNode).Count <= 1 AndAlso ll_Cells.Count > 2)) Then
                 Dim ll_Names As List(Of String) = RowCells(ax_Node, True)
                 mf_Widths = SharedWidths(ll_Names, ax_Node.SelectNodes("../" & ax_Node.Name), ab_X)
                 If (ax_Node.PreviousSibling Is Nothing OrElse ax_Node.PreviousSibling.Name <> ax_Node.Name) AndAlso ll_Names.Exists(Function(c) c <> "") Then PrintRowLine(ll_Names, ab_X, ab_Y, HeadFont)
