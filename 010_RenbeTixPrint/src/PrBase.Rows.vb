@@ -97,8 +97,9 @@ Partial Public Class cPrBase
         ' the names the report gives its values; the names of the rows' values then head their columns, where
         ' a row holds more than its name and one value (a title and its amount is a labelled value).
         If ax_Heading.SelectSingleNode("*") Is Nothing AndAlso ax_Heading.InnerText <> "" Then
-            mf_Widths = SharedWidths(RowCells(ax_Heading, True), ax_Heading.SelectNodes("."), LPos)
-            If ll_Cells.Count > 1 Then PrintRowLine(RowCells(ax_Heading, True), LPos, ab_Y, HeadFont)
+            Dim ll_Names As List(Of String) = RowCells(ax_Heading, True)
+            mf_Widths = SharedWidths(ll_Names, ax_Heading.SelectNodes("."), LPos)
+            If ll_Cells.Count > 1 Then PrintRowLine(ll_Names, LPos, ab_Y, HeadFont)
             PrintRowLine(ll_Cells, LPos, ab_Y, HeadFont)
             ll_Cells = If(RowCells(lx_Row).Count > 2, RowCells(lx_Row, True), New List(Of String))
         ElseIf ll_Values.Count > 0 AndAlso ll_Cells.Count > ll_Values.Count Then
