@@ -3075,7 +3075,7 @@ Public Class cEnum
         MustEdit = Possible
         Table = Possible
         eGetData = Possible
-        IsModified = Always
+        IsModified = Possible
         Changed = Always
     End Enum
 

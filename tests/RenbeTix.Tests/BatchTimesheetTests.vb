@@ -60,4 +60,28 @@ Public Class BatchTimesheetTests
         lo_Cmd.Parameters.AddWithValue("@p0", lo_Em.Id)
         Assert.Equal(1, CInt(lo_Cmd.ExecuteScalar()))
     End Sub
+
+    <Fact>
+    Public Sub EnterInTheBatchGridMovesToTheNextEntryCell()
+        ' Enter Payroll Data's batch grid for Lee and Ortiz (the seeded layout: Rg Wages Hours, Ot Wages Hours):
+        ' 30 typed in Lee's first cell with Enter, then 2 with Enter, each land in their own cell.
+        Dim lo_ToPay As New ArrayList
+        lo_ToPay.Add(New cListItem("Lee", 1))
+        lo_ToPay.Add(New cListItem("Ortiz", 2))
+        Using lo_Form As New frmPyBatch(lo_ToPay, New Date(2009, 12, 18), New Date(2009, 12, 12), New Date(2009, 12, 18))
+            Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "grd"), RenbeTix.Controls.Grid)
+            Invoke(lo_Grid, "OnLoad", EventArgs.Empty)
+            ' A click on Lee's cell places the edit box there (the click takes the last mouse position).
+            Dim lo_Pic As Object = Field(lo_Grid, "picGrid")
+            Invoke(lo_Grid, "picGrid_MouseMove", lo_Pic, New MouseEventArgs(MouseButtons.None, 0, CInt(CType(Field(lo_Grid, "mcol_LeftPos"), ArrayList)(2)) + 4, 4, 0))
+            Invoke(lo_Grid, "picGrid_Click", lo_Pic, EventArgs.Empty)
+            Dim lo_Box As TextBox = CType(Field(lo_Grid, "txt"), TextBox)
+            lo_Box.Text = "30"
+            Invoke(lo_Grid, "ProcessDialogKey", Keys.Enter)
+            lo_Box.Text = "2"
+            Invoke(lo_Grid, "ProcessDialogKey", Keys.Enter)
+            Assert.Equal("30.00", lo_Grid.Row(0).Cell(2).Text)
+            Assert.Equal("2.00", lo_Grid.Row(0).Cell(3).Text)
+        End Using
+    End Sub
 End Class

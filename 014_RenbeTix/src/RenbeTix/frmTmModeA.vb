@@ -283,7 +283,7 @@ Public Class frmTmModeA
             ' clears the changed flag.
             DateInput.Value = DateInput.Value.AddDays(1)
             EntryGrid.EnterAtBottom = False
-            EntryGrid.Focus()
+            EntryGrid.Select()
         End If
 
     End Sub
@@ -518,7 +518,7 @@ Public Class frmTmModeA
         If SaveData() Then
             DateInput.Value = DateInput.Value.AddDays(-1)
             EntryGrid.EnterAtBottom = False
-            EntryGrid.Focus()
+            EntryGrid.Select()
         End If
 
     End Sub
@@ -536,7 +536,7 @@ Public Class frmTmModeA
         If SaveData() Then
             DateInput.Value = DateInput.Value.AddDays(1)
             EntryGrid.EnterAtBottom = False
-            EntryGrid.Focus()
+            EntryGrid.Select()
         End If
 
     End Sub
