@@ -73,7 +73,7 @@ Partial Public Class frmAbout
         '
         Me.lblCustomerData.Location = New System.Drawing.Point(220, 108)
         Me.lblCustomerData.Name = "lblCustomerData"
-        Me.lblCustomerData.Size = New System.Drawing.Size(68, 12)
+        Me.lblCustomerData.Size = New System.Drawing.Size(68, 13)
         Me.lblCustomerData.TabIndex = 14
         Me.lblCustomerData.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
@@ -92,7 +92,7 @@ Partial Public Class frmAbout
         '
         Me.lblVersionData.Location = New System.Drawing.Point(152, 76)
         Me.lblVersionData.Name = "lblVersionData"
-        Me.lblVersionData.Size = New System.Drawing.Size(136, 12)
+        Me.lblVersionData.Size = New System.Drawing.Size(136, 13)
         Me.lblVersionData.TabIndex = 14
         Me.lblVersionData.TextAlign = System.Drawing.ContentAlignment.TopRight
         '
@@ -109,7 +109,7 @@ Partial Public Class frmAbout
         Me.lblCustomer.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblCustomer.Location = New System.Drawing.Point(92, 108)
         Me.lblCustomer.Name = "lblCustomer"
-        Me.lblCustomer.Size = New System.Drawing.Size(120, 12)
+        Me.lblCustomer.Size = New System.Drawing.Size(120, 13)
         Me.lblCustomer.TabIndex = 7
         Me.lblCustomer.Text = "Customer Number:"
         '
@@ -136,7 +136,7 @@ Partial Public Class frmAbout
         Me.lblMax.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblMax.Location = New System.Drawing.Point(92, 92)
         Me.lblMax.Name = "lblMax"
-        Me.lblMax.Size = New System.Drawing.Size(120, 12)
+        Me.lblMax.Size = New System.Drawing.Size(120, 13)
         Me.lblMax.TabIndex = 5
         Me.lblMax.Text = "Maximum Employees:"
         '
@@ -178,7 +178,7 @@ Partial Public Class frmAbout
         Me.lblVersion.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.lblVersion.Location = New System.Drawing.Point(92, 76)
         Me.lblVersion.Name = "lblVersion"
-        Me.lblVersion.Size = New System.Drawing.Size(56, 12)
+        Me.lblVersion.Size = New System.Drawing.Size(56, 13)
         Me.lblVersion.TabIndex = 3
         Me.lblVersion.Text = "Version:"
         '
@@ -186,7 +186,7 @@ Partial Public Class frmAbout
         '
         Me.lblMaxData.Location = New System.Drawing.Point(220, 92)
         Me.lblMaxData.Name = "lblMaxData"
-        Me.lblMaxData.Size = New System.Drawing.Size(68, 12)
+        Me.lblMaxData.Size = New System.Drawing.Size(68, 13)
         Me.lblMaxData.TabIndex = 14
         Me.lblMaxData.TextAlign = System.Drawing.ContentAlignment.TopRight
         '

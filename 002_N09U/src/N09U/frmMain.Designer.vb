@@ -289,7 +289,7 @@ Partial Class frmMain
         Me.lnkExplore.TabIndex = 3
         Me.lnkExplore.TabStop = True
         Me.lnkExplore.Text = "Explore"
-        Me.lnkExplore.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkExplore.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'frmMain
         '

@@ -947,7 +947,7 @@ Partial Class Form1099Selection
     Me.lnkRemote_SelectAll.TabIndex = 7
     Me.lnkRemote_SelectAll.TabStop = True
     Me.lnkRemote_SelectAll.Text = "Select All"
-    Me.lnkRemote_SelectAll.TextAlign = System.Drawing.ContentAlignment.TopRight
+    Me.lnkRemote_SelectAll.TextAlign = System.Drawing.ContentAlignment.TopLeft
     '
     'btnRemote_Delete
     '

@@ -1373,7 +1373,7 @@ Partial Class ReportSelectForm
         Me.lnkRemote_SelectAll.TabIndex = 4
         Me.lnkRemote_SelectAll.TabStop = True
         Me.lnkRemote_SelectAll.Text = "Select All"
-        Me.lnkRemote_SelectAll.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkRemote_SelectAll.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'btnRemote_Delete
         '

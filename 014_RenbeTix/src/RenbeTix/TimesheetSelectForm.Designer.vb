@@ -55,7 +55,7 @@ Partial Class TimesheetSelectForm
         Me.lnkSelect.TabIndex = 2
         Me.lnkSelect.TabStop = True
         Me.lnkSelect.Text = "Select"
-        Me.lnkSelect.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkSelect.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'lblEmployees
         '

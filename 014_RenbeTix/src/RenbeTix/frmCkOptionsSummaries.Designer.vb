@@ -465,7 +465,7 @@ Partial Class frmCkOptionsSummaries
         Me.lnk.TabIndex = 10
         Me.lnk.TabStop = true
         Me.lnk.Text = "Report Layout"
-        Me.lnk.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnk.TextAlign = System.Drawing.ContentAlignment.TopLeft
         'chkPyWindow
         Me.chkPyWindow.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.chkPyWindow.Location = New System.Drawing.Point(24, 75)

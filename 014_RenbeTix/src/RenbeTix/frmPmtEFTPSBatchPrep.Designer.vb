@@ -123,7 +123,7 @@ Partial Class frmPmtEFTPSBatchPrep
         Me.lnkReset.TabIndex = 3
         Me.lnkReset.TabStop = True
         Me.lnkReset.Text = "Reset"
-        Me.lnkReset.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkReset.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'lblType
         '

@@ -155,7 +155,7 @@ Partial Class frmRmPayrollAdd_Email
         Me.lnkClear.TabIndex = 1
         Me.lnkClear.TabStop = True
         Me.lnkClear.Text = "Clear All"
-        Me.lnkClear.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkClear.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'lnkCheck
         '
@@ -165,7 +165,7 @@ Partial Class frmRmPayrollAdd_Email
         Me.lnkCheck.TabIndex = 2
         Me.lnkCheck.TabStop = True
         Me.lnkCheck.Text = "Check All"
-        Me.lnkCheck.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkCheck.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'txtVisible
         '

@@ -182,7 +182,7 @@ Partial Class frmRmPayrollSel
         Me.lnkPyRefresh.TabIndex = 11
         Me.lnkPyRefresh.TabStop = True
         Me.lnkPyRefresh.Text = "Refresh"
-        Me.lnkPyRefresh.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkPyRefresh.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'lblEmPending
         '

@@ -137,7 +137,7 @@ Partial Class frmSpLabels
         Me.lnkSelect.TabIndex = 13
         Me.lnkSelect.TabStop = True
         Me.lnkSelect.Text = "Select"
-        Me.lnkSelect.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkSelect.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'txtSelected
         '

@@ -157,7 +157,7 @@ Partial Class frmSpLabelsSet
         Me.lnkLayout.TabIndex = 10
         Me.lnkLayout.TabStop = True
         Me.lnkLayout.Text = "layout"
-        Me.lnkLayout.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkLayout.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'frmSpLabelsSet
         '

@@ -42,7 +42,7 @@ Partial Class RecordSelectForm
         Me.lnkSelect.TabIndex = 4
         Me.lnkSelect.TabStop = True
         Me.lnkSelect.Text = "Select"
-        Me.lnkSelect.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lnkSelect.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'lblTitle
         '

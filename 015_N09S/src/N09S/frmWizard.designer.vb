@@ -721,7 +721,7 @@ Partial Class frmWizard
         Me.lnkCoList.TabIndex = 7
         Me.lnkCoList.TabStop = True
         Me.lnkCoList.Text = "Select All"
-        Me.lnkCoList.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkCoList.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lblCoList_Verbiage
         '
