@@ -9,7 +9,8 @@ Imports Reports
 Imports Xunit
 
 ' 014_RenbeTix (N09P) reports: a check's net pay worked out by PayCheck from its gross, taxes and
-' deductions; the Pay Date Totals report summing the checks PayCheck saved; the California DE 6
+' deductions; the Pay Date Totals report summing the checks PayCheck saved; the Payroll Details
+' report printing only the pays of its period of the employees picked in its selector; the California DE 6
 ' taking its UI amounts from the quarter's pay records; a check withholding the employee's Medicare
 ' after Company Setup saved its Federal tab; the General Ledger's debits equalling its credits; the
 ' 94x e-file submission log drawing the service's answer through the layout the printer picks for it
@@ -107,6 +108,41 @@ Public Class ReportsTests
         Assert.Equal("100.00", lx_Doc.SelectSingleNode("//Section[Type='Deduction']/Total").InnerText)
         Assert.Equal("2", lx_Doc.SelectSingleNode("//Section[Type='Summary']/Item[Title='Checks']/Amount").InnerText)
         Assert.Equal("1230.00", lx_Doc.SelectSingleNode("//Section[Type='Summary']/Item[Title='Net Pay']/Amount").InnerText)
+    End Sub
+
+    <Fact>
+    Public Sub ThePayrollDetailsOfAQuarterShowOnlyTheSelectedEmployeesPaysOfThatQuarter()
+        ' Saved by the program's own Employee, so the row holds every column the report reads.
+        Dim lo_Em As New Employee()
+        lo_Em.Name.First = "Ann"
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        ' Ann's May pay is recorded before her March one.
+        For Each ld_PayDate As Date In New Date() {New Date(2009, 5, 8), New Date(2009, 3, 13)}
+            Exec("INSERT INTO aPy (IdEm, IdDp, IdCkAct, IdUser, PayByJob, PayByTime, Status, PayDate, CheckNumber, Cleared, GrossPay, DDAmount, NetPay, BeginDate, EndDate, Weeks, Switches, Frequency) " & _
+                 "VALUES (?, 1, 1, 1, 0, 0, ?, ?, 0, 0, 500, 0, 500, ?, ?, 1, '00', ?)", _
+                 LastId("aEm"), CInt(cEnum.PayStatusType.Paid), ld_PayDate, ld_PayDate.AddDays(-6), ld_PayDate, CInt(cEnum.Frequency.Weekly))
+        Next
+
+        ' Reports > Pay Date > Details for the first quarter: the report's employee selector, Ann
+        ' selected, Display; its windows open inside the main one, as clsPMain.Main sets the session.
+        AppState.Session.fPrimary = AppState.MainForm
+        AppState.Session.FormStack = AppState.FormStack
+        Dim lo_Report As New PayrollDetailsReport()
+        SetDates(lo_Report, New Date(2009, 1, 1), New Date(2009, 3, 31), "1st Quarter 2009")
+        Invoke(lo_Report, "ShowEmSelector")
+        Dim lo_Sel As frmRxEmSel = CType(Field(lo_Report, "EmSelect"), frmRxEmSel)
+        ' The main window is not shown here, so its child's Load is raised as Show raises it.
+        Invoke(lo_Sel, "frmRxEmSel_Load", lo_Sel, EventArgs.Empty)
+        Assert.Equal(1, lo_Sel.lst.SelectedItems.Count)
+        Invoke(lo_Sel, "btnDisplay_Click", lo_Sel, EventArgs.Empty)
+
+        Dim lo_PayDates As New List(Of String)
+        For Each lx_Date As XmlNode In ReportDocument(lo_Report).SelectNodes("//PayrollRecord/PayDate")
+            lo_PayDates.Add(lx_Date.InnerText)
+        Next
+        clsCMain.ClearAllForms()
+        Assert.Equal(New String() {"03/13/2009"}, lo_PayDates.ToArray())
     End Sub
 
     <Fact>

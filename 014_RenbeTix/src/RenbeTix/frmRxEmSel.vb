@@ -153,7 +153,19 @@ Public Class frmRxEmSel
         For Each lo_Item As cListItem In lst.SelectedItems
             lo_Ids.Add(lo_Item.Id)
         Next
-        Return lo_Ids
+        If me_Identifier <> cEnum.RpIdentifier.rpPayroll Then Return lo_Ids
+        '   The Payroll Details report reads the ids of the selected employees' paid pay records in the period, as its date path picks them (ListPosition order).
+        Dim lo_Cmd As New OleDbCommand("SELECT aPy.Id, aPy.IdEm FROM aEm LEFT JOIN aPy ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN ? AND ? AND aPy.Status = ? ORDER BY ListPosition", Reports.AppState.Company.Connection)
+        lo_Cmd.Parameters.Add("?", OleDbType.Date).Value = md_DateStart
+        lo_Cmd.Parameters.Add("?", OleDbType.Date).Value = md_DateEnd
+        lo_Cmd.Parameters.AddWithValue("@Status", CInt(cEnum.PayStatusType.Paid))
+        Dim lo_Dr As OleDbDataReader = lo_Cmd.ExecuteReader()
+        Dim lo_PayIds As New List(Of Integer)
+        While lo_Dr.Read()
+            If lo_Ids.Contains(CInt(lo_Dr("IdEm"))) Then lo_PayIds.Add(CInt(lo_Dr("Id")))
+        End While
+        lo_Dr.Close()
+        Return lo_PayIds
     End Function
 
     Private Sub chkInactive_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkInactive.CheckedChanged, chkArchive.CheckedChanged
