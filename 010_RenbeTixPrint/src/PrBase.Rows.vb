@@ -46,7 +46,8 @@ Partial Public Class cPrBase
         mb_Headed = lx_Page.Name <> "ReportData" AndAlso lx_Page.SelectSingleNode("../*[starts-with(name(), 'Head') or name() = 'DataHeading']") IsNot Nothing
         If lx_Page.Name <> "ReportData" Then
             For Each lx_Node As XmlNode In lx_Page.SelectNodes("../CompanyHeading/*[position() > 1 and substring(../HeadingOptions, position(), 1) = '1'] | ../Rates | ../ExportName | ../Include | ../FileStatus | ../ExportedItems | ../Result")
-                PrintRow(lx_Node, LPos, lf_Y)
+                ' An export log's status and result print after their names.
+                If lx_Node.SelectSingleNode("self::FileStatus | self::Result") IsNot Nothing Then PrintRowLine(New List(Of String)({(lx_Node.Name & ": " & String.Join(" ", AttributeValues(lx_Node).Concat({lx_Node.InnerText}).ToArray())).Trim}), LPos, lf_Y, BodyFont) Else PrintRow(lx_Node, LPos, lf_Y)
             Next
             For Each lx_Node As XmlNode In lx_Page.SelectNodes("../*[starts-with(name(), 'Head') or name() = 'DataHeading']")
                 PrintHeading(lx_Node, lx_Page, lf_Y)
@@ -150,6 +151,8 @@ Partial Public Class cPrBase
             ' in columns all of them share.
             If Not mb_Headed AndAlso ll_Cells.Count > 1 AndAlso ax_Node.Attributes("Label") Is Nothing AndAlso ax_Node.Attributes("Title") Is Nothing AndAlso (ab_X = LPos OrElse IsLongRow(RowCells(ax_Node.ParentNode), ab_X - 20) OrElse (ab_X = LPos + 20 AndAlso RowCells(ax_Node.ParentNode).Count <= 1 AndAlso ll_Cells.Count > 2)) Then
                 Dim ll_Names As List(Of String) = RowCells(ax_Node, True)
+                ' A group that gives no values (an export log's items) is named by its rows, each the one of its name among several (Payroll, TaxDeposit): that name leads its names.
+                If ab_X > LPos AndAlso RowCells(ax_Node.ParentNode).Count = 0 AndAlso ax_Node.SelectNodes("../" & ax_Node.Name).Count = 1 AndAlso ax_Node.SelectNodes("../*").Count > 1 Then ll_Names.Insert(0, ax_Node.Name) : ll_Cells.Insert(0, "")
                 mf_Widths = SharedWidths(ll_Names, ax_Node.SelectNodes("../" & ax_Node.Name), ab_X)
                 If (ax_Node.PreviousSibling Is Nothing OrElse ax_Node.PreviousSibling.Name <> ax_Node.Name) AndAlso ll_Names.Exists(Function(c) c <> "") Then PrintRowLine(ll_Names, ab_X, ab_Y, HeadFont)
             End If
@@ -207,12 +210,18 @@ Partial Public Class cPrBase
         For Each lx_Child As XmlNode In ax_Node.SelectNodes("*[not(*)]")
             If lx_Child.InnerText.Trim <> "" AndAlso Not IsSwitch(lx_Child.InnerText) AndAlso Not IsLeftOut(lx_Child) Then ll_Cells.Add(lx_Child.Name & ": " & lx_Child.InnerText.Trim)
         Next
+        ' A value wider than half the line (a payroll record's Inc_Flags) stands on a line of its own, after the others.
+        Dim ll_Wide As List(Of String) = ll_Cells.FindAll(Function(c) Pr.Graphics.MeasureString(c, BodyFont).Width + 8 > (LPos + LineWidth - ab_X) / 2)
+        ll_Cells.RemoveAll(Function(c) ll_Wide.Contains(c))
         Dim li_Columns As Integer = Math.Max(1, CInt(Math.Floor((LPos + LineWidth - ab_X) / ll_Cells.DefaultIfEmpty("").Max(Function(c) Pr.Graphics.MeasureString(c, BodyFont).Width + 8))))
         Do While ll_Cells.Count Mod li_Columns <> 0
             ll_Cells.Add("")
         Loop
         For li_Cell As Integer = 0 To ll_Cells.Count - 1 Step li_Columns
             PrintRowLine(ll_Cells.GetRange(li_Cell, li_Columns), ab_X, ab_Y, BodyFont)
+        Next
+        For Each ls_Wide As String In ll_Wide
+            PrintRowLine(New List(Of String)({ls_Wide}), ab_X, ab_Y, BodyFont)
         Next
 
     End Sub
@@ -315,7 +324,8 @@ Partial Public Class cPrBase
     ''' The values of a row: the text of an element that holds no elements (after its attributes where
     ''' one is its Label or Title, an EFTPS journal's "Filer ID:", a 1099 journal's "Rent:"), its attributes,
     ''' then the values of its children that are no rows (a child holding only attributes, such as a
-    ''' column heading, gives them as one value). With ab_Names, the names the report gives those values.
+    ''' column heading, gives them as one value). With ab_Names, the names the report gives those values
+    ''' (a quarter's value its quarter: Q1).
     ''' </summary>
     Private Shared Function RowCells(ByVal ax_Node As XmlNode, Optional ByVal ab_Names As Boolean = False) As List(Of String)
         Dim ll_Cells As New List(Of String)
@@ -326,7 +336,7 @@ Partial Public Class cPrBase
                 If lx_Child.InnerText = "" AndAlso lx_Child.Attributes.Count > 0 Then
                     ll_Cells.Add(If(ab_Names, lx_Child.Name, String.Join(" ", AttributeValues(lx_Child).ToArray())))
                 ElseIf Not IsSwitch(lx_Child.InnerText) Then
-                    ll_Cells.Add(If(ab_Names, lx_Child.Name, lx_Child.InnerText))
+                    ll_Cells.Add(If(ab_Names, If(CType(lx_Child, XmlElement).GetAttribute("Quarter") <> "", "Q" & CType(lx_Child, XmlElement).GetAttribute("Quarter"), lx_Child.Name), lx_Child.InnerText))
                 End If
             End If
         Next

@@ -53,8 +53,18 @@ Public Class PrintRowTests
             Sub(lu_Args) Call New cPrCM_Combined(lu_Args).Print())
     End Function
 
-    Private Shared Function Differs(ByVal ao_A As Bitmap, ByVal ao_B As Bitmap) As Boolean
-        For x As Integer = 0 To 849
+    ''' <summary>A Tax Status page (as TaxStatusReport writes it) of a row and a second row titled as_Title, with the same figures.</summary>
+    Private Shared Function DrawTaxStatus(ByVal as_Title As String) As Bitmap
+        Dim ls_Item As String = "<Item Type=""Data""><Title>{0}</Title><Liability Quarter=""1"">455.40</Liability><Liability Quarter=""2"">683.10</Liability>" &
+            "<Liability Quarter=""3"">0.00</Liability><Liability Quarter=""4"">0.00</Liability><LiabilityTotal>1138.50</LiabilityTotal><Deposit Quarter=""1"">0.00</Deposit>" &
+            "<Deposit Quarter=""2"">0.00</Deposit><Deposit Quarter=""3"">0.00</Deposit><Deposit Quarter=""4"">0.00</Deposit><DepositTotal>0.00</DepositTotal><Balance>1138.50</Balance></Item>"
+        Return DrawPage("<Heading>Tax</Heading><Page Number=""1"">" & String.Format(ls_Item, "Social Security - Employee") & String.Format(ls_Item, as_Title) & "</Page>",
+            Sub(lu_Args) Call New cPrTX_Status(lu_Args).Print())
+    End Function
+
+    ''' <summary>The two pages differ right of ai_FromX.</summary>
+    Private Shared Function Differs(ByVal ao_A As Bitmap, ByVal ao_B As Bitmap, Optional ByVal ai_FromX As Integer = 0) As Boolean
+        For x As Integer = ai_FromX To 849
             For y As Integer = 0 To 1099
                 If ao_A.GetPixel(x, y).ToArgb() <> ao_B.GetPixel(x, y).ToArgb() Then Return True
             Next
@@ -85,6 +95,15 @@ Public Class PrintRowTests
         Using lo_A As Bitmap = DrawCombined("81000.00", "0.00"), lo_B As Bitmap = DrawCombined("81000.01", "0.00"), lo_C As Bitmap = DrawCombined("81000.00", "1.00")
             Assert.True(Differs(lo_A, lo_B))
             Assert.True(Differs(lo_A, lo_C))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TaxStatusFiguresStandInTheirColumns()
+        ' Two rows whose titles differ in length: the second row's figures, right of the titles, stand where
+        ' they stand under a short title, in the columns all rows share.
+        Using lo_A As Bitmap = DrawTaxStatus("FUTA Tax"), lo_B As Bitmap = DrawTaxStatus("StateWithholding")
+            Assert.False(Differs(lo_A, lo_B, 200))
         End Using
     End Sub
 
