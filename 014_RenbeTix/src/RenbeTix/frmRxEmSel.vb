@@ -155,14 +155,21 @@ Public Class frmRxEmSel
         Next
         If me_Identifier <> cEnum.RpIdentifier.rpPayroll Then Return lo_Ids
         '   The Payroll Details report reads the ids of the selected employees' paid pay records in the period, as its date path picks them (ListPosition order).
-        Dim lo_Cmd As New OleDbCommand("SELECT aPy.Id, aPy.IdEm FROM aEm LEFT JOIN aPy ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN ? AND ? AND aPy.Status = ? ORDER BY ListPosition", Reports.AppState.Company.Connection)
-        lo_Cmd.Parameters.Add("?", OleDbType.Date).Value = md_DateStart
-        lo_Cmd.Parameters.Add("?", OleDbType.Date).Value = md_DateEnd
-        lo_Cmd.Parameters.AddWithValue("@Status", CInt(cEnum.PayStatusType.Paid))
+        Return PayIds("SELECT aPy.Id, aPy.IdEm FROM aEm LEFT JOIN aPy ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN ? AND ? AND aPy.Status = ? ORDER BY ListPosition", md_DateStart, md_DateEnd, cEnum.PayStatusType.Paid, lo_Ids)
+    End Function
+
+    ''' <summary>
+    ''' The ids (first column) of as_Sql's rows in the period with the status, whose person (second column) is one of ao_People.
+    ''' </summary>
+    Friend Shared Function PayIds(ByVal as_Sql As String, ByVal ad_Start As Date, ByVal ad_End As Date, ByVal ai_Status As Integer, ByVal ao_People As List(Of Integer)) As List(Of Integer)
+        Dim lo_Cmd As New OleDbCommand(as_Sql, Reports.AppState.Company.Connection)
+        lo_Cmd.Parameters.Add("?", OleDbType.Date).Value = ad_Start
+        lo_Cmd.Parameters.Add("?", OleDbType.Date).Value = ad_End
+        lo_Cmd.Parameters.AddWithValue("@Status", ai_Status)
         Dim lo_Dr As OleDbDataReader = lo_Cmd.ExecuteReader()
         Dim lo_PayIds As New List(Of Integer)
         While lo_Dr.Read()
-            If lo_Ids.Contains(CInt(lo_Dr("IdEm"))) Then lo_PayIds.Add(CInt(lo_Dr("Id")))
+            If ao_People.Contains(CInt(lo_Dr(1))) Then lo_PayIds.Add(CInt(lo_Dr(0)))
         End While
         lo_Dr.Close()
         Return lo_PayIds

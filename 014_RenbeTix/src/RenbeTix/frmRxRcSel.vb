@@ -155,17 +155,7 @@ Public Class frmRxRcSel
         Next
         If me_Identifier <> cEnum.RpIdentifier.Form1099 Then Return lo_Ids
         '   The Form 1099 Details report reads the ids of the selected recipients' reconciled payrolls in the period, as its date path picks them (ListPosition order).
-        Dim lo_Cmd As New OleDbCommand("SELECT aPa.Id, aPa.IdRc FROM aRc LEFT JOIN aPa ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN ? AND ? AND aPa.Status = ? ORDER BY ListPosition", Reports.AppState.Company.Connection)
-        lo_Cmd.Parameters.Add("?", OleDbType.Date).Value = md_DateStart
-        lo_Cmd.Parameters.Add("?", OleDbType.Date).Value = md_DateEnd
-        lo_Cmd.Parameters.AddWithValue("@Status", CInt(cEnum.PayrollStatus.Reconciled))
-        Dim lo_Dr As OleDbDataReader = lo_Cmd.ExecuteReader()
-        Dim lo_PayIds As New List(Of Integer)
-        While lo_Dr.Read()
-            If lo_Ids.Contains(CInt(lo_Dr("IdRc"))) Then lo_PayIds.Add(CInt(lo_Dr("Id")))
-        End While
-        lo_Dr.Close()
-        Return lo_PayIds
+        Return frmRxEmSel.PayIds("SELECT aPa.Id, aPa.IdRc FROM aRc LEFT JOIN aPa ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN ? AND ? AND aPa.Status = ? ORDER BY ListPosition", md_DateStart, md_DateEnd, cEnum.PayrollStatus.Reconciled, lo_Ids)
     End Function
 
     Private Sub chkInactive_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkInactive.CheckedChanged, chkArchive.CheckedChanged
