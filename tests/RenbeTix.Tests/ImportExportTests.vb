@@ -90,6 +90,25 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
+    Public Sub GeneralLedgerSummaryListsEachMissingForm1099AccountOnce()
+        ' A recipient paid only a non-monetary compensation, with no accounts typed.
+        Exec("UPDATE aCoCmp SET ReportCode = 1024 WHERE Title = 'Other Income'")
+        Exec("INSERT INTO aPa (FormType, Status, PayDate, GrossPay, NetPay, Switches) VALUES (?, ?, ?, 150, 0, '00')", _
+             CInt(cEnum.Form1099Type.MISC), CInt(cEnum.PaStatus.Stored), PayDate)
+        Exec("INSERT INTO aPaCmp (IdPa, IdCoCmp, Calculation, NonMonetary, Amount, Flags) SELECT ?, Id, 0, 1, 150, '0' FROM aCoCmp WHERE Title = 'Other Income'", LastId("aPa"))
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.GenericGLS_Summary)
+        lo_Profile.WriteSetting("Export File", Path.Combine(ms_Folder, "GLS.csv"))
+        lo_Profile.WriteSetting("Include Payroll", "0")
+        lo_Profile.WriteSetting("Include Form 1099", "1")
+
+        clsEx_GenericGLS_Summary.ExportSummary(lo_Profile, PayDate, PayDate)
+
+        ' The Export Log's list: the compensation's debit, the net pay and the non-monetary credit.
+        Assert.Equal(New String() {"Other Income Debit", "Net Pay Credit", "Other Income Credit"}, _
+            lo_Profile.MissingAccountAL.Cast(Of clsExMissingAccount)().Select(Function(lo_M) lo_M.Description & " " & lo_M.Type).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub ExportSelectionListsTheTitledFormatsAndOkOpensAndSavesTheChosenOne()
         Dim lo_Sel As New ExportSelectionForm
         ' N09P's main window, the MDI parent, is not shown here, so each form's Load is called as Show would.

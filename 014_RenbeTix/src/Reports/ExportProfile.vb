@@ -1217,6 +1217,7 @@ Friend Class ExportProfile
 
 			mCommand = New OleDb.OleDbCommand
 			mCommand.Connection = AppState.Company.Connection
+			mMissingAccount = Nothing
 
 			Select Case Category
 				Case Support.cEnum.ExCategory.Py
@@ -1294,6 +1295,10 @@ Friend Class ExportProfile
 						Case Support.cEnum.ExFamily.Employer
 							mCommand.CommandText = "SELECT Title FROM aCoTax WHERE Id = " & CStr(Id)
 							mMissingAccount = New clsExMissingAccount(Category, Family, Id, CStr(mCommand.ExecuteScalar), m_CreditText)
+						Case Support.cEnum.ExFamily.SelfEmployed_Earnings
+							mCommand.CommandText = "SELECT Title FROM aCoCmp WHERE Id = ?"
+							mCommand.Parameters.AddWithValue("@Id", Id)
+							mMissingAccount = New clsExMissingAccount(Category, Family, Id, CStr(mCommand.ExecuteScalar), m_CreditText)
 						Case Support.cEnum.ExFamily.AdjustmentNoDepartment
 							mMissingAccount = New clsExMissingAccount(Category, Family,
 							 1, "No Department", m_DebitText)
@@ -1312,7 +1317,7 @@ Friend Class ExportProfile
 
 			' Nothing in this class clears MissingAccountAL, so entries accumulate for the life of
 			' the profile.
-			m_MissingAccountAL.Add(mMissingAccount)
+			If mMissingAccount IsNot Nothing Then m_MissingAccountAL.Add(mMissingAccount)
 
 		End If
 
