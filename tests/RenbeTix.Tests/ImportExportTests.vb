@@ -115,6 +115,33 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
+    Public Sub PeachtreeTaxDepositLineCarriesTheAccountTypedForItInSetup()
+        ' A Form 941 deposit of 90.00, all on its first line, paid on the pay date.
+        Dim lo_Deposit As New TaxDeposit(CInt(Scalar("SELECT Id FROM aCoDpo WHERE Anchor = ? AND TaxState = '**'", CInt(cEnum.DpoAnchor.Form941))))
+        lo_Deposit.DateOfPayment = PayDate : lo_Deposit.QuarterApply = 1 : lo_Deposit.MonthApply = 3
+        lo_Deposit.PaymentAmount = 90D : lo_Deposit.ApplyAmount = 90D : lo_Deposit.LineAL(0).Amount = 90D
+        lo_Deposit.Save()
+        Dim li_IdLine As Integer = lo_Deposit.LineAL(0).IdCoDpoLine
+        ' Setup's Tax Deposit accounts, every row typed and saved as frmExAccounts saves them.
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.PeachTree)
+        lo_Profile.LoadCategoryAccounts(cEnum.ExCategory.DpoTax, cEnum.ExModifier.Detail)
+        For Each lo_Account As clsExAccount In lo_Profile.DpoTaxAL
+            lo_Account.Account = "T" & lo_Account.IdItem
+        Next
+        lo_Profile.SaveAccounts()
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Peachtree.csv")
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Include Payroll", "0")
+        lo_Profile.WriteSetting("Include Tax Deposits", "1")
+
+        clsEX_Peachtree.ExportJournal(lo_Profile, PayDate, PayDate)
+
+        ' Date, deposit, reference, line count, account, line title, debit: the line's own account.
+        Assert.Contains(",T" & li_IdLine & "," & CStr(Scalar("SELECT Title FROM aCoDpoLine WHERE Id = ?", li_IdLine)) & ",90.00,", File.ReadAllLines(ls_Out)(0))
+        Assert.Empty(lo_Profile.MissingAccountAL)
+    End Sub
+
+    <Fact>
     Public Sub BackupThenRestoreGivesBackTheSameCompanyFile()
         AppState.Company.Close(False)
         Dim ls_Backup As String = Path.Combine(ms_Folder, "Acme.B09")

@@ -306,10 +306,10 @@ Public Class clsEX_CompUFloor
                                         StoreByNumber(IDField).Amount += InAmount
                                         Temp = ex.LoadAccountName(cEnum.ExIdentifier.IdCoInc,
                                               cEnum.ExCategory.Income,
-                                              cEnum.ExFamily.Employee,
+                                              cEnum.ExFamily.Ded,
                                               PyDed.IdCoDed)
                                         If IsNothing(Temp) OrElse Temp.Length = 0 Then
-                                            ex.RecordMissingAccount(cEnum.ExCategory.Income, cEnum.ExFamily.Employee, PyDed.IdCoDed)
+                                            ex.RecordMissingAccount(cEnum.ExCategory.Income, cEnum.ExFamily.Ded, PyDed.IdCoDed)
                                             Temp = ""
                                         End If
                                         Temp = Temp.PadRight(5, " ")

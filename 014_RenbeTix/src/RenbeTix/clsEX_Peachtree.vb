@@ -338,9 +338,9 @@ Namespace RenbeTix
                                             ' deposit type. The same line index therefore posts to
                                             ' the same account under every deposit type, while the
                                             ' total record below uses the deposit index (Idx).
-                                            AcctNum = oEx.LoadAccountName(oEx.Identifier, cEnum.ExCategory.CoDpo, cEnum.ExFamily.Ded, Idy)
+                                            AcctNum = oEx.LoadAccountName(oEx.Identifier, cEnum.ExCategory.CoDpo, cEnum.ExFamily.Co_DepositLine, Idy)
                                             If IsNothing(AcctNum) OrElse AcctNum.Length = 0 Then
-                                                oEx.RecordMissingAccount(cEnum.ExCategory.CoDpo, cEnum.ExFamily.Ded, Idy)
+                                                oEx.RecordMissingAccount(cEnum.ExCategory.CoDpo, cEnum.ExFamily.Co_DepositLine, Idy)
                                             End If
                                             fs.Write(AcctNum & ",")                  'account number
                                             fs.Write(Reports.DpoLineRecord.GetLineTitle(Idy) & ",")          'description
@@ -448,9 +448,9 @@ Namespace RenbeTix
                                             fs.Write(Reports.DpoRecord.GetTitleById(Idx) & ",")    'Description
                                             fs.Write(",")              'Reference
                                             fs.Write(LineCount & ",")        'Number of lines (including this header, and all the additional lines following)
-                                            AcctNum = oEx.LoadAccountName(oEx.Identifier, cEnum.ExCategory.DedPay, cEnum.ExFamily.Ded, Idy)
+                                            AcctNum = oEx.LoadAccountName(oEx.Identifier, cEnum.ExCategory.DedPay, cEnum.ExFamily.Co_DepositLine, Idy)
                                             If IsNothing(AcctNum) OrElse AcctNum.Length = 0 Then
-                                                oEx.RecordMissingAccount(cEnum.ExCategory.DedPay, cEnum.ExFamily.Ded, Idy)
+                                                oEx.RecordMissingAccount(cEnum.ExCategory.DedPay, cEnum.ExFamily.Co_DepositLine, Idy)
                                             End If
                                             fs.Write(AcctNum & ",")                  'account number
                                             fs.Write(Reports.DpoLineRecord.GetLineTitle(Idy) & ",")          'description
