@@ -81,10 +81,10 @@ Namespace RenbeTix
             ExConfig.MissingAccountAL.Clear()
             Try
                 ExportFile = ExConfig.ReadSetting("Export File", "")
-                ' "1" appends to an existing file; anything else replaces its contents. The file
+                ' True appends to an existing file; False replaces its contents. The file
                 ' is opened before any other setting is read, so a later failure leaves it holding
                 ' only the rows written before that point.
-                If ExConfig.ReadSetting("Append Data", "0") = "1" Then
+                If CBool(ExConfig.ReadSetting("Append Data", "0")) Then
                     Srw = New StreamWriter(ExportFile, True)
                 Else
                     Srw = New StreamWriter(ExportFile)
@@ -137,7 +137,7 @@ Namespace RenbeTix
                 IncludeAllItems = ExConfig.ReadSetting("Include All Items", "0")
                 ' Payroll is included unless switched off, while the other three sections are off
                 ' unless switched on.
-                If ExConfig.ReadSetting("Include Payroll", "1") = "1" Then
+                If CBool(ExConfig.ReadSetting("Include Payroll", "1")) Then
                     ept.IsPyActive = True
                     If CkActCount = 0 Then
                         ' BETWEEN includes both end dates. The ORDER BY fixes the row order and,
@@ -395,7 +395,7 @@ Namespace RenbeTix
                     ept.IsPyActive = False
                 End If
                 Reports.AppState.MainForm.ProgressEnd()
-                If ExConfig.ReadSetting("Include Tax Deposits", "0") = "1" Then
+                If CBool(ExConfig.ReadSetting("Include Tax Deposits", "0")) Then
                     ept.IsPmtTaxActive = True
                     If CkActCount = 0 Then
                         ' This query has no ORDER BY, so assigned check numbers follow whatever
@@ -552,7 +552,7 @@ Namespace RenbeTix
                 ' Uses the same rows and layout as tax deposits, filtered to the deduction side of
                 ' aCoDpo. Accounts come from the DeductionPayments category, and the section has
                 ' its own counters.
-                If ExConfig.ReadSetting("Include Deduction Payments", "0") = "1" Then
+                If CBool(ExConfig.ReadSetting("Include Deduction Payments", "0")) Then
                     ept.IsPmtDedActive = True
                     If CkActCount = 0 Then
                         Cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo" & _
@@ -692,7 +692,7 @@ Namespace RenbeTix
                     Next Dr1
                 End If
                 Reports.AppState.MainForm.ProgressEnd()
-                If ExConfig.ReadSetting("Include Form 1099", "0") = "1" Then
+                If CBool(ExConfig.ReadSetting("Include Form 1099", "0")) Then
                     ept.IsPaActive = True
                     If CkActCount = 0 Then
                         Cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa" & _

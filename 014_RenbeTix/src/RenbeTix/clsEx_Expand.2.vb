@@ -2462,7 +2462,7 @@ Partial Public Class clsEx_Expand
 					ConfigStore.LoadCategoryAccounts(cEnum.ExCategory.Form1099, exportModifier)
 					irc = ConfigStore.PaAccountList.Count + dt.Rows.Count + 2
 				Else
-					irc = dt.Rows.Count
+					irc = dt.Rows.Count + 1
 				End If
 				Reports.AppState.MainForm.ProgressStart("Exporting Form 1099 Data:", irc)
 				irc = 0
