@@ -3607,15 +3607,15 @@ Public Class cEnum
         ' Names 014's export files use: the "Export Data" choice (whole data, net only, net by
         ' department) and the department/job title the accounts are kept by.
         Complete = Full
-        Detailed = Full
+        Detailed = UseSetup ' Charter: numbers from this setup
         Standard = Full
-        CoPyDefault = Full
+        CoPyDefault = UseSetup ' Charter: numbers from this setup
         Line_Item = Full
         Dpo = Full
         Screen = Full
         Raw = Full
         EXPENSE_CATEGORIES = Full
-        Simple = NetOnly
+        Simple = UseDpTitle ' Charter: department titles
         PAY_FROM = NetOnly
         CoPy = NetByDepartment
         PAY_DEPOSIT_TO = NetByDepartment
@@ -3637,9 +3637,9 @@ Public Class cEnum
         AdjustmentJobCat = UseJ3Title
         ' Expand's expenditure mode, which no other choice above stands for.
         cAccExpenditures = 9
-        ' frmExSetup's defaults: all accounts, detailed data, and CaltaNor's job allocation taken from
-        ' the payroll setup.
-        Accounts = Full
+        ' frmExSetup's defaults: Charter's accounts from this setup, detailed data, and Expand's job
+        ' allocation taken from the payroll setup.
+        Accounts = UseSetup
         Detail = Full
         RenbeTix_Payroll = UseSetup
     End Enum

@@ -143,7 +143,7 @@ Public Class clsEx_CaltaNorSolutions
         ' the missing account message at the end.
         _StoreBy = CType(CInt(exProfile.ReadSetting("Export Job", CStr(cEnum.ExModifier.JobCode))), cEnum.ExModifier)
         Select Case _StoreBy
-            Case cEnum.ExModifier.Department
+            Case cEnum.ExModifier.DepartmentCode
                 strULogic = "department"
             Case cEnum.ExModifier.JobCode
                 strULogic = "job code"
@@ -239,7 +239,7 @@ Public Class clsEx_CaltaNorSolutions
                 Dim intExpAcct As Integer = 0
                 Dim intNetPayAcct As Integer = 0
                 Select Case _StoreBy
-                    Case cEnum.ExModifier.Department
+                    Case cEnum.ExModifier.DepartmentCode
                         ' The accounts for the adjustment and net pay lines come from company
                         ' settings and default to Id 1, which is written with the strNoJob title.
                         intExpAcct = CInt(AppState.Company.ReadSetting("Export:CaltaNorSolutions", "Dp Adjust PyAcct", "1"))
@@ -267,7 +267,7 @@ Public Class clsEx_CaltaNorSolutions
                     strDescr = CStr(objCommand.ExecuteScalar)
                 End If
                 Select Case _StoreBy
-                    Case cEnum.ExModifier.Department
+                    Case cEnum.ExModifier.DepartmentCode
                         strPyTitle = "SELECT Title FROM aDp WHERE Id = " & CStr(intNetPayAcct)
                     Case cEnum.ExModifier.JobCode
                         strPyTitle = "SELECT Title FROM aJ1 WHERE Id = " & CStr(intNetPayAcct)
@@ -388,7 +388,7 @@ Public Class clsEx_CaltaNorSolutions
                                         fs.Write("""" & eInc.JobTitle & """,")
                                     End If
                                     Select Case _StoreBy
-                                        Case cEnum.ExModifier.Department
+                                        Case cEnum.ExModifier.DepartmentCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_Income, eInc.CoId, eInc.JobTitle, eInc.IdJob, 1, 1, 1)
                                         Case cEnum.ExModifier.JobCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_Income, eInc.CoId, eInc.JobTitle, 1, eInc.IdJob, 1, 1)
@@ -436,7 +436,7 @@ Public Class clsEx_CaltaNorSolutions
                                         fs.Write("""" & eInc.JobTitle & """,")
                                     End If
                                     Select Case _StoreBy
-                                        Case cEnum.ExModifier.Department
+                                        Case cEnum.ExModifier.DepartmentCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_Deduction, eInc.CoId, eInc.JobTitle, eInc.IdJob, 1, 1, 1)
                                         Case cEnum.ExModifier.JobCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_Deduction, eInc.CoId, eInc.JobTitle, 1, eInc.IdJob, 1, 1)
@@ -477,7 +477,7 @@ Public Class clsEx_CaltaNorSolutions
                                         fs.Write("""" & eInc.JobTitle & """,")
                                     End If
                                     Select Case _StoreBy
-                                        Case cEnum.ExModifier.Department
+                                        Case cEnum.ExModifier.DepartmentCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_Deposit, eInc.CoId, eInc.JobTitle, eInc.IdJob, 1, 1, 1)
                                         Case cEnum.ExModifier.JobCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_Deposit, eInc.CoId, eInc.JobTitle, 1, eInc.IdJob, 1, 1)
@@ -519,7 +519,7 @@ Public Class clsEx_CaltaNorSolutions
                                         fs.Write("""" & eInc.JobTitle & """,")
                                     End If
                                     Select Case _StoreBy
-                                        Case cEnum.ExModifier.Department
+                                        Case cEnum.ExModifier.DepartmentCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_Adjustment, eInc.CoId, eInc.JobTitle, eInc.IdJob, 1, 1, 1)
                                         Case cEnum.ExModifier.JobCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_Adjustment, eInc.CoId, eInc.JobTitle, 1, eInc.IdJob, 1, 1)
@@ -577,7 +577,7 @@ Public Class clsEx_CaltaNorSolutions
                                     fs.Write("""" & strDescr & """,")
                                 End If
                                 Select Case _StoreBy
-                                    Case cEnum.ExModifier.Department
+                                    Case cEnum.ExModifier.DepartmentCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_AdjustmentAmount, 1, strDescr, intExpAcct, 1, 1, 1)
                                     Case cEnum.ExModifier.JobCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_AdjustmentAmount, 1, strDescr, 1, intExpAcct, 1, 1)
@@ -618,7 +618,7 @@ Public Class clsEx_CaltaNorSolutions
                                     fs.Write("""" & strDescr & """,")
                                 End If
                                 Select Case _StoreBy
-                                    Case cEnum.ExModifier.Department
+                                    Case cEnum.ExModifier.DepartmentCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_AdjustmentNetPay, 1, strDescr, intExpAcct, 1, 1, 1)
                                     Case cEnum.ExModifier.JobCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_AdjustmentNetPay, 1, strDescr, 1, intExpAcct, 1, 1)
@@ -664,7 +664,7 @@ Public Class clsEx_CaltaNorSolutions
                                     fs.Write("""" & strNetPayTitle & """,")
                                 End If
                                 Select Case _StoreBy
-                                    Case cEnum.ExModifier.Department
+                                    Case cEnum.ExModifier.DepartmentCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_Pay, 1, strNetPayTitle, intNetPayAcct, 1, 1, 1)
                                     Case cEnum.ExModifier.JobCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Expense_Payment, cEnum.ExFamily.Expense_Payment_Pay, 1, strNetPayTitle, 1, intNetPayAcct, 1, 1)
@@ -1004,7 +1004,7 @@ Public Class clsEx_CaltaNorSolutions
                 Dim intExpAcct As Integer = 0
                 Dim intNetPayAcct As Integer = 0
                 Select Case _StoreBy
-                    Case cEnum.ExModifier.Department
+                    Case cEnum.ExModifier.DepartmentCode
                         intExpAcct = CInt(AppState.Company.ReadSetting("Export:CaltaNorSolutions", "Dp Adjust PaAcct", "1"))
                         intNetPayAcct = CInt(AppState.Company.ReadSetting("Export:CaltaNorSolutions", "Dp NetPay PaAcct", "1"))
                         strPyTitle = "SELECT Title FROM aDp WHERE Id = " & CStr(intExpAcct)
@@ -1029,7 +1029,7 @@ Public Class clsEx_CaltaNorSolutions
                     strPaAdjustTitle = CStr(objCommand.ExecuteScalar)
                 End If
                 Select Case _StoreBy
-                    Case cEnum.ExModifier.Department
+                    Case cEnum.ExModifier.DepartmentCode
                         strPyTitle = "SELECT Title FROM aDp WHERE Id = " & CStr(intNetPayAcct)
                     Case cEnum.ExModifier.JobCode
                         strPyTitle = "SELECT Title FROM aJ1 WHERE Id = " & CStr(intNetPayAcct)
@@ -1132,7 +1132,7 @@ Public Class clsEx_CaltaNorSolutions
                                         fs.Write("""" & eInc.JobTitle & """,")
                                     End If
                                     Select Case _StoreBy
-                                        Case cEnum.ExModifier.Department
+                                        Case cEnum.ExModifier.DepartmentCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Post_Compensation_Comp, eInc.CoId, eInc.JobTitle, eInc.IdJob, 1, 1, 1)
                                         Case cEnum.ExModifier.JobCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Post_Compensation_Comp, eInc.CoId, eInc.JobTitle, 1, eInc.IdJob, 1, 1)
@@ -1173,7 +1173,7 @@ Public Class clsEx_CaltaNorSolutions
                                         fs.Write("""" & eInc.JobTitle & """,")
                                     End If
                                     Select Case _StoreBy
-                                        Case cEnum.ExModifier.Department
+                                        Case cEnum.ExModifier.DepartmentCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Post_Compensation_Deduction, eInc.CoId, eInc.JobTitle, eInc.IdJob, 1, 1, 1)
                                         Case cEnum.ExModifier.JobCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Post_Compensation_Deduction, eInc.CoId, eInc.JobTitle, 1, eInc.IdJob, 1, 1)
@@ -1214,7 +1214,7 @@ Public Class clsEx_CaltaNorSolutions
                                         fs.Write("""" & eInc.JobTitle & """,")
                                     End If
                                     Select Case _StoreBy
-                                        Case cEnum.ExModifier.Department
+                                        Case cEnum.ExModifier.DepartmentCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Expense_Payment_Adjustment, eInc.CoId, eInc.JobTitle, eInc.IdJob, 1, 1, 1)
                                         Case cEnum.ExModifier.JobCode
                                             Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Expense_Payment_Adjustment, eInc.CoId, eInc.JobTitle, 1, eInc.IdJob, 1, 1)
@@ -1262,7 +1262,7 @@ Public Class clsEx_CaltaNorSolutions
                                     fs.Write("""" & strPaAdjustTitle & """,")
                                 End If
                                 Select Case _StoreBy
-                                    Case cEnum.ExModifier.Department
+                                    Case cEnum.ExModifier.DepartmentCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Expense_Payment_AdjustmentAmount, 1, strPaAdjustTitle, intExpAcct, 1, 1, 1)
                                     Case cEnum.ExModifier.JobCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Expense_Payment_AdjustmentAmount, 1, strPaAdjustTitle, 1, intExpAcct, 1, 1)
@@ -1299,7 +1299,7 @@ Public Class clsEx_CaltaNorSolutions
                                     fs.Write("""" & strPaAdjustTitle & """,")
                                 End If
                                 Select Case _StoreBy
-                                    Case cEnum.ExModifier.Department
+                                    Case cEnum.ExModifier.DepartmentCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Expense_Payment_AdjustmentNetPay, 1, strPaAdjustTitle, intExpAcct, 1, 1, 1)
                                     Case cEnum.ExModifier.JobCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Expense_Payment_AdjustmentNetPay, 1, strPaAdjustTitle, 1, intExpAcct, 1, 1)
@@ -1342,7 +1342,7 @@ Public Class clsEx_CaltaNorSolutions
                                     fs.Write("""" & strPaNetPayTitle & """,")
                                 End If
                                 Select Case _StoreBy
-                                    Case cEnum.ExModifier.Department
+                                    Case cEnum.ExModifier.DepartmentCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Expense_Payment_Pay, 1, strPaNetPayTitle, intNetPayAcct, 1, 1, 1)
                                     Case cEnum.ExModifier.JobCode
                                         Account = New clsExAccount(cEnum.ExIdentifier.NineTen, cEnum.ExCategory.Post_Compensation, cEnum.ExFamily.Expense_Payment_Pay, 1, strPaNetPayTitle, 1, intNetPayAcct, 1, 1)
@@ -1442,7 +1442,7 @@ Public Class clsEx_CaltaNorSolutions
 
         eInc = Nothing
         Select Case _StoreBy
-            Case cEnum.ExModifier.Department
+            Case cEnum.ExModifier.DepartmentCode
                 eInc.IdEmRc = Payroll_New.IdEm
                 eInc.IdJob = Payroll.IdDp
                 eInc.JobTitle = JobRecord.GetTitle(Payroll.IdDp, cEnum.JobType.Department)
@@ -1511,7 +1511,7 @@ Public Class clsEx_CaltaNorSolutions
 
         eInc = Nothing
         Select Case _StoreBy
-            Case cEnum.ExModifier.Department
+            Case cEnum.ExModifier.DepartmentCode
                 eInc.IdEmRc = Payroll_New.IdEm
                 eInc.IdJob = Payroll.IdDp
                 eInc.JobTitle = JobRecord.GetTitle(Payroll.IdDp, cEnum.JobType.Department)
@@ -1599,7 +1599,7 @@ Public Class clsEx_CaltaNorSolutions
             eInc = Nothing
 
             Select Case _StoreBy
-                Case cEnum.ExModifier.Department
+                Case cEnum.ExModifier.DepartmentCode
                     eInc.IdEmRc = Payroll_New.IdEm
                     eInc.IdJob = Payroll_New.IdDp
                     eInc.JobTitle = JobRecord.GetTitle(Payroll_New.IdDp, cEnum.JobType.Department)
@@ -1723,7 +1723,7 @@ Public Class clsEx_CaltaNorSolutions
 
         eInc = Nothing
         Select Case _StoreBy
-            Case cEnum.ExModifier.Department
+            Case cEnum.ExModifier.DepartmentCode
                 eInc.IdEmRc = CompensationRec_Letter.IdRc
                 eInc.IdJob = ComprecLetter.IdDp
                 eInc.JobTitle = JobRecord.GetTitle(ComprecLetter.IdDp, cEnum.JobType.Department)
@@ -1787,7 +1787,7 @@ Public Class clsEx_CaltaNorSolutions
 
         eInc = Nothing
         Select Case _StoreBy
-            Case cEnum.ExModifier.Department
+            Case cEnum.ExModifier.DepartmentCode
                 eInc.IdEmRc = CompensationRec_Letter.IdRc
                 eInc.IdJob = ComprecLetter.IdDp
                 eInc.JobTitle = JobRecord.GetTitle(ComprecLetter.IdDp, cEnum.JobType.Department)
@@ -1864,7 +1864,7 @@ Public Class clsEx_CaltaNorSolutions
             eInc = Nothing
 
             Select Case _StoreBy
-                Case cEnum.ExModifier.Department
+                Case cEnum.ExModifier.DepartmentCode
                     eInc.IdEmRc = CompensationRec_Letter.IdRc
                     eInc.IdJob = CompensationRec_Letter.IdDp
                     eInc.JobTitle = JobRecord.GetTitle(CompensationRec_Letter.IdDp, cEnum.JobType.Department)

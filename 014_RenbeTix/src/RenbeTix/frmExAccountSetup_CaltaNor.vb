@@ -317,7 +317,7 @@ Public Class frmExAccountSetup_CaltaNor
         AccountsList.Items(0).Selected = True
         ' Any other modifier leaves the caption without a suffix.
         Select Case m_enmModifier
-            Case cEnum.ExModifier.Department
+            Case cEnum.ExModifier.DepartmentCode
                 strModifier = " by Department"
             Case cEnum.ExModifier.JobCode
                 strModifier = " by Job Code"

@@ -140,7 +140,7 @@ Partial Public Class frmExSetup : Inherits System.Windows.Forms.Form
         Call cboCaltaNor_Allocate.Items.Add(New cListItem("Job Class Titles", 7))
         Call cboCaltaNor_Allocate.Items.Add(New cListItem("Job Category Titles", 8))
 
-        exportMod = CType(_exportSetup.ReadSetting("Export Job", CStr(SC.ExModifier.RenbeTix_Payroll)), SC.ExModifier)
+        exportMod = CType(_exportSetup.ReadSetting("Export Job", CStr(SC.ExModifier.JobCode)), SC.ExModifier)
 
         For I As Int32 = 0 To Me.cboCaltaNor_Allocate.Items.Count - 1
           If CType(Me.cboCaltaNor_Allocate.Items(I), cListItem).Id = exportMod Then
