@@ -108,7 +108,7 @@ Namespace RenbeTix
                 ' order department, job code, job class, job category. The other three slots get
                 ' 1. For example, JobClass with mId 7 passes 1, 1, 7, 1.
                 Select Case mexModifier
-                    Case RenbeTix.Support.cEnum.ExModifier.Department
+                    Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
                         mexA = New clsExAccount(mPrfl.Identifier, RenbeTix.Support.cEnum.ExCategory.Payables, mexCtl.ItemFamily, mexCtl.IdItem, mJob, mId, 1, 1, 1)
                     Case RenbeTix.Support.cEnum.ExModifier.JobCode
                         mexA = New clsExAccount(mPrfl.Identifier, RenbeTix.Support.cEnum.ExCategory.Payables, mexCtl.ItemFamily, mexCtl.IdItem, mJob, 1, mId, 1, 1)
@@ -123,7 +123,7 @@ Namespace RenbeTix
                 ' Any category other than Payables is treated as Payroll. This matches the Pa/Py
                 ' split in the load methods and in btnOK.
                 Select Case mexModifier
-                    Case RenbeTix.Support.cEnum.ExModifier.Department
+                    Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
                         mexA = New clsExAccount(mPrfl.Identifier, RenbeTix.Support.cEnum.ExCategory.Payroll, mexCtl.ItemFamily, mexCtl.IdItem, mJob, mId, 1, 1, 1)
                     Case RenbeTix.Support.cEnum.ExModifier.JobCode
                         mexA = New clsExAccount(mPrfl.Identifier, RenbeTix.Support.cEnum.ExCategory.Payroll, mexCtl.ItemFamily, mexCtl.IdItem, mJob, 1, mId, 1, 1)
@@ -142,7 +142,7 @@ Namespace RenbeTix
 
             ' A modifier outside these four leaves sSystem empty and the title unchanged.
             Select Case mexModifier
-                Case RenbeTix.Support.cEnum.ExModifier.Department
+                Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
                     sSystem = " by Department"
                 Case RenbeTix.Support.cEnum.ExModifier.JobCode
                     sSystem = " by Job Code"
@@ -174,7 +174,7 @@ Namespace RenbeTix
                     If mexCtl.ItemFamily = RenbeTix.Support.cEnum.ExFamily.eDDprtType Then
                         Select Case mexModifier
                             ' save payable...
-                            Case RenbeTix.Support.cEnum.ExModifier.Department
+                            Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
                                 ' The id is written as a decimal string, the form the load methods
                                 ' parse back with CType.
                                 mPrfl.WriteSetting("Dp NetPay PaAcct", CStr(mId))
@@ -195,7 +195,7 @@ Namespace RenbeTix
 
                         Select Case mexModifier
                             ' save payable...
-                            Case RenbeTix.Support.cEnum.ExModifier.Department
+                            Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
                                 mPrfl.WriteSetting("Dp Adjust PaAcct", CStr(mId))
                                 mexA.IdDp = mId
                             Case RenbeTix.Support.cEnum.ExModifier.JobCode
@@ -213,7 +213,7 @@ Namespace RenbeTix
                         ' give "DpAcctPa:3:42".
                         Select Case mexModifier
                             ' save payable...
-                            Case RenbeTix.Support.cEnum.ExModifier.Department
+                            Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
                                 mPrfl.WriteSetting("DpAcctPa:" & mKey, CStr(mId))
                                 mexA.IdDp = mId
                             Case RenbeTix.Support.cEnum.ExModifier.JobCode
@@ -240,7 +240,7 @@ Namespace RenbeTix
                     If mexCtl.ItemFamily = RenbeTix.Support.cEnum.ExFamily.eDDprtType Then
                         Select Case mexModifier
                             ' save payable...
-                            Case RenbeTix.Support.cEnum.ExModifier.Department
+                            Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
                                 mPrfl.WriteSetting("Dp NetPay PyAcct", CStr(mId))
                                 mexA.IdDp = mId
                             Case RenbeTix.Support.cEnum.ExModifier.JobCode
@@ -259,7 +259,7 @@ Namespace RenbeTix
 
                         Select Case mexModifier
                             ' save payable...
-                            Case RenbeTix.Support.cEnum.ExModifier.Department
+                            Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
                                 mPrfl.WriteSetting("Dp Adjust PyAcct", CStr(mId))
                                 mexA.IdDp = mId
                             Case RenbeTix.Support.cEnum.ExModifier.JobCode
@@ -275,7 +275,7 @@ Namespace RenbeTix
                     Else
                         Select Case mexModifier
                             ' save payables...
-                            Case RenbeTix.Support.cEnum.ExModifier.Department
+                            Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
                                 mPrfl.WriteSetting("DpAcctPy:" & mKey, CStr(mId))
                                 mexA.IdDp = mId
                             Case RenbeTix.Support.cEnum.ExModifier.JobCode
@@ -334,7 +334,7 @@ Namespace RenbeTix
 
             Select Case mexModifier
 
-                Case RenbeTix.Support.cEnum.ExModifier.Department
+                Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
 
                     ' CType throws if the stored setting is not a whole number.
                     If mexCtl.Category = RenbeTix.Support.cEnum.ExCategory.Payables Then
@@ -499,7 +499,7 @@ Namespace RenbeTix
 
             Select Case mexModifier
 
-                Case RenbeTix.Support.cEnum.ExModifier.Department
+                Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
 
                     If mexCtl.Category = RenbeTix.Support.cEnum.ExCategory.Payables Then
                         ' get the pa adjst payable:descriptor...elt value...
@@ -658,7 +658,7 @@ Namespace RenbeTix
 
             Select Case mexModifier
 
-                Case RenbeTix.Support.cEnum.ExModifier.Department
+                Case RenbeTix.Support.cEnum.ExModifier.DepartmentCode
 
                     If mexCtl.Category = RenbeTix.Support.cEnum.ExCategory.Payables Then
                         ' get the pa adjst payable:descriptor...elt value...
