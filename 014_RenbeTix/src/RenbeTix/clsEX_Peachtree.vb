@@ -582,6 +582,24 @@ Namespace RenbeTix
                             fs.Write(Format(-PaAddup.TotalNet, "0.00") & ",")  'Credit balance
                             fs.WriteLine(",,,")     'four more blank fields on this record
 
+                            'Write the nonmonetary compensation balance records to the file.
+                            For Idx = 1 To PaAddup.CmpData.GetUpperBound(0)
+                                If (PaAddup.CmpData(Idx).HasCmpData) And (PaAddup.CmpData(Idx).Amount <> 0) AndAlso PaAddup.CmpData(Idx).IsNonMonetary Then
+                                    fs.Write(strLine & ",")     'Date
+                                    fs.Write("Form 1099 " & strLine & ",")    'Description
+                                    fs.Write(",")              'Reference
+                                    fs.Write(LineCount & ",")        'Number of lines (including the header, and the three additional lines following)
+                                    AcctNum = oEx.LoadAccountName(oEx.Identifier, cEnum.ExCategory.Form1099, cEnum.ExFamily.NonMonetary, Idx)
+                                    If IsNothing(AcctNum) OrElse AcctNum.Length = 0 Then
+                                        oEx.RecordMissingAccount(cEnum.ExCategory.Form1099, cEnum.ExFamily.NonMonetary, Idx)
+                                    End If
+                                    fs.Write(AcctNum & ",")                  'account number
+                                    fs.Write(ComparisonRecord.GetTitle(Idx) & ",")          'description
+                                    fs.Write(Format(-PaAddup.CmpData(Idx).Amount, "0.00") & ",")          'credit amount
+                                    fs.WriteLine(",,,")         'four more blank fields on this record
+                                End If
+                            Next
+
                             For Idx = 1 To PaAddup.TaxData.GetUpperBound(0)
                                 If (PaAddup.TaxData(Idx).HasTaxData) And (PaAddup.TaxData(Idx).Amount <> 0) Then
                                     fs.Write(strLine & ",")     'Date
