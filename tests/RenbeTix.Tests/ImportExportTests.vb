@@ -192,4 +192,28 @@ Public Class ImportExportTests
         Assert.Equal("123-45-6789", CStr(Scalar("SELECT SSAN FROM aEm WHERE LastName = 'Lee'")))
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aEmInc")))
     End Sub
+
+    <Fact>
+    Public Sub UniversalExportWritesAWithheldTaxInTheCreditColumn()
+        ' An employee saved as Setup saves one, paid 25 hours at 20.00 and calculated as frmPyMod does it.
+        Exec("UPDATE aCoInc SET Calculation = ?, Rate = 20 WHERE Anchor = ?", CInt(cEnum.IncCalculation.Hours), CInt(cEnum.IncAnchor.RegularWages))
+        Dim lo_Em As New Employee("2", 0, "")
+        lo_Em.Name.First = "Bob"
+        lo_Em.Name.Last = "Ray"
+        lo_Em.Save()
+        Dim lo_Check As New PayCheck(PayDate, PayDate.AddDays(-6), PayDate, LastId("aEm"))
+        CType(lo_Check.IncAL(0), PayrollIncome).Hours = 25D
+        lo_Check.Calculate(True)
+        lo_Check.Save()
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Universal.csv")
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Expand)
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Checking Account", "0")
+        lo_Profile.WriteSetting("Include Payroll", "True")
+
+        clsEx_Expand.ExportData(lo_Profile, PayDate, PayDate)
+
+        ' Job code, account, date, debit, credit, item: the employee's 6.2% of 500.00 is a 31.00 credit.
+        Assert.Contains("""" & Format(PayDate, "MM/dd/yyyy") & ""","""",""31.00"",""Social Security - Employee""", File.ReadAllText(ls_Out))
+    End Sub
 End Class

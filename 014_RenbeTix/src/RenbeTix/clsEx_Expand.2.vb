@@ -550,7 +550,7 @@ Partial Public Class clsEx_Expand
 								If rd.Amount <> 0 Then
 									' Each list gives its rows a family by the list they sit in,
 									' not by the helper that filled it: _allRows Earnings,
-									' _detailItems EmployeeTax, ExportRows CompanyTax,
+									' _detailItems CompanyTax, ExportRows EmployeeTax,
 									' _footerItems Deduction. Zero amounts are dropped. In summary
 									' mode rows are only queued in _sortItems and written after
 									' all checks; otherwise each row is written at once.
@@ -602,7 +602,7 @@ Partial Public Class clsEx_Expand
 								'rd is a structure defined within the class module, and all payroll items are
 								'stored within this record object.
 								If rd.Amount <> 0 Then
-									rd.Family = cEnum.ExFamily.EmployeeTax
+									rd.Family = cEnum.ExFamily.CompanyTax
 									rd.Category = cEnum.ExCategory.Payroll
 									rd.NoEmInfo = False
 									rd.CheckNumber = strCheckNumber
@@ -641,7 +641,7 @@ Partial Public Class clsEx_Expand
 								'rd is a structure defined within the class module, and all payroll items are
 								'stored within this record object.
 								If rd.Amount <> 0 Then
-									rd.Family = cEnum.ExFamily.CompanyTax
+									rd.Family = cEnum.ExFamily.EmployeeTax
 									rd.Category = cEnum.ExCategory.Payroll
 									rd.NoEmInfo = False
 									rd.SummaryByJob = False

@@ -536,6 +536,7 @@ Partial Public Class clsEx_Expand
 
          If component.Amount <> 0 And component.NonMonetary = True Then
             TotalJobAmount = TotalJobAmount + row.Amount
+            TotalTax = TotalTax + row.Amount
             _footerItems.Add(row)
          End If
 
