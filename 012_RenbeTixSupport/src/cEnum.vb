@@ -2644,7 +2644,7 @@ Public Class cEnum
         cDedPayer_Company = Company
         cDedPayer_Employee = Employee
         vEmployee = Employee
-        Coded_Employee = Employee
+        Coded_Employee = Company ' clsEX_Juris: the deductions it expenses
         EmployerMatch = Company
     End Enum
 
@@ -3198,9 +3198,10 @@ Public Class cEnum
         Empower = Form1099
         Project = Form1099
         A_Total = Form1099
-        Vendor = Form1099
-        ' Expand's commission rows and the account-balance screen have no section above.
-        Commission = 7
+        ' Expand's vendor rows are the tax deposits and its commission rows the deduction payments;
+        ' the account-balance screen has no section above.
+        Vendor = TaxDeposit
+        Commission = DeductionPayment
         Account = 8
         ' clsEX_Juris: the tax deposit, deduction payment and Form 1099 sections.
         TaxDepo = TaxDeposit
@@ -3372,17 +3373,18 @@ Public Class cEnum
         RcPayment = Compensation
         RcWithholding = Tax
         Deductions = Deduction
-        ' Expand's own payroll-item families, compared against but set by no code here; each its own value.
-        Vac_Sick = 510
-        Custom_Pay = 511
-        DirMailer = 512
-        Tips = 513
-        EmpExpense = 514
+        ' Expand's amount columns: beside Earnings its debit column names the other debit families
+        ' its rows carry, beside Deductions its credit column the credit ones; Not_CurrentlyUsed56 none.
+        Vac_Sick = Compensation
+        Custom_Pay = CoDeduction
+        DirMailer = DpoLine
+        Tips = RoundingDebit
+        EmpExpense = NetPay
         Not_CurrentlyUsed56 = 515
-        Fee = 516
-        Benefit_Plan = 517
-        Tips_Distributed = 518
-        Tips_Allocated = 519
+        Fee = Tax
+        Benefit_Plan = DpoAmount
+        Tips_Distributed = DpoLineRefund
+        Tips_Allocated = RoundingCredit
         Additive = Deduction
         Fringe = CoDeduction
         Company_Taxes = Tax
@@ -6315,7 +6317,7 @@ Public Class cEnum
         DOWNNEAREST0001 = 6
         Tenths = OneCent
         Multiply = Dollar
-        ToDollars = Dollar
+        ToDollars = OneCent ' dollars and cents, as Expand's other job splits round
         rpTenth = Tenth
     End Enum
 

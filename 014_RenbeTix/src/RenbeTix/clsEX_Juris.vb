@@ -206,8 +206,8 @@ Public Class clsEX_Juris
 
                   '*** DEDUCTIONS ***
                   For Each deduction In check.DeductionItems
-                     ' Only employee-paid deductions get a positive line here. The offset loop
-                     ' below writes a line for every deduction, whatever the payer.
+                     ' Only company-paid deductions get a positive (expense) line here. The offset
+                     ' loop below writes a line for every deduction, whatever the payer.
                      If deduction.Payer = SPC.DedPayer.Coded_Employee Then
                         ' For calculation type 15 the amount comes from GetDedRate at the pay date
                         ' instead of the stored Amount. The offset loop applies the same rule, so

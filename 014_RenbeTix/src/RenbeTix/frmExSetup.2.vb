@@ -197,10 +197,9 @@ Partial Public Class frmExSetup
         _exportSetup.WriteSetting("Include Form 1099", CStr(chkPa.Checked))
         _exportSetup.WriteSetting("Include Tax Deposits", CStr(chkDpoTax.Checked))
         _exportSetup.WriteSetting("Include Deduction Payments", CStr(chkDpoDed.Checked))
-        ' The empty Case is what keeps MiLLEnium and Expand from calling SaveAccounts. Every other
-        ' format saves accounts.
+        ' Every format saves the accounts typed in frmExAccounts; MiLLEnium's and Expand's own
+        ' payroll account forms save theirs as they close.
         Select Case _exportSetup.Identifier
-            Case ExIdentifier.ExMiLLEnium, ExIdentifier.ExReportFormatExpand
             Case Else
                 _exportSetup.SaveAccounts()
         End Select
