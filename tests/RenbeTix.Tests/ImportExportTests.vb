@@ -161,6 +161,38 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
+    Public Sub MoneyManagerWritesTheCompanyPaidDeductionUnderTheAccountTypedForItInSetup()
+        ' An employee saved as Setup saves one, paid 25 hours at 20.00 and calculated as frmPyMod does it.
+        Exec("UPDATE aCoInc SET Calculation = ?, Rate = 20 WHERE Anchor = ?", CInt(cEnum.IncCalculation.Hours), CInt(cEnum.IncAnchor.RegularWages))
+        Dim lo_Em As New Employee("2", 0, "")
+        lo_Em.Name.First = "Bob"
+        lo_Em.Name.Last = "Ray"
+        lo_Em.Save()
+        Dim lo_Check As New PayCheck(PayDate, PayDate.AddDays(-6), PayDate, LastId("aEm"))
+        CType(lo_Check.IncAL(0), PayrollIncome).Hours = 25D
+        lo_Check.Calculate(True)
+        lo_Check.Save()
+        ' Setup's payroll accounts, every row typed; the tax-deposit grid is opened before OK saves them.
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.MoneyManager)
+        lo_Profile.LoadCategoryAccounts(cEnum.ExCategory.Py, cEnum.ExModifier.Detail)
+        For Each lo_Account As clsExAccount In lo_Profile.PyAL
+            lo_Account.Account = "M" & lo_Account.IdItem
+        Next
+        lo_Profile.LoadCategoryAccounts(cEnum.ExCategory.DpoTax, cEnum.ExModifier.Detail)
+        lo_Profile.SaveAccounts()
+        Dim ls_Out As String = Path.Combine(ms_Folder, "MoneyManager.txt")
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Checking Account", CStr(Scalar("SELECT IdCkAct FROM aPy")))
+
+        clsEx_MoneyManager.ExportPayroll(lo_Profile, PayDate, PayDate)
+
+        ' Category, title, amount: the company's 6.2% of 500.00 under the account typed for it.
+        Assert.Contains("SM" & CStr(Scalar("SELECT Id FROM aCoDed WHERE Title = 'Social Security - Company'")) & vbLf & _
+            "ESocial Security - Company" & vbLf & "$31.00", File.ReadAllText(ls_Out).Replace(vbCr, ""))
+        Assert.Empty(lo_Profile.MissingAccountAL)
+    End Sub
+
+    <Fact>
     Public Sub BackupThenRestoreGivesBackTheSameCompanyFile()
         AppState.Company.Close(False)
         Dim ls_Backup As String = Path.Combine(ms_Folder, "Acme.B09")

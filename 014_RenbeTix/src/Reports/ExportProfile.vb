@@ -587,10 +587,10 @@ Friend Class ExportProfile
 			Case Support.cEnum.ExIdentifier.QuickBooks
 				BuildStandardAccounts(Category, False)
 
-			' For categories other than Py, this replaces the Py list and leaves that category's
-			' own list as it was, while its dirty flag below is still cleared.
+			' Money Manager exports paychecks only: its one list is Py's, and the other categories'
+			' lists stay as they were, so opening them keeps the payroll accounts typed.
 			Case Support.cEnum.ExIdentifier.MoneyManager
-				BuildMoneyManagerAccounts(Category)
+				If Category = Support.cEnum.ExCategory.Py Then BuildMoneyManagerAccounts(Category)
 
 			' Every other identifier, including ones without a constructor case, gets the standard
 			' lists with Net Pay.
@@ -1004,8 +1004,8 @@ Friend Class ExportProfile
 
 
 	''' <summary>
-	''' Always fills m_PyAL, whatever Category is; Category only tags the entries. Only Payer = 1
-	''' deductions are listed, with no Net Pay and no employer deductions. An entry whose Account is
+	''' Fills m_PyAL. Only the company-paid (Payer = 2) deductions are listed, the ones the export
+	''' writes as paid by employer, with no Net Pay. An entry whose Account is
 	''' empty after construction takes the mapping value, always looked up under category Py.
 	''' </summary>
 	Private Sub BuildMoneyManagerAccounts(ByVal Category As Support.cEnum.ExCategory)
@@ -1031,7 +1031,7 @@ Friend Class ExportProfile
 		Next
 
 		With mCommand
-			.CommandText = "SELECT Id, Title FROM aCoDed WHERE Status = " & 1 & " AND Payer = " & 1 & " ORDER BY ListPosition"
+			.CommandText = "SELECT Id, Title FROM aCoDed WHERE Status = " & 1 & " AND Payer = " & 2 & " ORDER BY ListPosition"
 		End With
 		mDataAdapter.SelectCommand = mCommand
 		mDataTable.Clear()
