@@ -3470,7 +3470,7 @@ Public Class cEnum
         Dr_Liability = DpoAmountOnly
         ' Names clsEX_Juris gives the standard families: payroll income, employee deductions (debit)
         ' and their offset (credit), net pay, non-monetary income; tax deposit and deduction payment
-        ' lines, amounts and refunds; 1099 compensation and tax. clsEx_Custom: employee deductions.
+        ' lines, amounts and refunds; 1099 compensation and tax. clsEx_Custom: company-paid deductions.
         Inc_Inc = Income
         Inc_Ded = CoDeduction
         Inc_Off = Deduction
@@ -3481,7 +3481,7 @@ Public Class cEnum
         Dpo_Ref = DpoLineRefund
         Cmp_Cmp = Compensation
         Cmp_Tax = Tax
-        DeductionCodes = Deduction
+        DeductionCodes = CoDeduction
     End Enum
 
     Public Enum ExIdentifier
@@ -10451,7 +10451,7 @@ Public Class cEnum
 
     Public Enum DedCalc As Integer
         ' clsEx_Custom: a deduction whose amount comes from the company's rate for the pay date.
-        YTD = DedCalculation.CoPercent
+        YTD = DedCalculation.AgPercent
     End Enum
 
     Public Enum DepAnchor As Integer

@@ -216,4 +216,36 @@ Public Class ImportExportTests
         ' Job code, account, date, debit, credit, item: the employee's 6.2% of 500.00 is a 31.00 credit.
         Assert.Contains("""" & Format(PayDate, "MM/dd/yyyy") & ""","""",""31.00"",""Social Security - Employee""", File.ReadAllText(ls_Out))
     End Sub
+
+    <Fact>
+    Public Sub CustomExportDebitsACompanyPaidDeductionAndNetPayUnderTheirOwnSetupRows()
+        ' An employee paid 25 hours at 10.48: the company's Medicare, 1.45% of 262.00, is 3.80 on the pay record.
+        Exec("UPDATE aCoInc SET Calculation = ?, Rate = 10.48 WHERE Anchor = ?", CInt(cEnum.IncCalculation.Hours), CInt(cEnum.IncAnchor.RegularWages))
+        Dim lo_Em As New Employee("2", 0, "")
+        lo_Em.Name.First = "Bob"
+        lo_Em.Name.Last = "Ray"
+        lo_Em.Save()
+        Dim lo_Check As New PayCheck(PayDate, PayDate.AddDays(-6), PayDate, LastId("aEm"))
+        CType(lo_Check.IncAL(0), PayrollIncome).Hours = 25D
+        lo_Check.Calculate(True)
+        lo_Check.Save()
+        ' Setup's payroll accounts, each row typed with its family and item, saved as frmExAccounts saves them.
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Custom)
+        lo_Profile.LoadCategoryAccounts(cEnum.ExCategory.Py, cEnum.ExModifier.Detail)
+        For Each lo_Account As clsExAccount In lo_Profile.PyAL
+            lo_Account.Account = CInt(lo_Account.Family) & "-" & lo_Account.IdItem
+        Next
+        lo_Profile.SaveAccounts()
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Custom.csv")
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Checking Account", "0")
+
+        clsEx_Custom.ExportCheckRegister(lo_Profile, PayDate, PayDate)
+
+        ' Account, date, debit, credit, title: the company-paid (2) and Net Pay (3) rows' accounts.
+        Dim ls_Date As String = """" & Format(PayDate, "MM/dd/yyyy") & ""","
+        Dim ls_File As String = File.ReadAllText(ls_Out)
+        Assert.Contains("""2-" & CStr(Scalar("SELECT Id FROM aCoDed WHERE Title = 'Medicare - Company'")) & """," & ls_Date & """3.80"","""",""Medicare - Company""", ls_File)
+        Assert.Contains("""3-1""," & ls_Date & """"",""" & Format(lo_Check.NetPay, "0.00") & """,""Net Pay""", ls_File)
+    End Sub
 End Class

@@ -301,9 +301,9 @@ Namespace RenbeTix
                 For gDpx = 1 To gPyAddupRec.DedData.GetUpperBound(0)
                   If gPyAddupRec.DedData(gDpx).HasDedData And gPyAddupRec.DedData(gDpx).Amount <> 0 AndAlso _
                       gPyAddupRec.DedData(gDpx).Payer = cEnum.DedPayer.Company Then
-                    gAccount = profile.LoadAccountName(profile.Identifier, cEnum.ExCategory.Paycheck, cEnum.ExFamily.Deduction, gDpx)
+                    gAccount = profile.LoadAccountName(profile.Identifier, cEnum.ExCategory.Paycheck, cEnum.ExFamily.CoDeduction, gDpx)
                     If IsNothing(gAccount) OrElse gAccount.Length = 0 Then
-                      profile.RecordMissingAccount(cEnum.ExCategory.Paycheck, cEnum.ExFamily.Deduction, gDpx)
+                      profile.RecordMissingAccount(cEnum.ExCategory.Paycheck, cEnum.ExFamily.CoDeduction, gDpx)
                       gGrossInc = True
                     End If
                     gItemRec.Account = gAccount

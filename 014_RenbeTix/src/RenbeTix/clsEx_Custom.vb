@@ -293,16 +293,16 @@ Namespace RenbeTix
                                         End If
                                     End If
                                 Next Ded
-                                ' The net pay credit always uses Payroll account 1. A zero net pay
+                                ' The net pay credit always uses Net Pay account 1. A zero net pay
                                 ' is written only when Include Net is on.
                                 If Not Ckr.NetPay = 0 Or IncNet Then
                                     ExportAccount = ExConfig.LoadAccountName(ExConfig. _
                                         Identifier, cEnum.ExCategory.Entities, _
-                                        cEnum.ExFamily.Payroll, 1)
+                                        cEnum.ExFamily.Net, 1)
                                     If IsNothing(ExportAccount) OrElse _
                                         ExportAccount.Length = 0 Then ExConfig. _
                                         RecordMissingAccount(cEnum.ExCategory.Entities, cEnum. _
-                                        ExFamily.Payroll, 1)
+                                        ExFamily.Net, 1)
                                     Srw.Write("""" & ExportAccount & """" & ",")
                                     Srw.Write("""" & Strings.Format(Ckr.PayDate, _
                                         DateFormat) & """" & ",")
@@ -780,15 +780,15 @@ Namespace RenbeTix
                                         Srw.WriteLine()
                                     End If
                                 Next Cmp
-                                ' The Net Pay credit uses Form1099s Payroll account 1 and is
+                                ' The Net Pay credit uses Form1099s Net Pay account 1 and is
                                 ' written even when it is zero.
                                 ExportAccount = ExConfig.LoadAccountName(ExConfig. _
                                     Identifier, cEnum.ExCategory.Form1099s, _
-                                    cEnum.ExFamily.Payroll, 1)
+                                    cEnum.ExFamily.Net, 1)
                                 If IsNothing(ExportAccount) OrElse _
                                     ExportAccount.Length = 0 Then ExConfig.RecordMissingAccount( _
                                     cEnum.ExCategory.Form1099s, cEnum.ExFamily. _
-                                    Payroll, 1)
+                                    Net, 1)
                                 Srw.Write("""" & ExportAccount & """" & ",")
                                 Srw.Write("""" & Strings.Format(Cpa.PayDate, _
                                     DateFormat) & """" & ",")
