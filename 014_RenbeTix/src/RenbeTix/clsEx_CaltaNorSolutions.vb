@@ -1470,6 +1470,7 @@ Public Class clsEx_CaltaNorSolutions
             ' income line.
             If olInput.Amount <> 0 And olInput.NonMonetary Then
                 _PyNewNetPayTotal = _PyNewNetPayTotal + eInc.Amount
+                _PyNetPayTotal = _PyNetPayTotal + eInc.Amount
                 _AdjustAL.Add(eInc)
             End If
         Next
@@ -1749,6 +1750,7 @@ Public Class clsEx_CaltaNorSolutions
             Call _ItemAL.Add(eInc)
             If olInput.Amount <> 0 And olInput.NonMonetary Then
                 _PyNewNetPayTotal = _PyNewNetPayTotal + eInc.Amount
+                _PyNetPayTotal = _PyNetPayTotal + eInc.Amount
                 _AdjustAL.Add(eInc)
             End If
         Next
