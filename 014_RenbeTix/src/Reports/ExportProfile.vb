@@ -1242,7 +1242,7 @@ Friend Class ExportProfile
 						Case Support.cEnum.ExFamily.AdjustmentDebit
 							mMissingAccount = New clsExMissingAccount(Category, Family,
 							 1, "Adjustment", m_DebitText)
-						Case Support.cEnum.ExFamily.Ded, Support.cEnum.ExFamily.Expense_Payment_Deposit
+						Case Support.cEnum.ExFamily.Ded
 							mCommand.CommandText = "SELECT Title FROM aCoDed WHERE Id = " & CStr(Id)
 							mMissingAccount = New clsExMissingAccount(Category, Family, Id, CStr(mCommand.ExecuteScalar), m_CreditText)
 						Case Support.cEnum.ExFamily.SelfEmployed_Earnings
@@ -1295,7 +1295,7 @@ Friend Class ExportProfile
 						Case Support.cEnum.ExFamily.Employer
 							mCommand.CommandText = "SELECT Title FROM aCoTax WHERE Id = " & CStr(Id)
 							mMissingAccount = New clsExMissingAccount(Category, Family, Id, CStr(mCommand.ExecuteScalar), m_CreditText)
-						Case Support.cEnum.ExFamily.SelfEmployed_Earnings, Support.cEnum.ExFamily.Expense_Payment_Adjustment
+						Case Support.cEnum.ExFamily.SelfEmployed_Earnings
 							mCommand.CommandText = "SELECT Title FROM aCoCmp WHERE Id = ?"
 							mCommand.Parameters.AddWithValue("@Id", Id)
 							mMissingAccount = New clsExMissingAccount(Category, Family, Id, CStr(mCommand.ExecuteScalar), m_CreditText)
