@@ -3283,11 +3283,11 @@ Public Class cEnum
         AdjustedForRounding = RoundingCredit
         eDDprtType = NetPay
         Expense_Payment_Income = Income
-        Expense_Payment_Deduction = Deduction
-        Expense_Payment_Deposit = NetPayByDp
+        Expense_Payment_Deduction = CoDeduction
+        Expense_Payment_Deposit = Deduction
         Expense_Payment_Pay = NetPay
         Expense_Payment_AdjustmentNetPay = NetPayOnly
-        Expense_Payment_Adjustment = RoundingDebit
+        Expense_Payment_Adjustment = NonMonetary
         Expense_Payment_AdjustmentAmount = RoundingCredit
         Post_Compensation_Comp = Compensation
         Post_Compensation_Deduction = Tax
