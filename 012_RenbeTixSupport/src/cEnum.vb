@@ -3518,7 +3518,8 @@ Public Class cEnum
         ComputFloor = CompUFloor
         CustomExport = Custom
         ExportCaltaNorSolutions = CaltaNorSolutions
-        Expand = 19
+        ' Universal Export (clsEx_Expand): frmExSetup places its settings group, grpUniversal, under Universal.
+        Expand = Universal
         ExportExpand = Expand
         InAb = 20
         ' Names 014's export files use for the export formats above (Conversions.ex lists its targets in
@@ -3552,7 +3553,8 @@ Public Class cEnum
         ExReportFormatExpand = Expand
         ExpandApplications = Expand
         ExpandExport = Expand
-        DataPlus = Expand
+        ' Conversions.ex's target without an option group (Expand's is grpUniversal); no listed format has it.
+        DataPlus = 19
         doi = Expand
         glo = CaltaNorSolutions
         SRP = YesICan

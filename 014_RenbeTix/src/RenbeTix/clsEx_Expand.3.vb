@@ -72,10 +72,13 @@ Partial Public Class clsEx_Expand
                             Select Case oBreakout.Breakout
                                 Case cEnum.Breakout.DivDep
                                     ' The DivDep breakout takes its department from IdJob in
-                                    ' expenditure mode and from Payroll.IdDp otherwise. The
-                                    ' department columns at the end use the same rule.
+                                    ' expenditure mode and otherwise from Form1099Data.IdDp on a
+                                    ' 1099 row and Payroll.IdDp on any other. The department
+                                    ' columns at the end use the same rule.
                                     If _expandMode = cEnum.ExModifier.cAccExpenditures Then
                                         iDeptId = oRow.IdJob
+                                    ElseIf oRow.Category = cEnum.ExCategory.Form1099 Then
+                                        iDeptId = oRow.Form1099Data.IdDp
                                     Else
                                         iDeptId = oRow.Payroll.IdDp
                                     End If

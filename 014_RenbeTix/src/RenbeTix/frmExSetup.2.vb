@@ -145,7 +145,7 @@ Partial Public Class frmExSetup
                     rp.Save()
                 Next
                 'Clear the breakout collection
-                _breakoutList = Reports.ReportItemBase.LoadBreakouts(RpIdentifier.rpBreakoutUniversal)
+                _breakoutList = Reports.ReportItemBase.LoadBreakouts(RpIdentifier.ExportBreakouts)
             Case ExIdentifier.ExReportFormatUniversal
                 Dim rp As clsRpBreakout
                 For Each rp In _breakoutList
@@ -310,7 +310,7 @@ Partial Public Class frmExSetup
         ' otherwise, so a selection normally exists here.
         Dim cBreak As cListItem = CType(lstUnivAvailable.SelectedItem, cListItem)
         Dim clsRp As clsRpBreakout
-        clsRp = New clsRpBreakout(BreakoutFamily.Job, RpIdentifier.rpBreakoutUniversal, CType(cBreak.Id, Breakout))
+        clsRp = New clsRpBreakout(BreakoutFamily.Job, RpIdentifier.ExportBreakouts, CType(cBreak.Id, Breakout))
         ' Both ListPosition and Index set here are reassigned by RefreshUnivAvailable at the end
         ' of this handler, which uses a 0-based position.
         clsRp.ListPosition = lstUnivBreakout.Items.Count + 1

@@ -210,12 +210,12 @@ Partial Public Class frmExSetup : Inherits System.Windows.Forms.Form
         Me.chkExpand_IncludeHeader.Checked = CBool(_exportSetup.ReadSetting("Include Header", "0"))
 
         '-- depending on the collection, break it up
-        Me._breakoutList = Reports.ReportItemBase.LoadBreakouts(SC.RpIdentifier.Accnts_ByDepartment)
+        Me._breakoutList = Reports.ReportItemBase.LoadBreakouts(SC.RpIdentifier.ExportBreakouts)
 
-        ' When nothing is saved for this report, one DoNotBreakout entry marked NewItem is added
-        ' so the payroll setup button finds a new item and opens. ListPosition is one-based: with
-        ' an empty list box the entry gets position 1. The counter starts at 0 and is raised
-        ' before use, so the first index is 1.
+        ' When nothing is saved for this report, one DoNotBreakout entry marked NewItem is added.
+        ' It is neither listed nor saved, so the payroll setup button still needs an added
+        ' breakout. ListPosition is one-based: with an empty list box the entry gets position 1.
+        ' The counter starts at 0 and is raised before use, so the first index is 1.
         If _breakoutList.Count = 0 Then
           rp = New clsRpBreakout(SC.BreakoutFamily.EmployeeData, SC.RpIdentifier.Accnts_ByDepartment, SC.Breakout.DoNotBreakout)
           rp.ListPosition = Me.lstUnivBreakout.Items.Count + 1
@@ -478,9 +478,9 @@ Partial Public Class frmExSetup : Inherits System.Windows.Forms.Form
         ' Applied before the breakout check and the dialog, so both see the current form settings.
         Call ApplyExportSettings()
 
-        '-- check that there is at least one new item in the array
+        '-- check that there is at least one active breakout in the array
         For Each rp In _breakoutList
-          If rp.Status = SC.Status.NewItem Then cnt += 1
+          If rp.Status = SC.Status.ActiveActive Then cnt += 1
         Next
 
         If cnt > 0 Then
