@@ -3178,8 +3178,8 @@ Public Class cEnum
         DeductionPayments = DeductionPayment
         DedPayment = DeductionPayment
         TabDedPayment = DeductionPayment
-        Payables = DeductionPayment
         Pa = Form1099
+        Payables = Form1099
         PaHdr = Form1099
         Rc = Form1099
         Compensation = Form1099
