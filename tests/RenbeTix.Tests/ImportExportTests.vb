@@ -162,16 +162,7 @@ Public Class ImportExportTests
 
     <Fact>
     Public Sub MoneyManagerWritesTheCompanyPaidDeductionUnderTheAccountTypedForItInSetup()
-        ' An employee saved as Setup saves one, paid 25 hours at 20.00 and calculated as frmPyMod does it.
-        Exec("UPDATE aCoInc SET Calculation = ?, Rate = 20 WHERE Anchor = ?", CInt(cEnum.IncCalculation.Hours), CInt(cEnum.IncAnchor.RegularWages))
-        Dim lo_Em As New Employee("2", 0, "")
-        lo_Em.Name.First = "Bob"
-        lo_Em.Name.Last = "Ray"
-        lo_Em.Save()
-        Dim lo_Check As New PayCheck(PayDate, PayDate.AddDays(-6), PayDate, LastId("aEm"))
-        CType(lo_Check.IncAL(0), PayrollIncome).Hours = 25D
-        lo_Check.Calculate(True)
-        lo_Check.Save()
+        PayBobRay(20D)
         ' Setup's payroll accounts, every row typed; the tax-deposit grid is opened before OK saves them.
         Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.MoneyManager)
         lo_Profile.LoadCategoryAccounts(cEnum.ExCategory.Py, cEnum.ExModifier.Detail)
@@ -227,16 +218,7 @@ Public Class ImportExportTests
 
     <Fact>
     Public Sub UniversalExportWritesAWithheldTaxInTheCreditColumn()
-        ' An employee saved as Setup saves one, paid 25 hours at 20.00 and calculated as frmPyMod does it.
-        Exec("UPDATE aCoInc SET Calculation = ?, Rate = 20 WHERE Anchor = ?", CInt(cEnum.IncCalculation.Hours), CInt(cEnum.IncAnchor.RegularWages))
-        Dim lo_Em As New Employee("2", 0, "")
-        lo_Em.Name.First = "Bob"
-        lo_Em.Name.Last = "Ray"
-        lo_Em.Save()
-        Dim lo_Check As New PayCheck(PayDate, PayDate.AddDays(-6), PayDate, LastId("aEm"))
-        CType(lo_Check.IncAL(0), PayrollIncome).Hours = 25D
-        lo_Check.Calculate(True)
-        lo_Check.Save()
+        PayBobRay(20D)
         Dim ls_Out As String = Path.Combine(ms_Folder, "Universal.csv")
         Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Expand)
         lo_Profile.WriteSetting("Export File", ls_Out)
@@ -252,15 +234,7 @@ Public Class ImportExportTests
     <Fact>
     Public Sub CustomExportDebitsACompanyPaidDeductionAndNetPayUnderTheirOwnSetupRows()
         ' An employee paid 25 hours at 10.48: the company's Medicare, 1.45% of 262.00, is 3.80 on the pay record.
-        Exec("UPDATE aCoInc SET Calculation = ?, Rate = 10.48 WHERE Anchor = ?", CInt(cEnum.IncCalculation.Hours), CInt(cEnum.IncAnchor.RegularWages))
-        Dim lo_Em As New Employee("2", 0, "")
-        lo_Em.Name.First = "Bob"
-        lo_Em.Name.Last = "Ray"
-        lo_Em.Save()
-        Dim lo_Check As New PayCheck(PayDate, PayDate.AddDays(-6), PayDate, LastId("aEm"))
-        CType(lo_Check.IncAL(0), PayrollIncome).Hours = 25D
-        lo_Check.Calculate(True)
-        lo_Check.Save()
+        Dim lo_Check As PayCheck = PayBobRay(10.48D)
         ' Setup's payroll accounts, each row typed with its family and item, saved as frmExAccounts saves them.
         Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Custom)
         lo_Profile.LoadCategoryAccounts(cEnum.ExCategory.Py, cEnum.ExModifier.Detail)
@@ -280,4 +254,18 @@ Public Class ImportExportTests
         Assert.Contains("""2-" & CStr(Scalar("SELECT Id FROM aCoDed WHERE Title = 'Medicare - Company'")) & """," & ls_Date & """3.80"","""",""Medicare - Company""", ls_File)
         Assert.Contains("""3-1""," & ls_Date & """"",""" & Format(lo_Check.NetPay, "0.00") & """,""Net Pay""", ls_File)
     End Sub
+    ' An employee saved as Setup saves one, paid 25 hours at the given rate and calculated as frmPyMod does it.
+    Private Function PayBobRay(ad_Rate As Decimal) As PayCheck
+        Exec("UPDATE aCoInc SET Calculation = ?, Rate = ? WHERE Anchor = ?", CInt(cEnum.IncCalculation.Hours), ad_Rate, CInt(cEnum.IncAnchor.RegularWages))
+        Dim lo_Em As New Employee("2", 0, "")
+        lo_Em.Name.First = "Bob"
+        lo_Em.Name.Last = "Ray"
+        lo_Em.Save()
+        Dim lo_Check As New PayCheck(PayDate, PayDate.AddDays(-6), PayDate, LastId("aEm"))
+        CType(lo_Check.IncAL(0), PayrollIncome).Hours = 25D
+        lo_Check.Calculate(True)
+        lo_Check.Save()
+        Return lo_Check
+    End Function
+
 End Class
