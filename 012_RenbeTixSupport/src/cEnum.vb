@@ -5233,8 +5233,8 @@ Public Class cEnum
         Retirement_Match = RetirementPlanC
         IncOvertimeHours = Overtime
         ' The export setup (frmExAccountSetup_CaltaNor) lists an income again as a summary credit when
-        ' this bit is set; no bit above stands for it, so it takes the next free bit.
-        Summary = 134217728
+        ' this bit is set: the item's "non-monetary" box, whose line the exports credit under Summary.
+        Summary = NonMonetary
     End Enum
 
     Public Enum SelectFrom As Byte
