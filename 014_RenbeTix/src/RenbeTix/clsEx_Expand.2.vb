@@ -551,7 +551,7 @@ Partial Public Class clsEx_Expand
 									' Each list gives its rows a family by the list they sit in,
 									' not by the helper that filled it: _allRows Earnings,
 									' _detailItems CompanyTax, ExportRows EmployeeTax,
-									' _footerItems Deduction. Zero amounts are dropped. In summary
+									' _footerItems Summary. Zero amounts are dropped. In summary
 									' mode rows are only queued in _sortItems and written after
 									' all checks; otherwise each row is written at once.
 									rd.Family = cEnum.ExFamily.Earnings
@@ -681,7 +681,7 @@ Partial Public Class clsEx_Expand
 								'rd is a structure defined within the class module, and all payroll items are
 								'stored within this record object.
 								If rd.Amount <> 0 Then
-									rd.Family = cEnum.ExFamily.Deduction
+									rd.Family = cEnum.ExFamily.Summary
 									rd.Category = cEnum.ExCategory.Payroll
 									rd.SummaryByJob = False
 									rd.CheckNumber = strCheckNumber
@@ -2614,7 +2614,7 @@ Partial Public Class clsEx_Expand
 								'rd is a structure defined within the class module, and all payment items are
 								'stored within this record object.
 								If rd.Amount <> 0 Then
-									rd.Family = cEnum.ExFamily.Deduction
+									rd.Family = cEnum.ExFamily.Summary
 									rd.Category = cEnum.ExCategory.Form1099
 									rd.SummaryByJob = False
 									rd.CheckNumber = strCheckNumber

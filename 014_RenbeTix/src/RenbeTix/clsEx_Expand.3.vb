@@ -378,6 +378,7 @@ Partial Public Class clsEx_Expand
                     ' at their stored sign. The deductions column below shows most of the same
                     ' families with the sign flipped.
                     If oRow.Family = cEnum.ExFamily.Deductions OrElse
+                        oRow.Family = cEnum.ExFamily.Summary OrElse
                         oRow.Family = cEnum.ExFamily.EmpExpense OrElse
                         oRow.Family = cEnum.ExFamily.Not_CurrentlyUsed56 OrElse
                         oRow.Family = cEnum.ExFamily.Fee OrElse
@@ -398,6 +399,7 @@ Partial Public Class clsEx_Expand
                 Else
 
                     If oRow.Family = cEnum.ExFamily.Deductions OrElse
+                        oRow.Family = cEnum.ExFamily.Summary OrElse
                         oRow.Family = cEnum.ExFamily.EmpExpense OrElse
                         oRow.Family = cEnum.ExFamily.Not_CurrentlyUsed56 OrElse
                         oRow.Family = cEnum.ExFamily.Fee OrElse
@@ -420,6 +422,7 @@ Partial Public Class clsEx_Expand
                     ' Not_CurrentlyUsed56. For example, an Amount of 25 is written as "-25.00",
                     ' and an Amount of -25 as "25.00".
                     If oRow.Family = cEnum.ExFamily.Deductions OrElse
+                        oRow.Family = cEnum.ExFamily.Summary OrElse
                         oRow.Family = cEnum.ExFamily.EmpExpense OrElse
                         oRow.Family = cEnum.ExFamily.Fee OrElse
                         oRow.Family = cEnum.ExFamily.Benefit_Plan OrElse
@@ -447,6 +450,7 @@ Partial Public Class clsEx_Expand
                 Else
 
                     If oRow.Family = cEnum.ExFamily.Deductions OrElse
+                        oRow.Family = cEnum.ExFamily.Summary OrElse
                         oRow.Family = cEnum.ExFamily.EmpExpense OrElse
                         oRow.Family = cEnum.ExFamily.Fee OrElse
                         oRow.Family = cEnum.ExFamily.Benefit_Plan OrElse
@@ -486,6 +490,7 @@ Partial Public Class clsEx_Expand
                             LineBuffer.Insert(iColIdx, Format(oRow.Amount, "0.00"))
                         End If
                     ElseIf oRow.Family = cEnum.ExFamily.Deductions OrElse
+                       oRow.Family = cEnum.ExFamily.Summary OrElse
                        oRow.Family = cEnum.ExFamily.EmpExpense OrElse
                        oRow.Family = cEnum.ExFamily.Fee OrElse
                        oRow.Family = cEnum.ExFamily.Benefit_Plan OrElse
@@ -517,6 +522,7 @@ Partial Public Class clsEx_Expand
                         OutputWriter.Write(QuoteMark & Format(oRow.Amount, "0.00") & QuoteMark & Delimiter)
 
                     ElseIf oRow.Family = cEnum.ExFamily.Deductions OrElse
+                       oRow.Family = cEnum.ExFamily.Summary OrElse
                        oRow.Family = cEnum.ExFamily.EmpExpense OrElse
                        oRow.Family = cEnum.ExFamily.Fee OrElse
                        oRow.Family = cEnum.ExFamily.Benefit_Plan OrElse
