@@ -232,6 +232,39 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
+    Public Sub UniversalExportCreditsANonMonetaryCompensationUnderTheAccountTypedForItsSetupRow()
+        ' A recipient paid a non-monetary 150.00 "Other Income" (the compensation's non-monetary box ticked).
+        Exec("UPDATE aCoCmp SET ReportCode = ? WHERE Title = 'Other Income'", CInt(cEnum.ReportCode.NonMonetary))
+        Dim lo_Rc As New Recipient(cEnum.Form1099Type.MISC)
+        lo_Rc.Name.Last = "Hall"
+        lo_Rc.Save()
+        Dim lo_Payment As New PayRecord(PayDate, PayDate.AddDays(-6), PayDate, lo_Rc.Id)
+        lo_Payment.Components.Cast(Of PayrollItem)().Single(Function(lo_C) lo_C.Title = "Other Income").Amount = 150D
+        lo_Payment.CalculateTotals(False)
+        lo_Payment.Save()
+        ' Setup's Form 1099 account list offers the item's credit row; an account typed for it is saved as frmExAccountSetupFinal_CaltaNor saves it.
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Expand)
+        Dim lo_List As New frmExAccountSetup_CaltaNor(lo_Profile, cEnum.ExCategory.Company, cEnum.ExModifier.DepartmentCode, Point.Empty, New ArrayList)
+        GetType(frmExAccountSetup_CaltaNor).GetMethod("frmExAccountSetup_Load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
+            .Invoke(lo_List, New Object() {Nothing, EventArgs.Empty})
+        Dim lo_Row As ListViewItem = lo_List.AccountsList.Items.Cast(Of ListViewItem)().Single(Function(lo_I) lo_I.SubItems(3).Text = "Other Income" AndAlso lo_I.SubItems(4).Text = "Credit")
+        Dim lo_Account As New clsExAccount(cEnum.ExIdentifier.Expand, cEnum.ExCategory.Company, CType(CInt(lo_Row.SubItems(1).Text), cEnum.ExFamily), CInt(lo_Row.SubItems(2).Text), "", 1, 1, 1, 1)
+        lo_Account.Account = "NM"
+        lo_Account.Save()
+        lo_List.Dispose()
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Universal.csv")
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Checking Account", "0")
+        lo_Profile.WriteSetting("Include Payroll", "0")
+        lo_Profile.WriteSetting("Include Form 1099", "1")
+
+        clsEx_Expand.ExportData(lo_Profile, PayDate, PayDate)
+
+        ' Job code, account, date, debit, credit, item: the 150.00 credit under the account typed for it.
+        Assert.Contains("""NM"",""" & Format(PayDate, "MM/dd/yyyy") & ""","""",""150.00"",""Other Income""", File.ReadAllText(ls_Out))
+    End Sub
+
+    <Fact>
     Public Sub CustomExportDebitsACompanyPaidDeductionAndNetPayUnderTheirOwnSetupRows()
         ' An employee paid 25 hours at 10.48: the company's Medicare, 1.45% of 262.00, is 3.80 on the pay record.
         Dim lo_Check As PayCheck = PayBobRay(10.48D)
