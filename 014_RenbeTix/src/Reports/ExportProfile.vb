@@ -1229,7 +1229,7 @@ Friend Class ExportProfile
 							mCommand.CommandText = "SELECT Title FROM aCoDed WHERE Id = " & CStr(Id)
 							mMissingAccount = New clsExMissingAccount(Category, Family, Id, CStr(mCommand.ExecuteScalar), m_DebitText)
 						Case Support.cEnum.ExFamily.NetPay
-							mMissingAccount = New clsExMissingAccount(Category, Family, 1, "Net Pay", m_DebitText)
+							mMissingAccount = New clsExMissingAccount(Category, Family, 1, "Net Pay", m_CreditText)
 						Case Support.cEnum.ExFamily.Dp
 							mCommand.CommandText = "SELECT Title FROM aDp WHERE Id = " & CStr(Id)
 							mMissingAccount = New clsExMissingAccount(Category, Family, Id, CStr(mCommand.ExecuteScalar), m_DebitText)
