@@ -324,7 +324,8 @@ Partial Public Class cPrBase
     ''' The values of a row: the text of an element that holds no elements (after its attributes where
     ''' one is its Label or Title, an EFTPS journal's "Filer ID:", a 1099 journal's "Rent:"), its attributes,
     ''' then the values of its children that are no rows (a child holding only attributes, such as a
-    ''' column heading, gives them as one value). With ab_Names, the names the report gives those values
+    ''' column heading, gives them as one value; one holding only switches, an export log's area Money Manager
+    ''' writes no counts for, gives none). With ab_Names, the names the report gives those values
     ''' (a quarter's value its quarter: Q1).
     ''' </summary>
     Private Shared Function RowCells(ByVal ax_Node As XmlNode, Optional ByVal ab_Names As Boolean = False) As List(Of String)
@@ -334,7 +335,7 @@ Partial Public Class cPrBase
         For Each lx_Child As XmlNode In ax_Node.ChildNodes
             If lx_Child.NodeType = XmlNodeType.Element AndAlso Not IsNestedRow(lx_Child) AndAlso Not IsLeftOut(lx_Child) Then
                 If lx_Child.InnerText = "" AndAlso lx_Child.Attributes.Count > 0 Then
-                    ll_Cells.Add(If(ab_Names, lx_Child.Name, String.Join(" ", AttributeValues(lx_Child).ToArray())))
+                    If lx_Child.Attributes.Cast(Of XmlAttribute)().Any(Function(a) Not IsSwitch(a.Value)) Then ll_Cells.Add(If(ab_Names, lx_Child.Name, String.Join(" ", AttributeValues(lx_Child).ToArray())))
                 ElseIf Not IsSwitch(lx_Child.InnerText) Then
                     ll_Cells.Add(If(ab_Names, If(CType(lx_Child, XmlElement).GetAttribute("Quarter") <> "", "Q" & CType(lx_Child, XmlElement).GetAttribute("Quarter"), lx_Child.Name), lx_Child.InnerText))
                 End If
