@@ -1626,7 +1626,7 @@ Public Class clsEx_CaltaNorSolutions
                 lTotalJbGross = lTotalJbGross + eInc.Amount
                 Call _ItemAL.Add(eInc)
 
-                If ocInput.Amount <> 0 And ocInput.NonMonetary Then
+                If olJbInput.Amount <> 0 And olJbInput.NonMonetary Then
                     _PyNewNetPayTotal = _PyNewNetPayTotal + eInc.Amount
                     _PyNetPayTotal = _PyNetPayTotal + eInc.Amount
                     _AdjustAL.Add(eInc)
@@ -1892,7 +1892,7 @@ Public Class clsEx_CaltaNorSolutions
                 lTotalJbGross = lTotalJbGross + eInc.Amount
                 Call _ItemAL.Add(eInc)
 
-                If ocCmp.Amount <> 0 And ocCmp.NonMonetary Then
+                If olJbInput.Amount <> 0 And olJbInput.NonMonetary Then
                     _PyNewNetPayTotal = _PyNewNetPayTotal + eInc.Amount
                     _PyNetPayTotal = _PyNetPayTotal + eInc.Amount
                     _AdjustAL.Add(eInc)
