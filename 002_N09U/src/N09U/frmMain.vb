@@ -91,29 +91,34 @@ Public Class frmMain
 #End Region
 #Region " All Companies "
     Private Sub setCompanies()
-        SharedState.ProgramInfo.Connection.Open()
-        Dim mCmd As New OleDb.OleDbCommand
-        mCmd.Connection = SharedState.ProgramInfo.Connection
-        '
-        '  Create tables from list of companies
-        '
-        If chkIncludeArchived.Checked Then
-            ' Status 3 rows are added only when archived companies are included; the list order
-            ' comes from ListPosition.
-            mCmd.CommandText = "SELECT * FROM aCompany WHERE Status = " & 1 & " OR Status = " & 3 & " ORDER BY ListPosition"
-        Else
-            mCmd.CommandText = "SELECT * FROM aCompany WHERE Status = " & 1 & " ORDER BY ListPosition"
-        End If
-        Dim mRdrReport As OleDb.OleDbDataReader
-        mRdrReport = mCmd.ExecuteReader
-        Me.lstCo.DisplayMember = "Display"
-        Me.lstCo.ValueMember = "Key"
-        Me.lstCo.Items.Clear()
-        While mRdrReport.Read
-            Me.lstCo.Items.Add(New cListItem(CStr(mRdrReport.Item("Name")), CStr(mRdrReport.Item("FileSpec")), CInt(mRdrReport.Item("Id"))))
-        End While
-        mRdrReport.Close()
-        SharedState.ProgramInfo.Connection.Close()
+        Dim mRdrReport As OleDb.OleDbDataReader = Nothing
+        Try
+            SharedState.ProgramInfo.Connection.Open()
+            Dim mCmd As New OleDb.OleDbCommand
+            mCmd.Connection = SharedState.ProgramInfo.Connection
+            '
+            '  Create tables from list of companies
+            '
+            If chkIncludeArchived.Checked Then
+                ' Status 3 rows are added only when archived companies are included; the list order
+                ' comes from ListPosition.
+                mCmd.CommandText = "SELECT * FROM aCompany WHERE Status = " & 1 & " OR Status = " & 3 & " ORDER BY ListPosition"
+            Else
+                mCmd.CommandText = "SELECT * FROM aCompany WHERE Status = " & 1 & " ORDER BY ListPosition"
+            End If
+            mRdrReport = mCmd.ExecuteReader
+            Me.lstCo.DisplayMember = "Display"
+            Me.lstCo.ValueMember = "Key"
+            Me.lstCo.Items.Clear()
+            While mRdrReport.Read
+                Me.lstCo.Items.Add(New cListItem(CStr(mRdrReport.Item("Name")), CStr(mRdrReport.Item("FileSpec")), CInt(mRdrReport.Item("Id"))))
+            End While
+            mRdrReport.Close()
+            SharedState.ProgramInfo.Connection.Close()
+        Finally
+            If mRdrReport IsNot Nothing AndAlso Not mRdrReport.IsClosed Then mRdrReport.Close()
+            If SharedState.ProgramInfo.Connection.State = ConnectionState.Open Then SharedState.ProgramInfo.Connection.Close()
+        End Try
         If Me.lstCo.Items.Count > 0 Then
             ' Selecting the first item makes sure the Remove, Delete and Backup handlers, which
             ' read SelectedItem directly, always have an item while their buttons are enabled.
@@ -154,7 +159,7 @@ Public Class frmMain
             ' remains.
             coRemove(mId)
             Try
-                IO.File.Delete(mFile)
+                If Not mCoRemoveFailed Then IO.File.Delete(mFile)
             Catch ex As Exception
             End Try
         End If
@@ -162,10 +167,12 @@ Public Class frmMain
         setCompanies()
         Cursor.Current = Cursors.Default
     End Sub
+    Private mCoRemoveFailed As Boolean
     Private Sub coRemove(ByVal mId As Integer)
         '
         '  Companies can appear in this list only once, but should be removed using the primary key anyway--------------
         '
+        mCoRemoveFailed = False
         Try
             ' Every routine opens and closes the shared connection itself, so it must be closed
             ' again before the next handler tries to open it.
@@ -176,6 +183,7 @@ Public Class frmMain
             mCmd.ExecuteNonQuery()
         Catch ex As OleDb.OleDbException
             MessageBox.Show(ex.ToString)
+            mCoRemoveFailed = True
             ' Leaving here still runs the Finally block, so the shared connection is closed on
             ' failure too. Only OleDb errors are caught here.
             Exit Sub
