@@ -65,6 +65,7 @@ Public Class cProgram
                 regKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(skey)
             End If
             regKey.SetValue("JET Folder", Persisted.JETCommonFolder)
+            regKey.Close()
 
             Return True
         Catch
@@ -100,6 +101,9 @@ Public Class cProgram
             ' previous contents.
             MsgBox(ex.ToString)
         Finally
+            If reader IsNot Nothing Then
+                reader.Close()
+            End If
             reader = Nothing
             write = Nothing
             ' This runs on every path, including failures. A PrinterName of Nothing also compares
@@ -228,6 +232,7 @@ Public Class cProgram
             ao_command.ExecuteNonQuery()
 
         Catch e As Exception
+            MsgBox(e.ToString)
         Finally
             If moConnection.State = ConnectionState.Open Then
                 moConnection.Close()
@@ -268,17 +273,20 @@ Public Class cProgram
 
     Public Function GetCompanyCount() As Integer
         Dim ao_cmd As OleDb.OleDbCommand
-        ' Unlike the setting methods, this has no Try. An open or query failure propagates to the
-        ' caller, and the connection is not closed on that path.
+        ' Unlike the setting methods, this has no Catch. An open or query failure propagates to the
+        ' caller; once opened, the connection is closed on every path.
         moConnection.Open()
-        ao_cmd = New OleDb.OleDbCommand
-        ao_cmd.Connection = moConnection
-        ' Only companies whose Status equals the Active value of DataState are counted.
-        ao_cmd.CommandText = "SELECT COUNT(*) FROM aCompany " & _
-        "WHERE Status = " & CInt(Support.cEnum.DataState.Active)
+        Try
+            ao_cmd = New OleDb.OleDbCommand
+            ao_cmd.Connection = moConnection
+            ' Only companies whose Status equals the Active value of DataState are counted.
+            ao_cmd.CommandText = "SELECT COUNT(*) FROM aCompany " & _
+            "WHERE Status = " & CInt(Support.cEnum.DataState.Active)
 
-        GetCompanyCount = CInt(ao_cmd.ExecuteScalar())
-        moConnection.Close()
+            GetCompanyCount = CInt(ao_cmd.ExecuteScalar())
+        Finally
+            moConnection.Close()
+        End Try
     End Function
 
 #Region "Renbetix Properties"
