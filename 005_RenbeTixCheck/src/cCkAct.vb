@@ -6,9 +6,9 @@ Imports System.Data.OleDb
 ''' <summary>
 ''' Holds one row of aCkAct, the company checking account used to pay payroll and tax or deduction
 ''' payments. The editing constructor loads the row, Save writes it back, SaveCheckNumber writes
-''' only LastCheckNumber, and Delete removes the row or marks it inactive. The connection field is
-''' Shared, so every instance uses whichever connection the last constructor that takes a connection
-''' stored.
+''' only LastCheckNumber, and Delete removes the row or marks it inactive. An instance built with a
+''' connection keeps that connection; one built without a connection uses whichever connection the
+''' last constructor that takes a connection stored.
 ''' </summary>
 Public Class cCkAct
 
@@ -16,6 +16,7 @@ Public Class cCkAct
 
     '   These are the class's private variables
     Shared mo_CNN As OleDbConnection                    'Winpen's Connection
+    Private mo_OwnCNN As OleDbConnection                'This account's connection
 
     Private mb_IsNew As Boolean
     Private mi_Id As Integer
@@ -82,8 +83,8 @@ Public Class cCkAct
     End Sub
 
     ''' <summary>
-    ''' Builds a new, unsaved account. It replaces the connection shared by all instances, so
-    ''' existing objects will use this connection from now on. Id stays 0, and that is what makes
+    ''' Builds a new, unsaved account. It keeps this connection for itself and also replaces the
+    ''' shared connection used by objects built without one. Id stays 0, and that is what makes
     ''' Save insert a row rather than update one.
     ''' </summary>
     Public Sub New(ByVal ao_CoConnection As OleDbConnection)
@@ -102,6 +103,7 @@ Public Class cCkAct
 
         'Save the database connection
         mo_CNN = ao_CoConnection
+        mo_OwnCNN = ao_CoConnection
 
         'Initialize the id number
         mi_Id = 0
@@ -135,7 +137,7 @@ Public Class cCkAct
         mi_SignatureX = 0
         mi_SignatureY = 0
         ' New accounts start with a zoom of 100. An account loaded through the failure path in the
-        ' editing constructor instead gets a zoom of 0.
+        ' editing constructor gets the same 100.
         mi_SignatureZoom = 100
         mb_InRegister = True
         mn_Balance = 0
@@ -168,7 +170,8 @@ Public Class cCkAct
     ''' <summary>
     ''' Loads the aCkAct row with this Id, and also replaces the connection shared by all instances.
     ''' Only Signature, PaperSourceKind and PaperSourceName may be null in the row. A null in any
-    ''' other column makes its conversion throw, and the reader is then left open.
+    ''' other column makes its conversion throw, and the reader is then closed before the error
+    ''' is passed on.
     ''' </summary>
     Public Sub New(ByVal ao_CoConnection As OleDbConnection, ByVal ai_Id As Integer)
         ' *  Procedure:
@@ -191,6 +194,7 @@ Public Class cCkAct
 
         'Save the connection
         mo_CNN = ao_CoConnection
+        mo_OwnCNN = ao_CoConnection
 
         'Go get the source row for this company
         ls_SQL = "SELECT * FROM aCkAct WHERE Id =" & ai_Id
@@ -198,111 +202,119 @@ Public Class cCkAct
         ' The return value of Read is ignored. If no row has this Id, the first Item access
         ' throws, because the reader has no current row.
         lo_CoReader = lo_CoCommand.ExecuteReader
-
-        'Se the pointer to the next record in the reader
-        lo_CoReader.Read()
-
-        'Initialize the class's varible to represent this source in the table
-        mi_Id = CInt(lo_CoReader.Item("Id"))
-        ' The Id is taken from the row rather than from ai_Id, so the object holds exactly the key
-        ' that Save and Delete will later use.
-        me_Status = CType(lo_CoReader.Item("Status"), Support.cEnum.Status)
-        mi_SId = CInt(lo_CoReader.Item("SId"))
-        me_RecordType = CType(lo_CoReader.Item("RecordType"), Support.cEnum.RecordType)
-        ms_Title = CStr(lo_CoReader.Item("Title"))
-        mi_ListPosition = CInt(lo_CoReader.Item("ListPosition"))
-        mi_LastCheckNumber = CInt(lo_CoReader.Item("LastCheckNumber"))
-        ms_Options = CStr(lo_CoReader.Item("Options"))
-        ms_BankACH = CStr(lo_CoReader.Item("BankACH"))
-        ms_Account = CStr(lo_CoReader.Item("Account"))
-        mi_IdCkStyle = CInt(lo_CoReader.Item("IdCkStyle"))
-        me_TransactionCode = CType(lo_CoReader.Item("TransactionCode"), Support.cEnum.DDTransactionCode)
-        mb_InRegister = CBool(lo_CoReader.Item("InRegister"))
-        mn_Balance = CDec(lo_CoReader.Item("Balance"))
-
-        'Get the printer settings
-        moToPrintS.PrinterName = CStr(lo_CoReader.Item("PrinterName"))
-        moToPrintS.FontName = CStr(lo_CoReader.Item("FontName"))
-        moToPrintS.FontSize = CSng(lo_CoReader.Item("FontSize"))
-        moToPrintS.FontStyle = CType(lo_CoReader.Item("FontStyle"), FontStyle)
-        moToPrintS.UpDown = CInt(lo_CoReader.Item("UpDown"))
-        moToPrintS.LeftRight = CInt(lo_CoReader.Item("LeftRight"))
-
-        'Get the signature Image bytes
-        If IsDBNull(lo_CoReader.Item("Signature")) = False Then
-            ' With a null Signature column, myImage stays Nothing, and Save then writes null back.
-            ' An account without a signature therefore round-trips unchanged.
-            myImage = CType(lo_CoReader.Item("Signature"), Byte())
-        End If
-
-        'Find out the location of the signature and the zoom factor
         Try
-            ' The three signature values are read inside one Try block, so a failure on any of
-            ' them, such as a null, drops to the Catch.
-            mi_SignatureX = CInt(lo_CoReader.Item("SignatureX"))
-            mi_SignatureY = CInt(lo_CoReader.Item("SignatureY"))
-            mi_SignatureZoom = CInt(lo_CoReader.Item("SignatureZoom"))
 
-        Catch
-            ' The Catch resets only X and Y. SignatureZoom is never assigned in this constructor
-            ' before the Try, so after any failure here it is 0, not the 100 that new accounts
-            ' get.
-            mi_SignatureX = 0
-            mi_SignatureY = 0
+            'Se the pointer to the next record in the reader
+            lo_CoReader.Read()
 
+            'Initialize the class's varible to represent this source in the table
+            mi_Id = CInt(lo_CoReader.Item("Id"))
+            ' The Id is taken from the row rather than from ai_Id, so the object holds exactly the key
+            ' that Save and Delete will later use.
+            me_Status = CType(lo_CoReader.Item("Status"), Support.cEnum.Status)
+            mi_SId = CInt(lo_CoReader.Item("SId"))
+            me_RecordType = CType(lo_CoReader.Item("RecordType"), Support.cEnum.RecordType)
+            ms_Title = CStr(lo_CoReader.Item("Title"))
+            mi_ListPosition = CInt(lo_CoReader.Item("ListPosition"))
+            mi_LastCheckNumber = CInt(lo_CoReader.Item("LastCheckNumber"))
+            ms_Options = CStr(lo_CoReader.Item("Options"))
+            ms_BankACH = CStr(lo_CoReader.Item("BankACH"))
+            ms_Account = CStr(lo_CoReader.Item("Account"))
+            mi_IdCkStyle = CInt(lo_CoReader.Item("IdCkStyle"))
+            me_TransactionCode = CType(lo_CoReader.Item("TransactionCode"), Support.cEnum.DDTransactionCode)
+            mb_InRegister = CBool(lo_CoReader.Item("InRegister"))
+            mn_Balance = CDec(lo_CoReader.Item("Balance"))
+
+            'Get the printer settings
+            moToPrintS.PrinterName = CStr(lo_CoReader.Item("PrinterName"))
+            moToPrintS.FontName = CStr(lo_CoReader.Item("FontName"))
+            moToPrintS.FontSize = CSng(lo_CoReader.Item("FontSize"))
+            moToPrintS.FontStyle = CType(lo_CoReader.Item("FontStyle"), FontStyle)
+            moToPrintS.UpDown = CInt(lo_CoReader.Item("UpDown"))
+            moToPrintS.LeftRight = CInt(lo_CoReader.Item("LeftRight"))
+
+            'Get the signature Image bytes
+            If IsDBNull(lo_CoReader.Item("Signature")) = False Then
+                ' With a null Signature column, myImage stays Nothing, and Save then writes null back.
+                ' An account without a signature therefore round-trips unchanged.
+                myImage = CType(lo_CoReader.Item("Signature"), Byte())
+            End If
+
+            'Find out the location of the signature and the zoom factor
+            Try
+                ' The three signature values are read inside one Try block, so a failure on any of
+                ' them, such as a null, drops to the Catch.
+                mi_SignatureX = CInt(lo_CoReader.Item("SignatureX"))
+                mi_SignatureY = CInt(lo_CoReader.Item("SignatureY"))
+                mi_SignatureZoom = CInt(lo_CoReader.Item("SignatureZoom"))
+
+            Catch
+                ' The Catch resets X and Y, and sets SignatureZoom to the 100 that new accounts
+                ' get.
+                mi_SignatureX = 0
+                mi_SignatureY = 0
+                mi_SignatureZoom = 100
+
+            End Try
+
+            'Get the MICRBank settings
+            ms_MICRBankName = CStr(lo_CoReader.Item("MICRBankName"))
+            moMICRBankAddress.Street1 = CStr(lo_CoReader.Item("MICRBankStreet1"))
+            moMICRBankAddress.Street2 = CStr(lo_CoReader.Item("MICRBankStreet2"))
+            moMICRBankAddress.City = CStr(lo_CoReader.Item("MICRBankCity"))
+            moMICRBankAddress.State = CStr(lo_CoReader.Item("MICRBankState"))
+            moMICRBankAddress.PostalCode = CStr(lo_CoReader.Item("MICRBankPostalCode"))
+            moMICRBankAddress.IncludeCountry = CBool(lo_CoReader.Item("MICRBankIncludeCountry"))
+            moMICRBankAddress.Country = CStr(lo_CoReader.Item("MICRBankCountry"))
+            ms_MICRABAFraction = CStr(lo_CoReader.Item("MICRABAFraction"))
+            mi_MICRSignatureLines = CInt(lo_CoReader.Item("MICRSignatureLines"))
+            mb_MICROnUsCheckNo = CBool(lo_CoReader.Item("MICROnUsCheckNo"))
+            mi16_MICROnUsCheckNoOption = CShort(lo_CoReader.Item("MICROnUsCheckNoOption"))
+            mi16_MICROnUsPosition = CShort(lo_CoReader.Item("MICROnUsPosition"))
+
+            ' Each font is rebuilt from three columns, which are written by Save from Name, Size and
+            ' Style. The size is read as a Single and the style is cast to FontStyle.
+            moCoNmFont = New Drawing.Font(CStr(lo_CoReader.Item("CoNmFontName")), _
+                            CSng(lo_CoReader.Item("CoNmFontSize")), _
+                            CType(lo_CoReader.Item("CoNmFontStyle"), FontStyle))
+
+            moCoAdFont = New Drawing.Font(CStr(lo_CoReader.Item("CoAdFontName")), _
+                            CSng(lo_CoReader.Item("CoAdFontSize")), _
+                            CType(lo_CoReader.Item("CoAdFontStyle"), FontStyle))
+
+            moBkAdFont = New Drawing.Font(CStr(lo_CoReader.Item("BkAdFontName")), _
+                            CSng(lo_CoReader.Item("BkAdFontSize")), _
+                            CType(lo_CoReader.Item("BkAdFontStyle"), FontStyle))
+
+            moLblsFont = New Drawing.Font(CStr(lo_CoReader.Item("LblsFontName")), _
+                            CSng(lo_CoReader.Item("LblsFontSize")), _
+                            CType(lo_CoReader.Item("LblsFontStyle"), FontStyle))
+
+            ' Both paper source columns may be null in older rows, so they are checked before
+            ' converting. The other columns get no such check.
+            If IsDBNull(lo_CoReader.Item("PaperSourceKind")) = True Then
+                mi_PaperSourceKind = 15
+            Else
+                mi_PaperSourceKind = CInt(lo_CoReader.Item("PaperSourceKind"))
+            End If
+
+            If IsDBNull(lo_CoReader.Item("PaperSourceName")) = True Then
+                ms_PaperSourceName = ""
+            Else
+                ms_PaperSourceName = CStr(lo_CoReader.Item("PaperSourceName"))
+            End If
+
+        Finally
+            'Close the command object
+            lo_CoReader.Close()
         End Try
 
-        'Get the MICRBank settings
-        ms_MICRBankName = CStr(lo_CoReader.Item("MICRBankName"))
-        moMICRBankAddress.Street1 = CStr(lo_CoReader.Item("MICRBankStreet1"))
-        moMICRBankAddress.Street2 = CStr(lo_CoReader.Item("MICRBankStreet2"))
-        moMICRBankAddress.City = CStr(lo_CoReader.Item("MICRBankCity"))
-        moMICRBankAddress.State = CStr(lo_CoReader.Item("MICRBankState"))
-        moMICRBankAddress.PostalCode = CStr(lo_CoReader.Item("MICRBankPostalCode"))
-        moMICRBankAddress.IncludeCountry = CBool(lo_CoReader.Item("MICRBankIncludeCountry"))
-        moMICRBankAddress.Country = CStr(lo_CoReader.Item("MICRBankCountry"))
-        ms_MICRABAFraction = CStr(lo_CoReader.Item("MICRABAFraction"))
-        mi_MICRSignatureLines = CInt(lo_CoReader.Item("MICRSignatureLines"))
-        mb_MICROnUsCheckNo = CBool(lo_CoReader.Item("MICROnUsCheckNo"))
-        mi16_MICROnUsCheckNoOption = CShort(lo_CoReader.Item("MICROnUsCheckNoOption"))
-        mi16_MICROnUsPosition = CShort(lo_CoReader.Item("MICROnUsPosition"))
-
-        ' Each font is rebuilt from three columns, which are written by Save from Name, Size and
-        ' Style. The size is read as a Single and the style is cast to FontStyle.
-        moCoNmFont = New Drawing.Font(CStr(lo_CoReader.Item("CoNmFontName")), _
-                        CSng(lo_CoReader.Item("CoNmFontSize")), _
-                        CType(lo_CoReader.Item("CoNmFontStyle"), FontStyle))
-
-        moCoAdFont = New Drawing.Font(CStr(lo_CoReader.Item("CoAdFontName")), _
-                        CSng(lo_CoReader.Item("CoAdFontSize")), _
-                        CType(lo_CoReader.Item("CoAdFontStyle"), FontStyle))
-
-        moBkAdFont = New Drawing.Font(CStr(lo_CoReader.Item("BkAdFontName")), _
-                        CSng(lo_CoReader.Item("BkAdFontSize")), _
-                        CType(lo_CoReader.Item("BkAdFontStyle"), FontStyle))
-
-        moLblsFont = New Drawing.Font(CStr(lo_CoReader.Item("LblsFontName")), _
-                        CSng(lo_CoReader.Item("LblsFontSize")), _
-                        CType(lo_CoReader.Item("LblsFontStyle"), FontStyle))
-
-        ' Both paper source columns may be null in older rows, so they are checked before
-        ' converting. The other columns get no such check.
-        If IsDBNull(lo_CoReader.Item("PaperSourceKind")) = True Then
-            mi_PaperSourceKind = 15
-        Else
-            mi_PaperSourceKind = CInt(lo_CoReader.Item("PaperSourceKind"))
-        End If
-
-        If IsDBNull(lo_CoReader.Item("PaperSourceName")) = True Then
-            ms_PaperSourceName = ""
-        Else
-            ms_PaperSourceName = CStr(lo_CoReader.Item("PaperSourceName"))
-        End If
-
-        'Close the command object
-        lo_CoReader.Close()
-
     End Sub
+
+    Private Function CurrentConnection() As OleDbConnection
+        If mo_OwnCNN Is Nothing Then Return mo_CNN
+        Return mo_OwnCNN
+    End Function
 
     ''' <summary>
     ''' Inserts the row when Id is 0 and otherwise updates the row with this Id. The check is only
@@ -333,7 +345,7 @@ Public Class cCkAct
 
         'Open the Command Object
         ls_SQL = "SELECT * FROM aCkAct WHERE Id =" & mi_Id
-        lo_CoAdapter = New OleDbDataAdapter(ls_SQL, mo_CNN)
+        lo_CoAdapter = New OleDbDataAdapter(ls_SQL, CurrentConnection())
         ' The command builder generates the insert and update commands that Update needs from the
         ' SELECT. It depends on the selected columns including the key, which SELECT * does.
         lo_CoSummaryCB = New OleDbCommandBuilder(lo_CoAdapter)
@@ -427,7 +439,7 @@ Public Class cCkAct
         ' row rather than inserting another.
         If mi_Id = 0 Then
             ls_SQL = "SELECT @@IDENTITY AS IdNew FROM aCkAct"
-            lo_CoCommand = New OleDbCommand(ls_SQL, mo_CNN)
+            lo_CoCommand = New OleDbCommand(ls_SQL, CurrentConnection())
             mi_Id = CInt(lo_CoCommand.ExecuteScalar)
         End If
 
@@ -456,7 +468,7 @@ Public Class cCkAct
         ' *  Effects:
         ' *      The last check number is updated in the database
 
-        lo_CoCmd.Connection = mo_CNN
+        lo_CoCmd.Connection = CurrentConnection()
         lo_CoCmd.CommandText = "UPDATE aCkAct " & _
             "SET LastCheckNumber = " & mi_LastCheckNumber & _
             " WHERE Id = " & mi_Id
@@ -586,8 +598,7 @@ Public Class cCkAct
             If CInt(lo_CoCommand.ExecuteScalar) > 0 Then lb_Inactivate = False
         End If
 
-        ' Any error from the delete or the update is caught and dropped, so the caller gets no
-        ' sign of whether the row changed.
+        ' Any error from the delete or the update is passed on to the caller.
         If lb_Cnt = True Then
             'Physically delete the record
             Try
@@ -595,6 +606,7 @@ Public Class cCkAct
                     "WHERE Id = " & mi_Id
                 lo_CoCommand.ExecuteNonQuery()
             Catch ex As Exception
+                Throw
             End Try
 
         Else
@@ -609,6 +621,7 @@ Public Class cCkAct
                        " WHERE Id = " & mi_Id
                     lo_CoCommand.ExecuteNonQuery()
                 Catch ex As Exception
+                    Throw
                 End Try
             Else
                 'This transaction code table item could not
