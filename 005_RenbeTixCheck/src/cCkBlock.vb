@@ -243,9 +243,9 @@ Public Class cCkBlock
             Return m_Identifier
         End Get
         Set(ByVal Value As CkBlock)
-            ' Setting Identifier does not re-run SetBase, so the base dimensions keep the values
-            ' from construction.
+            ' Setting Identifier re-runs SetBase, so the base dimensions follow the new style.
             m_Identifier = Value
+            SetBase()
         End Set
     End Property
 
