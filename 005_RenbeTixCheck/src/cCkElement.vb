@@ -462,7 +462,7 @@ Public Class cCkElement
 
          Case cEnum.CkElement.DetailMemoLine
 
-            ms_DisplayTitle = TitleAsString(cEnum.CkElement.DetailMemo)
+            ms_DisplayTitle = TitleAsString(cEnum.CkElement.DetailMemoLine)
             ms_DisplayText = ms_DisplayTitle
             mi_DisplayWidth = 200
             mi_DisplayHeight = 4
