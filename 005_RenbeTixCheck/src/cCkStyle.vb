@@ -127,58 +127,61 @@ Public Class cCkStyle
 
         'Open connection
         ao_CNN.Open()
+        Try
 
-        'Populate datatable
-        ls_Sql = "SELECT TOP 1 * FROM aCkStyle WHERE Id = " & Me.mi_Id
-        lo_DA = New OleDbDataAdapter(ls_Sql, ao_CNN)
-        lo_CB = New OleDbCommandBuilder(lo_DA)
-        lo_DA.Fill(lo_DT)
-        ' For an existing Id, row 0 must exist, so Save needs a previously stored Id.
-        If Me.mi_Id = 0 Then
-            lo_DRow = lo_DT.NewRow
-        Else
-            lo_DRow = lo_DT.Rows(0)
-        End If
-
-        'Assign to datatable columns
-        lo_DRow.Item("Title") = Me.ms_Title
-        lo_DRow.Item("Anchor") = Me.me_Anchor
-        lo_DRow.Item("RecordType") = Me.me_RecordType
-        lo_DRow.Item("SStyle") = Me.ms_SStyle
-        lo_DRow.Item("Slot0") = Me.mi_Slot0
-        lo_DRow.Item("Slot1") = Me.mi_Slot1
-        lo_DRow.Item("Slot2") = Me.mi_Slot2
-        lo_DRow.Item("IsMicr") = Me.mb_IsMicr
-        lo_DRow.Item("HasMessage") = Me.mb_HasMessage
-        If Me.mi_Id = 0 Then
-            lo_DT.Rows.Add(lo_DRow)
-        End If
-
-        'Update database
-        lo_DA.Update(lo_DT)
-
-        'Reselect record to get Id
-        If Me.mi_Id = 0 Then
-            ' The new Id is read on the same open connection right after the insert. It must be
-            ' set before the block loop, which copies it into IdCkStyle.
-            ls_Sql = "SELECT @@IDENTITY AS IdNew FROM aCkStyle"
-            lo_Cmd = New OleDbCommand(ls_Sql, ao_CNN)
-            Me.mi_Id = CInt(lo_Cmd.ExecuteScalar)
-        End If
-
-        'Update blocks
-        For Each lo_Block In Me.mo_BlockAL
-            ' Blocks whose Status is not Active are deleted instead of saved. Every item in
-            ' BlockAL must be a cCkBlock, or the loop's cast fails.
-            If lo_Block.Status = Status.Active Then
-                lo_Block.IdCkStyle = Me.mi_Id
-                lo_Block.Save(ao_CNN)
+            'Populate datatable
+            ls_Sql = "SELECT TOP 1 * FROM aCkStyle WHERE Id = " & Me.mi_Id
+            lo_DA = New OleDbDataAdapter(ls_Sql, ao_CNN)
+            lo_CB = New OleDbCommandBuilder(lo_DA)
+            lo_DA.Fill(lo_DT)
+            ' For an existing Id, row 0 must exist, so Save needs a previously stored Id.
+            If Me.mi_Id = 0 Then
+                lo_DRow = lo_DT.NewRow
             Else
-                lo_Block.Delete(ao_CNN)
+                lo_DRow = lo_DT.Rows(0)
             End If
-        Next
 
-        ao_CNN.Close()
+            'Assign to datatable columns
+            lo_DRow.Item("Title") = Me.ms_Title
+            lo_DRow.Item("Anchor") = Me.me_Anchor
+            lo_DRow.Item("RecordType") = Me.me_RecordType
+            lo_DRow.Item("SStyle") = Me.ms_SStyle
+            lo_DRow.Item("Slot0") = Me.mi_Slot0
+            lo_DRow.Item("Slot1") = Me.mi_Slot1
+            lo_DRow.Item("Slot2") = Me.mi_Slot2
+            lo_DRow.Item("IsMicr") = Me.mb_IsMicr
+            lo_DRow.Item("HasMessage") = Me.mb_HasMessage
+            If Me.mi_Id = 0 Then
+                lo_DT.Rows.Add(lo_DRow)
+            End If
+
+            'Update database
+            lo_DA.Update(lo_DT)
+
+            'Reselect record to get Id
+            If Me.mi_Id = 0 Then
+                ' The new Id is read on the same open connection right after the insert. It must be
+                ' set before the block loop, which copies it into IdCkStyle.
+                ls_Sql = "SELECT @@IDENTITY AS IdNew FROM aCkStyle"
+                lo_Cmd = New OleDbCommand(ls_Sql, ao_CNN)
+                Me.mi_Id = CInt(lo_Cmd.ExecuteScalar)
+            End If
+
+            'Update blocks
+            For Each lo_Block In Me.mo_BlockAL
+                ' Blocks whose Status is not Active are deleted instead of saved. Every item in
+                ' BlockAL must be a cCkBlock, or the loop's cast fails.
+                If lo_Block.Status = Status.Active Then
+                    lo_Block.IdCkStyle = Me.mi_Id
+                    lo_Block.Save(ao_CNN)
+                Else
+                    lo_Block.Delete(ao_CNN)
+                End If
+            Next
+
+        Finally
+            ao_CNN.Close()
+        End Try
 
     End Sub
 #End Region
@@ -194,9 +197,11 @@ Public Class cCkStyle
          "DELETE FROM aCkStyle " & _
          "WHERE Id = " & Me.mi_Id
 
-        lo_Cmd.ExecuteNonQuery()
-
-        ao_CNN.Close()
+        Try
+            lo_Cmd.ExecuteNonQuery()
+        Finally
+            ao_CNN.Close()
+        End Try
     End Sub
 #End Region
 #Region "Custom Functions/Subs"
@@ -218,13 +223,15 @@ Public Class cCkStyle
         ' OLE DB binds "?" by position, so the parameter name is not used for matching.
         lo_Cmd.Parameters.AddWithValue("@SStyle", If(as_SStyle, ""))
 
-        If IsNumeric(lo_Cmd.ExecuteScalar()) Then
-            FindId = CInt(lo_Cmd.ExecuteScalar)
-        Else
-            FindId = 0
-        End If
-
-        ao_CNN.Close()
+        Try
+            If IsNumeric(lo_Cmd.ExecuteScalar()) Then
+                FindId = CInt(lo_Cmd.ExecuteScalar)
+            Else
+                FindId = 0
+            End If
+        Finally
+            ao_CNN.Close()
+        End Try
 
     End Function
 
@@ -239,8 +246,12 @@ Public Class cCkStyle
           "SELECT IsMICR FROM aCkStyle " & _
           "WHERE Id = " & ai_Id
         ' With no matching row, ExecuteScalar returns Nothing and CBool gives False.
-        Dim lb_IsMicr As Boolean = CBool(lo_Cmd.ExecuteScalar())
-        ao_CNN.Close()
+        Dim lb_IsMicr As Boolean
+        Try
+            lb_IsMicr = CBool(lo_Cmd.ExecuteScalar())
+        Finally
+            ao_CNN.Close()
+        End Try
         Return lb_IsMicr
 
     End Function
