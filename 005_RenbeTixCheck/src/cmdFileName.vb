@@ -14,39 +14,43 @@ Public Class cmdFileName
         If (mab_LockedOut) Then Exit Sub
 
         mab_LockedOut = True
+        Try
 
-        Me.OFD.Filter = " Style File (*.csf)|*.csf"
-        Me.OFD.Multiselect = False
+            Me.OFD.Filter = " Style File (*.csf)|*.csf"
+            Me.OFD.Multiselect = False
 
-        Dim ls_Path As String = Me.Path
-        Dim ls_File As String = Me.File
+            Dim ls_Path As String = Me.Path
+            Dim ls_File As String = Me.File
 
-        If OFD.ShowDialog(fo_Core.fPrimary) = DialogResult.OK Then
-            Dim Ck As New cCk
-            Ck.Path = OFD.FileName.Substring(0, ls_Path.Length)
-            Ck.File = ls_File
+            If OFD.ShowDialog(fo_Core.fPrimary) = DialogResult.OK Then
+                Dim Ck As New cCk
+                Ck.Path = OFD.FileName.Substring(0, OFD.FileName.Length - System.IO.Path.GetFileName(OFD.FileName).Length)
+                ls_File = System.IO.Path.GetFileName(OFD.FileName)
+                Ck.File = ls_File
 
-            If Not mobj_Ck.File = ls_File Then
-                mobj_Ck.IsSaved = False
+                If Not mobj_Ck.File = ls_File Then
+                    mobj_Ck.IsSaved = False
+                End If
+
+                mobj_Ck = Ck
+                mobj_Ck.DefaultSource()
+                ' The new style becomes the active one before it is read, so Ck_Active points at it
+                ' during ReadIntoRAM.
+                fo_Core.Ck_Active = mobj_Ck
+
+                If Ck.IsFound Then
+                    fCKE_SampleCheck.ActivityTrack = True
+                End If
+
+                Ck.ReadIntoRAM()
+
+                ' Sender.Parent must be a cCmdToolStripDropDownButton, or this cast throws.
+                CType(Me.Sender.Parent, cCmdToolStripDropDownButton).Text = ls_File
             End If
 
-            mobj_Ck = Ck
-            mobj_Ck.DefaultSource()
-            ' The new style becomes the active one before it is read, so Ck_Active points at it
-            ' during ReadIntoRAM.
-            fo_Core.Ck_Active = mobj_Ck
-
-            If Ck.IsFound Then
-                fCKE_SampleCheck.ActivityTrack = True
-            End If
-
-            Ck.ReadIntoRAM()
-
-            ' Sender.Parent must be a cCmdToolStripDropDownButton, or this cast throws.
-            CType(Me.Sender.Parent, cCmdToolStripDropDownButton).Text = ls_File
-        End If
-
-        mab_LockedOut = False
+        Finally
+            mab_LockedOut = False
+        End Try
     End Sub
 
 End Class
