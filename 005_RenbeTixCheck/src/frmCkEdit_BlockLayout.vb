@@ -46,10 +46,10 @@ Public Class frmCkEdit_BlockLayout
         moCkStyle.IsMICR = chkMICR.Checked
         moCkStyle.HasMessage = False
 
-        ' HasMessage is recomputed from scratch. It is set by any block whose Identifier is
-        ' Message, whatever its Status.
+        ' HasMessage is recomputed from scratch. It is set by any Valid block whose Identifier is
+        ' Message.
         For Each loCkBlock In moCkStyle.BlockAL
-            If loCkBlock.Identifier = CkBlock.Message Then
+            If loCkBlock.Identifier = CkBlock.Message And loCkBlock.Status = Status.Valid Then
                 moCkStyle.HasMessage = True
             End If
         Next
@@ -113,6 +113,7 @@ Public Class frmCkEdit_BlockLayout
             ' The full check is made only after the user has picked a block type.
             If li_NewSlot = -1 Then
                 MessageBox.Show("There is not enough room on the check to add this block.  You must delete an existing block or rearrange the blocks to make room.", "No Room", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                lo_BlockSelect.Dispose()
                 Exit Sub
             End If
 
@@ -122,6 +123,7 @@ Public Class frmCkEdit_BlockLayout
             Case CkBlock.Check, CkBlock.CheckFolded
                 If lf_HasCheck Then
                     MessageBox.Show("There is already a check in the layout.  You can only have one check block.", "Too Many Checks", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    lo_BlockSelect.Dispose()
                     Exit Sub
                 End If
 
@@ -427,6 +429,7 @@ Public Class frmCkEdit_BlockLayout
             Case CkBlock.CheckNoStub
                 If lf_HasCheck Then
                     MessageBox.Show("There is already a check in the layout.  You can only have one check block.", "Too Many Checks", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    lo_BlockSelect.Dispose()
                     Exit Sub
                 End If
 
@@ -636,6 +639,7 @@ Public Class frmCkEdit_BlockLayout
             ' The editor gets the checkbox state, which may differ from the saved IsMICR value.
             lo_BlockEdit = New frmCkEdit_BlockEdit(loCkBlock, chkMICR.Checked)
             lo_BlockEdit.ShowDialog()
+            lo_BlockEdit.Dispose()
         End If
 
     End Sub
@@ -689,6 +693,7 @@ Public Class frmCkEdit_BlockLayout
         ' 4, 95 and 186 and which are 84 high.
         e.Graphics.DrawLine(lo_Pen, 0, 91, pnl.Width, 91)
         e.Graphics.DrawLine(lo_Pen, 0, 182, pnl.Width, 182)
+        lo_Pen.Dispose()
 
     End Sub
 
@@ -704,6 +709,9 @@ Public Class frmCkEdit_BlockLayout
 
         ' Every label is rebuilt from BlockAL on each refresh, with fresh event handlers. Only
         ' Valid blocks get a label.
+        Do While pnl.Controls.Count > 0
+            pnl.Controls(0).Dispose()
+        Loop
         pnl.Controls.Clear()
 
         mi_BlockCount = 0
@@ -854,6 +862,7 @@ Public Class frmCkEdit_BlockLayout
         lo_BlockLayoutAdv = New frmCkEdit_BlockLayoutAdv(moCkStyle)
 
         lo_BlockLayoutAdv.ShowDialog()
+        lo_BlockLayoutAdv.Dispose()
 
     End Sub
 
