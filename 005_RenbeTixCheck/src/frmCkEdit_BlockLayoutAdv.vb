@@ -29,9 +29,20 @@ Public Class frmCkEdit_BlockLayoutAdv
     ''' DialogResult is not set here.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        wCkStyle.Slot0 = CInt(txtBlock0.Text)
-        wCkStyle.Slot1 = CInt(txtBlock1.Text)
-        wCkStyle.Slot2 = CInt(txtBlock2.Text)
+        Dim li_Slot0, li_Slot1, li_Slot2 As Integer
+        ' All three are converted before any is stored, so a box that is not a number changes
+        ' nothing and the form stays open.
+        Try
+            li_Slot0 = CInt(txtBlock0.Text)
+            li_Slot1 = CInt(txtBlock1.Text)
+            li_Slot2 = CInt(txtBlock2.Text)
+        Catch
+            MessageBox.Show("Each block must be a number.", "Check Style", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End Try
+        wCkStyle.Slot0 = li_Slot0
+        wCkStyle.Slot1 = li_Slot1
+        wCkStyle.Slot2 = li_Slot2
         Me.Close()
     End Sub
 
