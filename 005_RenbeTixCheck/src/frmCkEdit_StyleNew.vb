@@ -53,8 +53,8 @@ Public Class frmCkEdit_StyleNew
             End If
             Me.btnOK.Enabled = True
         Else
-            ' No existing check styles - disable OK button
-            Me.btnOK.Enabled = False
+            ' No existing check styles - OK only for a style built from scratch
+            Me.btnOK.Enabled = Not Me.rdoExisting.Checked
         End If
     End Sub
 
@@ -124,6 +124,7 @@ Public Class frmCkEdit_StyleNew
     Private Sub rdoExisting_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdoExisting.CheckedChanged
         Me.lblExisting.Enabled = Me.rdoExisting.Checked
         Me.cbo.Enabled = Me.rdoExisting.Checked
+        Me.btnOK.Enabled = (Not Me.rdoExisting.Checked) OrElse (Me.cbo.Items.Count > 0)
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
