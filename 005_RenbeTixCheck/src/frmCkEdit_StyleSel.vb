@@ -143,7 +143,7 @@ Public Class frmCkEdit_StyleSel
     Private Sub btnExport_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExport.Click
         Dim loCkStyle As New cCkStyle(fo_Program.Connection, CType(lst.SelectedItem, cListItem).Id)
         Dim lxmlSerializer As Xml.Serialization.XmlSerializer
-        Dim lxmlSerializeStream As FileStream
+        Dim lxmlSerializeStream As FileStream = Nothing
         Dim lsFile As String
         Dim loSaveDialog As New SaveFileDialog
 
@@ -172,6 +172,7 @@ Public Class frmCkEdit_StyleSel
                                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
                 ' Whatever the outcome, the shared connection is left closed.
+                If Not IsNothing(lxmlSerializeStream) Then lxmlSerializeStream.Close()
                 If fo_Program.Connection.State = ConnectionState.Open Then
                     fo_Program.Connection.Close()
                 End If
@@ -206,7 +207,7 @@ Public Class frmCkEdit_StyleSel
         If loOpen.ShowDialog = DialogResult.OK Then
             lsFile = loOpen.FileName
             Try
-                lfs = New FileStream(lsFile, FileMode.Open)
+                lfs = New FileStream(lsFile, FileMode.Open, FileAccess.Read)
                 loSerializer = New Xml.Serialization.XmlSerializer(GetType(cCkStyle))
 
                 'NOTE:  Is the file, specified as lsFile, is a valid xml file, the line below will deserialize it.
@@ -244,12 +245,12 @@ Public Class frmCkEdit_StyleSel
                     End If
                 Next liItem
 
-                ' Standard styles can only be renamed around. Any other record type may be
+                ' Styles that are not User styles can only be renamed around. User styles may be
                 ' overwritten or renamed.
                 If llIsDupe Then
                     'The Imported check style name is the same as an existing check style
-                    'Has the user imported a standard check style? If yes, it cannot be modified by the user
-                    If loCkStyleCurrent.RecordType = cEnum.RecordType.Standard Then
+                    'Does the name match a non-user check style? If yes, it cannot be modified by the user
+                    If loCkStyleCurrent.RecordType <> cEnum.RecordType.User Then
                         Dim lfrmNoReplace As New frmCkEdit_ImportNoOverwrite
                         lfrmNoReplace.lblProblem.Text = "A check style with the name of the style you imported, " _
                                                         & loCkStyle.Title & ", is already in the list. You " _
