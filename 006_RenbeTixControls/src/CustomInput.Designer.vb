@@ -31,7 +31,7 @@ Partial Class CustomInput
         Me.dtp.Name = "dtp"
         Me.dtp.Size = New System.Drawing.Size(116, 20)
         Me.dtp.TabIndex = 0
-        Me.dtp.Value = New Date(CType(0, Long))
+        Me.dtp.Value = System.Windows.Forms.DateTimePicker.MinimumDateTime
         '
         'txt
         '
