@@ -184,6 +184,8 @@ Public Class Grid
 
         Next
         lo_Graphics.DrawLine(lo_Pen, 0, picHeading.Height - 1, picHeading.Width, picHeading.Height - 1)
+        lo_TextColor.Dispose()
+        lo_Pen.Dispose()
     End Sub
 
     Private Sub picGrid_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles picGrid.Paint
@@ -249,6 +251,8 @@ Public Class Grid
                 End If
             Next
         Next
+        lo_Pen.Dispose()
+        lo_TextColor.Dispose()
         ' The first paint starts editing once. The flag is cleared before the call, so
         ' InitialEntry runs only here once. After that, the Enter event is what calls it.
         mb_InitialEntry_Done = True
@@ -629,7 +633,7 @@ Public Class Grid
     Private Function previous_row() As Boolean
         'Find previous available location on grid for edit
         Dim li_Row As Int32 = mi_Row - 1
-        Dim li_Column As Int32 = mi_Columns - 1
+        Dim li_Column As Int32 = mi_Columns
 
         ' On the first row the search stays within row 0 and runs backwards from its end.
         If li_Row < 0 Then
@@ -830,6 +834,8 @@ Public Class Grid
                 lo_Gridrow.Cell(li_Column).ForeColor = System.Drawing.SystemColors.ControlText
             Next
         Next
+        txt.Visible = False
+        mb_InTextBox = False
         mi_Row = 0
         ' The row objects are kept. Setting Rows again reuses them, already blanked.
         mi_Rows = 0
@@ -839,6 +845,8 @@ Public Class Grid
             If picGrid.Controls.Contains(lo_So) Then
                 picGrid.Controls.Remove(lo_So)
             End If
+            RemoveHandler lo_So.Click, AddressOf RowButton_Click
+            lo_So.Dispose()
         Next
         mcol_RowButtons.Clear()
         picGrid.Refresh()
@@ -855,6 +863,8 @@ Public Class Grid
                 Call DataChange()      'Save changed data on lost focus
                 txt.Visible = False
                 If Me.next_row() Then
+                    Call PlaceTextBox()
+                ElseIf mb_InTextBox Then
                     Call PlaceTextBox()
                 End If
             Case Keys.Up
@@ -990,8 +1000,11 @@ Public Class Grid
 #Region " Other events "
     Public Sub SetTop()
         MoveScreenUp()
-        ' Only the variable is reset here. The picture position is whatever MoveScreenUp set.
+        ' The view is then reset to the first row, picture and scrollbar included.
         mi_FirstRowDisplayed = 0
+        mi_LastRowDisplayed = mi_RowsVisible - 1
+        picGrid.Location = New System.Drawing.Point(0, picHeading.Height - 1)
+        scr.Value = 0
     End Sub
     Private Sub Grid_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Leave
         'Force data transfer
