@@ -16,6 +16,7 @@ Public Class ReportButton
     ''' </summary>
     Public Sub New()
         Me.InitializeComponent()
+        bCanSetup = lnkSetup.Visible
     End Sub
 
 #Region "Properties"
