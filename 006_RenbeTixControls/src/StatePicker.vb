@@ -41,6 +41,7 @@ Public Class StatePicker
     End Sub
     Private Sub cbo_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo.DropDown
         SettingComboFromTextBox = False
+        cbo.SelectedIndex = -1
         For Index As Integer = 0 To cbo.Items.Count - 1
             If txt.Text = CType(cbo.Items(Index), String).Substring(0, 2) Then
                 cbo.SelectedIndex = Index
