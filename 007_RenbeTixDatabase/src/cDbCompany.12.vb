@@ -384,9 +384,10 @@ Partial Public Class cDbCompany
             UpdateManual(cn, intNextId, PatternType)
 
         Catch ex As Exception
-            ' Every error is shown and then swallowed, so the caller can't tell the insert failed.
+            ' Every error is shown and then passed on, so the caller can tell the insert failed.
             ' If the error comes after Update, the row stays saved without its pattern data.
             MsgBox(ex.ToString)
+            Throw
         End Try
 
     End Sub
