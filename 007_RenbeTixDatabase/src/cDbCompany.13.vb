@@ -2949,10 +2949,11 @@ Partial Public Class cDbCompany
 
           Catch excp As Exception
                ' Any exception from Fill, Update or either follow-up creator ends up here. The
-               ' full exception text is shown in a message box, and the method then returns
-               ' normally without rethrowing. Work committed before the exception stays in the
+               ' full exception text is shown in a message box, and the exception is then
+               ' rethrown to the caller. Work committed before the exception stays in the
                ' database. For example, the aCoDed row remains when a follow-up creator throws.
                MsgBox(excp.ToString)
+               Throw
           End Try
      End Sub
 
