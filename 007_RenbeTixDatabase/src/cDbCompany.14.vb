@@ -35,7 +35,7 @@ Partial Public Class cDbCompany
 
     ''' <summary>
     ''' This overload is chosen by the anchor's enum type, DpoAnchor, not DpoLineAnchor. It
-    ''' returns aCoDpo.Id and never throws.
+    ''' returns aCoDpo.Id, or 0 when no row matches.
     ''' </summary>
     Private Shared Function Find_CoDpo_with_TaxState_and_Anchor(ByRef ao_CNN As OleDbConnection, ByVal e_Anchor As RenbeTix.Support.cEnum.DpoAnchor, ByVal z_TaxState As String) As Integer
 
@@ -58,9 +58,9 @@ Partial Public Class cDbCompany
 
         Catch ex As Exception
 
-            ' Any failure, whether a bad connection, a SQL error or a cast error, also returns
-            ' 0. A caller cannot tell "not found" from "failed".
-            Return 0
+            ' Any failure, whether a bad connection, a SQL error or a cast error, reaches the
+            ' caller. Only "not found" returns 0.
+            Throw
 
         End Try
 
