@@ -162,9 +162,10 @@ Partial Public Class cDbCompany
       ' not written back.
       DtAp.Update(Dt)
     Catch ex As Exception
-      ' Errors here are shown in a message box and not rethrown, so the caller continues as if
-      ' the row was created.
+      ' Errors here are shown in a message box and then rethrown, so the caller learns the row
+      ' was not created.
       MsgBox(ex.ToString)
+      Throw
     End Try
   End Sub
 
@@ -223,8 +224,9 @@ Partial Public Class cDbCompany
       Dt.Rows.Add(Row)
       DtAp.Update(Dt)
     Catch ex As Exception
-      ' As above, a failure is reported to the user and swallowed. The caller is not told.
+      ' As above, a failure is reported to the user and rethrown. The caller is told.
       MsgBox(ex.ToString)
+      Throw
     End Try
   End Sub
 
@@ -249,8 +251,8 @@ Partial Public Class cDbCompany
 
     ' Insert values
     Select Case parAnchor
-      ' This method has no Try, so failures propagate to the caller, unlike the two methods
-      ' above.
+      ' This method has no Try, so failures propagate to the caller without a message box,
+      ' unlike the two methods above.
       Case cEnum.CmpAnchor.Dist
         Row("Status") = cEnum.Status.Active
         Row("RecordType") = cEnum.RecordType.Defined
