@@ -16,7 +16,7 @@ Partial Public Class cDbCompany
     fbr_CMD.Connection = fbn_CNN
     Dim fbs_Id As Int32
     Dim fbt_Ex As Exception
-    ' Any exception is caught and dropped by the empty Catch below, so callers cannot tell a
+    ' Any exception is caught and rethrown by the Catch below, so callers can tell a
     ' failed write from a successful one.
     Try
 
@@ -48,14 +48,14 @@ Partial Public Class cDbCompany
       End With
 
     Catch fbt_Ex
-
+      Throw
     End Try
 
   End Sub
 
   ''' <summary>
   ''' This per-state, per-quarter variant always inserts and never looks up first, so calling it
-  ''' twice with the same key adds a second row. Failures are dropped here as well.
+  ''' twice with the same key adds a second row. Failures are passed on to the caller as well.
   ''' </summary>
   Private Shared Sub Ov(ByVal fbn_CNN As OleDb.OleDbConnection, ByVal fbo_Identifier As RpIdentifier, ByVal fbp_Key As String, _
                              ByVal fbq_Value As String, ByVal fawb_Quarter As Int32, ByVal fbr_State As String)
@@ -76,7 +76,7 @@ Partial Public Class cDbCompany
       End With
 
     Catch fqaf_Ex
-
+      Throw
     End Try
 
   End Sub
@@ -213,7 +213,7 @@ Partial Public Class cDbCompany
       End If
 
     Catch ex As Exception
-
+      Throw
     End Try
 
   End Sub
@@ -383,7 +383,7 @@ Partial Public Class cDbCompany
       End If
 
     Catch ex As Exception
-
+      Throw
     End Try
 
   End Sub
@@ -501,7 +501,7 @@ Partial Public Class cDbCompany
       End If
 
     Catch ex As Exception
-
+      Throw
     End Try
 
   End Sub
