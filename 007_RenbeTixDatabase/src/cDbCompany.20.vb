@@ -199,7 +199,7 @@ Partial Public Class cDbCompany
      End If
 
    Catch oEx As Exception
-
+     Throw
    End Try
 
 
@@ -493,12 +493,16 @@ Partial Public Class cDbCompany
      lo_Rs = New DataTable
      lo_Adp.Fill(lo_Rs)
      For Each lo_Row In lo_Rs.Rows
-       ' Only employees with bit 0 of MonthlyEmployment set are rebuilt. A null date makes CDate
-       ' throw, which ends the loop for all later employees.
+       ' Only employees with bit 0 of MonthlyEmployment set are rebuilt. A null hire date makes
+       ' CDate throw, which ends the loop for all later employees.
        If cGen.BitCheck(CStr(lo_Row("MonthlyEmployment")), 0) = True Then
          ld_Hired = CDate(lo_Row("DateHired"))
          lb_IsTerminated = CBool(lo_Row("IsTerminated"))
-         ld_Terminated = CDate(lo_Row("DateTerminated"))
+         If IsDBNull(lo_Row("DateTerminated")) Then
+           ld_Terminated = #1/1/1753#
+         Else
+           ld_Terminated = CDate(lo_Row("DateTerminated"))
+         End If
          lc_MonthlyEmploymentFlags = cGen.MonthlyEmploymentStatus(ld_Hired, lb_IsTerminated, ld_Terminated)
          lo_Cmd.CommandText = _
              "UPDATE aEm " & _
@@ -511,6 +515,7 @@ Partial Public Class cDbCompany
        End If
      Next
    Catch oEx As Exception
+     Throw
    End Try
 
  End Sub
