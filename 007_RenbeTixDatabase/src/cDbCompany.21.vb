@@ -163,7 +163,6 @@ Partial Public Class cDbCompany
   Public Shared Sub Update_09_Pre4(ByVal ao_CNN As OleDb.OleDbConnection)
     Dim lo_DA As OleDb.OleDbDataAdapter, lo_CB As OleDb.OleDbCommandBuilder, lo_CMD As OleDb.OleDbCommand
     Dim lo_Row1 As DataRow, lo_Row2 As DataRow, lo_DT1 As DataTable, lo_DT2 As DataTable
-    Dim ls_Flags As String
     Dim li_IdLANew As Integer, li_IdLAOld As Integer
 
     Cursor.Current = Cursors.WaitCursor
@@ -200,30 +199,11 @@ Partial Public Class cDbCompany
       li_IdLAOld = GetDed(ao_CNN, cEnum.DedAnchor.FLUTax, "NJ")
       li_IdLANew = GetDed(ao_CNN, cEnum.DedAnchor.ERAD, "NJ")
 
-      lo_CMD.CommandText = "SELECT Flags FROM aCoDed WHERE Anchor = " & cEnum.DedAnchor.PollutionRemovalTax
-      ' ExecuteScalar reads the first matching row only, but the UPDATE below writes to every row
-      ' with this anchor.
-      ls_Flags = lo_CMD.ExecuteScalar
-      ' The new ERAD deduction's Id is passed to cGen.BitReset against the Flags string, and the
-      ' result is written back.
-      ls_Flags = cGen.BitReset(ls_Flags, li_IdLANew)
-
-      lo_CMD.CommandText = "UPDATE aCoDed SET Flags = '" & ls_Flags & "' WHERE Anchor = " & cEnum.DedAnchor.PollutionRemovalTax
-      lo_CMD.ExecuteNonQuery()
-
-      lo_CMD.CommandText = "SELECT Flags FROM aCoDed WHERE Anchor = " & cEnum.DedAnchor.SUTARA
-      ls_Flags = lo_CMD.ExecuteScalar
-      ls_Flags = cGen.BitReset(ls_Flags, li_IdLANew)
-
-      lo_CMD.CommandText = "UPDATE aCoDed SET Flags = '" & ls_Flags & "' WHERE Anchor = " & cEnum.DedAnchor.SUTARA
-      lo_CMD.ExecuteNonQuery()
-
-      lo_CMD.CommandText = "SELECT Flags FROM aCoDed WHERE Anchor = " & cEnum.DedAnchor.SUTA
-      ls_Flags = lo_CMD.ExecuteScalar
-      ls_Flags = cGen.BitReset(ls_Flags, li_IdLANew)
-
-      lo_CMD.CommandText = "UPDATE aCoDed SET Flags = '" & ls_Flags & "' WHERE Anchor = " & cEnum.DedAnchor.SUTA
-      lo_CMD.ExecuteNonQuery()
+      ' Each row with these anchors has the new ERAD deduction's Id passed to cGen.BitReset
+      ' against its own Flags string, and the result is written back to that row.
+      ResetDedFlags(lo_CMD, cEnum.DedAnchor.PollutionRemovalTax, li_IdLANew)
+      ResetDedFlags(lo_CMD, cEnum.DedAnchor.SUTARA, li_IdLANew)
+      ResetDedFlags(lo_CMD, cEnum.DedAnchor.SUTA, li_IdLANew)
 
       ' Employees already on the new liability are skipped, so a rerun adds no duplicate aEmDed
       ' rows.
@@ -269,6 +249,28 @@ Partial Public Class cDbCompany
     End Try
   End Sub
 
+  ''' <summary>
+  ''' A row without Flags has no bit to reset and is left as it is.
+  ''' </summary>
+  Private Shared Sub ResetDedFlags(ByVal ao_CMD As OleDb.OleDbCommand, ByVal ai_Anchor As cEnum.DedAnchor, ByVal ai_Bit As Integer)
+    Dim lo_DA As New OleDb.OleDbDataAdapter, lo_DT As New DataTable, lo_Row As DataRow
+
+    ao_CMD.CommandText = "SELECT Id, Flags FROM aCoDed WHERE Anchor = ? AND Flags IS NOT NULL"
+    ao_CMD.Parameters.AddWithValue("@Anchor", CInt(ai_Anchor))
+    lo_DA.SelectCommand = ao_CMD
+    lo_DA.Fill(lo_DT)
+
+    ao_CMD.CommandText = "UPDATE aCoDed SET Flags = ? WHERE Id = ?"
+    For Each lo_Row In lo_DT.Rows
+      ao_CMD.Parameters.Clear()
+      ao_CMD.Parameters.AddWithValue("@Flags", cGen.BitReset(CStr(lo_Row("Flags")), ai_Bit))
+      ao_CMD.Parameters.AddWithValue("@Id", CInt(lo_Row("Id")))
+      ao_CMD.ExecuteNonQuery()
+    Next
+    ' The caller goes on with this command and SQL that takes no parameters.
+    ao_CMD.Parameters.Clear()
+  End Sub
+
   Public Shared Sub Update_09_1_02(ByVal ao_CNN As OleDb.OleDbConnection)
     Dim lo_CMD As OleDb.OleDbCommand
 
@@ -276,9 +278,8 @@ Partial Public Class cDbCompany
       lo_CMD = New OleDb.OleDbCommand
       lo_CMD.Connection = ao_CNN
 
-      ' The decimals are turned into text with the current culture's number format.
       lo_CMD.CommandText = _
-        "UPDATE aCoDed SET Rate0 = " & 0.09D & ", Rate1 = " & 0.09D & ", Rate2 = " & 0.09D & ", Rate3 = " & 0.09D & _
+        "UPDATE aCoDed SET Rate0 = 0.09, Rate1 = 0.09, Rate2 = 0.09, Rate3 = 0.09" & _
         " WHERE Anchor = " & cEnum.DedAnchor.ERAD
       lo_CMD.ExecuteNonQuery()
     Catch ex As Exception
