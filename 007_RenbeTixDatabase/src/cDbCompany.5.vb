@@ -457,6 +457,7 @@ Partial Public Class cDbCompany
             da.Update(ds)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Throw
         End Try
     End Sub
 
@@ -615,6 +616,7 @@ Partial Public Class cDbCompany
             da.Update(ds)
         Catch ex As Exception
             MsgBox(ex.ToString)
+            Throw
         End Try
 
     End Sub
