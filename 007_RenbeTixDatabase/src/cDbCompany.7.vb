@@ -948,9 +948,10 @@ Partial Public Class cDbCompany
             l_cnDpoLine.Update(l_dtDpoLine)
         Catch ex As Exception
             ' Any failure in building, filling or saving is shown in full, stack trace included,
-            ' and then swallowed. The caller gets no signal that the line was not stored, and
-            ' nothing here removes the deposit form created before the Try.
+            ' and then passed on to the caller. Nothing here removes the deposit form created
+            ' before the Try.
             MsgBox(ex.ToString())
+            Throw
         End Try
     End Sub
 
