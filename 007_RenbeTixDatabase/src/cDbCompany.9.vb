@@ -95,7 +95,7 @@ Partial Public Class cDbCompany
         IdCoDpoLine = Find_CoDpoLineId(db, AnchorLine, TaxState)
 
         ' The id and line lookups above sit outside the Try. Their exceptions reach the
-        ' caller, unlike errors from the insert.
+        ' caller without a message box, unlike errors from the insert.
         Try
             da = New OleDbDataAdapter
 
@@ -573,10 +573,10 @@ Partial Public Class cDbCompany
             InitDedRates(db, id, PatternType)
 
         Catch ex As Exception
-            ' Any failure inside the Try is shown in a message box and not rethrown. The
-            ' caller cannot tell it happened, and the rate tables for this id are left
-            ' uninitialized.
+            ' Any failure inside the Try is shown in a message box and then rethrown, so
+            ' the caller knows the deduction or its rate tables were not completed.
             MsgBox(ex.ToString)
+            Throw
         End Try
     End Sub
 
