@@ -443,6 +443,7 @@ Partial Friend Class InvoiceEntryForm
         mf_Add = New frmInItemAdd(True)
         mf_Add.StartPosition = FormStartPosition.CenterParent
         mf_Add.ShowDialog()
+        mf_Add.Dispose()
 
     End Sub
 
@@ -472,6 +473,8 @@ Partial Friend Class InvoiceEntryForm
         lo_Item.Status = cEnum.Status.Active
 
         mo_Invoice.ItemList.Add(lo_Item)
+
+        mo_Invoice.Calculate()
 
         ' Full rebuild, because the item count changed.
         fs_RefreshGrd()
@@ -514,7 +517,8 @@ Partial Friend Class InvoiceEntryForm
                             cEnum.InCalculation.G_TieredPercent, _
                             cEnum.InCalculation.Hours, _
                             cEnum.InCalculation.Installments, _
-                            cEnum.InCalculation.HoursRate
+                            cEnum.InCalculation.HoursRate, _
+                            cEnum.InCalculation.Rate
 
                         ' Read-only cells are parsed too, so what is stored is the displayed,
                         ' rounded text. An amount of 12.3456 shown as "12.35" comes back as 12.35.
@@ -565,7 +569,6 @@ Partial Friend Class InvoiceEntryForm
                                 cEnum.InCalculation.G_NSF
 
                     Case cEnum.InCalculation.G_ReadingNote, _
-                            cEnum.InCalculation.Rate, _
                             cEnum.InCalculation.CreditAmount, _
                             cEnum.InCalculation.Amount
 
