@@ -67,7 +67,7 @@ Friend Class InvoiceListForm
                         ' Equal numbers fall back to the suffix, padded to 20 characters the same
                         ' way.
                         If x.Suffix.ToUpper.PadLeft(20, "0"c) > me_Suffix.ToUpper.PadLeft(20, "0"c) Then Return 1
-                        If x.Suffix = me_Suffix Then Return 0
+                        If x.Suffix.ToUpper.PadLeft(20, "0"c) = me_Suffix.ToUpper.PadLeft(20, "0"c) Then Return 0
                         Return -1
                     End If
                     Return -1
@@ -80,7 +80,7 @@ Friend Class InvoiceListForm
                     If iNumberThis < iNumberMe Then Return 1
                     If iNumberThis = iNumberMe Then
                         If x.Suffix.ToUpper.PadLeft(20, "0"c) < me_Suffix.ToUpper.PadLeft(20, "0"c) Then Return 1
-                        If x.Suffix = me_Suffix Then Return 0
+                        If x.Suffix.ToUpper.PadLeft(20, "0"c) = me_Suffix.ToUpper.PadLeft(20, "0"c) Then Return 0
                         Return -1
                     End If
                     Return -1
@@ -283,6 +283,7 @@ Friend Class InvoiceListForm
     End Sub
 
     Public Sub OnDisplayClicked(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDisplay.Click
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
 
         ' Add the form to the stack.
         fu_Core.FormStack.Push(Me)
@@ -293,6 +294,7 @@ Friend Class InvoiceListForm
     End Sub
 
     Private Sub PRINT_REPORT(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
 
         ' Raise report event.
         RaiseEvent Print_Click(CType(lsv.SelectedItems.Item(0).SubItems(0).Text, Integer))
@@ -300,6 +302,7 @@ Friend Class InvoiceListForm
     End Sub
 
     Private Sub PRINT_POSTCARDS(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPost.Click
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
 
         ' Raise post event.
         RaiseEvent Post_Click(CType(lsv.SelectedItems.Item(0).SubItems(0).Text, Integer))
@@ -307,6 +310,7 @@ Friend Class InvoiceListForm
     End Sub
 
     Private Sub EMAIL_MESSAGE(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEmail.Click
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
 
         ' Raise email event.
         RaiseEvent Email_Click(CType(lsv.SelectedItems.Item(0).SubItems(0).Text, Integer))
