@@ -342,6 +342,7 @@ Namespace RenbeTix.Invoice
                 fu_Core.Co.Cmd.CommandText = "DELETE FROM aIn WHERE Id = " & ii_Id
                 fu_Core.Co.Cmd.ExecuteNonQuery()
             Catch ex As Exception
+                MessageBox.Show(ex.ToString)
             End Try
         End Sub
 
@@ -359,7 +360,7 @@ Namespace RenbeTix.Invoice
                             "SELECT DISTINCT COUNT(Id) AS Total" & _
                             " FROM aPy" & _
                             " WHERE Status =" & CStr(CInt(Status.Current)) & _
-                            " AND aPy.PayDate BETWEEN #" & id_BeginningDate & "# AND #" & id_EndingDate & "#"
+                            " AND aPy.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                     Case InCalculation.Checks
                         ' Same as payments, restricted to rows with a CheckNumber of 0 or more.
@@ -368,7 +369,7 @@ Namespace RenbeTix.Invoice
                             " FROM aPy" & _
                             " WHERE CheckNumber > -1" & _
                             " AND Status =" & CStr(CInt(Status.Current)) & _
-                            " AND aPy.PayDate BETWEEN #" & id_BeginningDate & "# AND #" & id_EndingDate & "#"
+                            " AND aPy.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                     Case InCalculation.Splits
                         ' Counts split rows, not payments: one payment with three splits counts 3.
@@ -376,7 +377,7 @@ Namespace RenbeTix.Invoice
                             "SELECT DISTINCT COUNT(aPyDD.Id) AS Total" & _
                             " FROM aPy INNER JOIN aPyDD ON aPy.Id = aPyDD.IdPy" & _
                             " WHERE aPy.Status = " & CStr(CInt(Status.Current)) & _
-                            " AND aPy.PayDate BETWEEN #" & id_BeginningDate & "# AND #" & id_EndingDate & "#"
+                            " AND aPy.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                     Case InCalculation.Deposits
                         ' Same rules as payments, read from aPa.
@@ -384,7 +385,7 @@ Namespace RenbeTix.Invoice
                         "SELECT DISTINCT COUNT(Id) AS Total" & _
                         " FROM aPa" & _
                         " WHERE Status = " & CStr(CInt(Status.Current)) & _
-                        " AND aPa.PayDate BETWEEN #" & id_BeginningDate & "# AND #" & id_EndingDate & "#"
+                        " AND aPa.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                     Case InCalculation.CheckDeposits
                         ' Same as deposits, restricted to rows with a CheckNumber of 0 or more.
@@ -393,7 +394,7 @@ Namespace RenbeTix.Invoice
                         " FROM aPa" & _
                         " WHERE CheckNumber > -1" & _
                         " AND Status =" & CStr(CInt(Status.Current)) & _
-                        " AND aPa.PayDate BETWEEN #" & id_BeginningDate & "# AND #" & id_EndingDate & "#"
+                        " AND aPa.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                     Case InCalculation.DepositSplits
                         ' Counts aPaDD rows, so one deposit with two splits counts 2.
@@ -401,7 +402,7 @@ Namespace RenbeTix.Invoice
                         "SELECT DISTINCT COUNT(aPaDD.Id) AS Total" & _
                         " FROM aPa INNER JOIN aPaDD ON aPa.Id = aPaDD.IdPa" & _
                         " WHERE aPa.Status = " & CStr(CInt(Status.Current)) & _
-                        " AND aPa.PayDate BETWEEN #" & id_BeginningDate & "# AND #" & id_EndingDate & "#"
+                        " AND aPa.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                 End Select
             Next
@@ -763,7 +764,7 @@ Namespace RenbeTix.Invoice
             b.Append("          <TD WIDTH=" & Q & "70%" & Q & " HEIGHT=" & Q & "18" & Q & " VALIGN=" & Q & "top" & Q & " STYLE=" & Q & "border-left-color: #111111; border-left-width: 1; border-right-style: none; border-right-width: medium; border-top-style: none; border-top-width: medium; border-bottom-color: #111111; border-bottom-width: 1" & Q & ">" & EOS)
             b.Append("             <FONT SIZE=" & Q & "2" & Q & " FACE=" & Q & "Arial" & Q & ">" & EOS)
             If ib_IncludeTerms Then
-                b.Append("             " & is_InvoiceTerms & EOS)
+                b.Append("             " & HTMLSafe(is_InvoiceTerms) & EOS)
             End If
             b.Append("          </TD>" & EOS)
             b.Append("          <TD WIDTH=" & Q & "10%" & Q & " HEIGHT=" & Q & "18" & Q & " VALIGN=" & Q & "top" & Q & " ALIGN=" & Q & "right" & Q & " STYLE=" & Q & "border-left-style: none; border-left-width: medium; border-right-style: none; border-right-width: medium; border-top-style: none; border-top-width: medium; border-bottom-color: #111111; border-bottom-width: 1" & Q & ">" & EOS)
@@ -784,7 +785,7 @@ Namespace RenbeTix.Invoice
             b.Append("    <TD WIDTH=" & Q & "686" & Q & " HEIGHT=" & Q & "40" & Q & " COLSPAN=" & Q & "5" & Q & " STYLE=" & Q & "border-top-style: none; border-top-width: medium" & Q & ">" & EOS)
             b.Append("       <FONT SIZE=" & Q & "2" & Q & " FACE=" & Q & "Arial" & Q & ">" & EOS)
             If ib_IncludeMemo Then
-                b.Append("       " & is_InvoiceMemo & EOS)
+                b.Append("       " & HTMLSafe(is_InvoiceMemo) & EOS)
             End If
             b.Append("    </TD>" & EOS)
             b.Append("  </TR>" & EOS)
@@ -878,7 +879,7 @@ Namespace RenbeTix.Invoice
             b.Append("        <TR>" & ai_EOS)
             b.Append("          <TD WIDTH=" & Q & "70%" & Q & " HEIGHT=" & Q & "18" & Q & " VALIGN=" & Q & "top" & Q & " STYLE=" & Q & "border-left-style: solid; border-left-width: 1; border-top-style: none; border-top-width: medium; border-bottom-style: none; border-bottom-width: medium" & Q & ">" & ai_EOS)
             b.Append("             <FONT SIZE=" & Q & "2" & Q & " FACE=" & Q & "Arial" & Q & ">" & ai_EOS)
-            b.Append("             " & S_Description & ai_EOS)
+            b.Append("             " & HTMLSafe(S_Description) & ai_EOS)
             b.Append("          </TD>" & ai_EOS)
             b.Append("          <TD WIDTH=" & Q & "10%" & Q & " HEIGHT=" & Q & "18" & Q & " VALIGN=" & Q & "top" & Q & " ALIGN=" & Q & "right" & Q & " STYLE=" & Q & "border-left-style: solid; border-left-width: 1; border-top-style: none; border-top-width: medium; border-bottom-style: none; border-bottom-width: medium" & Q & ">" & ai_EOS)
             b.Append("             <FONT SIZE=" & Q & "2" & Q & " FACE=" & Q & "Arial" & Q & ">" & ai_EOS)
@@ -938,6 +939,13 @@ Namespace RenbeTix.Invoice
             as_Old = as_Old.Replace(">", "&gt;")
             as_Old = as_Old.Replace("""", "&quot;")
             Return as_Old
+        End Function
+
+        ''' <summary>
+        ''' Writes a date month-first for the database, whatever the current culture.
+        ''' </summary>
+        Private Function SqlDate(ByVal ad_Date As DateTime) As String
+            Return ad_Date.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
         End Function
 
         ''' <summary>
