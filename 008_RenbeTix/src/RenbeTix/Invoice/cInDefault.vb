@@ -16,13 +16,16 @@ Public Class cInDefault
     Dim dr As DataRow
     Cmd.Connection = InvoiceCommon.fu_Core.Pg.Connection
     Cmd.Connection.Open()
-    Cmd.CommandText = "SELECT Id FROM aInDefaultItem ORDER BY ListPosition"
-    da = New OleDb.OleDbDataAdapter
-    da.SelectCommand = Cmd
-    da.Fill(dt)
-    ' Closed before the loop because each item's constructor opens this same connection, and Open
-    ' throws on a connection that is already open.
-    Cmd.Connection.Close()
+    Try
+      Cmd.CommandText = "SELECT Id FROM aInDefaultItem ORDER BY ListPosition"
+      da = New OleDb.OleDbDataAdapter
+      da.SelectCommand = Cmd
+      da.Fill(dt)
+    Finally
+      ' Closed before the loop because each item's constructor opens this same connection, and Open
+      ' throws on a connection that is already open.
+      Cmd.Connection.Close()
+    End Try
     For Each dr In dt.Rows
       m = New cInDefaultItem(InvoiceCommon.fu_Core.Pg.Connection, dr("Id"))
       ' Three rows get Index 1, 2 and 3, leaving MaxIndex at 3.
