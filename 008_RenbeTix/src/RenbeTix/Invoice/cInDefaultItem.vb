@@ -38,8 +38,8 @@ Public Class cInDefaultItem
       cmd.CommandText = "SELECT * FROM aInDefaultItem WHERE Id = ?"
       cmd.Parameters.AddWithValue("Id", ai_Id)
       Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
-      ' If no row matches, reading the columns throws and the Catch swallows it. The fields then
-      ' keep their type defaults, such as 0 and False.
+      ' If no row matches, reading the columns throws and the error is passed on to the caller
+      ' once the connection is closed.
       dr.Read
       mi_Id = dr("Id")
       mi_IdMaster = dr("IdMaster")
@@ -56,6 +56,7 @@ Public Class cInDefaultItem
       mb_ApplyToTotal = dr("ApplyToTotal")
       dr.Close
     Catch
+      Throw
     Finally
       ' Closed here so the next item or caller can open the shared connection again.
       If con.State = ConnectionState.Open Then
