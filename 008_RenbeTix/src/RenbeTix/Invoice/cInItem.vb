@@ -45,7 +45,7 @@ Public Class cInItem
       ' This uses the shared command on fu_Core.Co and never opens its connection here, so the
       ' connection must already be open before ExecuteReader runs.
       fu_Core.Co.Cmd.CommandText = "SELECT * FROM aInItem WHERE Id =" & ai_Id
-      Dim lrdr_Temp As System.Data.OleDb.OleDbDataReader = fu_Core.Co.Cmd.ExecuteReader
+      Using lrdr_Temp As System.Data.OleDb.OleDbDataReader = fu_Core.Co.Cmd.ExecuteReader
       ' If no row has this Id, Read returns False and the first field access throws. The catch
       ' then leaves every field at its default, so Id stays 0.
       lrdr_Temp.Read()
@@ -68,6 +68,7 @@ Public Class cInItem
       mb_ApplyToTotal = lrdr_Temp("ApplyToTotal")
 
       lrdr_Temp.Close()
+      End Using
     Catch ex As Exception
     End Try
   End Sub
