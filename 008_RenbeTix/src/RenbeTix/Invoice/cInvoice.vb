@@ -784,9 +784,8 @@ Public Class cInvoice
                 InvoiceCommon.fo_Program.SaveSetting("Invoice", "Bureau Logo Zoom", "100")
 
                 ' A nonblank FromEMail replaces the Bureau Email written above and turns Include
-                ' Email on. A DBNull value fails the cast and goes to the outer Catch, which skips
-                ' the master item transfer.
-                If CType(lr_MI("FromEMail"), String).Trim.Length > 0 Then
+                ' Email on. A DBNull value counts as blank.
+                If Not IsDBNull(lr_MI("FromEMail")) AndAlso CType(lr_MI("FromEMail"), String).Trim.Length > 0 Then
                     InvoiceCommon.fo_Program.SaveSetting("Invoice", "Bureau Email", lr_MI("FromEMail"))
                     InvoiceCommon.fo_Program.SaveSetting("Invoice", "Bureau Include Email", True)
                 Else
