@@ -30,8 +30,9 @@ Public Class frmInDefaultSetup
 		End Select
 
 		' The setting holds the last number used, and the box shows the next one. For example, a
-		' stored 41 displays as 42.
-		txtNumberNext.Text = CInt(fu_Core.Pg.GetSetting("Invoice", "Last Number", "0")) + 1
+		' stored 41 displays as 42. A number that is not numeric is shown as stored.
+		Dim ls_Last As String = fu_Core.Pg.GetSetting("Invoice", "Last Number", "0")
+		If IsNumeric(ls_Last) Then txtNumberNext.Text = CInt(ls_Last) + 1 Else txtNumberNext.Text = ls_Last
 		chkUseMaster.Checked = fu_Core.Pg.GetSetting("Invoice", "Default Master Rates", False)
 		chkAddItem.Checked = fu_Core.Pg.GetSetting("Invoice", "Default Add Item", False)
 
