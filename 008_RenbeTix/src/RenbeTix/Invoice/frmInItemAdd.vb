@@ -55,6 +55,7 @@ Public Class frmInItemAdd
 
   Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
     ' Raise the event 
+    If lst.SelectedItem Is Nothing Then Exit Sub
     RaiseEvent ClickOK(CType(lst.SelectedItem, cListItem).Id)
 
     ' The event is raised first so handlers run while the form is still open. Setting DialogResult
