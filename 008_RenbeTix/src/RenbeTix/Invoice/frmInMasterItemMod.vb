@@ -153,7 +153,10 @@ Public Class frmInMasterItemMod
         Ro.Description = Me.txtDescription.Text
         ' Only this handler writes to Ro. Cancel or closing the window leaves the caller's object
         ' as it was.
-        Ro.Calculation = CType(CType(Me.cboCalculation.SelectedItem, cListItem).Id, cEnum.InCalculation)
+        ' With no list entry chosen, the stored calculation is kept, matching what Load showed.
+        If Me.cboCalculation.SelectedItem IsNot Nothing Then
+            Ro.Calculation = CType(CType(Me.cboCalculation.SelectedItem, cListItem).Id, cEnum.InCalculation)
+        End If
 
 		' Each branch must match the Load and SelectedIndexChanged branches, because txtRate and
 		' txtAmount mean different things per calculation. Fields a calculation does not use are
