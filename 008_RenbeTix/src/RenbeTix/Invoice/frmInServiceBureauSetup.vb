@@ -63,8 +63,8 @@ Public Class frmInServiceBureauSetup
                 'Retrieve data from table
                 rdr.Read()
 
-                ' A row with a null Graphic leaves LogoId at 0, so OK adds a new row instead of
-                ' updating that one.
+                ' A row with a null Graphic leaves LogoId at 0. OK then finds that row again by
+                ' its tag and updates it.
                 If Not IsDBNull(rdr.Item("Graphic")) Then
                     Me.LogoId = CType(rdr.Item("Id"), Integer)
                     'load company logo
@@ -108,7 +108,11 @@ Public Class frmInServiceBureauSetup
                 Cmd.Connection.Open()
 
                 'Create SQL statement
-                Cmd.CommandText = "SELECT * FROM aGraphic WHERE Id =" & CType(Me.LogoId, String)
+                If Me.LogoId = 0 Then
+                    Cmd.CommandText = "SELECT * FROM aGraphic WHERE Tag = 'Bureau Logo'"
+                Else
+                    Cmd.CommandText = "SELECT * FROM aGraphic WHERE Id =" & CType(Me.LogoId, String)
+                End If
 
                 Dim da As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter
                 da.SelectCommand = Cmd
@@ -119,6 +123,7 @@ Public Class frmInServiceBureauSetup
                 Dim dr As DataRow
                 Dim dt As New DataTable
                 da.Fill(dt)
+                If LogoId = 0 AndAlso dt.Rows.Count > 0 Then Me.LogoId = CType(dt.Rows(0).Item("Id"), Integer)
                 If LogoId = 0 Then
                     'add logo
                     dr = dt.NewRow
@@ -139,6 +144,8 @@ Public Class frmInServiceBureauSetup
                     Me.LogoId = CType(Cmd.ExecuteScalar, Integer)
                 End If
             Catch ex As Exception
+                MessageBox.Show("The logo could not be saved." & Environment.NewLine & ex.Message, "Unable to Save Logo", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
             Finally
                 'Close Connection
                 If fu_Core.Pg.Connection.State = ConnectionState.Open Then fu_Core.Pg.Connection.Close()
@@ -212,9 +219,10 @@ Public Class frmInServiceBureauSetup
                 ' FromFile throws for files it cannot read as an image. The catch then shows the
                 ' message, and Logo keeps its previous bytes.
                 img = Image.FromFile(dialog.FileName)
+                img.Dispose()
                 img = Nothing 'clear the image from memory
                 Dim fs As New IO.FileStream(dialog.FileName, IO.FileMode.OpenOrCreate, IO.FileAccess.Read)
-                ReDim Me.Logo(CType(fs.Length, Integer))
+                ReDim Me.Logo(CType(fs.Length, Integer) - 1)
                 fs.Read(Me.Logo, 0, CType(fs.Length, Integer))
                 fs.Close()
                 fs = Nothing
@@ -253,9 +261,10 @@ Public Class frmInServiceBureauSetup
         For x = 20 To pnl.Width Step 20 'draw vertical lines
             e.Graphics.DrawLine(myPen, x, 0, x, pnl.Height)
         Next x
-        For x = 20 To pnl.Height Step 21 'draw horizontal lines
+        For x = 20 To pnl.Height Step 20 'draw horizontal lines
             e.Graphics.DrawLine(myPen, 0, x, pnl.Width, x)
         Next x
+        myPen.Dispose()
 
         ' An empty array, as left by Remove Logo, counts the same as no logo and disables the
         ' position and zoom controls.
@@ -289,13 +298,16 @@ Public Class frmInServiceBureauSetup
             End If
 
             'draw logo
-            Dim bmp As New Bitmap(New IO.MemoryStream(Me.Logo, 0, Me.Logo.Length))
+            Dim ms As New IO.MemoryStream(Me.Logo, 0, Me.Logo.Length)
+            Dim bmp As New Bitmap(ms)
             ' White pixels are made transparent so the grid lines show through the logo's
             ' background.
             bmp.MakeTransparent(Color.White)
             ' The logo box is 250 by 50 at zoom 100, scaled by zoom and offset 20 pixels from the
             ' panel's corner. At zoom 150 with X -10 and Y 5 it is drawn 375 by 75 at (10, 25).
             e.Graphics.DrawImage(bmp, CType(20 + Me.nudX.Value, Single), CType(20 + Me.nudY.Value, Single), CType(250 * (Me.nudZoom.Value / 100), Single), CType(50 * (Me.nudZoom.Value / 100), Single))
+            bmp.Dispose()
+            ms.Dispose()
         End If
     End Sub
 
