@@ -152,6 +152,10 @@ Partial Public Class cPlMM_AL_XmitForm
                 li_Row = li_Row + 1
             Next
         End With
+
+        lo_Font.Dispose()
+        lo_Brush.Dispose()
+        lo_Pen.Dispose()
     End Sub
 
 
