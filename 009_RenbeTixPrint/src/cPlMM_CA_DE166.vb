@@ -140,6 +140,10 @@ Partial Public Class cPlMM_CA_DE166
             .DrawString("TOTAL SUBJECT WAGES REPORTED ON PAPER (IF ANY)", lo_Font, lo_Brush, af_x + 8, af_y + 227)
             .DrawString("$", lo_Font, lo_Brush, af_x + 8, af_y + 242)
         End With
+
+        lo_Pen.Dispose()
+        lo_Brush.Dispose()
+        lo_Font.Dispose()
     End Sub
     ''' <summary>
     ''' Fills page 2 from children of the page node: Name, UIAcct, Branch, FEIN, SubjWages,
@@ -218,6 +222,9 @@ Partial Public Class cPlMM_CA_DE166
             lf_y = af_y + 211 - lf_y_str
             .DrawString(ls_Text, lo_Font, lo_Brush, lf_x, lf_y)
         End With
+
+        lo_Brush.Dispose()
+        lo_Font.Dispose()
     End Sub
 
 
