@@ -105,6 +105,7 @@ Public Class cPlMM_GA_XmitForm
             .DrawString("MAGNETIC MEDIA TRANSMITTAL INFORMATION", lo_Font, lo_Brush, lf_PosX, lf_PosY)
 
             'Date
+            lo_Font.Dispose()
             lo_Font = New Font("Arial", 10, FontStyle.Bold)
             lf_PosX = lf_X + 380
             lf_PosY = lf_Y + 100
@@ -114,6 +115,7 @@ Public Class cPlMM_GA_XmitForm
 
 
             'Transmitter Heading
+            lo_Font.Dispose()
             lo_Font = New Font("Arial", 10, FontStyle.Bold)
             lf_PosX = lf_X + 50
             lf_PosY = lf_Y + 150
@@ -129,6 +131,7 @@ Public Class cPlMM_GA_XmitForm
             lf_PosY = lf_Y + 270
             .DrawString("MEDIA:", lo_Font, lo_Brush, lf_PosX, lf_PosY)
 
+            lo_Font.Dispose()
             lo_Font = New Font("Arial", 10, FontStyle.Regular)
             lf_PosX = lf_X + 200
             lf_PosY = lf_Y + 270
@@ -141,11 +144,13 @@ Public Class cPlMM_GA_XmitForm
             .DrawString("Test Media:", lo_Font, lo_Brush, lf_PosX, lf_PosY)
 
             'Summary Heading
+            lo_Font.Dispose()
             lo_Font = New Font("Arial", 10, FontStyle.Bold)
             lf_PosX = lf_X + 50
             lf_PosY = lf_Y + 315
             .DrawString("SUMMARY:", lo_Font, lo_Brush, lf_PosX, lf_PosY)
 
+            lo_Font.Dispose()
             lo_Font = New Font("Arial", 10, FontStyle.Regular)
             lf_PosX = lf_X + 200
             lf_PosY = lf_Y + 315
@@ -161,11 +166,13 @@ Public Class cPlMM_GA_XmitForm
             .DrawString("Includes N Records:", lo_Font, lo_Brush, lf_PosX, lf_PosY)
 
             'Mail to
+            lo_Font.Dispose()
             lo_Font = New Font("Arial", 10, FontStyle.Bold)
             lf_PosX = lf_X + 50
             lf_PosY = lf_Y + 375
             .DrawString("MAIL TO:", lo_Font, lo_Brush, lf_PosX, lf_PosY)
 
+            lo_Font.Dispose()
             lo_Font = New Font("Arial", 10, FontStyle.Regular)
             lf_PosX = lf_X + 200
             lf_PosY = lf_Y + 375
@@ -202,6 +209,7 @@ Public Class cPlMM_GA_XmitForm
             .DrawString("Email: magneticmedia@dol.state.ga.us", lo_Font, lo_Brush, lf_PosX, lf_PosY)
 
             'Column headings: Name, Account, FEIN, Records, Wages
+            lo_Font.Dispose()
             lo_Font = New Font("Arial", 10, FontStyle.Bold)
             lf_PosX = lf_X + 50
             lf_PosY = lf_Y + 470
@@ -339,6 +347,10 @@ Public Class cPlMM_GA_XmitForm
             Next
         End With
 
+        lo_Font.Dispose()
+        lo_Brush.Dispose()
+        lo_Pen.Dispose()
+
     End Sub
     '*******************************************************************
     'Description:
@@ -391,6 +403,7 @@ Public Class cPlMM_GA_XmitForm
             .DrawString("MAGNETIC MEDIA TRANSMITTAL INFORMATION", lo_Font, lo_Brush, lf_PosX, lf_PosY)
 
             'Column headings: Name, Account, FEIN, Records, Wages
+            lo_Font.Dispose()
             lo_Font = New Font("Arial", 10, FontStyle.Bold)
             lf_PosX = lf_X + 50
             lf_PosY = lf_Y + 110
@@ -450,6 +463,9 @@ Public Class cPlMM_GA_XmitForm
                 lf_Vert = lf_Vert + lf_LineHeight
             Next
         End With
+        lo_Font.Dispose()
+        lo_Brush.Dispose()
+        lo_Pen.Dispose()
     End Sub
 
 End Class
