@@ -68,6 +68,7 @@ Public Class cPlMM_NC_XmitForm : Inherits cPrBase
             .DrawRectangle(Pen1, Xorig, Yorig, 785, 235)
             .DrawRectangle(Pen1, Xorig + 3, Yorig + 3, 779, 229)
             Xorig = X + 41 : Yorig = Y + 058
+            FontSize10BlackBold.Dispose()
             FontSize10BlackBold = New Font("Times New Roman", 10, FontStyle.Bold Or FontStyle.Underline)
             .DrawString("REMITTER INFORMATION:", FontSize10BlackBold, Solid1, Xorig, Yorig)
             '-----------------------------------------------------------------------------------------------
@@ -118,6 +119,7 @@ Public Class cPlMM_NC_XmitForm : Inherits cPrBase
             .DrawRectangle(Pen1, Xorig, Yorig, 785, 50)
             .DrawRectangle(Pen1, Xorig + 3, Yorig + 3, 779, 44)
             Xorig = X + 041 : Yorig = Y + 310
+            FontSize10BlackBold.Dispose()
             FontSize10BlackBold = New Font("Times New Roman", 10, FontStyle.Bold Or FontStyle.Underline)
             .DrawString("RECORD LAYOUT:", FontSize10BlackBold, Solid1, Xorig, Yorig)
             Xorig = X + 220 : Yorig = Y + 310
@@ -131,6 +133,7 @@ Public Class cPlMM_NC_XmitForm : Inherits cPrBase
             .DrawRectangle(Pen1, Xorig, Yorig, 785, 45)
             .DrawRectangle(Pen1, Xorig + 3, Yorig + 3, 779, 39)
             Xorig = X + 041 : Yorig = Y + 375
+            FontSize10BlackBold.Dispose()
             FontSize10BlackBold = New Font("Times New Roman", 10, FontStyle.Bold Or FontStyle.Underline)
             .DrawString("TAPES:", FontSize10BlackBold, Solid1, Xorig, Yorig)
             Xorig = X + 105 : Yorig = Y + 375
@@ -144,6 +147,7 @@ Public Class cPlMM_NC_XmitForm : Inherits cPrBase
             .DrawRectangle(Pen1, Xorig, Yorig, 785, 50)
             .DrawRectangle(Pen1, Xorig + 3, Yorig + 3, 779, 44)
             Xorig = X + 041 : Yorig = Y + 439
+            FontSize10BlackBold.Dispose()
             FontSize10BlackBold = New Font("Times New Roman", 10, FontStyle.Bold Or FontStyle.Underline)
             .DrawString("NCUI 101 RECORDS:", FontSize10BlackBold, Solid1, Xorig, Yorig)
             Xorig = X + 217 : Yorig = Y + 439
@@ -156,6 +160,7 @@ Public Class cPlMM_NC_XmitForm : Inherits cPrBase
             .DrawRectangle(Pen1, Xorig + 3, Yorig + 3, 779, 486)
             '------------------------------------------------------------------------------------------------------
             Xorig = X + 041 : Yorig = Y + 495
+            FontSize10BlackBold.Dispose()
             FontSize10BlackBold = New Font("Times New Roman", 10, FontStyle.Bold)
             .DrawString("List the account number for all employers included on the tape(s) and/or diskette(s) using additional sheet(s) if needed.", FontSize10BlackBold, Solid1, Xorig, Yorig)
             '------------------------------------------------------------------------------------------------------
@@ -168,6 +173,7 @@ Public Class cPlMM_NC_XmitForm : Inherits cPrBase
             'Account Number(s) Box ===============================================================================
 
 
+            FontSize10Black.Dispose()
             FontSize10Black = New Font("Arial", 10, FontStyle.Regular)
             ' From here the filled-in values use Arial 10 rather than Times New Roman. The account
             ' row height below is also measured with Arial.
@@ -237,6 +243,10 @@ Public Class cPlMM_NC_XmitForm : Inherits cPrBase
                 End If
             Next
         End With
+        FontSize10Black.Dispose()
+        FontSize10BlackBold.Dispose()
+        Solid1.Dispose()
+        Pen1.Dispose()
 
 
     End Sub
