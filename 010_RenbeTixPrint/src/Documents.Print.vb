@@ -67,6 +67,8 @@ Public Class cPrTX_ND_SFN41263
             ' With data printing off, none of the form is drawn here; the method returns right
             ' after the two Calculate_Center_X_and_Y calls.
             If Not .pblPrintData Then
+                ppLine.Dispose()
+                tpLine.Dispose()
                 Yy = Calculate_Center_X_and_Y("", "", "None")
                 Xx = prDataLeft
                 Calculate_Center_X_and_Y(Xx, Yy)
@@ -82,12 +84,14 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 37
             g.DrawString("EMPLOYER'S CONTRIBUTION AND WAGE REPORT", fntText, Me.prFontBrush, Xx, Yy)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 10, FontStyle.Regular)
 
             Xx = prLeft + 160
             Yy = prTop + 56
             g.DrawString("UNEMPLOYMENT INSURANCE", fntText, Me.prFontBrush, Xx, Yy)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 8, FontStyle.Regular)
 
             Xx = prLeft + 160
@@ -138,6 +142,7 @@ Public Class cPrTX_ND_SFN41263
             Xx = prLeft + 32
             Yy = prTop + 37
             g.DrawImage(bmpImage, Xx, Yy, 125, 62)
+            bmpImage.Dispose()
 
             Xx = prLeft + 275
             Yy = prTop + 95 + 8
@@ -188,6 +193,7 @@ Public Class cPrTX_ND_SFN41263
 
             sYmpAddress1 = Format(CDec(.psPrArgs.RpXML.SelectSingleNode("//UIData/UI_Wagebase").InnerText), "$#,##0")
 
+            fntText.Dispose()
             fntText = New Font("Arial", 8, FontStyle.Regular)
 
             sText1 = "Taxable wages in " & sYmpName & " are the first " & sYmpAddress1 & " paid"
@@ -284,6 +290,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 405
             g.DrawString("Total Amount Payable to", fntText, Me.prFontBrush, Xx, Yy)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 8, FontStyle.Bold)
 
             Xx = prLeft + 489
@@ -314,6 +321,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 318
             g.DrawLine(prLinePen, Xx, Yy, Xx, Yy + 31)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 8, FontStyle.Regular)
 
             Xx = prLeft + 34
@@ -341,6 +349,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 363
             g.DrawRectangle(ppLine, Xx, Yy, 12, 12)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 7.2, FontStyle.Regular)
 
             sText1 = "CHECK HERE IF ADDRESS HAS CHANGED - CHANGE ADDRESS ABOVE"
@@ -365,6 +374,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 381
             g.DrawLine(prLinePen, Xx, Yy, Xx, Yy + 50)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 9, FontStyle.Regular)
 
             Xx = prLeft + 35
@@ -426,6 +436,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 500
             g.DrawLine(prLinePen, Xx, Yy, Xx, Yy + 25)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 9, FontStyle.Regular)
 
             Xx = prLeft + 32
@@ -456,6 +467,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 500 + 5
             g.DrawRectangle(ppLine, Xx, Yy, 12, 12)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 8, FontStyle.Regular)
 
             Xx = prLeft + 75
@@ -618,6 +630,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 931
             g.DrawRectangle(prLinePen, Xx, Yy, 788, 37)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 8, FontStyle.Regular)
 
             Xx = prLeft + 641
@@ -644,6 +657,7 @@ Public Class cPrTX_ND_SFN41263
             sText1 = "THIS PAGE"
             g.DrawString(sText1, fntText, Me.prFontBrush, Xx, Yy)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 9.9, FontStyle.Regular)
 
             Xx = prLeft + 172
@@ -651,6 +665,7 @@ Public Class cPrTX_ND_SFN41263
             sText1 = "(USE ADDITIONAL SHEETS IF NECESSARY)"
             g.DrawString(sText1, fntText, Me.prFontBrush, Xx, Yy)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 8, FontStyle.Regular)
 
             Xx = prLeft + 34
@@ -679,6 +694,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 993
             g.DrawLine(prLinePen, Xx, Yy, Xx, Yy + 37)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 8.9, FontStyle.Regular)
 
             sText1 = "I certify that this report is correct and no part of the contribution was or will be paid by any employee."
@@ -686,6 +702,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 974
             g.DrawString(sText1, fntText, Me.prFontBrush, Xx, Yy)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 8, FontStyle.Regular)
             Xx = prLeft + 34
             Yy = prTop + 993
@@ -897,8 +914,8 @@ Public Class cPrTX_ND_SFN41263
                 If mid_name.Length > 0 Then sText1 = sText1 & mid_name.Substring(0, 1) & ". "
 
                 sText1 &= nEmployee.SelectSingleNode("LastName").InnerText.ToUpper
-                ' Width 350 keeps the name inside the name column, which ends at the wage divider.
-                sText1 = .prEllipsis(sText1, 350, .pfntText)
+                ' Width 300 keeps the name inside the name column, which ends at the wage divider.
+                sText1 = .prEllipsis(sText1, 300, .pfntText)
 
                 Xx = .prDataLeft + 167
                 Yy = .prDataTop + rowIndex
@@ -986,6 +1003,10 @@ Public Class cPrTX_ND_SFN41263
             Xx = .prDataLeft + 546
             Yy = .prDataTop + 1008
             g.DrawString(sText1, .pfntText, .prFontBrush, Xx, Yy)
+
+            fntText.Dispose()
+            ppLine.Dispose()
+            tpLine.Dispose()
 
             ' This clears only the local reference; the Graphics still belongs to psPrArgs and is
             ' not disposed here.
