@@ -772,6 +772,9 @@ Public Class cPrBase
             DottedX = DottedX + 16
         End While
 
+        DotFont.Dispose()
+        DotBrush.Dispose()
+
     End Sub
 
     ''' <summary>
@@ -835,6 +838,8 @@ Public Class cPrBase
                             , Top + CInt(Radius / 2) _
                             , Left _
                             , Top + Height - CInt(Radius / 2))
+
+        p1.Dispose()
 
     End Sub
 
@@ -1088,6 +1093,8 @@ Public Class cPrBase
 
         Next
 
+        Pen1.Dispose()
+
     End Sub
 
     ''' <summary>
@@ -1273,6 +1280,8 @@ Public Class cPrBase
 
         ' This only clears the local reference; the Graphics object still belongs to Pr.
         LGraphics = Nothing
+        PenCS.Dispose()
+        BrushCS.Dispose()
 
     End Sub
 
