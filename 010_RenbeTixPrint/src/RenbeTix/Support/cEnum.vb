@@ -44,7 +44,7 @@ Public Class cEnum
         PD_Records_1099 = 116
 
         PD_Overview = 109
-        PD_Overview_1099 = 110
+        PD_Overview_1099 = 119
 
         'Summary Reports
         SM_Overview = 300
