@@ -100,7 +100,10 @@ Public Class cPrAddress
             m_Addr(0) = ""
             m_Addr(1) = ""
             If _Street1.Trim.Length > 0 Then m_Addr(0) = _Street1.Trim
-            If _Street2.Trim.Length > 0 Then m_Addr(0) += ", " + _Street2.Trim
+            If _Street2.Trim.Length > 0 Then
+                If m_Addr(0).Length > 0 Then m_Addr(0) += ", "
+                m_Addr(0) += _Street2.Trim
+            End If
             If _City.Trim.Length > 0 Or _State.Trim.Length > 0 Or _Zip.Trim.Length > 0 Then
                 If _City.Trim.Length > 0 Then m_Addr(1) = _City.Trim + " "
                 If _State.Trim.Length > 0 Then m_Addr(1) += _State.Trim + " "
