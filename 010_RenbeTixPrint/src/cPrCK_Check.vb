@@ -595,9 +595,13 @@ Public Class cPrCK_Check
                                             ' longer needs the memory stream. White is made
                                             ' transparent so the check's lines show through the
                                             ' signature.
-                                            bm_Picture = New Bitmap(Image.FromStream(ms_Memory))
+                                            Dim im_Source As Image = Image.FromStream(ms_Memory)
+                                            bm_Picture = New Bitmap(im_Source)
+                                            im_Source.Dispose()
+                                            ms_Memory.Dispose()
                                             bm_Picture.MakeTransparent(Color.White)
                                             .DrawImage(bm_Picture, x, y, 250 * sg_Zoom, 50 * sg_Zoom)
+                                            bm_Picture.Dispose()
 
                                         End If
                                     End If
@@ -1180,6 +1184,7 @@ Public Class cPrCK_Check
                 Next XN_Check
             End With
         End With
+        br_BackColor.Dispose()
 
     End Sub
 
@@ -2207,10 +2212,14 @@ Public Class cPrCK_Check
                 ' when the rows run out, add the rest into the other line
                 If (i_Switch + 1) >= i_WorkRows And i_Taxes <> i_WorkRows Then
                     b_Other = True
-                    ' Folded tax amounts are converted without a numeric check, so an Amount or
-                    ' YTD that is not a number throws once rows start folding.
-                    i_Amt += CDec(XN_Ind_Reg.Attributes("Amount").Value)
-                    i_YTD += CDec(XN_Ind_Reg.Attributes("YTD").Value)
+                    ' Folded tax amounts that are not numbers are skipped, as in the other
+                    ' tables.
+                    If IsNumeric(XN_Ind_Reg.Attributes("Amount").Value) Then
+                        i_Amt += CDec(XN_Ind_Reg.Attributes("Amount").Value)
+                    End If
+                    If IsNumeric(XN_Ind_Reg.Attributes("YTD").Value) Then
+                        i_YTD += CDec(XN_Ind_Reg.Attributes("YTD").Value)
+                    End If
                 Else
                     sg_RowTop1 += m_Font_PrData.GetHeight(PrArgs.Graphics)
 
@@ -2360,7 +2369,7 @@ Public Class cPrCK_Check
                 ' if printing Incs and not adding the other line and not the first line of Incs and not the last line of Teds then print the Ted line
                 If i_Switch > i_WorkRows Then
                     b_Tax = True
-                    If IsNumeric(XN_Ind_Reg.Attributes("Amount").Value) Then
+                    If IsNumeric(XN_Ind_Reg.Attributes("Amount").Value) AndAlso Not CBool(XN_Ind_Reg.Attributes("IsRefund").Value) Then
                         dc_Amount += CDec(XN_Ind_Reg.Attributes("Amount").Value)
                     End If
                 Else
@@ -2374,7 +2383,7 @@ Public Class cPrCK_Check
                     .DrawString(s_Data, m_Font_PrData, m_Brush_Black, x_Amount, sg_RowTop1)
 
                     ' The "(Not in total)" note appears only on lines printed on their own. The
-                    ' Other sum adds every folded numeric amount, whether or not it is flagged
+                    ' Other sum adds every folded numeric amount except those flagged
                     ' IsRefund.
                     If CBool(XN_Ind_Reg.Attributes("IsRefund").Value) Then
                         .DrawString("(Not in total)", m_Font_PrData, m_Brush_Black, ar_X(3) + 10, sg_RowTop1)
