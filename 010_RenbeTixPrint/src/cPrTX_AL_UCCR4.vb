@@ -108,6 +108,7 @@ Public Class cPrTX_AL_UCCR4 : Inherits cPrBase
                     .DrawString(Txt, Font, FntBrush, X, Y)
                 End If
 
+                Font.Dispose()
                 Font = New System.Drawing.Font("Arial", 9, FontStyle.Bold)
                 'Company Name and Address Label
                 X = MagXAdjust + 150 : Y = MagYAdjust + 306
@@ -174,6 +175,7 @@ Public Class cPrTX_AL_UCCR4 : Inherits cPrBase
                 .DrawString("2nd Month", Font, FntBrush, X, Y)
                 X = XAdjust + 540 : Y = YAdjust + 963
                 .DrawString("3rd Month", Font, FntBrush, X, Y)
+                Font.Dispose()
             End If
 
             'If we're printing the copy (or the orig for testing)...
@@ -326,6 +328,7 @@ Public Class cPrTX_AL_UCCR4 : Inherits cPrBase
                     .DrawString(Txt, Font, FntBrush, X, Y)
                 End If
 
+                Font.Dispose()
                 Font = New System.Drawing.Font("Arial", 9, FontStyle.Bold)
 
                 'Company Name and Address Label
@@ -377,6 +380,7 @@ Public Class cPrTX_AL_UCCR4 : Inherits cPrBase
                 .DrawString("Signature", Font, FntBrush, X, Y)
                 X = XAdjust + 630 : Y = YAdjust + 1020
                 .DrawString("Telephone", Font, FntBrush, X, Y)
+                Font.Dispose()
 
             End If
 
