@@ -130,6 +130,10 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 sYPos = RiteStr("", "", "None")
                 sXPos = XPos
                 LeftStr(sXPos, sYPos)
+                pnNormal.Dispose()
+                pnStrk2.Dispose()
+                dsh1.Dispose()
+                achFillColor.Dispose()
                 Return
             End If
 
@@ -693,6 +697,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                     srFntA = New Font("Courier New", 9, FontStyle.Regular)
                     sXPos = XPosOffset + 55.0
                     .DrawString(i & "]", srFntA, Brush_Black, sXPos, sRowPos)
+                    srFntA.Dispose()
 
                     sYPos = sRowPos + 11
                     sXPos = XPosOffset + 77.0
@@ -719,6 +724,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                     srFntA = New Font("Courier New", 11, FontStyle.Bold)
                     sXPos = XPosOffset + 676.0
                     .DrawString("$", srFntA, Brush_Black, sXPos, sRowPos - 2)
+                    srFntA.Dispose()
 
                     sXPos = XPosOffset + 700.0
                     .DrawLine(pnNormal, sXPos, sRowPos + 11, sXPos + 122.0, sRowPos + 11)
@@ -726,6 +732,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                     srFntA = New Font("Courier New", 16, FontStyle.Bold)
                     sXPos = XPosOffset + 772.0
                     .DrawString(".", srFntA, Brush_Black, sXPos, sRowPos - 7)
+                    srFntA.Dispose()
                 Next i
 
                 '-------------------------------------------------------------
@@ -926,6 +933,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                         .DrawOnCanvas(mudt_PrArgs.Graphics, New PointF(sXPos, sYPos), 1.06)
 
                     End With
+                    Barcode.Dispose()
 
                     srFntA = New Font("Courier New", 8, FontStyle.Regular)
 
@@ -999,15 +1007,15 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ' A "/" in a custom date format is replaced by the current culture's date
                 ' separator.
                 ssQtrEnd = Format(CDate(mudt_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MM/dd/yy")
-                sYPos = YPosOffset + 232
+                sYPos = YPos + 232
                 .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
 
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-                sYPos = YPosOffset + 251
+                sYPos = YPos + 251
                 .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
 
                 ssQtrEnd = Format(CDate(mudt_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText), "MM/dd/yy")
-                sYPos = YPosOffset + 267
+                sYPos = YPos + 267
                 .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
 
                 ' line 3
@@ -1019,7 +1027,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ' line 5
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText & "%"
                 sXPos = XPos + 777
-                sYPos = YPosOffset + 423
+                sYPos = YPos + 423
                 .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
 
                 ' line 6
@@ -1032,14 +1040,14 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssQtrEnd = CStr(CDec(ssQtrEnd) * 0.01)
                 ssQtrEnd = Format(CDec(ssQtrEnd), "#.000#")
 
-                sXPos = XPosOffset + 488
-                sYPos = YPosOffset + 451.0
+                sXPos = XPos + 488
+                sYPos = YPos + 451.0
                 .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
 
                 ' due date
                 ssQtrEnd = Format(CDate(mudt_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText), m_PingDateFormat)
-                sXPos = XPosOffset + 522
-                sYPos = YPosOffset + 1040
+                sXPos = XPos + 522
+                sYPos = YPos + 1040
                 .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
 
             End If
@@ -1316,6 +1324,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
 
         End With
 
+        pnNormal.Dispose()
+        pnStrk2.Dispose()
+        dsh1.Dispose()
+        achFillColor.Dispose()
+
     End Sub
 
     ''' <summary>
@@ -1346,6 +1359,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 sYPos = RiteStr("", "", "None")
                 sXPos = XPos
                 LeftStr(sXPos, sYPos)
+                pnNormal.Dispose()
                 Return
             End If
 
@@ -1450,6 +1464,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                         sXPos = XPosOffset + 52.0
                         .DrawString(i & "]", srFntA, Brush_Black, sXPos, sRowPos)
                     End If
+                    srFntA.Dispose()
 
                     sYPos = sRowPos + 14
                     sXPos = XPosOffset + 88.0
@@ -1476,6 +1491,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                     srFntA = New Font("Courier New", 11, FontStyle.Bold)
                     sXPos = XPosOffset + 653.0
                     .DrawString("$", srFntA, Brush_Black, sXPos, sRowPos - 5)
+                    srFntA.Dispose()
 
                     sXPos = XPosOffset + 667.0
                     .DrawLine(Pen_Black, sXPos, sRowPos + 14, sXPos + 119.0, sRowPos + 14)
@@ -1483,6 +1499,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                     srFntA = New Font("Courier New", 16, FontStyle.Bold)
                     sXPos = XPosOffset + 740.0
                     .DrawString(".", srFntA, Brush_Black, sXPos, sRowPos - 11)
+                    srFntA.Dispose()
                 Next i
 
                 '-------------------------
@@ -1574,6 +1591,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                         .DrawOnCanvas(mudt_PrArgs.Graphics, New PointF(sXPos, sYPos), 1.06)
 
                     End With
+                    Barcode.Dispose()
                     srFntA = New Font("Courier New", 8, FontStyle.Regular)
 
                     ssBarCode = mudt_PrArgs.RpXML.SelectSingleNode("//Company/BarCodeDesc").InnerText
@@ -1624,7 +1642,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
 
                 ssData = Format(CDate(mudt_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MM/dd/yy")
                 sXPos = XPos + 694
-                sYPos = YPosOffset + 207
+                sYPos = YPos + 207
                 .DrawString(ssData, SpaceMode, Brush_Black, sXPos, sYPos)
 
                 sXPos = XPos + 317
@@ -1736,6 +1754,8 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
             End If
 
         End With
+
+        pnNormal.Dispose()
 
     End Sub
 
