@@ -102,6 +102,10 @@ Public Class cPrTX_CA_DE6
                 fl_Y = Print_Unauthorized("", "", "None")
                 fl_X = fl_MarginRight
                 Print_Unauthorized(fl_X, fl_Y)
+                p_Thin.Dispose()
+                p_Solid.Dispose()
+                br_Text.Dispose()
+                f_fReportData.Dispose()
                 Exit Sub
             End If
 
@@ -150,6 +154,7 @@ Public Class cPrTX_CA_DE6
                 bc_Barcode.AutoSize = True
                 ' The last argument scales the auto-sized Code 39 symbol by 1.5.
                 bc_Barcode.DrawOnCanvas(pr_Args.Graphics, New PointF(fl_X, fl_Y), 1.5F)
+                bc_Barcode.Dispose()
 
                 f_Small = New Font("Courier New", 12, FontStyle.Regular)
                 fl_X = fl_MarginLeft + 585 - fl_CharWidth
@@ -166,9 +171,11 @@ Public Class cPrTX_CA_DE6
 
                 fl_X = fl_MarginLeft + 105
                 fl_Y = fl_MarginTop + l_Space * 59 - fl_RightMargin
+                f_Small.Dispose()
                 f_Small = New Font("Arial", 7, FontStyle.Italic)
                 .DrawString("I declare that the information herein is correct to the best of my knowledge and belief.", f_Small, br_Text, fl_X, fl_Y)
 
+                f_Small.Dispose()
                 f_Small = New Font("Arial", 7, FontStyle.Regular)
                 fl_X = fl_MarginLeft + 105
                 fl_Y = fl_MarginTop + l_Space * 60 - 18
@@ -201,6 +208,7 @@ Public Class cPrTX_CA_DE6
                 fl_X = fl_MarginLeft + 655
                 fl_Y = fl_MarginTop + l_Space * 60 - 10
                 .DrawString("Date", f_Small, br_Text, fl_X, fl_Y)
+                f_Small.Dispose()
 
                 fl_X = fl_MarginLeft + 680
                 fl_Y = fl_MarginTop + l_Space * 60
@@ -370,6 +378,7 @@ Public Class cPrTX_CA_DE6
                         fl_Y = fl_MarginBottom + l_Space * 22 - fl_RightMargin + 4
                         f_Small = New Font("Courier New", 7, FontStyle.Regular)
                         .DrawString("No Payroll", f_Small, br_Text, fl_X, fl_Y)
+                        f_Small.Dispose()
                     End If
                 End If
 
@@ -382,6 +391,7 @@ Public Class cPrTX_CA_DE6
                         fl_Y = fl_MarginBottom + l_Space * 22 - fl_RightMargin + 4
                         f_Small = New Font("Courier New", 7, FontStyle.Regular)
                         .DrawString("Final Return", f_Small, br_Text, fl_X, fl_Y)
+                        f_Small.Dispose()
                     End If
                     s_Temp = pr_Args.RpXML.SelectSingleNode("//Options/FinalDate").InnerText
                     ' FinalDate is drawn unless it equals 1/1/1753. CDate throws if FinalDate is
@@ -391,6 +401,7 @@ Public Class cPrTX_CA_DE6
                         fl_Y = fl_MarginBottom + l_Space * 22 - fl_RightMargin + 14
                         f_Small = New Font("Courier New", 7, FontStyle.Regular)
                         .DrawString(s_Temp, f_Small, br_Text, fl_X, fl_Y)
+                        f_Small.Dispose()
                     End If
                 End If
 
@@ -553,6 +564,11 @@ Public Class cPrTX_CA_DE6
             End If
 
         End With
+
+        p_Thin.Dispose()
+        p_Solid.Dispose()
+        br_Text.Dispose()
+        f_fReportData.Dispose()
 
     End Sub
 
