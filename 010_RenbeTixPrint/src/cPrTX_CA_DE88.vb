@@ -30,9 +30,9 @@ Public Class cPrTX_CA_DE88
                 Me.mAP = True
                 Me.mRP = True
             Case PrOutputType.StaticOnly
-                Me.mHF = False
+                Me.mHF = True
                 Me.mAP = False
-                Me.mRP = True
+                Me.mRP = False
         End Select
 
     End Sub
@@ -45,7 +45,7 @@ Public Class cPrTX_CA_DE88
 
         Dim R As Integer = 0
         Dim aBrush1 As Brush
-        Dim aFont1 As Font
+        Dim aFont1 As Font = Nothing
         Dim aPen1, aPen2 As Pen
 
         Dim myST, myTP As String
@@ -82,6 +82,9 @@ Public Class cPrTX_CA_DE88
             ya = Me.PrLN("", "", "None")
             xa = mPrTX
             Me.PrLN(xa, ya)
+            aPen1.Dispose()
+            aPen2.Dispose()
+            aBrush1.Dispose()
             Exit Sub
         End If
         '----------------------------------------------------------
@@ -107,7 +110,7 @@ Public Class cPrTX_CA_DE88
 
         If Me.PrArgs.IsDisplayed Or Me.mHF Then
             '---Lines (Half Folding)---
-            aFont1 = New Font("Arial", 7, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Arial", 7, FontStyle.Regular))
             xa = mPrX + 800.0F
             ya = mPrY
             g.DrawLine(aPen2, xa, ya, xa, ya + DY * 22.0F + 25.0F)
@@ -137,7 +140,7 @@ Public Class cPrTX_CA_DE88
             g.FillRectangle(aBrush1, xa, ya, 25, 25)
 
             '-----------------------------------------------------
-            aFont1 = New Font("Courier New", 12, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
             xa = mPrX + 400.0F - dR
             ya = mPrY + DY * 5.0F - DX
             g.DrawString("NB", aFont1, aBrush1, xa, ya)
@@ -149,22 +152,22 @@ Public Class cPrTX_CA_DE88
             xa = mPrX + 400.0F - dR
             ya = mPrY + DY * 9.0F - DX
             g.DrawString("M", aFont1, aBrush1, xa, ya)
-            aFont1 = New Font("Courier New", 7, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Courier New", 7, FontStyle.Regular))
             g.DrawString("tly", aFont1, aBrush1, xa + 12, ya + 6)
 
-            aFont1 = New Font("Courier New", 12, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
             xa = mPrX + 400.0F - dR
             ya = mPrY + DY * 11.0F - DX
             g.DrawString("Q", aFont1, aBrush1, xa, ya)
-            aFont1 = New Font("Courier New", 7, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Courier New", 7, FontStyle.Regular))
             g.DrawString("tly", aFont1, aBrush1, xa + 12, ya + 6)
 
-            aFont1 = New Font("Courier New", 12, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
             xa = mPrX + 60.0F - dR
             ya = mPrY + DY * 11.0F - DX
             g.DrawString("EDD 05069", aFont1, aBrush1, xa, ya)
 
-            aFont1 = New Font("Courier New", 12, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
             xa = mPrX + 170.0F - dR
             ya = mPrY + DY * 15.0F - DX
             g.DrawString("EMPLOYMENT DEVELOPMENT DEPT", aFont1, aBrush1, xa, ya)
@@ -197,13 +200,13 @@ Public Class cPrTX_CA_DE88
             ya = mPrY + DY * 17.0F - DX
             g.DrawString("TOT", aFont1, aBrush1, xa, ya)
 
-            aFont1 = New Font("Arial", 16, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Arial", 16, FontStyle.Regular))
             xa = mPrX + 570.0F - dR
             ya = mPrY + DY * 17.0F - DX - 4
             g.DrawString("$", aFont1, aBrush1, xa, ya)
 
             '------------------------------------------
-            aFont1 = New Font("Courier New", 8, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Courier New", 8, FontStyle.Regular))
 
             xa = mPrX + 50.0F - dR
             ya = mPrY + DY * 20.0F - DX
@@ -219,17 +222,17 @@ Public Class cPrTX_CA_DE88
 
 
             '-----------------------------------------------------------
-            aFont1 = New Font("Arial", 7, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Arial", 7, FontStyle.Regular))
             xa = mPrX + 600.0F - dR + 2
             ya = mPrY + DY * 21.0F - DX + 2
             g.DrawString("DE 88 Rev. 14(3-01)", aFont1, aBrush1, xa, ya)
 
-            aFont1 = New Font("Courier New", 12, FontStyle.Bold)
+            aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Bold))
             xa = mPrX + 740.0F - dR
             ya = mPrY + DY * 17.0F - DX
             g.DrawString(".", aFont1, aBrush1, xa, ya)
 
-            aFont1 = New Font("Courier New", 12, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
             xa = mPrX + 210.0F - dR
             ya = mPrY + DY * 18.0F - DX
             ' The account number follows a fixed prefix on this line, so it must already be
@@ -239,7 +242,7 @@ Public Class cPrTX_CA_DE88
         '-------------------------------------------------
 
         If Me.PrArgs.IsDisplayed Or Me.mRP Then
-            aFont1 = New Font("Courier New", 12, FontStyle.Regular)
+            aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
 
             '---Data---
             myTP = Me.PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
@@ -406,7 +409,16 @@ Public Class cPrTX_CA_DE88
         End If
         '-------------------
         g = Nothing
+        If aFont1 IsNot Nothing Then aFont1.Dispose()
+        aPen1.Dispose()
+        aPen2.Dispose()
+        aBrush1.Dispose()
     End Sub
+
+    Private Shared Function NextFont(ByVal au_Old As Font, ByVal au_New As Font) As Font
+        If au_Old IsNot Nothing Then au_Old.Dispose()
+        Return au_New
+    End Function
 
 #End Region
 
