@@ -100,6 +100,9 @@ Public Class cPrTX_CO_UITR1
 			sngX = Me.CheckLeft
 			Call Me.PrintVoid(sngX, sngY)
 
+			fnt9.Dispose()
+			fnt10.Dispose()
+			penDash.Dispose()
 			Return
 		End If
 
@@ -130,11 +133,11 @@ Public Class cPrTX_CO_UITR1
 			g.DrawString("303-318-9100 (Denver-metro area) or 1-800-480-8299 (outside Denver-metro area)", fnt8, Me.BlackBrush, Me.PageLeft + 238, Me.PageTop + 50)
 
 			'#### FORM TITLE ####
-			fnt8 = New Font("Times New Roman", 14.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 14.0!, FontStyle.Bold))
 			g.DrawString("UNEMPLOYMENT INSURANCE TAX REPORT", fnt8, Me.BlackBrush, Me.PageLeft + 212, Me.PageTop + 80)
 
 			'#### FIELD HEADERS ####
-			fnt8 = New Font("Times New Roman", 8.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 8.0!, FontStyle.Regular))
 
 			'3. Report Due Date
 			g.DrawRectangle(Me.BlackPen, Me.PageLeft + 477, Me.PageTop + 178, 236.0!, 45.0!)
@@ -149,22 +152,22 @@ Public Class cPrTX_CO_UITR1
 			g.DrawString("5. Corrected FEIN", fnt8, Me.BlackBrush, Me.PageLeft + 481, Me.PageTop + 316)
 
 			'6. Total Amount Due (see Item Number __ on reverse).
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString("6.", fnt8, Me.BlackBrush, Me.PageLeft + 36, Me.PageTop + 438)
 			g.DrawString("If the", fnt8, Me.BlackBrush, Me.PageLeft + 58, Me.PageTop + 438)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Bold))
 			g.DrawString("Total Amount Due", fnt8, Me.BlackBrush, Me.PageLeft + 88, Me.PageTop + 438)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString("is", fnt8, Me.BlackBrush, Me.PageLeft + 192, Me.PageTop + 438)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Bold))
 			g.DrawString("less than $5,", fnt8, Me.BlackBrush, Me.PageLeft + 205, Me.PageTop + 438)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString("you are not required to pay the amount (see Item    on reverse).", fnt8, Me.BlackBrush, Me.PageLeft + 274, Me.PageTop + 438)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Bold))
 			g.DrawString("6", fnt8, Me.BlackBrush, Me.PageLeft + 522, Me.PageTop + 438)
 
 			'7. Method of Reporting Wages
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString("7.", fnt8, Me.BlackBrush, Me.PageLeft + 36, Me.PageTop + 461)
 			g.DrawString("Check method of reporting wages:", fnt8, Me.BlackBrush, Me.PageLeft + 58, Me.PageTop + 461)
 			' Hard copy
@@ -208,7 +211,7 @@ Public Class cPrTX_CO_UITR1
 					s3 = "DECEMBER"
 			End Select
 
-			fnt8 = New Font("Times New Roman", 10.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 10.0!, FontStyle.Regular))
 			' Month names are right-aligned to x 480, 593 and 706, which are 113 apart. The counts
 			' drawn later use the same spacing at 475, 588 and 701.
 			g.DrawString(s1, fnt8, Me.BlackBrush, Me.PageLeft + 480 - g.MeasureString(s1, fnt8).Width, Me.PageTop + 496)
@@ -219,7 +222,7 @@ Public Class cPrTX_CO_UITR1
 			'############ OFFICE USE ONLY BOX ################
 			g.DrawRectangle(Me.BlackPen, Me.PageLeft + 41, Me.PageTop + 566 - 2, 778, 51)
 
-			fnt8 = New Font("Arial", 7.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Arial", 7.0!, FontStyle.Regular))
 			g.DrawString("TD", fnt8, Me.BlackBrush, Me.PageLeft + 102, Me.PageTop + 587)
 			g.DrawString("FOR OFFICE USE ONLY", fnt8, Me.BlackBrush, Me.PageLeft + 315, Me.PageTop + 569)
 			g.DrawString("ER", fnt8, Me.BlackBrush, Me.PageLeft + 430, Me.PageTop + 587)
@@ -227,7 +230,7 @@ Public Class cPrTX_CO_UITR1
 			g.DrawString("RC", fnt8, Me.BlackBrush, Me.PageLeft + 712, Me.PageTop + 587)
 
 			'9. Total Colorado gross wages paid to all employees this quarter
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString("9.", fnt8, Me.BlackBrush, Me.PageLeft + 35, Me.PageTop + 641)
 			g.DrawString("Total Colorado gross wages paid to all employees this quarter", fnt8, Me.BlackBrush, Me.PageLeft + 60, Me.PageTop + 641)
 			g.DrawLine(penDash, Me.PageLeft + 371, Me.PageTop + 652, Me.PageLeft + 371 + 111, Me.PageTop + 652)
@@ -243,26 +246,26 @@ Public Class cPrTX_CO_UITR1
 			'11. Taxable Wages
 			g.DrawString("11.", fnt8, Me.BlackBrush, Me.PageLeft + 36, Me.PageTop + 710)
 			g.DrawString("Total taxable wages (subtract Item", fnt8, Me.BlackBrush, Me.PageLeft + 60, Me.PageTop + 710)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Bold))
 			g.DrawString("10", fnt8, Me.BlackBrush, Me.PageLeft + 235, Me.PageTop + 710)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString("from Item   )", fnt8, Me.BlackBrush, Me.PageLeft + 250, Me.PageTop + 710)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Bold))
 			g.DrawString("9", fnt8, Me.BlackBrush, Me.PageLeft + 303, Me.PageTop + 710)
 			g.DrawLine(penDash, Me.PageLeft + 323, Me.PageTop + 721, Me.PageLeft + 323 + 24, Me.PageTop + 721)
 			g.DrawLine(penDash, Me.PageLeft + 351, Me.PageTop + 721, Me.PageLeft + 351 + 164, Me.PageTop + 721)
 			g.DrawLine(penDash, Me.PageLeft + 521, Me.PageTop + 721, Me.PageLeft + 521 + 40, Me.PageTop + 721)
 
 			'12. Tax due
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString("12.", fnt8, Me.BlackBrush, Me.PageLeft + 36, Me.PageTop + 740)
 			g.DrawString("Taxes due at the combined rate of", fnt8, Me.BlackBrush, Me.PageLeft + 60, Me.PageTop + 740)
 			g.DrawLine(Me.BlackPen, Me.PageLeft + 232, Me.PageTop + 754, Me.PageLeft + 232 + 78, Me.PageTop + 754)
 			g.DrawString("(times Item     ) includes surcharges(s)", fnt8, Me.BlackBrush, Me.PageLeft + 311, Me.PageTop + 740)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Bold))
 			g.DrawString("11", fnt8, Me.BlackBrush, Me.PageLeft + 370, Me.PageTop + 740)
 			g.DrawLine(Me.BlackPen, Me.PageLeft + 506, Me.PageTop + 754, Me.PageLeft + 506 + 53, Me.PageTop + 754)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString(".", fnt8, Me.BlackBrush, Me.PageLeft + 558, Me.PageTop + 740)
 
 			'13. Interest
@@ -277,7 +280,7 @@ Public Class cPrTX_CO_UITR1
 			g.DrawLine(penDash, Me.PageLeft + 485, Me.PageTop + 823, Me.PageLeft + 485 + 80, Me.PageTop + 823)
 
 			'15. Debit or credit amount
-			If Me._ShowUserInfo And (Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_Credit").InnerText <> "0.00") Then
+			If (Me.PrArgs.IsDisplayed Or Me._ShowUserInfo) And (Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_Credit").InnerText <> "0.00") Then
 				g.DrawString("15.", fnt8, Me.BlackBrush, Me.PageLeft + 36, Me.PageTop + 843)
 				g.DrawString("Debit or credit amount (add or subtract appropriate amount)", fnt8, Me.BlackBrush, Me.PageLeft + 60, Me.PageTop + 843)
 				g.DrawLine(penDash, Me.PageLeft + 363, Me.PageTop + 854, Me.PageLeft + 363 + 105, Me.PageTop + 854)
@@ -285,22 +288,22 @@ Public Class cPrTX_CO_UITR1
 			End If
 
 			'Total Amount Due
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Bold))
 			g.DrawString("Total Amount Due", fnt8, Me.BlackBrush, Me.PageLeft + 61, Me.PageTop + 881)
 			g.DrawLine(penDash, Me.PageLeft + 169, Me.PageTop + 892, Me.PageLeft + 169 + 29, Me.PageTop + 892)
 			g.DrawLine(penDash, Me.PageLeft + 205, Me.PageTop + 892, Me.PageLeft + 205 + 167, Me.PageTop + 892)
 			g.DrawLine(penDash, Me.PageLeft + 373, Me.PageTop + 892, Me.PageLeft + 373 + 167, Me.PageTop + 892)
 			g.DrawLine(penDash, Me.PageLeft + 547, Me.PageTop + 892, Me.PageLeft + 547 + 17, Me.PageTop + 892)
 
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString("Please make your check payable to the", fnt8, Me.BlackBrush, Me.PageLeft + 57, Me.PageTop + 915)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Bold))
 			g.DrawString("Colorado State Treasurer,", fnt8, Me.BlackBrush, Me.PageLeft + 257, Me.PageTop + 915)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString("include your", fnt8, Me.BlackBrush, Me.PageLeft + 404, Me.PageTop + 915)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Bold))
 			g.DrawString("employer account number", fnt8, Me.BlackBrush, Me.PageLeft + 471, Me.PageTop + 915)
-			fnt8 = New Font("Times New Roman", 9.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 9.0!, FontStyle.Regular))
 			g.DrawString("on the front of your check", fnt8, Me.BlackBrush, Me.PageLeft + 617, Me.PageTop + 915)
 
 			g.DrawString("Please Print Name of Preparer", fnt8, Me.BlackBrush, Me.PageLeft + 106, Me.PageTop + 953)
@@ -314,7 +317,7 @@ Public Class cPrTX_CO_UITR1
 			g.DrawLine(Me.BlackPen, Me.PageLeft + 102, Me.PageTop + 1026, Me.PageLeft + 102 + 685, Me.PageTop + 1026)
 
 			'Form Number
-			fnt8 = New Font("Times New Roman", 7.5!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 7.5!, FontStyle.Regular))
 			g.DrawString("UITR-1 (R 9/2008)", fnt8, Me.BlackBrush, Me.PageLeft + 33, Me.PageTop + 1045)
 		End If
 
@@ -478,7 +481,7 @@ Public Class cPrTX_CO_UITR1
 			' The signatory name and phone use the form's PageLeft/PageTop offsets rather than the
 			' CheckLeft/CheckBase offsets used by the other figures. They are drawn only in the
 			' _ShowCheck layer.
-			fnt8 = New Font("Arial", 10.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Arial", 10.0!, FontStyle.Regular))
 			'20. Name of Preparer
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//Signatory/Name").InnerText
 			g.DrawString(strng, fnt8, Me.BlackBrush, Me.PageLeft + 276, Me.PageTop + 952)
@@ -487,6 +490,11 @@ Public Class cPrTX_CO_UITR1
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//Signatory/Telephone").InnerText
 			g.DrawString(strng, fnt8, Me.BlackBrush, Me.PageLeft + 641, Me.PageTop + 982)
 		End If
+
+		If fnt8 IsNot Nothing Then fnt8.Dispose()
+		fnt9.Dispose()
+		fnt10.Dispose()
+		penDash.Dispose()
 
 		' Only the local reference is cleared. The Graphics object stays with PrArgs.
 		g = Nothing
@@ -518,6 +526,7 @@ Public Class cPrTX_CO_UITR1
 			sngX = Me.CheckLeft
 			Call Me.PrintVoid(sngX, sngY)
 
+			fnt10.Dispose()
 			Return
 		End If
 
@@ -548,12 +557,12 @@ Public Class cPrTX_CO_UITR1
 			g.DrawString("Phone 303-318-9100 (Denver-metro area) or 1-800-480-8299 (outside Denver-metro area)", fnt8, Me.BlackBrush, Me.PageLeft + 227, Me.PageTop + 44)
 
 			'#### Form Name ####
-			fnt8 = New Font("Times New Roman", 14.0!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 14.0!, FontStyle.Bold))
 			g.DrawString("UNEMPLOYMENT INSURANCE", fnt8, Me.BlackBrush, Me.PageLeft + 117, Me.PageTop + 74)
 			g.DrawString("REPORT OF WORKERS WAGES", fnt8, Me.BlackBrush, Me.PageLeft + 420, Me.PageTop + 74)
 
 			'#### Header Fields ####
-			fnt8 = New Font("Times New Roman", 8.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 8.0!, FontStyle.Regular))
 
 			'Report Due Date
 			g.DrawRectangle(Me.BlackPen, Me.PageLeft + 495, Me.PageTop + 181, 243.0!, 38.0!)
@@ -574,16 +583,17 @@ Public Class cPrTX_CO_UITR1
 			' 7. Total Wages Paid This Quarter To Each Worker
 			g.DrawString("7. Total Wages Paid This Quarter To Each Worker", fnt8, Me.BlackBrush, Me.PageLeft + 579, Me.PageTop + 436)
 
-			fnt8 = New Font("Times New Roman", 10.2!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 10.2!, FontStyle.Regular))
 			g.DrawString("The total of all wages must equal the total of all wages entered on", fnt8, Me.BlackBrush, Me.PageLeft + 49, Me.PageTop + 1002)
-			fnt8 = New Font("Times New Roman", 10.2!, FontStyle.Bold)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 10.2!, FontStyle.Bold))
 			g.DrawString("Item 9", fnt8, Me.BlackBrush, Me.PageLeft + 426, Me.PageTop + 1002)
-			fnt8 = New Font("Times New Roman", 10.2!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 10.2!, FontStyle.Regular))
 			g.DrawString("of Form UITR-1, Unemployment Insurance Tax Report.", fnt8, Me.BlackBrush, Me.PageLeft + 467, Me.PageTop + 1002)
 
-			fnt8 = New Font("Times New Roman", 8.0!, FontStyle.Regular)
+			Call Me.SwapFont(fnt8, New Font("Times New Roman", 8.0!, FontStyle.Regular))
 			g.DrawString("UITR-1a", fnt8, Me.BlackBrush, Me.PageLeft + 42, Me.PageTop + 1044)
 			g.DrawString("(R 05/2006)", fnt8, Me.BlackBrush, Me.PageLeft + 86, Me.PageTop + 1044)
+			fnt8.Dispose()
 		End If
 
 		If Me.PrArgs.IsDisplayed Or Me._ShowData Then
@@ -686,6 +696,15 @@ Public Class cPrTX_CO_UITR1
 			g.DrawString(sPennies, fnt10, Me.BlackBrush, Me.CheckLeft + 755 - g.MeasureString(sPennies, fnt10).Width, Me.CheckBase + 956)
 		End If
 
+		fnt10.Dispose()
 		g = Nothing
+	End Sub
+
+	''' <summary>
+	''' Disposes the font held in fnt, if any, and replaces it with fntNew.
+	''' </summary>
+	Private Sub SwapFont(ByRef fnt As Font, ByVal fntNew As Font)
+		If fnt IsNot Nothing Then fnt.Dispose()
+		fnt = fntNew
 	End Sub
 End Class
