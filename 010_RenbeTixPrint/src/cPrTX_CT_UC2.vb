@@ -37,6 +37,14 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Releases the font being replaced and returns its successor.
+    ''' </summary>
+    Private Shared Function NextFont(ByVal oldFont As Font, ByVal newFont As Font) As Font
+        If oldFont IsNot Nothing Then oldFont.Dispose()
+        Return newFont
+    End Function
+
     Sub Print()
         ' Pages 2 and up need a Page element whose Number matches, because their footer
         ' sections read Employee and UIWages from xn; if none matches, xn is Nothing. Page 1
@@ -74,7 +82,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
         XStart -= 32
         YStart -= 25
 
-        Dim MyFont As System.Drawing.Font
+        Dim MyFont As System.Drawing.Font = Nothing
         Dim ss As String
         Dim sf As Single
         Dim sf2 As Single
@@ -88,6 +96,8 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf2 = DrawPreprint("", "", "None")
             sf = XStart
             DrawText(sf, sf2)
+            RegularPen.Dispose()
+            gray.Dispose()
             Exit Sub
         End If
 
@@ -96,13 +106,13 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
         If PrArgs.IsDisplayed Or Me.PrintHeader Then
 
             'Print form title
-            MyFont = New Font("Arial", 14.6, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Arial", 14.6, FontStyle.Bold))
             sf = leftEdge + 220
             sf2 = topEdge + 30
             g.DrawString("PLEASE READ THE INSTRUCTIONS", MyFont, _BrushBlack, sf, sf2)
 
             'Print rev-date
-            MyFont = New Font("Arial", 6.8, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 6.8, FontStyle.Regular))
             sf = leftEdge + 30
             sf2 = topEdge + 37
             g.DrawString("REV", MyFont, _BrushBlack, sf, sf2)
@@ -111,14 +121,14 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawString("(11/09/05)", MyFont, _BrushBlack, sf, sf2)
 
             'Print notice not to staple anything to this page
-            MyFont = New Font("Arial", 8, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 8, FontStyle.Regular))
             ss = "Do  not  staple  anything  to  this  page"
             sf = leftEdge + 32
             sf2 = topEdge + 56
             g.DrawString(ss, MyFont, _BrushBlack, sf, sf2)
 
             'Print form title
-            MyFont = New Font("Arial", 8, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Arial", 8, FontStyle.Bold))
             sf = leftEdge + 297
             sf2 = topEdge + 54
             g.DrawString("EMPLOYER  CONTRIBUTION  RETURN", MyFont, _BrushBlack, sf, sf2)
@@ -130,7 +140,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf = leftEdge + 702
             sf2 = topEdge + 42
             g.DrawRectangle(RegularPen, sf, sf2, 124, 30)
-            MyFont = New Font("Arial", 6.5, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 6.5, FontStyle.Regular))
             sf = leftEdge + 704
             sf2 = topEdge + 52
             g.DrawString("Qtr.", MyFont, _BrushBlack, sf, sf2)
@@ -153,7 +163,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawLine(_PenBlack, sf, sf2, sf, sf2 + 75)
 
             'Agency address
-            MyFont = New Font("Arial", 8, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 8, FontStyle.Regular))
             sf = leftEdge + 35
             sf2 = topEdge + 93
             g.DrawString("CONNECTICUT DEPARTMENT OF LABOR", MyFont, _BrushBlack, sf, sf2)
@@ -193,7 +203,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawString(ss, MyFont, _BrushBlack, sf, sf2)
 
             'Month headings
-            MyFont = New Font("Arial", 6, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 6, FontStyle.Regular))
             sf = leftEdge + 702
             sf2 = topEdge + 96
             g.DrawString("1ST", MyFont, _BrushBlack, sf, sf2)
@@ -262,7 +272,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawString("CENTS", MyFont, _BrushBlack, sf, sf2)
 
             '<Instructions>
-            MyFont = New Font("Arial", 8, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 8, FontStyle.Regular))
             sf = leftEdge + 355
             sf2 = topEdge + 174
             g.DrawString("1.", MyFont, _BrushBlack, sf, sf2)
@@ -329,11 +339,11 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf = leftEdge + 548
             sf2 = topEdge + 352
             g.DrawRectangle(_PenBlack, sf, sf2, 35, 23)
-            MyFont = New Font("Arial", 6, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 6, FontStyle.Regular))
             sf = leftEdge + 534
             sf2 = topEdge + 339
             g.DrawString("office  use  only", MyFont, _BrushBlack, sf, sf2)
-            MyFont = New Font("Arial", 8, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 8, FontStyle.Regular))
 
             sf = leftEdge + 360
             sf2 = topEdge + 384
@@ -412,7 +422,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawLine(_PenBlack, sf, sf2, sf + 77, sf2)
 
             'Sub-Grid
-            MyFont = New Font("Arial", 5.6, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 5.6, FontStyle.Regular))
             sf = leftEdge + 39
             sf2 = topEdge + 350
             g.DrawString("REGISTRATION NO.", MyFont, _BrushBlack, sf, sf2)
@@ -444,13 +454,13 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf2 = topEdge + 410
             g.DrawString("NOTIFICATION DATE", MyFont, _BrushBlack, sf, sf2)
 
-            MyFont = New Font("Arial", 7.5, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 7.5, FontStyle.Regular))
             sf = leftEdge + 271
             sf2 = topEdge + 407
             g.DrawString("DUE DATE", MyFont, _BrushBlack, sf, sf2)
 
             '<Text>
-            MyFont = New Font("Arial", 7.4, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 7.4, FontStyle.Regular))
             ss = "All  liable  Connecticut  employers  must  file  this  form  by  the"
             sf = leftEdge + 32
             sf2 = topEdge + 486
@@ -476,7 +486,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf = leftEdge + 363
             sf2 = topEdge + 557
             g.DrawLine(_PenBlack, sf, sf2, sf + 500, sf2)
-            MyFont = New Font("Arial", 6, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 6, FontStyle.Regular))
             sf = leftEdge + 364
             sf2 = topEdge + 558
             g.DrawString("SIGNATURE", MyFont, _BrushBlack, sf, sf2)
@@ -496,16 +506,16 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf = leftEdge + 39
             sf2 = topEdge + 570
             g.DrawRectangle(_PenBlack, sf, sf2, 760, 198)
-            MyFont = New Font("Arial", 14, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Arial", 14, FontStyle.Bold))
             sf = leftEdge + 321
             sf2 = topEdge + 574
             g.DrawString("IMPORTANT", MyFont, _BrushBlack, sf, sf2)
-            MyFont = New Font("Arial", 10, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 10, FontStyle.Regular))
             sf = leftEdge + 297
             sf2 = topEdge + 599
             g.DrawString("Internet  or  Telephone  Filing", MyFont, _BrushBlack, sf, sf2)
 
-            MyFont = New Font("Arial", 10.6, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Arial", 10.6, FontStyle.Bold))
             sf = leftEdge + 50
             sf2 = topEdge + 620
             g.DrawString("1)", MyFont, _BrushBlack, sf, sf2)
@@ -546,11 +556,11 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             '</Text>
 
             '<Instructions>
-            MyFont = New Font("Arial", 14, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Arial", 14, FontStyle.Bold))
             sf = leftEdge + 306
             sf2 = topEdge + 862
             g.DrawString("INSTRUCTIONS", MyFont, _BrushBlack, sf, sf2)
-            MyFont = New Font("Arial", 10.3, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 10.3, FontStyle.Regular))
             ss = "*  This  quarterly  return  is  a  two-page  form.  You  must  utilize  our  approved wage  listing  form  UC-5A  (enclosed)."
             sf = leftEdge + 32 : sf2 = topEdge + 908
             g.DrawString(ss, MyFont, _BrushBlack, sf, sf2)
@@ -568,7 +578,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawString(ss, MyFont, _BrushBlack, sf, sf2)
             sf = leftEdge + 50 : sf2 = topEdge + 1035
             g.DrawString("corner.", MyFont, _BrushBlack, sf, sf2)
-            MyFont = New Font("Arial", 8, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Arial", 8, FontStyle.Bold))
             ss = "We  will  automatically  subtract  prior  outstanding  credits  from  the  amount  of  contribution  due."
             sf = leftEdge + 124 : sf2 = topEdge + 1051
             g.DrawString(ss, MyFont, _BrushBlack, sf, sf2)
@@ -693,6 +703,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             barcode39.AutoSize = True
             'Draw.
             barcode39.DrawOnCanvas(PrArgs.Graphics, New PointF(sf, sf2), 1.3)
+            barcode39.Dispose()
 
         End If
 
@@ -803,7 +814,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawString(ss_cents, _Font, _BrushBlack, sf, sf2)
 
             'Signatory Information
-            MyFont = New Font("Arial", 8, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 8, FontStyle.Regular))
             ss = PrArgs.RpXML.SelectSingleNode("//Signatory/Title").InnerText
             ' The title is centered on x 560, under the TITLE caption.
             sf = XStart + 560 - g.MeasureString(ss, MyFont).Width / 2
@@ -817,6 +828,9 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawString(ss, MyFont, _BrushBlack, sf, sf2)
 
         End If
+        If MyFont IsNot Nothing Then MyFont.Dispose()
+        RegularPen.Dispose()
+        gray.Dispose()
         ' The Graphics belongs to PrArgs; this only clears the local reference and does not
         ' dispose it.
         g = Nothing
@@ -841,7 +855,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
         XStart -= 32
         YStart -= 23
 
-        Dim MyFont As System.Drawing.Font
+        Dim MyFont As System.Drawing.Font = Nothing
         Dim ss As String
         Dim sf As Single
         Dim sf2 As Single
@@ -852,23 +866,25 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf2 = DrawPreprint("", "", "None")
             sf = XStart
             DrawText(sf, sf2)
+            RegularPen.Dispose()
+            gray.Dispose()
             Exit Sub
         End If
 
         If PrArgs.IsDisplayed Or Me.PrintHeader Then
             'Print form title
-            MyFont = New Font("Arial", 14.6, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Arial", 14.6, FontStyle.Bold))
             sf = leftEdge + 234
             sf2 = topEdge + 28
             g.DrawString("EMPLOYEE QUARTERLY EARNINGS REPORT", MyFont, _BrushBlack, sf, sf2)
-            MyFont = New Font("Arial", 7, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 7, FontStyle.Regular))
             sf = leftEdge + 79
             sf2 = topEdge + 36
             g.DrawString("Staple", MyFont, _BrushBlack, sf, sf2)
             sf = leftEdge + 60
             sf2 = topEdge + 47
             g.DrawString("Attachments Here", MyFont, _BrushBlack, sf, sf2)
-            MyFont = New Font("Arial", 8.5, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 8.5, FontStyle.Regular))
             sf = leftEdge + 345
             sf2 = topEdge + 51
             g.DrawString("UC - 5A  (REV. 11/28/05)", MyFont, _BrushBlack, sf, sf2)
@@ -879,7 +895,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawLine(_PenBlack, sf, sf2, sf + 900, sf2)
 
             'Print form title
-            MyFont = New Font("Arial", 10, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 10, FontStyle.Regular))
             sf = leftEdge + 552
             sf2 = topEdge + 74
             g.DrawString("CONNECTICUT DEPARTMENT OF LABOR", MyFont, _BrushBlack, sf, sf2)
@@ -920,7 +936,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawLine(_PenBlack, sf, sf2, sf + 504, sf2)
 
             'Sub-Grid
-            MyFont = New Font("Arial", 5.6, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 5.6, FontStyle.Regular))
             sf = leftEdge + 41
             sf2 = topEdge + 81
             g.DrawString("REGISTRATION NO.", MyFont, _BrushBlack, sf, sf2)
@@ -953,11 +969,11 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf = leftEdge + 562
             sf2 = topEdge + 248
             g.DrawRectangle(RegularPen, sf, sf2, 266, 76)
-            MyFont = New Font("Arial", 10, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 10, FontStyle.Regular))
             sf = leftEdge + 610
             sf2 = topEdge + 251
             g.DrawString("SUBMIT THIS FORM  !", MyFont, _BrushBlack, sf, sf2)
-            MyFont = New Font("Arial", 11, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Arial", 11, FontStyle.Bold))
             sf = leftEdge + 565
             sf2 = topEdge + 268
             g.DrawString("Staple any continuation sheets", MyFont, _BrushBlack, sf, sf2)
@@ -973,7 +989,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf = leftEdge + 32
             sf2 = topEdge + 339
             g.DrawRectangle(_PenBlack, sf, sf2, 797, 738)
-            MyFont = New Font("Arial", 7, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 7, FontStyle.Regular))
             ' Draws 21 rules that form 20 numbered rows, 32.3 apart. The last rule, i = 20,
             ' falls at 381 + 646 = 1027, where the column lines (381 + 645 long) end and the
             ' totals area starts. The counter l reaches 21, but no label is drawn for the last
@@ -1019,7 +1035,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf2 = topEdge + 1027
             g.DrawLine(_PenBlack, sf, sf2, sf, sf2 + 50)
 
-            MyFont = New Font("Arial", 10, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 10, FontStyle.Regular))
             sf = leftEdge + 115
             sf2 = topEdge + 344
             g.DrawString("EMPLOYEE", MyFont, _BrushBlack, sf, sf2)
@@ -1044,7 +1060,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf2 = topEdge + 366
             g.DrawString("Cents", MyFont, _BrushBlack, sf, sf2)
 
-            MyFont = New Font("Arial", 11, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Arial", 11, FontStyle.Bold))
             sf = leftEdge + 361
             sf2 = topEdge + 1027
             g.DrawString("Total Gross Wages this page", MyFont, _BrushBlack, sf, sf2)
@@ -1053,7 +1069,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf2 = topEdge + 1048
             g.DrawString("Total Gross Wages all pages", MyFont, _BrushBlack, sf, sf2)
 
-            MyFont = New Font("Arial", 10, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 10, FontStyle.Regular))
             sf = leftEdge + 46
             sf2 = topEdge + 1048
             g.DrawString("Total number of employees listed", MyFont, _BrushBlack, sf, sf2)
@@ -1135,6 +1151,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             barcode39.AutoSize = True
             'Draw.
             barcode39.DrawOnCanvas(PrArgs.Graphics, New PointF(sf, sf2), 1.3)
+            barcode39.Dispose()
 
         End If
 
@@ -1216,6 +1233,9 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf2 = YStart + 1059
             g.DrawString(ss, _Font, _BrushBlack, sf, sf2)
         End If
+        If MyFont IsNot Nothing Then MyFont.Dispose()
+        RegularPen.Dispose()
+        gray.Dispose()
         g = Nothing
     End Sub
 #End Region
@@ -1238,7 +1258,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
         XStart -= 32
         YStart -= 23
 
-        Dim MyFont As System.Drawing.Font
+        Dim MyFont As System.Drawing.Font = Nothing
         Dim ss As String
         Dim sf As Single
         Dim sf2 As Single
@@ -1249,16 +1269,18 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf2 = DrawPreprint("", "", "None")
             sf = XStart
             DrawText(sf, sf2)
+            RegularPen.Dispose()
+            gray.Dispose()
             Exit Sub
         End If
 
         If PrArgs.IsDisplayed Or Me.PrintHeader Then
             'Print form title
-            MyFont = New Font("Times New Roman", 13, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Times New Roman", 13, FontStyle.Bold))
             sf = leftEdge + 260
             sf2 = topEdge + 58
             g.DrawString("EMPLOYEE   QUARTERLY   EARNINGS", MyFont, _BrushBlack, sf, sf2)
-            MyFont = New Font("Times New Roman", 10, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Times New Roman", 10, FontStyle.Regular))
             sf = leftEdge + 334
             sf2 = topEdge + 98
             g.DrawString("CONTINUATION", MyFont, _BrushBlack, sf, sf2)
@@ -1270,11 +1292,11 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf2 = topEdge + 113
             g.DrawString(ss, MyFont, _BrushBlack, sf, sf2)
 
-            MyFont = New Font("Arial", 7, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 7, FontStyle.Regular))
             sf = leftEdge + 57
             sf2 = topEdge + 15
             g.DrawString("UC-5B", MyFont, _BrushBlack, sf, sf2)
-            MyFont = New Font("Arial", 6.2, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 6.2, FontStyle.Regular))
             sf = leftEdge + 57
             sf2 = topEdge + 26
             g.DrawString("(REV. 5/00)", MyFont, _BrushBlack, sf, sf2)
@@ -1288,7 +1310,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawLine(RegularPen, sf, sf2, sf + 900, sf2)
 
             'Print form title
-            MyFont = New Font("Times New Roman", 10, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Times New Roman", 10, FontStyle.Regular))
             sf = leftEdge + 74
             sf2 = topEdge + 144
             g.DrawString("CONNECTICUT", MyFont, _BrushBlack, sf, sf2)
@@ -1317,7 +1339,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
 
 
             'Ledger boxes
-            MyFont = New Font("Arial", 7, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Arial", 7, FontStyle.Regular))
             ' Draws 25 rules forming 24 rows, 31.3 apart. The last rule is at 251 + 24 × 31.3
             ' ≈ 1002, where the name column line (210 + 792) ends. A continuation sheet
             ' therefore has room for 24 employees.
@@ -1345,7 +1367,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             g.DrawLine(_PenBlack, sf, sf2, sf, sf2 + 787)
 
             'Print form title
-            MyFont = New Font("Times New Roman", 10, FontStyle.Regular)
+            MyFont = NextFont(MyFont, New Font("Times New Roman", 10, FontStyle.Regular))
             sf = leftEdge + 135
             sf2 = topEdge + 215
             g.DrawString("EMPLOYEE", MyFont, _BrushBlack, sf, sf2)
@@ -1371,7 +1393,7 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf2 = topEdge + 1019
             g.DrawString("TOTAL FOR THIS PAGE", MyFont, _BrushBlack, sf, sf2)
 
-            MyFont = New Font("Times New Roman", 12, FontStyle.Bold)
+            MyFont = NextFont(MyFont, New Font("Times New Roman", 12, FontStyle.Bold))
             sf = leftEdge + 573
             sf2 = topEdge + 1015
             g.DrawString("$", MyFont, _BrushBlack, sf, sf2)
@@ -1490,6 +1512,9 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
             sf = XStart + 825 - g.MeasureString(ss_cents, _Font).Width
             g.DrawString(ss_cents, _Font, _BrushBlack, sf, sf2)
         End If
+        If MyFont IsNot Nothing Then MyFont.Dispose()
+        RegularPen.Dispose()
+        gray.Dispose()
         g = Nothing
     End Sub
 #End Region
