@@ -66,6 +66,7 @@ Partial Public Class cPrTX_FL_UCT6
       sngX = PrFormEPLeft
 
       PrintEasyPrint(sngX, strLine)
+      fontOCRA.Dispose()
       Exit Sub
     End If
 
@@ -158,6 +159,7 @@ Partial Public Class cPrTX_FL_UCT6
 
     ' finally, print the things that are different for each page
     ' -----------------------------------------------
+    fontPageFoot.Dispose()
     fontPageFoot = New Font("Arial", 8, FontStyle.Bold)
 
     ' Per-page values are placed from the form origin, while the static art uses the page-line
@@ -348,6 +350,12 @@ Partial Public Class cPrTX_FL_UCT6
     End If
     sngX = PrFormEPLeft + 593
     PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
+
+    fontOCRA.Dispose()
+    fontPageHead.Dispose()
+    fontIDF.Dispose()
+    fontPageFoot.Dispose()
+    fontSmall.Dispose()
 
     ' This only clears the local reference. The Graphics object stays with PrArgs.
     g = Nothing
