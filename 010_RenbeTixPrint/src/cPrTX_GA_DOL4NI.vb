@@ -102,6 +102,7 @@ Public Class cPrTX_GA_DOL4NI
 
       ' Labels under the Title - Account Number, Qtr/Year, Tax Rate, Due Date
       ' ------------------------------------------------------------------
+      fontPageHead.Dispose()
       fontPageHead = New Font("Arial", 9, FontStyle.Bold)
 
       sngX = PrFormEPLeft + 270
@@ -171,6 +172,7 @@ Public Class cPrTX_GA_DOL4NI
       sngX = PrFormEPLeft + 70
       sngY = PrFormEPTop + 840
       g.DrawString("Page", fontPageHead, cBrush, sngX, sngY)
+      fontPageHead.Dispose()
     End If
 
 
