@@ -85,6 +85,7 @@ Public Class cPrTX_GA_DOL4NII
       End If
 
       ' Labels under the Title - Account Number, Qtr/Year, Tax Rate, Due Date
+      fontPageHead.Dispose()
       fontPageHead = New Font("Arial", 9, FontStyle.Bold)
 
       ' Employer account ----------------------------------
@@ -157,6 +158,7 @@ Public Class cPrTX_GA_DOL4NII
       g.DrawString("10. Total amount due", fontPageHead, cBrush, sngX, sngY)
 
       ' x taxable wages (line 4), for lines 5 and 6
+      fontPageHead.Dispose()
       fontPageHead = New Font("Arial", 7, FontStyle.Regular)
 
       strLine = "X  taxable wages (line 4)"
@@ -167,6 +169,7 @@ Public Class cPrTX_GA_DOL4NII
       sngX = PrFormEPLeft + 65
       sngY = PrFormEPTop + 331
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
+      fontPageHead.Dispose()
 
     End If
 
@@ -216,12 +219,14 @@ Public Class cPrTX_GA_DOL4NII
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
       ' administrative assessment rate for line 6
+      fontPageHead.Dispose()
       fontPageHead = New Font("Arial", 7, FontStyle.Regular)
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_AARate").InnerText
       strLine = Format(CDec(strLine) / 100, "#.0000###")
       sngX = PrFormEPLeft + 35
       sngY = PrFormEPTop + 331
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
+      fontPageHead.Dispose()
     End If
 
     ' Print the line item data for the employee count and wages
