@@ -147,6 +147,7 @@ Public Class cPrTX_HI_UCB6
 			'-------------------------------------------------------------
 			'	Form headers
 			'
+			lo_Font.Dispose()
 			lo_Font = New Font("Arial", 9, FontStyle.Bold)
 
 			'-------------------------------------------------------------
@@ -214,6 +215,7 @@ Public Class cPrTX_HI_UCB6
 			lo_Graphics.DrawString("3. Total Qtr Wages Paid", lo_Font, pr_BrushBlack, lf_xPos, lf_yPos)
 
 
+			lo_Font.Dispose()
 			lo_Font = New Font("Arial", 8, FontStyle.Bold)
 
 			'-------------------------------------------------------------
@@ -404,6 +406,7 @@ Public Class cPrTX_HI_UCB6
 			lo_Graphics.DrawString("Certification", lo_Font, pr_BrushBlack, lf_xPos, lf_yPos)
 
 
+			lo_Font.Dispose()
 			lo_Font = New Font("Arial", 7, FontStyle.Bold)
 
 			lf_xPos = pr_xAdjust + 44
@@ -430,6 +433,8 @@ Public Class cPrTX_HI_UCB6
 			lf_yPos = pr_yAdjust + 989
 
 			lo_Graphics.DrawString("Date:", lo_Font, pr_BrushBlack, lf_xPos, lf_yPos)
+
+			lo_Font.Dispose()
 
 		End If
 
@@ -1045,6 +1050,7 @@ Public Class cPrTX_HI_UCB6
 			'-------------------------------------------------------------
 			'	Form headers
 			'
+			lo_Font.Dispose()
 			lo_Font = New Font("Arial", 9, FontStyle.Bold)
 
 			'-------------------------------------------------------------
@@ -1132,6 +1138,8 @@ Public Class cPrTX_HI_UCB6
 			lf_yPos = pr_yAdjust + 1001
 
 			lo_Graphics.DrawString("4. Total Wages This Page Only", lo_Font, pr_BrushBlack, lf_xPos, lf_yPos)
+
+			lo_Font.Dispose()
 
 		End If
 
