@@ -2118,11 +2118,14 @@ Public Class cPrTX_IA_655300 : Inherits cPrBase
 
 
 			'front form
-			bm = New Bitmap(My.Resources.IA_Logo_Workforce)
+			Using lbm_res As System.Drawing.Image = My.Resources.IA_Logo_Workforce
+				bm = New Bitmap(lbm_res)
+			End Using
 			bm.MakeTransparent(Color.White)
 			lx = X + 33
 			ly = Y + 42
 			g.DrawImage(bm, lx, ly, 65, 70)
+			bm.Dispose()
 
 			'TITLE BOX
 			fnt11 = New Font("Arial", 12, FontStyle.Bold)
@@ -3291,11 +3294,14 @@ Public Class cPrTX_IA_655300 : Inherits cPrBase
 
 		If bl.IsDisplayed Or bl.Form_Generate Then
 			'front form
-			bm = New Bitmap(My.Resources.IA_Logo_Workforce)
+			Using lbm_res As System.Drawing.Image = My.Resources.IA_Logo_Workforce
+				bm = New Bitmap(lbm_res)
+			End Using
 			bm.MakeTransparent(Color.White)
 			lx = X + 34
 			ly = Y + 42
 			g.DrawImage(bm, lx, ly, 51, 72)
+			bm.Dispose()
 
 			'TOP CENTER AND LEFT LABEL
 			fnt11 = New Font("Arial", 10, FontStyle.Bold)
