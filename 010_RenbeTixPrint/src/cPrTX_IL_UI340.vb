@@ -100,7 +100,7 @@ Public Class cPrTX_IL_UI340
         ' This is 7-point bold in dbFontBold's family. It is used for the page count and every
         ' worker row on page 1, while continuation rows use dbFontBold.
         Dim dbFontRptPosition As New Font(Me.dbFontBold.Name, 7, FontStyle.Bold)
-        Dim dbFontRptData As Font
+        Dim dbFontRptData As Font = Nothing
 
         ' All three pens are black despite their names. Only width and dash style set them apart.
         Dim dbPenBlueSolid As New Pen(Color.Black)
@@ -121,6 +121,11 @@ Public Class cPrTX_IL_UI340
             dbPrnY = Me.DrawTextBoxString("", "", "None")
             dbPrnX = Me.dbPrnRghtEnd
             Me.RowRestore(dbPrnX, dbPrnY)
+            dbFontRptPosition.Dispose()
+            dbPenBlueSolid.Dispose()
+            dbPenBlueThick.Dispose()
+            dbPenMarkSmall.Dispose()
+            dbBrushHighlight.Dispose()
             Exit Sub
         End If
 
@@ -139,54 +144,54 @@ Public Class cPrTX_IL_UI340
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX, dbPrnY + 733.75F)
 
             ' Box - 1
-            dbFontRptData = New Font("Arial", 6.7, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.7, FontStyle.Regular))
             dbPrnX = 129.625 + Me.dbPrnLeft
             dbPrnY = 56 + Me.dbPrnTop
             gr.DrawString("STATE OF ILLINOIS", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Box - 2
-            dbFontRptData = New Font("Arial", 6.5, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.5, FontStyle.Bold))
             dbPrnX = 219.625 + Me.dbPrnLeft
             dbPrnY = 56 + Me.dbPrnTop
             gr.DrawString("Department of Employment Security", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Box - 3
-            dbFontRptData = New Font("Arial", 6.5, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.5, FontStyle.Regular))
             dbPrnX = 129.625 + Me.dbPrnLeft
             dbPrnY = 68 + Me.dbPrnTop
             gr.DrawString("33 South State Street, Chicago, IL 60603-2802", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Box - 4
-            dbFontRptData = New Font("Arial", 8.4, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 8.4, FontStyle.Bold))
             dbPrnX = 423.125 + Me.dbPrnLeft
             dbPrnY = 56 + Me.dbPrnTop
             gr.DrawString("EMPLOYER'S CONTRIBUTION AND WAGE REPORT", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Box - 5
-            dbFontRptData = New Font("Arial", 6.5, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.5, FontStyle.Bold))
             dbPrnX = 904 + Me.dbPrnLeft
             dbPrnY = 56 + Me.dbPrnTop
             gr.DrawString("Page No. 1 of _______ Pages", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Box - 6
-            dbFontRptData = New Font("Arial", 6.5, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.5, FontStyle.Regular))
             dbPrnX = 766.75 + Me.dbPrnLeft
             dbPrnY = 68 + Me.dbPrnTop
             gr.DrawString("Do Not include wage corrections for a prior quarter in this report.", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Box - 7
-            dbFontRptData = New Font("Arial", 7.5, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.5, FontStyle.Bold))
             dbPrnX = 299.85 + Me.dbPrnLeft
             dbPrnY = 79 + Me.dbPrnTop
             gr.DrawString("(Employers with 250 or more employees in the previous calendar year must file via magnetic media.)", dbFontRptData, dbBrushHighlight, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 10, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 10, FontStyle.Regular))
             dbPrnX = 374.875 + Me.dbPrnLeft
             dbPrnY = 91.5 + Me.dbPrnTop
             gr.DrawString("Please Return This Sheet to PO Box 19300, Springfield, Illinois 62794", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Box - 1
-            dbFontRptData = New Font("Arial", 6.5, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.5, FontStyle.Regular))
             dbPrnX = 129.625 + Me.dbPrnLeft
             dbPrnY = 120 + Me.dbPrnTop
             gr.DrawString("Name", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -206,7 +211,7 @@ Public Class cPrTX_IL_UI340
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX + 480, dbPrnY)
 
             ' Box - 4
-            dbFontRptData = New Font("Arial", 5.8, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 5.8, FontStyle.Regular))
             dbPrnX = 120.625 + Me.dbPrnLeft
             dbPrnY = 229.8 + Me.dbPrnTop
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX + 480, dbPrnY)
@@ -257,7 +262,7 @@ Public Class cPrTX_IL_UI340
 
             ' --------------------------------------------------------------------
 
-            dbFontRptData = New Font("Arial", 6, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6, FontStyle.Regular))
             dbPrnX = 120.625 + Me.dbPrnLeft
             dbPrnY = 253.8 + Me.dbPrnTop
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX + 480, dbPrnY)
@@ -279,12 +284,12 @@ Public Class cPrTX_IL_UI340
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX + 480, dbPrnY)
 
             ' --------------------------------------------------------------------
-            dbFontRptData = New Font("Arial", 6, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6, FontStyle.Bold))
             dbPrnX = 129.625 + Me.dbPrnLeft
             dbPrnY = 257.05 + Me.dbPrnTop
             gr.DrawString("CHANGE IN STATUS", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 6.1, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.1, FontStyle.Regular))
             dbPrnX = 221.625 + Me.dbPrnLeft
             dbPrnY = 257.05 + Me.dbPrnTop
             gr.DrawString("If a change has occurred in the status of your business, complete form UI-50A.", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -293,7 +298,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 272.55 + Me.dbPrnTop
             gr.DrawRectangle(dbPenBlueSolid, dbPrnX, dbPrnY, 25.0F, 25)
 
-            dbFontRptData = New Font("Arial", 4.75, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 4.75, FontStyle.Regular))
             dbPrnX = 173.5 + Me.dbPrnLeft
             dbPrnY = 279.55 + Me.dbPrnTop
             gr.DrawString("Check this box to indicate that you no longer have workers in Illinois and you want your account terminated.  Also, complete the UI-50A.", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -303,17 +308,17 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 357.5 + Me.dbPrnTop
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX + 480, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 5.7, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 5.7, FontStyle.Regular))
             dbPrnX = 127.625 + Me.dbPrnLeft
             dbPrnY = 311.0625 + Me.dbPrnTop
             gr.DrawString("1.", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 5.7, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 5.7, FontStyle.Bold))
             dbPrnX = 140.625 + Me.dbPrnLeft
             dbPrnY = 311.0625 + Me.dbPrnTop
             gr.DrawString("ENTER THE TOTAL NUMBER OF COVERED WORKERS", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 5.7, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 5.7, FontStyle.Regular))
             dbPrnX = 356.625 + Me.dbPrnLeft
             dbPrnY = 311.0625 + Me.dbPrnTop
             gr.DrawString("(full and part time) who performed services during or received", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -322,7 +327,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 321.625 + Me.dbPrnTop
             gr.DrawString("pay for the payroll period including the 12th of each month of the quarter. If none, enter ''0''", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 6.3, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.3, FontStyle.Regular))
             dbPrnX = 140.625 + Me.dbPrnLeft
             dbPrnY = 341.125 + Me.dbPrnTop
             gr.DrawString("1st Month ___________", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -346,7 +351,7 @@ Public Class cPrTX_IL_UI340
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX, dbPrnY + 274.625F)
 
             ' --------------------------------------------------------------------
-            dbFontRptData = New Font("Arial", 5.7, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 5.7, FontStyle.Regular))
             dbPrnX = 127.625 + Me.dbPrnLeft
             dbPrnY = 369.5 + Me.dbPrnTop
             gr.DrawString("2.", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -485,7 +490,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 586 + Me.dbPrnTop
             gr.DrawString("TOTAL PAYMENT DUE", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 6.1, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.1, FontStyle.Bold))
             dbPrnX = 249.625 + Me.dbPrnLeft
             dbPrnY = 592.25 + Me.dbPrnTop
             gr.DrawString("MAKE CHECK PAYABLE TO:", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -494,12 +499,12 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 602.25 + Me.dbPrnTop
             gr.DrawString("DIRECTOR OF EMPLOYMENT SECURITY", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 5.7, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 5.7, FontStyle.Regular))
             dbPrnX = 196.625 + Me.dbPrnLeft
             dbPrnY = 619.25 + Me.dbPrnTop
             gr.DrawString("(If Less than $2.00 -- Send Report Only)", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 6.4, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.4, FontStyle.Regular))
             dbPrnX = 127.625 + Me.dbPrnLeft
             dbPrnY = 641 + Me.dbPrnTop
             gr.DrawString("I hereby certify that the information contained in this", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -524,7 +529,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 639 + Me.dbPrnTop
             gr.DrawRectangle(Me.dbPenBlack, dbPrnX, dbPrnY, 240.625F, 143.75F)
 
-            dbFontRptData = New Font("Arial", 7.3, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.3, FontStyle.Regular))
             dbPrnX = 360.5 + Me.dbPrnLeft
             dbPrnY = 648.375 + Me.dbPrnTop
             gr.DrawString("This agency is requesting both disclosure of", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -590,7 +595,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 760.125 + Me.dbPrnTop
             gr.DrawLine(dbPenMarkSmall, dbPrnX, dbPrnY, dbPrnX + 161, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 12, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 12, FontStyle.Regular))
             dbPrnX = 178.625 + Me.dbPrnLeft
             dbPrnY = 742.125 + Me.dbPrnTop
             gr.DrawString("(", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -599,7 +604,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 742.125 + Me.dbPrnTop
             gr.DrawString(")", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 5, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 5, FontStyle.Regular))
             dbPrnX = 185 + Me.dbPrnLeft
             dbPrnY = 745.125 + Me.dbPrnTop
             gr.DrawString("AREA", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -608,7 +613,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 752.125 + Me.dbPrnTop
             gr.DrawString("CODE", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 7.3, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.3, FontStyle.Regular))
             dbPrnX = 127.625 + Me.dbPrnLeft
             dbPrnY = 774.25 + Me.dbPrnTop
             gr.DrawString("Date", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -617,7 +622,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 781.125 + Me.dbPrnTop
             gr.DrawLine(dbPenMarkSmall, dbPrnX, dbPrnY, dbPrnX + 181, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 6.4, FontStyle.Italic)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.4, FontStyle.Italic))
             dbPrnX = 127.625 + Me.dbPrnLeft
             dbPrnY = 789.25 + Me.dbPrnTop
             gr.DrawString("This report MUST be signed by owner, partner, officer or authorized agent within the employing enterprise.", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -635,7 +640,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 824.25 + Me.dbPrnTop
             gr.DrawLine(dbPenBlueSolid, dbPrnX, dbPrnY, dbPrnX + 864, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 6, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6, FontStyle.Regular))
             dbPrnX = 127.625 + Me.dbPrnLeft
             dbPrnY = 827.25 + Me.dbPrnTop
             gr.DrawString("UI-3/40 (Rev. 02/08)", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -680,7 +685,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 175.25 + Me.dbPrnTop
             gr.DrawLine(dbPenMarkSmall, dbPrnX, dbPrnY, dbPrnX, dbPrnY + 649.375F)
 
-            dbFontRptData = New Font("Arial", 6.2, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.2, FontStyle.Bold))
             dbPrnX = 612.5 + Me.dbPrnLeft
             dbPrnY = 110.0 + Me.dbPrnTop
             gr.DrawString("Worker's Social Security", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -741,7 +746,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 178.25 + Me.dbPrnTop
             gr.DrawString("Cents", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 6.2, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.2, FontStyle.Regular))
             dbPrnX = 602.375 + Me.dbPrnLeft
             dbPrnY = 812.25 + Me.dbPrnTop
             gr.DrawString("11.  TOTAL WAGES FOR THIS QUARTER", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -754,7 +759,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = 807.375 + Me.dbPrnTop
             gr.DrawRectangle(dbPenBlueThick, dbPrnX, dbPrnY, 129.375F, 16)
 
-            dbFontRptData = New Font("Arial", 6.2, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.2, FontStyle.Regular))
             dbPrnX = 660.0 + Me.dbPrnLeft
             dbPrnY = 830.5 + Me.dbPrnTop
             gr.DrawString("If more space is needed to list workers, use continuation sheets, Form UI-40A.", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1030,6 +1035,13 @@ Public Class cPrTX_IL_UI340
 
         End If  ' Last/Display page
 
+        dbFontRptData = SwapFont(dbFontRptData, Nothing)
+        dbFontRptPosition.Dispose()
+        dbPenBlueSolid.Dispose()
+        dbPenBlueThick.Dispose()
+        dbPenMarkSmall.Dispose()
+        dbBrushHighlight.Dispose()
+
         ' This only clears the local reference. The Graphics belongs to tpPrArgs and is not
         ' disposed here.
         gr = Nothing
@@ -1058,7 +1070,7 @@ Public Class cPrTX_IL_UI340
         Dim dbNodeValue As String
 
         Dim dbFontRptPosition As Font
-        Dim dbFontRptData As Font
+        Dim dbFontRptData As Font = Nothing
 
         Dim dbPenBlueSolid As New Pen(Color.Black)
         Dim dbPenBlueThick As New Pen(Color.Black)
@@ -1074,12 +1086,16 @@ Public Class cPrTX_IL_UI340
             dbPrnY = Me.DrawTextBoxString("", "", "None")
             dbPrnX = Me.dbPrnRghtEnd
             Me.RowRestore(dbPrnX, dbPrnY)
+            dbFontRptPosition.Dispose()
+            dbPenBlueSolid.Dispose()
+            dbPenBlueThick.Dispose()
+            dbPenPurpleSolid.Dispose()
             Exit Sub
         End If
 
         If tpPrArgs.IsDisplayed = True Or dbPrnIsFirst = True Then
 
-            dbFontRptData = New Font("Arial", 6.7, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.7, FontStyle.Regular))
             dbPrnX = Me.dbPrnLeft + 32.0F
             dbPrnY = Me.dbPrnTop + 73.0F
             gr.DrawString("UI-40A (Rev 5/98)", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1093,7 +1109,7 @@ Public Class cPrTX_IL_UI340
             gr.DrawString("Stock No. 4292", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
             ' -------------------------------------------------------------------
             ' Department name
-            dbFontRptData = New Font("Arial", 7.6, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.6, FontStyle.Bold))
             dbPrnX = Me.dbPrnLeft + 399.0F
             dbPrnY = Me.dbPrnTop + 72.0F
             gr.DrawString("ILLINOIS", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1105,12 +1121,12 @@ Public Class cPrTX_IL_UI340
             dbPrnY = Me.dbPrnTop + 98.0F
             gr.DrawString("CONTINUATION SHEET", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 7.3, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.3, FontStyle.Regular))
             dbPrnX = Me.dbPrnLeft + 630.0F
             dbPrnY = Me.dbPrnTop + 83.0F
             gr.DrawString("Department of Employment Security", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 7.6, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.6, FontStyle.Bold))
             dbPrnX = Me.dbPrnLeft + 674.0F
             dbPrnY = Me.dbPrnTop + 98.0F
             gr.DrawString("REVENUE BUREAU", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1120,7 +1136,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = Me.dbPrnTop + 128.0F
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX + 794, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 7.5, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.5, FontStyle.Bold))
             dbPrnX = Me.dbPrnLeft + 32.0F
             dbPrnY = Me.dbPrnTop + 137.0F
             gr.DrawString("ACCOUNT NUMBER", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1137,7 +1153,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = Me.dbPrnTop + 128.0F
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX, dbPrnY + 165)
 
-            dbFontRptData = New Font("Arial", 7.1, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.1, FontStyle.Bold))
             dbPrnX = Me.dbPrnLeft + 101.0F
             dbPrnY = Me.dbPrnTop + 251.0F
             gr.DrawString("Enter here employer's name, address and Illinois Unemployment", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1150,7 +1166,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = Me.dbPrnTop + 166.0F
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX + 315, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 6.4, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.4, FontStyle.Regular))
             dbPrnX = Me.dbPrnLeft + 512.0F
             dbPrnY = Me.dbPrnTop + 134.0F
             gr.DrawString("Date", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1168,7 +1184,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = Me.dbPrnTop + 128.0F
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX, dbPrnY + 38)
 
-            dbFontRptData = New Font("Arial", 6.4, FontStyle.Regular)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 6.4, FontStyle.Regular))
             dbPrnX = Me.dbPrnLeft + 691.0F
             dbPrnY = Me.dbPrnTop + 134.0F
             gr.DrawString("Page", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1178,17 +1194,17 @@ Public Class cPrTX_IL_UI340
             gr.DrawString("Number", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
             '-------------------------------------------------------------------
 
-            dbFontRptData = New Font("Arial", 7.5, FontStyle.Bold Or FontStyle.Italic)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.5, FontStyle.Bold Or FontStyle.Italic))
             dbPrnX = Me.dbPrnLeft + 512.0F
             dbPrnY = Me.dbPrnTop + 186.0F
             gr.DrawString("READ INSTRUCTIONS", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 7.2, FontStyle.Bold Or FontStyle.Italic)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.2, FontStyle.Bold Or FontStyle.Italic))
             dbPrnX = Me.dbPrnLeft + 512.0F
             dbPrnY = Me.dbPrnTop + 212.0F
             gr.DrawString("Double space if possible.", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 7.5, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.5, FontStyle.Bold))
             dbPrnX = Me.dbPrnLeft + 512.0F
             dbPrnY = Me.dbPrnTop + 250.0F
             gr.DrawString("FORM UI-3/40 MUST accompany this form.", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1201,7 +1217,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = Me.dbPrnTop + 244.0F
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX + 112, dbPrnY)
 
-            dbFontRptData = New Font("Arial", 7.2, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.2, FontStyle.Bold))
             dbPrnX = Me.dbPrnLeft + 731.0F
             dbPrnY = Me.dbPrnTop + 172.0F
             gr.DrawString("PLANT CODE", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1224,7 +1240,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = Me.dbPrnTop + 292.0F
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX, dbPrnY + 696)
 
-            dbFontRptData = New Font("Arial", 7.5, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.5, FontStyle.Bold))
             dbPrnX = Me.dbPrnLeft + 65.0F   ' 8.
             dbPrnY = Me.dbPrnTop + 302.0F
             gr.DrawString("Workers Social Security", dbFontRptData, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1303,7 +1319,7 @@ Public Class cPrTX_IL_UI340
             dbPrnY = Me.dbPrnTop + 989.0F
             gr.DrawLine(dbPenBlueThick, dbPrnX, dbPrnY, dbPrnX, dbPrnY + 39)
 
-            dbFontRptData = New Font("Arial", 7.3, FontStyle.Bold)
+            dbFontRptData = SwapFont(dbFontRptData, New Font("Arial", 7.3, FontStyle.Bold))
             ' The underscores in this literal form the blank line that the sheet total is drawn
             ' onto.
             dbNodeValue = "11.  Total Wages Listed on this Page ______________________________________________"
@@ -1459,10 +1475,24 @@ Public Class cPrTX_IL_UI340
 
         End If
 
+        dbFontRptData = SwapFont(dbFontRptData, Nothing)
+        dbFontRptPosition.Dispose()
+        dbPenBlueSolid.Dispose()
+        dbPenBlueThick.Dispose()
+        dbPenPurpleSolid.Dispose()
+
         ' As on page 1, only the local reference is cleared, and the Graphics stays with tpPrArgs.
         gr = Nothing
 
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' Disposes the font being replaced, if any, and returns the new one.
+    ''' </summary>
+    Private Shared Function SwapFont(ByVal au_Old As Font, ByVal au_New As Font) As Font
+        If au_Old IsNot Nothing Then au_Old.Dispose()
+        Return au_New
+    End Function
 
 End Class
