@@ -132,6 +132,7 @@ Public Class cPrTX_KS_CNS100
 			sngY = AddressErrorString("", "", "None")
 			sngX = physEnvX
 			AddressError(sngX, sngY)
+			DisposeDrawingObjects(penBlack15, penBlack20, penBlack30, penDashBold20, penDarkGray, brHeader)
 			Return
 		End If
 
@@ -161,21 +162,21 @@ Public Class cPrTX_KS_CNS100
 			sngY = physY + 49
 			gr.DrawRectangle(penBlack15, sngX, sngY, 176, 28)
 
-			fnt = New Font("Times New Roman", 8.7, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Times New Roman", 8.7, FontStyle.Regular))
 			sngX = physX + 241
 			sngY = physY + 51
 			gr.DrawString("This report can be filed online at:", fnt, drawBrush, sngX, sngY)
-			fnt = New Font("Times New Roman", 8.7, FontStyle.Bold)
+			fnt = ReplaceFont(fnt, New Font("Times New Roman", 8.7, FontStyle.Bold))
 			sngX = physX + 268
 			sngY = physY + 62
 			gr.DrawString("www.uitax.dol.ks.gov", fnt, drawBrush, sngX, sngY)
 
-			fnt = New Font("Arial", 7.5, FontStyle.Bold)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7.5, FontStyle.Bold))
 			sngX = physX + 34
 			sngY = physY + 89
 			gr.DrawString("NOTICE:", fnt, drawBrush, sngX, sngY)
 
-			fnt = New Font("Arial", 7.5, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7.5, FontStyle.Regular))
 			myStr = "By submitting your payment by check, you are consenting to the department processing your check by using your routing numbers to initiate an electronic"
 			sngX = physX + 83
 			sngY = physY + 89
@@ -286,7 +287,7 @@ Public Class cPrTX_KS_CNS100
 			gr.FillRectangle(drawBrush, sngX, sngY, 775, 22)
 
 
-			fnt = New Font("Arial", 9.7, FontStyle.Bold)
+			fnt = ReplaceFont(fnt, New Font("Arial", 9.7, FontStyle.Bold))
 			myStr = "This report MUST BE FILED if you have an active account, even IF you have NO WAGES or NO TAX due."
 			sngX = physX + 80
 			sngY = physY + 269
@@ -345,7 +346,7 @@ Public Class cPrTX_KS_CNS100
 			Next
 
 
-			fnt = New Font("Arial", 7.5, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7.5, FontStyle.Regular))
 			sngX = physX + 40
 			sngY = physY + 291
 			gr.DrawString("6. Social Security Number", fnt, drawBrush, sngX, sngY)
@@ -390,7 +391,7 @@ Public Class cPrTX_KS_CNS100
 			sngX = physX + 771
 			gr.DrawString("Cents", fnt, drawBrush, sngX, sngY)
 
-			fnt = New Font("Arial", 8.5, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 8.5, FontStyle.Regular))
 			sngX = physX + 327
 			sngY = physY + 575
 			gr.DrawString("10.  Total Wages for THIS page", fnt, drawBrush, sngX, sngY)
@@ -409,7 +410,7 @@ Public Class cPrTX_KS_CNS100
 			gr.DrawLine(penBlack15, sngX, sngY, sngX + 198, sngY)
 
 
-			fnt = New Font("Arial", 8, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 8, FontStyle.Regular))
 			sngX = physX + 421
 			sngY = physY + 604
 			gr.DrawString("1st Month", fnt, drawBrush, sngX, sngY)
@@ -420,7 +421,7 @@ Public Class cPrTX_KS_CNS100
 			sngX = physX + 553
 			gr.DrawString("3rd Month", fnt, drawBrush, sngX, sngY)
 
-			fnt = New Font("Arial", 7.3, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7.3, FontStyle.Regular))
 			myStr = "11.  For each month, report the number of covered workers who worked or"
 			sngX = physX + 42
 			sngY = physY + 619
@@ -455,21 +456,21 @@ Public Class cPrTX_KS_CNS100
 				gr.DrawLine(drawPen, sngX, sngY, sngX + 576, sngY)
 			Next
 
-			fnt = New Font("Times New Roman", 7.4, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Times New Roman", 7.4, FontStyle.Regular))
 			sngX = physX + 505
 			sngY = physY + 649
 			gr.DrawString("Dollars", fnt, drawBrush, sngX, sngY)
 			sngX = physX + 577
 			gr.DrawString("Cents", fnt, drawBrush, sngX, sngY)
 
-			fnt = New Font("Arial", 7.3, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7.3, FontStyle.Regular))
 			sngX = physX + 42
 			sngY = physY + 670
 			gr.DrawString("12. Total Wages from", fnt, drawBrush, sngX, sngY)
-			fnt = New Font("Arial", 7.3, FontStyle.Bold)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7.3, FontStyle.Bold))
 			sngX = physX + 142
 			gr.DrawString("ALL", fnt, drawBrush, sngX, sngY)
-			fnt = New Font("Arial", 7.3, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7.3, FontStyle.Regular))
 			sngX = physX + 165
 			gr.DrawString("pages", fnt, drawBrush, sngX, sngY)
 			sngX = physX + 59
@@ -553,7 +554,7 @@ Public Class cPrTX_KS_CNS100
 			sngX = physX + 42
 			sngY = physY + 961
 			gr.DrawString("21.", fnt, drawBrush, sngX, sngY)
-			fnt = New Font("Arial", 7.3, FontStyle.Bold)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7.3, FontStyle.Bold))
 			sngX = physX + 61
 			gr.DrawString("Total Due.", fnt, drawBrush, sngX, sngY)
 			myStr = "KANSAS EMPLOYMENT SECURITY FUND"
@@ -562,7 +563,7 @@ Public Class cPrTX_KS_CNS100
 			myStr = "PO BOX 400, Topeka, KS 66601-0400"
 			sngY = physY + 971
 			gr.DrawString(myStr, fnt, drawBrush, sngX, sngY)
-			fnt = New Font("Arial", 7.3, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7.3, FontStyle.Regular))
 			myStr = "If tax is $5 or more, pay to"
 			sngX = physX + 118
 			sngY = physY + 961
@@ -600,7 +601,7 @@ Public Class cPrTX_KS_CNS100
 			sngY = physY + 1042
 			gr.DrawLine(drawPen, sngX, sngY, sngX + 82, sngY)
 
-			fnt = New Font("Arial", 6.1, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 6.1, FontStyle.Regular))
 			sngX = physX + 36
 			sngY = physY + 1058
 			gr.DrawString("K-CNS 100 (Rev. 10-08)", fnt, drawBrush, sngX, sngY)
@@ -616,13 +617,13 @@ Public Class cPrTX_KS_CNS100
 			' Filled before "FOR KDOL USE" is written in white over it, for the same reason as
 			' the top band.
 			gr.FillRectangle(drawBrush, sngX, sngY, 190, 19)
-			fnt = New Font("Arial", 9, FontStyle.Bold)
+			fnt = ReplaceFont(fnt, New Font("Arial", 9, FontStyle.Bold))
 			sngX = physX + 665
 			sngY = physY + 808
 			gr.DrawString("FOR KDOL USE", fnt, brHeader, sngX, sngY)
 
 
-			fnt = New Font("Arial", 7, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7, FontStyle.Regular))
 			sngX = physX + 694
 			sngY = physY + 833
 			gr.DrawString("CODE", fnt, drawBrush, sngX, sngY)
@@ -650,7 +651,7 @@ Public Class cPrTX_KS_CNS100
 			gr.DrawString("INTEREST", fnt, drawBrush, sngX, sngY)
 
 
-			fnt = New Font("Arial", 9, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 9, FontStyle.Regular))
 			sngX = physX + 628
 			sngY = physY + 835
 			gr.DrawString("SUTA", fnt, drawBrush, sngX, sngY)
@@ -736,7 +737,7 @@ Public Class cPrTX_KS_CNS100
 				' The offset grows before it is used, so the first character goes at 515 + 29
 				' = 544 and each later one 29 further right. This matches the step of the six
 				' blocks drawn on the form.
-				For xRepeat = 0 To 5
+				For xRepeat = 0 To myStr.Length - 1
 					sngXOffset = sngXOffset + 29
 					sngX = physEnvX + 515 + sngXOffset
 					sngY = physEnvY + 132
@@ -1093,6 +1094,7 @@ Public Class cPrTX_KS_CNS100
 
 		' Only the local reference is cleared; the Graphics comes from prArgs and is not
 		' disposed here.
+		DisposeDrawingObjects(bmp, fnt, penBlack15, penBlack20, penBlack30, penDashBold20, penDarkGray, brHeader)
 		gr = Nothing
 	End Sub
 
@@ -1142,6 +1144,7 @@ Public Class cPrTX_KS_CNS100
 			sngY = AddressErrorString("", "", "None")
 			sngX = physEnvX
 			AddressError(sngX, sngY)
+			DisposeDrawingObjects(penBlack, penDashBold20, penDarkGray)
 			Return
 		End If
 
@@ -1167,7 +1170,7 @@ Public Class cPrTX_KS_CNS100
 			gr.DrawString("Pages", fnt, drawBrush, sngX, sngY)
 
 
-			fnt = New Font("Arial", 11, FontStyle.Bold)
+			fnt = ReplaceFont(fnt, New Font("Arial", 11, FontStyle.Bold))
 			myStr = "Schedule A - Employer's Report of Wages Paid"
 			sngX = physX + 104
 			sngY = physY + 42
@@ -1178,7 +1181,7 @@ Public Class cPrTX_KS_CNS100
 			sngY = physY + 61
 			gr.DrawString(myStr, fnt, drawBrush, sngX, sngY)
 
-			fnt = New Font("Arial", 11, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 11, FontStyle.Regular))
 			sngX = physX + 104
 			sngY = physY + 79
 			gr.DrawString("Kansas Department of Labor", fnt, drawBrush, sngX, sngY)
@@ -1187,7 +1190,7 @@ Public Class cPrTX_KS_CNS100
 			sngY = physY + 116
 			gr.DrawRectangle(penBlack, sngX, sngY, 470, 95)
 
-			fnt = New Font("Arial", 8, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 8, FontStyle.Regular))
 			sngX = physX + 45
 			sngY = physY + 121
 			gr.DrawString("Employer", fnt, drawBrush, sngX, sngY)
@@ -1200,13 +1203,13 @@ Public Class cPrTX_KS_CNS100
 			sngY = physY + 151
 			gr.DrawString("Six Digit", fnt, drawBrush, sngX, sngY)
 
-			fnt = New Font("Arial", 8, FontStyle.Bold)
+			fnt = ReplaceFont(fnt, New Font("Arial", 8, FontStyle.Bold))
 			sngX = physX + 618
 			sngY = physY + 151
 			gr.DrawString("KANSAS", fnt, drawBrush, sngX, sngY)
 
 
-			fnt = New Font("Arial", 8, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 8, FontStyle.Regular))
 			sngX = physX + 669
 			sngY = physY + 151
 			gr.DrawString("UI Account Number", fnt, drawBrush, sngX, sngY)
@@ -1319,7 +1322,7 @@ Public Class cPrTX_KS_CNS100
 			sngX = physX + 770
 			gr.DrawString("Cents", fnt, drawBrush, sngX, sngY)
 
-			fnt = New Font("Arial", 11, FontStyle.Bold)
+			fnt = ReplaceFont(fnt, New Font("Arial", 11, FontStyle.Bold))
 			sngX = physX + 440
 			sngY = physY + 968
 			gr.DrawString("Page Totals", fnt, drawBrush, sngX, sngY)
@@ -1328,14 +1331,14 @@ Public Class cPrTX_KS_CNS100
 			sngY = physY + 1006
 			gr.DrawRectangle(penBlack, sngX, sngY, 773, 25)
 
-			fnt = New Font("Arial", 10.7, FontStyle.Regular)
+			fnt = ReplaceFont(fnt, New Font("Arial", 10.7, FontStyle.Regular))
 			myStr = "Quarterly Wage Report and Unemployment Tax Return, K-CNS 100, must accompany this continuation sheet."
 			sngX = physX + 51
 			sngY = physY + 1010
 			gr.DrawString(myStr, fnt, drawBrush, sngX, sngY)
 
 			' rev statement - footer
-			fnt = New Font("Arial", 7.5, FontStyle.Italic)
+			fnt = ReplaceFont(fnt, New Font("Arial", 7.5, FontStyle.Italic))
 			sngX = physX + 38
 			sngY = physY + 1037
 			gr.DrawString("K-CNS 101 (Rev. 9-04)", fnt, drawBrush, sngX, sngY)
@@ -1531,7 +1534,25 @@ Public Class cPrTX_KS_CNS100
 
 		End If
 
+		DisposeDrawingObjects(bmp, fnt, penBlack, penDashBold20, penDarkGray)
 		gr = Nothing
 	End Sub
+
+	''' <summary>
+	''' Disposes each drawing object given, skipping any that were never created.
+	''' </summary>
+	Private Sub DisposeDrawingObjects(ByVal ParamArray items() As IDisposable)
+		For Each item As IDisposable In items
+			If item IsNot Nothing Then item.Dispose()
+		Next
+	End Sub
+
+	''' <summary>
+	''' Disposes the font in use and returns the one that replaces it.
+	''' </summary>
+	Private Function ReplaceFont(ByVal oldFont As Font, ByVal newFont As Font) As Font
+		If oldFont IsNot Nothing Then oldFont.Dispose()
+		Return newFont
+	End Function
 
 End Class
