@@ -98,8 +98,8 @@ Public Class cPrTX_LA_ES4
         Dim lc_MoneyAmt As Decimal
         Dim ldt_Value As DateTime
         Dim lf_HalfFontHeight As Single
-        Dim lb_BoldFont As Font
-        Dim lb_ItalicFont As Font
+        Dim lb_BoldFont As Font = Nothing
+        Dim lb_ItalicFont As Font = Nothing
         Dim lb_Image As Bitmap
         Dim lo_Address As cPrAddress
 
@@ -113,13 +113,15 @@ Public Class cPrTX_LA_ES4
             lf_Y = printDrawString("", "", "None")
             lf_X = gl_PrintableLeft
             printDrawString(lf_X, lf_Y)
+            PenBlack.Dispose()
+            PenDash.Dispose()
             Exit Sub
         End If
 
         If prArgs.IsDisplayed Or gb_PrintOriginal Then
 
             '''''''''''''''''''''''''''' LOGO '''''''''''''''''''''''''''''''''''''''''''
-            lb_BoldFont = New Font("Arial", 14, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 14, FontStyle.Bold))
             lf_X = gl_MarginLeft + 176
             lf_Y = gl_MarginTop + 44
             g.DrawString("EMPLOYER'S QUARTERLY WAGE" + " & " + "TAX REPORT", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -143,7 +145,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 173
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X + 580, lf_Y)
 
-            lb_BoldFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 86
             g.DrawString("1. EMPLOYER NAME, DBA & ADDRESS", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -156,8 +158,9 @@ Public Class cPrTX_LA_ES4
             lf_X = gl_MarginLeft + 445
             lf_Y = gl_MarginTop + 100
             g.DrawImage(lb_Image, lf_X, lf_Y, 35, 65)
+            lb_Image.Dispose()
 
-            lb_ItalicFont = New Font("Arial", 8, FontStyle.Regular)
+            swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 391
             lf_Y = gl_MarginTop + 86
             g.DrawString("MAIL OR FAX TO:", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -207,7 +210,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 173
             g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 60)
 
-            lb_BoldFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 187
             g.DrawString("2. Due Date", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -224,7 +227,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 187
             g.DrawString("6. Year/Quarter", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
 
-            lb_ItalicFont = New Font("Arial", 9, FontStyle.Regular)
+            swapFont(lb_ItalicFont, New Font("Arial", 9, FontStyle.Regular))
             lf_X = gl_MarginLeft + 630
             lf_Y = gl_MarginTop + 184
             g.DrawString("# of Continuation Sheet(s)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -258,7 +261,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 230
             g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 325)
 
-            lb_BoldFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 241
             g.DrawString("7. EMPLOYEE SOC. SEC. NUMBER", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -269,7 +272,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 241
             g.DrawString("9. EMPLOYEE NAME", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
 
-            lb_ItalicFont = New Font("Arial", 10, FontStyle.Bold)
+            swapFont(lb_ItalicFont, New Font("Arial", 10, FontStyle.Bold))
             lf_X = gl_MarginLeft + 610
             lf_Y = gl_MarginTop + 239
             g.DrawString("(first initial, last name)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -293,7 +296,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 556
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 67)
 
-            lb_ItalicFont = New Font("Arial", 7.8, FontStyle.Regular)
+            swapFont(lb_ItalicFont, New Font("Arial", 7.8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 578
             g.DrawString("10. WAGE", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -316,7 +319,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 606
             g.DrawString("TOTALS", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
 
-            lb_ItalicFont = New Font("Arial", 8, FontStyle.Regular)
+            swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 637
             lf_Y = gl_MarginTop + 642
             g.DrawString("rev. 12/08", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -329,7 +332,7 @@ Public Class cPrTX_LA_ES4
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 675
             g.DrawLine(PenDash, lf_X, lf_Y, lf_X + 774, lf_Y)
-            lb_ItalicFont = New Font("Arial", 8, FontStyle.Regular)
+            swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 628
             g.DrawString("IMPORTANT: RULE 309 requires employers who report 250 or more employees quarterly to report by magnetic media.", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -382,7 +385,7 @@ Public Class cPrTX_LA_ES4
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 55)
 
 
-            lb_BoldFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 699
             g.DrawString("1. DUE DATE", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -415,7 +418,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 790
             g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 41)
 
-            lb_ItalicFont = New Font("Arial", 7.5, FontStyle.Regular)
+            swapFont(lb_ItalicFont, New Font("Arial", 7.5, FontStyle.Regular))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 752
             g.DrawString("6. Number of covered workers who worked or", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -426,7 +429,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 776
             g.DrawString("includes the 12th of each month If none, enter zero", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
 
-            lb_BoldFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 792
             g.DrawString("1ST MONTH", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -450,7 +453,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 831
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 90)
 
-            lb_BoldFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 833
             g.DrawString("7. EMPLOYER NAME, DBA & ADDRESS", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -483,7 +486,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 953
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X + 194, lf_Y)
 
-            lb_ItalicFont = New Font("Arial", 8, FontStyle.Regular)
+            swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 762
             g.DrawString("8. TOTAL WAGES THIS QUARTER", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -514,7 +517,7 @@ Public Class cPrTX_LA_ES4
             lf_X = gl_MarginLeft + 610
             lf_Y = gl_MarginTop + 957
             g.DrawString("(NO CASH OR CHANGE)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
-            lb_ItalicFont = New Font("Arial", 8, FontStyle.Regular)
+            swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 937
             g.DrawString("I CERTIFY THAT THE INFORMATION ON THIS", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -542,7 +545,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 1032
             g.DrawString("Phone", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
 
-            lb_BoldFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 597
             lf_Y = gl_MarginTop + 1032
             g.DrawString("rev. 12/08", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -796,6 +799,11 @@ Public Class cPrTX_LA_ES4
             g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
         End If
 
+        swapFont(lb_BoldFont, Nothing)
+        swapFont(lb_ItalicFont, Nothing)
+        PenBlack.Dispose()
+        PenDash.Dispose()
+
         ' Only the local reference is cleared. The Graphics belongs to prArgs and is not disposed
         ' here.
         g = Nothing
@@ -826,8 +834,8 @@ Public Class cPrTX_LA_ES4
         Dim li_i As Integer
         Dim ldt_Value As DateTime
         Dim lf_HalfFontHeight As Single
-        Dim lb_BoldFont As Font
-        Dim lb_ItalicFont As Font
+        Dim lb_BoldFont As Font = Nothing
+        Dim lb_ItalicFont As Font = Nothing
         Dim lb_Image As Bitmap
         Dim lo_Address As cPrAddress
 
@@ -838,13 +846,15 @@ Public Class cPrTX_LA_ES4
             lf_Y = printDrawString("", "", "None")
             lf_X = gl_PrintableLeft
             printDrawString(lf_X, lf_Y)
+            PenBlack.Dispose()
+            PenDash.Dispose()
             Exit Sub
         End If
 
         If prArgs.IsDisplayed Or gb_PrintOriginal Then
 
             '''''''''''''''''''''''''''' LOGO '''''''''''''''''''''''''''''''''''''''''''
-            lb_BoldFont = New Font("Arial", 14, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 14, FontStyle.Bold))
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 144
             g.DrawString("EMPLOYER'S QUARTERLY WAGE REPORT" & " - CONTINUATION SHEET", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -868,7 +878,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 310
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X + 455, lf_Y)
 
-            lb_BoldFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 223
             g.DrawString("1. EMPLOYER NAME, DBA & ADDRESS", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -879,8 +889,9 @@ Public Class cPrTX_LA_ES4
             lf_X = gl_MarginLeft + 410
             lf_Y = gl_MarginTop + 205
             g.DrawImage(lb_Image, lf_X, lf_Y, 35, 65)
+            lb_Image.Dispose()
 
-            lb_ItalicFont = New Font("Arial", 8, FontStyle.Regular)
+            swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 386
             lf_Y = gl_MarginTop + 190
             g.DrawString("MAIL OR FAX TO:", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -927,7 +938,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 310
             g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 50)
 
-            lb_BoldFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 322
             g.DrawString("2. Due Date", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -972,7 +983,7 @@ Public Class cPrTX_LA_ES4
             lf_X = gl_MarginLeft + 782
             lf_Y = gl_MarginTop + 360
             g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 528)
-            lb_BoldFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 371
             g.DrawString("7. EMPLOYEE SOC. SEC. NUMBER", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
@@ -983,7 +994,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 371
             g.DrawString("9. EMPLOYEE NAME", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
 
-            lb_ItalicFont = New Font("Arial", 9, FontStyle.Bold)
+            swapFont(lb_ItalicFont, New Font("Arial", 9, FontStyle.Bold))
             lf_X = gl_MarginLeft + 607
             lf_Y = gl_MarginTop + 371
             g.DrawString("(first initial, last name)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -1012,7 +1023,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 928
             g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 192, lf_Y)
 
-            lb_ItalicFont = New Font("Arial", 9, FontStyle.Bold)
+            swapFont(lb_ItalicFont, New Font("Arial", 9, FontStyle.Bold))
             lf_X = gl_MarginLeft + 486
             lf_Y = gl_MarginTop + 888
             g.DrawString("10. Total this", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -1020,7 +1031,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 904
             g.DrawString("page", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
 
-            lb_ItalicFont = New Font("Arial", 8.5, FontStyle.Regular)
+            swapFont(lb_ItalicFont, New Font("Arial", 8.5, FontStyle.Regular))
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 930
             g.DrawString("NOTE: The total of this page and each additional continuation sheet must included in the", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -1028,7 +1039,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_MarginTop + 949
             g.DrawString("sum total on Line 11 of the Employer's Quarterly Wage Report.", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
 
-            lb_ItalicFont = New Font("Arial", 8, FontStyle.Bold)
+            swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 980
             g.DrawString("LDOL-ES 61/WEB", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
@@ -1150,7 +1161,20 @@ Public Class cPrTX_LA_ES4
 
         End If
 
+        swapFont(lb_BoldFont, Nothing)
+        swapFont(lb_ItalicFont, Nothing)
+        PenBlack.Dispose()
+        PenDash.Dispose()
+
         g = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' Disposes the font held in au_Font, if any, and stores au_NewFont in its place.
+    ''' </summary>
+    Private Sub swapFont(ByRef au_Font As Font, ByVal au_NewFont As Font)
+        If au_Font IsNot Nothing Then au_Font.Dispose()
+        au_Font = au_NewFont
     End Sub
 
 
