@@ -43,7 +43,7 @@ Public Class cPrTX_MA_1700HI
     ''' </summary>
     Public Sub Print()
         Dim str As String = ""
-        Dim fntRpt As Font
+        Dim fntRpt As Font = Nothing
         Dim brsh As Brush
         Dim penBlack As Pen
         Dim penDash As Pen
@@ -76,6 +76,10 @@ Public Class cPrTX_MA_1700HI
                 YDspl = MoveTo("", "", "None")
                 XDspl = pXAdjustment
                 CheckPage(XDspl, YDspl)
+                brsh.Dispose()
+                penBold.Dispose()
+                penDash.Dispose()
+                penBlack.Dispose()
                 Exit Sub
             End If
             ' This is the static form artwork. In mode 3 it is skipped even when printing, so only
@@ -89,6 +93,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 70
                 .DrawString("Health Insurance Quarterly Contribution Report", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 10, FontStyle.Regular)
                 XDspl = pXOffset + 100
                 YDspl = pYOffset + 130
@@ -109,6 +114,7 @@ Public Class cPrTX_MA_1700HI
                 DrawBarcode(XDspl, YDspl, 12, 0)
 
                 'draws the LARGER dashed line
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 283
                 YDspl = pYOffset + 717
@@ -149,6 +155,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 756
                 .DrawLine(penBlack, XDspl, YDspl, XDspl, YDspl + 260)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 50
                 YDspl = pYOffset + 764
@@ -188,12 +195,14 @@ Public Class cPrTX_MA_1700HI
                 ' This divider runs 158 from 785 and ends at 943 on the full-width line.
                 .DrawLine(penBlack, XDspl, YDspl, XDspl, YDspl + 158)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 6.7, FontStyle.Underline)
                 XDspl = pXOffset + 46
                 YDspl = pYOffset + 788
                 .DrawString("1.Indicate # of employees who worked each month of the quarter and calculate average.", _
                 fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 6.7, FontStyle.Regular)
                 XDspl = pXOffset + 50
                 YDspl = pYOffset + 800
@@ -208,19 +217,23 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 800
                 .DrawString("AVERAGE:", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 46
                 YDspl = pYOffset + 845
                 .DrawString("2. If the average is less than 6,", fntRpt, brsh, XDspl, YDspl)
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Underline)
                 XDspl = pXOffset + 210
                 YDspl = pYOffset + 845
                 .DrawString("DO NOT PAY THIS CONTRIBUTION.", fntRpt, brsh, XDspl, YDspl)
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 59
                 YDspl = pYOffset + 857
                 .DrawString("Complete items 2A and 9 and return this report.", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 46
                 ' Every item 2A element, and the X mark drawn later at 901, is raised by 6. Change
@@ -242,6 +255,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 905 + 3 - 6
                 .DrawLine(penBold, XDspl, YDspl, XDspl + 7, YDspl - 3)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 314
                 YDspl = pYOffset + 887 - 6
@@ -295,6 +309,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 1016
                 .DrawLine(penBlack, XDspl, YDspl, XDspl + 268, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 435
                 YDspl = pYOffset + 793
@@ -306,6 +321,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 793
                 .DrawString(".00", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 435
                 YDspl = pYOffset + 818
@@ -317,6 +333,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 818
                 .DrawString(".00", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 435
                 YDspl = pYOffset + 842
@@ -331,6 +348,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 854
                 .DrawString(".00", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 435
                 YDspl = pYOffset + 875
@@ -350,6 +368,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 895
                 .DrawString(".00", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 435
                 YDspl = pYOffset + 923
@@ -358,6 +377,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 923
                 .DrawString("$", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 538
                 YDspl = pYOffset + 949
@@ -369,6 +389,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 949
                 .DrawString(".00", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 538
                 YDspl = pYOffset + 982
@@ -380,6 +401,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 997
                 .DrawString("Date", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8.5, FontStyle.Regular)
                 XDspl = pXOffset + 530
                 YDspl = pYOffset + 1024
@@ -394,6 +416,7 @@ Public Class cPrTX_MA_1700HI
                 YDspl = pYOffset + 1052
                 .DrawString("Boston MA 02241-3438", fntRpt, brsh, XDspl, YDspl)
 
+                fntRpt.Dispose()
                 fntRpt = New Font("Arial", 8, FontStyle.Regular)
                 XDspl = pXOffset + 40
                 YDspl = pYOffset + 1060
@@ -522,5 +545,10 @@ Public Class cPrTX_MA_1700HI
 
             End If
         End With
+        If fntRpt IsNot Nothing Then fntRpt.Dispose()
+        brsh.Dispose()
+        penBold.Dispose()
+        penDash.Dispose()
+        penBlack.Dispose()
     End Sub
 End Class
