@@ -872,6 +872,8 @@ Public Class Grid
                 txt.Visible = False
                 If Me.previous_row() Then
                     Call PlaceTextBox()
+                ElseIf mb_InTextBox Then
+                    Call PlaceTextBox()
                 End If
             Case Keys.PageDown
                 ' Paging only moves the view; the edit cell stays where it is.
