@@ -17,6 +17,7 @@ Public Class ReportButton
     Public Sub New()
         Me.InitializeComponent()
         bCanSetup = lnkSetup.Visible
+        bCanLayout = lnkLayout.Visible
     End Sub
 
 #Region "Properties"
