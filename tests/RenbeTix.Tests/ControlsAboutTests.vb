@@ -1,9 +1,10 @@
+Imports System.Reflection
 Imports RenbeTix.Support
 Imports Xunit
 
 ' 006_RenbeTixControls and 004_RenbeTixAbout: the DatePicker that the entry forms put their
-' dates in, and the start-up forms N09P shows (splash, Tip of the Week). Forms need a display
-' (xvfb-run).
+' dates in, the Grid their rows are keyed in, the StatePicker, and the start-up forms N09P shows
+' (splash, Tip of the Week). Forms need a display (xvfb-run).
 Public Class ControlsAboutTests
 
     <Fact>
@@ -23,6 +24,68 @@ Public Class ControlsAboutTests
             ' Setting the same value again raises nothing.
             dp.Value = #1/1/1753#
             Assert.Equal(3, li_Changes)
+        End Using
+    End Sub
+
+    ''' <summary>A one-column grid of three editable rows, its edit box on the first row.</summary>
+    Private Shared Function EditingGrid() As RenbeTix.Controls.Grid
+        Dim grd As New RenbeTix.Controls.Grid
+        grd.Columns = 1
+        grd(0).Width = 60
+        grd.ColumnCalc()
+        grd.RowsVisible = 5
+        grd.Rows = 3
+        For li_Row As Integer = 0 To 2
+            grd.Row(li_Row).Cell(0).Text = "r" & li_Row
+            grd.Row(li_Row).Cell(0).EditStatus = cEnum.EditStatus.KeyedUnchanged
+        Next
+        grd.InitialEntry()
+        Return grd
+    End Function
+
+    Private Shared Sub Press(ByVal grd As RenbeTix.Controls.Grid, ByVal ae_Key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grd, New Object() {New KeyEventArgs(ae_Key)})
+    End Sub
+
+    <Fact>
+    Public Sub GridUpKeyMovesToTheRowAbove()
+        Using grd As RenbeTix.Controls.Grid = EditingGrid()
+            Dim lo_Txt As Control = grd.Controls.Find("txt", True)(0)
+            Press(grd, Keys.Down)
+            Press(grd, Keys.Down)
+            Assert.Equal("r2", lo_Txt.Text)
+            Press(grd, Keys.Up)
+            Assert.Equal("r1", lo_Txt.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub GridClearedWhileEditingKeepsItsNewFirstCell()
+        Using grd As RenbeTix.Controls.Grid = EditingGrid()
+            Press(grd, Keys.Down)
+            ' Filled again, as a form refills its grid, and then left.
+            grd.Clear()
+            grd.Rows = 1
+            grd.Row(0).Cell(0).Text = "new"
+            grd.Row(0).Cell(0).EditStatus = cEnum.EditStatus.KeyedUnchanged
+            GetType(Control).GetMethod("OnLeave", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grd, New Object() {EventArgs.Empty})
+            Assert.Equal("new", grd.Row(0).Cell(0).Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StatePickerTakesTheStatePickedFromItsList()
+        Using sp As New RenbeTix.Controls.StatePicker
+            Dim cbo As ComboBox = CType(sp.Controls.Find("cbo", True)(0), ComboBox)
+            Dim lo_DropDown As MethodInfo = GetType(ComboBox).GetMethod("OnDropDown", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim li_OH As Integer = cbo.Items.Cast(Of String)().ToList().FindIndex(Function(s) s.StartsWith("OH"))
+            sp.Text = "OH"
+            lo_DropDown.Invoke(cbo, New Object() {EventArgs.Empty})
+            ' The box emptied, the list opened again and Ohio picked.
+            sp.Text = ""
+            lo_DropDown.Invoke(cbo, New Object() {EventArgs.Empty})
+            cbo.SelectedIndex = li_OH
+            Assert.Equal("OH", sp.Text)
         End Using
     End Sub
 
