@@ -164,8 +164,8 @@ Friend Class cCkAct
             mo_Signature = lo_DtpReader.Item("Signature")
         End If
 
-        ' If any of the three reads fails, X and Y are reset to 0. The zoom is assigned last, so
-        ' on that path it stays at 0, not the 100 a new account gets.
+        ' If any of the three reads fails, X and Y are reset to 0 and the zoom to the 100 a new
+        ' account gets.
         Try
             mi_SignatureX = lo_DtpReader.Item("SignatureX")
             mi_SignatureY = lo_DtpReader.Item("SignatureY")
@@ -173,6 +173,7 @@ Friend Class cCkAct
         Catch
             mi_SignatureX = 0
             mi_SignatureY = 0
+            mi_SignatureZoom = 100
 
         End Try
 
