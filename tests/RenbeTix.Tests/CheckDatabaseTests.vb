@@ -96,4 +96,26 @@ Public Class CheckDatabaseTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ACheckingAccountIsSavedToItsOwnCompany()
+        ' Each company file that CreateJet makes holds a "Payroll Checking Account" with the same
+        ' Id: the account read from Acme is saved after one of Maple's was read.
+        Dim ls_Acme As String = Path.Combine(ms_Folder, "Acme.D09")
+        Dim ls_Maple As String = Path.Combine(ms_Folder, "Maple.D09")
+        Assert.Equal(RenbeTix.Support.cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_Acme))
+        Assert.Equal(RenbeTix.Support.cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Maple", "3.09.2.04", ls_Maple))
+        Dim li_Id As Integer = CInt(Scalar(ls_Acme, "SELECT Id FROM aCkAct WHERE Title = 'Payroll Checking Account'"))
+        Using lo_AcmeCnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_Acme), _
+              lo_MapleCnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_Maple)
+            lo_AcmeCnn.Open()
+            lo_MapleCnn.Open()
+            Dim lo_Acme As New RenbeTix.Check.cCkAct(lo_AcmeCnn, li_Id)
+            Dim lo_Maple As New RenbeTix.Check.cCkAct(lo_MapleCnn, li_Id)
+            lo_Acme.Title = "Acme Payroll"
+            lo_Acme.Save()
+        End Using
+        Assert.Equal("Acme Payroll", CStr(Scalar(ls_Acme, "SELECT Title FROM aCkAct WHERE Id = " & li_Id)))
+        Assert.Equal("Payroll Checking Account", CStr(Scalar(ls_Maple, "SELECT Title FROM aCkAct WHERE Id = " & li_Id)))
+    End Sub
+
 End Class
