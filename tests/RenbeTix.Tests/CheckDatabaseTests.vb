@@ -118,4 +118,18 @@ Public Class CheckDatabaseTests
         Assert.Equal("Payroll Checking Account", CStr(Scalar(ls_Maple, "SELECT Title FROM aCkAct WHERE Id = " & li_Id)))
     End Sub
 
+    <Fact>
+    Public Sub AnAccountWhoseSignaturePlaceIsBlankIsSavedWithTheFullZoom()
+        ' An account row whose signature place is null, as an older row can be, opened and saved.
+        Dim ls_File As String = Path.Combine(ms_Folder, "Acme.D09")
+        Assert.Equal(RenbeTix.Support.cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_File))
+        Dim li_Id As Integer = CInt(Scalar(ls_File, "SELECT Id FROM aCkAct WHERE Title = 'Payroll Checking Account'"))
+        Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_File)
+            lo_Cnn.Open()
+            Call New OleDbCommand("UPDATE aCkAct SET SignatureX = NULL, SignatureY = NULL WHERE Id = " & li_Id, lo_Cnn).ExecuteNonQuery()
+            Call New RenbeTix.Check.cCkAct(lo_Cnn, li_Id).Save()
+        End Using
+        Assert.Equal(100, CInt(Scalar(ls_File, "SELECT SignatureZoom FROM aCkAct WHERE Id = " & li_Id)))
+    End Sub
+
 End Class
