@@ -45,8 +45,11 @@ Public Class CheckDatabaseTests
         Assert.Equal(1, CInt(Scalar(Path.Combine(ms_Folder, "N09.cmn"), "SELECT Count(*) FROM aUser")))
     End Sub
 
-    <Fact>
-    Public Sub TheCheckEditorListsTheCheckStylesOfTheCommonDatabase()
+    ''' <summary>
+    ''' A new common database in the test folder and the core the check editor is handed, with the
+    ''' given main window.
+    ''' </summary>
+    Private Function EditorCore(ByVal ao_Primary As Form) As RenbeTix.Common.CoreType
         Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
         Dim lo_Program As New RenbeTix.Common.cProgram()
         lo_Program.Persisted.JETCommonFolder = ms_Folder
@@ -54,7 +57,14 @@ Public Class CheckDatabaseTests
         Dim lo_Core As New RenbeTix.Common.CoreType()
         lo_Core.Program = lo_Program
         lo_Core.FormStack = New RenbeTix.Support.cFormStack()
-        lo_Core.fPrimary = New Form()
+        lo_Core.fPrimary = ao_Primary
+        Return lo_Core
+    End Function
+
+    <Fact>
+    Public Sub TheCheckEditorListsTheCheckStylesOfTheCommonDatabase()
+        Dim lo_Core As RenbeTix.Common.CoreType = EditorCore(New Form())
+        Dim lo_Program As RenbeTix.Common.cProgram = lo_Core.Program
 
         Call New RenbeTix.Check.cCkEdit(lo_Core, lo_Program).ShowSelection()
         Dim lo_Form As Form = Application.OpenForms("frmCkEdit_StyleSel")
@@ -130,6 +140,42 @@ Public Class CheckDatabaseTests
             Call New RenbeTix.Check.cCkAct(lo_Cnn, li_Id).Save()
         End Using
         Assert.Equal(100, CInt(Scalar(ls_File, "SELECT SignatureZoom FROM aCkAct WHERE Id = " & li_Id)))
+    End Sub
+
+    <Fact>
+    Public Sub ACheckStyleWhoseMessageBlockIsDeletedIsSavedWithoutAMessage()
+        ' The block layout opens inside the main window.
+        Dim lo_Core As RenbeTix.Common.CoreType = EditorCore(New Form() With {.IsMdiContainer = True})
+        Dim lo_Program As RenbeTix.Common.cProgram = lo_Core.Program
+        lo_Core.fPrimary.Show()
+        Dim lo_Style As New RenbeTix.Check.cCkStyle()
+        lo_Style.Title = "Maple Message"
+        lo_Style.RecordType = RenbeTix.Support.cEnum.RecordType.User
+        lo_Style.HasMessage = True
+        lo_Style.BlockAL.Add(New RenbeTix.Check.cCkBlock(RenbeTix.Support.cEnum.CkBlock.Message))
+        lo_Style.Save(lo_Program.Connection)
+
+        ' Setup > Check Editor: modify the style, delete its one block, OK.
+        Call New RenbeTix.Check.cCkEdit(lo_Core, lo_Program).ShowSelection()
+        Dim lo_Form As Form = Application.OpenForms("frmCkEdit_StyleSel")
+        Try
+            Dim lo_List As ListBox = CType(lo_Form.Controls.Find("lst", True)(0), ListBox)
+            lo_List.SelectedItem = lo_List.Items.Cast(Of RenbeTix.Support.cListItem)().Single(Function(x) x.Display = "Maple Message")
+            CType(lo_Form.Controls.Find("btnModify", True)(0), Button).PerformClick()
+            Dim lo_Layout As Form = lo_Core.fPrimary.MdiChildren.Single()
+            Dim lo_Block As Control = lo_Layout.Controls.Find("pnl", True)(0).Controls(0)
+            ' A click on the block selects it.
+            For Each ls_Event As String In New String() {"OnMouseDown", "OnMouseUp"}
+                GetType(Control).GetMethod(ls_Event, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lo_Block, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 10, 10, 0)})
+            Next
+            CType(lo_Layout.Controls.Find("btnDelete", True)(0), Button).PerformClick()
+            CType(lo_Layout.Controls.Find("btnOK", True)(0), Button).PerformClick()
+            Assert.Empty(lo_Core.fPrimary.MdiChildren)
+        Finally
+            lo_Form.Close()
+            lo_Core.fPrimary.Close()
+        End Try
+        Assert.False(CBool(Scalar(Path.Combine(ms_Folder, "N09.cmn"), "SELECT HasMessage FROM aCkStyle WHERE Title = 'Maple Message'")))
     End Sub
 
 End Class
