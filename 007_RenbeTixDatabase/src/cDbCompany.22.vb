@@ -434,19 +434,25 @@ Partial Public Class cDbCompany
         InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee, Find_IdCoDpoLine(ao_CNN, cEnum.DpoLineAnchor.Deduction, "**"))
     End Sub
 
+    ''' <summary>
+    ''' A state's levy the company pays, which the updates (cDbCompany.19 to .21) add after its
+    ''' payee and line and then look up by that state: it takes the state of the posting rule
+    ''' added last, as AddStateDeduction's do.
+    ''' </summary>
     Private Shared Sub fCreateCoDed(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
-        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Company)
+        Dim lo_State As Object = New OleDbCommand("SELECT TaxState FROM aCoDpo WHERE Id = (SELECT MAX(Id) FROM aCoDpo)", ao_CNN).ExecuteScalar()
+        InsertCoDed(ao_CNN, ae_Anchor, CStr(lo_State), cEnum.DedPayer.Company)
     End Sub
 
     Private Shared Sub SetupSdDed(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
-        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Company)
+        fCreateCoDed(ao_CNN, ae_Anchor)
     End Sub
 
     ''' <summary>
     ''' A liability the company pays.
     ''' </summary>
     Private Shared Sub AddLiab(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
-        InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Company)
+        fCreateCoDed(ao_CNN, ae_Anchor)
     End Sub
 
     Private Shared Sub AddTaxPostingRule(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.TaxAnchor, ByVal as_State As String)
