@@ -8,7 +8,7 @@ Imports Xunit
 
 ' A new company's seed rows as the program reads them: the deposit types (DpoRecord reads every
 ' aCoDpo column), the checking accounts (cCkAct) and the federal taxes Company Setup's Federal tab
-' sets the payer of; and the Form 1099 list's local-tax query, whose SQL runs a number into a
+' sets the payer of, and the deposit lines of a state Company Setup adds; and the Form 1099 list's local-tax query, whose SQL runs a number into a
 ' keyword ("Box = 63AND ..."), which Jet takes and the OleDb stand-in translates; and a recipient
 ' the legacy import adds, which must load as the program loads one.
 Public Class NullSeedTests
@@ -38,6 +38,19 @@ Public Class NullSeedTests
             Dim li_Id As Integer = Deduction.FindIdByAnchor(le_Anchor, "**")
             Assert.NotEqual(0, li_Id)
             Assert.Equal(li_Id, New Deduction(li_Id).Id)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AStateAddedThroughCompanySetupGetsEachDepositWageLineOnce()
+        ' MN's deposit has the NetCSP line besides; MT's is the gross layout (one GrossPayroll rule).
+        For Each ls_State As String In New String() {"MN", "MT"}
+            Assert.True(AppState.Company.atz(ls_State))
+            For Each le_Line As cEnum.DpoLineAnchor In New cEnum.DpoLineAnchor() {cEnum.DpoLineAnchor.DepositStateWages, _
+                    cEnum.DpoLineAnchor.DepositSUIWages, cEnum.DpoLineAnchor.DepositFUTAWages, cEnum.DpoLineAnchor.DepositSUTAWages}
+                Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aCoDpo INNER JOIN aCoDpoLine ON aCoDpo.Id = aCoDpoLine.IdCoDpo " & _
+                    "WHERE aCoDpoLine.Anchor = ? AND aCoDpo.TaxState = ?", CInt(le_Line), ls_State)))
+            Next
         Next
     End Sub
 
