@@ -518,7 +518,8 @@ Partial Friend Class InvoiceEntryForm
                             cEnum.InCalculation.Hours, _
                             cEnum.InCalculation.Installments, _
                             cEnum.InCalculation.HoursRate, _
-                            cEnum.InCalculation.Rate
+                            cEnum.InCalculation.Rate, _
+                            cEnum.InCalculation.Quantity
 
                         ' Read-only cells are parsed too, so what is stored is the displayed,
                         ' rounded text. An amount of 12.3456 shown as "12.35" comes back as 12.35.
@@ -537,23 +538,6 @@ Partial Friend Class InvoiceEntryForm
                         Else
                             lo_InItm.Rate = 0
                         End If
-
-                        If IsNumeric(grd.Row(ar_Row).Cell(4).Text) And _
-                           grd.Row(ar_Row).Cell(4).Text.Length < 15 Then
-                            lo_InItm.Amount = CDec(grd.Row(ar_Row).Cell(4).Text)
-                        Else
-                            lo_InItm.Amount = 0
-                        End If
-
-                    ' Quantity and amount are taken from the grid, and the rate is set to 0.
-                    Case cEnum.InCalculation.Quantity
-                        If IsNumeric(grd.Row(ar_Row).Cell(2).Text) And _
-                           grd.Row(ar_Row).Cell(2).Text.Length < 15 Then
-                            lo_InItm.Quantity = CDec(grd.Row(ar_Row).Cell(2).Text)
-                        Else
-                            lo_InItm.Quantity = 0
-                        End If
-                        lo_InItm.Rate = 0
 
                         If IsNumeric(grd.Row(ar_Row).Cell(4).Text) And _
                            grd.Row(ar_Row).Cell(4).Text.Length < 15 Then
