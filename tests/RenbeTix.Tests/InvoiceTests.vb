@@ -105,4 +105,30 @@ Public Class InvoiceTests
         lo_Next.Calculate()
         Assert.Equal(100D, lo_Next.Total)
     End Sub
+
+    <Fact>
+    Public Sub PaymentCountCoversThePeriodWhereDatesReadDayFirst()
+        ' Payments on 4 March and 1 May; the invoice covers 1 to 10 March on a machine whose
+        ' dates read day first.
+        Call New OleDbCommand("CREATE TABLE aPy (Id INT IDENTITY PRIMARY KEY, Status INT, CheckNumber INT, PayDate DATETIME)", mo_Cnx).ExecuteNonQuery()
+        For Each ld_Pay As Date In New Date() {#3/4/2026#, #5/1/2026#}
+            Dim lo_Cmd As New OleDbCommand("INSERT INTO aPy (Status, CheckNumber, PayDate) VALUES (?, 0, ?)", mo_Cnx)
+            lo_Cmd.Parameters.AddWithValue("Status", CInt(cEnum.Status.Current))
+            lo_Cmd.Parameters.AddWithValue("PayDate", ld_Pay)
+            lo_Cmd.ExecuteNonQuery()
+        Next
+        AddCoItem(cEnum.InCalculation.Payments, 0, 2D, 0, False, True, 1)
+
+        Dim lo_Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Dim lo_In As New InvoiceRecord
+            lo_In.BeginningDate = #3/1/2026#
+            lo_In.EndingDate = #3/10/2026#
+            GetType(InvoiceRecord).GetMethod("UpdatePaymentCounts", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lo_In, Nothing)
+            Assert.Equal(1D, lo_In.ItemList(0).Quantity)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = lo_Culture
+        End Try
+    End Sub
 End Class
