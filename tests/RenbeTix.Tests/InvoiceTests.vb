@@ -131,4 +131,31 @@ Public Class InvoiceTests
             Threading.Thread.CurrentThread.CurrentCulture = lo_Culture
         End Try
     End Sub
+
+    <Fact>
+    Public Sub TypedQuantityOnAnEntryRowRecalculatesItsAmount()
+        ' A Rate line of 2 at 5.00 and a Quantity line of 4 at 2.50; the quantities are typed
+        ' over with 3 and 6 in the entry form.
+        AddCoItem(cEnum.InCalculation.Rate, 2, 5D, 0, False, True, 1)
+        AddCoItem(cEnum.InCalculation.Quantity, 4, 2.5D, 0, False, True, 2)
+        Dim lo_In As New InvoiceRecord
+        lo_In.Calculate()
+        Assert.Equal(20D, lo_In.Total)
+
+        InvoiceCommon.fu_Core.FormStack = New cFormStack
+        Dim lt_Form As Type = GetType(InvoiceRecord).Assembly.GetType("App.Invoicing.InvoiceEntryForm")
+        Using lf_Entry As Form = CType(Activator.CreateInstance(lt_Form, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Instance, Nothing, New Object() {lo_In}, Nothing), Form)
+            lf_Entry.Show()
+            Dim lo_Grd As RenbeTix.Controls.Grid = CType(lf_Entry.Controls.Find("grd", True)(0), RenbeTix.Controls.Grid)
+            Dim lo_Edit As Reflection.MethodInfo = lt_Form.GetMethod("grd_EditComplete", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            lo_Grd.Row(0).Cell(2).Text = "3"
+            lo_Edit.Invoke(lf_Entry, New Object() {0, 2})
+            lo_Grd.Row(1).Cell(2).Text = "6"
+            lo_Edit.Invoke(lf_Entry, New Object() {1, 2})
+            Assert.Equal(15D, lo_In.ItemList(0).Amount)
+            Assert.Equal(15D, lo_In.ItemList(1).Amount)
+            Assert.Equal(30D, lo_In.Total)
+            lf_Entry.Close()
+        End Using
+    End Sub
 End Class
