@@ -16,7 +16,7 @@ Public Class InvoiceTests
 
     ''' <summary>
     ''' An empty common file (N09.cmn) and company file in a folder of their own, with the invoice
-    ''' tables cInvoice makes and the company settings table.
+    ''' tables cInvoice makes and the common and company settings tables.
     ''' </summary>
     Public Sub New()
         Directory.CreateDirectory(ms_Folder)
@@ -27,6 +27,11 @@ Public Class InvoiceTests
         Dim lo_Pg As New cProgram
         lo_Pg.Persisted.JETCommonFolder = ms_Folder
         Assert.True(lo_Pg.SetCmnConnection())
+        ' The common file's settings table, as cDbCommon makes it (invoice numbers are kept there).
+        lo_Pg.Connection.Open()
+        Call New OleDbCommand("CREATE TABLE aSetting (Id INT IDENTITY PRIMARY KEY, " & _
+            "[Section] VARCHAR(30), [Key] VARCHAR(30), [Value] VARCHAR(255))", lo_Pg.Connection).ExecuteNonQuery()
+        lo_Pg.Connection.Close()
 
         mo_Cnx = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ls_Co)
         mo_Cnx.Open()
@@ -156,6 +161,20 @@ Public Class InvoiceTests
             Assert.Equal(15D, lo_In.ItemList(1).Amount)
             Assert.Equal(30D, lo_In.Total)
             lf_Entry.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub DefaultSetupOpensAfterAnInvoiceNumberWithLetters()
+        ' Invoice A7 is saved, so the common last number becomes "A7".
+        Dim lo_In As New InvoiceRecord
+        lo_In.InvoiceNumber = "A7"
+        lo_In.Save()
+        Assert.NotEqual(0, lo_In.Id)
+
+        Using lf_Setup As New frmInDefaultSetup
+            lf_Setup.Show()
+            Assert.Equal("A7", lf_Setup.Controls.Find("txtNumberNext", True)(0).Text)
         End Using
     End Sub
 End Class
