@@ -1052,12 +1052,14 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 56
             g.DrawString("AND WAGE REPORT (CONTINUATION)", fntText, Me.prFontBrush, Xx, Yy)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 10, FontStyle.Regular)
 
             Xx = prLeft + 31
             Yy = prTop + 75
             g.DrawString("JOB SERVICE NORTH DAKOTA", fntText, Me.prFontBrush, Xx, Yy)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 10, FontStyle.Regular)
 
             Xx = prLeft + 550
@@ -1111,6 +1113,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prTop + 1022
             g.DrawRectangle(prLinePen, Xx, Yy, 198, 25)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 8, FontStyle.Regular)
 
             Xx = prLeft + 35
@@ -1138,6 +1141,7 @@ Public Class cPrTX_ND_SFN41263
             sText1 = "this Quarter"
             g.DrawString(sText1, fntText, Me.prFontBrush, Xx, Yy)
 
+            fntText.Dispose()
             fntText = New Font("Arial", 9, FontStyle.Regular)
 
             Xx = prLeft + 391
@@ -1183,7 +1187,7 @@ Public Class cPrTX_ND_SFN41263
                 If mname.Length > 0 Then sText1 = sText1 & mname.Substring(0, 1) & ". "
 
                 sText1 &= nEmployee.SelectSingleNode("LastName").InnerText.ToUpper
-                sText1 = .prEllipsis(sText1, 350, .pfntText)
+                sText1 = .prEllipsis(sText1, 345, .pfntText)
 
                 Xx = prDataLeft + 275
                 Yy = prDataTop + rowIndex
@@ -1229,6 +1233,7 @@ Public Class cPrTX_ND_SFN41263
             Yy = prDataTop + 96
             g.DrawString(sText1, .pfntText, Me.prFontBrush, Xx, Yy)
 
+            fntText.Dispose()
             g = Nothing
         End With ' Me
     End Sub
