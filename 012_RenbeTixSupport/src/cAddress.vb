@@ -83,7 +83,8 @@ Public Class cAddress
       End If
 
       If ms_Street2.Trim.Length > 0 Then
-        as_Lines(0) &= ", " & ms_Street2.Trim
+        If as_Lines(0).Length > 0 Then as_Lines(0) &= ", "
+        as_Lines(0) &= ms_Street2.Trim
       End If
 
       If ms_City.Trim.Length > 0 Or ms_State.Trim.Length > 0 Or ms_PostalCode.Trim.Length > 0 Then
