@@ -168,4 +168,81 @@ Public Class PrintTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A check page whose only block is a stub as_Height high holding one stub element (205 the
+    ''' stub, 206 the hours stub) at X ai_X, of the given Type and Section, as CheckXmlBuilder writes them.
+    ''' </summary>
+    Private Shared Function StubXml(ByVal ai_Code As Integer, ByVal ai_X As Integer, ByVal ai_Height As Integer, ByVal as_Type As String, ByVal as_Section As String) As XmlDocument
+        Dim lo_Doc As New XmlDocument()
+        Dim ls_Font As String = "<Name>Arial</Name><Size>10</Size><Style>0</Style>"
+        lo_Doc.LoadXml("<Report>" &
+            "<Style IsMICR=""False"">" &
+            "<Block Type=""2"" Slot=""0"" SlotTop=""0"" BaseLeft=""25"" BaseTop=""25"" BaseWidth=""800"" BaseHeight=""" & ai_Height & """ BaseRight=""825"">" &
+            "<Element X=""" & ai_X & """ Y=""0"">" & ai_Code & "</Element></Block></Style>" &
+            "<Fonts><FontData>" & ls_Font & "</FontData><FontCoNm>" & ls_Font & "</FontCoNm>" &
+            "<FontCoAd>" & ls_Font & "</FontCoAd><FontBkAd>" & ls_Font & "</FontBkAd><FontLbls>" & ls_Font & "</FontLbls></Fonts>" &
+            "<Checks><Check Page=""1"" Number=""1050"" Family=""1""><Data_" & ai_Code & " Type=""" & as_Type & """><Section>" & as_Section &
+            "</Section></Data_" & ai_Code & "></Check></Checks>" &
+            "</Report>")
+        Return lo_Doc
+    End Function
+
+    ''' <summary>A deposit stub of ten payment lines, too many for a 300-high stub, the last a refund of as_Refund.</summary>
+    Private Shared Function DepositStubXml(ByVal as_Refund As String) As XmlDocument
+        Dim ls_Lines As String = ""
+        For li_I As Integer = 1 To 9
+            ls_Lines &= "<Line Amount=""" & li_I & "0.00"" IsRefund=""False"">Line " & li_I & "</Line>"
+        Next
+        ls_Lines &= "<Line Amount=""" & as_Refund & """ IsRefund=""True"">Refund</Line>"
+        Return StubXml(205, 50, 300, "Deposit",
+            "<PayeeAddress><Street1>1 Main St</Street1><Street2></Street2><City>Fresno</City><State>CA</State>" &
+            "<PostalCode>93701</PostalCode><IncludeCountry>False</IncludeCountry><Country></Country></PayeeAddress>" &
+            "<Title>Federal Deposit</Title><Lines>" & ls_Lines & "</Lines><Total>450.00</Total>" &
+            "<DirectDeposit>0.00</DirectDeposit><ThisCheck>450.00</ThisCheck><Memo></Memo>")
+    End Function
+
+    <Fact>
+    Public Sub DepositStubLeavesAFoldedRefundOutOfTheOtherLine()
+        ' The lines that do not fit are summed into Other; a refund is not part of the payment
+        ' total, so its amount does not change the page.
+        Using lo_A As Bitmap = DrawCheck(DepositStubXml("10.00")),
+              lo_B As Bitmap = DrawCheck(DepositStubXml("99.00"))
+            Assert.True(InkIn(lo_A, New Rectangle(0, 0, 850, 400)))
+            Assert.False(DiffersIn(lo_A, lo_B, New Rectangle(0, 0, 850, 400)))
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A 1099 hours stub of six taxes, too many for a 150-high stub; the last, folded into Other, has
+    ''' only a year-to-date amount, and CheckXmlBuilder writes its Amount as as_Amount ("" there).
+    ''' </summary>
+    Private Shared Function Hours1099StubXml(ByVal as_Amount As String) As XmlDocument
+        Dim ls_Taxs As String = ""
+        For li_I As Integer = 1 To 5
+            ls_Taxs &= "<Tax Amount=""" & li_I & ".00"" YTD=""" & li_I & "0.00"">Tax " & li_I & "</Tax>"
+        Next
+        ls_Taxs &= "<Tax Amount=""" & as_Amount & """ YTD=""60.00"">Tax 6</Tax>"
+        Return StubXml(206, 500, 150, "Form1099",
+            "<CheckAmount>500.00</CheckAmount><DirectDeposit>0.00</DirectDeposit>" &
+            "<EndingDate Print=""False"">6/30/2009</EndingDate><BeginningDate Print=""False"">6/1/2009</BeginningDate>" &
+            "<Taxs>" & ls_Taxs & "</Taxs><Totals Amount=""15.00"" YTD=""210.00"" />")
+    End Function
+
+    <Fact>
+    Public Sub Hours1099StubFoldsATaxWithNoAmountThisCheck()
+        Using lo_A As Bitmap = DrawCheck(Hours1099StubXml("")),
+              lo_B As Bitmap = DrawCheck(Hours1099StubXml("0.00"))
+            Assert.True(InkIn(lo_A, New Rectangle(0, 0, 850, 400)))
+            Assert.False(DiffersIn(lo_A, lo_B, New Rectangle(0, 0, 850, 400)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AddressOnTwoLinesWithOnlyASecondStreetStartsWithIt()
+        ' Tax forms print Lines2(0) as the street line; with no Street1 it is Street2 alone.
+        Dim lo_Doc As New XmlDocument()
+        lo_Doc.LoadXml("<Company><Street1></Street1><Street2>Suite 4</Street2><City>Fresno</City><State>CA</State><PostalCode>93701</PostalCode></Company>")
+        Assert.Equal("Suite 4", New cPrAddress(lo_Doc.DocumentElement).Lines2(0))
+    End Sub
+
 End Class
