@@ -9,7 +9,7 @@ Imports Xunit
 ' where the amount goes.
 Public Class PrintTests
 
-    Private Const LayoutXml As String =
+    Friend Const LayoutXml As String =
         "<Permission>{0}</Permission>" &
         "<Layout><PaperSize>Letter</PaperSize><PageWidth>850</PageWidth><PageHeight>1100</PageHeight>" &
         "<LeftMargin>25</LeftMargin><RightMargin>25</RightMargin><TopMargin>25</TopMargin><BottomMargin>25</BottomMargin>" &
@@ -64,7 +64,7 @@ Public Class PrintTests
     End Function
 
     ''' <summary>Whether the two bitmaps differ anywhere inside the rectangle.</summary>
-    Private Shared Function DiffersIn(ByVal a As Bitmap, ByVal b As Bitmap, ByVal r As Rectangle) As Boolean
+    Friend Shared Function DiffersIn(ByVal a As Bitmap, ByVal b As Bitmap, ByVal r As Rectangle) As Boolean
         For x As Integer = r.Left To r.Right - 1
             For y As Integer = r.Top To r.Bottom - 1
                 If a.GetPixel(x, y).ToArgb() <> b.GetPixel(x, y).ToArgb() Then Return True

@@ -1,5 +1,6 @@
 Imports System.ComponentModel
 Imports System.Data.OleDb
+Imports System.Drawing
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
@@ -132,6 +133,54 @@ Public Class TaxFormsTests
             Dim lo_Balance As TextBox = Box(lo_Form, "txt_WA_5208_Balance")
             Leave(lo_Balance, "7")
             Assert.Equal("7.00", lo_Balance.Text)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Prints page 1 of a state form (not displayed) in the given output type on a white
+    ''' 850 x 1100 bitmap and returns it.
+    ''' </summary>
+    Private Shared Function PrintStateForm(ByVal as_Xml As String, ByVal ai_OutputType As Integer, ByVal ao_Print As Action(Of RenbeTix.Print.cPrBase.PrArgsType)) As Bitmap
+        Dim lo_Doc As New Xml.XmlDocument()
+        ' The layout and period the DE 6 tests print with; Permission True: the form may print.
+        lo_Doc.LoadXml("<Report>" & String.Format(PrintTests.LayoutXml, "True") & as_Xml & "</Report>")
+        Dim lo_Bitmap As New Bitmap(850, 1100)
+        Using lo_Graphics As Graphics = Graphics.FromImage(lo_Bitmap)
+            lo_Graphics.Clear(Color.White)
+            Dim lu_Args As New RenbeTix.Print.cPrBase.PrArgsType
+            lu_Args.Graphics = lo_Graphics
+            lu_Args.RpXML = lo_Doc.DocumentElement
+            lu_Args.Page = 1
+            lu_Args.OutputType = ai_OutputType
+            ao_Print(lu_Args)
+        End Using
+        Return lo_Bitmap
+    End Function
+
+    ''' <summary>A K-CNS 100 return of one employee, with the given UI account number.</summary>
+    Private Shared Function KsXml(ByVal as_Account As String) As String
+        Return "<Company><Name>Sample Payroll Co</Name><Street1>1 Main St</Street1><Street2></Street2><City>Topeka</City>" &
+            "<State>KS</State><PostalCode>66601</PostalCode><StateAccountUI>" & as_Account & "</StateAccountUI></Company>" &
+            "<UIData><UI_Rate>2.7</UI_Rate><UI_SubjectWages>1000.00</UI_SubjectWages><UI_ExcessWages>0.00</UI_ExcessWages>" &
+            "<UI_TaxableWages>1000.00</UI_TaxableWages><UI_TaxDue>27.00</UI_TaxDue><UI_SUTA_Amount>27.00</UI_SUTA_Amount>" &
+            "<UI_Penalty>0.00</UI_Penalty><UI_Interest>0.00</UI_Interest><UI_Overpayment>0.00</UI_Overpayment>" &
+            "<UI_PriorAmount>0.00</UI_PriorAmount><UI_TotalAmountDue>27.00</UI_TotalAmountDue></UIData>" &
+            "<WageList><LastPage>1</LastPage></WageList>" &
+            "<EmployeeCount><Month1>1</Month1><Month2>1</Month2><Month3>1</Month3></EmployeeCount>" &
+            "<Signatory><Telephone>785-555-0100</Telephone></Signatory>" &
+            "<Page Number=""1""><PageType>Primary</PageType><Employee><SSAN>123-45-6789</SSAN><FirstName>Ann</FirstName>" &
+            "<MiddleName>B</MiddleName><LastName>Cole</LastName><UIWages>1000.00</UIWages><UIExcessWages>0.00</UIExcessWages></Employee>" &
+            "<UIWages>1000.00</UIWages><UIExcessWages>0.00</UIExcessWages></Page>"
+    End Function
+
+    <Fact>
+    Public Sub KansasReturnPrintsAnAccountNumberOfFewerThanSixCharacters()
+        ' OutputType 2: the employer details and figures on the preprinted form. The account's
+        ' characters go one to a box, 29 apart from x 25 - 25 - 24 + 544 = 520, at y 127.
+        Dim lo_Print As Action(Of RenbeTix.Print.cPrBase.PrArgsType) = Sub(lu_Args) Call New RenbeTix.Print.cPrTX_KS_CNS100(lu_Args).Print()
+        Using lo_A As Bitmap = PrintStateForm(KsXml("12345"), 2, lo_Print),
+              lo_B As Bitmap = PrintStateForm(KsXml("54321"), 2, lo_Print)
+            Assert.True(PrintTests.DiffersIn(lo_A, lo_B, New Rectangle(510, 115, 160, 35)))
         End Using
     End Sub
 
