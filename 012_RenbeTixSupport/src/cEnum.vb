@@ -6626,7 +6626,7 @@ Public Class cEnum
         PD_Details_1099 = 115
         PD_Records_1099 = 116
         PD_Overview = 109
-        PD_Overview_1099 = 110
+        PD_Overview_1099 = 119
         SM_Overview = 300
         SM_Income = 301
         SM_TaxDed = 302
