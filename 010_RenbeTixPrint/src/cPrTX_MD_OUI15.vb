@@ -88,6 +88,10 @@ Public Class cPrTX_MD_OUI15
       ' output flags.
       If Not gb_PrForm Then
         PrintGridLines(mp_leftmargin, GetGridTop("", "", "None"))
+        objPen.Dispose()
+        myBrush.Dispose()
+        fntCheckbox.Dispose()
+        NumberFont.Dispose()
         Exit Sub
       End If
 
@@ -97,10 +101,12 @@ Public Class cPrTX_MD_OUI15
         myFont = New System.Drawing.Font("Arial", 13, FontStyle.Bold)
         .DrawString("Maryland Unemployment Insurance Quarterly Contribution Report", myFont, myBrush, _
                     mn_leftmargin + 220, mn_topmargin + 25)
+        myFont.Dispose()
 
         ' MR #
         myFont = New System.Drawing.Font("Courier New", 12, FontStyle.Regular)
         .DrawString("171717", myFont, myBrush, mn_leftmargin + 50, mn_topmargin + 42)
+        myFont.Dispose()
 
         ' Proof Box
         .FillRectangle(myBrush, mn_leftmargin + 62, mn_topmargin + 75, 40, 40)
@@ -124,13 +130,16 @@ Public Class cPrTX_MD_OUI15
         ' Mailing Line
         myFont = New System.Drawing.Font("Arial", 13, FontStyle.Bold)
         .DrawString("Mail to:", myFont, myBrush, mn_leftmargin + 30, mn_topmargin + 950)
+        myFont.Dispose()
 
         myFont = New System.Drawing.Font("Arial", 13, FontStyle.Regular)
         .DrawString("Office of Unemployment Insurance, PO Box 17291, Baltimore, Maryland 21297-0365", myFont, myBrush, _
                     mn_leftmargin + 105, mn_topmargin + 950)
+        myFont.Dispose()
 
         myFont = New System.Drawing.Font("Arial", 12, FontStyle.Regular)
         .DrawString(gs_PayrollProviderCode, myFont, myBrush, mn_leftmargin + 30, mn_topmargin + 1040)
+        myFont.Dispose()
 
         ' Proof Box
         .FillRectangle(myBrush, mn_leftmargin + 737, mn_topmargin + 1025, 40, 40)
@@ -293,6 +302,10 @@ Public Class cPrTX_MD_OUI15
         .DrawString(strCompInfo, NumberFont, myBrush, mp_leftmargin + 760 - .MeasureString(strCompInfo, NumberFont).Width, mp_topmargin + 772)
       End If
     End With
+    objPen.Dispose()
+    myBrush.Dispose()
+    fntCheckbox.Dispose()
+    NumberFont.Dispose()
   End Sub
 
   Public Sub Print_Wagelist(ByVal ax_PageNode As XmlNode)
@@ -318,10 +331,12 @@ Public Class cPrTX_MD_OUI15
         ' Form Name
         myFont = New System.Drawing.Font("Arial", 13, FontStyle.Bold)
         .DrawString("Maryland Unemployment Insurance Quarterly Employment Report", myFont, myBrush, mn_leftmargin + 218, mn_topmargin + 25)
+        myFont.Dispose()
 
         ' MR #
         myFont = New System.Drawing.Font("Courier New", 12, FontStyle.Regular)
         .DrawString("181818", myFont, myBrush, mn_leftmargin + 50, mn_topmargin + 42)
+        myFont.Dispose()
 
         ' Proof Box
         .FillRectangle(myBrush, mn_leftmargin + 62, mn_topmargin + 75, 40, 40)
@@ -331,6 +346,7 @@ Public Class cPrTX_MD_OUI15
         ' The provider code is placed with mp_ margins, while the proof box beside it uses mn_.
         ' Both are -25, -15 on this page.
         .DrawString(gs_PayrollProviderCode, myFont, myBrush, mp_leftmargin + 30, mp_topmargin + 1050)
+        myFont.Dispose()
         ' Proof Box
         .FillRectangle(myBrush, mn_leftmargin + 398, mn_topmargin + 1045, 40, 40)
       End If
@@ -415,6 +431,10 @@ Public Class cPrTX_MD_OUI15
       End If
 
     End With
+    objPen.Dispose()
+    objBolderPen.Dispose()
+    myBrush.Dispose()
+    NumberFont.Dispose()
   End Sub
 #End Region
 End Class
