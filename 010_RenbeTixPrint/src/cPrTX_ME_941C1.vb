@@ -325,7 +325,7 @@ Public Class cPrTX_ME_941C1
                 f_PosX = Me.f_X + 76 : f_PosY = Me.f_Y + 584
                 .DrawString("Taxable wages paid in this quarter (line 6 minus line 7)", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 493 : f_PosY = Me.f_Y + 595
-                .DrawLine(pn_dot, f_PosX, f_PosY, f_PosX, f_PosY)
+                .DrawLine(pn_dot, f_PosX - 185, f_PosY, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 497 : f_PosY = Me.f_Y + 584
                 .DrawString("8.", fFont, Me.brushComp, f_PosX, f_PosY)
 
