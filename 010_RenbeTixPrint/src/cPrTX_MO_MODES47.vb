@@ -141,6 +141,11 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.ct("", "", "None")
                 xPos = MyBase.bp
                 MyBase.ct(xPos, yPos)
+                prLine.Dispose()
+                prBox.Dispose()
+                prHigh.Dispose()
+                brFill.Dispose()
+                lfField.Dispose()
                 Return
             End If
 
@@ -155,6 +160,7 @@ Public Class cPrTX_MO_MODES47
                 xPos = MyBase.bn + 136
                 yPos = MyBase.bo + 42
                 .DrawString("MISSOURI", lfFont, MyBase.cg, xPos, yPos)
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 9, FontStyle.Regular)
                 xPos = MyBase.bn + 100
                 yPos = MyBase.bo + 79
@@ -165,6 +171,7 @@ Public Class cPrTX_MO_MODES47
                 xPos = MyBase.bn + 33
                 yPos = MyBase.bo + 126
                 .DrawRectangle(prLine, xPos, yPos, 348, 62)
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 8, FontStyle.Regular)
                 xPos = MyBase.bn + 94
                 yPos = MyBase.bo + 135
@@ -175,16 +182,19 @@ Public Class cPrTX_MO_MODES47
                 xPos = MyBase.bn + 92
                 yPos = MyBase.bo + 164
                 .DrawString("QUARTER ENDS AT:", lfFont, MyBase.cg, xPos, yPos)
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 8, FontStyle.Regular)
                 xPos = MyBase.bn + 204
                 yPos = MyBase.bo + 164
                 .DrawString("www.ustar.dolir.mo.gov", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 6.1, FontStyle.Regular)
                 xPos = MyBase.bn + 45
                 yPos = MyBase.bo + 192
                 .DrawString("1. EMPLOYER NAME AND ADDRESS", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 6.1, FontStyle.Regular)
                 xPos = MyBase.bn + 63
                 yPos = MyBase.bo + 342
@@ -197,6 +207,7 @@ Public Class cPrTX_MO_MODES47
                 .DrawRectangle(prLine, xPos, yPos, 348, 226)
                 xPos = MyBase.bn + 87
                 yPos = MyBase.bo + 357
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 8, FontStyle.Bold)
                 .DrawString("RETURN THIS PAGE WITH REMITTANCE TO:", lfFont, MyBase.cg, xPos, yPos)
                 xPos = MyBase.bn + 102
@@ -209,15 +220,18 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 402
                 .DrawString("JEFFERSON CITY MO 65102-0888", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 6.9, FontStyle.Bold)
                 xPos = MyBase.bn + 46
                 yPos = MyBase.bo + 423
                 .DrawString("(MAKE CHECK PAYABLE TO DIVISION OF EMPLOYMENT SECURITY)", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 6.9, FontStyle.Regular)
                 xPos = MyBase.bn + 34
                 yPos = MyBase.bo + 451
                 .DrawString("THIS REPORT IS DUE BY", lfFont, MyBase.cg, xPos, yPos)
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 6, FontStyle.Regular)
                 xPos = MyBase.bn + 34
                 yPos = MyBase.bo + 471
@@ -242,6 +256,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 501
                 .DrawLine(prLine, xPos, yPos, xPos + 348, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 7.6, FontStyle.Regular)
                 xPos = MyBase.bn + 61
                 yPos = MyBase.bo + 504
@@ -249,6 +264,7 @@ Public Class cPrTX_MO_MODES47
                 xPos = MyBase.bn + 53
                 yPos = MyBase.bo + 519
                 .DrawString("Business Operations"" on the reverse side of the instruction sheet.", lfFont, MyBase.cg, xPos, yPos)
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 7.9, FontStyle.Regular)
                 xPos = MyBase.bn + 89
                 yPos = MyBase.bo + 536
@@ -343,6 +359,7 @@ Public Class cPrTX_MO_MODES47
                 ' to 582, the bottom rule under item 13.
                 .DrawLine(MyBase.ch, xPos, yPos, xPos, yPos + 424)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 6, FontStyle.Regular)
                 xPos = MyBase.bn + 403
                 yPos = MyBase.bo + 79
@@ -352,11 +369,13 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 112
                 .DrawString("3. CALENDAR QUARTER", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 9, FontStyle.Bold)
                 xPos = MyBase.bn + 416
                 yPos = MyBase.bo + 142
                 .DrawString("* MUST HAVE AMOUNT IN 4, 5, & 6 EVEN IF ZERO", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 6, FontStyle.Regular)
                 xPos = MyBase.bn + 403
                 yPos = MyBase.bo + 169
@@ -436,6 +455,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 599
                 .DrawString("RECEIVED PAY FOR THE PERIOD WHICH INCLUDES THE 12TH OF THE MONTH", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 7.5, FontStyle.Regular)
                 xPos = MyBase.bn + 450
                 yPos = MyBase.bo + 624
@@ -473,6 +493,7 @@ Public Class cPrTX_MO_MODES47
                     yPos = MyBase.bo + 110
                     .DrawLine(prLine, xPos, yPos, xPos + 82, yPos)
 
+                    lfFont.Dispose()
                     lfFont = New Font("Arial", 6, FontStyle.Bold)
                     xPos = MyBase.bn + 742
                     yPos = MyBase.bo + 82
@@ -481,6 +502,7 @@ Public Class cPrTX_MO_MODES47
                     yPos = MyBase.bo + 95
                     .DrawString("(DO NOT USE)", lfFont, MyBase.cg, xPos, yPos)
 
+                    lfFont.Dispose()
                     lfFont = New Font("Arial", 5.7, FontStyle.Regular)
                     xPos = MyBase.bn + 733
                     yPos = MyBase.bo + 115
@@ -507,6 +529,7 @@ Public Class cPrTX_MO_MODES47
 
                 End If
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 5.7, FontStyle.Regular)
                 xPos = MyBase.bn + 55
                 yPos = MyBase.bo + 586
@@ -516,6 +539,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 648
                 .DrawString("PHONE", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 5.4, FontStyle.Regular)
                 xPos = MyBase.bn + 55
                 yPos = MyBase.bo + 607
@@ -540,6 +564,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 661
                 .DrawLine(MyBase.ch, xPos, yPos, xPos + 103, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 6, FontStyle.Regular)
                 xPos = MyBase.bn + 121
                 yPos = MyBase.bo + 671
@@ -549,6 +574,7 @@ Public Class cPrTX_MO_MODES47
                 .DrawString("including name and address in Item 1 is true and correct.", lfFont, MyBase.cg, xPos, yPos)
 
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 5.9, FontStyle.Regular)
                 xPos = MyBase.bn + 403
                 yPos = MyBase.bo + 649
@@ -594,6 +620,7 @@ Public Class cPrTX_MO_MODES47
                 ' Substring throw ArgumentOutOfRangeException, and a longer one leaves its extra
                 ' letters undrawn.
                 sString = "STAPLECHECKHERE"
+                lfFont.Dispose()
                 lfFont = New Font("Times New Roman", 12, FontStyle.Bold)
                 xPos = MyBase.bn + 36
 
@@ -667,6 +694,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 712
                 .DrawLine(MyBase.ch, xPos, yPos, xPos, yPos + 340)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 5, FontStyle.Regular)
                 xPos = MyBase.bn + 109
                 yPos = MyBase.bo + 716
@@ -693,14 +721,17 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 716
                 .DrawString("19. Probationary", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 6.7, FontStyle.Regular)
                 xPos = MyBase.bn + 55
                 yPos = MyBase.bo + 1030
                 .DrawString("20. PAGE", lfFont, MyBase.cg, xPos, yPos)
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 9, FontStyle.Regular)
                 xPos = MyBase.bn + 128
                 yPos = MyBase.bo + 1029
                 .DrawString("1", lfFont, MyBase.cg, xPos, yPos)
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 6.7, FontStyle.Regular)
                 xPos = MyBase.bn + 160
                 yPos = MyBase.bo + 1029
@@ -713,11 +744,13 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 1031
                 .DrawString("TOTAL THIS PAGE", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 4.5, FontStyle.Regular)
                 xPos = MyBase.bn + 745
                 yPos = MyBase.bo + 1028
                 .DrawString("MODES-4-7 (11-08) AI", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 8, FontStyle.Bold)
                 xPos = MyBase.bn + 792
                 yPos = MyBase.bo + 1037
@@ -726,6 +759,7 @@ Public Class cPrTX_MO_MODES47
                 xPos = MyBase.bn + 222
                 yPos = MyBase.bo + 1056
                 .DrawString("THIS FORM IS READ BY A MACHINE, PLEASE TYPE OR PRINT THIS REPORT.", lfFont, MyBase.cg, xPos, yPos)
+                lfFont.Dispose()
 
             End If
 
@@ -1004,6 +1038,11 @@ Public Class cPrTX_MO_MODES47
                 .DrawString(sString, MyBase.ce, MyBase.cg, xPos, yPos)
             End If
         End With
+        prLine.Dispose()
+        prBox.Dispose()
+        prHigh.Dispose()
+        brFill.Dispose()
+        lfField.Dispose()
 
     End Sub
 
@@ -1048,12 +1087,15 @@ Public Class cPrTX_MO_MODES47
 
                 ' MakeTransparent turns the seal's white pixels transparent, so only the seal
                 ' itself is painted. The image is scaled to 73 by 66.
-                dImage = New Bitmap(My.Resources.MO_Seal)
+                Using rsImage As Image = My.Resources.MO_Seal
+                    dImage = New Bitmap(rsImage)
+                End Using
                 dImage.MakeTransparent(Color.White)
 
                 xPos = MyBase.bn + 53
                 yPos = MyBase.bo + 49
                 .DrawImage(dImage, xPos, yPos, 73, 66)
+                dImage.Dispose()
 
                 lfFont = New Font("Arial", 9, FontStyle.Regular)
                 xPos = MyBase.bn + 126
@@ -2239,12 +2281,15 @@ Public Class cPrTX_MO_MODES47
 
             If bl.IsDisplayed Or bPrintForm Then
 
-                dImage = New Bitmap(My.Resources.MO_Seal)
+                Using rsImage As Image = My.Resources.MO_Seal
+                    dImage = New Bitmap(rsImage)
+                End Using
                 dImage.MakeTransparent(Color.White)
 
                 xPos = MyBase.bn + 48
                 yPos = MyBase.bo + 47
                 .DrawImage(dImage, xPos, yPos, 70, 65)
+                dImage.Dispose()
 
                 lfFont = New Font("Arial", 9, FontStyle.Regular)
                 xPos = MyBase.bn + 125
