@@ -28,6 +28,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = CutInchesToTwips("", "", "None")
                 X = bp_PrLeft
                 CutInchesToTwips(X, Y)
+                PenBox.Dispose()
                 Exit Sub
             End If
 
@@ -50,11 +51,13 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 62.5F
                 .DrawString("Carson City, Nevada  89713-0030", FontObj, GetFormBrush, X, Y)
 
+                FontObj.Dispose()
                 FontObj = New Drawing.Font("Arial", 12, Drawing.FontStyle.Regular)
                 X = bn_PrLeft + 308.875F
                 Y = bo_PrTop + 106.25F
                 .DrawString("CONTINUATION SHEET", FontObj, GetFormBrush, X, Y)
 
+                FontObj.Dispose()
                 FontObj = New Drawing.Font("Arial", 12, Drawing.FontStyle.Bold)
                 X = bn_PrLeft + 208.875F
                 Y = bo_PrTop + 128.875F
@@ -79,6 +82,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 159.375F
                 .DrawLine(PenBox, X, Y, X, Y + 65.625F)
 
+                FontObj.Dispose()
                 FontObj = New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular)
                 X = bn_PrLeft + 3
                 Y = bo_PrTop + 168.75F
@@ -134,6 +138,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 298.4375F
                 .DrawLine(PenBox, X, Y, X, Y + 737.5F)
 
+                FontObj.Dispose()
                 FontObj = New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular)
                 X = bn_PrLeft + 59.25F
                 Y = bo_PrTop + 303.125F
@@ -172,6 +177,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Next
 
 
+                FontObj.Dispose()
                 FontObj = New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular)
 
 
@@ -218,12 +224,14 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 1039.0625F
                 .DrawLine(PenBox, X, Y, X + 850, Y)
 
+                FontObj.Dispose()
                 FontObj = New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular)
                 X = bn_PrLeft + 15.5F
                 Y = bo_PrTop + 1039.0625F
                 .DrawString("NUCS-4073 (REV 9/06)", FontObj, GetFormBrush, X, Y)
 
                 'Turn right
+                FontObj.Dispose()
                 FontObj = New Drawing.Font("Arial", 10, Drawing.FontStyle.Bold)
                 ' After RotateTransform(-90), a point (a, b) is drawn where (b, -a) would be
                 ' without the rotation, which is why the arguments are swapped. The text starts at
@@ -237,6 +245,7 @@ Partial Public Class cPrTX_NV_NUCS4072
 
                 'Turn back
                 .RotateTransform(90)
+                FontObj.Dispose()
 
             End If
 
@@ -340,6 +349,7 @@ Partial Public Class cPrTX_NV_NUCS4072
 
 
         End With
+        PenBox.Dispose()
 
     End Sub
 
