@@ -23,6 +23,21 @@ Public Class cPrTX_NY_NYS45
     ''' </summary>
     Private ms_FormYear As String = "2"
     Private ms_FormUICode As String = "91"
+    Private mo_PrPageFont As Drawing.Font
+
+    ''' <summary>
+    ''' The working font of the page being drawn. Setting a new font releases the one it replaces,
+    ''' and setting Nothing releases the current one.
+    ''' </summary>
+    Private Property lfntCourier10() As Drawing.Font
+        Get
+            Return mo_PrPageFont
+        End Get
+        Set(ByVal value As Drawing.Font)
+            If mo_PrPageFont IsNot Nothing AndAlso mo_PrPageFont IsNot value Then mo_PrPageFont.Dispose()
+            mo_PrPageFont = value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Takes the print arguments and sets the three drawing flags. The TestPrint node must exist
@@ -102,7 +117,7 @@ Public Class cPrTX_NY_NYS45
         'Setup drawing objects
         Dim lcolPenCorner As Drawing.Pen = New Drawing.Pen(Drawing.Color.Black)
         lcolPenCorner.DashStyle = Drawing.Drawing2D.DashStyle.Dot
-        Dim lfntCourier10 As Drawing.Font = New Drawing.Font("Courier New", 10, Drawing.FontStyle.Regular)
+        lfntCourier10 = New Drawing.Font("Courier New", 10, Drawing.FontStyle.Regular)
         Dim lbrsBlack As Drawing.Brush = New Drawing.SolidBrush(Drawing.Color.Black)
         Dim lcolPenThin As Drawing.Pen = New Drawing.Pen(Drawing.Color.Black)
 
@@ -124,6 +139,10 @@ Public Class cPrTX_NY_NYS45
             lsngTempY = PrintResult(PrintResults.prNullPrintObject, "", "None")
             lsngTempX = mf_PrX
             Call PrintNullError(lsngTempX, lsngTempY)
+            lfntCourier10 = Nothing
+            lcolPenCorner.Dispose()
+            lbrsBlack.Dispose()
+            lcolPenThin.Dispose()
             Return
         End If
 
@@ -198,6 +217,7 @@ Public Class cPrTX_NY_NYS45
             ' scale factor of 2.6. Because DisplayCode is off, the readable digits are drawn
             ' separately just below.
             lobjBarcode.DrawOnCanvas(moPrArgs.Graphics, New PointF(lsngTempX, lsngTempY), 2.6)
+            lobjBarcode.Dispose()
 
             'print the form code number
             lfntCourier10 = New Drawing.Font("Arial", 9, Drawing.FontStyle.Bold)
@@ -1650,6 +1670,10 @@ Public Class cPrTX_NY_NYS45
         ' This clears only the local reference. The Graphics object belongs to moPrArgs and is not
         ' disposed here.
         lcolGfx = Nothing   'set to nothing to free up resources
+        lfntCourier10 = Nothing
+        lcolPenCorner.Dispose()
+        lbrsBlack.Dispose()
+        lcolPenThin.Dispose()
     End Sub
     ''' <summary>
     ''' Draws the back page (Parts D and E and the preparer block) in the same three layers as the
@@ -1667,7 +1691,7 @@ Public Class cPrTX_NY_NYS45
         'Setup drawing objects
         Dim lcolPenCorner As Drawing.Pen = New Drawing.Pen(Drawing.Color.Black)
         lcolPenCorner.DashStyle = Drawing.Drawing2D.DashStyle.Dot
-        Dim lfntCourier10 As Drawing.Font = New Drawing.Font("Courier New", 10, Drawing.FontStyle.Regular)
+        lfntCourier10 = New Drawing.Font("Courier New", 10, Drawing.FontStyle.Regular)
         Dim lbrsBlack As Drawing.Brush = New Drawing.SolidBrush(Drawing.Color.Black)
         Dim lcolPen As Drawing.Pen = New Drawing.Pen(Drawing.Color.Black)
 
@@ -1686,6 +1710,10 @@ Public Class cPrTX_NY_NYS45
             lsngTempY = PrintResult(PrintResults.prNullPrintObject, "", "None")
             lsngTempX = mf_PrX
             PrintNullError(lsngTempX, lsngTempY)
+            lfntCourier10 = Nothing
+            lcolPenCorner.Dispose()
+            lbrsBlack.Dispose()
+            lcolPen.Dispose()
             Exit Sub
         End If
 
@@ -1738,6 +1766,7 @@ Public Class cPrTX_NY_NYS45
                 .AutoSize = True
             End With
             lobjBarcode.DrawOnCanvas(moPrArgs.Graphics, New PointF(lsngTempX, lsngTempY), 2.6)
+            lobjBarcode.Dispose()
 
             'print the form code number
             lfntCourier10 = New Drawing.Font("Arial", 9, Drawing.FontStyle.Bold)
@@ -2354,6 +2383,10 @@ Public Class cPrTX_NY_NYS45
         ' This clears only the local reference. The Graphics object belongs to moPrArgs and is not
         ' disposed.
         lcolGfx = Nothing   'set to nothing to free up resources
+        lfntCourier10 = Nothing
+        lcolPenCorner.Dispose()
+        lbrsBlack.Dispose()
+        lcolPen.Dispose()
     End Sub
     ''' <summary>
     ''' Draws one attachment page from its own Page node: up to 16 employee rows, the page totals,
@@ -2370,7 +2403,7 @@ Public Class cPrTX_NY_NYS45
         'Setup drawing objects
         Dim lcolPenCorner As Drawing.Pen = New Drawing.Pen(Drawing.Color.Black)
         lcolPenCorner.DashStyle = Drawing.Drawing2D.DashStyle.Dot
-        Dim lfntCourier10 As Drawing.Font = New Drawing.Font("Courier New", 10, Drawing.FontStyle.Regular)
+        lfntCourier10 = New Drawing.Font("Courier New", 10, Drawing.FontStyle.Regular)
         Dim lbrsBlack As Drawing.Brush = New Drawing.SolidBrush(Drawing.Color.Black)
         Dim lcolPen As Drawing.Pen = New Drawing.Pen(Drawing.Color.Black)
         ' The postmark and received-date boxes use this 2-wide pen. The rest of the page uses the
@@ -2392,6 +2425,11 @@ Public Class cPrTX_NY_NYS45
             lsngTempY = PrintResult(PrintResults.prNullPrintObject, "", "None")
             lsngTempX = mf_PrX
             Call PrintNullError(lsngTempX, lsngTempY)
+            lfntCourier10 = Nothing
+            lcolPenCorner.Dispose()
+            lbrsBlack.Dispose()
+            lcolPen.Dispose()
+            lcolPenBlackDot.Dispose()
             Return
         End If
 
@@ -2445,6 +2483,7 @@ Public Class cPrTX_NY_NYS45
                 .AutoSize = True
             End With
             lobjBarcode.DrawOnCanvas(moPrArgs.Graphics, New PointF(lsngTempX, lsngTempY), 2.6)
+            lobjBarcode.Dispose()
 
             'print the form code number
             lfntCourier10 = New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold)
@@ -3068,6 +3107,11 @@ Public Class cPrTX_NY_NYS45
         End If
 
         lcolGfx = Nothing   'set to nothing to free up resources
+        lfntCourier10 = Nothing
+        lcolPenCorner.Dispose()
+        lbrsBlack.Dispose()
+        lcolPen.Dispose()
+        lcolPenBlackDot.Dispose()
     End Sub
 
     ''' <summary>
