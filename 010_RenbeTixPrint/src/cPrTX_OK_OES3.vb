@@ -131,6 +131,9 @@ Public Class cPrTX_OK_OES3
             yVal = GetEmptyPageY("", "", "None")
             xVal = WordDocLeft
             PrintEmptyPage(xVal, yVal)
+            Brush.Dispose()
+            LineP.Dispose()
+            LineP3.Dispose()
             Exit Sub
         End If
         '-----------------------------------------------------------------
@@ -140,28 +143,28 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 2)
         g.DrawString("DO NOT STAPLE OR SUBMIT COPIES", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 7, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 7, FontStyle.Regular))
         xVal = PrintDocLeft + 692
         yVal = PrintDocTop + (yMul * 2)
         g.DrawString("OES-3 Rev 07/04", Font, Brush, xVal, yVal)
         'Heading info
 
-        Font = New Font("Arial", 10.1, FontStyle.Bold)
+        Font = NextFont(Font, New Font("Arial", 10.1, FontStyle.Bold))
         xVal = PrintDocLeft + 240
         yVal = PrintDocTop + (yMul * 3)
         g.DrawString("OKLAHOMA EMPLOYMENT SECURITY COMMISSION", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 8.5, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
         xVal = PrintDocLeft + 260
         yVal = PrintDocTop + (yMul * 4)
         g.DrawString("Cashier:  P O Box 52004  Oklahoma City, OK  73152-2004", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 8.3, FontStyle.Bold)
+        Font = NextFont(Font, New Font("Arial", 8.3, FontStyle.Bold))
         xVal = PrintDocLeft + 270
         yVal = PrintDocTop + (yMul * 5)
         g.DrawString("EMPLOYERS QUARTERLY CONTRIBUTION REPORT", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 8.5, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
         xVal = PrintDocLeft + 210
         yVal = PrintDocTop + (yMul * 6)
         g.DrawString("To  File by  Diskette  or  Obtain  Form  Instructions  Visit:  www.oesc.state.ok.us", Font, Brush, xVal, yVal)
@@ -186,7 +189,7 @@ Public Class cPrTX_OK_OES3
 
 
         'Social security and names and their labels
-        Font = New Font("Arial", 7.5, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
         xVal = PrintDocLeft + 62
         yVal = PrintDocTop + (yMul * 7)
         g.DrawString("Cartridge / Diskette Submitted", Font, Brush, xVal, yVal)
@@ -199,7 +202,7 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 7)
         g.DrawString("Of", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 7.5, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
         xVal = PrintDocLeft + 62
         yVal = PrintDocTop + (yMul * 9)
         g.DrawString("1. Social Security No", Font, Brush, xVal, yVal)
@@ -226,7 +229,7 @@ Public Class cPrTX_OK_OES3
         '----------------------------
 
         'Page totals
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 346
         yVal = PrintDocTop + (yMul * 30)
         g.DrawString("PAGE TOTALS", Font, Brush, xVal, yVal)
@@ -242,7 +245,7 @@ Public Class cPrTX_OK_OES3
         'Line About Periods...
         g.DrawLine(LineP3, xVal, yVal, xVal, yVal + 290)
 
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 32)
         g.DrawString("13. Monthly count of all full and part-time", Font, Brush, xVal, yVal)
@@ -257,7 +260,7 @@ Public Class cPrTX_OK_OES3
         g.DrawString("period that includes the 12th of the month.", Font, Brush, xVal, yVal)
 
 
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 37)
         g.DrawString("Month 1", Font, Brush, xVal, yVal)
@@ -268,7 +271,7 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 37)
         g.DrawString("Month 3", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 39)
         g.DrawString("Oklahoma Acct #", Font, Brush, xVal, yVal)
@@ -276,7 +279,7 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 39)
         g.DrawString("Qtr / Yr", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 41)
         g.DrawString("Federal I.D. #", Font, Brush, xVal, yVal)
@@ -285,7 +288,7 @@ Public Class cPrTX_OK_OES3
         g.DrawString("Due Date", Font, Brush, xVal, yVal)
 
 
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 44)
         g.DrawString("Taxable Amount For", Font, Brush, xVal, yVal)
@@ -294,7 +297,7 @@ Public Class cPrTX_OK_OES3
         g.DrawString("IS", Font, Brush, xVal, yVal)
 
 
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 320
         yVal = PrintDocTop + (yMul * 32)
         g.DrawString("5.", Font, Brush, xVal, yVal)
@@ -351,14 +354,14 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 46)
         g.DrawString("PAY THIS AMOUNT", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 9.5, FontStyle.Bold)
+        Font = NextFont(Font, New Font("Arial", 9.5, FontStyle.Bold))
         xVal = PrintDocLeft + 315
         yVal = PrintDocTop + (yMul * 48)
         g.DrawString("MAKE CHECK PAYABLE TO: Oklahoma Employment Security Commission", Font, Brush, xVal, yVal)
 
         'Payment Stub
         'STATE EMPLOYER ACCOUNT NUMBER IN THE UPPER RIGHT OF CHECK FOR IDENTIFICATION PURPOSES.
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 49)
         g.DrawString("Company Name", Font, Brush, xVal, yVal)
@@ -401,17 +404,18 @@ Public Class cPrTX_OK_OES3
         barcode.AddChecksum = False
         barcode.AutoSize = True
         barcode.DrawOnCanvas(PrArgsVar.Graphics, New PointF(xVal, yVal), 2.07)
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        barcode.Dispose()
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 163
         yVal = PrintDocTop + (yMul * 59) + 4
         g.DrawString(sVal, Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 7, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 7, FontStyle.Regular))
         xVal = PrintDocLeft + 440
         yVal = PrintDocTop + (yMul * 56)
         g.DrawString("I certify this report is correct and that no contribution is paid by any employee", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 440
         yVal = PrintDocTop + (yMul * 58)
         g.DrawString("Signature", Font, Brush, xVal, yVal)
@@ -441,7 +445,7 @@ Public Class cPrTX_OK_OES3
         g.DrawLine(LineP, xVal, yVal, xVal + 145, yVal)
 
 
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 340
         yVal = PrintDocTop + (yMul * 60)
         g.DrawString("FDN", Font, Brush, xVal, yVal)
@@ -463,14 +467,14 @@ Public Class cPrTX_OK_OES3
         g.FillRectangle(Brush, xVal - 5, yVal - 25, 5.0!, 25.0!)
 
 
-        Font = New Font("Arial", 7, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 7, FontStyle.Regular))
         xVal = PrintDocLeft + 220
         yVal = PrintDocTop + (yMul * 61)
         g.DrawString("Auxilliary aids and services are available, upon request, to individuals with disabilities.", Font, Brush, xVal, yVal)
 
         '---------------------------------
 
-        Font = New Font("Courier New", 11, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Courier New", 11, FontStyle.Regular))
 
         ' CBool accepts True or False text, or a number where zero means False. Other text throws,
         ' and a missing UI_Disk node fails before the check.
@@ -729,6 +733,10 @@ Public Class cPrTX_OK_OES3
         ' Only the local variable is cleared. The Graphics object belongs to PrArgsVar and is not
         ' disposed here.
         g = Nothing
+        Font.Dispose()
+        Brush.Dispose()
+        LineP.Dispose()
+        LineP3.Dispose()
     End Sub
 
     Public Sub Print_Wagelist(ByVal ax_PageNode As XmlNode)
@@ -772,6 +780,9 @@ Public Class cPrTX_OK_OES3
             yVal = GetEmptyPageY("", "", "None")
             xVal = WordDocLeft
             PrintEmptyPage(xVal, yVal)
+            Brush.Dispose()
+            LineP.Dispose()
+            LineP3.Dispose()
             Exit Sub
         End If
         '-----------------------------------------------------------------
@@ -781,28 +792,28 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 2)
         g.DrawString("DO NOT STAPLE OR SUBMIT COPIES", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 7, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 7, FontStyle.Regular))
         xVal = PrintDocLeft + 692
         yVal = PrintDocTop + (yMul * 2)
         g.DrawString("OES-3A Rev 10/04", Font, Brush, xVal, yVal)
         'Heading info
 
-        Font = New Font("Arial", 10.1, FontStyle.Bold)
+        Font = NextFont(Font, New Font("Arial", 10.1, FontStyle.Bold))
         xVal = PrintDocLeft + 240
         yVal = PrintDocTop + (yMul * 3)
         g.DrawString("OKLAHOMA EMPLOYMENT SECURITY COMMISSION", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 8.5, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
         xVal = PrintDocLeft + 260
         yVal = PrintDocTop + (yMul * 4)
         g.DrawString("Cashier:  P O Box 52004  Oklahoma City, OK  73152-2004", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 8.3, FontStyle.Bold)
+        Font = NextFont(Font, New Font("Arial", 8.3, FontStyle.Bold))
         xVal = PrintDocLeft + 270
         yVal = PrintDocTop + (yMul * 5)
         g.DrawString("EMPLOYERS QUARTERLY CONTRIBUTION REPORT", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 8.5, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
         xVal = PrintDocLeft + 210
         yVal = PrintDocTop + (yMul * 6)
         g.DrawString("To  File by  Diskette  or  Obtain  Form  Instructions  Visit:  www.oesc.state.ok.us", Font, Brush, xVal, yVal)
@@ -821,7 +832,7 @@ Public Class cPrTX_OK_OES3
 
 
         'Social security and names and their labels
-        Font = New Font("Arial", 7.5, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
 
         xVal = PrintDocLeft + 662
         yVal = PrintDocTop + (yMul * 7)
@@ -831,7 +842,7 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 7)
         g.DrawString("Of", Font, Brush, xVal, yVal)
 
-        Font = New Font("Arial", 7.5, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
         xVal = PrintDocLeft + 62
         yVal = PrintDocTop + (yMul * 9)
         g.DrawString("1. Social Security No", Font, Brush, xVal, yVal)
@@ -858,7 +869,7 @@ Public Class cPrTX_OK_OES3
         '----------------------------
 
         'Page totals
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 346
         yVal = PrintDocTop + (yMul * 47)
         g.DrawString("PAGE TOTALS", Font, Brush, xVal, yVal)
@@ -870,7 +881,7 @@ Public Class cPrTX_OK_OES3
 
         '------------------------------------
 
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 49)
         g.DrawString("Company Name", Font, Brush, xVal, yVal)
@@ -920,13 +931,14 @@ Public Class cPrTX_OK_OES3
         barcode.AddChecksum = False
         barcode.AutoSize = True
         barcode.DrawOnCanvas(PrArgsVar.Graphics, New PointF(xVal, yVal), 2.07)
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        barcode.Dispose()
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 163
         yVal = PrintDocTop + (yMul * 59) + 4
         g.DrawString(sVal, Font, Brush, xVal, yVal)
 
 
-        Font = New Font("Arial", 8, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 340
         yVal = PrintDocTop + (yMul * 60)
         g.DrawString("FDN", Font, Brush, xVal, yVal)
@@ -942,7 +954,7 @@ Public Class cPrTX_OK_OES3
         g.FillRectangle(Brush, xVal - 25, yVal - 5, 25.0!, 5.0!)
         g.FillRectangle(Brush, xVal - 5, yVal - 25, 5.0!, 25.0!)
 
-        Font = New Font("Arial", 7, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Arial", 7, FontStyle.Regular))
         xVal = PrintDocLeft + 220
         yVal = PrintDocTop + (yMul * 61)
         g.DrawString("Auxilliary aids and services are available, upon request, to individuals with disabilities.", Font, Brush, xVal, yVal)
@@ -950,7 +962,7 @@ Public Class cPrTX_OK_OES3
         '----------------------------------------
         'Print the Data in the wagelist page
 
-        Font = New Font("Courier New", 11, FontStyle.Regular)
+        Font = NextFont(Font, New Font("Courier New", 11, FontStyle.Regular))
 
         'Set Page number
         xVal = WordDocLeft + 730
@@ -1102,7 +1114,16 @@ Public Class cPrTX_OK_OES3
         ' Only the local variable is cleared. The Graphics object belongs to PrArgsVar and is not
         ' disposed here.
         g = Nothing
+        Font.Dispose()
+        Brush.Dispose()
+        LineP.Dispose()
+        LineP3.Dispose()
 
     End Sub
+
+    Private Function NextFont(ByVal ao_Old As Font, ByVal ao_New As Font) As Font
+        ao_Old.Dispose()
+        Return ao_New
+    End Function
 
 End Class
