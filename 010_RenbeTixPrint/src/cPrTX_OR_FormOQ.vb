@@ -153,11 +153,13 @@ Public Class cPrTX_OR_FormOQ
             End If
 
 
+            font.Dispose()
             font = New Font("Arial", 10, FontStyle.Bold)
             x = FrameLeft + 10
             y = FrameTop + 47
             g.DrawString("Business Name/Address", font, m_cgBrush, x, y)
 
+            font.Dispose()
             font = New Font("Arial", 10, FontStyle.Bold)
             x = FrameLeft + 668 - g.MeasureString("Account", font).Width
             y = FrameTop + 24
@@ -311,6 +313,7 @@ Public Class cPrTX_OR_FormOQ
                 g.DrawString(lc_str, font, m_cgBrush, x, y)
 
             End If
+            font.Dispose()
         End If
 
         If bl_PrintData Then
@@ -653,11 +656,13 @@ Public Class cPrTX_OR_FormOQ
                 g.DrawString(lc_str, font, m_cgBrush, x, y)
             End If
 
+            font.Dispose()
             font = New Font("Arial", 10, FontStyle.Bold)
             x = FrameLeft + 10
             y = FrameTop + 47
             g.DrawString("Business Name", font, m_cgBrush, x, y)
 
+            font.Dispose()
             font = New Font("Arial", 10, FontStyle.Bold)
             x = FrameLeft + 668 - g.MeasureString("Account", font).Width
             y = FrameTop + 24
@@ -731,7 +736,7 @@ Public Class cPrTX_OR_FormOQ
             y = FrameTop + 935
             g.DrawString("Total for the Quarter:", font, m_cgBrush, x, y)
 
-
+            font.Dispose()
         End If
 
         If bl_PrintData Then
@@ -892,11 +897,13 @@ Public Class cPrTX_OR_FormOQ
                 g.DrawString(lc_str, font, m_cgBrush, x, y)
             End If
 
+            font.Dispose()
             font = New Font("Arial", 10, FontStyle.Bold)
             x = FrameLeft + 10
             y = FrameTop + 47
             g.DrawString("Business Name", font, m_cgBrush, x, y)
 
+            font.Dispose()
             font = New Font("Arial", 10, FontStyle.Bold)
             x = FrameLeft + 668 - g.MeasureString("Account", font).Width
             y = FrameTop + 24
@@ -954,6 +961,7 @@ Public Class cPrTX_OR_FormOQ
 
 
             End If
+            font.Dispose()
         End If
 
         If bl_PrintData Then
