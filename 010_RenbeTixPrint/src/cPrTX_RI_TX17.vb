@@ -100,6 +100,7 @@ Public Class cPrTX_RI_TX17 : Inherits cPrBase
       g = ct("", "", "None")
       left = bp
       ct(left, g)
+      lo_Pen.Dispose()
       Return
     End If
 
@@ -352,6 +353,7 @@ Public Class cPrTX_RI_TX17 : Inherits cPrBase
       lo_Graphic.DrawString("3.", liArialFont62B, cg, left, g)
 
 
+      liArialFont62.Dispose()
       liArialFont62 = New Font("Arial", 6.2F, FontStyle.Regular)
       left = bn + 41.0F
       g = bo + 426.0F
@@ -626,6 +628,7 @@ Public Class cPrTX_RI_TX17 : Inherits cPrBase
       left = bn + 539.0F
       lo_Graphic.DrawString("17.", liArialFont78B, cg, left, g)
 
+      liArialFont78.Dispose()
       liArialFont78 = New Font("Arial", 7.8F, FontStyle.Regular)
       left = bn + 48.0F
       lo_Graphic.DrawString("Social Security Number", liArialFont78, cg, left, g)
@@ -644,6 +647,7 @@ Public Class cPrTX_RI_TX17 : Inherits cPrBase
       left = bn + 784.0F
       lo_Graphic.DrawString("19.", liArialFont65b, cg, left, g)
 
+      liArialFont65.Dispose()
       liArialFont65 = New Font("Arial", 6.5F, FontStyle.Regular)
       left = bn + 749.0F
       lo_Graphic.DrawString("Weeks", liArialFont65, cg, left, g)
@@ -680,6 +684,14 @@ Public Class cPrTX_RI_TX17 : Inherits cPrBase
       left = bn + 539.0F
       g = bo + 1024.0F
       lo_Graphic.DrawString("$", liArialFont8B3, cg, left, g)
+
+      liArialFont65.Dispose() : liArialFont114B.Dispose() : liArialFont95.Dispose() : liArialFont7U.Dispose()
+      liArialFont8B.Dispose() : liArialFont78.Dispose() : liArialFont72.Dispose() : liArialFont62.Dispose()
+      liArialFont6.Dispose() : liArialFont56.Dispose() : liArialFont6B.Dispose() : liArialFont57.Dispose()
+      liArialFont95B.Dispose() : liArialFont71B.Dispose() : liArialFont56B.Dispose() : liArialFont62B.Dispose()
+      liArialFont95B62.Dispose() : liArialFont77B.Dispose() : liArialFont55B.Dispose() : liArialFont55.Dispose()
+      liArial8.Dispose() : liArialFont8B2.Dispose() : liArialFont57B.Dispose() : liArialFont78B.Dispose()
+      liArialFont65b.Dispose() : liArialFont55b2.Dispose() : liArialFont55c2.Dispose() : liArialFont8B3.Dispose()
     End If
 
     '########################
@@ -983,6 +995,7 @@ Public Class cPrTX_RI_TX17 : Inherits cPrBase
     ' This only clears the local reference. The Graphics object was taken from bl and is not
     ' disposed here.
     lo_Graphic = Nothing
+    lo_Pen.Dispose()
 
   End Sub
 
@@ -1026,6 +1039,7 @@ Public Class cPrTX_RI_TX17 : Inherits cPrBase
       g = ct("", "", "None")
       left = bp
       ct(left, g)
+      lo_Pen.Dispose()
       Return
     End If
 
@@ -1190,6 +1204,9 @@ Public Class cPrTX_RI_TX17 : Inherits cPrBase
     g = bq + 960.0F
     lo_Graphic.DrawString(test, ce, cg, left, g)
 
+    liArialFont114B.Dispose() : liArialFont80B.Dispose() : liArialFont78B.Dispose() : liArialFont78.Dispose()
+    liArialFont6B.Dispose() : liArialFont65.Dispose() : liArialFont55.Dispose() : liArialFont8B.Dispose()
+    lo_Pen.Dispose()
     lo_Graphic = Nothing
 
   End Sub
