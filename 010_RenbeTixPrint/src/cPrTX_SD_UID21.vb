@@ -197,6 +197,7 @@ Public Class cPrTX_SD_UID21
                 strText = "Excess Wages"
                 ColWidth = ColPos(13) - .MeasureString(strText, fntBold).Width
                 .DrawString(strText, fntBold, stdBrush, ColWidth, Y)
+                fntBold.Dispose()
                 Y += LineHeight * 1.2
 
                 ' Employee rows here always come from page 1, whatever rpArgs.Page is.
@@ -479,6 +480,7 @@ Public Class cPrTX_SD_UID21
                 strText = "Excess Wages"
                 ColWidth = ColPos(3) - .MeasureString(strText, fntBold).Width
                 .DrawString(strText, fntBold, stdBrush, ColWidth, Y)
+                fntBold.Dispose()
 
                 Y += LineHeight * 1.2
                 ' This reads rpArgs.Page, the same page Print passed in as PageNode.
