@@ -123,6 +123,7 @@ Public Class cPrTX_TX_C3
                 g.DrawString(PrintStr, fnt, brush, X, Y)
             End If
 
+            fnt.Dispose()
             fnt = New Font("Arial", 9, FontStyle.Bold)
 
             X = Pall + 19
@@ -274,6 +275,7 @@ Public Class cPrTX_TX_C3
             X = Pall + 240
             Y = PallY + 1018
             g.DrawString("23. Page Total", fnt, brush, X, Y)
+            fnt.Dispose()
 
         End If
 
@@ -620,6 +622,7 @@ Public Class cPrTX_TX_C3
                 g.DrawString(PrintStr, fnt, brush, X, Y)
             End If
 
+            fnt.Dispose()
             fnt = New Font("Arial", 9, FontStyle.Bold)
 
             X = Pall + 19
@@ -673,6 +676,7 @@ Public Class cPrTX_TX_C3
             X = Pall + 240
             Y = PallY + 1018
             g.DrawString("23. Page Total", fnt, brush, X, Y)
+            fnt.Dispose()
 
         End If
 
@@ -743,8 +747,9 @@ Public Class cPrTX_TX_C3
                     g.DrawString(PrintStr, fixed10, brush, X, Y)
                 End If
 
-                ' The last name is drawn at full length on later pages.
+                ' As on the first page, the last name is shortened to 170 units on later pages.
                 PrintStr = rNodeChild.SelectSingleNode("LastName").InnerText.ToUpper
+                PrintStr = shpr(PrintStr, 170, fixed10)
                 X = Pall + 240
                 g.DrawString(PrintStr, fixed10, brush, X, Y)
 
