@@ -111,6 +111,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = DataPosX
 			PS_Print(sngTmpX, sngTmpY)
 
+			DisposeAll(brColor_BG, fnOCR, fnOCR_Small, p1, pTable, p2)
 			Exit Sub
 		End If
 
@@ -133,6 +134,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + 38
 			g.DrawString("     & CONTRIBUTION REPORT", fnArial, PS_GoodColor, sngTmpX, sngTmpY)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 9, FontStyle.Bold)
 
 			s = "VERMONT DEPARTMENT OF LABOR"
@@ -159,6 +161,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + 72
 			g.DrawRectangle(pTable, sngTmpX, sngTmpY, 380, 38)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 8.75, FontStyle.Bold)
 			sngTmpX = PrintPosX + 215
 			sngTmpY = PrintPosY + 81
@@ -167,6 +170,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + 93
 			g.DrawString("DEPARTMENT COPY MUST BE RETURNED WITH PAYMENT.", fnArial, PS_GoodColor, sngTmpX, sngTmpY)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7.5, FontStyle.Bold)
 			sngTmpX = PrintPosX + 50
 			sngTmpY = PrintPosY + 159
@@ -182,6 +186,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + 203
 			g.DrawRectangle(p1, sngTmpX, sngTmpY, 469, 106)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 12, FontStyle.Bold)
 			sngTmpX = PrintPosX + 550
 			sngTmpY = PrintPosY + 163
@@ -207,6 +212,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + 156
 			g.DrawRectangle(p1, sngTmpX, sngTmpY, 121, 143)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 6, FontStyle.Regular)
 			sngTmpX = PrintPosX + 698
 			sngTmpY = PrintPosY + 158
@@ -245,6 +251,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + 313
 			g.DrawRectangle(p1, sngTmpX, sngTmpY, 788, 384)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 8, FontStyle.Regular)
 			s = "EMPLOYEE WAGE DATA FOR THIS QUARTER (Please type or print entries IN BLACK or BLUE INK only)"
 			sngTmpX = PrintPosX + 169
@@ -255,6 +262,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + 332
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX + 788, sngTmpY)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7, FontStyle.Regular)
 
 			sngTmpX = PrintPosX + 33
@@ -337,6 +345,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + (325 + 337 + 35)
 			g.DrawRectangle(p1, sngTmpX, sngTmpY, 150, 25)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7.75, FontStyle.Bold)
 			sngTmpX = PrintPosX + (2 * 17)
 			sngTmpY = PrintPosY + (9 + 325 + 337 + 35)
@@ -356,6 +365,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + (7 + 325 + 337 + 35)
 			Print_Amount(sngTmpX, sngTmpY, 10)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 8, FontStyle.Regular)
 			sngTmpX = PrintPosX + 692
 			sngTmpY = PrintPosY + (7 + 325 + 337 + 35)
@@ -392,6 +402,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 32
 			sngTmpY = PrintPosY + 790
 			g.DrawString("Employment Information", fnArial, PS_GoodColor, sngTmpX, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7, FontStyle.Regular)
 			sngTmpX = PrintPosX + 428
 			sngTmpY = PrintPosY + 789
@@ -461,6 +472,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 31
 			sngTmpY = PrintPosY + 855
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX + 791, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7.5, FontStyle.Bold)
 			sngTmpX = PrintPosX + 31 + 182
 			sngTmpY = PrintPosY + 845
@@ -468,6 +480,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 31 + 582
 			sngTmpY = PrintPosY + 845
 			g.DrawString("Health Care Contributions", fnArial, PS_GoodColor, sngTmpX, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 6.75, FontStyle.Regular)
 			sngTmpX = PrintPosX + 31 + 267
 			sngTmpY = PrintPosY + 855
@@ -531,11 +544,13 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 32
 			sngTmpY = PrintPosY + 903 + 22 + 22 + 22 + 1
 			g.DrawString("15.", fnArial, PS_GoodColor, sngTmpX, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 6.75, FontStyle.Bold)
 			s = "TOTAL SUTA Tax Due"
 			sngTmpX = PrintPosX + 32 + 15
 			sngTmpY = PrintPosY + 903 + 22 + 22 + 22 + 1
 			g.DrawString(s, fnArial, PS_GoodColor, sngTmpX, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 6.75, FontStyle.Regular)
 			s = " - Line 13 Minus Line 14;"
 			sngTmpX = PrintPosX + 32 + 15 + 100
@@ -552,6 +567,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 31
 			sngTmpY = PrintPosY + 990 + 3
 			g.DrawString("CERTIFICATION:", fnArial, PS_GoodColor, sngTmpX, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 5.85, FontStyle.Regular)
 			s = "I certify I have compiled this report with the requirements"
 			sngTmpX = PrintPosX + 31 + 81
@@ -572,10 +588,12 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 31 + 298
 			sngTmpY = PrintPosY + 990
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX, sngTmpY + 45)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 6.75, FontStyle.Regular)
 			sngTmpX = PrintPosX + 31 + 298 + 2
 			sngTmpY = PrintPosY + 990 + 1
 			g.DrawString("Department Use Only", fnArial, PS_GoodColor, sngTmpX, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7, FontStyle.Bold)
 
 			sngTmpX = PrintPosX + 446
@@ -609,6 +627,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 545
 			sngTmpY = PrintPosY + 855
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX, sngTmpY + 180)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7, FontStyle.Regular)
 			s = "16. Number of Uncovered FTE:"
 			sngTmpX = PrintPosX + 545 + 4
@@ -642,6 +661,7 @@ Public Class cPrTX_VT_C101
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX + 364, sngTmpY)
 			sngTmpX = PrintPosX + 545
 			g.FillRectangle(brColor_BG, sngTmpX + 1, sngTmpY + 1, 275, 17)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 6.5!, FontStyle.Bold)
 			s = "Total Amounts Due Vermont Department of Labor (VDOL)"
 			sngTmpX = PrintPosX + 545 + 4
@@ -654,6 +674,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 458
 			sngTmpY = PrintPosY + 903 + 22
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX + 87, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 6.75, FontStyle.Regular)
 			s = "18. Add Lines 15 and 17 together"
 			sngTmpX = PrintPosX + 545 + 4
@@ -673,6 +694,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 458
 			sngTmpY = PrintPosY + 903 + 22 + 22
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX + 364, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7, FontStyle.Bold)
 			sngTmpX = PrintPosX + 545
 			g.FillRectangle(brColor_BG, sngTmpX + 1, sngTmpY + 1, 275, 20)
@@ -688,6 +710,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 458
 			sngTmpY = PrintPosY + 903 + 22 + 22 + 22
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX + 364, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7, FontStyle.Regular)
 			sngTmpX = PrintPosX + 545 + 2
 			sngTmpY = PrintPosY + 903 + 22 + 22 + 22 + 1
@@ -972,6 +995,7 @@ Public Class cPrTX_VT_C101
 			g.DrawString(s, fnOCR, PS_GoodColor, DataPosX + 795, sngTmpY)
 		End If
 
+		DisposeAll(fnArial, fnOCR, fnOCR_Small, p1, p2, pTable, brColor_BG)
 		' This only clears the local reference. The Graphics object stays with PrArgs and is not
 		' disposed here.
 		g = Nothing
@@ -1014,6 +1038,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = DataPosX
 			PS_Print(sngTmpX, sngTmpY)
 
+			DisposeAll(fnOCR, p1, p2)
 			Exit Sub
 		End If
 
@@ -1029,6 +1054,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 38
 			sngTmpY = PrintPosY + 59
 			g.DrawRectangle(p1, sngTmpX, sngTmpY, 775, 928)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7, FontStyle.Bold)
 			sngTmpX = PrintPosX + 38 + 9
 			sngTmpY = PrintPosY + 59 + 6 - 1
@@ -1049,6 +1075,7 @@ Public Class cPrTX_VT_C101
 			sngTmpX = PrintPosX + 38
 			sngTmpY = PrintPosY + 103
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX + 775, sngTmpY)
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 8, FontStyle.Bold)
 			s = "VERMONT DEPARTMENT OF LABOR      Attn: Employer Services       P.O. Box 488       Montpelier, VT 05601-0488      Phone (802) 828-4344"
 			sngTmpX = PrintPosX + 38 + 19
@@ -1081,6 +1108,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + (103 + 19 + 14)
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX + 775, sngTmpY)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 7, FontStyle.Bold)
 			sngTmpX = PrintPosX + 38 + 12
 			sngTmpY = PrintPosY + (103 + 19 + 14) + 6
@@ -1175,6 +1203,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + (950)
 			g.DrawLine(p1, sngTmpX, sngTmpY, sngTmpX + 775, sngTmpY)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 8, FontStyle.Bold)
 			sngTmpX = PrintPosX + 38 + 13
 			sngTmpY = PrintPosY + (950) + 17
@@ -1193,6 +1222,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + (950)
 			g.FillRectangle(PS_GoodColor, sngTmpX, sngTmpY, 175, 37)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 10, FontStyle.Bold)
 			s = "THIS REPORT PAGE MUST BE RETURNED WITH A PROPERLY SIGNED AND DATED"
 			sngTmpX = PrintPosX + 38 + 106
@@ -1204,6 +1234,7 @@ Public Class cPrTX_VT_C101
 			sngTmpY = PrintPosY + (987) + 10 + 16 - 3
 			g.DrawString(s, fnArial, PS_GoodColor, sngTmpX, sngTmpY)
 
+			fnArial.Dispose()
 			fnArial = New Font("Arial", 8, FontStyle.Regular)
 			s = "C-147 WEB (1/06)"
 			sngTmpX = PrintPosX + 810 - g.MeasureString(s, fnArial).Width
@@ -1296,7 +1327,14 @@ Public Class cPrTX_VT_C101
 			g.DrawString(s, fnOCR, PS_GoodColor, DataPosX + 603, sngTmpY)
 		End If
 
+		DisposeAll(fnArial, fnOCR, p1, p2)
 		g = Nothing
+	End Sub
+
+	Private Shared Sub DisposeAll(ByVal ParamArray items() As IDisposable)
+		For Each item As IDisposable In items
+			If item IsNot Nothing Then item.Dispose()
+		Next
 	End Sub
 
 End Class
