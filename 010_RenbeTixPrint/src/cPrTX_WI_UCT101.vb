@@ -111,6 +111,11 @@ Public Class cPrTX_WI_UCT101
             PageX = TX_DeltaX1
             printEmptyPage(PageX, PageY)
 
+            LO_DottedPen.Dispose()
+            LO_DottedPenGray.Dispose()
+            LO_SolidPen.Dispose()
+            LO_SolidPenGray.Dispose()
+            LO_BasicFont.Dispose()
             Exit Sub
         End If
 
@@ -129,12 +134,14 @@ Public Class cPrTX_WI_UCT101
             LO_Graph.DrawString("TO BE FILED WITH QUARTERLY WAGE RPT.", LO_CompanyInfo, BrushBlack, PageX, PageY)
 
             'Leyendas - 1
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 6, FontStyle.Bold)
             PageX = DeltaX + 53
             PageY = DeltaY + 72
             LO_Graph.DrawString("INSTRUCTIONS ON REVERSE SIDE", LO_CompanyInfo, BrushBlack, PageX, PageY)
 
             'Leyendas - 2
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 6, FontStyle.Regular)
             PageX = DeltaX + 53
             PageY = DeltaY + 92
@@ -180,6 +187,7 @@ Public Class cPrTX_WI_UCT101
             PageX = DeltaX + 365
             PageY = DeltaY + 63
             LO_Graph.DrawLine(LO_SolidPenGray, PageX, PageY, PageX + 44, PageY)
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font(PrArgs.FontFamily_OCRA, 11, FontStyle.Regular)
             PageX = DeltaX + 365 + 66
             PageY = DeltaY + 1 + 24
@@ -191,6 +199,7 @@ Public Class cPrTX_WI_UCT101
             ' drawn from 477 to 814 inside it.
             LO_Graph.DrawRectangle(LO_DottedPenGray, PageX, PageY, 337.5F, 540.5F)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 7, FontStyle.Bold)
             PageX = DeltaX + 486
             PageY = DeltaY + 28
@@ -201,6 +210,7 @@ Public Class cPrTX_WI_UCT101
             PageY = DeltaY + 39
             LO_Graph.DrawLine(LO_DottedPenGray, PageX, PageY, PageX + 337, PageY)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 6, FontStyle.Regular)
             LD_String = "8."
             PageX = DeltaX + 489
@@ -224,6 +234,7 @@ Public Class cPrTX_WI_UCT101
             PageY = DeltaY + 92
             LO_Graph.DrawLine(LO_DottedPenGray, PageX, PageY, PageX + 337, PageY)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 7, FontStyle.Bold)
             PageX = DeltaX + 482
             PageY = DeltaY + 94
@@ -271,6 +282,7 @@ Public Class cPrTX_WI_UCT101
             PageY = DeltaY + 92 + 56
             LO_Graph.DrawLine(LO_DottedPenGray, PageX, PageY, PageX, PageY + 418)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 4, FontStyle.Regular)
             PageX = DeltaX + 477 + 246
             PageY = DeltaY + 92 + 62
@@ -280,6 +292,7 @@ Public Class cPrTX_WI_UCT101
             LO_Graph.DrawString("CENTS", LO_CompanyInfo, BrushBlack, PageX, PageY)
 
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 7, FontStyle.Regular)
             LD_String = "9."
             ' Item numbers are right-aligned to end at x = 498, just before the captions at 500. A
@@ -333,6 +346,7 @@ Public Class cPrTX_WI_UCT101
             PageY = DeltaY + 92 + 141 + 8 + 13
             LO_Graph.DrawString("Item 9 minus Item 10", LO_CompanyInfo, BrushBlack, PageX, PageY)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 7, FontStyle.Bold)
             PageX = DeltaX + 500
             PageY = DeltaY + 92 + 141 + 8 + 13 * 2
@@ -342,6 +356,7 @@ Public Class cPrTX_WI_UCT101
             PageY = DeltaY + 92 + 194
             LO_Graph.DrawLine(LO_DottedPenGray, PageX, PageY, PageX + 337, PageY)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 7, FontStyle.Regular)
             LD_String = "12."
             PageX = DeltaX + 498 - LO_Graph.MeasureString(LD_String, LO_CompanyInfo).Width
@@ -423,6 +438,7 @@ Public Class cPrTX_WI_UCT101
             PageY = DeltaY + 92 + 411
             LO_Graph.DrawLine(LO_DottedPenGray, PageX, PageY, PageX + 337, PageY)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 7, FontStyle.Bold)
             LD_String = "17."
             PageX = DeltaX + 498 - LO_Graph.MeasureString(LD_String, LO_CompanyInfo).Width
@@ -451,6 +467,7 @@ Public Class cPrTX_WI_UCT101
             PageY = DeltaY + 92 + 447 + 13
             LO_Graph.DrawString("WITH THIS REPORT", LO_CompanyInfo, BrushBlack, PageX, PageY)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 5, FontStyle.Regular)
             PageX = DeltaX + 479
             PageY = DeltaY + 92 + 478
@@ -461,6 +478,7 @@ Public Class cPrTX_WI_UCT101
             PageX = DeltaX + 479
             PageY = DeltaY + 92 + 493 + 8
             LO_Graph.DrawString("INSURANCE. FOR INFORMATION CALL", LO_CompanyInfo, BrushBlack, PageX, PageY)
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 7, FontStyle.Bold)
             ' 479 + 136 = 615 places the number after "FOR INFORMATION CALL". It is in a larger
             ' bold font, so it sits 3 units above that text line.
@@ -480,6 +498,7 @@ Public Class cPrTX_WI_UCT101
             PageX = DeltaX + 59
             PageY = DeltaY + 92 + 512
             LO_Graph.DrawRectangle(LO_DottedPen, PageX, PageY, 753, 38)
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 7, FontStyle.Regular)
             PageX = DeltaX + 59
             PageY = DeltaY + 92 + 516
@@ -514,6 +533,7 @@ Public Class cPrTX_WI_UCT101
             PageY = DeltaY + 92 + 516
             LO_Graph.DrawString("DATE", LO_CompanyInfo, BrushBlack, PageX, PageY)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 10, FontStyle.Regular)
             PageX = DeltaX + 60
             PageY = DeltaY + 92 + 559
@@ -522,6 +542,7 @@ Public Class cPrTX_WI_UCT101
             PageY = DeltaY + 92 + 572
             LO_Graph.DrawLine(LO_SolidPen, PageX, PageY, PageX + 571, PageY)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 8, FontStyle.Regular)
             LD_String = "This report is required from all employers covered under Wisconsin's Unemployment Insurance (UI) Law. A completed Quarterly Wage Report (on"
             PageX = DeltaX + 60
@@ -595,11 +616,13 @@ Public Class cPrTX_WI_UCT101
             PageY = DeltaY + 92 + 893
             LO_Graph.DrawString(LD_String, LO_CompanyInfo, BrushBlack, PageX, PageY)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 8, FontStyle.Bold)
             PageX = DeltaX + 60
             PageY = DeltaY + 92 + 905
             LO_Graph.DrawString("INSTRUCTIONS ON THE REVERSE SIDE.", LO_CompanyInfo, BrushBlack, PageX, PageY)
 
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font("Arial", 5, FontStyle.Regular)
             PageX = DeltaX + 166
             PageY = DeltaY + 92 + 967
@@ -612,10 +635,12 @@ Public Class cPrTX_WI_UCT101
             PageX = DeltaX + 26
             PageY = DeltaY + 92 + 967
             LO_Graph.DrawLine(LO_SolidPenGray, PageX, PageY, PageX + 44, PageY)
+            LO_CompanyInfo.Dispose()
             LO_CompanyInfo = New Font(PrArgs.FontFamily_OCRA, 11, FontStyle.Regular)
             PageX = DeltaX + 26 + 68
             PageY = DeltaY + 92 + 922
             LO_Graph.DrawString("03", LO_CompanyInfo, BrushBlack, PageX, PageY)
+            LO_CompanyInfo.Dispose()
 
         End If
 
@@ -790,6 +815,11 @@ Public Class cPrTX_WI_UCT101
         ' This only clears the local reference. The Graphics object belongs to PrArgs and is not
         ' disposed here.
         LO_Graph = Nothing
+        LO_DottedPen.Dispose()
+        LO_DottedPenGray.Dispose()
+        LO_SolidPen.Dispose()
+        LO_SolidPenGray.Dispose()
+        LO_BasicFont.Dispose()
     End Sub
 
     ''' <summary>
@@ -819,6 +849,7 @@ Public Class cPrTX_WI_UCT101
             PageX = TX_DeltaX1
             printEmptyPage(PageX, PageY)
 
+            LO_BasicFont.Dispose()
             Exit Sub
         End If
 
@@ -934,6 +965,7 @@ Public Class cPrTX_WI_UCT101
         End If
 
         LO_Graph = Nothing
+        LO_BasicFont.Dispose()
     End Sub
 #End Region
 End Class
