@@ -57,6 +57,9 @@ Public Class cPrTx_CA_DE7
         If Not bHasData Then
             lsTemp2 = NoPayroll("", "", "None")
             PrintLine3(_PrintOriginX3, lsTemp2)
+            lrPen.Dispose()
+            lrBrush.Dispose()
+            lrFont.Dispose()
             Exit Sub
         End If
         'Draw Marks
@@ -97,7 +100,7 @@ Public Class cPrTx_CA_DE7
                 lrBarCode.DrawOnCanvas(_PrArgs.Graphics, New PointF(lhX, lhY), 1.5F)
 
                 'Code Over Barcode
-                lrFont2 = New Font("Courier New", 12, FontStyle.Bold)
+                SwapFont(lrFont2, New Font("Courier New", 12, FontStyle.Bold))
                 lhX = _PrintOriginX + 589
                 lhY = _PrintOriginY + 87
                 .DrawString(lsTemp, lrFont2, lrBrush, lhX, lhY)
@@ -157,7 +160,7 @@ Public Class cPrTx_CA_DE7
                 lhX = _PrintOriginX + 53
                 lhY = _PrintOriginY + 502
                 .DrawString("D. UNEMPLOYMENT INSURANCE", lrFont, lrBrush, lhX, lhY)
-                lrFont2 = New Font("Courier New", 8, FontStyle.Regular)
+                SwapFont(lrFont2, New Font("Courier New", 8, FontStyle.Regular))
                 lhX = _PrintOriginX + 330
                 lhY = _PrintOriginY + 502
                 ' The 8-point label leaves room on the same row for the wage base value drawn
@@ -172,7 +175,7 @@ Public Class cPrTx_CA_DE7
                 lhX = _PrintOriginX + 53
                 lhY = _PrintOriginY + 634
                 .DrawString("F. DISABILITY INSURANCE", lrFont, lrBrush, lhX, lhY)
-                lrFont2 = New Font("Courier New", 8, FontStyle.Regular)
+                SwapFont(lrFont2, New Font("Courier New", 8, FontStyle.Regular))
                 lhX = _PrintOriginX + 330
                 lhY = _PrintOriginY + 634
                 .DrawString("WAGES UP TO $", lrFont2, lrBrush, lhX, lhY)
@@ -195,13 +198,13 @@ Public Class cPrTx_CA_DE7
 
 
                 'Signature
-                lrFont2 = New Font("Arial", 7, FontStyle.Italic)
+                SwapFont(lrFont2, New Font("Arial", 7, FontStyle.Italic))
                 lsTemp = "I declare the information herein is correct to the best of my knowledge and belief."
                 lhX = _PrintOriginX + 199
                 lhY = _PrintOriginY + 986
                 .DrawString(lsTemp, lrFont2, lrBrush, lhX, lhY)
                 'Signature Line
-                lrFont2 = New Font("Arial", 7, FontStyle.Regular)
+                SwapFont(lrFont2, New Font("Arial", 7, FontStyle.Regular))
                 lhX = _PrintOriginX + 199
                 lhY = _PrintOriginY + 1040
                 .DrawString("Preparer's", lrFont2, lrBrush, lhX, lhY)
@@ -336,7 +339,7 @@ Public Class cPrTx_CA_DE7
                 'Wage Base Up To
                 lsTemp = _PrArgs.RpXML.SelectSingleNode("//Data/UIWagebase").InnerText
                 ' The smaller font fits the wage base into the space after "WAGES UP TO $".
-                lrFont2 = New Font("Courier New", 8, FontStyle.Regular)
+                SwapFont(lrFont2, New Font("Courier New", 8, FontStyle.Regular))
                 lhX = _PrintOriginX3 + 419
                 lhY = _PrintOriginY3 + 502
                 .DrawString(lsTemp, lrFont2, cBrushPdt, lhX, lhY)
@@ -373,7 +376,7 @@ Public Class cPrTx_CA_DE7
                 .DrawString(lsTemp, cFontPdt, cBrushPdt, lhX, lhY)
                 'Wage Base Up To
                 lsTemp = _PrArgs.RpXML.SelectSingleNode("//Data/SDIWagebase").InnerText
-                lrFont2 = New Font("Courier New", 8, FontStyle.Regular)
+                SwapFont(lrFont2, New Font("Courier New", 8, FontStyle.Regular))
                 lhX = _PrintOriginX3 + 419
                 lhY = _PrintOriginY3 + 634
                 .DrawString(lsTemp, lrFont2, cBrushPdt, lhX, lhY)
@@ -436,7 +439,7 @@ Public Class cPrTx_CA_DE7
             End If
 
             'Laser Form 2 Part
-            If Not bIsOfficial And bIsLaser2Part Then
+            If Not bIsOfficial And bIsLaser2Part And Not _PrArgs.IsDisplayed Then
                 'Data
                 lhY = _PrintOriginY3 + 131
                 'FIELDS
@@ -520,13 +523,13 @@ Public Class cPrTx_CA_DE7
 
                 'Wage Base Up To
                 lsTemp = _PrArgs.RpXML.SelectSingleNode("//Data/UIWagebase").InnerText
-                lrFont2 = New Font("Courier New", 8, FontStyle.Regular)
+                SwapFont(lrFont2, New Font("Courier New", 8, FontStyle.Regular))
                 lhX = _PrintOriginX3 + 461
                 lhY = _PrintOriginY3 + 493
                 .DrawString(lsTemp, lrFont2, cBrushPdt, lhX, lhY)
                 'Wage Base Up To
                 lsTemp = _PrArgs.RpXML.SelectSingleNode("//Data/SDIWagebase").InnerText
-                lrFont2 = New Font("Courier New", 8, FontStyle.Regular)
+                SwapFont(lrFont2, New Font("Courier New", 8, FontStyle.Regular))
                 ' The SDI wage base sits further right than the UI wage base on this form.
                 lhX = _PrintOriginX3 + 484
                 lhY = _PrintOriginY3 + 650
@@ -536,7 +539,7 @@ Public Class cPrTx_CA_DE7
             End If
 
             'Laser Form
-            If Not bIsOfficial And bIsLaser Then
+            If Not bIsOfficial And bIsLaser And Not _PrArgs.IsDisplayed Then
                 'Data
                 'MARK No payroll
                 If _PrArgs.RpXML.SelectSingleNode("//Options/NoPayroll").InnerText = "1" Then
@@ -647,6 +650,15 @@ Public Class cPrTx_CA_DE7
             End If
 
         End With
+        lrPen.Dispose()
+        lrBrush.Dispose()
+        lrFont.Dispose()
+        If lrFont2 IsNot Nothing Then lrFont2.Dispose()
+        If lrBarCode IsNot Nothing Then lrBarCode.Dispose()
+    End Sub
+    Private Sub SwapFont(ByRef arFont As Font, ByVal arNew As Font)
+        If arFont IsNot Nothing Then arFont.Dispose()
+        arFont = arNew
     End Sub
 #End Region
 
