@@ -625,6 +625,8 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = pr_PreprintLine(" ", " ", "None")
 			af_X_ = xg_OrigX_Plus
 			pr_ProcessEnd(af_X_, af_Y_)
+			lr_WagePen.Dispose()
+			lr_BorderPen.Dispose()
 			Return
 
 		End If
@@ -645,7 +647,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 40
 			lo_Graphics.DrawString("Form WR-2", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = New Font("Arial", 15, FontStyle.Bold)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 15, FontStyle.Bold))
 			af_X_ = xg_OrigX + 308
 			af_Y_ = xg_OrigY + 61
 			lo_Graphics.DrawString("Continuation Sheet for", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -653,14 +655,14 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 82
 			lo_Graphics.DrawString("Employer's Quarterly Report of Wages Paid", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = New Font("Arial", 8, FontStyle.Regular)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 8, FontStyle.Regular))
 			af_X_ = xg_OrigX + 730
 			af_Y_ = xg_OrigY + 34
 			lo_Graphics.DrawString("Rev. 2/04", lo_Font, xg_Brush, af_X_, af_Y_)
 			af_X_ = xg_OrigX + 730
 			af_Y_ = xg_OrigY + 49
 			lo_Graphics.DrawLine(lr_WagePen, af_X_, af_Y_, af_X_ + 90, af_Y_)
-			lo_Font = New Font("Arial", 8.5, FontStyle.Bold)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 8.5, FontStyle.Bold))
 			af_X_ = xg_OrigX + 730
 			af_Y_ = xg_OrigY + 52
 			lo_Graphics.DrawString("Massachusetts", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -707,12 +709,12 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = (xg_OrigY + 203) - 10
 			lo_Graphics.DrawLine(lr_WagePen, af_X_, af_Y_, af_X_, af_Y_ + 807)
 
-			lo_Font = New Font("Arial", 9, FontStyle.Regular)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 9, FontStyle.Regular))
 			af_X_ = xg_OrigX + 25
 			af_Y_ = xg_OrigY + 117
 			lo_Graphics.DrawString("Please print or type.", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = New Font("Arial", 7, FontStyle.Regular)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 25
 			af_Y_ = xg_OrigY + 138
 			lo_Graphics.DrawString("Name of employer", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -723,11 +725,11 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 138
 			lo_Graphics.DrawString("Page number", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = New Font("Arial", 7, FontStyle.Bold)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_X_ = xg_OrigX + 48
 			af_Y_ = xg_OrigY + 171
 			lo_Graphics.DrawString("Employee Social Security Number", lo_Font, xg_Brush, af_X_, af_Y_)
-			lo_Font = New Font("Arial", 7, FontStyle.Regular)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 40
 			af_Y_ = xg_OrigY + 190
 			lo_Graphics.DrawString("123", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -738,16 +740,16 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 190
 			lo_Graphics.DrawString("6789", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = New Font("Arial", 7, FontStyle.Bold)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_X_ = xg_OrigX + 360
 			af_Y_ = xg_OrigY + 171
 			lo_Graphics.DrawString("Name of employee", lo_Font, xg_Brush, af_X_, af_Y_)
-			lo_Font = New Font("Arial", 7, FontStyle.Regular)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 450
 			af_Y_ = xg_OrigY + 171
 			lo_Graphics.DrawString("(please print or type)", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = New Font("Arial", 7, FontStyle.Bold)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_X_ = xg_OrigX + 278
 			af_Y_ = xg_OrigY + 190
 			lo_Graphics.DrawString("Last name", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -768,7 +770,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 190
 			lo_Graphics.DrawString("Cents", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = New Font("Arial", 7, FontStyle.Regular)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 242
 			af_Y_ = xg_OrigY + 974
 			lo_Graphics.DrawString("Total number of employees", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -785,13 +787,14 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 985
 			lo_Graphics.DrawString("reported on this page:", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = New Font("Arial", 8, FontStyle.Bold)
+			lo_Font = SwapFont(lo_Font, New Font("Arial", 8, FontStyle.Bold))
 			af_X_ = xg_OrigX + 290
 			af_Y_ = xg_OrigY + 1005
 			lo_Graphics.DrawString("Attach to Employer's Quarterly Report Form WR-1.", lo_Font, xg_Brush, af_X_, af_Y_)
 			af_X_ = xg_OrigX + 342
 			af_Y_ = xg_OrigY + 1025
 			lo_Graphics.DrawString("This form may be reproduced.", lo_Font, xg_Brush, af_X_, af_Y_)
+			lo_Font.Dispose()
 
 
 		End If
@@ -899,6 +902,8 @@ Public Class cPrTX_MA_WR1
 
 		End If
 
+		lr_WagePen.Dispose()
+		lr_BorderPen.Dispose()
 		lo_Graphics = Nothing
 
 	End Sub
