@@ -184,4 +184,49 @@ Public Class TaxFormsTests
         End Using
     End Sub
 
+    ''' <summary>An MA Form 1 contribution report of one employee; the period (quarter 2, due 7/1/2009) is the layout's.</summary>
+    Private Shared Function MaForm1Xml() As String
+        Return "<Company><Name>Sample Payroll Co</Name><DoingBusinessAs></DoingBusinessAs><Street1>1 Main St</Street1><Street2></Street2>" &
+            "<City>Boston</City><State>MA</State><PostalCode>02101</PostalCode><StateAccountUI>1234567</StateAccountUI><FEIN>12-3456789</FEIN>" &
+            "<ScanLine>0912345672</ScanLine><Type>Corporation</Type></Company>" &
+            "<UIData><WTFRate>0.12</WTFRate><UI_Wagebase>14000</UI_Wagebase><UI_Rate>2.42</UI_Rate><UI_SubjectWages>1000</UI_SubjectWages>" &
+            "<UI_ExcessWages>0</UI_ExcessWages><UI_TaxableWages>1000</UI_TaxableWages><WTFTaxDue>1</WTFTaxDue><UI_TaxDue>24</UI_TaxDue></UIData>" &
+            "<UIAdjustments><PreviousDeferral>0</PreviousDeferral><Credit>0</Credit><MaxDeferral>8</MaxDeferral><SubTotalH>25</SubTotalH>" &
+            "<AmountDue>25</AmountDue></UIAdjustments>" &
+            "<EmployeeCount><Month1>1</Month1><Month2>1</Month2><Month3>1</Month3></EmployeeCount>" &
+            "<Signatory><Title>Owner</Title><Telephone>617-555-0100</Telephone></Signatory>"
+    End Function
+
+    ''' <summary>Prints all of MA Form 1 (OutputType 1: the form, the scan line and the figures) with the given body font size.</summary>
+    Private Shared Function PrintMaForm1(ByVal as_BodySize As String) As Bitmap
+        Return PrintStateForm(MaForm1Xml(), 1,
+            Sub(lu_Args)
+                lu_Args.RpXML.SelectSingleNode("//Layout/FontSize_Body").InnerText = as_BodySize
+                lu_Args.FontFamily_OCRA = FontFamily.GenericMonospace
+                Call New RenbeTix.Print.cPrTX_MA_Form1(lu_Args).Print()
+            End Sub)
+    End Function
+
+    <Fact>
+    Public Sub MaForm1DueDateKeepsItsPlaceWhateverTheReportBodyFont()
+        ' The due date in the account box is drawn in its own font, right-aligned near x 800 at
+        ' y 25 - 14 - 43 + 161.125 = 129: the body font chosen for reports does not move it.
+        Using lo_A As Bitmap = PrintMaForm1("9"), lo_B As Bitmap = PrintMaForm1("12")
+            Assert.False(PrintTests.DiffersIn(lo_A, lo_B, New Rectangle(680, 124, 122, 20)))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MaForm1QuarterTwoLineHPrintsThenSubtractOnTheRowOfItsOtherWords()
+        ' Line H's words sit 2 below its green letters: "then subtract" at x 25 - 25 - 2 + 262 =
+        ' 260, y 25 - 14 - 43 + 725 + 2 = 695, like "Add" and "and" before it.
+        Using lo_Page As Bitmap = PrintMaForm1("9"), lo_Words As New Bitmap(850, 1100),
+              lo_Graphics As Graphics = Graphics.FromImage(lo_Words),
+              lo_Font As New Font("Times New Roman", 9.5F, FontStyle.Regular)
+            lo_Graphics.Clear(Color.White)
+            lo_Graphics.DrawString("then subtract", lo_Font, Brushes.Black, 260, 695)
+            Assert.False(PrintTests.DiffersIn(lo_Page, lo_Words, New Rectangle(259, 686, 70, 24)))
+        End Using
+    End Sub
+
 End Class
