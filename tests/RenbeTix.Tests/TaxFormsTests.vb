@@ -229,4 +229,16 @@ Public Class TaxFormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub MaineC1ReturnDrawsLineEightsDotLeader()
+        ' OutputType 1 adds the form to what 2 prints. Line 8's dots end at x 25 - 25 - 14 + 493 =
+        ' 479, y 25 - 14 - 25 + 595 = 581, and start past its label.
+        Dim lo_Print As Action(Of RenbeTix.Print.cPrBase.PrArgsType) = Sub(lu_Args) Call New RenbeTix.Print.cPrTX_ME_941C1(lu_Args).Print()
+        Dim ls_Xml As String = "<TestData>True</TestData><IncludeSchedule1>True</IncludeSchedule1><UIData><UI_Wagebase>12000</UI_Wagebase><UI_CSSFRate>0.06</UI_CSSFRate></UIData>" &
+            "<Page Number=""1""><PageType>Form941C1</PageType></Page>"
+        Using lo_Form As Bitmap = PrintStateForm(ls_Xml, 1, lo_Print), lo_Data As Bitmap = PrintStateForm(ls_Xml, 2, lo_Print)
+            Assert.True(PrintTests.DiffersIn(lo_Form, lo_Data, New Rectangle(300, 578, 170, 6)))
+        End Using
+    End Sub
+
 End Class
