@@ -1080,6 +1080,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.ct("", "", "None")
                 xPos = MyBase.bp
                 MyBase.ct(xPos, yPos)
+                brFill.Dispose()
                 Return
             End If
 
@@ -1111,6 +1112,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 77
                 .DrawString("Jefferson City, MO 65102-0888", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 12, FontStyle.Bold)
                 xPos = MyBase.bn + 125
                 yPos = MyBase.bo + 77
@@ -1127,6 +1129,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 123
                 .DrawLine(MyBase.ch, xPos, yPos, xPos + 736, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 8, FontStyle.Regular)
                 xPos = MyBase.bn + 58
                 yPos = MyBase.bo + 126
@@ -1135,6 +1138,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 141
                 .DrawString("Form MODES-4", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 8, FontStyle.Bold)
                 xPos = MyBase.bn + 142
                 yPos = MyBase.bo + 141
@@ -1145,6 +1149,7 @@ Public Class cPrTX_MO_MODES47
                 ' into the name/account cell and the quarter/year cell.
                 .DrawLine(MyBase.ch, xPos, yPos, xPos, MyBase.bo + 226)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 8, FontStyle.Regular)
                 xPos = MyBase.bn + 449
                 yPos = MyBase.bo + 125
@@ -1192,6 +1197,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 225
                 .DrawLine(MyBase.ch, xPos, yPos, xPos, yPos + 733)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 5, FontStyle.Regular)
                 xPos = MyBase.bn + 110
                 yPos = MyBase.bo + 233
@@ -1218,6 +1224,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 233
                 .DrawString("19. Probationary", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 7, FontStyle.Regular)
                 xPos = MyBase.bn + 60
                 yPos = MyBase.bo + 936
@@ -1232,6 +1239,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 936
                 .DrawString("TOTAL THIS PAGE", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 7.9, FontStyle.Regular)
                 xPos = MyBase.bn + 149
                 yPos = MyBase.bo + 961
@@ -1243,6 +1251,7 @@ Public Class cPrTX_MO_MODES47
                 yPos = MyBase.bo + 995
                 .DrawString("Retain copy for your file.", lfFont, MyBase.cg, xPos, yPos)
 
+                lfFont.Dispose()
                 lfFont = New Font("Arial", 7, FontStyle.Regular)
                 xPos = MyBase.bn + 688
                 yPos = MyBase.bo + 1010
@@ -1250,6 +1259,7 @@ Public Class cPrTX_MO_MODES47
                 xPos = MyBase.bn + 768
                 yPos = MyBase.bo + 1024
                 .DrawString("Cont.", lfFont, MyBase.cg, xPos, yPos)
+                lfFont.Dispose()
 
             End If
 
@@ -1345,6 +1355,7 @@ Public Class cPrTX_MO_MODES47
             End If
 
         End With
+        brFill.Dispose()
     End Sub
 
     ''' <summary>
@@ -1413,6 +1424,9 @@ Public Class cPrTX_MO_MODES47
             yPos = MyBase.bo + 497
             .DrawString("RECORDS", lfFont, MyBase.cg, xPos, yPos)
         End With
+        lfFont.Dispose()
+        prLine.Dispose()
+        prBox.Dispose()
     End Sub
 
     ''' <summary>
