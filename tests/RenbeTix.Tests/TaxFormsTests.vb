@@ -241,4 +241,24 @@ Public Class TaxFormsTests
         End Using
     End Sub
 
+    ''' <summary>A C-3 continuation page (page 1 of the XML, not Primary) of one employee with the given last name.</summary>
+    Private Shared Function TxC3ContinuationXml(ByVal as_LastName As String) As String
+        Return "<WageList><LastPage>2</LastPage></WageList>" &
+            "<Page Number=""1""><PageType>Secondary</PageType><Employee><SSAN>123-45-6789</SSAN><FirstName>Ann</FirstName>" &
+            "<MiddleName>B</MiddleName><LastName>" & as_LastName & "</LastName><UIWages>1.00</UIWages></Employee>" &
+            "<UIWages>1.00</UIWages></Page>"
+    End Function
+
+    <Fact>
+    Public Sub TxC3ContinuationPageShortensALongLastNameClearOfTheWages()
+        ' OutputType 3: the figures only. The row is at y 11 + 253; the last name starts at x 240
+        ' and, as on page 1, is cut to 170 wide, clear of the wages that end at x 534.
+        Dim lo_Print As Action(Of RenbeTix.Print.cPrBase.PrArgsType) = Sub(lu_Args) Call New RenbeTix.Print.cPrTX_TX_C3(lu_Args).Print()
+        Using lo_Long As Bitmap = PrintStateForm(TxC3ContinuationXml("WOLFESCHLEGELSTEINHAUSENBERGERDORFF"), 3, lo_Print),
+              lo_Short As Bitmap = PrintStateForm(TxC3ContinuationXml("COLE"), 3, lo_Print)
+            Assert.True(PrintTests.DiffersIn(lo_Long, lo_Short, New Rectangle(300, 258, 100, 25)))
+            Assert.False(PrintTests.DiffersIn(lo_Long, lo_Short, New Rectangle(415, 258, 65, 25)))
+        End Using
+    End Sub
+
 End Class
