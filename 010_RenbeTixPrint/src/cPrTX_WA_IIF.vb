@@ -870,7 +870,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 105
 			g.DrawString("INSURANCE SERVICES.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = New Font("Arial", 8, FontStyle.Regular)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 40
 			lf_CurrY = Me.Offset_CurrY + 124
 			g.DrawString("You may process your report and payment online at:", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -879,15 +879,16 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 134
 			g.DrawString("www.LNI.wa.gov/expressfiling", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Seal = New Bitmap(My.Resources.WA_State_Seal)
+			ro_Seal = My.Resources.WA_State_Seal
 			ro_Seal.MakeTransparent(Color.White)
 
 			lf_CurrX = Me.Offset_CurrX + 410
 			lf_CurrY = Me.Offset_CurrY + 97
 			g.DrawImage(ro_Seal, lf_CurrX, lf_CurrY, 57, 55)
+			ro_Seal.Dispose()
 
 
-			ro_Font = New Font("Arial", 14, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 14, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 480
 			lf_CurrY = Me.Offset_CurrY + 103
 			g.DrawString("EMPLOYER'S QUARTERLY REPORT", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -899,7 +900,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 151
 			g.DrawString("(WORKER'S COMPENSATION)", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = New Font("Arial", 8, FontStyle.Regular)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 36
 			lf_CurrY = Me.Offset_CurrY + 164
 			g.DrawRectangle(ro_Pen, lf_CurrX, lf_CurrY, 14, 14)
@@ -908,7 +909,7 @@ Public Class cPrTX_WA_IIF
 			g.DrawString("Check here if changes are made on reverse of white copy.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
 
-			ro_Font = New Font("Times New Roman", 16, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Times New Roman", 16, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 56
 			lf_CurrY = Me.Offset_CurrY + 182
 			g.DrawString("Please note - you MUST submit a Quarterly", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -939,7 +940,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 347
 			g.DrawLine(ro_Pen, lf_CurrX, lf_CurrY, lf_CurrX + 182, lf_CurrY)
 
-			ro_Font = New Font("Arial", 10, FontStyle.Regular)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 10, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 556
 			lf_CurrY = Me.Offset_CurrY + 225
 			g.DrawString("UBI Number", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -954,7 +955,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 258
 			g.DrawString(":", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = New Font("Arial", 8, FontStyle.Regular)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 548
 			lf_CurrY = Me.Offset_CurrY + 285
 			g.DrawString("This Report is for", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -965,7 +966,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 290
 			g.DrawString(":", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = New Font("Arial", 5.5, FontStyle.Regular)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 5.5, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 490
 			lf_CurrY = Me.Offset_CurrY + 318
 			g.DrawString("To AVOID PENALTY-This Report MUST be", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -1025,7 +1026,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 1059
 			g.DrawLine(ro_Pen, lf_CurrX, lf_CurrY, lf_CurrX + 782, lf_CurrY)
 
-			ro_Font = New Font("Arial", 7, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 45
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("1.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -1051,7 +1052,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrX = Me.Offset_CurrX + 448
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("4.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = New Font("Arial", 6, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 475
 			lf_CurrY = Me.Offset_CurrY + 370
 			g.DrawString("GROSS", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -1062,27 +1063,27 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 384
 			g.DrawString("(NEAREST DOLLAR)", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = New Font("Arial", 7, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 535
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("5.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = New Font("Arial", 6, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 565
 			lf_CurrY = Me.Offset_CurrY + 372
 			g.DrawString("WORKER", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 			lf_CurrX = Me.Offset_CurrX + 555
 			lf_CurrY = Me.Offset_CurrY + 380
 			g.DrawString("HOURS/UNITS", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = New Font("Arial", 8, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 625
 			lf_CurrY = Me.Offset_CurrY + 380
 			g.DrawString("X", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = New Font("Arial", 7, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 638
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("6.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = New Font("Arial", 6, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 649
 			lf_CurrY = Me.Offset_CurrY + 370
 			g.DrawString("COMPOSIT", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -1093,19 +1094,21 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 384
 			g.DrawString("HOUR.UNIT", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = New Font("Arial", 8, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 705
 			lf_CurrY = Me.Offset_CurrY + 375
 			g.DrawString("=", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = New Font("Arial", 7, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 715
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("7.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = New Font("Arial", 7.5, FontStyle.Bold)
+			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7.5, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 745
 			lf_CurrY = Me.Offset_CurrY + 375
 			g.DrawString("PREMIUM", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
+			ro_Font.Dispose()
+			ro_Pen.Dispose()
 		End If
 		'end label box
 
