@@ -261,4 +261,32 @@ Public Class TaxFormsTests
         End Using
     End Sub
 
+    ''' <summary>A DE 7 annual return of one year's figures, no "no wages" or final mark.</summary>
+    Private Shared Function De7Xml() As String
+        Return "<Company><Name>Sample Payroll Co</Name><DoingBusinessAs></DoingBusinessAs><Street1>1 Main St</Street1><Street2></Street2>" &
+            "<City>Fresno</City><State>CA</State><PostalCode>93701</PostalCode><StateAccountUI>123-4567-8</StateAccountUI><FEIN>12-3456789</FEIN></Company>" &
+            "<Options><NoPayroll>0</NoPayroll><Final>0</Final><FinalDate></FinalDate></Options>" &
+            "<Data><UISubjectWages>2,500.00</UISubjectWages><UIRate>3.4</UIRate><UIWagebase>7000</UIWagebase><UITaxableWages>2,500.00</UITaxableWages>" &
+            "<UIAmount>85.00</UIAmount><ETTRate>0.1</ETTRate><ETTAmount>2.50</ETTAmount><SDIRate>1.1</SDIRate><SDIWagebase>90669</SDIWagebase>" &
+            "<SDITaxableWages>2,500.00</SDITaxableWages><SDIAmount>27.50</SDIAmount><PITAmount>50.00</PITAmount><SubTotal>165.00</SubTotal>" &
+            "<Deposits>0.00</Deposits><TotalDue>165.00</TotalDue></Data>" &
+            "<Preparer><Title>Owner</Title><Telephone>559-555-0100</Telephone></Preparer>"
+    End Function
+
+    <Fact>
+    Public Sub De7ShownInTheLaserLayoutDrawsItsFiguresOnce()
+        ' On screen the DE 7 is the whole form in every output type, its figures from x 565 (585
+        ' less the shift of 20). The laser blocks' figures, right-aligned to x 770 from y 454 on,
+        ' are for the printer only, so OutputType 2 shows as OutputType 1 does.
+        Dim lo_Print As Action(Of RenbeTix.Print.cPrBase.PrArgsType) =
+            Sub(lu_Args)
+                lu_Args.IsDisplayed = True
+                Call New RenbeTix.Print.cPrTx_CA_DE7(lu_Args).Print()
+            End Sub
+        Using lo_Full As Bitmap = PrintStateForm(De7Xml(), 1, lo_Print),
+              lo_Laser As Bitmap = PrintStateForm(De7Xml(), 2, lo_Print)
+            Assert.False(PrintTests.DiffersIn(lo_Full, lo_Laser, New Rectangle(640, 440, 160, 500)))
+        End Using
+    End Sub
+
 End Class
