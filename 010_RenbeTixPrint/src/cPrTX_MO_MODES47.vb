@@ -1088,9 +1088,7 @@ Public Class cPrTX_MO_MODES47
 
                 ' MakeTransparent turns the seal's white pixels transparent, so only the seal
                 ' itself is painted. The image is scaled to 73 by 66.
-                Using rsImage As Image = My.Resources.MO_Seal
-                    dImage = New Bitmap(rsImage)
-                End Using
+                dImage = My.Resources.MO_Seal
                 dImage.MakeTransparent(Color.White)
 
                 xPos = MyBase.bn + 53
@@ -2295,9 +2293,7 @@ Public Class cPrTX_MO_MODES47
 
             If bl.IsDisplayed Or bPrintForm Then
 
-                Using rsImage As Image = My.Resources.MO_Seal
-                    dImage = New Bitmap(rsImage)
-                End Using
+                dImage = My.Resources.MO_Seal
                 dImage.MakeTransparent(Color.White)
 
                 xPos = MyBase.bn + 48
