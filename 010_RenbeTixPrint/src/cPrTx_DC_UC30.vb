@@ -130,6 +130,7 @@ Public Class cPrTx_DC_UC30
                 lf_Xpos = X + 393.0!
                 lf_Ypos = Y + 48.0!
                 .DrawImage(lu_StateLogo, lf_Xpos, lf_Ypos, 65.0!, 55.0!)
+                lu_StateLogo.Dispose()
                 lu_Font = New Font("Arial", 12.2!, FontStyle.Bold)
                 lf_Xpos = X + 50.0!
                 lf_Ypos = Y + 79.0!
@@ -941,6 +942,7 @@ Public Class cPrTx_DC_UC30
                 lf_Xpos = X + 393.0!
                 lf_Ypos = Y + 48.0!
                 .DrawImage(lu_StateLogo, lf_Xpos, lf_Ypos, 65.0!, 55.0!)
+                lu_StateLogo.Dispose()
                 lu_Font = New Font("Arial", 12.2!, FontStyle.Bold)
                 lf_Xpos = X + 50.0!
                 lf_Ypos = Y + 79.0!
