@@ -144,6 +144,9 @@ Public Class cPrTx_MT_UI5
                 llPosY = GetTextYPosFromLine("", "", "None")
                 llPosX = pLeft
                 GetTextYPosFromLine(llPosX, llPosY)
+                loBrush.Dispose()
+                loBrushardShading.Dispose()
+                loPenLine.Dispose()
                 Exit Sub
             End If
 
@@ -163,6 +166,7 @@ Public Class cPrTx_MT_UI5
                 Dim mImage As Image = New Bitmap(My.Resources.MT_Seal)
                 CType(mImage, Bitmap).MakeTransparent(Color.White)
                 .DrawImage(mImage, pPageLeftMargin + 441 + 5, pPageTopMargin + 49 - 16 - 6, 69, 69)
+                mImage.Dispose()
 
                 llPosX = pPageLeftMargin + 526
                 llPosY = pPageTopMargin + 18
@@ -174,6 +178,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 20
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX, llPosY + 44)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 10, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 532
                 llPosY = pPageTopMargin + 19
@@ -192,6 +197,7 @@ Public Class cPrTx_MT_UI5
                 llPosX = pPageLeftMargin + 526
                 llPosY = pPageTopMargin + 78
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 297, llPosY)
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 9, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 532
                 llPosY = pPageTopMargin + 85
@@ -260,11 +266,13 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 252
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX, llPosY + 75)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 10, FontStyle.Bold)
                 llPosX = pPageLeftMargin + 31
                 llPosY = pPageTopMargin + 253
                 .DrawString("Step 1.", loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 9, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 88
                 ' "Check" is drawn on the same baseline as "Step 1.", to its right, so the two
@@ -285,6 +293,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 255
                 .DrawRectangle(loPenLine, llPosX, llPosY, 10, 10)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 9, FontStyle.Regular)
                 lcText = "No Wages paid for the quarter covering this report"
                 llPosX = pPageLeftMargin + 159
@@ -332,6 +341,7 @@ Public Class cPrTx_MT_UI5
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 799, llPosY)
                 .FillRectangle(loBrush, llPosX + 1, llPosY + 1, 797, 31)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 10, FontStyle.Bold)
                 lcText = "Step 2.  Unemployment Insurance Employee Wage Listing"
                 llPosX = pPageLeftMargin + 31
@@ -342,6 +352,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 337
                 .DrawRectangle(loPenLine, llPosX, llPosY, 12, 12)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 9, FontStyle.Regular)
                 lcText = "Check here if wage listing is attached."
                 llPosX = pPageLeftMargin + 485 + 19
@@ -460,6 +471,7 @@ Public Class cPrTx_MT_UI5
                 Next
 
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 10, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 70
                 llPosY = pPageTopMargin + 666
@@ -474,6 +486,7 @@ Public Class cPrTx_MT_UI5
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 792, llPosY)
                 .FillRectangle(loBrush, llPosX + 1, llPosY + 1, 438, 34)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 10, FontStyle.Bold)
                 lcText = "Step 3.  Calculate Tax"
                 llPosX = pPageLeftMargin + 31
@@ -512,6 +525,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 648 + 51 + 4
                 .DrawString("UI Employees", loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8.5, FontStyle.Regular)
                 ' The five lines are joined with vbCrLf so DrawString breaks them at fixed
                 ' points inside the Step 4 box.
@@ -525,17 +539,20 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 733
                 .DrawString(lcText, loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 661
                 llPosY = pPageTopMargin + 819
                 .DrawString("1", loFont, pBrush, llPosX, llPosY)
                 ' The 6-point text is raised 4 units next to the 8-point digit so it reads as
                 ' an ordinal suffix; the same pattern is used for the 2nd and 3rd months.
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 6, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 667
                 llPosY = pPageTopMargin + 815
                 .DrawString("st", loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 678
                 llPosY = pPageTopMargin + 819
@@ -545,16 +562,19 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 830
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 60, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 661
                 llPosY = pPageTopMargin + 842
                 .DrawString("2", loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 6, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 667
                 llPosY = pPageTopMargin + 838
                 .DrawString("nd", loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 678
                 llPosY = pPageTopMargin + 842
@@ -565,16 +585,19 @@ Public Class cPrTx_MT_UI5
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 60, llPosY)
 
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 661
                 llPosY = pPageTopMargin + 865
                 .DrawString("3", loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 6, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 667
                 llPosY = pPageTopMargin + 861
                 .DrawString("rd", loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 678
                 llPosY = pPageTopMargin + 865
@@ -589,6 +612,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 720
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 799, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 9, FontStyle.Regular)
 
                 lcText = "1.   Total wages paid this quarter"
@@ -700,6 +724,7 @@ Public Class cPrTx_MT_UI5
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 627, llPosY)
 
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 9, FontStyle.Bold)
                 lcText = "Make Check Payable to Unemployment Insurance Division"
                 llPosX = pPageLeftMargin + 36
@@ -717,12 +742,14 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 941 + 37
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 799, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 10, FontStyle.Bold)
                 lcText = "Step 5.  Signature"
                 llPosX = pPageLeftMargin + 31 + 5
                 llPosY = pPageTopMargin + 941 + 3
                 .DrawString(lcText, loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 9, FontStyle.Regular)
                 lcText = "Sign and make a copy of this form for your records.  Mail your report, additional wage listings and payment by the"
                 llPosX = pPageLeftMargin + 31 + 136
@@ -746,6 +773,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 981
                 .DrawString("Mail to:", loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8, FontStyle.Regular)
                 lcText = "Unemployment Insurance" & vbCrLf & _
                     "Contributions Bureau" & vbCrLf & _
@@ -756,6 +784,7 @@ Public Class cPrTx_MT_UI5
                 .DrawString(lcText, loFont, pBrush, llPosX, llPosY)
 
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 9, FontStyle.Italic)
                 lcText = "I certify the information on this report"
                 llPosX = pPageLeftMargin + 275
@@ -771,6 +800,7 @@ Public Class cPrTx_MT_UI5
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 624, llPosY)
 
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 556
                 llPosY = pPageTopMargin + 981 + 9
@@ -804,9 +834,9 @@ Public Class cPrTx_MT_UI5
                 .DrawString(lcText, loFont, pBrush, llPosX, llPosY)
 
                 lcText = "UI-5 Revised 3/07"
-                ' Right-aligned to end at x 799 on the page, measured in the current 8-point
+                ' Right-aligned to end at pPageLeftMargin + 799, measured in the current 8-point
                 ' font and drawn on the same line as the mailing note.
-                llPosX = 814 - .MeasureString(lcText, loFont).Width - 15
+                llPosX = pPageLeftMargin + 814 - .MeasureString(lcText, loFont).Width - 15
                 .DrawString(lcText, loFont, pBrush, llPosX, llPosY)
 
 
@@ -1087,6 +1117,11 @@ Public Class cPrTx_MT_UI5
 
         End With
 
+        loBrush.Dispose()
+        loBrushardShading.Dispose()
+        loPenLine.Dispose()
+        If loFont IsNot Nothing Then loFont.Dispose()
+
     End Sub
 
     ''' <summary>
@@ -1120,6 +1155,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = GetTextYPosFromLine("", "", "None")
                 llPosX = pLeft
                 GetTextYPosFromLine(llPosX, llPosY)
+                loPenLine.Dispose()
                 Exit Sub
             End If
 
@@ -1133,6 +1169,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 66
                 .DrawString("EMPLOYEE WAGE LISTING - Form UI-5A", loFont, pBrush, llPosX, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 9, FontStyle.Regular)
                 lcText = "Use this form (or a facsimile) as a continuation sheet for the UI employee wage listing on the Montana Employer's Unemployment Insurance"
                 llPosX = pPageLeftMargin + 27
@@ -1197,6 +1234,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 297
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 345, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8, FontStyle.Regular)
                 llPosX = (pPageLeftMargin + 27) + 162 + 25
                 llPosY = pPageTopMargin + 299
@@ -1211,6 +1249,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 271
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX, llPosY + 727)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 9, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 649
                 llPosY = pPageTopMargin + 315
@@ -1250,6 +1289,7 @@ Public Class cPrTx_MT_UI5
                     .DrawLine(loPenLine, llPosX, llPosY, llPosX + 797, llPosY)
                 Next
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 11, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 33
                 llPosY = pPageTopMargin + 976
@@ -1265,6 +1305,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 987
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX + 45, llPosY)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 12, FontStyle.Regular)
                 llPosX = pPageLeftMargin + 479
                 llPosY = pPageTopMargin + 973
@@ -1274,6 +1315,7 @@ Public Class cPrTx_MT_UI5
                 llPosY = pPageTopMargin + 966
                 .DrawLine(loPenLine, llPosX, llPosY, llPosX, llPosY + 32)
 
+                loFont.Dispose()
                 loFont = New Font(lcFontName, 8.9, FontStyle.Regular)
                 lcText = "For additional UI Employee Wage Listing Forms UI5A, please photocopy a blank form or call 1-800-550-1513.  Attach the completed"
                 llPosX = pPageLeftMargin + 26
@@ -1294,12 +1336,12 @@ Public Class cPrTx_MT_UI5
             'Continuation data:
 
             If pPrArgs.IsDisplayed = True Or pPrintLines = True Or pPrintData = True Then
-                ' The name is placed from the page margins, while the address lines under it
-                ' are placed from pLeft/pTop. Both origins were shifted by 25 above.
+                ' The name and the address lines under it are placed from pLeft/pTop. Both
+                ' origins were shifted by 25 above.
                 lcText = pPrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
                 lcText = GetLine(lcText, 350, pFont)
-                llPosX = pPageLeftMargin + 44
-                llPosY = pPageTopMargin + 196
+                llPosX = pLeft + 44
+                llPosY = pTop + 196
                 .DrawString(lcText, pFont, pBrush, llPosX, llPosY)
 
                 Dim loEmployerAddress As cPrAddress = New cPrAddress(pPrArgs.RpXML.SelectSingleNode("//Company"))
@@ -1417,6 +1459,9 @@ Public Class cPrTx_MT_UI5
             End If
 
         End With
+
+        loPenLine.Dispose()
+        If loFont IsNot Nothing Then loFont.Dispose()
 
     End Sub
 
