@@ -104,6 +104,9 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.PrintContinuePageMsg("", "", "None")
       xPos = Me.m_OffsetLeft
       Me.PrintContinuePageMsg(xPos, yPos)
+      PenBlack.Dispose()
+      Brush.Dispose()
+      BrushBack.Dispose()
       Exit Sub
     End If
 
@@ -126,6 +129,7 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 70
       Graphics.DrawString("PLEASE TYPE THIS REPORT", Font, Brush, xPos, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 10, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 345
       yPos = Me.m_MarginTop + 15
@@ -139,6 +143,7 @@ Public Class cPrTx_NC_NCUI101
       ' The banner is filled black first and the two text lines are then drawn in white on top.
       ' Reversing the order would hide the text.
       Graphics.FillRectangle(Brush, xPos, yPos, 203, 30)
+      Font.Dispose()
       Font = New Font("Arial", 9, FontStyle.Bold)
       xPos = Me.m_MarginLeft + 606
       yPos = Me.m_MarginTop + 26
@@ -151,6 +156,7 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 88
       Graphics.DrawRectangle(PenBlack, xPos, yPos, 392, 166)
 
+      Font.Dispose()
       Font = New Font("Arial", 5, FontStyle.Bold)
       xPos = Me.m_MarginLeft + 456
       yPos = Me.m_MarginTop + 79
@@ -173,6 +179,7 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 88
       Graphics.DrawRectangle(PenBlack, xPos, yPos, 130, 26)
 
+      Font.Dispose()
       Font = New Font("Arial", 7, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 481
       yPos = Me.m_MarginTop + 141
@@ -228,6 +235,7 @@ Public Class cPrTx_NC_NCUI101
 
       'end of row
 
+      Font.Dispose()
       Font = New Font("Arial", 10, FontStyle.Bold)
       xPos = Me.m_MarginLeft + 58
       yPos = Me.m_MarginTop + 435
@@ -271,6 +279,7 @@ Public Class cPrTx_NC_NCUI101
       Graphics.FillRectangle(Brush, xPos + 160, yPos, 19, 30)
       Graphics.FillRectangle(Brush, xPos + 234, yPos, 19, 338)
 
+      Font.Dispose()
       Font = New Font("Arial", 6, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 590
       yPos = Me.m_MarginTop + 162
@@ -282,6 +291,7 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 162
       Graphics.DrawString("3RD MONTH", Font, Brush, xPos, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 4.5, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 430
       yPos = Me.m_MarginTop + 161
@@ -338,6 +348,7 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 479
       Graphics.DrawString("EMPLOYMENT SECURITY COMMISSION", Font, Brush, xPos, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 8, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 40
       yPos = Me.m_MarginTop + 515
@@ -364,6 +375,7 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 539
       Graphics.DrawString("ADDRESS, COMPLETE FORM NCUI 101-A", Font, Brush, xPos, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 5, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 235
       yPos = Me.m_MarginTop + 561
@@ -378,6 +390,7 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 561
       Graphics.DrawString("13. WAGES PAID", Font, Brush, xPos, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 18, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 60
       yPos = Me.m_MarginTop + 685
@@ -418,17 +431,20 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 960
       Graphics.DrawLine(PenBlack, xPos, yPos, xPos + 168, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 4.5, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 588
       yPos = Me.m_MarginTop + 942
       Graphics.DrawString("14. PAGE TOTAL", Font, Brush, xPos, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 7.5, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 40
       yPos = Me.m_MarginTop + 965
       Graphics.DrawString("THE INFORMATION CONTAINED IN THIS REPORT IS TRUE AND CORRECT TO THE BEST OF MY KNOWLEDGE.", Font, Brush, xPos, yPos)
 
 
+      Font.Dispose()
       Font = New Font("Arial", 6, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 40
       yPos = Me.m_MarginTop + 980
@@ -456,6 +472,7 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 1014
       Graphics.DrawLine(PenBlack, xPos, yPos, xPos + 150, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 7.5, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 40
       yPos = Me.m_MarginTop + 1025
@@ -463,6 +480,7 @@ Public Class cPrTx_NC_NCUI101
       xPos = Me.m_MarginLeft + 123
       yPos = Me.m_MarginTop + 1025
       Graphics.DrawString("THIS REPORT MUST BE FILED BY THE DUE DATE TO AVOID PENALTIES AND INTEREST.", Font, Brush, xPos, yPos)
+      Font.Dispose()
 
     End If
 
@@ -663,6 +681,9 @@ Public Class cPrTx_NC_NCUI101
 
     End If
 
+    PenBlack.Dispose()
+    Brush.Dispose()
+    BrushBack.Dispose()
   End Sub
 
   ''' <summary>
@@ -695,6 +716,9 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.PrintContinuePageMsg("", "", "None")
       xPos = Me.m_OffsetLeft
       Me.PrintContinuePageMsg(xPos, yPos)
+      PenBlack.Dispose()
+      Brush.Dispose()
+      BrushBack.Dispose()
       Exit Sub
     End If
 
@@ -715,6 +739,7 @@ Public Class cPrTx_NC_NCUI101
       Graphics.DrawString("RALEIGH, NC 27611-6504", Font, Brush, xPos, yPos)
 
 
+      Font.Dispose()
       Font = New Font("Arial", 10, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 330
       yPos = Me.m_MarginTop + 10
@@ -727,11 +752,13 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 106
       Graphics.DrawLine(PenBlack, xPos, yPos, xPos + 333, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 8, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 40
       yPos = Me.m_MarginTop + 109
       Graphics.DrawString("EMPLOYER NAME", Font, Brush, xPos, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 5, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 503
       yPos = Me.m_MarginTop + 119
@@ -745,6 +772,7 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 103
       Graphics.DrawRectangle(PenBlack, xPos, yPos, 153, 26)
 
+      Font.Dispose()
       Font = New Font("Arial", 5.5, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 260
       yPos = Me.m_MarginTop + 147
@@ -805,6 +833,7 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 965
       Graphics.DrawLine(PenBlack, xPos, yPos, xPos + 168, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 4.5, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 588
       yPos = Me.m_MarginTop + 948
@@ -815,11 +844,13 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 201
       Graphics.DrawLine(PenBlack, xPos, yPos, xPos + 145, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 8, FontStyle.Bold)
       xPos = Me.m_MarginLeft + 70
       yPos = Me.m_MarginTop + 203
       Graphics.DrawString("QUARTER - YEAR", Font, Brush, xPos, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 8, FontStyle.Bold)
       xPos = Me.m_MarginLeft + 70
       yPos = Me.m_MarginTop + 308
@@ -838,6 +869,7 @@ Public Class cPrTx_NC_NCUI101
       Graphics.DrawString("FORM NCUI 101", Font, Brush, xPos, yPos)
 
 
+      Font.Dispose()
       Font = New Font("Arial", 10, FontStyle.Bold)
       xPos = Me.m_MarginLeft + 85
       yPos = Me.m_MarginTop + 483
@@ -852,10 +884,12 @@ Public Class cPrTx_NC_NCUI101
       yPos = Me.m_MarginTop + 531
       Graphics.DrawString("COMPLETE REPORT", Font, Brush, xPos, yPos)
 
+      Font.Dispose()
       Font = New Font("Arial", 10, FontStyle.Regular)
       xPos = Me.m_MarginLeft + 35
       yPos = Me.m_MarginTop + 1020
       Graphics.DrawString("NCUI 101-B", Font, Brush, xPos, yPos)
+      Font.Dispose()
 
     End If
 
@@ -945,6 +979,8 @@ Public Class cPrTx_NC_NCUI101
 
     End If
 
-
+    PenBlack.Dispose()
+    Brush.Dispose()
+    BrushBack.Dispose()
   End Sub
 End Class
