@@ -571,7 +571,7 @@ Public Class cGen
                     ' Canadian code example: Q1P 5M7
                     If (as_Data.ToUpper.Substring(0, 1) >= "A") And (as_Data.ToUpper.Substring(0, 1) <= "Z") Then
                         If (as_Data.Length = 6) Or (as_Data.Length = 7) Then
-                            Return as_Data.ToUpper.Substring(0, 3) & " " & as_Data.ToUpper.Substring(3)
+                            Return as_Data.ToUpper.Substring(0, 3) & " " & as_Data.ToUpper.Substring(3).TrimStart
                         Else
                             Return as_Data
                         End If
@@ -802,8 +802,8 @@ Public Class cGen
             ls_first = as_First.Trim & " "
             ' ls_f carries a period ("F. ") and ls_fm does not ("F "); the _NoPunc formats use
             ' the second.
-            ls_f = as_First.Substring(0, 1) & ". "
-            ls_fm = as_First.Substring(0, 1) & " "
+            ls_f = as_First.Trim.Substring(0, 1) & ". "
+            ls_fm = as_First.Trim.Substring(0, 1) & " "
         End If
 
         ls_middle = as_Middle.Trim
@@ -812,9 +812,9 @@ Public Class cGen
             ls_middle = ""
             ls_mm = ""
         Else
-            ls_m = as_Middle.Substring(0, 1) & ". "
+            ls_m = as_Middle.Trim.Substring(0, 1) & ". "
             ls_middle = as_Middle.Trim & " "
-            ls_mm = as_Middle.Substring(0, 1) & " "
+            ls_mm = as_Middle.Trim.Substring(0, 1) & " "
         End If
 
         ls_last = as_Last.Trim
@@ -1393,7 +1393,7 @@ Public Class cGen
         ls_HelpTopicName = "N09.chm::/" & as_Topic & ".htm"
 
         ' Show the help file
-        Dim lo_Form As New frmHelpForm
+        Dim lo_Form As Form = ao_Form
         Help.ShowHelp(lo_Form, ls_HelpFileName, HelpNavigator.Topic, ls_HelpTopicName)
     End Sub
 
@@ -1469,7 +1469,7 @@ Public Class cGen
         '   ab_IncludeHidden: (Optional) Include custom check styles, too?  (Default = True)
         '
         Dim loStyle As OleDb.OleDbCommand
-        Dim loReader As OleDb.OleDbDataReader
+        Dim loReader As OleDb.OleDbDataReader = Nothing
         Dim lo_lst As ArrayList
         Dim ls_sql As String
 
@@ -1477,22 +1477,25 @@ Public Class cGen
         lo_lst = New ArrayList
         ao_CmnCNN.Open()
 
-        ' Loop through the styles
-        loStyle = New OleDb.OleDbCommand
-        loStyle.Connection = ao_CmnCNN
-        ls_sql = "SELECT Id, Title, IsMICR, HasMessage FROM aCkStyle"
-        ' Hidden styles are left out by excluding RecordType 1 rows.
-        If ab_IncludeHidden = False Then ls_sql &= " WHERE RecordType<>1"
-        loStyle.CommandText = ls_sql
-        loReader = loStyle.ExecuteReader
-        While loReader.Read
-            ' None of the four columns may be DBNull, because CType throws on a null value.
-            lo_lst.Add(New cListItem(CType(loReader.Item("Title"), String), CType(loReader.Item("IsMicr"), Boolean), CType(loReader.Item("HasMessage"), Boolean), CType(loReader.Item("Id"), Integer)))
-        End While
-        loReader.Close()
+        Try
+            ' Loop through the styles
+            loStyle = New OleDb.OleDbCommand
+            loStyle.Connection = ao_CmnCNN
+            ls_sql = "SELECT Id, Title, IsMICR, HasMessage FROM aCkStyle"
+            ' Hidden styles are left out by excluding RecordType 1 rows.
+            If ab_IncludeHidden = False Then ls_sql &= " WHERE RecordType<>1"
+            loStyle.CommandText = ls_sql
+            loReader = loStyle.ExecuteReader
+            While loReader.Read
+                ' None of the four columns may be DBNull, because CType throws on a null value.
+                lo_lst.Add(New cListItem(CType(loReader.Item("Title"), String), CType(loReader.Item("IsMicr"), Boolean), CType(loReader.Item("HasMessage"), Boolean), CType(loReader.Item("Id"), Integer)))
+            End While
+        Finally
+            If loReader IsNot Nothing AndAlso Not loReader.IsClosed Then loReader.Close()
 
-        ' Close Shared Connection
-        If ao_CmnCNN.State = ConnectionState.Open Then ao_CmnCNN.Close()
+            ' Close Shared Connection
+            If ao_CmnCNN.State = ConnectionState.Open Then ao_CmnCNN.Close()
+        End Try
 
         Return (lo_lst)
 
@@ -1572,9 +1575,10 @@ Public Class cGen
         lo_ServerTimeZone = TimeZone.CurrentTimeZone
         lo_ServerOffset = lo_ServerTimeZone.GetUtcOffset(Now)
 
-        ' The T is escaped so Format does not read it as a pattern letter. A negative offset
-        ' prints as -06:00:00, and its first six characters give -06:00.
-        Return (Format(Now, "yyyy-MM-dd\THH:mm:ss") & lo_ServerOffset.ToString.Substring(0, 6))
+        ' The T is escaped so Format does not read it as a pattern letter. The offset is
+        ' written as a sign, two-digit hours, a colon and two-digit minutes, such as -06:00.
+        Return (Format(Now, "yyyy-MM-dd\THH:mm:ss") & CStr(IIf(lo_ServerOffset.Ticks < 0, "-", "+")) _
+            & Format(Math.Abs(lo_ServerOffset.Hours), "00") & ":" & Format(Math.Abs(lo_ServerOffset.Minutes), "00"))
     End Function
 
     ''' <summary>
@@ -2062,7 +2066,7 @@ Public Class cGen
         lc_Minutes = CDec(ls_Minutes)
         ' The sign is taken off the hours and put back on the total, so "-1:30" gives -1.5
         ' rather than -0.5.
-        If lc_Hours < 0 Then
+        If lc_Hours < 0 Or ls_Hours.Trim.StartsWith("-") Then
             lb_Minus = True
             lc_Hours = -lc_Hours
         Else
@@ -2314,7 +2318,7 @@ Public Class cGen
             Case cEnum.RpManagementItem.JobTitle : Return "Job Title"
             Case cEnum.RpManagementItem.Contract : Return "Contract"
             Case cEnum.RpManagementItem.Account : Return "Account"
-            Case cEnum.RpManagementItem.DateStart : Return "Start State"
+            Case cEnum.RpManagementItem.DateStart : Return "Start Date"
             Case cEnum.RpManagementItem.DistributionCodes : Return "Distribution Codes"
 
             Case cEnum.RpManagementItem.TelephoneNumber : Return "Telephone Number"
@@ -2540,7 +2544,7 @@ Public Class cGen
             Case cEnum.DDTransactionCode.GeneralLedgerDeposit : Return "General Ledger Deposit (42)"
             Case cEnum.DDTransactionCode.GeneralLedgerDepositPrenote : Return "General Ledger Deposit Prenote (43)"
             Case cEnum.DDTransactionCode.GeneralLedgerPayment : Return "General Ledger Payment (47)"
-            Case cEnum.DDTransactionCode.GeneralLedgerPaymentPrenote : Return "General Ledger Deposit Payment (48)"
+            Case cEnum.DDTransactionCode.GeneralLedgerPaymentPrenote : Return "General Ledger Payment Prenote (48)"
             Case cEnum.DDTransactionCode.LoanAccountDeposit : Return "Loan Account Deposit (52)"
             Case cEnum.DDTransactionCode.LoanAccountDepositPrenote : Return "Loan Account Deposit Prenote (53)"
             Case Else : Return "Unknown"
@@ -2700,9 +2704,9 @@ Public Class cGen
 
             Case cEnum.Form1099Box.DIV_OrdinaryDividends : Return "Box 1 - Ordinary Dividends"
             Case cEnum.Form1099Box.DIV_Gain5Year : Return "Box 2c - Qualified 5-Year Gains"
-            Case cEnum.Form1099Box.DIV_Gain1250 : Return "Box 2b - Section 1250 Gains"
-            Case cEnum.Form1099Box.DIV_Gain1202 : Return "Box 2c - Section 1202 Gains"
-            Case cEnum.Form1099Box.DIV_Gain28 : Return "Box 2d - Collectable (28%) Gain"
+            Case cEnum.Form1099Box.DIV_Gain1250 : Return "Box 2d - Section 1250 Gains"
+            Case cEnum.Form1099Box.DIV_Gain1202 : Return "Box 2e - Section 1202 Gains"
+            Case cEnum.Form1099Box.DIV_Gain28 : Return "Box 2b - Collectable (28%) Gain"
             Case cEnum.Form1099Box.DIV_NonDividend : Return "Box 3 - Nondividend Distributions"
             Case cEnum.Form1099Box.DIV_Cash : Return "Box 8 - Cash Liquidation Distributions"
             Case cEnum.Form1099Box.DIV_NonCash : Return "Box 9 - Non Cash Liquidation Distributions"
