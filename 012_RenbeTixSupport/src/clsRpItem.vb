@@ -481,8 +481,8 @@ Public Class clsRpItem
                 Dim ld_Row As DataRow
                 Dim ld_Table As New DataTable
                 lo_DTA.Fill(ld_Table)
-                ' Id 0 means a new row. The Id is never copied back after the insert, so mId stays
-                ' 0 and a second Save on the same object adds another row.
+                ' Id 0 means a new row. The Id is copied back after the insert, so a second Save
+                ' on the same object updates that row.
                 If mId = 0 Then
                     ld_Row = ld_Table.NewRow()
                 Else
@@ -501,6 +501,10 @@ Public Class clsRpItem
                 ' Update sends an INSERT for the added row or an UPDATE for the modified one. It
                 ' does nothing if no column changed.
                 lo_DTA.Update(ld_Table)
+                If mId = 0 Then
+                    Dim lo_IdCMD As New OleDbCommand("SELECT @@IDENTITY", ao_CNN)
+                    mId = CInt(lo_IdCMD.ExecuteScalar)
+                End If
             Case Else
                 lo_CMD.CommandText = "DELETE FROM aRpItem " &
                                      "WHERE Id = " & mId
