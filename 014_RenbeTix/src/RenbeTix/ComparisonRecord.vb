@@ -127,7 +127,7 @@ Public Class ComparisonRecord
         lo_cmd.Connection = Reports.AppState.Company.Connection
         ' Removes the row outright rather than changing Status; mi_Id keeps its value afterwards.
         lo_cmd.CommandText = "DELETE FROM aCoCmp WHERE Id=" & mi_Id
-        lo_cmd.ExecuteNonQuery()
+        Delete = lo_cmd.ExecuteNonQuery() > 0
     End Function
     Public Shared Function GetTitle(ByVal ai_Id As Integer) As String
         Dim lo_cmd As New OleDb.OleDbCommand()
