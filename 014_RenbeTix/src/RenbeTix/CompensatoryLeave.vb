@@ -32,7 +32,8 @@ Public Class CompensatoryLeave
         Dim ldtm_Command As New OleDb.OleDbCommand
         ldtm_Command.Connection = Global.Reports.AppState.Company.Connection
         ldtm_Command.CommandText = "SELECT MAX(Anchor) AS NewAnchor FROM aCoLv"
-        Dim li_Anchor As Integer = CInt(ldtm_Command.ExecuteScalar()) + 1
+        Dim lo_MaxAnchor As Object = ldtm_Command.ExecuteScalar()
+        Dim li_Anchor As Integer = If(IsDBNull(lo_MaxAnchor), 0, CInt(lo_MaxAnchor)) + 1
         ' New types get anchors of 1000 or more. For example, a highest anchor of 1004 gives 1005,
         ' while a highest of 12 gives 13, which is raised to 1000.
         If li_Anchor < 1000 Then
@@ -149,7 +150,7 @@ Public Class CompensatoryLeave
         ldtm_Command.Connection = Global.Reports.AppState.Company.Connection
         ldtm_Command.CommandText = "DELETE FROM aCoLv WHERE Id = " & mi_Id
         ldtm_Command.ExecuteNonQuery()
-        Return Delete
+        Return True
     End Function
 
 
