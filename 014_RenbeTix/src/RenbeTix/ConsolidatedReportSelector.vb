@@ -60,11 +60,14 @@ Partial Public Class ConsolidatedReportSelector
 
     Private Sub ConsolidatedReportSelector_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
-        ' Without payroll permission only the two federal report buttons lose their links; the
-        ' state tab buttons stay enabled.
+        ' Without payroll permission the two federal report buttons lose their links and the
+        ' state tab buttons are disabled.
         If Not AppState.Permissions.Checked(cEnum.UserPermission.Payroll) Then
             rpbCON_Form940.LinksEnabled = False
             rpbCON_Form941.LinksEnabled = False
+            btnOK.Enabled = False
+            btnLayout.Enabled = False
+            btnSetup.Enabled = False
         End If
 
 
@@ -132,7 +135,7 @@ Partial Public Class ConsolidatedReportSelector
         ' start with a separator; selection then moves to the next item.
         If StateList.Items.Count > 0 Then
             StateList.SelectedIndex = 0
-            If CType(StateList.SelectedItem, cListItem).Id = 0 Then
+            If CType(StateList.SelectedItem, cListItem).Id = 0 AndAlso StateList.Items.Count > 1 Then
                 StateList.SelectedIndex = 1
             End If
         Else
