@@ -502,7 +502,9 @@ Public Class Deduction
     Dim li_AnchorMax As Integer
     ' New anchors continue after the highest one in the table and are never below 1000. For
     ' example, a highest anchor of 250 gives 1000, and one of 1204 gives 1205.
-    li_AnchorMax = CInt(clsCmd.ExecuteScalar) + 1
+    Dim lo_AnchorMax As Object = clsCmd.ExecuteScalar
+    If lo_AnchorMax Is Nothing OrElse IsDBNull(lo_AnchorMax) Then lo_AnchorMax = 0
+    li_AnchorMax = CInt(lo_AnchorMax) + 1
     If li_AnchorMax < 1000 Then li_AnchorMax = 1000
 
 
@@ -721,6 +723,7 @@ Public Class Deduction
 
     Cmd.CommandText = "DELETE From aExAccount WHERE Category = " & 1 & " AND (Family = " & 4 & " OR Family = " & 2 & ") AND IdItem = " & mi_Id
     Cmd.ExecuteScalar()
+    Return True
 
   End Function
 
