@@ -63,10 +63,10 @@ Public Class DepositSelectionForm
       ' Without SetupTaxes permission OK stays disabled, so nothing is written. The user can only
       ' Cancel.
       btnOK.Enabled = mblnCanModify
-      TaxUpButton.Enabled = mblnCanModify
-      rptTaxDown.Enabled = mblnCanModify
-      DedUpButton.Enabled = mblnCanModify
-      rptDedDOWN.Enabled = mblnCanModify
+      TaxUpButton.Enabled = Not TaxSortCheck.Checked And mblnCanModify
+      rptTaxDown.Enabled = Not TaxSortCheck.Checked And mblnCanModify
+      DedUpButton.Enabled = Not DedSortCheck.Checked And mblnCanModify
+      rptDedDOWN.Enabled = Not DedSortCheck.Checked And mblnCanModify
 
     End Sub
    Private Sub RefreshListboxes()
