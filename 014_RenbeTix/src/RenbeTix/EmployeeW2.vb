@@ -51,36 +51,39 @@ Namespace RenbeTix
             ' Every selected column must be non-null. A DBNull cannot be converted to these Int32,
             ' Decimal or String fields, and the conversion throws.
             Dim Reader As OleDb.OleDbDataReader = Comm.ExecuteReader
-            While Reader.Read()
-                mId = Reader("Id")
-                mAllocatedTips = Reader("AllocatedTips")
-                mNonQualPlans = Reader("NonQualPlans")
-                mOverrideRetirement = Reader("OverrideRetirement")
-                mOverrideSickPay = Reader("OverrideSickPay")
-                mOther0 = Reader("Other0")
-                mOther1 = Reader("Other1")
-                mOther2 = Reader("Other2")
-                mOther3 = Reader("Other3")
-                mSickFedWages = Reader("SickFedWages")
-                mSickFedTax = Reader("SickFedTax")
-                mSickSSWages = Reader("SickSSWages")
-                mSickSSTax = Reader("SickSSTax")
-                mSickMedWages = Reader("SickMedWages")
-                mSickMedTax = Reader("SickMedTax")
-                mSickStateWages0 = Reader("SickStateWages0")
-                ' The column is looked up by name with a case-insensitive fallback, so
-                ' "SickStatetax0" still finds SickStateTax0.
-                mSickStateTax0 = Reader("SickStatetax0")
-                mSickLocalWages0 = Reader("SickLocalWages0")
-                mSickLocalTax0 = Reader("SickLocalTax0")
-                mSickStateWages1 = Reader("SickStateWages1")
-                mSickStateTax1 = Reader("SickStatetax1")
-                mSickLocalWages1 = Reader("SickLocalWages1")
-                mSickLocalTax1 = Reader("SickLocalTax1")
-            End While
-            ' The reader is closed here because the shared Company.Connection is used by other
-            ' commands afterwards.
-            Reader.Close()
+            Try
+                While Reader.Read()
+                    mId = Reader("Id")
+                    mAllocatedTips = Reader("AllocatedTips")
+                    mNonQualPlans = Reader("NonQualPlans")
+                    mOverrideRetirement = Reader("OverrideRetirement")
+                    mOverrideSickPay = Reader("OverrideSickPay")
+                    mOther0 = Reader("Other0")
+                    mOther1 = Reader("Other1")
+                    mOther2 = Reader("Other2")
+                    mOther3 = Reader("Other3")
+                    mSickFedWages = Reader("SickFedWages")
+                    mSickFedTax = Reader("SickFedTax")
+                    mSickSSWages = Reader("SickSSWages")
+                    mSickSSTax = Reader("SickSSTax")
+                    mSickMedWages = Reader("SickMedWages")
+                    mSickMedTax = Reader("SickMedTax")
+                    mSickStateWages0 = Reader("SickStateWages0")
+                    ' The column is looked up by name with a case-insensitive fallback, so
+                    ' "SickStatetax0" still finds SickStateTax0.
+                    mSickStateTax0 = Reader("SickStatetax0")
+                    mSickLocalWages0 = Reader("SickLocalWages0")
+                    mSickLocalTax0 = Reader("SickLocalTax0")
+                    mSickStateWages1 = Reader("SickStateWages1")
+                    mSickStateTax1 = Reader("SickStatetax1")
+                    mSickLocalWages1 = Reader("SickLocalWages1")
+                    mSickLocalTax1 = Reader("SickLocalTax1")
+                End While
+            Finally
+                ' The reader is closed here because the shared Company.Connection is used by other
+                ' commands afterwards.
+                Reader.Close()
+            End Try
         End Sub
 
         ''' <summary>
