@@ -122,12 +122,14 @@ Public Class ExportSelectionForm
         Dim ex As New Reports.ExportProfile(ExIdentifier.AccountBalances)
         Dim frm As New frmExAccounts(ex, ExCategory.Account, ExModifier.Screen)
         frm.ShowDialog()
+        frm.Dispose()
         ex.SaveAccounts()
 
       Case Else
         Reports.AppState.FormStack.Push(Me)
         Dim frm As New frmExSetup(ExportType)
         frm.ShowDialog()
+        frm.Dispose()
     End Select
 
   End Sub
