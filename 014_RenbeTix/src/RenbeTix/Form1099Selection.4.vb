@@ -641,8 +641,8 @@ Partial Public Class Form1099Selection
   End Sub
 
   Private Sub ReloadRemoteStacks()
-    ' Every exception, from the service or from the row loop, ends here silently. Rows already
-    ' added stay in the list.
+    ' Every exception, from the service or from the row loop, ends here and is shown to the user.
+    ' Rows already added stay in the list.
     Try
       Dim ds As DataSet = Nothing
       ' Repeats the request while the result has no tables, which is treated as a dead session.
@@ -650,8 +650,8 @@ Partial Public Class Form1099Selection
       ' returns and the list keeps its old rows.
       While ds Is Nothing OrElse ds.Tables.Count = 0
         Dim Service As PSR.Service = AppSession.Service
-        ' A missing or malformed setting makes the Guid constructor throw. The empty Catch below
-        ' then leaves the list and buttons as they were.
+        ' A missing or malformed setting makes the Guid constructor throw. The Catch below then
+        ' shows the error and leaves the list as it was.
         Dim RemoteGuid As New Guid(AppState.Session.Co.GetSetting("Identification", "Remote GUID", ""))
         ds = Service.RpList_GetByCoGUID(RemoteGuid)
         If ds.Tables.Count = 0 Then
@@ -685,8 +685,10 @@ Partial Public Class Form1099Selection
         Me.lnkRemote_SelectAll.Enabled = False
       End If
 
-    Catch
-
+    Catch ex As Exception
+      Me.btnRemote_Delete.Enabled = (Me.lsvRemote.Items.Count > 0)
+      Me.lnkRemote_SelectAll.Enabled = (Me.lsvRemote.Items.Count > 0)
+      MessageBox.Show(ex.Message, "Remote Reports", MessageBoxButtons.OK, MessageBoxIcon.Error)
     End Try
   End Sub
 
