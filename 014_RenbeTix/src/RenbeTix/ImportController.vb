@@ -68,11 +68,12 @@ Namespace RenbeTix
 						' and does not propagate to the caller.
 						Try
 							lXmlDocument = New Xml.XmlDocument
-							Dim lXmlReader As New Xml.XmlTextReader(as_FileSpec)
-							' With no resolver, the reader does not fetch external DTDs or
-							' entities named in the file while loading.
-							lXmlReader.XmlResolver = Nothing
-							lXmlDocument.Load(lXmlReader) 'Assign TextReader to XmlDocument
+							Using lXmlReader As New Xml.XmlTextReader(as_FileSpec)
+								' With no resolver, the reader does not fetch external DTDs or
+								' entities named in the file while loading.
+								lXmlReader.XmlResolver = Nothing
+								lXmlDocument.Load(lXmlReader) 'Assign TextReader to XmlDocument
+							End Using
 							llError = False
 						Catch ex As Exception
 							'Report on a file that can't be opened.
@@ -138,9 +139,10 @@ Namespace RenbeTix
 			Else
 				Try
 					lXmlDocument = New Xml.XmlDocument
-					Dim lXmlReader As New Xml.XmlTextReader(as_FileSpec)
-					lXmlReader.XmlResolver = Nothing
-					lXmlDocument.Load(lXmlReader) 'Assign TextReader to XmlDocument
+					Using lXmlReader As New Xml.XmlTextReader(as_FileSpec)
+						lXmlReader.XmlResolver = Nothing
+						lXmlDocument.Load(lXmlReader) 'Assign TextReader to XmlDocument
+					End Using
 					llError = False
 				Catch ex As Exception
 					'Report on a file that can't be opened.
@@ -198,9 +200,10 @@ Namespace RenbeTix
 			Else
 				Try
 					lXmlDocument = New Xml.XmlDocument
-					Dim lXmlReader As New Xml.XmlTextReader(as_FileSpec)
-					lXmlReader.XmlResolver = Nothing
-					lXmlDocument.Load(lXmlReader) 'Assign TextReader to XmlDocument
+					Using lXmlReader As New Xml.XmlTextReader(as_FileSpec)
+						lXmlReader.XmlResolver = Nothing
+						lXmlDocument.Load(lXmlReader) 'Assign TextReader to XmlDocument
+					End Using
 					llError = False
 				Catch ex As Exception
 					'Report on a file that can't be opened.
