@@ -261,6 +261,8 @@ Public Class MagneticMediaSelectForm
         For lintInd = 0 To Me.lst.Items.Count - 1
             Me.lst.SetItemChecked(lintInd, False)
         Next lintInd
+
+        EnableOK()
     End Sub
 
     Private Sub lnkCheck_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkCheck.LinkClicked
@@ -269,6 +271,8 @@ Public Class MagneticMediaSelectForm
         For lintInd = 0 To Me.lst.Items.Count - 1
             Me.lst.SetItemChecked(lintInd, True)
         Next lintInd
+
+        EnableOK()
     End Sub
 
 #End Region
