@@ -156,18 +156,21 @@ Public Class PaySelectForm
                     "Suffix FROM aRc WHERE Status =1 ORDER BY " & _
                     "ListPosition"
         Reader = Command.ExecuteReader
-        lstToBePaid.DisplayMember = "Display"
-        Do While Reader.Read
-            Id = CType(Reader("Id"), Integer)
-            Display = cGen.FormatName(Reports.AppState.Company.NameFormat, CType( _
-                        Reader("FirstName"), String), CType(Reader("MiddleName"), String), _
-                        CType(Reader("LastName"), String), CType( _
-                        Reader("Prefix"), String), CType(Reader("Suffix"), String))
-            ' The final 0 stands for the aPa id, since a recipient on the left has no pay record
-            ' yet.
-            lstToBePaid.Items.Add(New cListItem(Display, True, Id, 0))
-        Loop
-        Reader.Close()
+        Try
+            lstToBePaid.DisplayMember = "Display"
+            Do While Reader.Read
+                Id = CType(Reader("Id"), Integer)
+                Display = cGen.FormatName(Reports.AppState.Company.NameFormat, CType( _
+                            Reader("FirstName"), String), CType(Reader("MiddleName"), String), _
+                            CType(Reader("LastName"), String), CType( _
+                            Reader("Prefix"), String), CType(Reader("Suffix"), String))
+                ' The final 0 stands for the aPa id, since a recipient on the left has no pay record
+                ' yet.
+                lstToBePaid.Items.Add(New cListItem(Display, True, Id, 0))
+            Loop
+        Finally
+            Reader.Close()
+        End Try
 
         ' ..enumerate all records from aRc joined to aPa for this data-range ordering by 
         ' ..sequency number into lstWithRecords.  Note:  the "SELECT aPa.Id as IdPa," Any
@@ -181,28 +184,31 @@ Public Class PaySelectForm
         ' comparison uses the calendar day only.
         Command.Parameters.Add("PayDate", OleDb.OleDbType.Date).Value = D0.Date
         Reader = Command.ExecuteReader
-        lstWithRecords.DisplayMember = "Display"
-        Do While Reader.Read
-            ' The WHERE test on aPa columns drops recipients with no matching row, so only those
-            ' paid on D0 reach here.
-            IdPa = CType(Reader("IdPa"), Integer)
-            Id = CType(Reader("IdRc"), Integer)
-            ' Removing from the collection being enumerated is only allowed because Exit For ends
-            ' the loop at once. A second aPa row for the same recipient finds nothing to remove
-            ' and still adds a second line on the right.
-            For Each Item In lstToBePaid.Items
-                If Item.Id = Id Then
-                    lstToBePaid.Items.Remove(Item)
-                    Exit For
-                End If
-            Next
-            Display = cGen.FormatName(Reports.AppState.Company.NameFormat, CType( _
-            Reader("FirstName"), String), CType(Reader("MiddleName"), String), _
-            CType(Reader("LastName"), String), CType( _
-            Reader("Prefix"), String), CType(Reader("Suffix"), String))
-            lstWithRecords.Items.Add(New cListItem(Display, False, Id, IdPa))
-        Loop
-        Reader.Close()
+        Try
+            lstWithRecords.DisplayMember = "Display"
+            Do While Reader.Read
+                ' The WHERE test on aPa columns drops recipients with no matching row, so only those
+                ' paid on D0 reach here.
+                IdPa = CType(Reader("IdPa"), Integer)
+                Id = CType(Reader("IdRc"), Integer)
+                ' Removing from the collection being enumerated is only allowed because Exit For ends
+                ' the loop at once. A second aPa row for the same recipient finds nothing to remove
+                ' and still adds a second line on the right.
+                For Each Item In lstToBePaid.Items
+                    If Item.Id = Id Then
+                        lstToBePaid.Items.Remove(Item)
+                        Exit For
+                    End If
+                Next
+                Display = cGen.FormatName(Reports.AppState.Company.NameFormat, CType( _
+                Reader("FirstName"), String), CType(Reader("MiddleName"), String), _
+                CType(Reader("LastName"), String), CType( _
+                Reader("Prefix"), String), CType(Reader("Suffix"), String))
+                lstWithRecords.Items.Add(New cListItem(Display, False, Id, IdPa))
+            Loop
+        Finally
+            Reader.Close()
+        End Try
 
         ' If no employees in left list, select right list if one exists.
         If lstToBePaid.Items.Count > 0 Then
