@@ -92,23 +92,29 @@ Public Class PaySelectForm2
         If chkPayDate.Checked Then
             ' The saved pay date is used only while locked; otherwise the pay date starts at the
             ' computed Today.
-            dtpPayDate.Value = CDate(AppState.Company.GetSetting("Payroll", "Pay Date", Format(Today, "MM/dd/yyyy")))
+            dtpPayDate.Value = ParseSavedDate(AppState.Company.GetSetting("Payroll", "Pay Date", Format(Today, "MM/dd/yyyy")))
         Else
             dtpPayDate.Value = Today
         End If
 
         chkBeginDate.Checked = CBool(AppState.Company.GetSetting("Payroll", "Begin Lock", "0"))
         ' Begin and end dates are always restored from settings, whether or not they are locked.
-        dtpBeginDate.Value = CDate(AppState.Company.GetSetting("Payroll", "Begin Date", Format(Today, "MM/dd/yyyy")))
+        dtpBeginDate.Value = ParseSavedDate(AppState.Company.GetSetting("Payroll", "Begin Date", Format(Today, "MM/dd/yyyy")))
 
         chkEndDate.Checked = CBool(AppState.Company.GetSetting("Payroll", "End Lock", "0"))
-        dtpEndDate.Value = CDate(AppState.Company.GetSetting("Payroll", "End Date", Format(Today, "MM/dd/yyyy")))
+        dtpEndDate.Value = ParseSavedDate(AppState.Company.GetSetting("Payroll", "End Date", Format(Today, "MM/dd/yyyy")))
 
         ' This is the baseline for dtpPayDate_Validating, so the lists refill only when the pay
         ' date actually changes.
         PriorPayDate = dtpPayDate.Value
 
     End Sub
+
+    Private Function ParseSavedDate(ByVal Text As String) As Date
+        Dim Result As Date
+        If Date.TryParseExact(Text, "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, Result) Then Return Result
+        Return Date.ParseExact(Text, "MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
+    End Function
 
 #End Region
 
@@ -553,6 +559,7 @@ Public Class PaySelectForm2
         ' new date.
         lstToBePaid.Items.Clear()
         lstWithRecords.Items.Clear()
+        PriorPayDate = Date.MinValue
     End Sub
 
 #End Region
