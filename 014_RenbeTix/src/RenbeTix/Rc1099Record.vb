@@ -32,7 +32,7 @@ Namespace RenbeTix
 				mb_CheckCorrected = CType(dtr("CheckCorrected"), Boolean)
 				mb_Check2ndTIN = CType(dtr("Check2ndTIN"), Boolean)
 				mb_MISC_DirectSales = CType(dtr("MISC_DirectSales"), Boolean)
-				ms_INT_RTN = CType(dtr("INT_RTN"), String)
+				ms_INT_RTN = If(IsDBNull(dtr("INT_RTN")), Nothing, CType(dtr("INT_RTN"), String))
 				mb_R_CheckNotDetermined = CType(dtr("R_CheckNotDetermined"), Boolean)
 				mb_R_CheckTotalDistribution = CType(dtr("R_CheckTotalDistribution"), Boolean)
 				me_R_CapitalGain = CType(dtr("R_CapitalGain"), Decimal)
