@@ -660,7 +660,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 						rpbTX_Form941.ButtonText = "Schedule H"
 					Case cEnum.CompanyType.Notforprofit
 						rpbTX_FUTA.Visible = True
-						rpbTX_Form941.CaptionText = "Employer's Quarterly Tax Return."
+						rpbTX_Form941.CaptionText = "Employer's Annual Federal Tax Return."
 						rpbTX_Form941.ButtonText = "Form 944"
 					Case Else
 						rpbTX_FUTA.Visible = True
@@ -927,7 +927,8 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 				btnRemote_Delete.Enabled = False
 				lnkRemote_SelectAll.Enabled = False
 			End If
-		Catch
+		Catch ex As Exception
+			MessageBox.Show(ex.Message, "Remote Reports", MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 
 	End Sub
