@@ -372,7 +372,9 @@ Public Class TGeneral
         Dim ls_Return As String
 
         ' Whole hours come from the whole minutes only; any fraction of a minute is left for the
-        ' minute, decimal or seconds part below.
+        ' decimal or seconds part below. The clock formats round to the whole minute first, so
+        ' the hour and minute parts agree.
+        If ae_Clock = ppTmClockOption.Hour12 Or ae_Clock = ppTmClockOption.Hour24 Then ac_Minutes = cGen.Round(ac_Minutes, cEnum.Round.IntegerRound)
         lc_Hours = System.Convert.ToInt64(Int(ac_Minutes)) \ 60
         Select Case ae_Clock
             Case ppTmClockOption.Hour24, ppTmClockOption.DecimalHour24
