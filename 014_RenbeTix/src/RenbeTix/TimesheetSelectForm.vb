@@ -28,16 +28,19 @@ Public Class TimesheetSelectForm
         ' column rather than the name.
         lcmdLocalEm.CommandText = "SELECT Id, Prefix, LastName, FirstName, MiddleName, Suffix FROM aEm WHERE Status =" & CStr(1) & " ORDER BY ListPosition"
         Dim lrdrLocalEm As OleDb.OleDbDataReader = lcmdLocalEm.ExecuteReader
-        ' The list box shows each item's Display member rather than its ToString text.
-        EmployeeList.DisplayMember = "Display"
-        Dim lstrName As String
-        Do While lrdrLocalEm.Read = True
-            lstrName = Support.cGen.FormatName(Reports.AppState.Company.NameFormat, CType(lrdrLocalEm("FirstName"), String), CType(lrdrLocalEm("MiddleName"), String), CType(lrdrLocalEm("LastName"), String), CType(lrdrLocalEm("Prefix"), String), CType(lrdrLocalEm("Suffix"), String))
-            EmployeeList.Items.Add(New cListItem(lstrName, CType(lrdrLocalEm("Id"), Integer)))
-        Loop
-        ' The reader is closed once all rows are read, because an OleDb connection holds only one
-        ' open reader at a time and this connection is shared across the company.
-        lrdrLocalEm.Close()
+        Try
+            ' The list box shows each item's Display member rather than its ToString text.
+            EmployeeList.DisplayMember = "Display"
+            Dim lstrName As String
+            Do While lrdrLocalEm.Read = True
+                lstrName = Support.cGen.FormatName(Reports.AppState.Company.NameFormat, Convert.ToString(lrdrLocalEm("FirstName")), Convert.ToString(lrdrLocalEm("MiddleName")), Convert.ToString(lrdrLocalEm("LastName")), Convert.ToString(lrdrLocalEm("Prefix")), Convert.ToString(lrdrLocalEm("Suffix")))
+                EmployeeList.Items.Add(New cListItem(lstrName, CType(lrdrLocalEm("Id"), Integer)))
+            Loop
+        Finally
+            ' The reader is always closed after reading, because an OleDb connection holds only one
+            ' open reader at a time and this connection is shared across the company.
+            lrdrLocalEm.Close()
+        End Try
 
         '* set the default selection if we have data
         If EmployeeList.Items.Count > 0 Then
