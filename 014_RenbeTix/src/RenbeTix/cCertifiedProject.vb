@@ -76,33 +76,36 @@ Public Class cCertifiedProject
 
         Dim lo_Reader As OleDb.OleDbDataReader
         lo_Reader = Reports.AppState.Session.Co.Cmd.ExecuteReader
+        Try
 
-        If lo_Reader.HasRows Then
-            lo_Reader.Read()
-            mi_Id = ai_Id
-            mi_ListPosition = lo_Reader("ListPosition")
-            ms_Title = lo_Reader("Title")
-            ms_Location = lo_Reader("Location")
-            ms_Contract = lo_Reader("Contract")
-            me_Contractor = lo_Reader("Contractor")
-            me_Records = lo_Reader("Records")
-            mi_IdDpJb = lo_Reader("IdDpJb")
-            me_WorkClass = lo_Reader("WorkClass")
-            mb_IncludeSex = lo_Reader("IncludeSex")
-            mb_IncludeRace = lo_Reader("IncludeRace")
-            mi_IdCoDed_1 = lo_Reader("IdCoDed_1")
-            mi_IdCoDed_2 = lo_Reader("IdCoDed_2")
-            mb_IncludeDedList = lo_Reader("IncludeDedList")
-            mi_LastPayroll = lo_Reader("LastPayroll")
-            mb_IncludeCertification = lo_Reader("IncludeCertification")
-            mb_FringeProgram = lo_Reader("FringeProgram")
-            mb_FringeCash = lo_Reader("FringeCash")
-            ms_SignatoryName = lo_Reader("SignatoryName")
-            ms_SignatoryTitle = lo_Reader("SignatoryTitle")
-        End If
-        ' The reader must be closed before the shared command or its connection can run anything
-        ' else.
-        lo_Reader.Close()
+            If lo_Reader.HasRows Then
+                lo_Reader.Read()
+                mi_Id = ai_Id
+                mi_ListPosition = lo_Reader("ListPosition")
+                ms_Title = lo_Reader("Title")
+                ms_Location = lo_Reader("Location")
+                ms_Contract = lo_Reader("Contract")
+                me_Contractor = lo_Reader("Contractor")
+                me_Records = lo_Reader("Records")
+                mi_IdDpJb = lo_Reader("IdDpJb")
+                me_WorkClass = lo_Reader("WorkClass")
+                mb_IncludeSex = lo_Reader("IncludeSex")
+                mb_IncludeRace = lo_Reader("IncludeRace")
+                mi_IdCoDed_1 = lo_Reader("IdCoDed_1")
+                mi_IdCoDed_2 = lo_Reader("IdCoDed_2")
+                mb_IncludeDedList = lo_Reader("IncludeDedList")
+                mi_LastPayroll = lo_Reader("LastPayroll")
+                mb_IncludeCertification = lo_Reader("IncludeCertification")
+                mb_FringeProgram = lo_Reader("FringeProgram")
+                mb_FringeCash = lo_Reader("FringeCash")
+                ms_SignatoryName = lo_Reader("SignatoryName")
+                ms_SignatoryTitle = lo_Reader("SignatoryTitle")
+            End If
+        Finally
+            ' The reader must be closed before the shared command or its connection can run anything
+            ' else.
+            lo_Reader.Close()
+        End Try
     End Sub
 #End Region
 
