@@ -90,6 +90,10 @@ Public Class cRpFile
 		If mid = 0 Then et.Rows.Add(er)
 		' The report row is written first, so a failure here leaves the template unchanged.
 		ea.Update(et)
+		If mid = 0 Then
+			Reports.AppState.Session.Co.Cmd.CommandText = "SELECT @@IDENTITY"
+			mid = CInt(Reports.AppState.Session.Co.Cmd.ExecuteScalar())
+		End If
 
 		'
 		' Save Template File
