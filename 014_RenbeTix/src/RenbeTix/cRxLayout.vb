@@ -219,6 +219,7 @@ Public Class cRxLayout
             End Select
 
         Catch ex As Exception
+            Throw
 
         Finally
             If lodr_Layout IsNot Nothing AndAlso lodr_Layout.IsClosed = False Then lodr_Layout.Close()
@@ -348,7 +349,7 @@ Public Class cRxLayout
                 lblnInsert = False
             End If
             ldrow.Item("Identifier") = mae_Identifier
-            ldrow.Item("State") = ms_State
+            ldrow.Item("State") = If(ms_State, String.Empty)
             ldrow.Item("IdRef") = mi_IdRef
             ldrow.Item("TitleStyle") = meTitleStyle
             ldrow.Item("IncludeDateStamp") = mblnIncludeDateStamp
