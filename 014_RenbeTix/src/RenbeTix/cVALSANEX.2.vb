@@ -452,39 +452,43 @@ Public Class TimeEntry
       lc_Command.Parameters.AddWithValue("Id", ai_Id)
       lc_OleDbDataReader = lc_Command.ExecuteReader
 
-      ' When no row has this Id, the fields keep their type defaults: Id 0, Status its zero value,
-      ' dates DateTime.MinValue, strings Nothing.
-      If lc_OleDbDataReader.HasRows() Then
-         lc_OleDbDataReader.Read()
+      Try
 
-         ' Each column is converted directly, so a null in any of them makes the conversion throw.
-         Me.m_IdTm = CInt(lc_OleDbDataReader("Id"))
-         Me.m_IdEm = CInt(lc_OleDbDataReader("IdEm"))
-         Me.m_IdPy = CInt(lc_OleDbDataReader("IdPy"))
-         Me.m_EntryMode = CType(lc_OleDbDataReader("EntryMode"), TGeneral.ppTmMode)
-         Me.m_Status = CType(lc_OleDbDataReader("Status"), RenbeTix.Support.cEnum.Status)
-         ' Index is not stored in aTm and always starts at 0 on load. Abbreviations start empty
-         ' until GetAbbreviations fills them.
-         Me.m_Index = 0
-         Me.m_PunchIn = CDate(lc_OleDbDataReader("PunchIn"))
-         Me.m_PunchOut = CDate(lc_OleDbDataReader("PunchOut"))
-         Me.m_Hours = CDec(lc_OleDbDataReader("Hours"))
-         Me.m_Rate = CDec(lc_OleDbDataReader("Rate"))
-         Me.m_IdCoInc = CInt(lc_OleDbDataReader("IdCoInc"))
-         Me.m_IncType = CType(lc_OleDbDataReader("IncType"), TGeneral.ppTmIncType)
-         Me.m_IncAbbreviation = ""
-         Me.m_IdDp = CInt(lc_OleDbDataReader("IdDp"))
-         Me.m_DpAbbreviation = ""
-         Me.m_IdJ1 = CInt(lc_OleDbDataReader("IdJ1"))
-         Me.m_J1Abbreviation = ""
-         Me.m_IdJ2 = CInt(lc_OleDbDataReader("IdJ2"))
-         Me.m_J2Abbreviation = ""
-         Me.m_IdJ3 = CInt(lc_OleDbDataReader("IdJ3"))
-         Me.m_J3Abbreviation = ""
+         ' When no row has this Id, the fields keep their type defaults: Id 0, Status its zero value,
+         ' dates DateTime.MinValue, strings Nothing.
+         If lc_OleDbDataReader.HasRows() Then
+            lc_OleDbDataReader.Read()
 
-      End If
+            ' Each column is converted directly, so a null in any of them makes the conversion throw.
+            Me.m_IdTm = CInt(lc_OleDbDataReader("Id"))
+            Me.m_IdEm = CInt(lc_OleDbDataReader("IdEm"))
+            Me.m_IdPy = CInt(lc_OleDbDataReader("IdPy"))
+            Me.m_EntryMode = CType(lc_OleDbDataReader("EntryMode"), TGeneral.ppTmMode)
+            Me.m_Status = CType(lc_OleDbDataReader("Status"), RenbeTix.Support.cEnum.Status)
+            ' Index is not stored in aTm and always starts at 0 on load. Abbreviations start empty
+            ' until GetAbbreviations fills them.
+            Me.m_Index = 0
+            Me.m_PunchIn = CDate(lc_OleDbDataReader("PunchIn"))
+            Me.m_PunchOut = CDate(lc_OleDbDataReader("PunchOut"))
+            Me.m_Hours = CDec(lc_OleDbDataReader("Hours"))
+            Me.m_Rate = CDec(lc_OleDbDataReader("Rate"))
+            Me.m_IdCoInc = CInt(lc_OleDbDataReader("IdCoInc"))
+            Me.m_IncType = CType(lc_OleDbDataReader("IncType"), TGeneral.ppTmIncType)
+            Me.m_IncAbbreviation = ""
+            Me.m_IdDp = CInt(lc_OleDbDataReader("IdDp"))
+            Me.m_DpAbbreviation = ""
+            Me.m_IdJ1 = CInt(lc_OleDbDataReader("IdJ1"))
+            Me.m_J1Abbreviation = ""
+            Me.m_IdJ2 = CInt(lc_OleDbDataReader("IdJ2"))
+            Me.m_J2Abbreviation = ""
+            Me.m_IdJ3 = CInt(lc_OleDbDataReader("IdJ3"))
+            Me.m_J3Abbreviation = ""
 
-      lc_OleDbDataReader.Close()
+         End If
+
+      Finally
+         lc_OleDbDataReader.Close()
+      End Try
       lc_OleDbDataReader = Nothing
       lc_Command = Nothing
 
