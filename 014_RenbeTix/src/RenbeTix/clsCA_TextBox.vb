@@ -24,7 +24,7 @@ Public Class clsCA_TextBox
 
   End Function
   Public Sub Remove(ByVal Index As Integer)
-    If Index < Count - 1 Then
+    If Index < Count Then
       mfHost.Controls.Remove(Me(Index))
       List.RemoveAt(Index)
     End If
