@@ -251,11 +251,12 @@ Namespace RenbeTix
                 End If
 
                 ' Get the permission.
-                AppState.Permissions = New cPermissions(AppState.Program.Connection, cdb_Tmp.Id, AppState.User.Id)
+                Dim c_Perms As New cPermissions(AppState.Program.Connection, cdb_Tmp.Id, AppState.User.Id)
 
-                ' AppState.Permissions now holds the new company's permissions, even if this check
-                ' fails and the previous company stays open.
-                If AppState.Permissions.Checked(UserPermission.OpenCompany) = True Then
+                ' AppState.Permissions takes the new company's permissions only once this check
+                ' passes, so a failed check leaves the previous company's permissions in place.
+                If c_Perms.Checked(UserPermission.OpenCompany) = True Then
+                    AppState.Permissions = c_Perms
 
                     ' The previous company is closed only here, after every check has passed.
                     If AppState.Company.IsOpen Then
@@ -310,6 +311,10 @@ Namespace RenbeTix
                             MessageBox.Show("You do not have permission to open this company!  See your system administrator.", "No Permission", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     End Select
 
+                    cdb_Tmp.Close()
+                    If Not IsNothing(cVALSANEX.CurrentUser) Then
+                        cVALSANEX.CurrentUser.IdCompany = 0
+                    End If
                     Return OpenCoResults.NoPermission
 
                 End If
