@@ -123,19 +123,22 @@ Public Class clsCoCustom
     Dim clsReader As OleDbDataReader
 
     clsReader = clsCmd.ExecuteReader
-    ' The reads below need a row for this category and field number. Only the first matching row
-    ' is used.
-    clsReader.Read()
+    Try
+      ' The reads below need a row for this category and field number. Only the first matching row
+      ' is used.
+      clsReader.Read()
 
-    mi_Id = clsReader("Id")
-    memrc = clsReader("EmRc")
-    mi_FieldNumber = clsReader("FieldNumber")
-    ms_Title = clsReader("Title")
-    ms_Abbreviation = clsReader("Abbreviation")
-    me_FieldType = clsReader("FieldType")
+      mi_Id = clsReader("Id")
+      memrc = clsReader("EmRc")
+      mi_FieldNumber = clsReader("FieldNumber")
+      ms_Title = clsReader("Title").ToString()
+      ms_Abbreviation = clsReader("Abbreviation").ToString()
+      me_FieldType = clsReader("FieldType")
 
-    ' Only the reader is closed. The shared company connection stays open for later commands.
-    clsReader.Close()
+    Finally
+      ' Only the reader is closed. The shared company connection stays open for later commands.
+      clsReader.Close()
+    End Try
 
   End Sub
 
