@@ -211,7 +211,7 @@ Public Class clsCoInc
 
         lobj_Comm.Connection = Reports.AppState.Company.Connection
         lobj_Comm.CommandText = "DELETE FROM aCoInc WHERE Id=" & mi_Id
-        lobj_Comm.ExecuteNonQuery()
+        Return lobj_Comm.ExecuteNonQuery() > 0
 
     End Function
 
