@@ -43,8 +43,8 @@ Public Class clsCoState
 			m_lId = CInt(Dr.Item("Id"))
 			m_stats = CType(Dr.Item("Status"), cEnum.Status)
 			m_sAbbreviation = CStr(Dr.Item("Abbreviation"))
-			m_sAccountUI = CStr(Dr.Item("AccountUI"))
-			m_sAccountWH = CStr(Dr.Item("AccountWH"))
+			m_sAccountUI = Dr.Item("AccountUI").ToString()
+			m_sAccountWH = Dr.Item("AccountWH").ToString()
 			m_bRound = CBool(Dr.Item("Round"))
 			m_bMustRound = CBool(Dr.Item("MustRound"))
 		Loop
@@ -76,8 +76,8 @@ Public Class clsCoState
 			m_lId = CInt(Dr.Item("Id"))
 			m_stats = CType(Dr.Item("Status"), cEnum.Status)
 			m_sAbbreviation = CStr(Dr.Item("Abbreviation"))
-			m_sAccountUI = CStr(Dr.Item("AccountUI"))
-			m_sAccountWH = CStr(Dr.Item("AccountWH"))
+			m_sAccountUI = Dr.Item("AccountUI").ToString()
+			m_sAccountWH = Dr.Item("AccountWH").ToString()
 			m_bRound = CBool(Dr.Item("Round"))
 			m_bMustRound = CBool(Dr.Item("MustRound"))
 		Loop
@@ -193,7 +193,7 @@ Public Class clsCoState
 		' An unsaved record (Id 0) matches no row.
 		Cmd.CommandText = "DELETE FROM aCoState WHERE Id=" & m_lId
 		Cmd.Connection = AppState.Company.Connection
-		Cmd.ExecuteNonQuery()
+		Return Cmd.ExecuteNonQuery() > 0
 
 	End Function
 
