@@ -43,7 +43,8 @@ Public Class clsCoTax
 		Dim anchor As Integer
 		Cmd.Connection = AppState.Company.Connection
 		Cmd.CommandText = "SELECT MAX(Anchor) AS NewAnchor FROM aCoTax "
-		anchor = CInt(Cmd.ExecuteScalar) + 1
+		Dim maxAnchor As Object = Cmd.ExecuteScalar
+		If Not IsDBNull(maxAnchor) Then anchor = CInt(maxAnchor) + 1
 		If anchor < 1000 Then anchor = 1000
 
 		' Id 0 marks the line as unsaved; Save assigns the real Id.
