@@ -43,37 +43,40 @@ Public Class clsDDOrg
 	''' </summary>
 	Sub New(ByVal ao_CNN As System.Data.OleDb.OleDbConnection, ByVal ai_Id As Integer)
 		ao_CNN.Open()
+		Try
 
-		Dim lo_CMD As New System.Data.OleDb.OleDbCommand
-		lo_CMD.Connection = ao_CNN
-		lo_CMD.CommandText = "SELECT * FROM aDDOriginator WHERE Id = " & ai_Id
-		Dim lo_DR As System.Data.OleDb.OleDbDataReader = lo_CMD.ExecuteReader
-		lo_DR.Read()
+			Dim lo_CMD As New System.Data.OleDb.OleDbCommand
+			lo_CMD.Connection = ao_CNN
+			lo_CMD.CommandText = "SELECT * FROM aDDOriginator WHERE Id = " & ai_Id
+			Dim lo_DR As System.Data.OleDb.OleDbDataReader = lo_CMD.ExecuteReader
+			lo_DR.Read()
 
-		cst_Id = ai_Id 'Must be set separately, since it is the key
-		cst_SId = lo_DR.Item("SId")
-		cev_Status = lo_DR.Item("Status")
-		cst_OriginatorName = lo_DR.Item("OriginatorName")
-		cst_OriginatorACH = lo_DR.Item("OriginatorACH")
-		cst_OriginatorFEIN = lo_DR.Item("OriginatorFEIN")
-		cet_OriginatorOption = lo_DR.Item("OriginatorOption")
-		cst_DestinationName = lo_DR.Item("DestinationName")
-		cst_DestinationACH = lo_DR.Item("DestinationACH")
-		cst_DDFileSpec = lo_DR.Item("DDFileSpec")
-		cst_IdModifier = lo_DR.Item("IdModifier")
-		cbo_IncludePayroll = lo_DR.Item("IncludePayroll")
-		cbo_IncludeDeposit = lo_DR.Item("IncludeDeposit")
-		cbo_IncludePayment = lo_DR.Item("IncludePayment")
-		cbo_IncludeForm1099MISC = lo_DR.Item("IncludeForm1099MISC")
-		cbo_IncludeForm1099DIV = lo_DR.Item("IncludeForm1099DIV")
-		cbo_IncludeForm1099INT = lo_DR.Item("IncludeForm1099INT")
-		cbo_IncludeForm1099R = lo_DR.Item("IncludeForm1099R")
-		cbo_ExcludeProcessed = lo_DR.Item("ExcludeProcessed")
-		cbo_UseHeaderFile = lo_DR.Item("UseHeaderFile")
-		cst_HeaderFileSpec = lo_DR.Item("HeaderFileSpec")
+			cst_Id = ai_Id 'Must be set separately, since it is the key
+			cst_SId = lo_DR.Item("SId")
+			cev_Status = lo_DR.Item("Status")
+			cst_OriginatorName = lo_DR.Item("OriginatorName")
+			cst_OriginatorACH = lo_DR.Item("OriginatorACH")
+			cst_OriginatorFEIN = lo_DR.Item("OriginatorFEIN")
+			cet_OriginatorOption = lo_DR.Item("OriginatorOption")
+			cst_DestinationName = lo_DR.Item("DestinationName")
+			cst_DestinationACH = lo_DR.Item("DestinationACH")
+			cst_DDFileSpec = lo_DR.Item("DDFileSpec")
+			cst_IdModifier = lo_DR.Item("IdModifier")
+			cbo_IncludePayroll = lo_DR.Item("IncludePayroll")
+			cbo_IncludeDeposit = lo_DR.Item("IncludeDeposit")
+			cbo_IncludePayment = lo_DR.Item("IncludePayment")
+			cbo_IncludeForm1099MISC = lo_DR.Item("IncludeForm1099MISC")
+			cbo_IncludeForm1099DIV = lo_DR.Item("IncludeForm1099DIV")
+			cbo_IncludeForm1099INT = lo_DR.Item("IncludeForm1099INT")
+			cbo_IncludeForm1099R = lo_DR.Item("IncludeForm1099R")
+			cbo_ExcludeProcessed = lo_DR.Item("ExcludeProcessed")
+			cbo_UseHeaderFile = lo_DR.Item("UseHeaderFile")
+			cst_HeaderFileSpec = lo_DR.Item("HeaderFileSpec")
 
-		lo_DR.Close()
-		ao_CNN.Close()
+			lo_DR.Close()
+		Finally
+			ao_CNN.Close()
+		End Try
 	End Sub
 #End Region
 
@@ -83,70 +86,73 @@ Public Class clsDDOrg
 	''' </summary>
 	Public Sub Save(ByVal ao_CNN As System.Data.OleDb.OleDbConnection)
 		ao_CNN.Open()
+		Try
 
-		'get the matching records
-		Dim lo_CMD As New System.Data.OleDb.OleDbCommand
-		lo_CMD.Connection = ao_CNN
-		' When Id is 0 no row matches, so the table is filled empty but still carries the column
-		' schema that NewRow needs.
-		lo_CMD.CommandText = "SELECT TOP 1 * FROM aDDOriginator WHERE Id = " & cst_Id
-		Dim lo_DA As New System.Data.OleDb.OleDbDataAdapter
-		lo_DA.SelectCommand = lo_CMD
-		' The command builder produces the INSERT and UPDATE statements that lo_DA.Update runs. It
-		' needs the select to return the table's key column.
-		Dim lo_CB As New System.Data.OleDb.OleDbCommandBuilder(lo_DA)
-		Dim lo_DT As New System.Data.DataTable
-		lo_DA.Fill(lo_DT)
+			'get the matching records
+			Dim lo_CMD As New System.Data.OleDb.OleDbCommand
+			lo_CMD.Connection = ao_CNN
+			' When Id is 0 no row matches, so the table is filled empty but still carries the column
+			' schema that NewRow needs.
+			lo_CMD.CommandText = "SELECT TOP 1 * FROM aDDOriginator WHERE Id = " & cst_Id
+			Dim lo_DA As New System.Data.OleDb.OleDbDataAdapter
+			lo_DA.SelectCommand = lo_CMD
+			' The command builder produces the INSERT and UPDATE statements that lo_DA.Update runs. It
+			' needs the select to return the table's key column.
+			Dim lo_CB As New System.Data.OleDb.OleDbCommandBuilder(lo_DA)
+			Dim lo_DT As New System.Data.DataTable
+			lo_DA.Fill(lo_DT)
 
-		'get row to update (or create a new one)
-		Dim lo_DR As System.Data.DataRow
-		' A nonzero Id must already exist in the table, or Rows(0) has no row to return.
-		If cst_Id = 0 Then
-			'new record
-			lo_DR = lo_DT.NewRow
-		Else
-			'existing record
-			lo_DR = lo_DT.Rows(0)
-		End If
+			'get row to update (or create a new one)
+			Dim lo_DR As System.Data.DataRow
+			' A nonzero Id must already exist in the table, or Rows(0) has no row to return.
+			If cst_Id = 0 Then
+				'new record
+				lo_DR = lo_DT.NewRow
+			Else
+				'existing record
+				lo_DR = lo_DT.Rows(0)
+			End If
 
-		lo_DR.Item("SId") = cst_SId
-		lo_DR.Item("Status") = cev_Status
-		lo_DR.Item("OriginatorName") = cst_OriginatorName
-		lo_DR.Item("OriginatorACH") = cst_OriginatorACH
-		lo_DR.Item("OriginatorFEIN") = cst_OriginatorFEIN
-		lo_DR.Item("OriginatorOption") = cet_OriginatorOption
-		lo_DR.Item("DestinationName") = cst_DestinationName
-		lo_DR.Item("DestinationACH") = cst_DestinationACH
-		lo_DR.Item("DDFileSpec") = cst_DDFileSpec
-		lo_DR.Item("IdModifier") = cst_IdModifier
-		lo_DR.Item("IncludePayroll") = cbo_IncludePayroll
-		lo_DR.Item("IncludeDeposit") = cbo_IncludeDeposit
-		lo_DR.Item("IncludePayment") = cbo_IncludePayment
-		lo_DR.Item("IncludeForm1099MISC") = cbo_IncludeForm1099MISC
-		lo_DR.Item("IncludeForm1099DIV") = cbo_IncludeForm1099DIV
-		lo_DR.Item("IncludeForm1099INT") = cbo_IncludeForm1099INT
-		lo_DR.Item("IncludeForm1099R") = cbo_IncludeForm1099R
-		lo_DR.Item("ExcludeProcessed") = cbo_ExcludeProcessed
-		lo_DR.Item("UseHeaderFile") = cbo_UseHeaderFile
-		lo_DR.Item("HeaderFileSpec") = cst_HeaderFileSpec
+			lo_DR.Item("SId") = cst_SId
+			lo_DR.Item("Status") = cev_Status
+			lo_DR.Item("OriginatorName") = cst_OriginatorName
+			lo_DR.Item("OriginatorACH") = cst_OriginatorACH
+			lo_DR.Item("OriginatorFEIN") = cst_OriginatorFEIN
+			lo_DR.Item("OriginatorOption") = cet_OriginatorOption
+			lo_DR.Item("DestinationName") = cst_DestinationName
+			lo_DR.Item("DestinationACH") = cst_DestinationACH
+			lo_DR.Item("DDFileSpec") = cst_DDFileSpec
+			lo_DR.Item("IdModifier") = cst_IdModifier
+			lo_DR.Item("IncludePayroll") = cbo_IncludePayroll
+			lo_DR.Item("IncludeDeposit") = cbo_IncludeDeposit
+			lo_DR.Item("IncludePayment") = cbo_IncludePayment
+			lo_DR.Item("IncludeForm1099MISC") = cbo_IncludeForm1099MISC
+			lo_DR.Item("IncludeForm1099DIV") = cbo_IncludeForm1099DIV
+			lo_DR.Item("IncludeForm1099INT") = cbo_IncludeForm1099INT
+			lo_DR.Item("IncludeForm1099R") = cbo_IncludeForm1099R
+			lo_DR.Item("ExcludeProcessed") = cbo_ExcludeProcessed
+			lo_DR.Item("UseHeaderFile") = cbo_UseHeaderFile
+			lo_DR.Item("HeaderFileSpec") = cst_HeaderFileSpec
 
-		' Only a new row is added. An existing row is edited in place, so Update sends an UPDATE
-		' for it rather than an INSERT.
-		If cst_Id = 0 Then
-			lo_DT.Rows.Add(lo_DR) 'New record
-		End If
-		lo_DA.Update(lo_DT)
+			' Only a new row is added. An existing row is edited in place, so Update sends an UPDATE
+			' for it rather than an INSERT.
+			If cst_Id = 0 Then
+				lo_DT.Rows.Add(lo_DR) 'New record
+			End If
+			lo_DA.Update(lo_DT)
 
-		'get autonumber (filled in by Jet engine during update) for new records
-		If cst_Id = 0 Then
-			' @@IDENTITY belongs to this connection, so this must run before the connection is
-			' closed and before any other insert on it. Every row returned carries the same value,
-			' and ExecuteScalar takes the first.
-			lo_CMD.CommandText = "SELECT @@IDENTITY AS IdNew FROM aDDOriginator"
-			cst_Id = lo_CMD.ExecuteScalar()
-		End If
+			'get autonumber (filled in by Jet engine during update) for new records
+			If cst_Id = 0 Then
+				' @@IDENTITY belongs to this connection, so this must run before the connection is
+				' closed and before any other insert on it. Every row returned carries the same value,
+				' and ExecuteScalar takes the first.
+				lo_CMD.CommandText = "SELECT @@IDENTITY AS IdNew FROM aDDOriginator"
+				cst_Id = lo_CMD.ExecuteScalar()
+			End If
 
-        ao_CNN.Close()
+		Finally
+			ao_CNN.Close()
+		End Try
     End Sub
 
 #Region "Delete"
