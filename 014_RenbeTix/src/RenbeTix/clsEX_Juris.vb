@@ -22,7 +22,7 @@ Public Class clsEX_Juris
       Dim reader As OleDb.OleDbDataReader
       Dim amount As Decimal
       Dim nextCheckNumber, id, index As Integer
-      ' Indexed by check account Id, not by position. Example: active Ids 1, 3 and 7 size the
+      ' Indexed by check account Id, not by position. Example: Ids 1, 3 and 7 size the
       ' array to slots 0 through 7, and every slot gets a counter.
       Dim idsCheckNumbers(0) As Integer
       Dim includeAll As Boolean
@@ -39,7 +39,10 @@ Public Class clsEX_Juris
       Dim income As Reports.PayrollIncome
       Dim payee As Reports.Recipient
       Dim dataRow As DataRow
-      Dim writer As StreamWriter
+      Dim writer As StreamWriter = Nothing
+      Dim exportedChecks As New List(Of Reports.PayCheck)
+      Dim exportedDeposits As New List(Of Reports.TaxDeposit)
+      Dim exportedPays As New List(Of Reports.PayRecord)
       Dim dataTable As DataTable
       Dim exportFile As String
       Dim asCheckNumber As String
@@ -59,8 +62,8 @@ Public Class clsEX_Juris
       nextCheckNumber = profile.ReadSetting("Next Check Number", "0")
 
       '*** LOAD CHECK NUMBER ARRAY ***
-      cmd.CommandText = "SELECT Id FROM aCkAct WHERE Status = 1"
-      ' Only accounts with Status = 1 count toward the array size.
+      cmd.CommandText = "SELECT Id FROM aCkAct"
+      ' Every account counts toward the array size, active or not.
       reader = cmd.ExecuteReader
       While reader.Read
          id = CInt(reader.Item("Id"))
@@ -167,9 +170,7 @@ Public Class clsEX_Juris
 
                      Case Else
                         ' Example: account 2 holds 1001. This check gets 1001 and the counter
-                        ' moves to 1002 for the next item on that account. IdCkAct must not exceed
-                        ' the highest active account Id, or the index throws and the catch ends
-                        ' the run.
+                        ' moves to 1002 for the next item on that account.
                         check.CheckNumber = idsCheckNumbers(check.IdCkAct)
                         ' Called before the counter is advanced, so the number saved with the item
                         ' is the one written to the file.
@@ -200,7 +201,7 @@ Public Class clsEX_Juris
                         ' example, 1234.5 becomes "1234.50" and -12 becomes "-12.00".
                         writer.Write("""" & Format(income.Amount, "0.00") & """,")
                         writer.Write("""N"",""N"",")
-                        writer.WriteLine("""" & income.Title & """")
+                        writer.WriteLine("""" & CsvText(income.Title) & """")
                      End If
                   Next
 
@@ -227,7 +228,7 @@ Public Class clsEX_Juris
                         writer.Write("""" & asCheckNumber & """,")
                         writer.Write("""" & Format(amount, "0.00") & """,")
                         writer.Write("""N"",""N"",")
-                        writer.WriteLine("""" & deduction.Title & """")
+                        writer.WriteLine("""" & CsvText(deduction.Title) & """")
                      End If
                   Next
 
@@ -265,7 +266,7 @@ Public Class clsEX_Juris
                      writer.Write("""" & asCheckNumber & """,")
                      writer.Write("""" & Format((amount * -1), "0.00") & """,")
                      writer.Write("""N"",""N"",")
-                     writer.WriteLine("""" & deduction.Title & """")
+                     writer.WriteLine("""" & CsvText(deduction.Title) & """")
                   Next
 
                   '*** WRITE BUCKET ***
@@ -284,12 +285,12 @@ Public Class clsEX_Juris
                         writer.Write("""" & asCheckNumber & """,")
                         writer.Write("""" & Format((income.Amount * -1), "0.00") & """,")
                         writer.Write("""N"",""N"",")
-                        writer.WriteLine("""" & income.Title & """")
+                        writer.WriteLine("""" & CsvText(income.Title) & """")
                      End If
                   Next
 
                   '*** MARK AS EXPORTED ***
-                  check.SetSwitch(SPC.PySwitches.WasExported, True)
+                  exportedChecks.Add(check)
 
                Else
                   ' Counted only for items skipped because they were already exported.
@@ -378,7 +379,7 @@ Public Class clsEX_Juris
                         writer.Write("""" & asCheckNumber & """,")
                         writer.Write("""" & Format(line.Amount, "0.00") & """,")
                         writer.Write("""N"",""N"",")
-                        writer.WriteLine("""" & line.Title & """")
+                        writer.WriteLine("""" & CsvText(line.Title) & """")
                      End If
                   Next
 
@@ -412,12 +413,12 @@ Public Class clsEX_Juris
                         writer.Write("""" & asCheckNumber & """,")
                         writer.Write("""" & Format((line.Amount * -1), "0.00") & """,")
                         writer.Write("""N"",""N"",")
-                        writer.WriteLine("""" & line.Title & """")
+                        writer.WriteLine("""" & CsvText(line.Title) & """")
                      End If
                   Next
 
                   '*** MARK AS EXPORTED ***
-                  deposit.SetSwitch(SPC.PySwitches.WasExported, True)
+                  exportedDeposits.Add(deposit)
 
                Else
                   exportLog.PmtTaxSkipped = exportLog.PmtTaxSkipped + 1
@@ -500,7 +501,7 @@ Public Class clsEX_Juris
                         writer.Write("""" & asCheckNumber & """,")
                         writer.Write("""" & Format(line.Amount, "0.00") & """,")
                         writer.Write("""N"",""N"",")
-                        writer.WriteLine("""" & line.Title & """")
+                        writer.WriteLine("""" & CsvText(line.Title) & """")
                      End If
                   Next
 
@@ -530,12 +531,12 @@ Public Class clsEX_Juris
                         writer.Write("""" & asCheckNumber & """,")
                         writer.Write("""" & Format((line.Amount * -1), "0.00") & """,")
                         writer.Write("""N"",""N"",")
-                        writer.WriteLine("""" & line.Title & """")
+                        writer.WriteLine("""" & CsvText(line.Title) & """")
                      End If
                   Next
 
                   '*** MARK AS EXPORTED ***
-                  deposit.SetSwitch(SPC.PySwitches.WasExported, True)
+                  exportedDeposits.Add(deposit)
 
                Else
                   exportLog.PmtDedSkipped = exportLog.PmtDedSkipped + 1
@@ -617,7 +618,7 @@ Public Class clsEX_Juris
                         writer.Write("""" & asCheckNumber & """,")
                         writer.Write("""" & Format(payItem.Amount, "0.00") & """,")
                         writer.Write("""N"",""N"",")
-                        writer.WriteLine("""" & payItem.Title & """")
+                        writer.WriteLine("""" & CsvText(payItem.Title) & """")
                      End If
                   Next
 
@@ -648,7 +649,7 @@ Public Class clsEX_Juris
                      writer.Write("""" & asCheckNumber & """,")
                      writer.Write("""" & Format((taxLine.Amount * -1), "0.00") & """,")
                      writer.Write("""N"",""N"",")
-                     writer.WriteLine("""" & taxLine.Title & """")
+                     writer.WriteLine("""" & CsvText(taxLine.Title) & """")
                   Next
 
                   '*** WRITE NONMONETARY ***
@@ -666,12 +667,12 @@ Public Class clsEX_Juris
                         writer.Write("""" & asCheckNumber & """,")
                         writer.Write("""" & Format((payItem.Amount * -1), "0.00") & """,")
                         writer.Write("""N"",""N"",")
-                        writer.WriteLine("""" & payItem.Title & """")
+                        writer.WriteLine("""" & CsvText(payItem.Title) & """")
                      End If
                   Next
 
                   '*** MARK AS EXPORTED ***
-                  pay.SetSwitch(SPC.PySwitches.WasExported, True)
+                  exportedPays.Add(pay)
 
                Else
                   exportLog.PaSkipped = exportLog.PaSkipped + 1
@@ -692,14 +693,14 @@ Public Class clsEX_Juris
          '########################
          writer.Close()
 
-         '####################################
-         '#### SECTION: UPDATE CHECK NUMBER ##
-         '####################################
-         For index = 0 To idsCheckNumbers.GetUpperBound(0)
-            ' Reached only when all sections finish. An exception skips this, so the stored
-            ' counters stay as they were. Every slot is saved, including Ids with no active
-            ' account.
-            profile.WriteSetting("Next Check Number: " & index, idsCheckNumbers(index))
+         For Each check In exportedChecks
+            check.SetSwitch(SPC.PySwitches.WasExported, True)
+         Next
+         For Each deposit In exportedDeposits
+            deposit.SetSwitch(SPC.PySwitches.WasExported, True)
+         Next
+         For Each pay In exportedPays
+            pay.SetSwitch(SPC.PySwitches.WasExported, True)
          Next
 
          '*** SET RESULT ***
@@ -729,6 +730,18 @@ Public Class clsEX_Juris
       Finally
          ' Runs in every outcome, so the report can list missing accounts even after an error.
          exportLog.MissingAL = profile.MissingAccountAL
+         Reports.AppState.MainForm.ProgressEnd()
+
+         '####################################
+         '#### SECTION: UPDATE CHECK NUMBER ##
+         '####################################
+         For index = 0 To idsCheckNumbers.GetUpperBound(0)
+            ' Runs in every outcome, so numbers already stored with items are not assigned
+            ' again. Every slot is saved, including Ids with no active account.
+            profile.WriteSetting("Next Check Number: " & index, idsCheckNumbers(index))
+         Next
+
+         If writer IsNot Nothing Then writer.Close()
       End Try
 
    End Sub
@@ -742,6 +755,10 @@ Public Class clsEX_Juris
       report = New Reports.ExportLogReport(exportLog)
       report.Export()
    End Sub
+
+   Private Shared Function CsvText(ByVal Value As String) As String
+      Return Strings.Replace(Value, """", """""")
+   End Function
 
 End Class
 End Namespace
