@@ -71,8 +71,8 @@ Namespace RenbeTix
             myCommand = New OleDbCommand
             myCommand.Connection = Reports.AppState.Company.Connection
 
+            Dim fs As IO.StreamWriter = Nothing
             Try
-                Dim fs As IO.StreamWriter
                 Dim strLine As String
                 Dim sqlstr As String
                 Dim PyAddup As Reports.AddupCalculator.PyAddupType
@@ -653,6 +653,12 @@ Namespace RenbeTix
             Finally
                 ' Runs on every path, so the log lists every missing account found before an
                 ' abort.
+                If fs IsNot Nothing Then
+                    Try
+                        fs.Close()
+                    Catch closeEx As IO.IOException
+                    End Try
+                End If
                 est.MissingAL = oEx.MissingAccountAL
                 Cursor.Current = Cursors.Default
             End Try
