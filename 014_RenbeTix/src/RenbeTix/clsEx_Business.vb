@@ -41,7 +41,7 @@ Public Class clsEx_Business
         Dim strFile As String
         Dim strSQL As String
         Dim oAmount As Decimal
-        Dim sw As IO.StreamWriter
+        Dim sw As IO.StreamWriter = Nothing
 
         Dim oPy As Reports.PayRecord
         Dim oPaDDac As Reports.DirectDeposit
@@ -623,10 +623,10 @@ Public Class clsEx_Business
                             End If
                         Next di
 
-                    End If
+                        ' increment count
+                        If Not OutputData Then eou.PyCount += 1
 
-                    ' increment count
-                    If Not OutputData Then eou.PyCount += 1
+                    End If
 
                 End If
 
@@ -941,6 +941,16 @@ Public Class clsEx_Business
             eou.Result = ExResult.Fail
             eou.Reason = ex.Message
         Finally
+            ' release the file writer, whether or not the run finished
+            If sw IsNot Nothing Then
+                Try
+                    sw.Close()
+                Catch ex As Exception
+                    eou.Result = ExResult.Fail
+                    eou.Reason = ex.Message
+                End Try
+            End If
+
             ' copy missing account array into log object
             eou.MissingAL = Settings.MissingAccountAL
         End Try
