@@ -281,7 +281,7 @@ Namespace RenbeTix
                     If Not IsDBNull(cmd.ExecuteScalar) Then
                       gAccount = profile.LoadAccountName(profile.Identifier, cEnum.ExCategory.Paycheck, cEnum.ExFamily.Income, 0)
                       If IsNothing(gAccount) OrElse gAccount.Length = 0 Then
-                        profile.RecordMissingAccount(cEnum.ExCategory.Paycheck, gJobFamily, 0)
+                        profile.RecordMissingAccount(cEnum.ExCategory.Paycheck, cEnum.ExFamily.Income, 0)
                         gGrossInc = True
                       End If
                       gItemRec.Account = gAccount
@@ -706,7 +706,7 @@ Namespace RenbeTix
                     If Not IsDBNull(cmd.ExecuteScalar) Then
                       gAccount = profile.LoadAccountName(profile.Identifier, cEnum.ExCategory.Form1099, cEnum.ExFamily.Comp, 0)
                       If IsNothing(gAccount) OrElse gAccount.Length = 0 Then
-                        profile.RecordMissingAccount(cEnum.ExCategory.Form1099, gJobFamily, 0)
+                        profile.RecordMissingAccount(cEnum.ExCategory.Form1099, cEnum.ExFamily.Comp, 0)
                         gGrossInc = True
                       End If
                       gItemRec.Account = gAccount
@@ -797,37 +797,40 @@ Namespace RenbeTix
           ' The StreamWriter(String) constructor creates the file or overwrites an existing one,
           ' writing UTF-8.
           gWriter = New IO.StreamWriter(gAccount)
+          Try
 
-          For Each gExportRec In gExportAL
-            ' Each record is: a "PCPGL" line, a description line, the date as MM-dd-yy, the item
-            ' count, then one account line and one amount line per item. For example: PCPGL /
-            ' Payroll for 03-15-2024 / 03-15-24 / 2 / then two account/amount pairs.
-            gWriter.WriteLine("PCPGL")
-            ' A category not listed here would write no description line and shift every following
-            ' line of the record.
-            Select Case gExportRec.Category
-              Case cEnum.ExCategory.Paycheck
-                gWriter.WriteLine("Payroll for " & Format(gExportRec.Paydate, "MM-dd-yyyy"))
-              Case cEnum.ExCategory.TaxPayment
-                gWriter.WriteLine("Tax Deposits for " & Format(gExportRec.Paydate, "MM-dd-yyyy"))
-              Case cEnum.ExCategory.DeductionPayment
-                gWriter.WriteLine("Deduction Payments for " & Format(gExportRec.Paydate, "MM-dd-yyyy"))
-              Case cEnum.ExCategory.Form1099
-                gWriter.WriteLine("Form 1099 Payroll for " & Format(gExportRec.Paydate, "MM-dd-yyyy"))
-            End Select
-            gWriter.WriteLine(Format(gExportRec.Paydate, "MM-dd-yy"))
-            ' The reader relies on this count. It must equal the number of account/amount pairs
-            ' written below.
-            gWriter.WriteLine(CStr(gExportRec.ItemAL.Count)) ' How many items follow
-            For Each gItemRec In gExportRec.ItemAL
-              gWriter.WriteLine(gItemRec.Account)
-              ' "0.00" gives two decimals and no thousands separator. For example, -1234.5 becomes
-              ' "-1234.50". The decimal separator follows the current culture.
-              gWriter.WriteLine(Format(gItemRec.Amount, "0.00"))
+            For Each gExportRec In gExportAL
+              ' Each record is: a "PCPGL" line, a description line, the date as MM-dd-yy, the item
+              ' count, then one account line and one amount line per item. For example: PCPGL /
+              ' Payroll for 03-15-2024 / 03-15-24 / 2 / then two account/amount pairs.
+              gWriter.WriteLine("PCPGL")
+              ' A category not listed here would write no description line and shift every following
+              ' line of the record.
+              Select Case gExportRec.Category
+                Case cEnum.ExCategory.Paycheck
+                  gWriter.WriteLine("Payroll for " & Format(gExportRec.Paydate, "MM-dd-yyyy"))
+                Case cEnum.ExCategory.TaxPayment
+                  gWriter.WriteLine("Tax Deposits for " & Format(gExportRec.Paydate, "MM-dd-yyyy"))
+                Case cEnum.ExCategory.DeductionPayment
+                  gWriter.WriteLine("Deduction Payments for " & Format(gExportRec.Paydate, "MM-dd-yyyy"))
+                Case cEnum.ExCategory.Form1099
+                  gWriter.WriteLine("Form 1099 Payroll for " & Format(gExportRec.Paydate, "MM-dd-yyyy"))
+              End Select
+              gWriter.WriteLine(Format(gExportRec.Paydate, "MM-dd-yy"))
+              ' The reader relies on this count. It must equal the number of account/amount pairs
+              ' written below.
+              gWriter.WriteLine(CStr(gExportRec.ItemAL.Count)) ' How many items follow
+              For Each gItemRec In gExportRec.ItemAL
+                gWriter.WriteLine(gItemRec.Account)
+                ' "0.00" gives two decimals and no thousands separator. For example, -1234.5 becomes
+                ' "-1234.50". The decimal separator follows the current culture.
+                gWriter.WriteLine(Format(gItemRec.Amount, "0.00"))
+              Next
             Next
-          Next
 
-          gWriter.Close()
+          Finally
+            gWriter.Close()
+          End Try
 
           exLog.Result = cEnum.ExResult.Success
 
