@@ -22,7 +22,7 @@ Namespace RenbeTix
             Dim FmtName As cEnum.FormatName
             Dim CkAct As Integer
             ' Indexed directly by checking-account Id. It starts with slot 0 only and grows below
-            ' to the highest current account Id. With current Ids 1 and 3 it ends with four slots,
+            ' to the highest account Id, current or not. With Ids 1 and 3 it ends with four slots,
             ' 0 to 3.
             Dim CheckNumbers() As Integer = {0}
             Dim D As Integer
@@ -31,6 +31,9 @@ Namespace RenbeTix
             Dim Ppd As Reports.DpoRecord
             Dim Ckr As Reports.PayCheck
             Dim Cpa As Reports.PayRecord
+            Dim ExportedCkr As New List(Of Reports.PayCheck)
+            Dim ExportedPmt As New List(Of Reports.TaxDeposit)
+            Dim ExportedCpa As New List(Of Reports.PayRecord)
             Dim Dpr As Reports.PaymentLine
             Dim Ded As Reports.Deduction2
             Dim Inc As Reports.PayrollIncome
@@ -95,7 +98,7 @@ Namespace RenbeTix
                 ' Holds the check-number option: "Existing", "To Be Printed", or any other text,
                 ' which makes the export assign new numbers below.
                 ExportAmount = ExConfig.ReadSetting("Check Number Option", "Existing")
-                Cmd.CommandText = "SELECT Id FROM aCkAct WHERE Status = " & CInt(cEnum.Status.Current)
+                Cmd.CommandText = "SELECT Id FROM aCkAct"
                 Dr = Cmd.ExecuteReader
                 Do While Dr.Read
                     CkAct = Dr.Item("Id")
@@ -144,12 +147,12 @@ Namespace RenbeTix
                         ' when numbers are assigned, which check gets which number.
                         Cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy" & _
                             " ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN #" & _
-                            CStr(DateStart) & "# AND #" & CStr(DateEnd) & "# " & _
+                            SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# " & _
                             "ORDER BY aPy.PayDate, aEm.ListPosition"
                     Else
                         Cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy" & _
                             " ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN #" & _
-                            CStr(DateStart) & "# AND #" & CStr(DateEnd) & "# " & _
+                            SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# " & _
                             "AND aPy.IdCkAct = " & CStr(CkActCount) & _
                             " ORDER BY aPy.PayDate, aEm.ListPosition"
                     End If
@@ -199,7 +202,7 @@ Namespace RenbeTix
                                 ' counter. With a next number of 1001, three checks on that
                                 ' account get 1001, 1002 and 1003, leaving 1004. Reversed checks
                                 ' take a new number the same way. Ckr.IdCkAct has to fall within
-                                ' the array, which only reaches the highest current account Id.
+                                ' the array, which reaches the highest account Id.
                                 Select Case ExportAmount
                                     Case "Existing"
                                         If Ckr.CheckNumber < 0 Then _
@@ -239,10 +242,10 @@ Namespace RenbeTix
                                         Srw.Write("""" & Strings.Format(Inc. _
                                             Amount * D, "0.00") & """" & ",")
                                         Srw.Write("""""" & ",")
-                                        Srw.Write("""" & Inc.Title & """" & ",")
+                                        Srw.Write("""" & CsvText(Inc.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            Empr.Name.FormattedAs(FmtName) & _
+                                            CsvText(Empr.Name.FormattedAs(FmtName)) & _
                                             """")
                                         If IncSSAN Then Srw.Write("," & """" _
                                             & Empr.SSAN & """")
@@ -279,12 +282,12 @@ Namespace RenbeTix
                                             Srw.Write("""" & Strings.Format(Amount _
                                                 * D, "0.00") & """" & ",")
                                             Srw.Write("""""" & ",")
-                                            Srw.Write("""" & Ded.Title & """" & _
+                                            Srw.Write("""" & CsvText(Ded.Title) & """" & _
                                                 ",")
                                             Srw.Write("""" & ExportDetail & """")
                                             If IncName Then Srw.Write("," & _
-                                                """" & Empr.Name.FormattedAs( _
-                                                FmtName) & """")
+                                                """" & CsvText(Empr.Name.FormattedAs( _
+                                                FmtName)) & """")
                                             If IncSSAN Then Srw.Write("," & """" _
                                                 & Empr.SSAN & """")
                                             If IncNumber Then Srw.Write("," & _
@@ -313,8 +316,8 @@ Namespace RenbeTix
                                         D, "0.00") & """" & ",")
                                     Srw.Write("""Net Pay""" & ",")
                                     Srw.Write("""" & ExportDetail & """")
-                                    If IncName Then Srw.Write("," & """" & Empr. _
-                                        Name.FormattedAs(FmtName) & """")
+                                    If IncName Then Srw.Write("," & """" & CsvText(Empr. _
+                                        Name.FormattedAs(FmtName)) & """")
                                     If IncSSAN Then Srw.Write("," & """" & Empr. _
                                         SSAN & """")
                                     If IncNumber Then Srw.Write("," & """" & Empr. _
@@ -344,10 +347,10 @@ Namespace RenbeTix
                                         Srw.Write("""""" & ",")
                                         Srw.Write("""" & Strings.Format(Amount * _
                                             D, "0.00") & """" & ",")
-                                        Srw.Write("""" & Ded.Title & """" & ",")
+                                        Srw.Write("""" & CsvText(Ded.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
-                                        If IncName Then Srw.Write("," & """" & Empr. _
-                                            Name.FormattedAs(FmtName) & """")
+                                        If IncName Then Srw.Write("," & """" & CsvText(Empr. _
+                                            Name.FormattedAs(FmtName)) & """")
                                         If IncSSAN Then Srw.Write("," & """" & Empr. _
                                             SSAN & """")
                                         If IncNumber Then Srw.Write("," & """" & Empr. _
@@ -372,10 +375,10 @@ Namespace RenbeTix
                                         Srw.Write("""""" & ",")
                                         Srw.Write("""" & Strings.Format(Inc.Amount _
                                             * D, "0.00") & """" & ",")
-                                        Srw.Write("""" & Inc.Title & """" & ",")
+                                        Srw.Write("""" & CsvText(Inc.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
-                                        If IncName Then Srw.Write("," & """" & Empr. _
-                                            Name.FormattedAs(FmtName) & """")
+                                        If IncName Then Srw.Write("," & """" & CsvText(Empr. _
+                                            Name.FormattedAs(FmtName)) & """")
                                         If IncSSAN Then Srw.Write("," & """" & Empr. _
                                             SSAN & """")
                                         If IncNumber Then Srw.Write("," & """" & Empr. _
@@ -383,9 +386,9 @@ Namespace RenbeTix
                                         Srw.WriteLine()
                                     End If
                                 Next Inc
-                                ' Marks the check exported only after all of its rows are written.
+                                ' The check is marked exported once the whole file is written.
                                 ' Later runs skip it unless Include All Items is on.
-                                Ckr.SetSwitch(cEnum.PySwitches.NotActivated, True)
+                                ExportedCkr.Add(Ckr)
                             End If
                         ElseIf Ckr.Status = cEnum.Status.Current Then
                             ept.PySkipped = ept.PySkipped + 1
@@ -402,14 +405,14 @@ Namespace RenbeTix
                         ' row order the provider returns.
                         Cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo" & _
                             " INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                            " WHERE DateOfPayment BETWEEN #" & CStr(DateStart) & _
-                            "# AND #" & CStr(DateEnd) & "# " & _
+                            " WHERE DateOfPayment BETWEEN #" & SqlDate(DateStart) & _
+                            "# AND #" & SqlDate(DateEnd) & "# " & _
                             "AND aCoDpo.TaxDed = " & CStr(cEnum.DpoTaxDed.Tax)
                     Else
                         Cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo" & _
                             " INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                            " WHERE DateOfPayment BETWEEN #" & CStr(DateStart) & _
-                            "# AND #" & CStr(DateEnd) & "# " & _
+                            " WHERE DateOfPayment BETWEEN #" & SqlDate(DateStart) & _
+                            "# AND #" & SqlDate(DateEnd) & "# " & _
                             "AND aPmt.IdCkAct = " & CStr(CkActCount) & " " & _
                             "AND aCoDpo.TaxDed = " & CStr(cEnum.DpoTaxDed.Tax)
                     End If
@@ -477,11 +480,11 @@ Namespace RenbeTix
                                         Srw.Write("""" & Strings.Format(Dpr. _
                                             Amount * D, "0.00") & """" & ",")
                                         Srw.Write("""""" & ",")
-                                        Srw.Write("""" & Dpr.Title & """" & _
+                                        Srw.Write("""" & CsvText(Dpr.Title) & """" & _
                                             ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            Ppd.Payee & """")
+                                            CsvText(Ppd.Payee) & """")
                                         ' Payment rows have no SSAN or number, so empty quoted
                                         ' fields keep the same column count as payroll rows.
                                         If IncSSAN Then Srw.Write("," & """""")
@@ -507,7 +510,7 @@ Namespace RenbeTix
                                     * D, "0.00") & """" & ",")
                                 Srw.Write("""Deposit Amount""" & ",")
                                 Srw.Write("""" & ExportDetail & """")
-                                If IncName Then Srw.Write("," & """" & Ppd.Payee & """")
+                                If IncName Then Srw.Write("," & """" & CsvText(Ppd.Payee) & """")
                                 If IncSSAN Then Srw.Write("," & """""")
                                 If IncNumber Then Srw.Write("," & """""")
                                 Srw.WriteLine()
@@ -532,16 +535,16 @@ Namespace RenbeTix
                                         Srw.Write("""""" & ",")
                                         Srw.Write("""" & Strings.Format(Dpr. _
                                             Amount * D, "0.00") & """" & ",")
-                                        Srw.Write("""" & Dpr.Title & """" & ",")
+                                        Srw.Write("""" & CsvText(Dpr.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            Ppd.Payee & """")
+                                            CsvText(Ppd.Payee) & """")
                                         If IncSSAN Then Srw.Write("," & """""")
                                         If IncNumber Then Srw.Write("," & """""")
                                         Srw.WriteLine()
                                     End If
                                 Next Dpr
-                                Pmt.SetSwitch(cEnum.PySwitches.NotActivated, True)
+                                ExportedPmt.Add(Pmt)
                             End If
                         ElseIf Pmt.Status = cEnum.Status.Current Then
                             ept.PmtTaxSkipped = ept.PmtTaxSkipped + 1
@@ -557,14 +560,14 @@ Namespace RenbeTix
                     If CkActCount = 0 Then
                         Cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo" & _
                             " INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                            " WHERE DateOfPayment BETWEEN #" & CStr(DateStart) & _
-                            "# AND #" & CStr(DateEnd) & "# " & _
+                            " WHERE DateOfPayment BETWEEN #" & SqlDate(DateStart) & _
+                            "# AND #" & SqlDate(DateEnd) & "# " & _
                             "AND aCoDpo.TaxDed = " & CStr(cEnum.DpoTaxDed.Ded)
                     Else
                         Cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo" & _
                             " INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                            " WHERE DateOfPayment BETWEEN #" & CStr(DateStart) & _
-                            "# AND #" & CStr(DateEnd) & "# " & _
+                            " WHERE DateOfPayment BETWEEN #" & SqlDate(DateStart) & _
+                            "# AND #" & SqlDate(DateEnd) & "# " & _
                             "AND aPmt.IdCkAct = " & CStr(CkActCount) & " " & _
                             "AND aCoDpo.TaxDed = " & CStr(cEnum.DpoTaxDed.Ded)
                     End If
@@ -628,10 +631,10 @@ Namespace RenbeTix
                                         Srw.Write("""" & Strings.Format(Dpr. _
                                             Amount * D, "0.00") & """" & ",")
                                         Srw.Write("""""" & ",")
-                                        Srw.Write("""" & Dpr.Title & """" & ",")
+                                        Srw.Write("""" & CsvText(Dpr.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            Ppd.Payee & """")
+                                            CsvText(Ppd.Payee) & """")
                                         If IncSSAN Then Srw.Write("," & """""")
                                         If IncNumber Then Srw.Write("," & """""")
                                         Srw.WriteLine()
@@ -653,7 +656,7 @@ Namespace RenbeTix
                                     * D, "0.00") & """" & ",")
                                 Srw.Write("""Deposit Amount""" & ",")
                                 Srw.Write("""" & ExportDetail & """")
-                                If IncName Then Srw.Write("," & """" & Ppd.Payee & """")
+                                If IncName Then Srw.Write("," & """" & CsvText(Ppd.Payee) & """")
                                 If IncSSAN Then Srw.Write("," & """""")
                                 If IncNumber Then Srw.Write("," & """""")
                                 Srw.WriteLine()
@@ -675,16 +678,16 @@ Namespace RenbeTix
                                         Srw.Write("""""" & ",")
                                         Srw.Write("""" & Strings.Format(Dpr. _
                                             Amount * D, "0.00") & """" & ",")
-                                        Srw.Write("""" & Dpr.Title & """" & ",")
+                                        Srw.Write("""" & CsvText(Dpr.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            Ppd.Payee & """")
+                                            CsvText(Ppd.Payee) & """")
                                         If IncSSAN Then Srw.Write("," & """""")
                                         If IncNumber Then Srw.Write("," & """""")
                                         Srw.WriteLine()
                                     End If
                                 Next Dpr
-                                Pmt.SetSwitch(cEnum.PySwitches.NotActivated, True)
+                                ExportedPmt.Add(Pmt)
                             End If
                         ElseIf Pmt.Status = cEnum.Status.Current Then
                             ept.PmtDedSkipped = ept.PmtDedSkipped + 1
@@ -697,12 +700,12 @@ Namespace RenbeTix
                     If CkActCount = 0 Then
                         Cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa" & _
                             " ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & _
-                            CStr(DateStart) & "# AND #" & CStr(DateEnd) & "# " & _
+                            SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# " & _
                             "ORDER BY aPa.PayDate, aRc.ListPosition"
                     Else
                         Cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa" & _
                             " ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & _
-                            CStr(DateStart) & "# AND #" & CStr(DateEnd) & "# " & _
+                            SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# " & _
                             "AND aPa.IdCkAct = " & CStr(CkActCount) & _
                             " ORDER BY aPa.PayDate, aRc.ListPosition"
                     End If
@@ -768,10 +771,10 @@ Namespace RenbeTix
                                         Srw.Write("""" & Strings.Format(Cmp. _
                                             Amount * D, "0.00") & """" & ",")
                                         Srw.Write("""""" & ",")
-                                        Srw.Write("""" & Cmp.Title & """" & ",")
+                                        Srw.Write("""" & CsvText(Cmp.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            I1099.Name.FormattedAs(FmtName) & """")
+                                            CsvText(I1099.Name.FormattedAs(FmtName)) & """")
                                         If IncSSAN Then Srw.Write("," & """" & _
                                             I1099.SSAN & """")
                                         ' For recipients the number column carries Account.
@@ -797,8 +800,8 @@ Namespace RenbeTix
                                     "0.00") & """" & ",")
                                 Srw.Write("""Net Pay""" & ",")
                                 Srw.Write("""" & ExportDetail & """")
-                                If IncName Then Srw.Write("," & """" & I1099.Name. _
-                                    FormattedAs(FmtName) & """")
+                                If IncName Then Srw.Write("," & """" & CsvText(I1099.Name. _
+                                    FormattedAs(FmtName)) & """")
                                 If IncSSAN Then Srw.Write("," & """" & I1099.SSAN & _
                                     """")
                                 If IncNumber Then Srw.Write("," & """" & I1099. _
@@ -820,10 +823,10 @@ Namespace RenbeTix
                                     Srw.Write("""""" & ",")
                                     Srw.Write("""" & Strings.Format(Trm.Amount * D, _
                                         "0.00") & """" & ",")
-                                    Srw.Write("""" & Trm.Title & """" & ",")
+                                    Srw.Write("""" & CsvText(Trm.Title) & """" & ",")
                                     Srw.Write("""" & ExportDetail & """")
-                                    If IncName Then Srw.Write("," & """" & I1099. _
-                                        Name.FormattedAs(FmtName) & """")
+                                    If IncName Then Srw.Write("," & """" & CsvText(I1099. _
+                                        Name.FormattedAs(FmtName)) & """")
                                     If IncSSAN Then Srw.Write("," & """" & I1099. _
                                         SSAN & """")
                                     If IncNumber Then Srw.Write("," & """" & I1099. _
@@ -845,10 +848,10 @@ Namespace RenbeTix
                                         Srw.Write("""""" & ",")
                                         Srw.Write("""" & Strings.Format(Cmp.Amount * _
                                             D, "0.00") & """" & ",")
-                                        Srw.Write("""" & Cmp.Title & """" & ",")
+                                        Srw.Write("""" & CsvText(Cmp.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            I1099.Name.FormattedAs(FmtName) & """")
+                                            CsvText(I1099.Name.FormattedAs(FmtName)) & """")
                                         If IncSSAN Then Srw.Write("," & """" & _
                                             I1099.SSAN & """")
                                         If IncNumber Then Srw.Write("," & """" & _
@@ -856,7 +859,7 @@ Namespace RenbeTix
                                         Srw.WriteLine()
                                     End If
                                 Next Cmp
-                                Cpa.SetSwitch(cEnum.PySwitches.NotActivated, True)
+                                ExportedCpa.Add(Cpa)
                             End If
                         ElseIf Cpa.Status = cEnum.Status.Current Then
                             ept.PaSkipped = ept.PaSkipped + 1
@@ -866,6 +869,15 @@ Namespace RenbeTix
                     ept.IsPaActive = False
                 End If
                 Reports.AppState.MainForm.ProgressEnd()
+                For Each Ckr In ExportedCkr
+                    Ckr.SetSwitch(cEnum.PySwitches.NotActivated, True)
+                Next Ckr
+                For Each Pmt In ExportedPmt
+                    Pmt.SetSwitch(cEnum.PySwitches.NotActivated, True)
+                Next Pmt
+                For Each Cpa In ExportedCpa
+                    Cpa.SetSwitch(cEnum.PySwitches.NotActivated, True)
+                Next Cpa
                 ' Skipped items are not counted here. A range in which everything was already
                 ' exported therefore ends as Empty.
                 If ept.PyCount = 0 And _
@@ -902,6 +914,7 @@ Namespace RenbeTix
                 ' Set in every outcome, so the report can list missing accounts even after a
                 ' failure.
                 ept.MissingAL = ExConfig.MissingAccountAL
+                Reports.AppState.MainForm.ProgressEnd()
                 Cursor.Current = Cursors.Default
             End Try
         End Sub
@@ -914,6 +927,14 @@ Namespace RenbeTix
             Dim Rpt As New Reports.ExportLogReport(ept)
             Rpt.Export()
         End Sub
+
+        Private Shared Function SqlDate(ByVal Value As Date) As String
+            Return Value.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
+        End Function
+
+        Private Shared Function CsvText(ByVal Value As String) As String
+            Return Strings.Replace(Value, """", """""")
+        End Function
 
     End Class
 End Namespace
