@@ -65,6 +65,9 @@ Partial Public Class clsEx_Expand
 		Dim dep As Reports.TaxDeposit
 		Dim dpLine As Reports.PaymentLine
 		Dim py As Reports.PayCheck
+		Dim exportedPy As New List(Of Reports.PayCheck)
+		Dim exportedDep As New List(Of Reports.TaxDeposit)
+		Dim exportedPayRec As New List(Of Reports.PayRecord)
 		Dim rcp As Reports.Recipient
 		Dim dr As DataRow
 		Dim dt As DataTable					'Data table that holds our data once it is read from tables
@@ -92,6 +95,7 @@ Partial Public Class clsEx_Expand
 		py = Nothing
 		payRec = Nothing
 		rd = Nothing
+		mdr = Nothing
 		strSQL = ""
 		strExportType = ""
 		strHelper = ""
@@ -339,7 +343,7 @@ Partial Public Class clsEx_Expand
 
 			'Build an array that holds the next check number for each checking account,
 			'so they can be used or updated within both payroll and Form 1099 transactions:
-			cmd.CommandText = "SELECT Id FROM aCkAct WHERE Status = " & CStr(cEnum.Status.Active)
+			cmd.CommandText = "SELECT Id FROM aCkAct"
 			mdr = cmd.ExecuteReader
 			Do While mdr.Read
 				idck = CInt(mdr.Item("Id"))
@@ -446,9 +450,9 @@ Partial Public Class clsEx_Expand
 				If idCkAct = 0 Then 'No account selection:
 					' Rows are ordered by pay date, then employee list position. This sets the
 					' order of detail lines and of queued summary rows.
-					cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & "WHERE PayDate BETWEEN #" & CStr(_startTime) & "# AND " & "#" & CStr(_endTime) & "# ORDER BY aPy.PayDate, aEm.ListPosition"
+					cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & "WHERE PayDate BETWEEN #" & _startTime.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & _endTime.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# ORDER BY aPy.PayDate, aEm.ListPosition"
 				Else 'Select checking account
-					cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & "WHERE PayDate BETWEEN #" & CStr(_startTime) & "# AND " & "#" & CStr(_endTime) & "# AND aPy.IdCkAct = " & idCkAct & " " & "ORDER BY aPy.PayDate, aEm.ListPosition"
+					cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & "WHERE PayDate BETWEEN #" & _startTime.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & _endTime.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPy.IdCkAct = " & idCkAct & " " & "ORDER BY aPy.PayDate, aEm.ListPosition"
 				End If
 				'Open and load payroll data set with payroll item ids.
 				da = New OleDbDataAdapter
@@ -962,15 +966,14 @@ Partial Public Class clsEx_Expand
 								dctDiscountSum = dctDiscountSum + _discountAmount
 							End If
 
-							' The per-check totals must be read above before this reset. Marking
-							' the check exported is the last step, after its rows have been
-							' written or queued.
+							' The per-check totals must be read above before this reset. The check
+							' is listed for marking as exported once the whole file is written.
 							TotalTax = 0 'Reset to zero for next time through the loop.
 							_grossTotal = 0
 							TotalJobAmount = 0
 							_discountAmount = 0
 							dctRndAdjustment = 0
-							py.SetSwitch(cEnum.PySwitches.Exported, True)
+							exportedPy.Add(py)
 						End If
 					ElseIf py.Status = cEnum.Status.Active Then
 						' Item is in Use
@@ -1525,6 +1528,10 @@ Partial Public Class clsEx_Expand
 										End If
 										intCol = 0
 										strTmp = Delimiter
+										If IsFixedWidth Then
+											LineBuffer = New System.Text.StringBuilder
+											LineBuffer.Length = LineWidth
+										End If
 										For Each strHelper In PyHeaderColumns
 											If intCol = PyHeaderColumns.Count - 1 Then
 												Delimiter = ""
@@ -1874,9 +1881,9 @@ Partial Public Class clsEx_Expand
 					' Both queries keep only tax-kind deposits. An idCkAct of 0 takes every
 					' checking account; otherwise only that account's payments are taken. BETWEEN
 					' includes both end dates.
-					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & CStr(dateStart) & "# AND " & "#" & CStr(dateEnd) & "# AND aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Tax)
+					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Tax)
 				Else 'Select checking account
-					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & CStr(dateStart) & "# AND " & "#" & CStr(dateEnd) & "# AND aPmt.IdCkAct = " & idCkAct & " AND " & "aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Tax)
+					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPmt.IdCkAct = " & idCkAct & " AND " & "aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Tax)
 				End If
 
 				da = New OleDbDataAdapter
@@ -2051,7 +2058,7 @@ Partial Public Class clsEx_Expand
 								End If
 							Next
 
-							dep.SetSwitch(cEnum.PySwitches.Exported, True)
+							exportedDep.Add(dep)
 						End If
 
 					ElseIf dep.Status = cEnum.Status.Active Then
@@ -2091,9 +2098,9 @@ Partial Public Class clsEx_Expand
 				End If
 
 				If idCkAct = 0 Then 'No account selection:
-					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & CStr(dateStart) & "# AND " & "#" & CStr(dateEnd) & "# AND aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Deduction)
+					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Deduction)
 				Else 'Select checking account
-					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & CStr(dateStart) & "# AND " & "#" & CStr(dateEnd) & "# AND aPmt.IdCkAct = " & idCkAct & " AND " & "aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Deduction)
+					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPmt.IdCkAct = " & idCkAct & " AND " & "aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Deduction)
 				End If
 
 				da = New OleDbDataAdapter
@@ -2262,7 +2269,7 @@ Partial Public Class clsEx_Expand
 									End If
 								End If
 							Next
-							dep.SetSwitch(cEnum.PySwitches.Exported, True)
+							exportedDep.Add(dep)
 						End If
 
 					ElseIf dep.Status = cEnum.Status.Active Then
@@ -2446,9 +2453,9 @@ Partial Public Class clsEx_Expand
 				End If
 
 				If idCkAct = 0 Then 'No account selection:
-					cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & CStr(dateStart) & "# AND " & "#" & CStr(dateEnd) & "# ORDER BY aPa.PayDate, aRc.ListPosition"
+					cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# ORDER BY aPa.PayDate, aRc.ListPosition"
 				Else 'Select checking account
-					cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & CStr(dateStart) & "# AND " & "#" & CStr(dateEnd) & "# AND aPa.IdCkAct = " & idCkAct & " ORDER BY aPa.PayDate, aRc.ListPosition"
+					cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPa.IdCkAct = " & idCkAct & " ORDER BY aPa.PayDate, aRc.ListPosition"
 				End If
 				'Open and load data set with Form 1099 item ids.
 				da = New OleDbDataAdapter
@@ -2740,6 +2747,10 @@ Partial Public Class clsEx_Expand
 									Else
 										intCol = 0
 										strTmp = Delimiter
+										If IsFixedWidth Then
+											LineBuffer = New System.Text.StringBuilder
+											LineBuffer.Length = LineWidth
+										End If
 										For Each strHelper In PaHeaderColumns
 											If intCol = PaHeaderColumns.Count - 1 Then
 												Delimiter = ""
@@ -2873,7 +2884,7 @@ Partial Public Class clsEx_Expand
 							TotalJobAmount = 0
 							_discountAmount = 0
 							dctRndAdjustment = 0
-							payRec.SetSwitch(cEnum.PySwitches.Exported, True)
+							exportedPayRec.Add(payRec)
 						End If
 					ElseIf payRec.Status = cEnum.Status.Active Then
 						_logType.PaSkipped = _logType.PaSkipped + 1
@@ -3562,6 +3573,7 @@ Partial Public Class clsEx_Expand
 								Next
 								Delimiter = strTmp
 								If IsFixedWidth Then
+									LineBuffer.Length = LineWidth 'Increase null-padded.
 									OutputWriter.WriteLine(LineBuffer)
 								Else
 									OutputWriter.WriteLine()
@@ -3663,6 +3675,16 @@ Partial Public Class clsEx_Expand
 				_tempPath = ConfigStore.ReadSetting("End of File", "EOF")
 				OutputWriter.Write(_tempPath)
 			End If
+			' Items are marked exported only once every section is written.
+			For Each py In exportedPy
+				py.SetSwitch(cEnum.PySwitches.Exported, True)
+			Next
+			For Each dep In exportedDep
+				dep.SetSwitch(cEnum.PySwitches.Exported, True)
+			Next
+			For Each payRec In exportedPayRec
+				payRec.SetSwitch(cEnum.PySwitches.Exported, True)
+			Next
 
 			' NothingFound only when all eight exported and reversed counts are 0. Skipped items
 			' do not count as found.
@@ -3697,6 +3719,10 @@ Partial Public Class clsEx_Expand
 			_logType.Reason = ex.Message
 		Finally
 			' Runs on success and failure alike. MissingAL gets the same list object, not a copy.
+			Reports.AppState.MainForm.ProgressEnd()
+			If mdr IsNot Nothing AndAlso Not mdr.IsClosed Then
+				mdr.Close()
+			End If
 			If OutputWriter IsNot Nothing Then
 				OutputWriter.Close()
 			End If
