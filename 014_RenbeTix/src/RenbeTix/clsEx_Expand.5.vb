@@ -119,7 +119,7 @@ Partial Public Class clsEx_Expand
                ' A column placed left of the previous column is moved up to the previous column's
                ' position.
                If iColWidthPrev > CInt(ssDelPxg(1)) Then
-                  sDelPxg = ssDelPxg(0) & ":" & iColWidthPrev
+                  sDelPxg = ssDelPxg(0) & ":" & iColWidthPrev : ssDelPxg = sDelPxg.Split(CType(":", Char))
                End If
                ' A position past the last character is pulled back to LineWidth - 1, or to 0 when
                ' LineWidth is below 1. With LineWidth 80, "12:95" becomes "12:79".
@@ -316,7 +316,8 @@ Partial Public Class clsEx_Expand
             bDoTitle = True
          Case RenbeTix.Support.cEnum.ppExpandExport.ppeEmRcContract : sTitle = "Contract" : If IsFixedWidth Then LineBuffer.Insert(iDelPos, sTitle) Else OutputWriter.Write(QuoteMark & sTitle & (QuoteMark & Delimiter))
             bDoTitle = True
-         Case RenbeTix.Support.cEnum.ppExpandExport.ppeEmRcBadge : sTitle = "Badge" : OutputWriter.Write(QuoteMark & sTitle & (QuoteMark & Delimiter)) : bDoTitle = True
+         Case RenbeTix.Support.cEnum.ppExpandExport.ppeEmRcBadge : sTitle = "Badge" : If IsFixedWidth Then LineBuffer.Insert(iDelPos, sTitle) Else OutputWriter.Write(QuoteMark & sTitle & (QuoteMark & Delimiter))
+            bDoTitle = True
       End Select
       ' Only columns that left bDoTitle False get here, including ppeje_TTail and ppeje_THead.
       ' Custom-field headings come from set 1 when only IncludeEmRcOne is on. With both flags on
