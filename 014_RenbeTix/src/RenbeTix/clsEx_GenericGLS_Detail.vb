@@ -33,11 +33,14 @@ Public Class clsEx_GenericGLS_Detail
         Dim Line As Reports.PaymentLine
         Dim Pa As Reports.PayRecord
         Dim Py As Reports.PayCheck
+        Dim ExportedPy As New List(Of Reports.PayCheck)
+        Dim ExportedPmt As New List(Of Reports.TaxDeposit)
+        Dim ExportedPa As New List(Of Reports.PayRecord)
         Dim tbl As DataTable, row As DataRow
-        Dim sw As StreamWriter
+        Dim sw As StreamWriter = Nothing
         Dim IsIncIsNonMonRemitted As Boolean
         Dim IsDedAmt As Decimal
-        ' Holds one slot so that index 0 exists even when no active check account is found.
+        ' Holds one slot so that index 0 exists even when no check account is found.
         Dim AL(0) As Integer
         Dim i As Integer, ckNum As Integer
         Dim ckNumType, CheckNum, ExportFile As String
@@ -52,11 +55,11 @@ Public Class clsEx_GenericGLS_Detail
         ckNumType = ExDef.ReadSetting("Check Number Option", "Existing")
         ckNum = ExDef.ReadSetting("Next Check Number", "0")
 
-        cmd.CommandText = "SELECT Id FROM aCkAct WHERE Status = " & CkActStatus.Active
+        cmd.CommandText = "SELECT Id FROM aCkAct"
         dbr = cmd.ExecuteReader
         While dbr.Read()
             i = dbr.Item("Id")
-            ' AL is indexed directly by check account Id, so it must span the highest active Id.
+            ' AL is indexed directly by check account Id, so it must span the highest Id.
             ' ReDim without Preserve wipes earlier contents, so this loop only sizes the array.
             ' The stored values are loaded in the loop below, which must stay after it.
             If i > AL.GetUpperBound(0) Then
@@ -97,7 +100,7 @@ Public Class clsEx_GenericGLS_Detail
             If ExDef.ReadSetting("Include Payroll", "1") Then
                 ExLog.IsPyActive = True
                 cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm" & _
-                    " WHERE PayDate BETWEEN #" & DateStart & "# AND #" & DateEnd & "# AND aPy.Status = " & PyStatus.Active & _
+                    " WHERE PayDate BETWEEN #" & DateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND #" & DateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPy.Status = " & PyStatus.Active & _
                     " ORDER BY aEm.ListPosition"
                 adp = New OleDb.OleDbDataAdapter
                 adp.SelectCommand = cmd
@@ -155,9 +158,9 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Inc.Amount, "0.00") & """" & ",")       ' Amount
                                 ' The offset field is always written empty.
                                 sw.Write("""""" & ",")                                  ' Off Set I.D.
-                                sw.Write("""" & Inc.Title & """" & ",")                     ' Memo
+                                sw.Write("""" & CsvText(Inc.Title) & """" & ",")                     ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                                sw.WriteLine("""" & Ern.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")   ' Not Used 
+                                sw.WriteLine("""" & CsvText(Ern.Name.FormattedAs(cEnum.FormatName.LastFirst)) & """")   ' Not Used 
                             End If
                         Next
                         For Each Ded In Py.DeductionItems
@@ -178,9 +181,9 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Py.PayDate, "MM/dd/yy") & """" & ",")   ' Date
                                 sw.Write("""" & Format(IsDedAmt, "0.00") & """" & ",")         ' Amount
                                 sw.Write("""""" & ",")                                  ' Off Set I.D.
-                                sw.Write("""" & Ded.Title & """" & ",")                     ' Memo
+                                sw.Write("""" & CsvText(Ded.Title) & """" & ",")                     ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                                sw.WriteLine("""" & Ern.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")   ' Not Used 
+                                sw.WriteLine("""" & CsvText(Ern.Name.FormattedAs(cEnum.FormatName.LastFirst)) & """")   ' Not Used 
                             End If
                         Next
                         ' Net Pay:  A calculated field so there is no ID defined if the user wants this printed
@@ -196,7 +199,7 @@ Public Class clsEx_GenericGLS_Detail
                         sw.Write("""" & Format(Py.NetPay, "0.00") & """" & ",")        ' Amount
                         sw.Write("""" & "Net Pay" & """" & ",")                         ' Memo
                         sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                        sw.WriteLine("""" & Ern.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")   ' Not Used 
+                        sw.WriteLine("""" & CsvText(Ern.Name.FormattedAs(cEnum.FormatName.LastFirst)) & """")   ' Not Used 
 
                         ' Employee Deductions shown in the employee portion of their check
                         For Each Ded In Py.DeductionItems
@@ -214,9 +217,9 @@ Public Class clsEx_GenericGLS_Detail
                             sw.Write("""" & Format(Py.PayDate, "MM/dd/yy") & """" & ",")   ' Date
                             sw.Write("""""" & ",")                                  ' Off Set I.D.
                             sw.Write("""" & Format(IsDedAmt, "0.00") & """" & ",")         ' Amount
-                            sw.Write("""" & Ded.Title & """" & ",")                     ' Memo
+                            sw.Write("""" & CsvText(Ded.Title) & """" & ",")                     ' Memo
                             sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                            sw.WriteLine("""" & Ern.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")   ' Not Used 
+                            sw.WriteLine("""" & CsvText(Ern.Name.FormattedAs(cEnum.FormatName.LastFirst)) & """")   ' Not Used 
                         Next
 
                         ' Export Non-Monetary Income
@@ -230,15 +233,14 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Py.PayDate, "MM/dd/yy") & """" & ",")   ' Date
                                 sw.Write("""""" & ",")                                  ' Off Set I.D.
                                 sw.Write("""" & Format(Inc.Amount, "0.00") & """" & ",")       ' Amount
-                                sw.Write("""" & Inc.Title & """" & ",")                     ' Memo
+                                sw.Write("""" & CsvText(Inc.Title) & """" & ",")                     ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                                sw.WriteLine("""" & Ern.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")   ' Not Used 
+                                sw.WriteLine("""" & CsvText(Ern.Name.FormattedAs(cEnum.FormatName.LastFirst)) & """")   ' Not Used 
                             End If
                         Next
 
-                        ' The exported flag is set as soon as this item's rows are written, before
-                        ' the file is closed.
-                        Py.SetSwitch(PySwitches.Exported, True)
+                        ' The exported flag is set once the whole file is written.
+                        ExportedPy.Add(Py)
                     Else
                         ExLog.PySkipped += 1
                     End If
@@ -253,7 +255,7 @@ Public Class clsEx_GenericGLS_Detail
             If ExDef.ReadSetting("Include Tax Deposits", "0") Then
                 ExLog.IsPmtTaxActive = True
                 cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                    " WHERE DateOfPayment BETWEEN #" & DateStart & "# AND #" & DateEnd & "# AND aCoDpo.TaxDed = " & DedTaxDed.Tax & _
+                    " WHERE DateOfPayment BETWEEN #" & DateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND #" & DateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aCoDpo.TaxDed = " & DedTaxDed.Tax & _
                     " AND aPmt.Status = " & PyStatus.Active
                 adp = New OleDb.OleDbDataAdapter
                 adp.SelectCommand = cmd
@@ -298,11 +300,11 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Pmt.DateOfPayment, "MM/dd/yy") & """" & ",") ' Date
                                 sw.Write("""" & Format(Line.Amount, "0.00") & """" & ",")           ' Amount
                                 sw.Write("""""" & ",")                                            ' Off Set I.D.
-                                sw.Write("""" & Line.Title & """" & ",")                        ' Memo
+                                sw.Write("""" & CsvText(Line.Title) & """" & ",")                        ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                          ' Number 
                                 ' For deposits the last field holds the payee of the deposit
                                 ' record, not a person's name.
-                                sw.WriteLine("""" & Dpo.Payee & """")                           ' Not Used 
+                                sw.WriteLine("""" & CsvText(Dpo.Payee) & """")                           ' Not Used 
                             End If
                         Next
 
@@ -317,7 +319,7 @@ Public Class clsEx_GenericGLS_Detail
                         sw.Write("""" & Format(Pmt.PaymentAmount, "0.00") & """" & ",")   ' Amount
                         sw.Write("""" & "Deposit Amount" & """" & ",")                  ' Memo
                         sw.Write("""" & CheckNum & """" & ",")                          ' Number 
-                        sw.WriteLine("""" & Dpo.Payee & """")                           ' Not Used 
+                        sw.WriteLine("""" & CsvText(Dpo.Payee) & """")                           ' Not Used 
 
                         ' Export refunds
                         For Each Line In Pmt.LineAL
@@ -330,12 +332,12 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Pmt.DateOfPayment, "MM/dd/yy") & """" & ",") ' Date
                                 sw.Write("""""" & ",")                                          ' Off Set I.D.
                                 sw.Write("""" & Format(Line.Amount, "0.00") & """" & ",")           ' Amount
-                                sw.Write("""" & Line.Title & """" & ",")                        ' Memo
+                                sw.Write("""" & CsvText(Line.Title) & """" & ",")                        ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                          ' Number 
-                                sw.WriteLine("""" & Dpo.Payee & """")                           ' Not Used 
+                                sw.WriteLine("""" & CsvText(Dpo.Payee) & """")                           ' Not Used 
                             End If
                         Next
-                        Pmt.SetSwitch(PySwitches.Exported, True)
+                        ExportedPmt.Add(Pmt)
                     Else
                         ExLog.PmtTaxSkipped += 1
                     End If
@@ -349,7 +351,7 @@ Public Class clsEx_GenericGLS_Detail
                 ' Deduction payments are read with the same deposit class as tax deposits. Only
                 ' the TaxDed filter and the account category differ.
                 cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                    " WHERE DateOfPayment BETWEEN #" & DateStart & "# AND #" & DateEnd & "# AND aCoDpo.TaxDed = " & DedTaxDed.Deduction & _
+                    " WHERE DateOfPayment BETWEEN #" & DateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND #" & DateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aCoDpo.TaxDed = " & DedTaxDed.Deduction & _
                     " AND aPmt.Status = " & PyStatus.Active
                 adp = New OleDb.OleDbDataAdapter
                 adp.SelectCommand = cmd
@@ -390,9 +392,9 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Pmt.DateOfPayment, "MM/dd/yy") & """" & ",") ' Date
                                 sw.Write("""" & Format(Line.Amount, "0.00") & """" & ",")           ' Amount
                                 sw.Write("""""" & ",")                                            ' Off Set I.D.
-                                sw.Write("""" & Line.Title & """" & ",")                        ' Memo
+                                sw.Write("""" & CsvText(Line.Title) & """" & ",")                        ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                          ' Number 
-                                sw.WriteLine("""" & Dpo.Payee & """")                           ' Not Used 
+                                sw.WriteLine("""" & CsvText(Dpo.Payee) & """")                           ' Not Used 
                             End If
                         Next
 
@@ -407,7 +409,7 @@ Public Class clsEx_GenericGLS_Detail
                         sw.Write("""" & Format(Pmt.PaymentAmount, "0.00") & """" & ",")   ' Amount
                         sw.Write("""" & "Payment Amount" & """" & ",")                  ' Memo
                         sw.Write("""" & CheckNum & """" & ",")                          ' Number 
-                        sw.WriteLine("""" & Dpo.Payee & """")                           ' Not Used 
+                        sw.WriteLine("""" & CsvText(Dpo.Payee) & """")                           ' Not Used 
 
                         ' Export refunds
                         For Each Line In Pmt.LineAL
@@ -420,12 +422,12 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Pmt.DateOfPayment, "MM/dd/yy") & """" & ",") ' Date
                                 sw.Write("""""" & ",")                                          ' Off Set I.D.
                                 sw.Write("""" & Format(Line.Amount, "0.00") & """" & ",")           ' Amount
-                                sw.Write("""" & Line.Title & """" & ",")                        ' Memo
+                                sw.Write("""" & CsvText(Line.Title) & """" & ",")                        ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                          ' Number 
-                                sw.WriteLine("""" & Dpo.Payee & """")                           ' Not Used 
+                                sw.WriteLine("""" & CsvText(Dpo.Payee) & """")                           ' Not Used 
                             End If
                         Next
-                        Pmt.SetSwitch(PySwitches.Exported, True)
+                        ExportedPmt.Add(Pmt)
                     Else
                         ExLog.PmtDedSkipped += 1
                     End If
@@ -439,7 +441,7 @@ Public Class clsEx_GenericGLS_Detail
                 ' Sorted by pay date first, then by recipient position. Payroll is sorted by
                 ' employee position only.
                 cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc" & _
-                    " WHERE PayDate BETWEEN #" & DateStart & "# AND #" & DateEnd & "# AND aPa.Status = " & PyStatus.Active & _
+                    " WHERE PayDate BETWEEN #" & DateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND #" & DateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPa.Status = " & PyStatus.Active & _
                     " ORDER BY aPa.PayDate, aRc.ListPosition"
                 adp = New OleDb.OleDbDataAdapter
                 adp.SelectCommand = cmd
@@ -481,9 +483,9 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Pa.PayDate, "MM/dd/yy") & """" & ",")   ' Date
                                 sw.Write("""" & Format(Cmp.Amount, "0.00") & """" & ",")       ' Amount
                                 sw.Write("""""" & ",")                                  ' Off Set I.D.
-                                sw.Write("""" & Cmp.Title & """" & ",")                     ' Memo
+                                sw.Write("""" & CsvText(Cmp.Title) & """" & ",")                     ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                                sw.WriteLine("""" & Rc.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")    ' Not Used 
+                                sw.WriteLine("""" & CsvText(Rc.Name.FormattedAs(cEnum.FormatName.LastFirst)) & """")    ' Not Used 
                             End If
                         Next
 
@@ -500,7 +502,7 @@ Public Class clsEx_GenericGLS_Detail
                         sw.Write("""" & Format(Pa.NetPay, "0.00") & """" & ",")        ' Amount
                         sw.Write("""" & "Net Pay" & """" & ",")                         ' Memo
                         sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                        sw.WriteLine("""" & Rc.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")    ' Not Used 
+                        sw.WriteLine("""" & CsvText(Rc.Name.FormattedAs(cEnum.FormatName.LastFirst)) & """")    ' Not Used 
 
                         ' Recipient Taxes
                         For Each Tax In Pa.Taxes
@@ -512,9 +514,9 @@ Public Class clsEx_GenericGLS_Detail
                             sw.Write("""" & Format(Pa.PayDate, "MM/dd/yy") & """" & ",")   ' Date
                             sw.Write("""""" & ",")                                  ' Off Set I.D.
                             sw.Write("""" & Format(Tax.Amount, "0.00") & """" & ",")       ' Amount
-                            sw.Write("""" & Tax.Title & """" & ",")                     ' Memo
+                            sw.Write("""" & CsvText(Tax.Title) & """" & ",")                     ' Memo
                             sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                            sw.WriteLine("""" & Rc.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")    ' Not Used 
+                            sw.WriteLine("""" & CsvText(Rc.Name.FormattedAs(cEnum.FormatName.LastFirst)) & """")    ' Not Used 
                         Next
 
                         ' Export Non-Monetary Income
@@ -528,13 +530,13 @@ Public Class clsEx_GenericGLS_Detail
                                 sw.Write("""" & Format(Pa.PayDate, "MM/dd/yy") & """" & ",")   ' Date
                                 sw.Write("""""" & ",")                                  ' Off Set I.D.
                                 sw.Write("""" & Format(Cmp.Amount, "0.00") & """" & ",")       ' Amount
-                                sw.Write("""" & Cmp.Title & """" & ",")                     ' Memo
+                                sw.Write("""" & CsvText(Cmp.Title) & """" & ",")                     ' Memo
                                 sw.Write("""" & CheckNum & """" & ",")                      ' Number 
-                                sw.WriteLine("""" & Rc.Name.FormattedAs(cEnum.FormatName.LastFirst) & """")    ' Not Used 
+                                sw.WriteLine("""" & CsvText(Rc.Name.FormattedAs(cEnum.FormatName.LastFirst)) & """")    ' Not Used 
                             End If
                         Next
 
-                        Pa.SetSwitch(PySwitches.Exported, True)
+                        ExportedPa.Add(Pa)
                     Else
                         ExLog.PaSkipped += 1
                     End If
@@ -543,16 +545,15 @@ Public Class clsEx_GenericGLS_Detail
                 ExLog.IsPaActive = False
             End If
             Reports.AppState.MainForm.ProgressEnd()
-            ' The file is closed before the counters are saved. An error on close therefore leaves
-            ' the stored counters unchanged.
             sw.Close()
-
-            ' Save the check numbers
-            For i = 0 To AL.GetUpperBound(0)
-                ' Counters are written back only after every section has run and the file has
-                ' closed without an exception. If anything throws earlier, the numbers already
-                ' stored on checks stay, but the next run starts from the old counters.
-                ExDef.WriteSetting("Next Check Number: " & i, AL(i))
+            For Each Py In ExportedPy
+                Py.SetSwitch(PySwitches.Exported, True)
+            Next
+            For Each Pmt In ExportedPmt
+                Pmt.SetSwitch(PySwitches.Exported, True)
+            Next
+            For Each Pa In ExportedPa
+                Pa.SetSwitch(PySwitches.Exported, True)
             Next
 
             ' Only exported items count. A run where every item was skipped reports NoData.
@@ -580,6 +581,13 @@ Public Class clsEx_GenericGLS_Detail
             ' Runs on success and on error, so the report always shows the accounts missed up to
             ' the point the run stopped.
             ExLog.MissingAL = ExDef.MissingAccountAL
+            Reports.AppState.MainForm.ProgressEnd()
+            ' Save the check numbers, also after an error, so numbers already stored on items are
+            ' not given out again.
+            For i = 0 To AL.GetUpperBound(0)
+                ExDef.WriteSetting("Next Check Number: " & i, AL(i))
+            Next
+            If sw IsNot Nothing Then sw.Dispose()
         End Try
     End Sub
 
@@ -591,6 +599,10 @@ Public Class clsEx_GenericGLS_Detail
         Dim rpt As New Reports.ExportLogReport(ExLog)
         rpt.Export()
     End Sub
+
+    Private Shared Function CsvText(ByVal Value As String) As String
+        Return Strings.Replace(Value, """", """""")
+    End Function
 
 End Class
 End Namespace
