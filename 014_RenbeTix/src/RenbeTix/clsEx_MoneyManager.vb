@@ -51,10 +51,11 @@ Public Class clsEx_MoneyManager
         Dim cIncBas As PayrollIncome
         Dim cDedBas As Deduction2
         Dim MissingAccount As Boolean
-        Dim StreamWriter As IO.StreamWriter
+        Dim StreamWriter As IO.StreamWriter = Nothing
         Dim sTmp As String
         Dim i As Integer
         Dim j As Integer
+        Dim bProgress As Boolean = False
 
         ' A profile without a saved checking account exports the paychecks of account 1.
         IdCkAct = CInt(exClass.ReadSetting("Checking Account", "1"))
@@ -152,6 +153,7 @@ Public Class clsEx_MoneyManager
                 OleDbDataAdapter.Fill(OleDbDataTable)
 
                 AppState.MainForm.ProgressStart("Exporting Payroll Data:", OleDbDataTable.Rows.Count)
+                bProgress = True
                 i = 0
                 For Each OleDbDataRow In OleDbDataTable.Rows
                     i += 1
@@ -261,8 +263,10 @@ Public Class clsEx_MoneyManager
                     StreamWriter.WriteLine("^")
                 Next
                 AppState.MainForm.ProgressEnd()
+                bProgress = False
 
                 StreamWriter.Close()
+                StreamWriter = Nothing
             End If
 
             '*******************************************************************************
@@ -294,6 +298,8 @@ Public Class clsEx_MoneyManager
             ' Finally also runs on the Exit Sub paths above, so the missing list reaches the log
             ' for every outcome, including success.
             esl.MissingAL = exClass.MissingAccountAL
+            If bProgress Then AppState.MainForm.ProgressEnd()
+            If Not IsNothing(StreamWriter) Then StreamWriter.Close()
         End Try
 
     End Sub
