@@ -43,6 +43,9 @@ Public Class clsEx_QuickBooks
 		Dim chk As Reports.PayCheck
 		Dim dep As Reports.TaxDeposit
 		Dim pay As Reports.PayRecord
+		Dim exportedChecks As New List(Of Reports.PayCheck)
+		Dim exportedDeposits As New List(Of Reports.TaxDeposit)
+		Dim exportedPays As New List(Of Reports.PayRecord)
 		Dim item As Reports.PayrollItem
 		Dim tax As Reports.TaxLine2
 		Dim line As Reports.PaymentLine
@@ -67,8 +70,7 @@ Public Class clsEx_QuickBooks
 		checkOption = profile.ReadSetting("Check Number Option", "Existing")
 
 		cmd.CommandText = "SELECT Id " & _
-				"FROM aCkAct " & _
-				"WHERE Status = " & CStr(CInt(Status.Active))
+				"FROM aCkAct"
 		dr = cmd.ExecuteReader
 		Do While dr.Read
 			id = CType(dr.Item("Id"), Integer)
@@ -178,7 +180,7 @@ Public Class clsEx_QuickBooks
 						'write THE GENERAL JOURNAL
 						WriteJournal(sw, profile, lastDate, journal)
 						'reset the array
-						Array.Clear(journal, 0, 280)
+						Array.Clear(journal, 0, journal.Length)
 					End If
 
 					' Set after the flush so the journal written above carries the previous date,
@@ -312,9 +314,9 @@ Public Class clsEx_QuickBooks
 								End If
 							Next
 							sw.WriteLine("ENDTRNS")
-							' Marked after ENDTRNS so later runs skip this check unless Include
-							' All Items is set.
-							chk.SetSwitch(PySwitches.Printed, True)
+							' Marked once the whole file is written, so later runs skip this
+							' check unless Include All Items is set.
+							exportedChecks.Add(chk)
 						End If
 					Else
 						' Skipped counts only active items that were already exported. Reversed
@@ -439,7 +441,7 @@ Public Class clsEx_QuickBooks
 								End If
 							Next
 							sw.WriteLine("ENDTRNS")
-							dep.SetSwitch(PySwitches.Printed, True)
+							exportedDeposits.Add(dep)
 						End If
 					Else
 						If dep.Status = Status.Active Then
@@ -558,7 +560,7 @@ Public Class clsEx_QuickBooks
 								End If
 							Next
 							sw.WriteLine("ENDTRNS")
-							dep.SetSwitch(PySwitches.Printed, True)
+							exportedDeposits.Add(dep)
 						End If
 					Else
 						If dep.Status = Status.Active Then
@@ -701,7 +703,7 @@ Public Class clsEx_QuickBooks
 							Next
 
 							sw.WriteLine("ENDTRNS")
-							pay.SetSwitch(PySwitches.Printed, True)
+							exportedPays.Add(pay)
 
 						End If
 					Else
@@ -715,12 +717,15 @@ Public Class clsEx_QuickBooks
 			End If
 
 			Reports.AppState.MainForm.ProgressEnd()
-			' The file is closed before the check numbers are saved. The settings are written only
-			' if nothing above threw.
 			sw.Close()
-
-			For idx = 0 To nextCheck.GetUpperBound(0)
-				profile.WriteSetting("Next Check Number: " & CStr(idx), CStr(nextCheck(idx)))
+			For Each chk In exportedChecks
+				chk.SetSwitch(PySwitches.Printed, True)
+			Next
+			For Each dep In exportedDeposits
+				dep.SetSwitch(PySwitches.Printed, True)
+			Next
+			For Each pay In exportedPays
+				pay.SetSwitch(PySwitches.Printed, True)
 			Next
 
 			' Only active counts are tested, so a run that wrote nothing but reversals reports
@@ -757,6 +762,16 @@ Public Class clsEx_QuickBooks
 			' Runs on failure too, so the log always shows the accounts found missing up to that
 			' point.
 			exportLog.MissingAL = profile.MissingAccountAL
+			Reports.AppState.MainForm.ProgressEnd()
+
+			' Saved also after an error, so numbers already stored on items are not given out again.
+			For idx = 0 To nextCheck.GetUpperBound(0)
+				profile.WriteSetting("Next Check Number: " & CStr(idx), CStr(nextCheck(idx)))
+			Next
+
+			If sw IsNot Nothing Then
+				sw.Close()
+			End If
 
 		End Try
 
