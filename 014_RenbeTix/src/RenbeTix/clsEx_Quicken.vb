@@ -40,11 +40,14 @@ Public Class clsEx_Quicken
         Dim taxDeposit As Reports.TaxDeposit
         Dim paymentLine As Reports.PaymentLine
         Dim payCheck As Reports.PayCheck
+        Dim exportedChecks As New List(Of Reports.PayCheck)
+        Dim exportedDeposits As New List(Of Reports.TaxDeposit)
+        Dim exportedRecords As New List(Of Reports.PayRecord)
         Dim deduction As Reports.Deduction2
         Dim income As Reports.PayrollIncome
         Dim recipient As Reports.Recipient
         Dim row As DataRow
-        Dim writer As IO.StreamWriter
+        Dim writer As IO.StreamWriter = Nothing
         Dim table As DataTable
         ' "Existing" writes each record's stored number and "To Be Printed" writes a placeholder;
         ' any other value renumbers. The renumbering counter runs across all four sections in the
@@ -246,7 +249,7 @@ Public Class clsEx_Quicken
                                 ' With PAY_FROM or PAY_DEPOSIT_TO the flag stays unset, so the
                                 ' same paycheck is selected again on the next run even when
                                 ' Include All Items is off.
-                                payCheck.SetSwitch(PySwitches.IS_EXPORTED, True)
+                                exportedChecks.Add(payCheck)
                         End Select
                     Else
                         exportLog.PySkipped += 1
@@ -346,7 +349,7 @@ Public Class clsEx_Quicken
                                     End If
                                 Next
                                 writer.WriteLine("^")
-                                taxDeposit.itw(PySwitches.IS_EXPORTED, True)
+                                exportedDeposits.Add(taxDeposit)
                         End Select
                     Else
                         exportLog.PmtTaxSkipped += 1
@@ -436,7 +439,7 @@ Public Class clsEx_Quicken
                                     End If
                                 Next
                                 writer.WriteLine("^")
-                                taxDeposit.itw(PySwitches.IS_EXPORTED, True)
+                                exportedDeposits.Add(taxDeposit)
                         End Select
                     Else
                         exportLog.PmtDedSkipped += 1
@@ -544,7 +547,7 @@ Public Class clsEx_Quicken
                                     End If
                                 Next
                                 writer.WriteLine("^")
-                                payRecord.SetSwitch(PySwitches.IS_EXPORTED, True)
+                                exportedRecords.Add(payRecord)
                         End Select
                     Else
                         exportLog.PaSkipped += 1
@@ -555,6 +558,16 @@ Public Class clsEx_Quicken
             End If
             Reports.AppState.MainForm.ProgressEnd()
             writer.Close()
+            ' Items are flagged as exported only once the whole file is written.
+            For Each payCheck In exportedChecks
+                payCheck.SetSwitch(PySwitches.IS_EXPORTED, True)
+            Next
+            For Each taxDeposit In exportedDeposits
+                taxDeposit.itw(PySwitches.IS_EXPORTED, True)
+            Next
+            For Each payRecord In exportedRecords
+                payRecord.SetSwitch(PySwitches.IS_EXPORTED, True)
+            Next
             ' Skipped items are not counted, so a run where every item in range was already
             ' exported reports NO_ACTIVITY.
             If (exportLog.PyCount = 0 And exportLog.PmtTaxCount = 0 And exportLog.PmtDedCount = 0 And exportLog.PaCount = 0) Then
@@ -581,6 +594,8 @@ Public Class clsEx_Quicken
         Finally
             ' Runs on every path, so the report lists missing setups even after a failure.
             exportLog.MissingAL = profile.MissingAccountAL
+            Reports.AppState.MainForm.ProgressEnd()
+            If writer IsNot Nothing Then writer.Close()
         End Try
     End Sub
     ''' <summary>
