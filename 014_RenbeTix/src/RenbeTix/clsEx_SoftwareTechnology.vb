@@ -25,6 +25,9 @@ Public Class clsEx_SoftwareTechnology
     Dim l_objCo As Reports.DpoRecord
     Dim l_objEm As Reports.Employee
     Dim l_objRc As Reports.Recipient
+    Dim l_colPy As New List(Of Reports.PayCheck)
+    Dim l_colPmt As New List(Of Reports.TaxDeposit)
+    Dim l_colForm1099 As New List(Of Reports.PayRecord)
 
     Dim l_blnIncludeAllItems As Boolean
     Dim l_strCheckNumberOption As String
@@ -53,7 +56,7 @@ Public Class clsEx_SoftwareTechnology
       l_intNext = p_tx.ReadSetting("Next Check Number", "0")
 
       l_cmd.Connection = Reports.AppState.Company.Connection
-      l_cmd.CommandText = "SELECT Id FROM aCkAct WHERE Status = 1"
+      l_cmd.CommandText = "SELECT Id FROM aCkAct"
       ' The reader is closed before the same command and connection are reused for the adapter
       ' queries below.
       l_dtr = l_cmd.ExecuteReader
@@ -62,7 +65,7 @@ Public Class clsEx_SoftwareTechnology
           l_intId = .Item("Id")
           ' ReDim without Preserve clears the array each time it grows. That is harmless only
           ' because no values are loaded until the loop ends. The result is one slot for every Id
-          ' from 0 up to the highest active checking account Id, indexed by account Id.
+          ' from 0 up to the highest checking account Id, indexed by account Id.
           If l_intId > l_aintNext.GetUpperBound(0) Then ReDim l_aintNext(l_intId)
         Loop
         .Close()
@@ -172,8 +175,7 @@ Public Class clsEx_SoftwareTechnology
                   ' Assign a new number, and increment the next number by 1.
                   l_objPy.CheckNumber = l_aintNext(l_objPy.IdCkAct)
                   ' The new number is stored on the item at once. The next numbers themselves are
-                  ' written back to the settings only after the file is closed at the end, so an
-                  ' exception in between skips that save.
+                  ' written back to the settings when the export ends, even after an exception.
                   l_objPy.UpdateCheckNumber()
                   l_strCheckNumber = l_objPy.CheckNumber
                   ' Each checking account has its own sequence. For example, if account 2 starts
@@ -199,9 +201,9 @@ Public Class clsEx_SoftwareTechnology
                   ' columns is filled on each row.
                   l_fil_export.Write("""" & Format(l_objExpAccount.Amount, "0.00") & """,")
                   l_fil_export.Write("""""" & ",")
-                  l_fil_export.Write("""" & l_objExpAccount.Title & """,")
+                  l_fil_export.Write("""" & CsvText(l_objExpAccount.Title) & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(cEnum.FormatName.FL) & """")
+                  l_fil_export.WriteLine("""" & CsvText(l_objEm.Name.FormattedAs(cEnum.FormatName.FL)) & """")
                 End If
               Next
 
@@ -224,9 +226,9 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""" & Format(l_objPy.PayDate, "MM/dd/yy") & """,")
                   l_fil_export.Write("""" & Format(l_decAmount, "0.00") & """,")
                   l_fil_export.Write("""""" & ",")
-                  l_fil_export.Write("""" & l_objExpDed.Title & """,")
+                  l_fil_export.Write("""" & CsvText(l_objExpDed.Title) & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(cEnum.FormatName.FL) & """")
+                  l_fil_export.WriteLine("""" & CsvText(l_objEm.Name.FormattedAs(cEnum.FormatName.FL)) & """")
                 End If
               Next
 
@@ -239,7 +241,7 @@ Public Class clsEx_SoftwareTechnology
               l_fil_export.Write("""" & Format(l_objPy.NetPay, "0.00") & """,")
               l_fil_export.Write("""Net Pay""" & ",")
               l_fil_export.Write("""" & l_strCheckNumber & """,")
-              l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(cEnum.FormatName.FL) & """")
+              l_fil_export.WriteLine("""" & CsvText(l_objEm.Name.FormattedAs(cEnum.FormatName.FL)) & """")
 
               ' This loop has no zero-amount test, so a deduction with a zero amount still
               ' produces a row.
@@ -255,9 +257,9 @@ Public Class clsEx_SoftwareTechnology
                 l_fil_export.Write("""" & Format(l_objPy.PayDate, "MM/dd/yy") & """,")
                 l_fil_export.Write("""""" & ",")
                 l_fil_export.Write("""" & Format(l_decAmount, "0.00") & """,")
-                l_fil_export.Write("""" & l_objExpDed.Title & """,")
+                l_fil_export.Write("""" & CsvText(l_objExpDed.Title) & """,")
                 l_fil_export.Write("""" & l_strCheckNumber & """,")
-                l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(cEnum.FormatName.FL) & """")
+                l_fil_export.WriteLine("""" & CsvText(l_objEm.Name.FormattedAs(cEnum.FormatName.FL)) & """")
               Next
 
               For Each l_objExpAccount In l_objPy.IncAL
@@ -272,16 +274,16 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""" & Format(l_objPy.PayDate, "MM/dd/yy") & """,")
                   l_fil_export.Write("""""" & ",")
                   l_fil_export.Write("""" & Format(l_objExpAccount.Amount, "0.00") & """,")
-                  l_fil_export.Write("""" & l_objExpAccount.Title & """,")
+                  l_fil_export.Write("""" & CsvText(l_objExpAccount.Title) & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objEm.Name.FormattedAs(cEnum.FormatName.FL) & """")
+                  l_fil_export.WriteLine("""" & CsvText(l_objEm.Name.FormattedAs(cEnum.FormatName.FL)) & """")
                 End If
 
               Next
 
-              ' Setting DontExportPy after the rows are written is what makes a later run over the
-              ' same range skip this check unless Include All Items is on.
-              l_objPy.SetSwitch(PySwitches.DontExportPy, True)
+              ' Setting DontExportPy once the whole file is written is what makes a later run over
+              ' the same range skip this check unless Include All Items is on.
+              l_colPy.Add(l_objPy)
 
             Else
               ' Skipping item based on the IncludeAllItems flag
@@ -371,9 +373,9 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""" & Format(l_objPmtTax.DateOfPayment, "MM/dd/yy") & """,")
                   l_fil_export.Write("""" & Format(l_objExpLine.Amount, "0.00") & """,")
                   l_fil_export.Write("""""" & ",")
-                  l_fil_export.Write("""" & l_objExpLine.Title & """,")
+                  l_fil_export.Write("""" & CsvText(l_objExpLine.Title) & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objCo.Payee & """")
+                  l_fil_export.WriteLine("""" & CsvText(l_objCo.Payee) & """")
                 End If
               Next
 
@@ -385,7 +387,7 @@ Public Class clsEx_SoftwareTechnology
               l_fil_export.Write("""" & Format(l_objPmtTax.PaymentAmount, "0.00") & """,")
               l_fil_export.Write("""Deposit Amount""" & ",")
               l_fil_export.Write("""" & l_strCheckNumber & """,")
-              l_fil_export.WriteLine("""" & l_objCo.Payee & """")
+              l_fil_export.WriteLine("""" & CsvText(l_objCo.Payee) & """")
 
               For Each l_objExpLine In l_objPmtTax.LineAL
                 ' Refund lines were already written in the first amount column above. They are
@@ -398,13 +400,13 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""" & Format(l_objPmtTax.DateOfPayment, "MM/dd/yy") & """,")
                   l_fil_export.Write("""""" & ",")
                   l_fil_export.Write("""" & Format(l_objExpLine.Amount, "0.00") & """,")
-                  l_fil_export.Write("""" & l_objExpLine.Title & """,")
+                  l_fil_export.Write("""" & CsvText(l_objExpLine.Title) & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objCo.Payee & """")
+                  l_fil_export.WriteLine("""" & CsvText(l_objCo.Payee) & """")
                 End If
               Next
 
-              l_objPmtTax.SetSwitch(PySwitches.DontExportPy, True)
+              l_colPmt.Add(l_objPmtTax)
 
             Else
               ' Skipping item based on the IncludeAllItems flag
@@ -487,9 +489,9 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""" & Format(l_objPmtDed.DateOfPayment, "MM/dd/yy") & """,")
                   l_fil_export.Write("""" & Format(l_objExpLine.Amount, "0.00") & """,")
                   l_fil_export.Write("""""" & ",")
-                  l_fil_export.Write("""" & l_objExpLine.Title & """,")
+                  l_fil_export.Write("""" & CsvText(l_objExpLine.Title) & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objCo.Payee & """")
+                  l_fil_export.WriteLine("""" & CsvText(l_objCo.Payee) & """")
                 End If
               Next
 
@@ -501,7 +503,7 @@ Public Class clsEx_SoftwareTechnology
               l_fil_export.Write("""" & Format(l_objPmtDed.PaymentAmount, "0.00") & """,")
               l_fil_export.Write("""Payment Amount""" & ",")
               l_fil_export.Write("""" & l_strCheckNumber & """,")
-              l_fil_export.WriteLine("""" & l_objCo.Payee & """")
+              l_fil_export.WriteLine("""" & CsvText(l_objCo.Payee) & """")
 
               For Each l_objExpLine In l_objPmtDed.LineAL
                 If l_objExpLine.Amount <> 0 And l_objExpLine.IsRefund Then
@@ -512,13 +514,13 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""" & Format(l_objPmtDed.DateOfPayment, "MM/dd/yy") & """,")
                   l_fil_export.Write("""""" & ",")
                   l_fil_export.Write("""" & Format(l_objExpLine.Amount, "0.00") & """,")
-                  l_fil_export.Write("""" & l_objExpLine.Title & """,")
+                  l_fil_export.Write("""" & CsvText(l_objExpLine.Title) & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objCo.Payee & """")
+                  l_fil_export.WriteLine("""" & CsvText(l_objCo.Payee) & """")
                 End If
               Next
 
-              l_objPmtDed.SetSwitch(PySwitches.DontExportPy, True)
+              l_colPmt.Add(l_objPmtDed)
 
             Else
               ' Skipping item based on the IncludeAllItems flag
@@ -601,9 +603,9 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""" & Format(l_objForm1099.PayDate, "MM/dd/yy") & """,")
                   l_fil_export.Write("""" & Format(l_objExpPa.Amount, "0.00") & """,")
                   l_fil_export.Write("""""" & ",")
-                  l_fil_export.Write("""" & l_objExpPa.Title & """,")
+                  l_fil_export.Write("""" & CsvText(l_objExpPa.Title) & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(cEnum.FormatName.FL) & """")
+                  l_fil_export.WriteLine("""" & CsvText(l_objRc.Name.FormattedAs(cEnum.FormatName.FL)) & """")
                 End If
               Next
 
@@ -615,7 +617,7 @@ Public Class clsEx_SoftwareTechnology
               l_fil_export.Write("""" & Format(l_objForm1099.NetPay, "0.00") & """,")
               l_fil_export.Write("""Net Pay""" & ",")
               l_fil_export.Write("""" & l_strCheckNumber & """,")
-              l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(cEnum.FormatName.FL) & """")
+              l_fil_export.WriteLine("""" & CsvText(l_objRc.Name.FormattedAs(cEnum.FormatName.FL)) & """")
 
               ' Every tax on the 1099 payment is written, including zero amounts, unlike the
               ' component loops.
@@ -626,9 +628,9 @@ Public Class clsEx_SoftwareTechnology
                 l_fil_export.Write("""" & Format(l_objForm1099.PayDate, "MM/dd/yy") & """,")
                 l_fil_export.Write("""""" & ",")
                 l_fil_export.Write("""" & Format(l_objNext.Amount, "0.00") & """,")
-                l_fil_export.Write("""" & l_objNext.Title & """,")
+                l_fil_export.Write("""" & CsvText(l_objNext.Title) & """,")
                 l_fil_export.Write("""" & l_strCheckNumber & """,")
-                l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(cEnum.FormatName.FL) & """")
+                l_fil_export.WriteLine("""" & CsvText(l_objRc.Name.FormattedAs(cEnum.FormatName.FL)) & """")
               Next
 
               For Each l_objExpPa As Reports.PayrollItem In l_objForm1099.Components
@@ -640,14 +642,14 @@ Public Class clsEx_SoftwareTechnology
                   l_fil_export.Write("""" & Format(l_objForm1099.PayDate, "MM/dd/yy") & """,")
                   l_fil_export.Write("""""" & ",")
                   l_fil_export.Write("""" & Format(l_objExpPa.Amount, "0.00") & """,")
-                  l_fil_export.Write("""" & l_objExpPa.Title & """,")
+                  l_fil_export.Write("""" & CsvText(l_objExpPa.Title) & """,")
                   l_fil_export.Write("""" & l_strCheckNumber & """,")
-                  l_fil_export.WriteLine("""" & l_objRc.Name.FormattedAs(cEnum.FormatName.FL) & """")
+                  l_fil_export.WriteLine("""" & CsvText(l_objRc.Name.FormattedAs(cEnum.FormatName.FL)) & """")
                 End If
 
               Next
 
-              l_objForm1099.SetSwitch(PySwitches.DontExportPy, True)
+              l_colForm1099.Add(l_objForm1099)
 
             Else
               ' Skipping item based on the IncludeAllItems flag
@@ -661,12 +663,16 @@ Public Class clsEx_SoftwareTechnology
 
         Reports.AppState.MainForm.ProgressEnd()
 
-        '   Close the output file and store the next check number of each checking account.
+        '   Close the output file, then mark the exported items.
         l_fil_export.Close()
-        ' Every index from 0 to the upper bound is saved, including Ids with no active account.
-        ' This runs only when the whole export reached this point without an exception.
-        For l_intIndex = 0 To l_aintNext.GetUpperBound(0)
-          p_tx.WriteSetting("Next Check Number: " & l_intIndex, l_aintNext(l_intIndex))
+        For Each l_objPy As Reports.PayCheck In l_colPy
+          l_objPy.SetSwitch(PySwitches.DontExportPy, True)
+        Next
+        For Each l_objPmt As Reports.TaxDeposit In l_colPmt
+          l_objPmt.SetSwitch(PySwitches.DontExportPy, True)
+        Next
+        For Each l_objForm1099 As Reports.PayRecord In l_colForm1099
+          l_objForm1099.SetSwitch(PySwitches.DontExportPy, True)
         Next
 
         ' Skipped items do not count, so a run where everything was already exported reports
@@ -696,6 +702,14 @@ Public Class clsEx_SoftwareTechnology
         ' The missing-account list is copied to the log even when an exception ended the export,
         ' so the report shows whatever was recorded before the failure.
         esz.MissingAL = p_tx.MissingAccountAL
+        Reports.AppState.MainForm.ProgressEnd()
+        ' Store the next check number of each checking account. Every index from 0 to the upper
+        ' bound is saved, including Ids with no active account, even when an exception ended the
+        ' export, so numbers already given to items are not given out again.
+        For l_intIndex = 0 To l_aintNext.GetUpperBound(0)
+          p_tx.WriteSetting("Next Check Number: " & l_intIndex, l_aintNext(l_intIndex))
+        Next
+        If l_fil_export IsNot Nothing Then l_fil_export.Close()
       End Try
     End With
   End Sub
@@ -715,6 +729,10 @@ Public Class clsEx_SoftwareTechnology
   ''' report always reflects the most recent export in the process.
   ''' </summary>
   Private Shared esz As Reports.ExportLogReport.ExLogType
+
+  Private Shared Function CsvText(ByVal Value As String) As String
+    Return Strings.Replace(Value, """", """""")
+  End Function
 
 End Class
 End Namespace
