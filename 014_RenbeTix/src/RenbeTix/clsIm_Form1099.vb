@@ -55,7 +55,11 @@ Public Class clsIm_Form1099
         If ad_PayDate.Year.ToString = AppState.Program.Year Then
             'Version number check
             lo_MetaData = ao_Doc.SelectSingleNode("//MetaData")
-            ls_Value = lo_MetaData.SelectSingleNode("Version").InnerText
+            If IsNothing(lo_MetaData) OrElse IsNothing(lo_MetaData.SelectSingleNode("Version")) Then
+                ls_Value = ""
+            Else
+                ls_Value = lo_MetaData.SelectSingleNode("Version").InnerText
+            End If
             If ls_Value < "1.0" Then
                 mo_myLog.SimpleMsgOnly = True
                 mo_myLog.SimpleMsg = "The import file's version number is incompatible."
@@ -202,7 +206,7 @@ Public Class clsIm_Form1099
                                 loImLogMsg = New ImportLogReport.ImLogMsgType
                                 loImLogMsg.EntryType = ImportLogReport.ImLogEntryType.Record
                                 loImLogMsg.RecNum = li_Count
-                                loImLogMsg.Verbiage = "Error: (" & ls_RecipId & "): Compensation missing from record: " & ls_Value
+                                loImLogMsg.Verbiage = "Error: (" & ls_RecipId & "): Compensation missing from record"
                                 mo_myLog.MsgAL.Add(loImLogMsg)
                                 lb_SkipRecord = True
                             Else
@@ -281,7 +285,7 @@ Public Class clsIm_Form1099
                                 loImLogMsg = New ImportLogReport.ImLogMsgType
                                 loImLogMsg.EntryType = ImportLogReport.ImLogEntryType.Record
                                 loImLogMsg.RecNum = li_Count
-                                loImLogMsg.Verbiage = "Error: (" & ls_RecipId & "): Compensation missing from record: " & ls_Value
+                                loImLogMsg.Verbiage = "Error: (" & ls_RecipId & "): Compensation missing from record"
                                 mo_myLog.MsgAL.Add(loImLogMsg)
                                 lb_SkipRecord = True
                             Else
@@ -402,7 +406,7 @@ Public Class clsIm_Form1099
                                     loImLogMsg = New ImportLogReport.ImLogMsgType
                                     loImLogMsg.EntryType = ImportLogReport.ImLogEntryType.Record
                                     loImLogMsg.RecNum = li_Count
-                                    loImLogMsg.Verbiage = "Error: (" & ls_RecipId & "): Compensation missing from record: " & ls_Value
+                                    loImLogMsg.Verbiage = "Error: (" & ls_RecipId & "): Compensation missing from record"
                                     mo_myLog.MsgAL.Add(loImLogMsg)
                                     lb_SkipRecord = True
                                 Else
@@ -478,7 +482,7 @@ Public Class clsIm_Form1099
                                     loImLogMsg = New ImportLogReport.ImLogMsgType
                                     loImLogMsg.EntryType = ImportLogReport.ImLogEntryType.Record
                                     loImLogMsg.RecNum = li_Count
-                                    loImLogMsg.Verbiage = "Error: (" & ls_RecipId & "): Compensation missing from record: " & ls_Value
+                                    loImLogMsg.Verbiage = "Error: (" & ls_RecipId & "): Compensation missing from record"
                                     mo_myLog.MsgAL.Add(loImLogMsg)
                                     lb_SkipRecord = True
                                 Else
@@ -507,8 +511,8 @@ Public Class clsIm_Form1099
                                     For Each lo_Ctc In lo_Ct.JbCmpAL
                                         If lo_Ctc.Abbreviation.ToUpper = ls_CompAbbrev Then
                                             Select Case lo_Ctc.Calculation
-                                                Case cEnum.CmpCalculation.Hours, _
-                                                     cEnum.CmpCalculation.Amount
+                                                Case cEnum.CmpCalculation.Amount, _
+                                                     cEnum.CmpCalculation.AmountPlusExtra
                                                     lo_Ctc.Amount = ldc_Amount
                                                 Case Else
                                                     loImLogMsg = New ImportLogReport.ImLogMsgType
