@@ -117,6 +117,7 @@ Public Class clsIm_Legacy_PyAdvanced
     Dim lco_EmployeeIncome As PayrollIncome
     Dim lco_EmployeeGroupIncome As PayrollJob
     Dim lco_EmployeeGroupIncomeItem As PayrollJobIncrement
+    Dim lal_AmountSet As ArrayList = Nothing
     Dim lmb_NewEmployee As Boolean
     Dim lmb_GotOne As Boolean
     Dim lmb_AllDone As Boolean
@@ -341,7 +342,7 @@ Public Class clsIm_Legacy_PyAdvanced
                 FileGet(liu_FileNo, lm_PyAdvanced, llg_Loop)
                 ' Only "V" records take part, which are the records of employees still valid after
                 ' pass one.
-                If lm_PyAdvanced.Active = "V" And lm_PyAdvanced.SSAN = lae_ImEm(liu_Loop).SSAN.Trim Then
+                If lm_PyAdvanced.Active = "V" And lm_PyAdvanced.SSAN.Trim = lae_ImEm(liu_Loop).SSAN.Trim Then
                   ' Blank or non-numeric hours and rates count as 0. The slot is picked by
                   ' position, 0 to 7, not by abbreviation.
                   For liu_LoopX = 0 To 7
@@ -472,7 +473,7 @@ Public Class clsIm_Legacy_PyAdvanced
           FileGet(liu_FileNo, lm_PyAdvanced, llg_Loop)
           If lm_PyAdvanced.Active = "V" Then
             For liu_Loop = 1 To lae_ImEm.GetUpperBound(0)
-              If lm_PyAdvanced.SSAN = lae_ImEm(liu_Loop).SSAN.Trim Then
+              If lm_PyAdvanced.SSAN.Trim = lae_ImEm(liu_Loop).SSAN.Trim Then
                 If Not lae_ImEm(liu_Loop).IsValid Then
                   ' Back to "A" so the invalid employee's records stay unimported and are checked
                   ' again on the next import.
@@ -550,20 +551,23 @@ Public Class clsIm_Legacy_PyAdvanced
             ' Each valid employee scans the whole file, so the file is read once per employee.
             For llg_Loop = 1 To llg_RecSize
               FileGet(liu_FileNo, lm_PyAdvanced, llg_Loop)
-              If lm_PyAdvanced.Active = "V" And lm_PyAdvanced.SSAN = lae_ImEm(liu_Loop).SSAN.Trim Then
+              If lm_PyAdvanced.Active = "V" And lm_PyAdvanced.SSAN.Trim = lae_ImEm(liu_Loop).SSAN.Trim Then
                 ' The first matching record creates the paycheck. Every later record of the same
                 ' employee adds to this same paycheck.
                 If Not lmb_GotOne Then
                   lco_EmployeePayroll = New PayCheck(md_PayDate, md_Beginning, md_Ending, lae_ImEm(liu_Loop).Id)
                   lco_EmployeePayroll.IdDp = lae_ImEm(liu_Loop).IdDp
                   lco_EmployeePayroll.PayByJob = lae_ImEm(liu_Loop).IsPayByJob
+                  lal_AmountSet = New ArrayList
                   lmb_GotOne = True
                 End If
                 If lae_ImEm(liu_Loop).IsPayByJob Then
                   ' Pay by job: each record becomes its own job entry, even when two records carry
                   ' the same job code.
                   lco_EmployeeGroupIncome = New PayrollJob(lco_EmployeePayroll.Id, lco_EmployeePayroll.IdEm, lco_EmployeePayroll.Frequency)
-                  lco_EmployeeGroupIncome.Dimension1Id = JobRecord.FindIdByAbbreviation(lm_PyAdvanced.Job, cEnum.JobType.Job)
+                  ls_Tx = lm_PyAdvanced.Job.Trim
+                  If ls_Tx = "" Then ls_Tx = "<None>"
+                  lco_EmployeeGroupIncome.Dimension1Id = JobRecord.FindIdByAbbreviation(ls_Tx, cEnum.JobType.Job)
                   lco_EmployeeGroupIncome.Dimension2Id = 1
                   lco_EmployeeGroupIncome.Dimension3Id = 1
                   For Each lco_EmployeeGroupIncomeItem In lco_EmployeeGroupIncome.JbIncAL
@@ -818,7 +822,14 @@ Public Class clsIm_Legacy_PyAdvanced
                           End If
                           lco_EmployeeIncome.Hours += ld_Qty
                         Case Else
-                          lco_EmployeeIncome.Amount = ld_Qty
+                          ' The first record with this income replaces the amount from the
+                          ' employee's setup; later records add to it.
+                          If lal_AmountSet.Contains(lco_EmployeeIncome) Then
+                            lco_EmployeeIncome.Amount += ld_Qty
+                          Else
+                            lco_EmployeeIncome.Amount = ld_Qty
+                            lal_AmountSet.Add(lco_EmployeeIncome)
+                          End If
                       End Select
                     End If
                   Next
