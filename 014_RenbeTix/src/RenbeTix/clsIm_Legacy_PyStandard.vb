@@ -72,6 +72,7 @@ Public Class clsIm_Legacy_PyStandard
     Dim lmsg_Work As ImportLogReport.ImLogMsgType
     Dim ls_DeptCode As String
     Dim lb_Process As Boolean
+    Dim lb_FirstRec As Boolean
     Dim ld_HoursX As Decimal
     Dim ld_RateX As Decimal
 
@@ -252,7 +253,7 @@ Public Class clsIm_Legacy_PyStandard
           If la_Fields(ii).IsValid And la_Fields(ii).RecordCount > 0 And Not la_Fields(ii).IsPayByJob Then
             For px = 1 To RecCount
               FileGet(FNum, lds_Record, px)
-              If CType(lds_Record.Active, String) = "V" And CType(lds_Record.SSAN, String) = la_Fields(ii).SSAN.Trim Then
+              If CType(lds_Record.Active, String) = "V" And CType(lds_Record.SSAN, String).Trim = la_Fields(ii).SSAN.Trim Then
                 '*** get the hours and rates
                 If IsNumeric(lds_Record.RgHours) Then
                   ld_HoursX = CDec(lds_Record.RgHours)
@@ -314,7 +315,7 @@ Public Class clsIm_Legacy_PyStandard
         ' counted as valid.
         If CType(lds_Record.Active, String) = "V" Then
           For ii = 1 To la_Fields.GetUpperBound(0)
-            If CType(lds_Record.SSAN, String) = la_Fields(ii).SSAN.Trim Then
+            If CType(lds_Record.SSAN, String).Trim = la_Fields(ii).SSAN.Trim Then
               If Not la_Fields(ii).IsValid Then
                 lds_Record.Active = "A"
                 FilePut(FNum, lds_Record, px)
@@ -389,19 +390,22 @@ Public Class clsIm_Legacy_PyStandard
           lb_Process = False
           For px = 1 To RecCount
             FileGet(FNum, lds_Record, px)
-            If CType(lds_Record.SSAN, String) = la_Fields(ii).SSAN.Trim Then
+            If CType(lds_Record.Active, String) = "V" And CType(lds_Record.SSAN, String).Trim = la_Fields(ii).SSAN.Trim Then
               If Not lb_Process Then
                 ' Each valid employee gets one PayCheck, created on the first matching record.
                 lo_Ph = New PayCheck(cmvPayDate, cmvBeginning, cmvEnding, la_Fields(ii).Id)
                 lo_Ph.IdDp = la_Fields(ii).IdDp
                 lo_Ph.PayByJob = la_Fields(ii).IsPayByJob
                 lb_Process = True
+                lb_FirstRec = True
               End If
 
               If la_Fields(ii).IsPayByJob Then
                 '*** pay this employee by job
                 lo_Pr = New PayrollJob(lo_Ph.Id, lo_Ph.IdEm, lo_Ph.Frequency)
-                lo_Pr.Dimension1Id = JobRecord.FindIdByAbbreviation(CType(lds_Record.Job, String), cEnum.JobType.Job)
+                ls_DeptCode = CStr(lds_Record.Job).Trim
+                If ls_DeptCode = "" Then ls_DeptCode = "<None>"
+                lo_Pr.Dimension1Id = JobRecord.FindIdByAbbreviation(ls_DeptCode, cEnum.JobType.Job)
                 lo_Pr.Dimension2Id = 1
                 lo_Pr.Dimension3Id = 1
                 For Each lo_Pj In lo_Pr.JbIncAL
@@ -456,12 +460,16 @@ Public Class clsIm_Legacy_PyStandard
                     Else
                       ld_HoursX = 0D
                     End If
-                    ' A zero or non-numeric rate keeps the paycheck's existing rate. Hours always
-                    ' replace the previous value.
+                    ' A zero or non-numeric rate keeps the paycheck's existing rate. The first
+                    ' record's hours replace the paycheck's hours; later records add to them.
                     If ld_RateX <> 0D Then
                       lo_Pg.Rate = ld_RateX
                     End If
-                    lo_Pg.Hours = ld_HoursX
+                    If lb_FirstRec Then
+                      lo_Pg.Hours = ld_HoursX
+                    Else
+                      lo_Pg.Hours += ld_HoursX
+                    End If
                   ElseIf lo_Pg.Anchor = cEnum.IncAnchor.Overtime Then
                     If IsNumeric(lds_Record.OvRate) Then
                       ld_RateX = CDec(lds_Record.OvRate)
@@ -476,9 +484,14 @@ Public Class clsIm_Legacy_PyStandard
                     If ld_RateX <> 0D Then
                       lo_Pg.Rate = ld_RateX
                     End If
-                    lo_Pg.Hours = ld_HoursX
+                    If lb_FirstRec Then
+                      lo_Pg.Hours = ld_HoursX
+                    Else
+                      lo_Pg.Hours += ld_HoursX
+                    End If
                   End If
                 Next
+                lb_FirstRec = False
               End If
 
               '*** mark the record as processed
