@@ -108,6 +108,13 @@ Public Class clsIm_Payroll
             Exit Sub
         End If
 
+        If IsNothing(lo_centralNode.SelectSingleNode("Version")) Then
+            fImportLog.SimpleMsgOnly = True
+            fImportLog.SimpleMsg = "The import file does not conform to the schema.  The Version element is missing."
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
+
         ' ls_Abbreviation is borrowed here to hold the version text; it is overwritten later per
         ' record.
         ls_Abbreviation = lo_centralNode.SelectSingleNode("Version").InnerText
@@ -292,7 +299,7 @@ Public Class clsIm_Payroll
                             lo_Msg = New ImportLogReport.ImLogMsgType
                             lo_Msg.EntryType = ImportLogReport.ImLogEntryType.Record
                             lo_Msg.RecNum = li_RecordCount
-                            lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Income missing from record: " & ls_Abbreviation
+                            lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Income missing from record"
                             fImportLog.MsgAL.Add(lo_Msg)
                             lb_IsValid = False
                         Else
@@ -400,7 +407,7 @@ Public Class clsIm_Payroll
                             lo_Msg = New ImportLogReport.ImLogMsgType
                             lo_Msg.EntryType = ImportLogReport.ImLogEntryType.Record
                             lo_Msg.RecNum = li_RecordCount
-                            lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Income missing from record: " & ls_Abbreviation
+                            lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Income missing from record"
                             fImportLog.MsgAL.Add(lo_Msg)
                             lb_IsValid = False
                         Else
@@ -544,7 +551,7 @@ Public Class clsIm_Payroll
                                 lo_Msg = New ImportLogReport.ImLogMsgType
                                 lo_Msg.EntryType = ImportLogReport.ImLogEntryType.Record
                                 lo_Msg.RecNum = li_RecordCount
-                                lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Income missing from record: " & ls_Abbreviation
+                                lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Income missing from record"
                                 fImportLog.MsgAL.Add(lo_Msg)
                                 lb_IsValid = False
                             Else
@@ -632,7 +639,7 @@ Public Class clsIm_Payroll
                                 lo_Msg = New ImportLogReport.ImLogMsgType
                                 lo_Msg.EntryType = ImportLogReport.ImLogEntryType.Record
                                 lo_Msg.RecNum = li_RecordCount
-                                lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Income missing from record: " & ls_Abbreviation
+                                lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Income missing from record"
                                 fImportLog.MsgAL.Add(lo_Msg)
                                 lb_IsValid = False
                             Else
@@ -807,11 +814,25 @@ Public Class clsIm_Payroll
                             ' If a date element is absent, 1/1/1753 is stored in its place.
                             If IsNothing(loLeaveNode.SelectSingleNode("Leave_Used_DateStarted")) Then
                                 ld_DateStarted = #1/1/1753#
+                            ElseIf Not IsDate(loLeaveNode.SelectSingleNode("Leave_Used_DateStarted").InnerText) Then
+                                lo_Msg = New ImportLogReport.ImLogMsgType
+                                lo_Msg.EntryType = ImportLogReport.ImLogEntryType.Record
+                                lo_Msg.RecNum = li_RecordCount
+                                lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Invalid start date for: " & ls_IncAbbreviation
+                                fImportLog.MsgAL.Add(lo_Msg)
+                                lb_IsValid = False
                             Else
                                 ld_DateStarted = loLeaveNode.SelectSingleNode("Leave_Used_DateStarted").InnerText
                             End If
                             If IsNothing(loLeaveNode.SelectSingleNode("Leave_Used_DateEnded")) Then
                                 ld_DateEnded = #1/1/1753#
+                            ElseIf Not IsDate(loLeaveNode.SelectSingleNode("Leave_Used_DateEnded").InnerText) Then
+                                lo_Msg = New ImportLogReport.ImLogMsgType
+                                lo_Msg.EntryType = ImportLogReport.ImLogEntryType.Record
+                                lo_Msg.RecNum = li_RecordCount
+                                lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Invalid end date for: " & ls_IncAbbreviation
+                                fImportLog.MsgAL.Add(lo_Msg)
+                                lb_IsValid = False
                             Else
                                 ld_DateEnded = loLeaveNode.SelectSingleNode("Leave_Used_DateEnded").InnerText
                             End If
