@@ -89,7 +89,11 @@ Public Class clsIm_Timesheet
     ''---------------------------------------------
 
     lo_XNode_Meta = ao_Doc.SelectSingleNode("//MetaData")
-    ls_Income = lo_XNode_Meta.SelectSingleNode("Version").InnerText
+    If IsNothing(lo_XNode_Meta) OrElse IsNothing(lo_XNode_Meta.SelectSingleNode("Version")) Then
+      ls_Income = ""
+    Else
+      ls_Income = lo_XNode_Meta.SelectSingleNode("Version").InnerText
+    End If
 
     ' This is a text comparison, not a numeric one, so "0.9" is rejected. ls_Income holds the
     ' version here and is reused later for income abbreviations.
@@ -211,6 +215,14 @@ Public Class clsIm_Timesheet
             mo_Log.MsgAL.Add(lo_Msg)
             lb_Skip = True
             ln_JrecSkipped += 1
+          ElseIf IsDate(lo_XNode_JobNodes.SelectSingleNode("Date").InnerText) = False Then
+            lo_Msg = New ImLogMsgType
+            lo_Msg.EntryType = ImLogEntryType.Record
+            lo_Msg.RecNum = ln_EmCount
+            lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Invalid date."
+            mo_Log.MsgAL.Add(lo_Msg)
+            lb_Skip = True
+            ln_JrecSkipped += 1
           Else
             ld_PunchIn = CDate(lo_XNode_JobNodes.SelectSingleNode("Date").InnerText)
             If IsNothing(lo_XNode_JobNodes.SelectSingleNode("Hours")) Then
@@ -283,6 +295,14 @@ Public Class clsIm_Timesheet
             lo_Msg.EntryType = ImLogEntryType.Record
             lo_Msg.RecNum = ln_EmCount
             lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Date missing from record."
+            mo_Log.MsgAL.Add(lo_Msg)
+            lb_Skip = True
+            ln_JrecSkipped += 1
+          ElseIf IsDate(lo_XNode_JobNodes.SelectSingleNode("Date").InnerText) = False Then
+            lo_Msg = New ImLogMsgType
+            lo_Msg.EntryType = ImLogEntryType.Record
+            lo_Msg.RecNum = ln_EmCount
+            lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Invalid date."
             mo_Log.MsgAL.Add(lo_Msg)
             lb_Skip = True
             ln_JrecSkipped += 1
@@ -379,6 +399,14 @@ Public Class clsIm_Timesheet
             lo_Msg.EntryType = ImLogEntryType.Record
             lo_Msg.RecNum = ln_EmCount
             lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Date missing from record."
+            mo_Log.MsgAL.Add(lo_Msg)
+            lb_Skip = True
+            ln_JrecSkipped += 1
+          ElseIf IsDate(lo_XNode_JobNodes.SelectSingleNode("Date").InnerText) = False Then
+            lo_Msg = New ImLogMsgType
+            lo_Msg.EntryType = ImLogEntryType.Record
+            lo_Msg.RecNum = ln_EmCount
+            lo_Msg.Verbiage = "Error: (" & ls_SSAN & "): Invalid date."
             mo_Log.MsgAL.Add(lo_Msg)
             lb_Skip = True
             ln_JrecSkipped += 1
@@ -517,6 +545,16 @@ Public Class clsIm_Timesheet
                 lb_Skip = True
                 ln_JrecSkipped += 1
 
+              ElseIf (GetExisting(lo_Cmd, ln_IdEm, ld_PunchIn) And ab_SkipExisting) Then
+                lo_Msg = New ImLogMsgType
+                lo_Msg.EntryType = ImLogEntryType.Record
+                lo_Msg.RecNum = ln_EmCount
+                lo_Msg.Verbiage = "Skipped: (" & ls_SSAN & "): Existing timesheet record on: " & _
+                                  Format(ld_PunchIn, AppState.Company.DateFormat)
+                mo_Log.MsgAL.Add(lo_Msg)
+                lb_Skip = True
+                ln_JrecSkipped += 1
+
               ElseIf Not (IsNothing(lo_XNode_Job.SelectSingleNode("Income_Hourly"))) Then
 
                 lo_XNode = lo_XNode_Job.SelectSingleNode("Income_Hourly")
@@ -550,10 +588,12 @@ Public Class clsIm_Timesheet
                   End If
                   lal_Tm.Add(lo_Tm)
                   ln_JrecProcessed += 1
+                Else
+                  ln_JrecSkipped += 1
                 End If
 
               ElseIf Not (IsNothing(lo_XNode_Job.SelectSingleNode("Income_NonHourly"))) Then
-                lo_XNode = lo_XNode_Job.SelectSingleNode("Income_Amount")
+                lo_XNode = lo_XNode_Job.SelectSingleNode("Income_NonHourly")
                 If GetIncomeAmount(ln_IdCoInc, ln_Amount, lo_XNode) = True Then
                   lo_Tm = New TimeEntry(ln_IdEm, ppTmMode.JOther_Mode)
                   lo_Tm.PunchIn = ld_PunchIn
@@ -567,6 +607,8 @@ Public Class clsIm_Timesheet
                   lo_Tm.Hours = ln_Amount
                   lal_Tm.Add(lo_Tm)
                   ln_JrecProcessed += 1
+                Else
+                  ln_JrecSkipped += 1
                 End If
               Else
                 ' Job data with neither Income_Hourly nor Income_NonHourly is counted as skipped,
