@@ -94,37 +94,29 @@ FindCommon:
                 AppState.User = New Common.cUser(1, AppState.Program.Connection)
             Case 2
                 AppState.User = New Common.cUser(1, AppState.Program.Connection)
-                If sCommand.IndexOf("/PASSWORD") = -1 Then
-                    If CBool(AppState.Program.GetSetting("Program", "System Password", "False")) Then
-                        sPassword = Trim(AppState.Program.GetSetting("Program", "Control", ""))
-                        If sPassword.Length <> 0 Then
-                            Dim frmPassIn As New frmMainPassword(PasswordType.PasswordIn, sPassword, "")
-                            frmPassIn.ShowDialog()
-                            If frmPassIn.DialogResult <> DialogResult.Yes Then
-                                clsCMain.Terminate(False)
-                                End
-                            End If
-                        End If
-                    End If
-                End If
-            Case 3
-                If sCommand.IndexOf("/USER") = -1 Then
-                    Dim frmUser As New frmUserLogon
-                    If Not frmUser.Display Then
-                        clsCMain.Terminate(False)
-                        End
-                    ElseIf AppState.User.Password = cGen.EncryptString("PASSWORD") Or AppState.User.Password = "" Then
-                        Dim frmPassNew As New frmMainPasswordNew(PasswordType.PasswordNew)
-                        frmPassNew.ShowDialog()
-                        If frmPassNew.DialogResult <> DialogResult.Yes Then
+                If CBool(AppState.Program.GetSetting("Program", "System Password", "False")) Then
+                    sPassword = Trim(AppState.Program.GetSetting("Program", "Control", ""))
+                    If sPassword.Length <> 0 Then
+                        Dim frmPassIn As New frmMainPassword(PasswordType.PasswordIn, sPassword, "")
+                        frmPassIn.ShowDialog()
+                        If frmPassIn.DialogResult <> DialogResult.Yes Then
                             clsCMain.Terminate(False)
                             End
                         End If
                     End If
-                Else
-                    Dim sUser As String
-                    sUser = sCommand.Substring(sCommand.IndexOf("/USER") + 6)
-                    AppState.User = New Common.cUser(CInt(sUser), AppState.Program.Connection)
+                End If
+            Case 3
+                Dim frmUser As New frmUserLogon
+                If Not frmUser.Display Then
+                    clsCMain.Terminate(False)
+                    End
+                ElseIf AppState.User.Password = cGen.EncryptString("PASSWORD") Or AppState.User.Password = "" Then
+                    Dim frmPassNew As New frmMainPasswordNew(PasswordType.PasswordNew)
+                    frmPassNew.ShowDialog()
+                    If frmPassNew.DialogResult <> DialogResult.Yes Then
+                        clsCMain.Terminate(False)
+                        End
+                    End If
                 End If
         End Select
         ' Show tip of the week
