@@ -114,6 +114,10 @@ Public Class clsRpBreakout : Implements IComparable
          End If
 
          lv_oDA.Update(lv_oDT)
+         If myId = 0 Then
+            lv_oCmd.CommandText = "SELECT @@IDENTITY"
+            myId = CInt(lv_oCmd.ExecuteScalar())
+         End If
 
 
       Else
