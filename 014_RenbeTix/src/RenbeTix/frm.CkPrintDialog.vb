@@ -85,7 +85,8 @@ Public Class frmCkPrintDialog
     End Sub
 
     Private Sub btnAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAll.Click
-        Me.DialogResult = DialogResult.Yes
+        ' DialogResult has no "Yes to All" value, so Retry stands for it, as in DuplicateCheckDialog.
+        Me.DialogResult = DialogResult.Retry
         Me.Close()
     End Sub
 
