@@ -205,6 +205,7 @@ Public Class frmCkActMod
             Me.txtFont.Text = cGen.FontDescription(Me.mCkAct.PrintSetup.Font, False)
             mChanged = True
         End If
+        fd.Dispose()
     End Sub
 
     Private Sub btnAdvanced_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdvanced.Click
@@ -231,6 +232,7 @@ Public Class frmCkActMod
                     End If
                 End If
             End If
+            tcFrm.Dispose()
         End If
     End Sub
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
@@ -366,12 +368,16 @@ Public Class frmCkActMod
         Me.mCkAct.PrintSetup.PrinterName = Me.cboPrinter.Text
 
         'New October 5, 2007
-        Me.mCkAct.PaperSourceKind = CType(Me.cboPaperSource.SelectedItem, cListItem).Id
-        Me.mCkAct.PaperSourceName = CType(Me.cboPaperSource.SelectedItem, cListItem).Display
+        If Not IsNothing(Me.cboPaperSource.SelectedItem) Then
+            Me.mCkAct.PaperSourceKind = CType(Me.cboPaperSource.SelectedItem, cListItem).Id
+            Me.mCkAct.PaperSourceName = CType(Me.cboPaperSource.SelectedItem, cListItem).Display
+        End If
 
         Me.mCkAct.PrintSetup.UpDown = Me.nupUpDown.Value
         Me.mCkAct.PrintSetup.LeftRight = Me.nupLeftRight.Value
-        Me.mCkAct.TransactionCode = CType(CType(Me.cboDDTransactionCode.SelectedItem, cListItem).Id, cEnum.DDTransactionCode)
+        If Not IsNothing(Me.cboDDTransactionCode.SelectedItem) Then
+            Me.mCkAct.TransactionCode = CType(CType(Me.cboDDTransactionCode.SelectedItem, cListItem).Id, cEnum.DDTransactionCode)
+        End If
         Me.mCkAct.Save()
         Me.mChanged = False
         Me.btnCancel.Text = "Close"
@@ -481,6 +487,7 @@ Public Class frmCkActMod
         If Me.DoSave Then
             With New frmCkActModMICR(Me.mCkAct)
                 .ShowDialog()
+                .Dispose()
             End With
             Me.mChanged = True
         End If
