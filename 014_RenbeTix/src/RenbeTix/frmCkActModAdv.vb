@@ -156,12 +156,13 @@ Public Class frmCkActModAdv
                 ' The image is decoded only to reject files that aren't images. A bad file throws
                 ' here and reaches the message below before anything is stored.
                 img = Image.FromFile(dlg.FileName)
+                img.Dispose()
                 img = Nothing
                 '------------------------------------------------------------------------------------------------
                 'Load the file into a binary array
                 '------------------------------------------------------------------------------------------------
                 Dim fs As New IO.FileStream(dlg.FileName, IO.FileMode.OpenOrCreate, IO.FileAccess.Read)
-                ReDim mSignature(CInt(fs.Length))
+                ReDim mSignature(CInt(fs.Length) - 1)
                 fs.Read(mSignature, 0, CInt(fs.Length))
                 fs.Close()
                 fs = Nothing
@@ -218,6 +219,7 @@ Public Class frmCkActModAdv
         For intLoopVar = 20 To pnl.Height Step 20
             e.Graphics.DrawLine(pen, 0, intLoopVar, pnl.Width, intLoopVar)
         Next
+        pen.Dispose()
         '------------------------------------------------------------------------------------------------
         'Draw the Signature
         '------------------------------------------------------------------------------------------------
@@ -252,13 +254,16 @@ Public Class frmCkActModAdv
                 lblZoom.Enabled = False
                 nudZoom.Enabled = False
             End If
-            Dim bmp As New Bitmap(New System.IO.MemoryStream(mSignature, 0, mSignature.Length))
+            Dim ms As New System.IO.MemoryStream(mSignature, 0, mSignature.Length)
+            Dim bmp As New Bitmap(ms)
             ' White becomes transparent so the grid shows through the signature's background.
             bmp.MakeTransparent(Color.White)
             ' The signature is drawn from the first grid line at 20,20, offset by X and Y, with a
             ' base size of 250 by 50 scaled by zoom. For example, zoom 150 with X -10 draws 375 by
             ' 75 starting at 10,20.
             e.Graphics.DrawImage(bmp, CSng(20 + nudX.Value), CSng(20 + nudY.Value), CSng(250 * (nudZoom.Value / 100)), CSng(50 * (nudZoom.Value / 100)))
+            bmp.Dispose()
+            ms.Dispose()
         End If
 
     End Sub
@@ -290,10 +295,12 @@ Public Class frmCkActModAdv
         'Display the dialog to the user
         '------------------------------------------------------------------------------------------------
         If dlg.ShowDialog = DialogResult.OK Then
-            Dim fs As New IO.FileStream(dlg.FileName, IO.FileMode.OpenOrCreate, IO.FileAccess.Write)
+            Dim fs As New IO.FileStream(dlg.FileName, IO.FileMode.Create, IO.FileAccess.Write)
             ' The stored bytes are written unchanged, so the file keeps the format that was loaded
             ' whatever extension is chosen.
-            fs.Write(mSignature, 0, mSignature.Length)
+            If mSignature IsNot Nothing Then
+                fs.Write(mSignature, 0, mSignature.Length)
+            End If
             fs.Close()
             fs = Nothing
         End If
