@@ -124,8 +124,9 @@ Public Class frmCkActModMICR
     End Sub
 
     Private Sub btnAdvanced_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdvanced.Click
-        Dim ff As New frmCkActModMICRAdv(mCkAct)
-        ff.ShowDialog()
+        Using ff As New frmCkActModMICRAdv(mCkAct)
+            ff.ShowDialog()
+        End Using
     End Sub
 
     Private Sub chkPrintBank_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPrintBank.CheckedChanged
@@ -133,8 +134,9 @@ Public Class frmCkActModMICR
     End Sub
 
     Private Sub btnFonts_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFonts.Click
-        Dim ff As New frmCkActModMICRFonts(mCkAct)
-        ff.ShowDialog()
+        Using ff As New frmCkActModMICRFonts(mCkAct)
+            ff.ShowDialog()
+        End Using
     End Sub
 
     Private Sub btnAlignment_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAlignment.Click
