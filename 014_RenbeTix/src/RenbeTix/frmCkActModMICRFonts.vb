@@ -73,62 +73,66 @@ Public Class frmCkActModMICRFonts
     Private Sub btnCoNm_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
      Handles btnCoNm.Click
 
-        Dim dlg As New FontDialog
-        ' This hides the underline, strikeout and colour choices, so only the name, size and style
-        ' can be picked.
-        dlg.ShowEffects = False
-        dlg.Font = fntCoNm
-        dlg.ShowDialog()
+        Using dlg As New FontDialog
+            ' This hides the underline, strikeout and colour choices, so only the name, size and style
+            ' can be picked.
+            dlg.ShowEffects = False
+            dlg.Font = fntCoNm
+            dlg.ShowDialog()
 
-        ' Cancelling the font dialog leaves dlg.Font as it was set above, so this check also
-        ' covers a cancelled dialog.
-        If dlg.Font.Equals(fntCoNm) Then Return 'No change.
+            ' Cancelling the font dialog leaves dlg.Font as it was set above, so this check also
+            ' covers a cancelled dialog.
+            If dlg.Font.Equals(fntCoNm) Then Return 'No change.
 
-        fntCoNm = dlg.Font
-        txtCoNm.Font = fntCoNm
-        txtCoNm.Text = cGen.FontDescription(fntCoNm, False)
+            fntCoNm = dlg.Font
+            txtCoNm.Font = fntCoNm
+            txtCoNm.Text = cGen.FontDescription(fntCoNm, False)
+        End Using
     End Sub
     Private Sub btnCoAd_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
      Handles btnCoAd.Click
 
-        Dim dlg As New FontDialog
-        dlg.ShowEffects = False
-        dlg.Font = fntCoAd
-        dlg.ShowDialog()
+        Using dlg As New FontDialog
+            dlg.ShowEffects = False
+            dlg.Font = fntCoAd
+            dlg.ShowDialog()
 
-        If dlg.Font.Equals(fntCoAd) Then Return 'No change.
+            If dlg.Font.Equals(fntCoAd) Then Return 'No change.
 
-        fntCoAd = dlg.Font
-        txtCoAd.Font = fntCoAd
-        txtCoAd.Text = cGen.FontDescription(fntCoAd, False)
+            fntCoAd = dlg.Font
+            txtCoAd.Font = fntCoAd
+            txtCoAd.Text = cGen.FontDescription(fntCoAd, False)
+        End Using
     End Sub
     Private Sub btnBkAd_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
      Handles btnBkAd.Click
 
-        Dim dlg As New FontDialog
-        dlg.ShowEffects = False
-        dlg.Font = fntBkAd
-        dlg.ShowDialog()
+        Using dlg As New FontDialog
+            dlg.ShowEffects = False
+            dlg.Font = fntBkAd
+            dlg.ShowDialog()
 
-        If dlg.Font.Equals(fntBkAd) Then Return 'No change.
+            If dlg.Font.Equals(fntBkAd) Then Return 'No change.
 
-        fntBkAd = dlg.Font
-        txtBkAd.Font = fntBkAd
-        txtBkAd.Text = cGen.FontDescription(fntBkAd, False)
+            fntBkAd = dlg.Font
+            txtBkAd.Font = fntBkAd
+            txtBkAd.Text = cGen.FontDescription(fntBkAd, False)
+        End Using
     End Sub
     Private Sub btnLbls_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
      Handles btnLbls.Click
 
-        Dim dlg As New FontDialog
-        dlg.ShowEffects = False
-        dlg.Font = fntLbls
-        dlg.ShowDialog()
+        Using dlg As New FontDialog
+            dlg.ShowEffects = False
+            dlg.Font = fntLbls
+            dlg.ShowDialog()
 
-        If dlg.Font.Equals(fntLbls) Then Return 'No change.
+            If dlg.Font.Equals(fntLbls) Then Return 'No change.
 
-        fntLbls = dlg.Font
-        txtLbls.Font = fntLbls
-        txtLbls.Text = cGen.FontDescription(fntLbls, False)
+            fntLbls = dlg.Font
+            txtLbls.Font = fntLbls
+            txtLbls.Text = cGen.FontDescription(fntLbls, False)
+        End Using
     End Sub
 #End Region
 
