@@ -365,11 +365,13 @@ Public Class frmCkOptionsChecks
     Dim myCkAct As cCkAct
 
     'Account
-    n = CType(cboBlank_CkAct.SelectedItem, cListItem).Id
-    AppState.Session.Co.SaveSetting("Checks", "Default Blank Account", CStr(n))
+    If cboBlank_CkAct.SelectedItem IsNot Nothing Then
+      n = CType(cboBlank_CkAct.SelectedItem, cListItem).Id
+      AppState.Session.Co.SaveSetting("Checks", "Default Blank Account", CStr(n))
+    End If
 
     'Next check number
-    If IsNumeric(txtBlank_Number.Text) Then
+    If IsNumeric(txtBlank_Number.Text) AndAlso cboBlank_CkAct.SelectedItem IsNot Nothing Then
       myCkAct = New cCkAct(AppState.Company.Connection, n)
       ' The account stores the last check number used, while the box shows the next one. This is
       ' the inverse of the rule in cboBlank_CkAct_SelectedIndexChanged. With bit 2 of Options
@@ -385,8 +387,10 @@ Public Class frmCkOptionsChecks
     End If
 
     'Check style
-    n = CType(cboBlank_Style.SelectedItem, cListItem).Id
-    AppState.Session.Co.SaveSetting("Checks", "Default Blank Style", CStr(n))
+    If cboBlank_Style.SelectedItem IsNot Nothing Then
+      n = CType(cboBlank_Style.SelectedItem, cListItem).Id
+      AppState.Session.Co.SaveSetting("Checks", "Default Blank Style", CStr(n))
+    End If
 
     'Number of blank checks to print
     If IsNumeric(txtBlank_Count.Text) Then
@@ -504,6 +508,7 @@ Public Class frmCkOptionsChecks
     ' The 1099 tab passes the VENDOR family. The payroll tab passes PAYROLL.
     myMsg = New frmCkOptionsMsg(cEnum.CkFamily.VENDOR, 0)
     myMsg.ShowDialog()
+    myMsg.Dispose()
   End Sub
 
   ' =========================================================================================
@@ -516,6 +521,7 @@ Public Class frmCkOptionsChecks
 
     myMsg = New frmCkOptionsMsg(cEnum.CkFamily.PAYROLL, 0)
     myMsg.ShowDialog()
+    myMsg.Dispose()
   End Sub
 
   ' =========================================================================================
@@ -547,10 +553,10 @@ Public Class frmCkOptionsChecks
       myDlg.FilterIndex = 0
       myDlg.FileName = myFile
       myDlg.DefaultExt = "txt"
-      myDlg.ShowDialog()
-      ' FileName is copied whatever ShowDialog returns. On cancel it still holds the name set
-      ' above.
-      Me.txtPyMsgFile.Text = myDlg.FileName
+      ' FileName is copied only when the user confirms a file. On cancel the box keeps its value.
+      If myDlg.ShowDialog() = DialogResult.OK Then
+        Me.txtPyMsgFile.Text = myDlg.FileName
+      End If
     Catch
     Finally
       myDlg = Nothing
@@ -585,9 +591,10 @@ Public Class frmCkOptionsChecks
       myDlg.FilterIndex = 0
       myDlg.FileName = myFile
       myDlg.DefaultExt = "txt"
-      myDlg.ShowDialog()
-      ' The box takes FileName even when the dialog is cancelled.
-      Me.txtPaMsgFile.Text = myDlg.FileName
+      ' The box takes FileName only when the user confirms a file.
+      If myDlg.ShowDialog() = DialogResult.OK Then
+        Me.txtPaMsgFile.Text = myDlg.FileName
+      End If
     Catch
     Finally
       myDlg = Nothing
