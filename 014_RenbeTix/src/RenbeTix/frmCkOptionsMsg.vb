@@ -80,6 +80,9 @@ Public Class frmCkOptionsMsg
         Try
             Reports.AppState.Session.Co.Cmd.ExecuteNonQuery()
         Catch ex As Exception
+            Reports.AppState.Session.Co.Cmd.Parameters.Clear()
+            System.Windows.Forms.MessageBox.Show(Me, ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+            Exit Sub
         End Try
         ' Cleared again so the next user of the shared command starts without this parameter.
         Reports.AppState.Session.Co.Cmd.Parameters.Clear()
