@@ -59,6 +59,7 @@ Public Class frmCkRemote
         Dim f As New frmRmUserSignIn
         ' A sign-in form is created only to borrow its logo image.
         Me.pic.Image = f.LogoPicture.Image
+        f.Dispose()
 
         GetDisplayDataSet()
 
@@ -166,6 +167,7 @@ Start:
         Dim User As String
 
         ' This needs a selected row. SetSelection disables this button whenever the list is empty.
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
         Id = CInt(lsv.SelectedItems(0).SubItems(0).Text)
         Account = lsv.SelectedItems(0).SubItems(1).Text
         Posted = lsv.SelectedItems(0).SubItems(2).Text
@@ -221,12 +223,14 @@ Start:
         Dim CkResult As PSR.cCheck
 
         ' This needs a selected row. SetSelection disables this button whenever the list is empty.
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
         CheckId = CInt(lsv.SelectedItems(0).SubItems(0).Text)
 Start:
         CkResult = AppSession.Service.Ck_GetById(CheckId)
 
         'Load check numbers for each check returned
         If CkResult.Result = PSR.Result.SessionDead Then
+            AppSession.CurrentUserValid = False
             ' This retries the fetch only while the session can be reestablished.
             If AppSession.CurrentUserIsValid Then GoTo Start
             Exit Sub
