@@ -578,6 +578,7 @@ Public Class frmCkSel_Multiple
 
         'Modify the options
         CkOptions.ShowDialog()
+        CkOptions.Dispose()
 
         'Renew the account based on what was selected
         CkItem = DirectCast(cboCkAct.SelectedItem, cListItem)
@@ -736,12 +737,6 @@ Public Class frmCkSel_Multiple
         'If the user wants to assign numbers, make sure there is a valid number
         'in the number field
         If CkItems.Count > 0 Then
-            ' The form is pushed onto the stack only for batches of more than one item.
-            If CkItems.Count > 1 Then
-                'Push a record of the calling form onto the form stack.
-                Reports.AppState.Session.FormStack.Push(Me)
-            End If
-
             Dim vSummaryNumber As String = Reports.AppState.Company.GetSetting("Summary Options", "Assign Numbers Email", "0")
             If CBool(vSummaryNumber) AndAlso Not TestCheckNumber() Then
 
@@ -750,6 +745,11 @@ Public Class frmCkSel_Multiple
                 erp.SetError(txtNumber, "Enter Number")
                 txtNumber.Focus()
             Else
+                ' The form is pushed onto the stack only for batches of more than one item.
+                If CkItems.Count > 1 Then
+                    'Push a record of the calling form onto the form stack.
+                    Reports.AppState.Session.FormStack.Push(Me)
+                End If
 
                 'Create a batch of summaries and tell it to email them
                 Dim apBatch As New Reports.CheckEmailer(pCkAct)
@@ -1000,9 +1000,11 @@ Public Class frmCkSel_Multiple
 
         If nDate = #1/1/1753# Then nDate = Today
 
-        ' To is set first, which moves From's MaxDate to the new To. From is then set 6 days
+        ' To is set first (after moving From back if the new To is earlier than it), which moves
+        ' From's MaxDate to the new To. From is then set 6 days
         ' earlier, giving a seven-day inclusive range, for example day 15 back to day 9. Each
         ' change refills the list.
+        If nDate < dtpFrom.Value Then dtpFrom.Value = nDate.AddDays(-6)
         dtpTo.Value = nDate
         dtpFrom.Value = nDate.AddDays(-6)
 
