@@ -234,6 +234,12 @@ Public Class frmCoCmpMod
         Me.txtSAnchor.Enabled = mbCan_CoCmp_Edit
         Me.txtRecordType.Enabled = mbCan_CoCmp_Edit
         Me.txtReportCode.Enabled = mbCan_CoCmp_Edit
+        Me.TaxItemList.Enabled = mbCan_CoCmp_Edit
+        Me.chkNonMonetary.Enabled = Me.chkNonMonetary.Enabled And mbCan_CoCmp_Edit
+        Me.chkQualifiedDividend.Enabled = Me.chkQualifiedDividend.Enabled And mbCan_CoCmp_Edit
+        Me.chkPostMay5.Enabled = Me.chkPostMay5.Enabled And mbCan_CoCmp_Edit
+        Me.chkIRASEPSIMPLE.Enabled = Me.chkIRASEPSIMPLE.Enabled And mbCan_CoCmp_Edit
+        Me.btnOK.Enabled = mbCan_CoCmp_Edit
         Me.lnkShowGUID.Visible = Reports.AppState.Program.TechSupport
 
         '
@@ -323,7 +329,9 @@ Public Class frmCoCmpMod
             Else
                 .Abbreviation = Me.txtAbbreviation.Text
             End If
-            .Calculation = CType(CType(Me.cboCalculation.SelectedItem, cListItem).Id, CmpCalculation)
+            If Not Me.cboCalculation.SelectedItem Is Nothing Then
+                .Calculation = CType(CType(Me.cboCalculation.SelectedItem, cListItem).Id, CmpCalculation)
+            End If
             Select Case .Calculation
                 Case CmpCalculation.Fixed, CmpCalculation.Percent_Net
                     ' Only one of Rate and Basis is written. The other keeps its earlier value.
@@ -467,6 +475,7 @@ Public Class frmCoCmpMod
     Private Sub txtRate_Validating(ByVal eventSender As System.Object, ByVal eventArgs As System.ComponentModel.CancelEventArgs) Handles txtRate.Validating
         ' Rates are shown with six decimals and amounts with two. For example, "1.2345678" becomes
         ' "1.234568" and "12.5" becomes "12.50". Val treats text that is not a number as 0.
+        If Me.cboCalculation.SelectedItem Is Nothing Then Exit Sub
         Select Case CType(Me.cboCalculation.SelectedItem, cListItem).Id
             Case CmpCalculation.Fixed, CmpCalculation.Percent_Net, CmpCalculation.Percent_Gross_Limited_by_Max, CmpCalculation.Percent_Net_Ordinary_with_Boni
                 Me.txtRate.Text = Format(Val(Me.txtRate.Text), "0.00####")
@@ -490,6 +499,10 @@ Public Class frmCoCmpMod
     End Sub
 
     Private Sub cFld_TextChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtTitle.TextChanged, txtAbbreviation.TextChanged, txtRate.TextChanged, txtStatus.TextChanged, txtFormType.TextChanged, txtAnchor.TextChanged, txtSAnchor.TextChanged, txtRecordType.TextChanged, txtReportCode.TextChanged
+        mbChanged = True
+    End Sub
+
+    Private Sub TaxItemList_ItemCheck(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.ItemCheckEventArgs) Handles TaxItemList.ItemCheck
         mbChanged = True
     End Sub
 
