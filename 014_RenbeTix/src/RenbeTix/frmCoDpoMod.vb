@@ -259,7 +259,9 @@ Public Class frmCoDpoMod
 
     ' Populate controls that are always visible.
     Me.m_TmpDpo.Title = wTitle
-    Me.m_TmpDpo.IdCkAct = CType(Me.cboPayFrom.SelectedItem, cListItem).Id
+    If Me.cboPayFrom.SelectedItem IsNot Nothing Then
+      Me.m_TmpDpo.IdCkAct = CType(Me.cboPayFrom.SelectedItem, cListItem).Id
+    End If
 
     ' Populate address group.
     Me.m_TmpDpo.Payee = Me.txtPayee.Text
@@ -428,6 +430,7 @@ Public Class frmCoDpoMod
     Dim iIndex As Integer
 
     ' Extract the currently selected data.
+    If lsv.SelectedItems.Count = 0 Then Return
     iIndex = CInt(lsv.SelectedItems.Item(0).SubItems(1).Text)
     For Each oLiTmp In Me.m_TmpDpo.LineAL
       If oLiTmp.Index = iIndex Then Exit For
@@ -445,6 +448,7 @@ Public Class frmCoDpoMod
     Dim iIndex As Integer
     Dim sMsg As String
 
+    If lsv.SelectedItems.Count = 0 Then Return
     iIndex = CInt(lsv.SelectedItems.Item(0).SubItems(1).Text)
     For Each oLiTmp In Me.m_TmpDpo.LineAL
       If oLiTmp.Index = iIndex Then Exit For
