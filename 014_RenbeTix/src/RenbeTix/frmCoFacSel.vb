@@ -162,10 +162,10 @@ Public Class frmCoFacSel
 		lblTS_CountData.Visible = Reports.AppState.Program.TechSupport
 		chk.Enabled = m_fAuth
 		btnOK.Enabled = m_fAuth
-		' These two lines run after the CheckedChanged handler, so they replace the enabled state
-		' it set from chk.
-		rptUP.Enabled = m_fAuth
-		rptDown.Enabled = m_fAuth
+		' These two lines run after the CheckedChanged handler and apply the same rule it uses,
+		' based on chk and permission.
+		rptUP.Enabled = Not chk.Checked And m_fAuth
+		rptDown.Enabled = Not chk.Checked And m_fAuth
 	End Sub
 	Private Sub Display_List()
 		' Guards against the CheckedChanged event raised while Display is still setting up.
@@ -218,9 +218,9 @@ Public Class frmCoFacSel
 			sql = sql & "ORDER BY ListPosition"
 		End If
 
+		Dim r As OleDb.OleDbDataReader = Nothing
 		Try
 			Dim com As New OleDb.OleDbCommand(sql, Reports.AppState.Company.Connection)
-			Dim r As OleDb.OleDbDataReader
 			' If the query fails, the message box shows the error and the previous items stay in
 			' the list, because Clear is only reached after ExecuteReader succeeds.
 			r = com.ExecuteReader()
@@ -231,6 +231,7 @@ Public Class frmCoFacSel
 			End While
 			r.Close()
 		Catch e As Exception
+			If r IsNot Nothing AndAlso Not r.IsClosed Then r.Close()
 			MsgBox(e.ToString)
 		End Try
 
@@ -403,6 +404,7 @@ Public Class frmCoFacSel
 		' table has no free Id.
 		Dim Id As Integer
 		Dim eTaxDed As cEnum.TaxDeductionKind
+		Dim fIdFound As Boolean
 
 		Select Case m_ePyFactor
 			Case cEnum.PayrollFactor.CKACT ' Checking Acts
@@ -428,9 +430,10 @@ Public Class frmCoFacSel
 				End If
 			Case cEnum.PayrollFactor.CODED, cEnum.PayrollFactor.COTAX 'Taxes, deductions
 				Try
-					' Any exception in this Try, including one raised inside the editor, is
-					' reported as a full tax and deduction list.
+					' Only an exception from the next-Id lookup is reported as a full tax and
+					' deduction list; any other exception shows its own message.
 					Id = cDbCompany.Find_NextIdCoDed(Reports.AppState.Company.Connection)
+					fIdFound = True
 					If m_ePyFactor = cEnum.PayrollFactor.COTAX Then
 						eTaxDed = cEnum.TaxDeductionKind.TAX
 					Else
@@ -444,8 +447,10 @@ Public Class frmCoFacSel
 						m_ListIdSelect = frmMod.Id
 						Display_List()
 					End If
-				Catch ex As Exception
+				Catch ex As Exception When Not fIdFound
 					MessageBox.Show("You have entered the maximum number of taxes and deductions.  You must delete a tax or deduction before you can add any more.", "Tax and Deduction List Full", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+				Catch ex As Exception
+					MsgBox(ex.ToString)
 				End Try
 			Case cEnum.PayrollFactor.COCMP_MISC, cEnum.PayrollFactor.COCMP_DIV, cEnum.PayrollFactor.COCMP_INT, cEnum.PayrollFactor.COCMP_R
 				Select Case m_ePyFactor
@@ -482,6 +487,7 @@ Public Class frmCoFacSel
 				Try
 					' Same pattern as the aCoDed case above, but using the aCoTax Id lookup.
 					Id = cDbCompany.Find_NextIdCoTax(Reports.AppState.Company.Connection)
+					fIdFound = True
 					If m_ePyFactor = cEnum.PayrollFactor.COTAX_1099 Then
 						eTaxDed = cEnum.TaxDeductionKind.TAX
 					Else
@@ -493,8 +499,10 @@ Public Class frmCoFacSel
 						m_ListIdSelect = frmMod.Id
 						Display_List()
 					End If
-				Catch ex As Exception
+				Catch ex As Exception When Not fIdFound
 					MessageBox.Show("You have already entered the maximum number of taxes and deductions.  You must delete a tax or deduction before you can add any more.", "Tax and Deduction List Full", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+				Catch ex As Exception
+					MsgBox(ex.ToString)
 				End Try
 		End Select
 	End Sub
@@ -833,8 +841,8 @@ Public Class frmCoFacSel
 		cntPy = CInt(com.ExecuteScalar)
 		com.CommandText = "SELECT Count(aPy.Id) AS TotalPyActive FROM aPy INNER JOIN aPyLv ON aPy.Id = aPyLv.IdPy WHERE aPy.Status = " & cEnum.Status.ACTIVE & " AND aPyLv.IdCoLv = " & Id
 		cntPyAct = CInt(com.ExecuteScalar)
-		' Counts incomes linked to this leave in any status. This count, not cntPy, decides
-		' between a soft and a hard delete below.
+		' Counts incomes linked to this leave in any status. This count, together with cntPy,
+		' decides between a soft and a hard delete below.
 		com.CommandText = "SELECT COUNT(Id) AS TotalInc FROM aCoInc WHERE IdCoLv = " & Id
 		cntPyYr = CInt(com.ExecuteScalar)
 		' ExecuteScalar returns only the first matching active income title. Prefixing "" turns a
@@ -864,9 +872,9 @@ Public Class frmCoFacSel
 		Else
 			compiledMsg = "Are you really sure you want to delete this leave type?"
 			If MessageBox.Show(compiledMsg, " Delete a Leave Type", MessageBoxButtons.YesNo, MessageBoxIcon.Error, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
-				' A leave still referenced by inactive or deleted incomes is only marked deleted,
-				' so those incomes keep their link.
-				If cntPyYr > 0 Then
+				' A leave still referenced by inactive or deleted incomes or by payroll records is
+				' only marked deleted, so those records keep their link.
+				If cntPyYr > 0 OrElse cntPy > 0 Then
 					Lv.Status = cEnum.Status.DELETED
 					Lv.Save()
 				Else
