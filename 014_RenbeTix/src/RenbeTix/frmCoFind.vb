@@ -28,7 +28,7 @@ Public Class frmCoFind
     Private Sub ComSearch()
         Dim sTemp As String
         Dim oCmd As OleDbCommand
-        Dim oReader As OleDbDataReader
+        Dim oReader As OleDbDataReader = Nothing
         Dim oLsvItem As ListViewItem
         Dim iRecCount As Integer
 
@@ -47,35 +47,38 @@ Public Class frmCoFind
         lblCount.Visible = False
 
         AppState.Program.Connection.Open()
-        oCmd = New OleDbCommand
-        oCmd.Connection = AppState.Program.Connection
-        oCmd.CommandText = "SELECT Id, Status, Name, FileSpec FROM aCompany WHERE Name LIKE ? ORDER BY Name"
-        ' OLE DB binds '?' placeholders by position, so the "@Name" label is ignored and parameter
-        ' order must follow the SQL.
-        oCmd.Parameters.AddWithValue("@Name", "%" & sTemp & "%")
-        oReader = oCmd.ExecuteReader()
+        Try
+            oCmd = New OleDbCommand
+            oCmd.Connection = AppState.Program.Connection
+            oCmd.CommandText = "SELECT Id, Status, Name, FileSpec FROM aCompany WHERE Name LIKE ? ORDER BY Name"
+            ' OLE DB binds '?' placeholders by position, so the "@Name" label is ignored and parameter
+            ' order must follow the SQL.
+            oCmd.Parameters.AddWithValue("@Name", "%" & sTemp & "%")
+            oReader = oCmd.ExecuteReader()
 
-        iRecCount = 0
-        'Iterates through the elements of the DataReader
-        Do While oReader.Read()
-            iRecCount += 1
-            oLsvItem = New ListViewItem
-            ' Status values other than 1 and 3 leave the Status cell blank.
-            Select Case CInt(oReader.Item("Status"))
-                Case 1
-                    oLsvItem.SubItems(0).Text = "Active"
-                Case 3
-                    oLsvItem.SubItems(0).Text = "Archive"
-            End Select
-            oLsvItem.SubItems.Add(CStr(oReader.Item("Name")))
-            ' Id and FileSpec go into subitems 2 and 3, which have no column and so are not shown.
-            ' The Open and Modify handlers read SubItems(3), so this add order must stay.
-            oLsvItem.SubItems.Add(CStr(oReader.Item("Id")))
-            oLsvItem.SubItems.Add(CStr(oReader.Item("FileSpec")))
-            lsv.Items.Add(oLsvItem)
-        Loop
-        oReader.Close()
-        AppState.Program.Connection.Close()
+            iRecCount = 0
+            'Iterates through the elements of the DataReader
+            Do While oReader.Read()
+                iRecCount += 1
+                oLsvItem = New ListViewItem
+                ' Status values other than 1 and 3 leave the Status cell blank.
+                Select Case CInt(oReader.Item("Status"))
+                    Case 1
+                        oLsvItem.SubItems(0).Text = "Active"
+                    Case 3
+                        oLsvItem.SubItems(0).Text = "Archive"
+                End Select
+                oLsvItem.SubItems.Add(CStr(oReader.Item("Name")))
+                ' Id and FileSpec go into subitems 2 and 3, which have no column and so are not shown.
+                ' The Open and Modify handlers read SubItems(3), so this add order must stay.
+                oLsvItem.SubItems.Add(CStr(oReader.Item("Id")))
+                oLsvItem.SubItems.Add(CStr(oReader.Item("FileSpec")))
+                lsv.Items.Add(oLsvItem)
+            Loop
+        Finally
+            If oReader IsNot Nothing Then oReader.Close()
+            AppState.Program.Connection.Close()
+        End Try
 
         If iRecCount = 0 Then
             lblResults.Text = "No matches for " & sTemp
