@@ -92,6 +92,8 @@ Public Class frmCoLvMod
 
         End With
 
+        mb_AllowEdit = AppState.Permissions.Checked(UserPermission.Modify_Records)
+
         With moCoLv
             txtTitle.Text = .Title
             txtShortTitle.Text = .ShortTitle
@@ -127,10 +129,10 @@ Public Class frmCoLvMod
         mb_Changed = False
         ' mb_Changed is cleared here, after all controls are filled, because filling them fires
         ' the change handlers.
-        mb_AllowEdit = AppState.Permissions.Checked(UserPermission.Modify_Records)
 
         'Set the enabled status of all controls in the form
         txtTitle.Enabled = mb_AllowEdit
+        txtShortTitle.Enabled = mb_AllowEdit
         txtAbbreviation.Enabled = mb_AllowEdit
         cboAccrue.Enabled = mb_AllowEdit
         txtStatus.Enabled = mb_AllowEdit
