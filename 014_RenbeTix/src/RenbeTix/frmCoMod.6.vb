@@ -149,9 +149,12 @@ Partial Public Class frmCoMod
         ' Turns auto formatting on again for any validation that runs during the close.
         _autoFormatEnabled = True
 
-        ' Only these four sections cause the save prompt. Changes made only on other tabs are lost
-        ' without a prompt when the form is closed any other way than OK.
-        If _identityDirty Or _addressDirty Or _federalDirty Or _contactDirty Then
+        ' Any section with unsaved changes causes the save prompt. Without the modify permission
+        ' (OK disabled) only the first four sections do, so the prompt saves no other tab.
+        If _identityDirty Or _addressDirty Or _federalDirty Or _contactDirty _
+            Or (_canEditJobs And (_settingsDirty Or _dirty Or _directDepositDirty Or _directDepositDirty2 _
+            Or _retireDirty Or _departmentListDirty Or _isDeleting Or _isDefaultSettings _
+            Or _jobCategoryListDirty Or _signatoryDirty Or _preparerDirty Or _thirdPartyDirty)) Then
             Dim dr As System.Windows.Forms.DialogResult
             dr = System.Windows.Forms.MessageBox.Show( _
                 "Do you want to save the changes?", _
@@ -210,9 +213,27 @@ Partial Public Class frmCoMod
             ByVal y As System.EventArgs _
     ) Handles btnOK.Click
 
-        ' ValidateInput saves before Close runs. SaveIdentity, SaveAddress and SaveContact clear
-        ' their flags, so the close prompt does not ask again about those sections.
-        If ValidateInput() Then Me.Close()
+        ' ValidateInput saves before Close runs. The flags are then cleared, so the close prompt
+        ' does not ask again about those sections.
+        If ValidateInput() Then
+            _identityDirty = False
+            _addressDirty = False
+            _federalDirty = False
+            _contactDirty = False
+            _settingsDirty = False
+            _dirty = False
+            _directDepositDirty = False
+            _directDepositDirty2 = False
+            _retireDirty = False
+            _departmentListDirty = False
+            _isDeleting = False
+            _isDefaultSettings = False
+            _jobCategoryListDirty = False
+            _signatoryDirty = False
+            _preparerDirty = False
+            _thirdPartyDirty = False
+            Me.Close()
+        End If
 
     End Sub
 
@@ -271,6 +292,7 @@ Partial Public Class frmCoMod
             If Not IsDBNull(cmd.ExecuteScalar) Then
                 count += CInt(cmd.ExecuteScalar)
             End If
+            cmd.Dispose()
             ' count adds up the first matching Id from each table, not a number of rows. For
             ' example, Ids 12 and 40 give 52. Any positive Id brings up the archive warning.
             If count > 0 Then
@@ -535,7 +557,8 @@ Partial Public Class frmCoMod
         Dim newStatus As cEnum.Status
         Dim statusText As String
 
-        statusText = ""
+        statusText = AppState.Company.DatabaseSetting("Identification", "Status", CStr(cEnum.Status.Active))
+        newStatus = CType(CInt(statusText), cEnum.Status)
 
         ' Identification Tab
         useLegal = chkLegalName.Checked
@@ -631,6 +654,7 @@ Partial Public Class frmCoMod
             _companyEmailAddress = frm.txtCountryCode.Text
             _addressDirty = True
         End If
+        frm.Dispose()
 
     End Sub
 
