@@ -392,9 +392,12 @@ Partial Public Class frmCoMod
 		txtStateWH.Text = _companyState.AccountWH
 		txtStateUI.Text = _companyState.AccountUI
 		chkState.Checked = _companyState.Round
+		' Filling the boxes raises StateFieldChanged, so the flag is cleared afterwards.
+		_dirty = False
 		
 		'Open new data reader and repopulate the tax table
 		grdState.Clear()
+		Dim reader As OleDb.OleDbDataReader = Nothing
 		Try
 			Dim cmd As New OleDb.OleDbCommand
 			cmd.Connection = Reports.AppState.Company.Connection
@@ -405,7 +408,7 @@ Partial Public Class frmCoMod
 			"TaxState = ? AND Status = " & CStr(cEnum.PayStatus.Current) & _
 			" AND StateSetup <> 0 ORDER BY ListPosition"
 			cmd.Parameters.AddWithValue("TaxState", _companyState.Abbreviation)
-			Dim reader As OleDb.OleDbDataReader = cmd.ExecuteReader
+			reader = cmd.ExecuteReader
 			Dim row As Integer = -1
 			Dim wageBase As String
 			While reader.Read
@@ -437,6 +440,9 @@ Partial Public Class frmCoMod
 			reader.Close()
 			grdState.Refresh()
 		Catch ex As Exception
+			MessageBox.Show("The state tax table could not be loaded." & vbCrLf & ex.Message, "Load State Taxes", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+		Finally
+			If reader IsNot Nothing AndAlso Not reader.IsClosed Then reader.Close()
 		End Try
 	End Sub
 	
