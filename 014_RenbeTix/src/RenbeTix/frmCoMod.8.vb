@@ -289,6 +289,7 @@ Partial Public Class frmCoMod
 
         ' This is set whether the dialog returned OK or not.
         _directDepositDirty = True
+        dlg.Dispose()
         dlg = Nothing
 
     End Sub
@@ -383,7 +384,7 @@ Partial Public Class frmCoMod
     Private Sub RefreshJobList()
 
         Dim cmdJob As OleDbCommand
-        Dim drJob As OleDbDataReader
+        Dim drJob As OleDbDataReader = Nothing
         Dim intRow As Integer
         Dim strTable As String
         Dim strSQL As String
@@ -452,6 +453,8 @@ Partial Public Class frmCoMod
             Loop
             drJob.Close()
         Catch exc As Exception
+        Finally
+            If drJob IsNot Nothing AndAlso Not drJob.IsClosed Then drJob.Close()
         End Try
 
         'Load list
@@ -535,7 +538,10 @@ Partial Public Class frmCoMod
         ByVal sender As Object, _
         ByVal e As EventArgs) Handles chkJob.CheckedChanged
 
-        If Not _isDisposed Then RefreshJobList()
+        If Not _isDisposed Then
+            MarkJobTypeDirty()
+            RefreshJobList()
+        End If
 
         ' Manual up and down moves are allowed only when the list is not sorted by title, and only
         ' for users who can edit jobs.
