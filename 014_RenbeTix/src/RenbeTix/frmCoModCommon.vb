@@ -638,6 +638,7 @@ Partial Public Class frmCoMod
             RefreshFederalEin()
             _federalDirty = True
         End If
+        frm.Dispose()
     End Sub
 
 #End Region
