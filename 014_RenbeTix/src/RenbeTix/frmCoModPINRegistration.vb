@@ -9,15 +9,19 @@ Partial Public Class frmCoModPINRegistration
     ''' be enabled.
     ''' </summary>
     Private hasError As Boolean
+    Private hasWarned As Boolean
     Private xmlDoc As Xml.XmlDocument
 
     ''' <summary>
-    ''' Runs each time the form regains focus, so the warning repeats on every activation while
-    ''' hasError stays set. Submit starts disabled in the designer and is enabled only here.
+    ''' Runs each time the form regains focus; the warning is shown only on the first activation
+    ''' while hasError stays set. Submit starts disabled in the designer and is enabled only here.
     ''' </summary>
     Private Sub frmCoModPINRegistration_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If (hasError) Then
-            MessageBox.Show("Required data is missing or invalid.", "PIN Registration", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            If Not hasWarned Then
+                hasWarned = True
+                MessageBox.Show("Required data is missing or invalid.", "PIN Registration", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            End If
             btnSubmit.Enabled = False
         Else
             btnSubmit.Enabled = True
