@@ -202,8 +202,10 @@ Public Class frmCoModStateAdditional
         AppState.Company.SSA("State Additional AZ", "Job Training Exempt", l_s)
 
       Case "CA"
-        AppState.Company.SSA("State Additional CA", "Wage Plan", _
-          CType(Me.cboCA_WageCode.SelectedItem, cListItem).Key)
+        If Me.cboCA_WageCode.SelectedItem IsNot Nothing Then
+          AppState.Company.SSA("State Additional CA", "Wage Plan", _
+            CType(Me.cboCA_WageCode.SelectedItem, cListItem).Key)
+        End If
         AppState.Company.SSA("State Additional CA", "Branch", Me.txtCA_Branch.Text)
 
       Case "FL"
