@@ -104,33 +104,36 @@ Public Class frmCoSelArchive
 
 		' Open Connection
 		AppState.Program.Connection.Open()
+		Try
 
-		' Setup Command Object
-		CmdObj = New OleDb.OleDbCommand()
-		CmdObj.Connection = AppState.Program.Connection
-		' Only archived companies (Status 3, as Company Setup saves them and N09U and Find read them)
-		' are listed, in name order.
-		CmdObj.CommandText = "SELECT * FROM aCompany WHERE Status = " & Support.cEnum.Status.Archive & " ORDER BY Name"
+			' Setup Command Object
+			CmdObj = New OleDb.OleDbCommand()
+			CmdObj.Connection = AppState.Program.Connection
+			' Only archived companies (Status 3, as Company Setup saves them and N09U and Find read them)
+			' are listed, in name order.
+			CmdObj.CommandText = "SELECT * FROM aCompany WHERE Status = " & Support.cEnum.Status.Archive & " ORDER BY Name"
 
-		' Execute
-		DrRes = CmdObj.ExecuteReader()
+			' Execute
+			DrRes = CmdObj.ExecuteReader()
 
-		' Populate Company List box
-		With lst
-			.DisplayMember = "Display"	' Define name of public property to list
-			.ValueMember = "Key"		' Define name of public property to access
-			.Items.Clear()
-		End With
-		Do While DrRes.Read
-			lst.Items.Add( _
-				New cListItem(CStr(DrRes("Name")), CStr(DrRes("FileSpec")), CInt(DrRes("Id"))))
-		Loop
+			' Populate Company List box
+			With lst
+				.DisplayMember = "Display"	' Define name of public property to list
+				.ValueMember = "Key"		' Define name of public property to access
+				.Items.Clear()
+			End With
+			Do While DrRes.Read
+				lst.Items.Add( _
+					New cListItem(CStr(DrRes("Name")), CStr(DrRes("FileSpec")), CInt(DrRes("Id"))))
+			Loop
 
-		' The reader has to be closed before the shared connection is closed below.
-		DrRes.Close()
+		Finally
+			' The reader has to be closed before the shared connection is closed below.
+			If Not DrRes Is Nothing Then DrRes.Close()
 
-		' Close
-		AppState.Program.Connection.Close()
+			' Close
+			AppState.Program.Connection.Close()
+		End Try
 
 		' If some where found, select currently open co
 		If lst.Items.Count > 0 Then
