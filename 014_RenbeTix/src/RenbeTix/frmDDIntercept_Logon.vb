@@ -121,8 +121,6 @@ Public Class frmDDIntercept_Logon
 
         Dim binPostDataWriter As System.IO.BinaryWriter = New System.IO.BinaryWriter(strPostData)
 
-        binPostDataWriter.Write(System.Text.Encoding.GetEncoding(1252).GetBytes("--" & Boundary & vbCrLf))
-
         For Each header In requestData.AllKeys
 
             binPostDataWriter.Write(System.Text.Encoding.GetEncoding(1252).GetBytes("--" & Boundary & vbCrLf & "Content-Disposition: form-data; name=""" & header & """" & vbCrLf & vbCrLf))
