@@ -220,6 +220,7 @@ Public Class frmDDOrgMod
             End If
 
         End If
+        cl_Form.Dispose()
 
     End Sub
 
