@@ -32,8 +32,8 @@ Partial Public Class frmDDOrgModAdv
 
 #Region " Custom Methods "
     ''' <summary>
-    ''' Prefills the browse dialog with the current file name and writes back whatever name the
-    ''' dialog holds when it closes.
+    ''' Prefills the browse dialog with the current file name and writes back the chosen name
+    ''' when the user confirms the dialog.
     ''' </summary>
     Private Sub btnHeaderFileSpec_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHeaderFileSpec.Click
       '
@@ -58,8 +58,9 @@ Partial Public Class frmDDOrgModAdv
         ' folder setting.
         dlg.FileName = s
         dlg.DefaultExt = "txt"
-        dlg.ShowDialog()
-        Me.txtHeaderFileSpec.Text = dlg.FileName
+        If dlg.ShowDialog() = Windows.Forms.DialogResult.OK Then
+          Me.txtHeaderFileSpec.Text = dlg.FileName
+        End If
       Catch
       Finally
         dlg = Nothing
