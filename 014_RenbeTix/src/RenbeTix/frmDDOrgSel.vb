@@ -15,28 +15,31 @@ Public Class frmDDOrgSel
     Private Sub Fill()
         Reports.AppState.Program.Connection.Open()
         Dim SQL As OleDb.OleDbCommand
-        Dim cur As OleDb.OleDbDataReader
+        Dim cur As OleDb.OleDbDataReader = Nothing
         Dim nItem As Integer
         Dim li As cListItem
         Dim sSQL As String = "SELECT Id, OriginatorName FROM aDDOriginator WHERE Status = " & 1 & " ORDER BY OriginatorName"
-        SQL = New OleDb.OleDbCommand(sSQL, Reports.AppState.Program.Connection)
-        cur = SQL.ExecuteReader
+        Try
+            SQL = New OleDb.OleDbCommand(sSQL, Reports.AppState.Program.Connection)
+            cur = SQL.ExecuteReader
 
-        ' Clearing first keeps a refresh after add, modify or delete from duplicating rows.
-        OriginatorList.Items.Clear()
-        OriginatorList.DisplayMember = "Display"
-        While cur.Read
-            li = New cListItem(CStr(cur("OriginatorName")), CInt(cur("Id")))
-            nItem = OriginatorList.Items.Add(li)
-            ' The item whose Id equals vi_ID is reselected, otherwise the first row is.
-            If li.Id = vi_ID Then
-                OriginatorList.SelectedIndex = nItem
-            End If
-        End While
-        ' The reader is closed before the shared connection is closed.
-        cur.Close()
+            ' Clearing first keeps a refresh after add, modify or delete from duplicating rows.
+            OriginatorList.Items.Clear()
+            OriginatorList.DisplayMember = "Display"
+            While cur.Read
+                li = New cListItem(CStr(cur("OriginatorName")), CInt(cur("Id")))
+                nItem = OriginatorList.Items.Add(li)
+                ' The item whose Id equals vi_ID is reselected, otherwise the first row is.
+                If li.Id = vi_ID Then
+                    OriginatorList.SelectedIndex = nItem
+                End If
+            End While
+        Finally
+            ' The reader is closed before the shared connection is closed.
+            If cur IsNot Nothing Then cur.Close()
 
-        Reports.AppState.Program.Connection.Close()
+            Reports.AppState.Program.Connection.Close()
+        End Try
         ' With no rows, Modify and Delete are disabled, since there is nothing to act on.
         If OriginatorList.Items.Count > 0 And OriginatorList.SelectedItems.Count = 0 Then
             OriginatorList.SelectedIndex = 0
