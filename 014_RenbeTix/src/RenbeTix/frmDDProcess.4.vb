@@ -90,7 +90,7 @@ Partial Public Class frmDDProcess
                 ' batch control line must use the same code.
                 If _balanceOption = cEnum.DDFileBalanceOption.All_Detail_Net_Detail Then strText = "200" Else strText = "220"
                 sbLine.Insert(1, strText)
-                sbLine.Insert(4, AppState.Company.Name.ToUpper)
+                sbLine.Insert(4, AppState.Company.Name.ToUpper.PadRight(16, " "c).Substring(0, 16))
                 If _isPayroll Then
                     sbLine.Insert(20, "PAYROLL" & New String(" "c, 13))
                 Else
