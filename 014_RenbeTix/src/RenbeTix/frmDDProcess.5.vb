@@ -83,7 +83,7 @@ Partial Public Class frmDDProcess
                     g = "220"
                 End If
                 StrBld.Insert(1, g)
-                StrBld.Insert(4, AppState.Company.Name.ToUpper)
+                StrBld.Insert(4, AppState.Company.Name.ToUpper.PadRight(16).Substring(0, 16))
                 If _isPayroll Then
                     StrBld.Insert(20, "PAYROLL" & New String(" "c, 13))
                 Else
