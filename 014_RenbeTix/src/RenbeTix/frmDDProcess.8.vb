@@ -101,7 +101,7 @@ Partial Public Class frmDDProcess
                 sb.Insert(1, sTemp)
 
                 ' Company Name '
-                sb.Insert(4, AppState.Company.Name.ToUpper)
+                sb.Insert(4, AppState.Company.Name.ToUpper.PadRight(16, " "c).Substring(0, 16))
 
                 If _isPayroll Then
                     ' PAYROLL plus 13 spaces fills the 20-character discretionary field exactly.
