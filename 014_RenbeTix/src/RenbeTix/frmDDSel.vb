@@ -51,38 +51,41 @@ Public Class frmDDSel
 		'Save setttings...
 		AppState.Program.SaveSetting("Direct Deposit", "Last Originator", CStr(mi_PrevOriginator))
 
-		If Me.rdoOne.Checked Then
-			'Save the option
-			AppState.Program.SaveSetting("Direct Deposit", "Company Option", CStr(DDCoOption.One))
+		Try
+			If Me.rdoOne.Checked Then
+				'Save the option
+				AppState.Program.SaveSetting("Direct Deposit", "Company Option", CStr(DDCoOption.One))
 
-			'Update the info for single company selection (no need to enumerate the list)
-			AppState.Program.Connection.Open()
-			' The current company is included and linked without reading the list.
-			lco_Cmd.CommandText = "UPDATE aCompany SET DDInclude = 1, IdDDOriginator = " & CStr(mi_PrevOriginator) & " WHERE Id = " & CStr(AppState.Company.Id)
-			lco_Cmd.ExecuteNonQuery()
-
-		Else
-			'Save the option
-			AppState.Program.SaveSetting("Direct Deposit", "Company Option", CStr(DDCoOption.Many))
-
-			'Update the info for multiple company selection
-			AppState.Program.Connection.Open()
-			Dim I As Integer
-			For I = 0 To lst.Items.Count - 1
-				If lst.GetItemCheckState(I) = CheckState.Checked Then
-					lco_Cmd.CommandText = "UPDATE aCompany SET DDInclude = 1, IdDDOriginator = " & CStr(mi_PrevOriginator) & " WHERE Id = " & CStr(CType(lst.Items(I), cListItem).Id)
-				Else
-					' Unticked companies keep their IdDDOriginator; only DDInclude is cleared.
-					lco_Cmd.CommandText = "UPDATE aCompany SET DDInclude = 0 WHERE Id = " & CStr(CType(lst.Items(I), cListItem).Id)
-				End If
+				'Update the info for single company selection (no need to enumerate the list)
+				AppState.Program.Connection.Open()
+				' The current company is included and linked without reading the list.
+				lco_Cmd.CommandText = "UPDATE aCompany SET DDInclude = 1, IdDDOriginator = " & CStr(mi_PrevOriginator) & " WHERE Id = " & CStr(AppState.Company.Id)
 				lco_Cmd.ExecuteNonQuery()
-			Next
-		End If
 
-		' Both branches open the connection; it is closed once here.
-		If AppState.Program.Connection.State = ConnectionState.Open Then
-			AppState.Program.Connection.Close()
-		End If
+			Else
+				'Save the option
+				AppState.Program.SaveSetting("Direct Deposit", "Company Option", CStr(DDCoOption.Many))
+
+				'Update the info for multiple company selection
+				AppState.Program.Connection.Open()
+				Dim I As Integer
+				For I = 0 To lst.Items.Count - 1
+					If lst.GetItemCheckState(I) = CheckState.Checked Then
+						lco_Cmd.CommandText = "UPDATE aCompany SET DDInclude = 1, IdDDOriginator = " & CStr(mi_PrevOriginator) & " WHERE Id = " & CStr(CType(lst.Items(I), cListItem).Id)
+					Else
+						' Unticked companies keep their IdDDOriginator; only DDInclude is cleared.
+						lco_Cmd.CommandText = "UPDATE aCompany SET DDInclude = 0 WHERE Id = " & CStr(CType(lst.Items(I), cListItem).Id)
+					End If
+					lco_Cmd.ExecuteNonQuery()
+				Next
+			End If
+
+		Finally
+			' Both branches open the connection; it is closed once here.
+			If AppState.Program.Connection.State = ConnectionState.Open Then
+				AppState.Program.Connection.Close()
+			End If
+		End Try
 	End Sub
 
 	Private Sub cboOriginator_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboOriginator.SelectedIndexChanged
@@ -124,18 +127,21 @@ Public Class frmDDSel
 		If li_OriginatorId <> 0 Then  'None Selected
 			AppState.Program.Connection.Open()
 
-			lco_Cmd = New OleDbCommand
-			lco_Cmd.Connection = AppState.Program.Connection
-			lco_Cmd.CommandText = "SELECT Id, Name, IdDDOriginator, DDInclude FROM aCompany WHERE Status = " & CStr(1) & " ORDER BY Name"
-			lco_Adp = New OleDbDataAdapter
-			lco_Adp.SelectCommand = lco_Cmd
-			ldt = New DataTable
-			lco_Adp.Fill(ldt)
-			' The connection was opened explicitly, so Fill leaves it open; it is closed before
-			' the permission loop.
-			If AppState.Program.Connection.State = ConnectionState.Open Then
-				AppState.Program.Connection.Close()
-			End If
+			Try
+				lco_Cmd = New OleDbCommand
+				lco_Cmd.Connection = AppState.Program.Connection
+				lco_Cmd.CommandText = "SELECT Id, Name, IdDDOriginator, DDInclude FROM aCompany WHERE Status = " & CStr(1) & " ORDER BY Name"
+				lco_Adp = New OleDbDataAdapter
+				lco_Adp.SelectCommand = lco_Cmd
+				ldt = New DataTable
+				lco_Adp.Fill(ldt)
+			Finally
+				' The connection was opened explicitly, so Fill leaves it open; it is closed before
+				' the permission loop.
+				If AppState.Program.Connection.State = ConnectionState.Open Then
+					AppState.Program.Connection.Close()
+				End If
+			End Try
 
 			lst.DisplayMember = "Display"
 			For Each ldr In ldt.Rows
