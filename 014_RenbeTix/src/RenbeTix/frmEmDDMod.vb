@@ -157,9 +157,11 @@ Public Class frmEmDDMod
             End If
         End If
 
-        ' This needs a selected transaction code item, which Init_Custom sets only when the stored
-        ' code is in the list.
-        m_EmDD.TransactionCode = CType(CType(cboTransactionCode.SelectedItem, cListItem).Id, Support.cEnum.DDTransactionCode)
+        ' Init_Custom selects an item only when the stored code is in the list. With no item
+        ' selected, the stored code is kept.
+        If cboTransactionCode.SelectedItem IsNot Nothing Then
+            m_EmDD.TransactionCode = CType(CType(cboTransactionCode.SelectedItem, cListItem).Id, Support.cEnum.DDTransactionCode)
+        End If
         m_EmDD.IsActive = ActiveCheckBox.Checked
 
         'set dialogresult to ok and close the form
