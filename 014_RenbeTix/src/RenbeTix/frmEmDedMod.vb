@@ -336,7 +336,7 @@ Public Class frmEmDedMod
         End If
         Dim s As String
         Select Case mEmDed.Calculation
-            Case cEnum.DedCalculation.dlDedGross, cEnum.DedCalculation.dlTaxGross, cEnum.DedCalculation.dlDedGrossAfterTax
+            Case cEnum.DedCalculation.dlDedGross, cEnum.DedCalculation.dlTaxGross, cEnum.DedCalculation.dlDedGrossAfterTax, cEnum.DedCalculation.dlPercentOfGross
                 s = txtRate.Text
                 If Not IsNumeric(s) Then
                     erp.SetError(txtRate, "Invalid Entry")
@@ -371,6 +371,14 @@ Public Class frmEmDedMod
                 mEmDed.Rate = 0
                 mEmDed.Basis = 0
             Case cEnum.DedCalculation.dlDedGrossBeforePreTaxAddBack, cEnum.DedCalculation.dlDedGrossBeforePreTax
+                s = txtRate.Text
+                If Not IsNumeric(s) Then
+                    erp.SetError(txtRate, "Invalid Entry")
+                    s = "Please enter a simple numeric value for the rate.  Do not include percent signs, commas, or the dollar sign."
+                    MessageBox.Show(s, "Invalid Entry", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    txtRate.Focus()
+                    Return False
+                End If
                 mEmDed.Rate = CDec(txtRate.Text)
                 mEmDed.Basis = 0
             Case Else
