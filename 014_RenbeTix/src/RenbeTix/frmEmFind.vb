@@ -152,45 +152,49 @@ Public Class frmEmFind
         Cmd.Parameters.AddWithValue("@SSAN", searchText)
         Cmd.Parameters.AddWithValue("@EmNumber", searchText)
         Reader = Cmd.ExecuteReader
+        Try
 
-        'populate listview
-        count = 0
-        ' Sub-items follow the column order; the fifth, Id, has no column header, so it is kept on
-        ' the row but not shown.
-        While Reader.Read()
-            count = count + 1
+            'populate listview
+            count = 0
+            ' Sub-items follow the column order; the fifth, Id, has no column header, so it is kept on
+            ' the row but not shown.
+            While Reader.Read()
+                count = count + 1
 
-            'create new item
-            newItem = New ListViewItem
+                'create new item
+                newItem = New ListViewItem
 
-            'status
-            Select Case CInt(Reader("Status"))
-                ' Any other status value leaves the Status column blank.
-                Case 1
-                    newItem.SubItems(0).Text = "Active"
-                Case 2
-                    newItem.SubItems(0).Text = "Inactive"
-                Case 3
-                    newItem.SubItems(0).Text = "Archive"
-            End Select
+                'status
+                Select Case CInt(Reader("Status"))
+                    ' Any other status value leaves the Status column blank.
+                    Case 1
+                        newItem.SubItems(0).Text = "Active"
+                    Case 2
+                        newItem.SubItems(0).Text = "Inactive"
+                    Case 3
+                        newItem.SubItems(0).Text = "Archive"
+                End Select
 
-            'name
-            employee = cGen.FormatName(AppState.Company.NameFormat, Reader("FirstName"), Reader("MiddleName"), Reader("LastName"), Reader("Prefix"), Reader("Suffix"))
-            newItem.SubItems.Add(employee)
+                'name
+                employee = cGen.FormatName(AppState.Company.NameFormat, Reader("FirstName"), Convert.ToString(Reader("MiddleName")), Reader("LastName"), Convert.ToString(Reader("Prefix")), Convert.ToString(Reader("Suffix")))
+                newItem.SubItems.Add(employee)
 
-            'ssan
-            newItem.SubItems.Add(CStr(Reader("SSAN")))
+                'ssan
+                newItem.SubItems.Add(Convert.ToString(Reader("SSAN")))
 
-            'employee number
-            newItem.SubItems.Add(CStr(Reader("EmNumber")))
+                'employee number
+                newItem.SubItems.Add(Convert.ToString(Reader("EmNumber")))
 
-            'hidden key
-            newItem.SubItems.Add(CStr(Reader("Id")))
+                'hidden key
+                newItem.SubItems.Add(CStr(Reader("Id")))
 
-            'add the item to the listview
-            lsv.Items.Add(newItem)
-        End While
-        Reader.Close()
+                'add the item to the listview
+                lsv.Items.Add(newItem)
+            End While
+        Finally
+            Reader.Close()
+            Cmd.Dispose()
+        End Try
 
         'select the first item in the list
         If count = 0 Then
