@@ -273,6 +273,7 @@ Public Class frmEmIncMod
 			' Reload data
 			SetControlValues()
 		End If
+        frmShift.Dispose()
         Me.m_dataChanged = False
     End Sub
 
@@ -461,10 +462,14 @@ Public Class frmEmIncMod
     End Sub
 
     ''' <summary>
-    ''' With CheckOnClick, a click both selects and toggles an item, so a selection change is taken
-    ''' as an edit.
+    ''' With CheckOnClick, a click both selects and toggles an item, so a selection change or a
+    ''' check change is taken as an edit.
     ''' </summary>
     Private Sub DeductionCheckList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeductionCheckList.SelectedIndexChanged
+        Me.m_dataChanged = True
+    End Sub
+
+    Private Sub DeductionCheckList_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles DeductionCheckList.ItemCheck
         Me.m_dataChanged = True
     End Sub
 
