@@ -273,9 +273,9 @@ Public Class frmEmIncModShift
 
         Else
             '-----------------------------------------
-            'default the numeric data to 2 decimal places
+            'show the numeric data with at least 2 decimal places
             '-----------------------------------------
-            txtMultiply.Text = Format(CDec(txtMultiply.Text), "0.00")
+            txtMultiply.Text = Format(CDec(txtMultiply.Text), "0.00####")
 
         End If
 
