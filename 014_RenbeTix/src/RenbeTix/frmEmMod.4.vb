@@ -477,6 +477,7 @@ Partial Public Class frmEmMod
     Private Sub LoadEmploymentFields()
         If Not _employmentLoaded Then
             dtpEmployHired.CustomFormat = AppState.Company.DateFormat
+            dtpEmployRehired.CustomFormat = AppState.Company.DateFormat
             dtpEmployRaise.CustomFormat = AppState.Company.DateFormat
             dtpEmployEval.CustomFormat = AppState.Company.DateFormat
             txtEmployJobTitle.Text = _employee.JobTitle
