@@ -52,12 +52,6 @@ Partial Public Class frmEmMod
             ' related deductions.
             err_id_0 = CInt(r.Item("Id"))
             err_id_1 = CInt(r.Item("IdHook"))
-            DedCo(err_id_0).IdPri = 0
-            DedCo(err_id_0).PriStatus = False
-            DedCo(err_id_0).IdAdd = 0
-            DedCo(err_id_0).AddStatus = False
-            DedCo(err_id_0).IdSec = 0
-            DedCo(err_id_0).SecStatus = False
             ' A paired row hooked to itself is the group's primary, and a paired row hooked
             ' elsewhere is that hook's secondary. An unpaired row hooked elsewhere is an add-on,
             ' and an unpaired row hooked to itself joins no group.
@@ -596,6 +590,7 @@ Partial Public Class frmEmMod
 
         If ac.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             Dim a_ee_t As Boolean
+            Dim a_any_b As Boolean = False
             For Each cls As cListItem In ac.lst.SelectedItems
                 Dim i_ee As New Income2(_employee.Id, cls.Id)
 
@@ -612,6 +607,7 @@ Partial Public Class frmEmMod
                 Next
 
                 If a_ee_t = True Then
+                    a_any_b = True
                     _selectedId = cls.Id
                     _employee.IncAL.Add(i_ee)
                     _employee.IncAL.Sort()
@@ -643,9 +639,8 @@ Partial Public Class frmEmMod
                 End If
 
             Next
-            ' a_ee_t holds only the result of the last selected item, so the list is refreshed and
-            ' the editor opened only when that item was newly added.
-            If a_ee_t = True Then
+            ' The list is refreshed and the editor opened when any selected item was newly added.
+            If a_any_b = True Then
                 _employee.IncAL.dnq()
                 _hasUnsavedChanges = False
                 PopulateIncomeList()
