@@ -17,6 +17,7 @@ Partial Public Class frmEmMod
     Private Sub AddTaxes(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTaxAdd.Click
         Dim fFacSelect As New EmployeeSelectForm(Support.cEnum.PayrollFactor.Tax)
         Dim blnAdd As Boolean
+        Dim blnAnyAdded As Boolean
         Dim calculation As Support.cEnum.DedCalculation
         Dim oDedE As Reports.EmployeeDeduction
         Dim oDedI As Reports.EmployeeDeduction
@@ -60,6 +61,7 @@ Partial Public Class frmEmMod
                     End If
                 Next
                 If blnAdd Then
+                    blnAnyAdded = True
                     _selectedId = li.Id
                     _employee.DedAL.Add(oDedE)
                     _employee.DedAL.Sort()
@@ -98,8 +100,8 @@ Partial Public Class frmEmMod
             ' ProgressEnd runs even when no all-employee pass was started.
             Reports.AppState.MainForm.ProgressEnd()
             Cursor.Current = Cursors.Default
-            ' blnAdd holds the result for the last selected item only.
-            If blnAdd Then
+            ' blnAnyAdded is set when any selected item was added.
+            If blnAnyAdded Then
                 _isSelectingRow = False
                 RefreshTaxList()
             End If
@@ -249,16 +251,18 @@ Partial Public Class frmEmMod
                                                     & "to continue?", "Deleting Critical Tax", MessageBoxButtons.YesNo, _
                                                     MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                                     oDed.Status = Support.cEnum.Status.Deleted
+                                Else
+                                    blnAll = False
                                 End If
                             Case Else
                                 oDed.Status = Support.cEnum.Status.Deleted
                         End Select
-                    End If
-                    If fFacDel.rdoAll.Checked And blnAll Then
-                        ' Other employees' rows are removed from aEmDed at once, not flagged like
-                        ' this employee's.
-                        cmd.CommandText = "DELETE FROM aEmDed WHERE IdCoDed = " & idCoDed & " AND IdEm <> " & _employee.Id
-                        cmd.ExecuteNonQuery()
+                        If fFacDel.rdoAll.Checked And blnAll Then
+                            ' Other employees' rows are removed from aEmDed at once, not flagged like
+                            ' this employee's.
+                            cmd.CommandText = "DELETE FROM aEmDed WHERE IdCoDed = " & idCoDed & " AND IdEm <> " & _employee.Id
+                            cmd.ExecuteNonQuery()
+                        End If
                     End If
                 Next
             Next
@@ -303,6 +307,7 @@ Partial Public Class frmEmMod
             Else
                 lblStatusStateFiling.Visible = False
                 cboStatusStateFiling.Visible = False
+                cboStatusStateFiling.Items.Clear()
                 cboStatusStateFiling.Items.Add("None")
                 lblStatusExemptionsA.Location = lblStatusStateFiling.Location
                 txtStatusExemptionsA.Location = cboStatusStateFiling.Location
@@ -429,7 +434,7 @@ Partial Public Class frmEmMod
                         Else
                             oDedTax.ExemptionsA = 0
                         End If
-                        oDedTax.MaritalStatus = cboStatusStateFiling.SelectedIndex
+                        oDedTax.MaritalStatus = Math.Max(cboStatusStateFiling.SelectedIndex, 0)
                     End If
                 Case Support.cEnum.DedCalculation.Tax_State_Work_In
                     If lblStatusCurrentState.Text = "IN" Then
@@ -454,7 +459,7 @@ Partial Public Class frmEmMod
                     End If
                 Case Support.cEnum.DedCalculation.Tax_State_City_Or
                     If lblStatusCurrentState.Text = "OR" Then
-                        oDedTax.MaritalStatus = cboStatusStateFiling.SelectedIndex
+                        oDedTax.MaritalStatus = Math.Max(cboStatusStateFiling.SelectedIndex, 0)
                     End If
             End Select
         Next
@@ -524,7 +529,8 @@ Partial Public Class frmEmMod
 
     Private Sub ValidateExemptionsA(ByVal e As CancelEventArgs)
 
-        If Not Support.cGen.IsValid(txtStatusExemptionsA.Text, Support.cEnum.ValidateDataType.Integer, True) Then
+        If Not Support.cGen.IsValid(txtStatusExemptionsA.Text, Support.cEnum.ValidateDataType.Integer, True) _
+                AndAlso Not (lblStatusCurrentState.Text = "AZ" AndAlso IsNumeric(txtStatusExemptionsA.Text)) Then
             e.Cancel = True
             ValidationErrors.SetError(txtStatusExemptionsA, "Enter Numeric Data Only")
             MessageBox.Show("Entry must be numeric only", "Invalid Entry", MessageBoxButtons.OK, MessageBoxIcon.Warning)
