@@ -69,24 +69,27 @@ Partial Public Class frmEmSelInactive
             "ORDER BY LastName, FirstName, MiddleName"
         oEm = New System.Data.OleDb.OleDbCommand(sSql, AppState.Company.Connection)
         oRdr = oEm.ExecuteReader
-        lst.Items.Clear()
-        lst.DisplayMember = "Display"
-        While oRdr.Read
-            iId = oRdr.Item("Id")
-            ' The default employee gets a "--> " prefix only when marking is turned on in company
-            ' settings.
-            If bMarkDefault AndAlso (iDefault = iId) Then
-                sText = "--> " & cGen.FormatName(AppState.Company.NameFormat, CStr(oRdr.Item("FirstName")), CStr(oRdr.Item("MiddleName")), CStr(oRdr.Item("LastName")), CStr(oRdr.Item("Prefix")), CStr(oRdr.Item("Suffix")))
-            Else
-                sText = cGen.FormatName(AppState.Company.NameFormat, CStr(oRdr.Item("FirstName")), CStr(oRdr.Item("MiddleName")), CStr(oRdr.Item("LastName")), CStr(oRdr.Item("Prefix")), CStr(oRdr.Item("Suffix")))
-            End If
-            iIndex = lst.Items.Add(New cListItem(sText, iId))
-            ' Reselects the last chosen employee so the selection survives a refill.
-            If (iId = RenbeTix.clsPMain.IdSelected) Then
-                lst.SelectedIndex = iIndex
-            End If
-        End While
-        oRdr.Close()
+        Try
+            lst.Items.Clear()
+            lst.DisplayMember = "Display"
+            While oRdr.Read
+                iId = oRdr.Item("Id")
+                ' The default employee gets a "--> " prefix only when marking is turned on in company
+                ' settings.
+                If bMarkDefault AndAlso (iDefault = iId) Then
+                    sText = "--> " & cGen.FormatName(AppState.Company.NameFormat, CStr(oRdr.Item("FirstName")), Convert.ToString(oRdr.Item("MiddleName")), CStr(oRdr.Item("LastName")), Convert.ToString(oRdr.Item("Prefix")), Convert.ToString(oRdr.Item("Suffix")))
+                Else
+                    sText = cGen.FormatName(AppState.Company.NameFormat, CStr(oRdr.Item("FirstName")), Convert.ToString(oRdr.Item("MiddleName")), CStr(oRdr.Item("LastName")), Convert.ToString(oRdr.Item("Prefix")), Convert.ToString(oRdr.Item("Suffix")))
+                End If
+                iIndex = lst.Items.Add(New cListItem(sText, iId))
+                ' Reselects the last chosen employee so the selection survives a refill.
+                If (iId = RenbeTix.clsPMain.IdSelected) Then
+                    lst.SelectedIndex = iIndex
+                End If
+            End While
+        Finally
+            oRdr.Close()
+        End Try
 
         ' Falls back to the first row when that employee is no longer in this list.
         If lst.SelectedIndex = -1 AndAlso lst.Items.Count > 0 Then lst.SelectedIndex = 0
