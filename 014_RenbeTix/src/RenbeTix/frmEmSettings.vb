@@ -235,7 +235,7 @@ Public Class frmEmSettings
     Private Sub SetDefaultEm(ByVal defaultId As Integer)
 
         Dim CMD As OleDb.OleDbCommand
-        Dim RS As OleDb.OleDbDataReader
+        Dim RS As OleDb.OleDbDataReader = Nothing
         Dim lbPosition As Integer
         Dim emName As String
         Dim emNumber As Integer
@@ -259,8 +259,8 @@ Public Class frmEmSettings
             Do While RS.Read
                 emNumber = CInt(RS.Item("Id"))
 
-                emName = FormatName(cEnum.FormatName.LastFirstMiddle, CStr(RS.Item("FirstName")), CStr(RS.Item("MiddleName")), _
-                                    CStr(RS.Item("LastName")), "", "")
+                emName = FormatName(cEnum.FormatName.LastFirstMiddle, RS.Item("FirstName").ToString(), RS.Item("MiddleName").ToString(), _
+                                    RS.Item("LastName").ToString(), "", "")
 
                 lbPosition = cboDefaultEm.Items.Add(New cListItem(emName, emNumber))
 
@@ -277,7 +277,18 @@ Public Class frmEmSettings
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Employee List", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            If cboDefaultEm.Items.Count = 0 Then
+                cboDefaultEm.DisplayMember = "Display"
+                cboDefaultEm.Items.Add(New cListItem("None Selected", 0))
+            End If
+            If cboDefaultEm.SelectedIndex = -1 Then
+                cboDefaultEm.SelectedIndex = 0
+            End If
+        Finally
+            If RS IsNot Nothing AndAlso Not RS.IsClosed Then
+                RS.Close()
+            End If
         End Try
     End Sub
     Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
