@@ -52,26 +52,29 @@ Public Class frmEmWorksheetSel
         lo_Cmd.Connection = Reports.AppState.Company.Connection
         lo_Cmd.CommandText = ls_Sql
         lo_Dr = lo_Cmd.ExecuteReader()
+        Try
 
-        '   Start with a fresh list.
-        lst.Items.Clear()
-        lst.DisplayMember = "Display"
+            '   Start with a fresh list.
+            lst.Items.Clear()
+            lst.DisplayMember = "Display"
 
-        While lo_Dr.Read()
-            '   Get the values from the row.
-            li_Id = CType(lo_Dr("Id"), Integer)
-            ls_Display = cGen.FormatName _
-             (Reports.AppState.Company.NameFormat, CType(lo_Dr("FirstName"), String), _
-              CType(lo_Dr("MiddleName"), String), CType(lo_Dr("LastName"), String), _
-              CType(lo_Dr("Prefix"), String), CType(lo_Dr("Suffix"), String))
+            While lo_Dr.Read()
+                '   Get the values from the row.
+                li_Id = CType(lo_Dr("Id"), Integer)
+                ls_Display = cGen.FormatName _
+                 (Reports.AppState.Company.NameFormat, CType(lo_Dr("FirstName"), String), _
+                  Convert.ToString(lo_Dr("MiddleName")), CType(lo_Dr("LastName"), String), _
+                  Convert.ToString(lo_Dr("Prefix")), Convert.ToString(lo_Dr("Suffix")))
 
-            '   Add the new item.
-            li_Index = lst.Items.Add(New cListItem(ls_Display, li_Id))
+                '   Add the new item.
+                li_Index = lst.Items.Add(New cListItem(ls_Display, li_Id))
 
-            '   If this is the last account selected, mark it as selected in the new list.
-            If li_Id = clsPMain.IdSelected Then lst.SelectedIndex = li_Index
-        End While
-        lo_Dr.Close()
+                '   If this is the last account selected, mark it as selected in the new list.
+                If li_Id = clsPMain.IdSelected Then lst.SelectedIndex = li_Index
+            End While
+        Finally
+            lo_Dr.Close()
+        End Try
 
         '   Select the first row if none was selected from another window.
         If lst.SelectedIndex = -1 AndAlso lst.Items.Count > 0 Then _
