@@ -78,41 +78,44 @@ Public Class frmEmWorksheetSet
 
         ' Each income row gives two items with the same IdItem, one in lstInc and one in
         ' lstIncRate. Family is what tells them apart.
-        Do While rdr.Read
-            Item = New clsRpItem
-            Item.Title = CStr(rdr("Title"))
-            ' Quantity-based incomes get a second heading line naming the quantity. For example,
-            ' abbreviation "OT" with AnnualHours becomes "OT" over "Hours", shown on two lines in
-            ' the multiline column boxes.
-            Select Case CType(rdr("Calculation"), cEnum.CoIncCalculation)
-                Case cEnum.CoIncCalculation.AnnualHours, _
-                        cEnum.CoIncCalculation.EveryhourHours, _
-                        cEnum.CoIncCalculation.NoIncentiveHours
-                    'include hours if quantity earned
-                    Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Hours"
-                Case cEnum.CoIncCalculation.ProductionPieces
-                    'include pieces
-                    Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Pieces"
-                Case cEnum.CoIncCalculation.SalesBased
-                    'include sales
-                    Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Sales"
-                Case Else
-                    Item.Abbreviation = CStr(rdr("Abbreviation"))
-            End Select
-            Item.Family = cEnum.RpItemFamily.EmIncome
-            ' CType to Short throws OverflowException for an Id above 32767.
-            Item.IdItem = CType(rdr("Id"), Short)
-            lstInc.Items.Add(Item)
+        Try
+            Do While rdr.Read
+                Item = New clsRpItem
+                Item.Title = CStr(rdr("Title"))
+                ' Quantity-based incomes get a second heading line naming the quantity. For example,
+                ' abbreviation "OT" with AnnualHours becomes "OT" over "Hours", shown on two lines in
+                ' the multiline column boxes.
+                Select Case CType(rdr("Calculation"), cEnum.CoIncCalculation)
+                    Case cEnum.CoIncCalculation.AnnualHours, _
+                            cEnum.CoIncCalculation.EveryhourHours, _
+                            cEnum.CoIncCalculation.NoIncentiveHours
+                        'include hours if quantity earned
+                        Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Hours"
+                    Case cEnum.CoIncCalculation.ProductionPieces
+                        'include pieces
+                        Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Pieces"
+                    Case cEnum.CoIncCalculation.SalesBased
+                        'include sales
+                        Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Sales"
+                    Case Else
+                        Item.Abbreviation = CStr(rdr("Abbreviation"))
+                End Select
+                Item.Family = cEnum.RpItemFamily.EmIncome
+                ' CType to Short throws OverflowException for an Id above 32767.
+                Item.IdItem = CType(rdr("Id"), Short)
+                lstInc.Items.Add(Item)
 
-            'income rate
-            Item = New clsRpItem
-            Item.Title = CStr(rdr("Title"))
-            Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Rate"
-            Item.Family = cEnum.RpItemFamily.EmIncomeRate
-            Item.IdItem = CType(rdr("Id"), Short)
-            lstIncRate.Items.Add(Item)
-        Loop
-        rdr.Close()
+                'income rate
+                Item = New clsRpItem
+                Item.Title = CStr(rdr("Title"))
+                Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Rate"
+                Item.Family = cEnum.RpItemFamily.EmIncomeRate
+                Item.IdItem = CType(rdr("Id"), Short)
+                lstIncRate.Items.Add(Item)
+            Loop
+        Finally
+            rdr.Close()
+        End Try
 
         '*******************************************
         '* DEDUCTIONS
@@ -131,22 +134,25 @@ Public Class frmEmWorksheetSet
         lstDedRate.Items.Clear()
         lstDedRate.DisplayMember = "Title"
 
-        Do While rdr.Read
-            Item = New clsRpItem
-            Item.Title = CStr(rdr("Title"))
-            Item.Abbreviation = CStr(rdr("Abbreviation"))
-            Item.Family = cEnum.RpItemFamily.EmDed
-            Item.IdItem = CType(rdr("Id"), Short)
-            lstDed.Items.Add(Item)
+        Try
+            Do While rdr.Read
+                Item = New clsRpItem
+                Item.Title = CStr(rdr("Title"))
+                Item.Abbreviation = CStr(rdr("Abbreviation"))
+                Item.Family = cEnum.RpItemFamily.EmDed
+                Item.IdItem = CType(rdr("Id"), Short)
+                lstDed.Items.Add(Item)
 
-            Item = New clsRpItem
-            Item.Title = CStr(rdr("Title"))
-            Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Rate"
-            Item.Family = cEnum.RpItemFamily.EmDedRate
-            Item.IdItem = CType(rdr("Id"), Short)
-            lstDedRate.Items.Add(Item)
-        Loop
-        rdr.Close()
+                Item = New clsRpItem
+                Item.Title = CStr(rdr("Title"))
+                Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Rate"
+                Item.Family = cEnum.RpItemFamily.EmDedRate
+                Item.IdItem = CType(rdr("Id"), Short)
+                lstDedRate.Items.Add(Item)
+            Loop
+        Finally
+            rdr.Close()
+        End Try
 
         '*******************************************
         '* LEAVE
@@ -166,30 +172,33 @@ Public Class frmEmWorksheetSet
 
         ' Each leave type gives three items with the same IdItem: Earned and Used in lstLv, and
         ' the rate in lstLvRate. Calculated leave types are excluded by the query.
-        Do While rdr.Read
-            'earned
-            Item = New clsRpItem
-            Item.IdItem = CInt(rdr("Id"))
-            Item.Title = CStr(rdr("Title")) & " Earned"
-            Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Earned"
-            Item.Family = cEnum.RpItemFamily.EmLvEarn
-            lstLv.Items.Add(Item)
-            'used
-            Item = New clsRpItem
-            Item.IdItem = CInt(rdr("Id"))
-            Item.Title = CStr(rdr("Title")) & " Used"
-            Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Used"
-            Item.Family = cEnum.RpItemFamily.EmLvUsed
-            lstLv.Items.Add(Item)
-            'rate
-            Item = New clsRpItem
-            Item.IdItem = CInt(rdr("Id"))
-            Item.Title = CStr(rdr("Title"))
-            Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Rate"
-            Item.Family = cEnum.RpItemFamily.EmLvRate
-            lstLvRate.Items.Add(Item)
-        Loop
-        rdr.Close()
+        Try
+            Do While rdr.Read
+                'earned
+                Item = New clsRpItem
+                Item.IdItem = CInt(rdr("Id"))
+                Item.Title = CStr(rdr("Title")) & " Earned"
+                Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Earned"
+                Item.Family = cEnum.RpItemFamily.EmLvEarn
+                lstLv.Items.Add(Item)
+                'used
+                Item = New clsRpItem
+                Item.IdItem = CInt(rdr("Id"))
+                Item.Title = CStr(rdr("Title")) & " Used"
+                Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Used"
+                Item.Family = cEnum.RpItemFamily.EmLvUsed
+                lstLv.Items.Add(Item)
+                'rate
+                Item = New clsRpItem
+                Item.IdItem = CInt(rdr("Id"))
+                Item.Title = CStr(rdr("Title"))
+                Item.Abbreviation = CStr(rdr("Abbreviation")) & ControlChars.NewLine & "Rate"
+                Item.Family = cEnum.RpItemFamily.EmLvRate
+                lstLvRate.Items.Add(Item)
+            Loop
+        Finally
+            rdr.Close()
+        End Try
 
         '*******************************************
         '* OTHER (MANAGEMENT AND CUSTOM FIELDS)
@@ -594,6 +603,7 @@ Public Class frmEmWorksheetSet
         Dim Item As New clsRpItem
         Dim RpItem As clsRpItem
         Dim conDragDropEffect As DragDropEffects
+        Dim blnFound As Boolean
 
         drpDrag = CType(sender, RenbeTix.Controls.DropBox)
 
@@ -614,10 +624,12 @@ Public Class frmEmWorksheetSet
         'remove item from collection if being moved out of an existing collection
         For Each RpItem In marrDisplayed
             If RpItem.Index = drpDrag.RpItem.Index Then
+                blnFound = (RpItem.Status = cEnum.Status.ToBeProcessed)
                 RpItem.Status = cEnum.Status.RecordDelete
                 Exit For
             End If
         Next
+        If Not blnFound Then Exit Sub
         ' The box is emptied and its old entry is already flagged, so the item now exists only in
         ' the data object. It returns to marrDisplayed only through drp_DragDrop.
         drpDrag.RpItem = New clsRpItem
@@ -679,7 +691,7 @@ Public Class frmEmWorksheetSet
         For Each RpItem In marrDisplayed
             ' Columns are zero-based. With 4 columns per page, ColNumber 0 to 3 is inside the
             ' limit and 4 or above is outside.
-            If RpItem.ColNumber > CInt(nudColumns.Value) - 1 Then
+            If RpItem.Status = cEnum.Status.ToBeProcessed AndAlso RpItem.ColNumber > CInt(nudColumns.Value) - 1 Then
                 fOK = False
                 Exit For
             End If
