@@ -301,4 +301,19 @@ Public Class ImportExportTests
         Return lo_Check
     End Function
 
+    <Fact>
+    Public Sub TimesheetImportSavesAJobEntryPaidByAmount()
+        Dim ls_Xml As String = Path.Combine(ms_Folder, "Timesheet.xml")
+        File.WriteAllText(ls_Xml, _
+            "<?xml version=""1.0""?><Timesheet><MetaData><Version>1.0</Version></MetaData>" & _
+            "<Timesheet_Record><Employee_SSAN>123-45-6789</Employee_SSAN><Timesheet_Job><Date>2009-03-09</Date>" & _
+            "<Job><JobCode_Abbreviation>&lt;None&gt;</JobCode_Abbreviation><Income_NonHourly><Income_Abbreviation>Salary</Income_Abbreviation>" & _
+            "<Income_Amount>100</Income_Amount></Income_NonHourly></Job></Timesheet_Job></Timesheet_Record></Timesheet>")
+        Dim lo_Im As New ImportController(cEnum.ImIdentifier.ImportTimesheet)
+        lo_Im.TmImport(ls_Xml)
+
+        ' The job entry keeps its amount in Hours, as the other amount entries do.
+        Assert.Equal(100D, CDec(Scalar("SELECT SUM(Hours) FROM aTm WHERE IdEm = (SELECT Id FROM aEm WHERE SSAN = '123-45-6789')")))
+    End Sub
+
 End Class
