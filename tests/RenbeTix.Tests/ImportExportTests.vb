@@ -316,4 +316,24 @@ Public Class ImportExportTests
         Assert.Equal(100D, CDec(Scalar("SELECT SUM(Hours) FROM aTm WHERE IdEm = (SELECT Id FROM aEm WHERE SSAN = '123-45-6789')")))
     End Sub
 
+    <Fact>
+    Public Sub StandardLegacyImportPaysTheHoursOfEachNewRecordOnce()
+        Dim lo_Em As New Employee("2", 0, "")
+        lo_Em.Name.Last = "Ray"
+        lo_Em.SSAN = "234-56-7890"
+        lo_Em.Save()
+        ' Active, SSAN, regular hours and rate; overtime, department, job and pad left blank.
+        Dim ls_Dat As String = Path.Combine(ms_Folder, "Payroll.dat")
+        Dim ls_Text As String = ""
+        For Each ls_Rec As String In New String() {"P20", "A16", "A24"}
+            ls_Text &= ls_Rec.Substring(0, 1) & "234-56-7890" & ls_Rec.Substring(1).PadRight(10) & "10".PadRight(10) & New String(" "c, 62) & vbCrLf
+        Next
+        File.WriteAllText(ls_Dat, ls_Text)
+        Dim lo_Im As New ImportController(cEnum.ImIdentifier.ImportPayDataStandard)
+        lo_Im.PyImport(ls_Dat, PayDate, PayDate.AddDays(-6), PayDate)
+
+        ' The record an earlier import processed is not paid again; the two new ones add up.
+        Assert.Equal(40D, CDec(Scalar("SELECT SUM(aPyInc.Hours) FROM aPyInc INNER JOIN aCoInc ON aCoInc.Id = aPyInc.IdCoInc WHERE aCoInc.Anchor = ?", CInt(cEnum.IncAnchor.RegularWages))))
+    End Sub
+
 End Class
