@@ -336,4 +336,20 @@ Public Class ImportExportTests
         Assert.Equal(40D, CDec(Scalar("SELECT SUM(aPyInc.Hours) FROM aPyInc INNER JOIN aCoInc ON aCoInc.Id = aPyInc.IdCoInc WHERE aCoInc.Anchor = ?", CInt(cEnum.IncAnchor.RegularWages))))
     End Sub
 
+    <Fact>
+    Public Sub AdvancedLegacyImportAddsTheAmountsOfAnIncomeInSeveralRecords()
+        ' Ann's setup gives "Salary" 1000 a check: the first record's amount replaces it, the next adds.
+        Exec("UPDATE aEmInc SET Basis = 1000")
+        Dim ls_Dat As String = Path.Combine(ms_Folder, "PayrollAdv.dat")
+        Dim ls_Text As String = ""
+        For Each ls_Amount As String In New String() {"300", "400"}
+            ls_Text &= "A123-45-6789" & "Salary".PadRight(8) & ls_Amount.PadRight(10) & New String(" "c, 10 + 7 * 28 + 18) & vbCrLf
+        Next
+        File.WriteAllText(ls_Dat, ls_Text)
+        Dim lo_Im As New ImportController(cEnum.ImIdentifier.ImportPayDataAdvanced)
+        lo_Im.PyImport(ls_Dat, PayDate, PayDate.AddDays(-6), PayDate)
+
+        Assert.Equal(700D, CDec(Scalar("SELECT SUM(Amount) FROM aPyInc")))
+    End Sub
+
 End Class
