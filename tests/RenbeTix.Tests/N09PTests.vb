@@ -127,4 +127,25 @@ Public Class N09PTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ACompanyTheUserMayNotOpenLeavesTheOpenCompanysPermissions()
+        Dim li_Id As Integer = MakeCompany("Acme")
+        Assert.Equal(cEnum.OpenCoResults.Open, clsCMain.OpenCompany(cEnum.OpenCoCaller.StartPayroll, li_Id, ""))
+        ' A second company whose permissions take Open Company away from this user.
+        Dim ls_File As String = Path.Combine(ms_Folder, "Bolt.D09")
+        Assert.Equal(cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Bolt", "3.09.2.04", ls_File))
+        Dim lo_Cnn As OleDb.OleDbConnection = Reports.AppState.Program.Connection
+        Reports.CompanyData.SaveCompany("Bolt", ls_File, 0, "", lo_Cnn)
+        lo_Cnn.Open()
+        Dim li_Bolt As Integer = CInt(New OleDb.OleDbCommand("SELECT MAX(Id) FROM aCompany", lo_Cnn).ExecuteScalar())
+        lo_Cnn.Close()
+        Dim lo_Perm As New cPermissions(lo_Cnn, li_Bolt, Reports.AppState.User.Id)
+        lo_Perm.Checked(cEnum.UserPermission.OpenCompany) = False
+        lo_Perm.Save(lo_Cnn)
+
+        Assert.Equal(cEnum.OpenCoResults.NoPermission, clsCMain.OpenCompany(cEnum.OpenCoCaller.StartPayroll, li_Bolt, ""))
+        Assert.Equal(li_Id, Reports.AppState.Company.Id)
+        Assert.True(Reports.AppState.Permissions.Checked(cEnum.UserPermission.OpenCompany))
+    End Sub
+
 End Class
