@@ -183,4 +183,16 @@ Public Class CheckDepositWageTests
         Assert.Equal(15D, lo_Totals.Rate)
     End Sub
 
+    <Fact>
+    Public Sub CheckOptionsSaveWhenTheCompanyHasNoActiveCheckingAccount()
+        ' Print Checks > Options... in a company whose checking accounts are all inactive, so the
+        ' blank-check account list is empty; OK saves the options, the blank-check count last.
+        Exec("UPDATE aCkAct SET Status = ?", CInt(cEnum.Status.Inactive))
+        Using lo_Form As New frmCkOptionsChecks(cEnum.ProgramMode.Live, 0)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Invoke(lo_Form, "btnOK_Click", lo_Form, EventArgs.Empty)
+        End Using
+        Assert.Equal("1", AppState.Company.GetSetting("Checks", "Default Blank Count", ""))
+    End Sub
+
 End Class
