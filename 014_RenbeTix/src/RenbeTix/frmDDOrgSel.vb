@@ -57,6 +57,7 @@ Public Class frmDDOrgSel
 
         frmDDOrg = New frmDDOrgMod(DDOrg, Me.Location)
         frmDDOrg.ShowDialog()
+        frmDDOrg.Dispose()
         Fill()
     End Sub
 
@@ -78,6 +79,7 @@ Public Class frmDDOrgSel
             DDOrg = New clsDDOrg(Reports.AppState.Program.Connection, li.Id)
             frmDDOrg = New frmDDOrgMod(DDOrg, Me.Location)
             frmDDOrg.ShowDialog()
+            frmDDOrg.Dispose()
             Fill()
         End If
         Cursor.Current = Cursors.Default
