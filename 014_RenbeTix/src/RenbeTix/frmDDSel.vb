@@ -236,6 +236,7 @@ Public Class frmDDSel
 		Dim lo_Frm As New frmDDOrgSel
 
 		lo_Frm.ShowDialog()
+		lo_Frm.Dispose()
 		' Setup may change the stored last originator, so it is re-read and the combo refilled
 		' with the flag off, then companies load once.
 		mi_PrevOriginator = CInt(AppState.Program.GetSetting("Direct Deposit", "Last Originator", "0"))
