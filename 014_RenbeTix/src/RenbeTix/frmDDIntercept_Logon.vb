@@ -75,6 +75,7 @@ Public Class frmDDIntercept_Logon
 
         Dim fSetup As New frmDDIntercept_Setup
         fSetup.ShowDialog()
+        fSetup.Dispose()
 
   End Sub
 
