@@ -104,7 +104,6 @@ Public Class frmDDIntercept_Transmit
         Dim binPostDataWriter As New System.IO.BinaryWriter(strPostData)
         Dim lo_Enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
 
-        binPostDataWriter.Write(lo_Enc.GetBytes("--" & Boundary & vbCrLf))
         For Each header As String In requestData.AllKeys
             binPostDataWriter.Write(lo_Enc.GetBytes("--" & Boundary & vbCrLf & "Content-Disposition: form-data; name=""" & header & """" & vbCrLf & vbCrLf))
             binPostDataWriter.Write(lo_Enc.GetBytes(requestData.Get(header)))
