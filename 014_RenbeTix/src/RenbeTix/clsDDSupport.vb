@@ -14,23 +14,26 @@ Public Class clsDDSupport
 		Dim ls_SQL As String = "SELECT Id, OriginatorName FROM aDDOriginator WHERE Status = " & CStr(1) & " ORDER BY OriginatorName"
 
 		Dim lco_Cmd As OleDbCommand = New OleDbCommand(ls_SQL, AppState.Program.Connection)
-		Dim lo_Rd As OleDbDataReader = lco_Cmd.ExecuteReader
+		Dim lo_Rd As OleDbDataReader
 		Dim li_Idx As Integer
 		Dim lo_LI As cListItem
 
-		ao_Combo.Items.Clear()
-		ao_Combo.DisplayMember = "Display"
+		Try
+			lo_Rd = lco_Cmd.ExecuteReader
+			ao_Combo.Items.Clear()
+			ao_Combo.DisplayMember = "Display"
 
-		While lo_Rd.Read
-			lo_LI = New cListItem(CStr(lo_Rd("OriginatorName")), CInt(lo_Rd("Id")))
-			li_Idx = ao_Combo.Items.Add(lo_LI)
-			If lo_LI.Id = ai_IdSelected Then
-				ao_Combo.SelectedIndex = li_Idx
-			End If
-		End While
-		lo_Rd.Close()
-
-		AppState.Program.Connection.Close()
+			While lo_Rd.Read
+				lo_LI = New cListItem(CStr(lo_Rd("OriginatorName")), CInt(lo_Rd("Id")))
+				li_Idx = ao_Combo.Items.Add(lo_LI)
+				If lo_LI.Id = ai_IdSelected Then
+					ao_Combo.SelectedIndex = li_Idx
+				End If
+			End While
+			lo_Rd.Close()
+		Finally
+			AppState.Program.Connection.Close()
+		End Try
 
 		' No match adds an Id 0 placeholder first; callers treat Id 0 as no originator.
 		If ao_Combo.SelectedIndex = -1 Then
