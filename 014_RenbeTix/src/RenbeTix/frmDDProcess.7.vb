@@ -87,7 +87,7 @@ Partial Public Class frmDDProcess
                     sTemp = "220"
                 End If
                 sb.Insert(1, sTemp)
-                sb.Insert(4, AppState.Company.Name.ToUpper())
+                sb.Insert(4, AppState.Company.Name.ToUpper().PadRight(16).Substring(0, 16))
                 If _isPayroll Then
                     sb.Insert(20, "PAYROLL" & New String(" "c, 13))
                 Else
