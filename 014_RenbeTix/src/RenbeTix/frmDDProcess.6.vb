@@ -113,7 +113,7 @@ Partial Public Class frmDDProcess : Inherits System.Windows.Forms.Form
         End If
         o.Insert(1, sTemp)
         ' Company Name
-        o.Insert(4, AppState.Company.Name.ToUpper)
+        o.Insert(4, AppState.Company.Name.ToUpper.PadRight(16).Substring(0, 16))
         If _isPayroll Then
           o.Insert(20, "PAYROLL" & New String(" "c, 13))
         Else
