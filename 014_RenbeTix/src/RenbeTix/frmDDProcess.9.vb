@@ -91,7 +91,7 @@ Partial Public Class frmDDProcess
           AdviceCode = "220"
         End If
         record.Insert(1, AdviceCode)
-        record.Insert(4, Reports.AppState.Company.Name.ToUpper)
+        record.Insert(4, Reports.AppState.Company.Name.ToUpper.PadRight(16).Substring(0, 16))
         If Me._isPayroll Then
           ' "TAXIMPOUND" plus 10 spaces fills the 20-character field at offsets 20 to 39 exactly.
           record.Insert(20, String.Concat("TAXIMPOUND", New String(CType(" ", Char), 10)))
