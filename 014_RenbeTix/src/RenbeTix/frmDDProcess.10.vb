@@ -97,7 +97,7 @@ Partial Public Class frmDDProcess
                     Id = "220"
                 End If
 				aRecord.Insert(1, Id)
-				aRecord.Insert(4, Reports.AppState.Company.Name.ToUpper)
+				aRecord.Insert(4, Reports.AppState.Company.Name.ToUpper.PadRight(16).Substring(0, 16))
 
 				If _isPayroll Then
 					aRecord.Insert(20, "VENDORPYMT" & New String(CChar(" "), 10))
