@@ -195,4 +195,37 @@ Public Class CheckDepositWageTests
         Assert.Equal("1", AppState.Company.GetSetting("Checks", "Default Blank Count", ""))
     End Sub
 
+    <Fact>
+    Public Sub ADirectDepositBatchHeaderCutsALongCompanyNameToItsField()
+        ' As clsPMain.Main hands them to the session: the processing log opens inside the main window.
+        AppState.Session.fPrimary = AppState.MainForm
+        AppState.Session.FormStack = AppState.FormStack
+        Dim lo_Em As New Employee()
+        lo_Em.Name.First = "Ann"
+        lo_Em.Name.Last = "Lee"
+        lo_Em.SSAN = "234-56-7890"
+        lo_Em.Save()
+        Exec("INSERT INTO aPy (IdEm, Status, PayDate, Weeks, Switches, IdCkAct) VALUES (?, 1, ?, 1, '00', ?)", LastId("aEm"), New Date(2009, 3, 13), CheckingAccount())
+        Exec("INSERT INTO aPyDD (IdPy, ListPosition, BankACH, Account, Amount, TransactionCode, IsProcessed) VALUES (?, 1, '071000013', '555123', 500, 22, 0)", LastId("aPy"))
+        ' An originator as Direct Deposit Originators saves one; the company's discretionary data is left blank.
+        Dim lo_Org As New clsDDOrg()
+        lo_Org.OriginatorName = "Acme Tools"
+        lo_Org.OriginatorACH = "071000013"
+        lo_Org.DestinationName = "First Bank"
+        lo_Org.DestinationACH = "071000013"
+        lo_Org.DDFileSpec = Path.Combine(ms_Folder, "dd.ach")
+        lo_Org.Save(AppState.Program.Connection)
+        AppState.Company.Name = "Acme Tools Incorporated"
+
+        ' Process Direct Deposit's Create File for the open company.
+        Using lo_Form As New frmDDProcess(lo_Org.Id, cEnum.DDCoOption.SingleCompany)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Invoke(lo_Form, "OnCreateFileClick", Nothing, EventArgs.Empty)
+        End Using
+        clsCMain.ClearAllForms()
+
+        ' The batch header's company name (16 columns) and, blank, its discretionary data (20 columns).
+        Dim ls_Header As String = Array.Find(File.ReadAllLines(lo_Org.DDFileSpec), Function(ls) ls.StartsWith("5"))
+        Assert.Equal("ACME TOOLS INCOR" & New String(" "c, 20), ls_Header.Substring(4, 36))
+    End Sub
 End Class
