@@ -75,4 +75,17 @@ Public Class DefaultsStatusTests
             Assert.Equal(0, CInt(Scalar(String.Format(ls_Listed, "aPa"), lo_Payment.Id)))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ADepositTypeWhoseAccountIsNoLongerListedSavesOnOK()
+        ' Deposit Type List > Modify on the federal deposit type after its checking account was made
+        ' inactive (Pay From lists active accounts only), then OK: saved, still paying from that account.
+        Dim lo_Dpo As New DpoRecord(DpoRecord.FindIdByAnchorAndState(cEnum.DpoAnchor.Window, "**"))
+        Dim li_IdCkAct As Integer = lo_Dpo.IdCkAct
+        Exec("UPDATE aCkAct SET Status = ? WHERE Id = ?", CInt(cEnum.Status.Inactive), li_IdCkAct)
+        Using lo_Form As New frmCoDpoMod(lo_Dpo)
+            Assert.True(CBool(Invoke(lo_Form, "Save")))
+        End Using
+        Assert.Equal(li_IdCkAct, CInt(Scalar("SELECT IdCkAct FROM aCoDpo WHERE Id = ?", lo_Dpo.Id)))
+    End Sub
 End Class
