@@ -88,4 +88,16 @@ Public Class DefaultsStatusTests
         End Using
         Assert.Equal(li_IdCkAct, CInt(Scalar("SELECT IdCkAct FROM aCoDpo WHERE Id = ?", lo_Dpo.Id)))
     End Sub
+
+    <Fact>
+    Public Sub UncheckingSortAlphabeticallyInCompanySetupsJobListsTakesOneClick()
+        ' Company Setup > Jobs tab (departments, sorted alphabetically at first), Sort alphabetically unchecked once.
+        Using lo_Form As New frmCoMod()
+            Invoke(lo_Form, "ResetJobSection")
+            Dim lo_Sort As CheckBox = CType(Field(lo_Form, "chkJob"), CheckBox)
+            Assert.True(lo_Sort.Checked)
+            lo_Sort.Checked = False
+            Assert.False(lo_Sort.Checked)
+        End Using
+    End Sub
 End Class
