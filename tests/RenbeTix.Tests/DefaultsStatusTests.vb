@@ -100,4 +100,17 @@ Public Class DefaultsStatusTests
             Assert.False(lo_Sort.Checked)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ALeaveTypeThatAccruesByCertifiedHoursHasItsOvertimeOptionEditable()
+        ' Leave List > Modify on a leave type whose accrual is Certify, by a user with the modify right.
+        Dim lo_Lv As New CompensatoryLeave()
+        lo_Lv.Title = "Comp Time"
+        lo_Lv.EarnCalculation = cEnum.LvEarnCalculation.Certify
+        lo_Lv.Save()
+        Assert.True(AppState.Permissions.Checked(cEnum.UserPermission.Modify_Records))
+        Using lo_Form As New frmCoLvMod(New CompensatoryLeave(lo_Lv.Id))
+            Assert.True(CType(Field(lo_Form, "chkOvertime"), CheckBox).Enabled)
+        End Using
+    End Sub
 End Class
