@@ -22,8 +22,8 @@ Partial Public Class frmEmMod
         Dim ded As Reports.EmployeeDeduction
         Dim m As cListItem
         Dim newded As Boolean
-        ' newded is left from the last selected item only, so the list refresh and editor below
-        ' run only when that last pick was added.
+        ' anyded is set when any selected item was added, so the list refresh and editor below run.
+        Dim anyded As Boolean
         For Each m In fac.lst.SelectedItems
             ded = New Reports.EmployeeDeduction(_employee.Id, m.Id)
             newded = True
@@ -38,6 +38,7 @@ Partial Public Class frmEmMod
                 End If
             Next
             If newded Then
+                anyded = True
                 _selectedId = m.Id
                 _employee.DedAL.Add(ded)
                 ' The list is sorted after each add so the display order stays the same however
@@ -72,7 +73,7 @@ Partial Public Class frmEmMod
         ' ProgressEnd runs even when no progress was started, as when apply-to-all was not chosen.
         Reports.AppState.MainForm.ProgressEnd()
         Cursor.Current = Cursors.Default
-        If newded Then
+        If anyded Then
             Me._deductionsDirty = False
             Me.RefreshDeductionList()
             Me.EditDeduction()
@@ -170,6 +171,7 @@ Partial Public Class frmEmMod
         If fac.ShowDialog(Me) = DialogResult.OK Then
             Dim m As cListItem
             Dim newinc As Boolean
+            Dim anyinc As Boolean
             For Each m In fac.lst.SelectedItems
                 Dim inc As New Reports.EmployeeLeave(_employee.Id, m.Id)
                 newinc = True
@@ -183,6 +185,7 @@ Partial Public Class frmEmMod
                     End If
                 Next
                 If newinc Then
+                    anyinc = True
                     _selectedId = m.Id
                     _employee.LvAL.Add(inc)
                     _employee.LvAL.Sort()
@@ -206,7 +209,7 @@ Partial Public Class frmEmMod
                     Next
                 End If
             Next
-            If newinc Then
+            If anyinc Then
                 Me._isDeductionChanged = False
                 Me.RefreshLeaveList()
                 Me.EditLeave()
