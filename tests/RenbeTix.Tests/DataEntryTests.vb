@@ -114,4 +114,20 @@ Public Class DataEntryTests
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM aEm WHERE Id = ?", li_IdEm)))
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM aEmInc WHERE IdEm = ?", li_IdEm)))
     End Sub
+
+    <Fact>
+    Public Sub ARateTypedForAPercentOfGrossDeductionIsKeptAsItsRate()
+        ' A company deduction given to an employee, opened as frmEmMod opens it; percent of gross picked, 2.5 typed, OK.
+        Dim li_IdCoDed As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoDed WHERE TaxDed = ?", CInt(cEnum.TaxDeductionKind.Deduction)))
+        Dim lo_Ded As New EmployeeDeduction(AddHourlyEmployee("Lee"), li_IdCoDed)
+        Using lo_Form As New frmEmDedMod("Lee, Ann", lo_Ded, New ArrayList, True)
+            Dim lo_Calc As ComboBox = CType(Field(lo_Form, "cboCalculation"), ComboBox)
+            For li_Index As Integer = 0 To lo_Calc.Items.Count - 1
+                If CType(lo_Calc.Items(li_Index), cListItem).Id = cEnum.DedCalculation.dlPercentOfGross Then lo_Calc.SelectedIndex = li_Index
+            Next
+            CType(Field(lo_Form, "txtRate"), TextBox).Text = "2.5"
+            Assert.True(CBool(Invoke(lo_Form, "datVerify")))
+        End Using
+        Assert.Equal(2.5D, lo_Ded.Rate)
+    End Sub
 End Class
