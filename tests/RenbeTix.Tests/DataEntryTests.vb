@@ -130,4 +130,43 @@ Public Class DataEntryTests
         End Using
         Assert.Equal(2.5D, lo_Ded.Rate)
     End Sub
+
+    <Fact>
+    Public Sub ACriticalTaxNotDeletedForAllEmployeesIsKeptForTheOthers()
+        ' Social Security (employee) comes after Federal Income Tax and the company's share in the list.
+        Dim li_IdCoDed As Integer = Deduction.FindIdByAnchor(cEnum.DedAnchor.Tax_Federal_Fica, "**")
+        Dim lo_Other As New Employee("1", 0, "")
+        lo_Other.Name.Last = "Kim"
+        lo_Other.Save()
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+
+        Using lo_Form As New frmEmMod(New Employee(lo_Em.Id, True))
+            Invoke(lo_Form, "RefreshTaxList")
+            ' Mono keeps no selection in a list view without its window.
+            Dim lo_List As ListView = CType(Field(lo_Form, "lsvTax"), ListView)
+            Dim lo_Handle As IntPtr = lo_List.Handle
+            For Each lo_Item As ListViewItem In lo_List.Items
+                lo_Item.Selected = (CInt(lo_Item.SubItems(2).Text) = li_IdCoDed)
+            Next
+            ' "Delete from all employees" is chosen, then "Are you absolutely certain?" is answered No.
+            Dim lo_Timer As New Timer With {.Interval = 200}
+            AddHandler lo_Timer.Tick, Sub()
+                                          For Each lo_Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                              If TypeOf lo_Open Is frmEmFacDel Then
+                                                  CType(lo_Open, frmEmFacDel).rdoAll.Checked = True
+                                                  lo_Open.DialogResult = DialogResult.OK
+                                              ElseIf lo_Open IsNot lo_Form AndAlso lo_Open.Modal Then
+                                                  lo_Open.DialogResult = DialogResult.No
+                                              End If
+                                          Next
+                                      End Sub
+            lo_Timer.Start()
+            Invoke(Field(lo_Form, "btnTaxDelete"), "OnClick", EventArgs.Empty)
+            lo_Timer.Stop()
+        End Using
+
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aEmDed WHERE IdEm = ? AND IdCoDed = ?", lo_Other.Id, li_IdCoDed)))
+    End Sub
 End Class
