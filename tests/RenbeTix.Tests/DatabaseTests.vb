@@ -120,4 +120,26 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ANewReportItemSavedTwiceIsStoredAsOneRow()
+        Dim ls_Dir As String = NewFolder()
+        Dim ls_File As String = Path.Combine(ls_Dir, "Acme")
+        Try
+            Assert.Equal(cEnum.NewCoStatus.DONE, New cDbCompany().CreateJet("Acme", "0901", ls_File))
+            Using lo_Cnn As New OleDbConnection(Jet & ls_File)
+                lo_Cnn.Open()
+                Dim li_Rows As Integer = CInt(Scalar(lo_Cnn, "SELECT COUNT(*) FROM aRpItem"))
+                Dim lo_Item As New clsRpItem(cEnum.RpIdentifier.IN_Master, cEnum.RpItemFamily.Label, 3)
+                lo_Item.Status = cEnum.Status.Active
+                lo_Item.Save(lo_Cnn)
+                lo_Item.ColNumber = 4
+                lo_Item.Save(lo_Cnn)
+                Assert.Equal(li_Rows + 1, CInt(Scalar(lo_Cnn, "SELECT COUNT(*) FROM aRpItem")))
+                Assert.Equal(4, New clsRpItem(lo_Cnn, lo_Item.Id).ColNumber)
+            End Using
+        Finally
+            Directory.Delete(ls_Dir, True)
+        End Try
+    End Sub
+
 End Class
