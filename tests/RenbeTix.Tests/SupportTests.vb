@@ -49,4 +49,9 @@ Public Class SupportTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheTimeStampEndsWithASignedHoursAndMinutesOffset()
+        Assert.Matches("^\d{4}-\d\d-\d\dT\d\d:\d\d:\d\d[+-]\d\d:\d\d$", cGen.TimeStamp())
+    End Sub
+
 End Class
