@@ -54,4 +54,9 @@ Public Class SupportTests
         Assert.Matches("^\d{4}-\d\d-\d\dT\d\d:\d\d:\d\d[+-]\d\d:\d\d$", cGen.TimeStamp())
     End Sub
 
+    <Fact>
+    Public Sub MinusZeroHoursAndThirtyMinutesIsMinusHalfAnHour()
+        Assert.Equal(-0.5D, CDec(cGen.HoursFromHoursAndMinutes("-0:30")))
+    End Sub
+
 End Class
