@@ -219,6 +219,7 @@ Public Class cPrTx_TN_LB0456
 			iY = X_DrawingArea_Top + 69
 			' The seal is stretched to 56 by 56 whatever the resource's own size is.
 			X_Graphics.DrawImage(X_Image, X_DrawingArea_Left + 234, X_DrawingArea_Top + 69, 56, 56)
+			X_Image.Dispose()
 
 			'TN DLWD address
 			Dim X_Font_7_Bold As Font = New Font("Arial", 7.0, FontStyle.Bold)
@@ -1072,6 +1073,7 @@ Public Class cPrTx_TN_LB0456
 			' The seal is stretched to 59 by 59 here, a little larger than the 56 by 56 on the
 			' premium page.
 			X_Graphics.DrawImage(X_OurImage, iX, iY, 59, 59)
+			X_OurImage.Dispose()
 
 			'----------------------------------------------------------------------------
 			'  Cross Hatch
