@@ -128,6 +128,7 @@ Public Class cPrTX_MI_UIA1020
 			dX = moBF + 63
 			dY = motBF + 85
 			gr.DrawImage(bmpSeal, dX, dY, 139, 117)
+			bmpSeal.Dispose()
 
 			'Mi Proud
 			bmpSeal = New Bitmap(My.Resources.MI_DOL_Seal)
@@ -135,6 +136,7 @@ Public Class cPrTX_MI_UIA1020
 			dX = moBF + 728
 			dY = motBF + 85
 			gr.DrawImage(bmpSeal, dX, dY, 159, 124)
+			bmpSeal.Dispose()
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
 			dX = moBF + 381
