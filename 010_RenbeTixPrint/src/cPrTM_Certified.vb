@@ -112,6 +112,7 @@ Public Class cPrTM_Certified
         lbmp_Logo.MakeTransparent(Color.White)
         lsng_X = MyBase.PageMarginX + 990 : lsng_Y = MyBase.PageMarginY + 5
         .DrawImage(lbmp_Logo, lsng_X, lsng_Y, 35, 35)
+        lbmp_Logo.Dispose()
 
         '' Main Table ////////////////////////////////////////////////
 
