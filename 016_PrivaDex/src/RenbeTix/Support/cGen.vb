@@ -451,7 +451,7 @@ Namespace RenbeTix.Support
                                 as_Data.ToUpper.Substring(0, 1) <= "Z" Then
                             If as_Data.Length = 6 Or as_Data.Length = 7 Then
                                 Return as_Data.ToUpper.Substring(0, 3) & " " & _
-                                        as_Data.ToUpper.Substring(3)
+                                        as_Data.ToUpper.Substring(3).TrimStart
                             Else
                                 Return as_Data
                             End If
@@ -660,8 +660,8 @@ Namespace RenbeTix.Support
                 ls_FmLast = ""
             Else
                 ls_First = as_First.Trim & " "
-                ls_FLast = as_First.Substring(0, 1) & ". "
-                ls_FmLast = as_First.Substring(0, 1) & " "
+                ls_FLast = as_First.Trim.Substring(0, 1) & ". "
+                ls_FmLast = as_First.Trim.Substring(0, 1) & " "
             End If
 
             ' Three forms of the middle name are kept: the initial with a period, the full name,
@@ -672,9 +672,9 @@ Namespace RenbeTix.Support
                 ls_Middle = ""
                 ls_MLast = ""
             Else
-                ls_Mi = as_Middle.Substring(0, 1) & ". "
+                ls_Mi = as_Middle.Trim.Substring(0, 1) & ". "
                 ls_Middle = as_Middle.Trim & " "
-                ls_MLast = as_Middle.Substring(0, 1) & " "
+                ls_MLast = as_Middle.Trim.Substring(0, 1) & " "
             End If
 
             ls_Last = as_Last.Trim
