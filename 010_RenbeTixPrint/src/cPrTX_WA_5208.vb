@@ -114,6 +114,7 @@ Public Class cPrTX_WA_5208
             sX = potX + 108.0F
             sY = potY + 39.0F
             grfx.DrawImage(seal_img, sX, sY, 57.0F, 57.0F)
+            seal_img.Dispose()
 
             Dim oldFont As Font
             oldFont = New Font("Arial", 18, FontStyle.Bold)
@@ -997,6 +998,7 @@ Public Class cPrTX_WA_5208
             sngX = potX + 70.0F
             sngY = potY + 50.0F
             grfx.DrawImage(img, sngX, sngY, 50.0F, 33.0F)
+            img.Dispose()
             '=================================================================================================
             ' Draw Department Logo
             '=================================================================================================
