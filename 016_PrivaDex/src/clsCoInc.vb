@@ -52,7 +52,8 @@ Public Class clsCoInc
         lo_Cmd.Connection = go_Company.Connection
         ' The anchor is the highest existing one plus 1. It is read at construction, not at Save.
         lo_Cmd.CommandText = "SELECT MAX(Anchor) AS NewAnchor FROM aCoInc"
-        Dim li_Anchor As Integer = CInt(lo_Cmd.ExecuteScalar()) + 1
+        Dim lo_MaxAnchor As Object = lo_Cmd.ExecuteScalar()
+        Dim li_Anchor As Integer = If(IsDBNull(lo_MaxAnchor), 0, CInt(lo_MaxAnchor)) + 1
 
         ' Anchors of new records never fall below 1000. A highest value of 1005 gives 1006, while
         ' a highest value of 12 gives 1000.
@@ -196,7 +197,7 @@ Public Class clsCoInc
         lo_Cmd.Connection = go_Company.Connection
         ' Errors here are not caught and reach the caller.
         lo_Cmd.CommandText = "DELETE FROM aCoInc WHERE Id=" & mi_Id
-        lo_Cmd.ExecuteNonQuery()
+        Return lo_Cmd.ExecuteNonQuery() > 0
 
     End Function
 
