@@ -24,8 +24,8 @@ Public Class clsCoState
             mi_Id = CType(lo_Read.Item("Id"), Integer)
             me_Status = CType(lo_Read.Item("Status"), RenbeTix.Support.cEnum.Status)
             ms_Abbreviation = CType(lo_Read.Item("Abbreviation"), String)
-            ms_AccountUI = CType(lo_Read.Item("AccountUI"), String)
-            ms_AccountWH = CType(lo_Read.Item("AccountWH"), String)
+            ms_AccountUI = lo_Read.Item("AccountUI").ToString()
+            ms_AccountWH = lo_Read.Item("AccountWH").ToString()
             mb_Round = CBool(lo_Read.Item("Round"))
             mb_MustRound = CBool(lo_Read.Item("MustRound"))
         End While
@@ -45,8 +45,8 @@ Public Class clsCoState
             mi_Id = CType(lo_Read.Item("Id"), Integer)
             me_Status = CType(lo_Read.Item("Status"), RenbeTix.Support.cEnum.Status)
             ms_Abbreviation = CType(lo_Read.Item("Abbreviation"), String)
-            ms_AccountUI = CType(lo_Read.Item("AccountUI"), String)
-            ms_AccountWH = CType(lo_Read.Item("AccountWH"), String)
+            ms_AccountUI = lo_Read.Item("AccountUI").ToString()
+            ms_AccountWH = lo_Read.Item("AccountWH").ToString()
             mb_Round = CBool(lo_Read.Item("Round"))
             mb_MustRound = CBool(lo_Read.Item("MustRound"))
         End While
@@ -123,7 +123,7 @@ Public Class clsCoState
         Dim lo_Command As New OleDb.OleDbCommand
         lo_Command.CommandText = "DELETE FROM aCoState WHERE Id=" & mi_Id
         lo_Command.Connection = go_Company.Connection
-        lo_Command.ExecuteNonQuery()
+        Return lo_Command.ExecuteNonQuery() > 0
     End Function
 
     ''' <summary>
