@@ -20,7 +20,8 @@ Public Class CompanyDeduction
         ' A fresh anchor is one past the largest stored anchor, raised to at least 1000, so a new
         ' item never takes an anchor below 1000. With a largest anchor of 42 the new item gets
         ' 1000; with 1500 it gets 1501.
-        li_Anchor = CInt(cmd1.ExecuteScalar) + 1
+        Dim lo_MaxAnchor As Object = cmd1.ExecuteScalar
+        If Not IsDBNull(lo_MaxAnchor) Then li_Anchor = CInt(lo_MaxAnchor) + 1
         If li_Anchor < 1000 Then li_Anchor = 1000
         mi_Id = 0
         mi_IdCoDpoLine = 1
@@ -208,6 +209,7 @@ Public Class CompanyDeduction
             .CommandText = "DELETE From aExAccount WHERE Category = " & CStr(1) & " AND (Family = " & CStr(4) & " OR Family = " & CStr(2) & ") AND IdItem = " & CStr(mi_Id)
         End With
         cmd1.ExecuteScalar()
+        Return True
     End Function
     Friend Shared Function FindIdByAnchor(ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
         Dim cmd1 As New OleDb.OleDbCommand
@@ -618,8 +620,8 @@ Public Class clsCoState
                 mi_Id = .Item("Id")
                 mi_Status = .Item("Status")
                 ms_Abbreviation = .Item("Abbreviation")
-                ms_AccountUI = .Item("AccountUI")
-                ms_AccountWH = .Item("AccountWH")
+                ms_AccountUI = .Item("AccountUI").ToString()
+                ms_AccountWH = .Item("AccountWH").ToString()
                 mb_Round = .Item("Round")
                 mb_MustRound = .Item("MustRound")
             Loop
@@ -640,8 +642,8 @@ Public Class clsCoState
                 mi_Id = .Item("Id")
                 mi_Status = .Item("Status")
                 ms_Abbreviation = .Item("Abbreviation")
-                ms_AccountUI = .Item("AccountUI")
-                ms_AccountWH = .Item("AccountWH")
+                ms_AccountUI = .Item("AccountUI").ToString()
+                ms_AccountWH = .Item("AccountWH").ToString()
                 mb_Round = .Item("Round")
                 mb_MustRound = .Item("MustRound")
             Loop
@@ -711,7 +713,7 @@ Public Class clsCoState
         Dim cmd1 As New OleDb.OleDbCommand
         cmd1.CommandText = "DELETE FROM aCoState WHERE Id=" & CStr(mi_Id)
         cmd1.Connection = AppSession.AppCompany.Connection
-        cmd1.ExecuteNonQuery()
+        Return cmd1.ExecuteNonQuery() > 0
     End Function
     Public Shared Function GetAccountWH(ByVal as_State As String) As String
         Dim cmd1 As New OleDb.OleDbCommand
