@@ -79,7 +79,8 @@ Namespace Reports
             ' to 1000, so this constructor never hands out an anchor below 1000.
             lo_Command.CommandText = "SELECT MAX(Anchor) AS NewAnchor FROM aCoDpo"
 
-            Dim li_NewAnchor As Integer = CInt(lo_Command.ExecuteScalar) + 1
+            Dim lo_MaxAnchor As Object = lo_Command.ExecuteScalar
+            Dim li_NewAnchor As Integer = If(IsDBNull(lo_MaxAnchor), 0, CInt(lo_MaxAnchor)) + 1
 
             If li_NewAnchor < 1000 Then
                 li_NewAnchor = 1000
