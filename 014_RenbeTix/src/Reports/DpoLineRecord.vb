@@ -40,7 +40,8 @@ Namespace Reports
 
             ' The anchor is one above the highest line anchor, floored at 1000. A maximum of 1500
             ' gives 1501, and a maximum of 40 gives 1000.
-            Dim li_NewAnchor As Integer = CInt(lo_Command.ExecuteScalar) + 1
+            Dim lo_MaxAnchor As Object = lo_Command.ExecuteScalar
+            Dim li_NewAnchor As Integer = If(IsDBNull(lo_MaxAnchor), 0, CInt(lo_MaxAnchor)) + 1
 
             If li_NewAnchor < 1000 Then
                 li_NewAnchor = 1000
