@@ -41,7 +41,8 @@ Friend Class clsCoDpo
         Dim lo_Cmd As New OleDb.OleDbCommand
         lo_Cmd.Connection = go_Company.Connection
         lo_Cmd.CommandText = "SELECT MAX(Anchor) AS NewAnchor FROM aCoDpo"
-        Dim li_Anchor As Integer = CInt(lo_Cmd.ExecuteScalar) + 1
+        Dim lo_MaxAnchor As Object = lo_Cmd.ExecuteScalar
+        Dim li_Anchor As Integer = If(IsDBNull(lo_MaxAnchor), 0, CInt(lo_MaxAnchor)) + 1
         ' New anchors are one past the highest stored anchor and never below 1000, e.g. a maximum
         ' of 37 gives 1000 and a maximum of 1204 gives 1205.
         If li_Anchor < 1000 Then li_Anchor = 1000
