@@ -39,7 +39,8 @@ Friend Class clsCoDpoLine
         ' object is built, not when it is saved.
         lo_Cmd.CommandText = "SELECT MAX(Anchor) AS NewAnchor FROM aCoDpoLine"
 
-        Dim li_Anchor As Integer = CInt(lo_Cmd.ExecuteScalar()) + 1
+        Dim lo_MaxAnchor As Object = lo_Cmd.ExecuteScalar()
+        Dim li_Anchor As Integer = If(IsDBNull(lo_MaxAnchor), 0, CInt(lo_MaxAnchor)) + 1
         ' New anchors never fall below 1000. A highest value of 1005 gives 1006, while a highest
         ' value of 12 gives 1000.
         If li_Anchor < 1000 Then li_Anchor = 1000
