@@ -20,6 +20,7 @@ Public Class frmRmPayrollAdd
     Dim signIn As New frmRmUserSignIn
     ' The sign-in form is created only to borrow its logo image. It is not shown.
     pic.Image = signIn.LogoPicture.Image
+    signIn.Dispose()
 
     ' Set default date values
     Dim defaultDate As Date = DateSerial(CInt(AppState.Program.Year), Month(Today), DateAndTime.Day(Today))
