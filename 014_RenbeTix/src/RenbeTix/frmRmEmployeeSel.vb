@@ -25,6 +25,7 @@ Public Class frmRmEmployeeSel
         frm = New frmRmUserSignIn
         ' A sign-in form is created only to borrow its logo image.
         pic.Image = frm.LogoPicture.Image
+        frm.Dispose()
         Me.RefreshList()
     End Sub
 
