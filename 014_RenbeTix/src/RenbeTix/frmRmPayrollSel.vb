@@ -32,6 +32,7 @@ Public Class frmRmPayrollSel
         ' The sign-in form is created only to borrow its logo image; it is never shown.
         Dim f As New frmRmUserSignIn
         Me.pic.Image = f.LogoPicture.Image
+        f.Dispose()
 
         ' add payrolls to list
         AddEmployeesToList()
