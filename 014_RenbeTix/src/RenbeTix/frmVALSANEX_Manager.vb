@@ -648,7 +648,7 @@ Public Class frmVALSANEX_Manager
                 ' Stored as PNG bytes whatever the source format was. The Paint handler draws from
                 ' these bytes.
                 bmp2.Save(mstream, System.Drawing.Imaging.ImageFormat.Png)
-                ReDim moCompany.Logo_Left(CInt(mstream.Length))
+                ReDim moCompany.Logo_Left(CInt(mstream.Length) - 1)
                 mstream.Seek(0, System.IO.SeekOrigin.Begin)
                 mstream.Read(moCompany.Logo_Left, 0, mstream.Length)
                 mstream.Close()
@@ -732,7 +732,7 @@ Public Class frmVALSANEX_Manager
 
                 Dim mstream As New MemoryStream()
                 bmp2.Save(mstream, System.Drawing.Imaging.ImageFormat.Png)
-                ReDim moCompany.Logo_Right(CInt(mstream.Length))
+                ReDim moCompany.Logo_Right(CInt(mstream.Length) - 1)
                 mstream.Seek(0, System.IO.SeekOrigin.Begin)
                 mstream.Read(moCompany.Logo_Right, 0, mstream.Length)
                 mstream.Close()
