@@ -277,6 +277,8 @@ Public Class frmIm_Employees
                                                  MessageBoxButtons.OK, _
                                                  MessageBoxIcon.Information)
             Exit Sub
+        Finally
+            If Not IsNothing(xtr) Then xtr.Close()
         End Try
 
         Cursor.Current = Cursors.WaitCursor
@@ -619,10 +621,6 @@ Public Class frmIm_Employees
 
         Next
 
-        ' The reader is closed here only after the loop completes. The early exits above and an
-        ' exception inside the loop skip this line.
-        xtr.Close()
-
         AppState.MainForm.ProgressEnd()
 
         Dim msg As String
@@ -737,6 +735,8 @@ Public Class frmIm_Employees
                                                  MessageBoxButtons.OK, _
                                                  MessageBoxIcon.Information)
             Exit Sub
+        Finally
+            If Not IsNothing(xtr) Then xtr.Close()
         End Try
 
         Cursor.Current = Cursors.WaitCursor
@@ -1046,8 +1046,6 @@ Public Class frmIm_Employees
             pa.Save()
 
         Next
-
-        xtr.Close()
 
         AppState.MainForm.ProgressEnd()
 
