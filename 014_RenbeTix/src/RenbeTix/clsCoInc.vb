@@ -58,7 +58,8 @@ Public Class clsCoInc
         lobj_Comm.CommandText = "SELECT MAX(Anchor) AS NewAnchor FROM aCoInc"
         ' The new anchor is one past the highest stored anchor. For example, if the highest is
         ' 1004, the new one is 1005.
-        Dim li_NewAnchor As Integer = CInt(lobj_Comm.ExecuteScalar) + 1
+        Dim lo_MaxAnchor As Object = lobj_Comm.ExecuteScalar
+        Dim li_NewAnchor As Integer = If(IsDBNull(lo_MaxAnchor), 0, CInt(lo_MaxAnchor)) + 1
 
         ' Anchors below 1000 are never handed out here. If the highest stored anchor is 12, the
         ' new one is still 1000.
