@@ -7,6 +7,7 @@ Public Class frmRmUserPassword
 		Dim frmSignIn As New frmRmUserSignIn
 		' The sign-in form is created only to borrow its logo image and is never shown.
 		pic.Image = frmSignIn.LogoPicture.Image
+		frmSignIn.Dispose()
 	End Sub 'Page_Load
 
 	Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
