@@ -124,7 +124,11 @@ Public Class frmRcDDMod
                 rcdd.Rate = 0
             End If
 
-            rcdd.TransactionCode = CType(CType(cboTransactionCode.SelectedItem, cListItem).Id, cEnum.DDTransactionCode)
+            ' Init selects an item only when the stored code is in the list. With no item selected,
+            ' the stored code is kept.
+            If cboTransactionCode.SelectedItem IsNot Nothing Then
+                rcdd.TransactionCode = CType(CType(cboTransactionCode.SelectedItem, cListItem).Id, cEnum.DDTransactionCode)
+            End If
             rcdd.IsActive = IncludeAccountBox.Checked
             Me.DialogResult = DialogResult.OK
             Me.Close()
