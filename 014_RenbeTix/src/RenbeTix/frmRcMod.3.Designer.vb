@@ -396,7 +396,7 @@ Partial Class frmRcMod
         Me.tabAddress.Text = "Address"
         Me.tabAddress.UseVisualStyleBackColor = True
         'btnAddressAdvanced
-        Me.btnAddressAdvanced.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnAddressAdvanced.DialogResult = System.Windows.Forms.DialogResult.None
         Me.btnAddressAdvanced.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.btnAddressAdvanced.Location = New System.Drawing.Point(396, 154)
         Me.btnAddressAdvanced.Name = "btnAddressAdvanced"
