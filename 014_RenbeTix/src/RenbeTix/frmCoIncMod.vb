@@ -555,12 +555,6 @@ Public Class frmCoIncMod
         Do While ordCheck.Read
             lnDedId = CType(ordCheck.Item("Id"), Int32)
             lnDedHookId = CType(ordCheck.Item("IdHook"), Int32)
-            udtChild(lnDedId).IdPri = 0
-            udtChild(lnDedId).PriStatus = False
-            udtChild(lnDedId).IdAdd = 0
-            udtChild(lnDedId).AddStatus = False
-            udtChild(lnDedId).IdSec = 0
-            udtChild(lnDedId).SecStatus = False
             If CType(ordCheck.Item("IsPaired"), Boolean) = True Then
                 'Paired item
                 If lnDedId = lnDedHookId Then
