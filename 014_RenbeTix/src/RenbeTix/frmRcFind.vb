@@ -72,37 +72,40 @@ Public Class frmRcFind
             cmdSource.Parameters.AddWithValue("?", sSearch)
             cmdSource.Parameters.AddWithValue("?", sSearch)
             rdrSource = cmdSource.ExecuteReader
+            Try
+                nCount = 0
+                While rdrSource.Read
+                    nCount += 1
+                    lstItem = New ListViewItem
+                    ' A status other than 1, 2 or 3 leaves the Status cell blank.
+                    Select Case CInt(rdrSource.Item("Status"))
+                        Case 1
+                            lstItem.SubItems.Item(0).Text = "Active"
+                        Case 2
+                            lstItem.SubItems.Item(0).Text = "Inactive"
+                        Case 3
+                            lstItem.SubItems.Item(0).Text = "Archive"
+                    End Select
 
-            nCount = 0
-            While rdrSource.Read
-                nCount += 1
-                lstItem = New ListViewItem
-                ' A status other than 1, 2 or 3 leaves the Status cell blank.
-                Select Case CInt(rdrSource.Item("Status"))
-                    Case 1
-                        lstItem.SubItems.Item(0).Text = "Active"
-                    Case 2
-                        lstItem.SubItems.Item(0).Text = "Inactive"
-                    Case 3
-                        lstItem.SubItems.Item(0).Text = "Archive"
-                End Select
+                    sName = Support.cGen.FormatName(AppState.Company.NameFormat, _
+                                            CStr(rdrSource.Item("FirstName")), _
+                                            Convert.ToString(rdrSource.Item("MiddleName")), _
+                                            CStr(rdrSource.Item("LastName")), _
+                                            Convert.ToString(rdrSource.Item("Prefix")), _
+                                            Convert.ToString(rdrSource.Item("Suffix")))
 
-                sName = Support.cGen.FormatName(AppState.Company.NameFormat, _
-                                        CStr(rdrSource.Item("FirstName")), _
-                                        CStr(rdrSource.Item("MiddleName")), _
-                                        CStr(rdrSource.Item("LastName")), _
-                                        CStr(rdrSource.Item("Prefix")), _
-                                        CStr(rdrSource.Item("Suffix")))
-
-                lstItem.SubItems.Add(sName)
-                lstItem.SubItems.Add(CStr(rdrSource.Item("SSAN")))
-                lstItem.SubItems.Add(CStr(rdrSource.Item("FederalEIN")))
-                ' The Id goes in a fifth subitem, past the four defined columns, so it is carried
-                ' with the row but not displayed.
-                lstItem.SubItems.Add(CStr(rdrSource.Item("Id")))
-                lsv.Items.Add(lstItem)
-            End While
-            rdrSource.Close()
+                    lstItem.SubItems.Add(sName)
+                    lstItem.SubItems.Add(Convert.ToString(rdrSource.Item("SSAN")))
+                    lstItem.SubItems.Add(Convert.ToString(rdrSource.Item("FederalEIN")))
+                    ' The Id goes in a fifth subitem, past the four defined columns, so it is carried
+                    ' with the row but not displayed.
+                    lstItem.SubItems.Add(CStr(rdrSource.Item("Id")))
+                    lsv.Items.Add(lstItem)
+                End While
+            Finally
+                rdrSource.Close()
+                cmdSource.Dispose()
+            End Try
 
 
             If nCount = 0 Then
