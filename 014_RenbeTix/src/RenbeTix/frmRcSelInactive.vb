@@ -72,25 +72,28 @@ Public Class frmRcSelInactive
             "ORDER BY LastName, FirstName, MiddleName"
         rdr = cmd.ExecuteReader
 
-        lst.Items.Clear()
-        lst.DisplayMember = "Display"
-        While rdr.Read
-            id = CInt(rdr.Item("Id"))
-            name = Support.cGen.FormatName( _
-                Reports.AppState.Company.NameFormat, _
-                CStr(rdr.Item("FirstName")), _
-                CStr(rdr.Item("MiddleName")), _
-                CStr(rdr.Item("LastName")), _
-                CStr(rdr.Item("Prefix")), _
-                CStr(rdr.Item("Suffix")))
+        Try
+            lst.Items.Clear()
+            lst.DisplayMember = "Display"
+            While rdr.Read
+                id = CInt(rdr.Item("Id"))
+                name = Support.cGen.FormatName( _
+                    Reports.AppState.Company.NameFormat, _
+                    CStr(rdr.Item("FirstName")), _
+                    Convert.ToString(rdr.Item("MiddleName")), _
+                    CStr(rdr.Item("LastName")), _
+                    Convert.ToString(rdr.Item("Prefix")), _
+                    Convert.ToString(rdr.Item("Suffix")))
 
-            indx = lst.Items.Add(New cListItem(name, id))
-            ' Keeps the recipient held in clsPMain.IdSelected selected across reloads.
-            If id = clsPMain.IdSelected Then
-                lst.SelectedIndex = indx
-            End If
-        End While
-        rdr.Close()
+                indx = lst.Items.Add(New cListItem(name, id))
+                ' Keeps the recipient held in clsPMain.IdSelected selected across reloads.
+                If id = clsPMain.IdSelected Then
+                    lst.SelectedIndex = indx
+                End If
+            End While
+        Finally
+            rdr.Close()
+        End Try
         ' If that recipient is not in this list, the first one is selected instead.
         If lst.SelectedIndex = -1 _
             AndAlso lst.Items.Count > 0 Then
