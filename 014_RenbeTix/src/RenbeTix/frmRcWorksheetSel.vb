@@ -70,22 +70,24 @@ Public Class frmRcWorksheetSel
             .Items.Clear()
             .DisplayMember = "Display"
 
-            While lo_DR.Read()
+            Try
+                While lo_DR.Read()
 
-                ll_Rcd = CInt(lo_DR("Id"))
-                Dim ls_Str As String = RenbeTix.Support.cGen.FormatName(AppState.Company.NameFormat, CStr(lo_DR("FirstName")), CStr(lo_DR("MiddleName")), CStr(lo_DR("LastName")), CStr(lo_DR("Prefix")), CStr(lo_DR("Suffix")))
-                ll_Row = .Items.Add(New cListItem(ls_Str, ll_Rcd))
+                    ll_Rcd = CInt(lo_DR("Id"))
+                    Dim ls_Str As String = RenbeTix.Support.cGen.FormatName(AppState.Company.NameFormat, CStr(lo_DR("FirstName")), Convert.ToString(lo_DR("MiddleName")), CStr(lo_DR("LastName")), Convert.ToString(lo_DR("Prefix")), Convert.ToString(lo_DR("Suffix")))
+                    ll_Row = .Items.Add(New cListItem(ls_Str, ll_Rcd))
 
-                ' Preselects the recipient that matches clsPMain.IdSelected, if it is in the list.
-                If ll_Rcd = clsPMain.IdSelected Then
+                    ' Preselects the recipient that matches clsPMain.IdSelected, if it is in the list.
+                    If ll_Rcd = clsPMain.IdSelected Then
 
-                    .SelectedIndex = ll_Row
+                        .SelectedIndex = ll_Row
 
-                End If
+                    End If
 
-            End While
-
-            lo_DR.Close()
+                End While
+            Finally
+                lo_DR.Close()
+            End Try
 
             ' With no match, the first recipient is chosen so the action buttons start enabled; an
             ' empty list leaves them disabled.
