@@ -44,54 +44,60 @@ Public Class frmRcWorksheetSet
         lstCmpRate.Items.Clear() : lstCmpRate.DisplayMember = "Title"
         ' Each compensation gives two entries with the same IdItem: an amount in lstCmp and a rate
         ' in lstCmpRate. Their Family tells them apart.
-        Do While DRow.Read
-            Datafill = New clsRpItem
-            Datafill.Title = DRow.Item("Title")
-            ' Hours, pieces and sales calculations get a second heading line. Example:
-            ' abbreviation "Reg" with an hours calculation becomes "Reg" over "Hours".
-            Select Case DRow.Item("Calculation")
-                Case cEnum.CoCalculated.HoursValue
-                    Datafill.Abbreviation = CStr(DRow.Item("Abbreviation")) & ControlChars.NewLine & "Hours"
-                Case cEnum.CoCalculated.PiecesValue
-                    Datafill.Abbreviation = CStr(DRow.Item("Abbreviation")) & ControlChars.NewLine & "Pieces"
-                Case cEnum.CoCalculated.SalesValue
-                    Datafill.Abbreviation = CStr(DRow.Item("Abbreviation")) & ControlChars.NewLine & "Sales"
-                Case Else
-                    Datafill.Abbreviation = CStr(DRow.Item("Abbreviation"))
-            End Select
-            Datafill.Family = cEnum.RpItemFamily.CoCmp
-            ' CShort throws OverflowException if an Id does not fit in 16 bits.
-            Datafill.IdItem = CShort(DRow.Item("Id"))
-            lstCmp.Items.Add(Datafill)
-            Datafill = New clsRpItem
-            Datafill.Title = DRow.Item("Title")
-            Datafill.Abbreviation = CStr(DRow.Item("Abbreviation")) & ControlChars.NewLine & "Rate"
-            Datafill.Family = cEnum.RpItemFamily.CoCmpRate
-            Datafill.IdItem = CShort(DRow.Item("Id"))
-            lstCmpRate.Items.Add(Datafill)
-        Loop
-        ' The reader must be closed before the shared command runs its next query on the same
-        ' connection.
-        DRow.Close()
+        Try
+            Do While DRow.Read
+                Datafill = New clsRpItem
+                Datafill.Title = DRow.Item("Title")
+                ' Hours, pieces and sales calculations get a second heading line. Example:
+                ' abbreviation "Reg" with an hours calculation becomes "Reg" over "Hours".
+                Select Case DRow.Item("Calculation")
+                    Case cEnum.CoCalculated.HoursValue
+                        Datafill.Abbreviation = CStr(DRow.Item("Abbreviation")) & ControlChars.NewLine & "Hours"
+                    Case cEnum.CoCalculated.PiecesValue
+                        Datafill.Abbreviation = CStr(DRow.Item("Abbreviation")) & ControlChars.NewLine & "Pieces"
+                    Case cEnum.CoCalculated.SalesValue
+                        Datafill.Abbreviation = CStr(DRow.Item("Abbreviation")) & ControlChars.NewLine & "Sales"
+                    Case Else
+                        Datafill.Abbreviation = CStr(DRow.Item("Abbreviation"))
+                End Select
+                Datafill.Family = cEnum.RpItemFamily.CoCmp
+                ' CShort throws OverflowException if an Id does not fit in 16 bits.
+                Datafill.IdItem = CShort(DRow.Item("Id"))
+                lstCmp.Items.Add(Datafill)
+                Datafill = New clsRpItem
+                Datafill.Title = DRow.Item("Title")
+                Datafill.Abbreviation = CStr(DRow.Item("Abbreviation")) & ControlChars.NewLine & "Rate"
+                Datafill.Family = cEnum.RpItemFamily.CoCmpRate
+                Datafill.IdItem = CShort(DRow.Item("Id"))
+                lstCmpRate.Items.Add(Datafill)
+            Loop
+        Finally
+            ' The reader must be closed before the shared command runs its next query on the same
+            ' connection.
+            DRow.Close()
+        End Try
         Reports.AppState.Session.Co.Cmd.CommandText = "SELECT Id, Title, Abbreviation, Calculation FROM aCoTax WHERE TaxDed = " & 2 & " AND Status = " & cEnum.Status.Editable & " ORDER BY ListPosition"
         DRow = Reports.AppState.Session.Co.Cmd.ExecuteReader
         lstDed.Items.Clear() : lstDed.DisplayMember = "Title"
         lstDedRate.Items.Clear() : lstDedRate.DisplayMember = "Title"
-        Do While DRow.Read
-            Datafill = New clsRpItem
-            Datafill.Title = DRow.Item("Title")
-            Datafill.Abbreviation = DRow.Item("Abbreviation")
-            Datafill.Family = cEnum.RpItemFamily.CoDed
-            Datafill.IdItem = CShort(DRow.Item("Id"))
-            lstDed.Items.Add(Datafill)
-            Datafill = New clsRpItem
-            Datafill.Title = DRow.Item("Title")
-            Datafill.Abbreviation = CStr(DRow.Item("Abbreviation")) & ControlChars.NewLine & "Rate"
-            Datafill.Family = cEnum.RpItemFamily.CoDedRate
-            Datafill.IdItem = CShort(DRow.Item("Id"))
-            lstDedRate.Items.Add(Datafill)
-        Loop
-        DRow.Close()
+        Try
+            Do While DRow.Read
+                Datafill = New clsRpItem
+                Datafill.Title = DRow.Item("Title")
+                Datafill.Abbreviation = DRow.Item("Abbreviation")
+                Datafill.Family = cEnum.RpItemFamily.CoDed
+                Datafill.IdItem = CShort(DRow.Item("Id"))
+                lstDed.Items.Add(Datafill)
+                Datafill = New clsRpItem
+                Datafill.Title = DRow.Item("Title")
+                Datafill.Abbreviation = CStr(DRow.Item("Abbreviation")) & ControlChars.NewLine & "Rate"
+                Datafill.Family = cEnum.RpItemFamily.CoDedRate
+                Datafill.IdItem = CShort(DRow.Item("Id"))
+                lstDedRate.Items.Add(Datafill)
+            Loop
+        Finally
+            DRow.Close()
+        End Try
 
         ' Abr adds a second heading line, "(Filled-In)", to the rate-style entries below.
         lstOther.Items.Clear() : lstOther.DisplayMember = "Title" : Abr = ControlChars.NewLine & "(Filled-In)"
@@ -381,16 +387,20 @@ Public Class frmRcWorksheetSet
             ColumnDrop8.MouseDown, ColumnDrop9.MouseDown, ColumnDrop10.MouseDown, ColumnDrop11.MouseDown
         Dim Bxc As RenbeTix.Controls.DropBox
         Dim Lpi As clsRpItem = Nothing
+        Dim Bol As Boolean
 
         Bxc = CType(sender, RenbeTix.Controls.DropBox)
 
         'Find Item in ArrayList
         For Each Lpi In zvColRpItem
             If Lpi.Index = Bxc.RpItem.Index Then
+                Bol = True
                 Lpi.Status = cEnum.Status.Drag 'Remove Item
                 Exit For
             End If
         Next Lpi
+        ' An empty box holds no item, so there is nothing to drag.
+        If Not Bol Then Exit Sub
 
         ' The box is blanked at once so it shows empty while its item is being dragged.
         Bxc.RpItem = New clsRpItem 'Set DropBox to Blank
@@ -478,7 +488,7 @@ Public Class frmRcWorksheetSet
         Dim Bol As Boolean
         Bol = False
         For Each Rpi In zvColRpItem
-            If Rpi.ColNumber > CInt(nudColumns.Value) - 1 Then
+            If Rpi.Status = cEnum.Status.Editable AndAlso Rpi.ColNumber > CInt(nudColumns.Value) - 1 Then
                 Bol = True  'Bail Out
                 Exit For
             End If
