@@ -457,6 +457,7 @@ Partial Public Class frmRcMod
         Dim adapter As OleDbDataAdapter
         Dim selectForm As frmRcFacSel
         Dim isNew As Boolean
+        Dim anyNew As Boolean
         Dim item As cListItem
         Dim existing As ComparisonLine
         Dim component As ComparisonLine
@@ -493,6 +494,7 @@ Partial Public Class frmRcMod
                 Next
                 If isNew Then
                     'We are ok to add the Compensation.
+                    anyNew = True
                     Me._lastIndex = item.Id
                     Me._recipient.CmpAL.Add(component)
                     ' The list is sorted after every addition.
@@ -530,7 +532,7 @@ Partial Public Class frmRcMod
                 End If
             Next
             'Update the display row to reflect the new compensation.
-            If isNew Then
+            If anyNew Then
                 ' The pending-refresh flag is cleared before the list is rebuilt.
                 Me._compNeedsRefresh = False
                 Me.RefreshCompensationList()
@@ -630,6 +632,7 @@ Partial Public Class frmRcMod
         Dim adapter As OleDbDataAdapter
         Dim selectForm As frmRcFacSel
         Dim isNew As Boolean
+        Dim anyNew As Boolean
         Dim item As cListItem
         Dim existing As TaxItem
         Dim tax As TaxItem
@@ -652,6 +655,7 @@ Partial Public Class frmRcMod
                 Next
                 If isNew Then
                     'We are ok to add the tax.
+                    anyNew = True
                     Me._lastIndex = item.Id
                     Me._recipient.TaxAL.Add(tax)
                     Me._recipient.TaxAL.Sort()
@@ -683,7 +687,7 @@ Partial Public Class frmRcMod
                 End If
             Next
             'Update the display row to reflect the new tax.
-            If isNew Then
+            If anyNew Then
                 ' _isDirty is cleared before the tax list is reloaded.
                 Me._isDirty = False
                 Me.LoadTaxItems()
