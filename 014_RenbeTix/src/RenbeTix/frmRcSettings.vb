@@ -125,22 +125,24 @@ Public Class frmRcSettings
         ' Index 0 is always None Selected with Id 0, so every list has at least one item.
         cboDefaultMISC.Items.Add(New cListItem("None Selected", 0))
 
-        While rcd.Read()
+        Try
+            While rcd.Read()
 
-            Id = rcd.Item("Id")
+                Id = rcd.Item("Id")
 
-            Full = cGen.FormatName(Reports.AppState.Company.NameFormat, rcd.Item("FirstName"), rcd.Item("MiddleName"), rcd.Item("LastName"), rcd.Item("Prefix"), rcd.Item("Suffix"))
+                Full = cGen.FormatName(Reports.AppState.Company.NameFormat, rcd.Item("FirstName"), Convert.ToString(rcd.Item("MiddleName")), rcd.Item("LastName"), Convert.ToString(rcd.Item("Prefix")), Convert.ToString(rcd.Item("Suffix")))
 
-            Idx = cboDefaultMISC.Items.Add(New cListItem(Full, Id))
-            ' If several rows share the saved Id, the last one stays selected.
-            If Id = Save Then
-                cboDefaultMISC.SelectedIndex = Idx
-            End If
+                Idx = cboDefaultMISC.Items.Add(New cListItem(Full, Id))
+                ' If several rows share the saved Id, the last one stays selected.
+                If Id = Save Then
+                    cboDefaultMISC.SelectedIndex = Idx
+                End If
 
-        End While
-
-        ' Close the reader before the next query reuses the same connection.
-        rcd.Close()
+            End While
+        Finally
+            ' Close the reader before the next query reuses the same connection.
+            rcd.Close()
+        End Try
 
         ' When the saved recipient no longer exists, the selection falls back to None Selected,
         ' and OK then overwrites the stored Id with 0.
@@ -161,20 +163,22 @@ Public Class frmRcSettings
         cboDefaultDIV.DisplayMember = "Display"
         cboDefaultDIV.Items.Add(New cListItem("None Selected", 0))
 
-        While rcd.Read()
+        Try
+            While rcd.Read()
 
-            Id = rcd.Item("Id")
+                Id = rcd.Item("Id")
 
-            Full = cGen.FormatName(Reports.AppState.Company.NameFormat, rcd.Item("FirstName"), rcd.Item("MiddleName"), rcd.Item("LastName"), rcd.Item("Prefix"), rcd.Item("Suffix"))
+                Full = cGen.FormatName(Reports.AppState.Company.NameFormat, rcd.Item("FirstName"), Convert.ToString(rcd.Item("MiddleName")), rcd.Item("LastName"), Convert.ToString(rcd.Item("Prefix")), Convert.ToString(rcd.Item("Suffix")))
 
-            Idx = cboDefaultDIV.Items.Add(New cListItem(Full, Id))
-            If Id = Save Then
-                cboDefaultDIV.SelectedIndex = Idx
-            End If
+                Idx = cboDefaultDIV.Items.Add(New cListItem(Full, Id))
+                If Id = Save Then
+                    cboDefaultDIV.SelectedIndex = Idx
+                End If
 
-        End While
-
-        rcd.Close()
+            End While
+        Finally
+            rcd.Close()
+        End Try
 
         If cboDefaultDIV.SelectedIndex = -1 AndAlso cboDefaultDIV.Items.Count > 0 Then
             cboDefaultDIV.SelectedIndex = 0
@@ -193,20 +197,22 @@ Public Class frmRcSettings
         cboDefaultINT.DisplayMember = "Display"
         cboDefaultINT.Items.Add(New cListItem("None Selected", 0))
 
-        While rcd.Read()
+        Try
+            While rcd.Read()
 
-            Id = rcd.Item("Id")
+                Id = rcd.Item("Id")
 
-            Full = cGen.FormatName(Reports.AppState.Company.NameFormat, rcd.Item("FirstName"), rcd.Item("MiddleName"), rcd.Item("LastName"), rcd.Item("Prefix"), rcd.Item("Suffix"))
+                Full = cGen.FormatName(Reports.AppState.Company.NameFormat, rcd.Item("FirstName"), Convert.ToString(rcd.Item("MiddleName")), rcd.Item("LastName"), Convert.ToString(rcd.Item("Prefix")), Convert.ToString(rcd.Item("Suffix")))
 
-            Idx = cboDefaultINT.Items.Add(New cListItem(Full, Id))
-            If Id = Save Then
-                cboDefaultINT.SelectedIndex = Idx
-            End If
+                Idx = cboDefaultINT.Items.Add(New cListItem(Full, Id))
+                If Id = Save Then
+                    cboDefaultINT.SelectedIndex = Idx
+                End If
 
-        End While
-
-        rcd.Close()
+            End While
+        Finally
+            rcd.Close()
+        End Try
 
         If cboDefaultINT.SelectedIndex = -1 AndAlso cboDefaultINT.Items.Count > 0 Then
             cboDefaultINT.SelectedIndex = 0
@@ -225,20 +231,22 @@ Public Class frmRcSettings
         cboDefaultR.DisplayMember = "Display"
         cboDefaultR.Items.Add(New cListItem("None Selected", 0))
 
-        While rcd.Read()
+        Try
+            While rcd.Read()
 
-            Id = rcd.Item("Id")
+                Id = rcd.Item("Id")
 
-            Full = cGen.FormatName(Reports.AppState.Company.NameFormat, rcd.Item("FirstName"), rcd.Item("MiddleName"), rcd.Item("LastName"), rcd.Item("Prefix"), rcd.Item("Suffix"))
+                Full = cGen.FormatName(Reports.AppState.Company.NameFormat, rcd.Item("FirstName"), Convert.ToString(rcd.Item("MiddleName")), rcd.Item("LastName"), Convert.ToString(rcd.Item("Prefix")), Convert.ToString(rcd.Item("Suffix")))
 
-            Idx = cboDefaultR.Items.Add(New cListItem(Full, Id))
-            If Id = Save Then
-                cboDefaultR.SelectedIndex = Idx
-            End If
+                Idx = cboDefaultR.Items.Add(New cListItem(Full, Id))
+                If Id = Save Then
+                    cboDefaultR.SelectedIndex = Idx
+                End If
 
-        End While
-
-        rcd.Close()
+            End While
+        Finally
+            rcd.Close()
+        End Try
 
         If cboDefaultR.SelectedIndex = -1 AndAlso cboDefaultR.Items.Count > 0 Then
             cboDefaultR.SelectedIndex = 0
