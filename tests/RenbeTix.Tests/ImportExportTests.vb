@@ -352,4 +352,23 @@ Public Class ImportExportTests
         Assert.Equal(700D, CDec(Scalar("SELECT SUM(Amount) FROM aPyInc")))
     End Sub
 
+    <Fact>
+    Public Sub CustomExportNumbersACheckDrawnOnAnInactiveAccount()
+        ' A check drawn on a checking account since made inactive, whose Id is above the active one's.
+        PayBobRay(20D)
+        Exec("INSERT INTO aCkAct (Status, Title, ListPosition, LastCheckNumber) VALUES (?, 'Old Checking', 2, 0)", CInt(cEnum.Status.Inactive))
+        Exec("UPDATE aPy SET IdCkAct = ?", LastId("aCkAct"))
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Custom)
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Custom.csv")
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Checking Account", "0")
+        lo_Profile.WriteSetting("Check Number Option", "New")
+        lo_Profile.WriteSetting("Next Check Number: " & LastId("aCkAct"), "5001")
+
+        clsEx_Custom.ExportCheckRegister(lo_Profile, PayDate, PayDate)
+
+        ' The check takes that account's next number, on the check and in its rows.
+        Assert.Equal(5001, CInt(Scalar("SELECT CheckNumber FROM aPy")))
+        Assert.Contains("""Net Pay"",""5001""", File.ReadAllText(ls_Out))
+    End Sub
 End Class
