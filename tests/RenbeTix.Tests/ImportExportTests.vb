@@ -371,4 +371,22 @@ Public Class ImportExportTests
         Assert.Equal(5001, CInt(Scalar("SELECT CheckNumber FROM aPy")))
         Assert.Contains("""Net Pay"",""5001""", File.ReadAllText(ls_Out))
     End Sub
+    <Fact>
+    Public Sub CustomExportFindsThePayDateUnderADayFirstDateFormat()
+        PayBobRay(20D)
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Custom)
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Custom.csv")
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Checking Account", "0")
+        ' A user in the UK exports 13 March to 1 April: the check of 13 March is in that range.
+        Dim lo_Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            clsEx_Custom.ExportCheckRegister(lo_Profile, PayDate, New Date(PayDate.Year, 4, 1))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = lo_Culture
+        End Try
+
+        Assert.Contains("""Net Pay""", File.ReadAllText(ls_Out))
+    End Sub
 End Class
