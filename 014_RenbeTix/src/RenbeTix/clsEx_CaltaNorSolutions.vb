@@ -199,11 +199,11 @@ Public Class clsEx_CaltaNorSolutions
             ' Set local variables
             intCkAct = CInt(exProfile.ReadSetting("Checking Account", "1"))
             strHeld = exProfile.ReadSetting("Check Number Option", "Existing")
-            objCommand.CommandText = "SELECT Id FROM aCkAct WHERE Status = " & CStr(cEnum.Status.Active)
+            objCommand.CommandText = "SELECT Id FROM aCkAct"
             objDataReader = objCommand.ExecuteReader
-            ' lCkAct is indexed by checking account Id, so it is sized to the highest active Id.
+            ' lCkAct is indexed by checking account Id, so it is sized to the highest Id, active or not.
             ' ReDim without Preserve does no harm because the array is filled only after this
-            ' loop. Example: active Ids 1, 2 and 5 give indexes 0 to 5.
+            ' loop. Example: Ids 1, 2 and 5 give indexes 0 to 5.
             Dim lCkAct(0) As Integer
 
             While objDataReader.Read()
