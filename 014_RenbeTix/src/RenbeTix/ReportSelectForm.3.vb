@@ -72,6 +72,7 @@ Partial Public Class ReportSelectForm
         ' opens.
         Dim f As New frmExSetup(ExIdentifier.GeneralLedger)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub PreviewChecks() Handles rpbPD_GeneralLedger.ClickRun
@@ -91,6 +92,7 @@ Partial Public Class ReportSelectForm
         ' handlers for this button use GeneralLedgerReport2.
         Dim f As New frmExSetup(ExIdentifier.GeneralLedger_Dept)
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub PreviewDeposits() Handles rpbPD_GeneralLedger_Dept.ClickRun
