@@ -71,6 +71,7 @@ Partial Public Class Form1099Selection
       ' not check the dialog result, so no caption changes after it closes.
       Dim oSetup As New frmExSetup(cEnum.ExIdentifier.PD_GeneralLedger)
       oSetup.ShowDialog()
+      oSetup.Dispose()
 
    End Sub
    Private Sub PrintNvReport() Handles rpbPD_GeneralLedger.ClickRun
@@ -94,6 +95,7 @@ Partial Public Class Form1099Selection
       ' Same flow as the general ledger setup, with the department ledger identifier.
       Dim oSetup As New frmExSetup(cEnum.ExIdentifier.PD_GeneralLedger_Dept)
       oSetup.ShowDialog()
+      oSetup.Dispose()
 
    End Sub
    Private Sub PrintNwReport() Handles rpbPD_GeneralLedger_Dept.ClickRun
