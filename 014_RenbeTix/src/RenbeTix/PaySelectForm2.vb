@@ -186,7 +186,7 @@ Public Class PaySelectForm2
 
             IdEm = CInt(Reader("Id"))
 
-            Msg = RenbeTix.Support.cGen.FormatName(AppState.Company.NameFormat, CStr(Reader("FirstName")), CStr(Reader("MiddleName")), CStr(Reader("LastName")), CStr(Reader("Prefix")), CStr(Reader("Suffix")))
+            Msg = RenbeTix.Support.cGen.FormatName(AppState.Company.NameFormat, Convert.ToString(Reader("FirstName")), Convert.ToString(Reader("MiddleName")), Convert.ToString(Reader("LastName")), Convert.ToString(Reader("Prefix")), Convert.ToString(Reader("Suffix")))
 
             lstToBePaid.Items.Add(New cListItem(Msg, CStr(Reader("SSAN")), CStr(Reader("EmNumber")), IdEm, 0))
 
@@ -228,7 +228,7 @@ Public Class PaySelectForm2
                 End If
             Next
 
-            Msg = RenbeTix.Support.cGen.FormatName(AppState.Company.NameFormat, CStr(Reader("FirstName")), CStr(Reader("MiddleName")), CStr(Reader("LastName")), CStr(Reader("Prefix")), CStr(Reader("Suffix")))
+            Msg = RenbeTix.Support.cGen.FormatName(AppState.Company.NameFormat, Convert.ToString(Reader("FirstName")), Convert.ToString(Reader("MiddleName")), Convert.ToString(Reader("LastName")), Convert.ToString(Reader("Prefix")), Convert.ToString(Reader("Suffix")))
 
             lstWithRecords.Items.Add(New cListItem(Msg, False, IdEm, IdPy))
 
