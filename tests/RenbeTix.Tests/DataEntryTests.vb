@@ -169,4 +169,25 @@ Public Class DataEntryTests
 
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aEmDed WHERE IdEm = ? AND IdCoDed = ?", lo_Other.Id, li_IdCoDed)))
     End Sub
+
+    <Fact>
+    Public Sub PayrollEntryReopensOnItsLockedPayDateWhereDatesAreDayFirst()
+        ' A user whose dates are day first locks the pay date 13 March; the form saves it as it closes.
+        Dim lo_Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Dim ld_PayDate As New Date(CInt(AppState.Program.Year), 3, 13)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Using lo_Form As New PaySelectForm2()
+                CType(Field(lo_Form, "chkPayDate"), CheckBox).Checked = True
+                CType(Field(lo_Form, "dtpPayDate"), RenbeTix.Controls.DatePicker).Value = ld_PayDate
+                Invoke(lo_Form, "UpdateSettings")
+            End Using
+            Using lo_Form As New PaySelectForm2()
+                Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+                Assert.Equal(ld_PayDate, CType(Field(lo_Form, "dtpPayDate"), RenbeTix.Controls.DatePicker).Value)
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = lo_Culture
+        End Try
+    End Sub
 End Class
