@@ -247,4 +247,13 @@ Public Class ReportsTests
         Assert.NotEqual(lb_Accepted, DrawnEfileLog(lx_Report))
     End Sub
 
+
+    <Fact>
+    Public Sub AReportsFileOptionsSavedTwiceAreOneRow()
+        ' frmRxToFile saves the options on each of its actions; the totals report has no row of its own at first.
+        Dim lo_File As New RenbeTix.cRpFile(cEnum.RpIdentifier.PD_Totals)
+        lo_File.Save()
+        lo_File.Save()
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aRpFile WHERE RpIdentifier = ?", CInt(cEnum.RpIdentifier.PD_Totals))))
+    End Sub
 End Class
