@@ -84,4 +84,10 @@ Public Class BatchTimesheetTests
             Assert.Equal("2.00", lo_Grid.Row(0).Cell(3).Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub APunchHalfAMinuteBeforeTheHourShowsTheHour()
+        ' 8:59:30 on the 12-hour clock rounds to the next whole minute.
+        Assert.Equal("9:00", TGeneral.FormatFromDate(New Date(2009, 3, 13, 8, 59, 30), TGeneral.ppTmClockOption.Hour12))
+    End Sub
 End Class
