@@ -24,9 +24,9 @@ Public Class frmRmPayrollAdd
 
     ' Set default date values
     Dim defaultDate As Date = DateSerial(CInt(AppState.Program.Year), Month(Today), DateAndTime.Day(Today))
-    dtpPayDate.Value = CType(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Pay Date", Format(defaultDate, "MM/dd/yyyy")), Date)
-    dtpBeginDate.Value = CType(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Begin Date", Format(defaultDate, "MM/dd/yyyy")), Date)
-    dtpEndDate.Value = CType(AppState.Session2.CompanyFormats.GetSetting("Payroll", "End Date", Format(defaultDate, "MM/dd/yyyy")), Date)
+    dtpPayDate.Value = Date.ParseExact(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Pay Date", Format(defaultDate, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
+    dtpBeginDate.Value = Date.ParseExact(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Begin Date", Format(defaultDate, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
+    dtpEndDate.Value = Date.ParseExact(AppState.Session2.CompanyFormats.GetSetting("Payroll", "End Date", Format(defaultDate, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
     txtTitle.Text = AppState.Session2.CompanyFormats.GetSetting("Payroll", "Remote Title", "Regular Payroll")
 
     ' Fill the employee list
