@@ -15,8 +15,8 @@ Public Class frmUtChangePaydate
 		' Centers the calendar horizontally in its panel.
 		cal.Left = CInt((pnlCal.Width / 2) - (cal.Width / 2))
 		' Falls back to today when no setting is stored.
-		dtpBeginning.Value = CDate(Reports.AppState.Company.ReadSetting("Payroll", "Begin Date", Format(Today, Reports.AppState.Company.DateFormat)))
-		dtpEnding.Value = CDate(Reports.AppState.Company.ReadSetting("Payroll", "End Date", Format(Today, Reports.AppState.Company.DateFormat)))
+		dtpBeginning.Value = Date.ParseExact(Reports.AppState.Company.ReadSetting("Payroll", "Begin Date", Format(Today, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
+		dtpEnding.Value = Date.ParseExact(Reports.AppState.Company.ReadSetting("Payroll", "End Date", Format(Today, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
 		FillList()
 	End Sub
 
@@ -76,7 +76,7 @@ Public Class frmUtChangePaydate
 			cmd.CommandText = "SELECT MIN(PayDate) AS MinDate FROM aPy " & _
 				"WHERE Status = " & 1 & " AND PayDate > ?"
 			If IsDBNull(cmd.ExecuteScalar) Then
-				dAfter = CDate("12/31/" & Reports.AppState.Program.Year)
+				dAfter = DateSerial(CInt(Reports.AppState.Program.Year), 12, 31)
 			Else
                 ' Subtract a day so the new date stays strictly before the next pay date.
                 dAfter = CDate(cmd.ExecuteScalar).AddDays(-1)
