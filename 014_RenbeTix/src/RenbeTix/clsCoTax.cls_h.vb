@@ -192,7 +192,7 @@ Public Class clsCoTax
 		Cmd.Connection = AppState.Company.Connection
 		' An unsaved line (Id 0) deletes nothing.
 		Cmd.CommandText = "DELETE FROM aCoTax WHERE Id=" & m_CoTaxId
-		Cmd.ExecuteNonQuery()
+		Return Cmd.ExecuteNonQuery() > 0
 
 	End Function
 	Public Shared Function GetTitle(ByVal ai_Id As Integer) As String
