@@ -162,9 +162,11 @@ Namespace RenbeTix
         ''' </summary>
         Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-            ' Needs a selected item. The load methods select index 0 whenever the list has rows,
-            ' but an empty list leaves nothing selected.
-            mId = CType(cboUseJob.SelectedItem, cListItem).Id
+            ' The load methods select index 0 whenever the list has rows, but an empty list
+            ' leaves nothing selected, and then mId keeps the id read in Load.
+            If cboUseJob.SelectedItem IsNot Nothing Then
+                mId = CType(cboUseJob.SelectedItem, cListItem).Id
+            End If
 
             If mexCtl.Category = RenbeTix.Support.cEnum.ExCategory.Payables Then
 
