@@ -103,7 +103,7 @@ Public Class frmExAccountSetup_CaltaNor
                     ' position.
                     lsiNew = New ListViewItem
                     lsiNew.SubItems.Item(0).Text = cEnum.ExCategory.Earnings
-                    lsiNew.SubItems.Add(cEnum.ExCategory.Earnings)
+                    lsiNew.SubItems.Add(cEnum.ExFamily.IncomeProgram)
                     lsiNew.SubItems.Add(rdrByID.Item("Id"))
                     lsiNew.SubItems.Add(rdrByID.Item("Title"))
                     lsiNew.SubItems.Add("Debit")
@@ -972,12 +972,11 @@ Public Class frmExAccountSetup_CaltaNor
                     End If
                 Next
             End If
-            ' And binds tighter than Or here, so the test reads AdjustedForRounding Or
-            ' (RoundingDifference And nothing assigned). An AdjustedForRounding row enters this
-            ' branch even after a pass above has opened a dialog. A RoundingDifference row enters
-            ' only when no pass matched. The ElseIf below runs only when this test fails.
-            If CInt(structGLController.ItemFamily) = cEnum.ExFamily.AdjustedForRounding Or _
-               CInt(structGLController.ItemFamily) = cEnum.ExFamily.RoundingDifference And _
+            ' The test reads (AdjustedForRounding Or RoundingDifference) And nothing assigned.
+            ' Either rounding row enters this branch only when no pass above matched. The ElseIf
+            ' below runs only when this test fails.
+            If (CInt(structGLController.ItemFamily) = cEnum.ExFamily.AdjustedForRounding Or _
+               CInt(structGLController.ItemFamily) = cEnum.ExFamily.RoundingDifference) And _
                enmAssignment1 = False Then
                 'display the adjustment account input form
                 If CInt(m_clsSys.ReadSetting("Adjustments", cEnum.ppExpandExport.AdjustmentsIncluded)) = cEnum.ppExpandExport.AdjustmentsExcluded Then
