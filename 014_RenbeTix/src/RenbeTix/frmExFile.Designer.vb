@@ -493,7 +493,6 @@ Namespace RenbeTix
             '
             'btnBusiness_CheckData
             '
-            Me.btnBusiness_CheckData.DialogResult = System.Windows.Forms.DialogResult.Cancel
             Me.btnBusiness_CheckData.Enabled = False
             Me.btnBusiness_CheckData.FlatStyle = System.Windows.Forms.FlatStyle.System
             Me.btnBusiness_CheckData.Location = New System.Drawing.Point(460, 24)
