@@ -6,6 +6,7 @@ Partial Public Class frmExFileFormat_Expand
     Inherits System.Windows.Forms.Form
 
 #Region "Private Variables"
+    Private _formatSaved As Boolean
 #End Region
 
     Private Sub HandleEnterAsTab(ByVal sender As Object, _
@@ -327,6 +328,11 @@ Partial Public Class frmExFileFormat_Expand
         '****************************************************************************************
         'Write user changes to ini
         '****************************************************************************************
+        SaveFormatSettings()
+        If Not _formatSaved Then
+            Exit Sub
+        End If
+
         Select Case _category
             Case cEnum.ExCategory.Empower
                 _logger.WriteSetting("Export No Jobs AsPy", CStr(CType(cmbNoJobs.SelectedItem, cListItem).Id))
@@ -353,8 +359,6 @@ Partial Public Class frmExFileFormat_Expand
                 _logger.WriteSetting("Quotes" & "Pa", CStr(chkQuotes.Checked))
         End Select
 
-        SaveFormatSettings()
-
         '****************************************************************************************
         'Close user msg
         '****************************************************************************************
@@ -373,6 +377,7 @@ Partial Public Class frmExFileFormat_Expand
         Dim isItemOutsideColRange As Boolean = False
         Dim ctl As Control
         Dim rpit As clsRpItem
+        _formatSaved = True
 
         '****************************************************************************************
         'Check for items outside of the column range
@@ -390,6 +395,7 @@ Partial Public Class frmExFileFormat_Expand
                 " Do you want to delete these items?"
             If MessageBox.Show(msg, "Invalid Item Location", MessageBoxButtons.YesNo, _
                     MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) = DialogResult.No Then
+                _formatSaved = False
                 Exit Sub
             Else
                 For Each rpit In _reportItems

@@ -701,6 +701,10 @@ Partial Public Class frmExFileFormat_Expand
         Reports.AppState.MainForm.ProgressUpdate(progress, "")
         ' Save must come before LoadColumns, which rebuilds _reportItems from the format.
         SaveFormatSettings()
+        If Not _formatSaved Then
+            Reports.AppState.MainForm.ProgressEnd()
+            Exit Sub
+        End If
         progress += 1
         Reports.AppState.MainForm.ProgressUpdate(progress, "")
         LoadColumns()
