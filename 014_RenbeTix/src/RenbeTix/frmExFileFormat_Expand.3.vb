@@ -370,7 +370,7 @@ Partial Public Class frmExFileFormat_Expand
 			Case cEnum.ExCategory.Form1099
 				lblPayroll.Text = "Form 1099 Data:" : lblEm.Text = "Recipient Data:"
 				lio_item = New clsRpItem : lio_item.Title = "Federal Identification Number" : lio_item.Abbreviation = "FEIN" : lio_item.Family = cEnum.RpItemFamily.Unknown : lio_item.IdItem = 116 : lstEm.Items.Add(lio_item)
-				lio_item = New clsRpItem : lio_item.Title = "Form Type" : lio_item.Abbreviation = "Form Type" : lio_item.Family = cEnum.RpItemFamily.Unknown : lio_item.IdItem = 116 : lstEm.Items.Add(lio_item)
+				lio_item = New clsRpItem : lio_item.Title = "Form Type" : lio_item.Abbreviation = "Form Type" : lio_item.Family = cEnum.RpItemFamily.Unknown : lio_item.IdItem = 117 : lstEm.Items.Add(lio_item)
 				lio_item = New clsRpItem : lio_item.Title = "Rc Account Number" : lio_item.Abbreviation = "Rc Account" : lio_item.Family = cEnum.RpItemFamily.Unknown : lio_item.IdItem = 118 : lstEm.Items.Add(lio_item)
 				lio_item = New clsRpItem : lio_item.Title = "Contract Title" : lio_item.Abbreviation = "Contract" : lio_item.Family = cEnum.RpItemFamily.Unknown : lio_item.IdItem = 119 : lstEm.Items.Add(lio_item)
 				If Reports.AppState.Program.Feature(cEnum.ProgramFeature.PRCustom) = True Then
