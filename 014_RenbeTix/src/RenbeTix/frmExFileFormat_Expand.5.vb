@@ -429,7 +429,7 @@ Partial Public Class frmExFileFormat_Expand
                 rpItem.Title = "Form Type"
                 rpItem.Abbreviation = "Form Type"
                 rpItem.Family = RpItemFamily.ckLine
-                rpItem.IdItem = 116
+                rpItem.IdItem = 117
                 rpItem.Status = Status.Active
                 found = True
             Case ppExpandExport.intRcAccountCode
