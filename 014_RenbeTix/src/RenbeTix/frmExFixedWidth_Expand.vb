@@ -256,8 +256,8 @@ Public Class frmExFixedWidth_Expand
     End Sub
 
     ''' <summary>
-    ''' The edited grid row is matched to the item whose ColNumber equals the row index. This relies
-    ''' on grid rows and ColNumbers lining up from 0.
+    ''' The edited grid row is matched to the item that filled that row, counting matched items in
+    ''' the same order as FillText.
     ''' </summary>
     Private Sub ColTextChanged(ByVal Row As Integer, ByVal Col As Integer) Handles grd.EditComplete
         Dim TmpDrop As Control
@@ -272,6 +272,7 @@ Public Class frmExFixedWidth_Expand
         If CurrentText = "" Then Exit Sub
 
         Dim RpItem As clsRpItem
+        Dim Counter As Integer = -1
         IsNotNumeric = aGrid_KeyPressEvent(Row, Col)
         If IsNotNumeric = True Then
             ' Non-numeric input is replaced with "0", which then becomes the item's position and
@@ -285,7 +286,8 @@ Public Class frmExFixedWidth_Expand
                     For Each TmpDrop In mHeaderPanel.Controls
                         If TypeOf (TmpDrop) Is Controls.DropBox Then
                             If CType(TmpDrop, Controls.DropBox).ColNumber = .ColNumber Then
-                                If Row = .ColNumber Then
+                                Counter += 1
+                                If Row = Counter Then
                                     If IsNumeric(grd.Row(Row).Cell(2).Text) = True Then 'row
                                         .Id = CInt(grd.Row(Row).Cell(2).Text) 'row
                                     End If
