@@ -403,8 +403,9 @@ Partial Public Class frmExSetup
     Private Sub OpenFileMarkerExpand(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExpand_FileMarker.Click
         ' The profile and this form's location are passed to the file marker dialog, which is
         ' shown modally.
-        Dim frmFileMarker As New frmExFileMarker_Expand(_exportSetup, Me.Location)
-        frmFileMarker.ShowDialog()
+        Using frmFileMarker As New frmExFileMarker_Expand(_exportSetup, Me.Location)
+            frmFileMarker.ShowDialog()
+        End Using
     End Sub
 
 #End Region
