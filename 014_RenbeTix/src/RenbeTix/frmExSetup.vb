@@ -276,7 +276,7 @@ Partial Public Class frmExSetup : Inherits System.Windows.Forms.Form
         Call cboMoney_Data.Items.Add(New cListItem("Export Net Pay Only", 2))
 
         ' The department option exists only when the Departments feature is on. A saved modifier
-        ' for it then matches nothing and leaves the combo unselected.
+        ' for it then matches nothing, so the first option is selected instead.
         If Reports.AppState.Program.Feature(SC.ProgramFeature.Departments) Then
           Call cboMoney_Data.Items.Add(New cListItem("Export Net Pay by Department", 3))
         End If
@@ -291,6 +291,8 @@ Partial Public Class frmExSetup : Inherits System.Windows.Forms.Form
           End If
 
         Next
+
+        If cboMoney_Data.SelectedIndex = -1 Then cboMoney_Data.SelectedIndex = 0
 
         Call FillFormatNameList(Me.cboMoney_NameFormat)
         Me.cboMoney_NameFormat.DisplayMember = "Display"
@@ -374,6 +376,8 @@ Partial Public Class frmExSetup : Inherits System.Windows.Forms.Form
           End If
 
         Next
+
+        If cboQuicken_Data.SelectedIndex = -1 Then cboQuicken_Data.SelectedIndex = 0
 
         Call FillFormatNameList(Me.cboQuicken_NameFormat)
         nameFormat = CType(_exportSetup.ReadSetting("Name Format", CStr(SC.FormatName.First_MI_Last)), SC.FormatName)
