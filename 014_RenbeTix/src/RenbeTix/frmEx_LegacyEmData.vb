@@ -679,10 +679,12 @@ Partial Public Class frmEx_LegacyEmData
             oSw.Write("Status")
             oSw.Write(ms_Quote)
             oSw.Write(ms_Delimiter)
-            oSw.Write(ms_Quote)
-            oSw.Write("Type")
-            oSw.Write(ms_Quote)
-            oSw.Write(ms_Delimiter)
+            If mi_Identifier = cEnum.MenuItem.m_Rc1099LegExpCom Then
+                oSw.Write(ms_Quote)
+                oSw.Write("Type")
+                oSw.Write(ms_Quote)
+                oSw.Write(ms_Delimiter)
+            End If
             oSw.Write(ms_Quote)
             oSw.Write("Last Name")
             oSw.Write(ms_Quote)
