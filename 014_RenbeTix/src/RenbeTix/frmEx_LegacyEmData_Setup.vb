@@ -123,9 +123,9 @@ Partial Public Class frmEx_LegacyEmData_Setup
         If txtFile.Text.Trim = "" Then
             Select Case Reports.AppState.Program.ProgramMode
                 Case cEnum.ProgramMode.pyEmploye
-                    d.InitialDirectory = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Employee.Dat"
+                    d.InitialDirectory = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
                 Case cEnum.ProgramMode.pyRecipie
-                    d.InitialDirectory = System.IO.Path.GetDirectoryName(Application.ExecutablePath) & "\Recipient.Dat"
+                    d.InitialDirectory = System.IO.Path.GetDirectoryName(Application.ExecutablePath)
             End Select
         Else
             d.InitialDirectory = System.IO.Path.GetDirectoryName(txtFile.Text)
