@@ -106,8 +106,8 @@ Public Class frmIm_Form1099
         '--- set default period to today's date in the payroll year
         dtm = DateSerial(CInt(Reports.AppState.Program.Year), Today.Month, Today.Day)
         With dtpPayDate
-            .MinDate = "1/1/2009"
-            .MaxDate = "12/31/2009"
+            .MinDate = DateSerial(CInt(Reports.AppState.Program.Year), 1, 1)
+            .MaxDate = DateSerial(CInt(Reports.AppState.Program.Year), 12, 31)
 
             ' DateSerial rolls an out-of-range day forward, so running on Feb 29 with a non-leap
             ' payroll year gives Mar 1 of that year.
@@ -148,8 +148,9 @@ Public Class frmIm_Form1099
             PathDlg.FilterIndex = 0
             PathDlg.FileName = strFile
             PathDlg.DefaultExt = "xml"
-            PathDlg.ShowDialog()
-            txtFile.Text = PathDlg.FileName
+            If PathDlg.ShowDialog() = DialogResult.OK Then
+                txtFile.Text = PathDlg.FileName
+            End If
         Catch
         Finally
             PathDlg = Nothing
@@ -169,6 +170,7 @@ Public Class frmIm_Form1099
         proc.StartInfo.WindowStyle = System.Diagnostics.ProcessWindowStyle.Normal
         proc.StartInfo.Arguments = txtFile.Text '-- File in String
         proc.Start()
+        proc.Dispose()
     End Sub
     '**********************************************************************
     ' Button Click Event Procedure
@@ -193,6 +195,7 @@ Public Class frmIm_Form1099
         ' The options screen gets this form's controller instance, not a new one, and runs modally
         ' before import can resume.
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
     '**********************************************************************
