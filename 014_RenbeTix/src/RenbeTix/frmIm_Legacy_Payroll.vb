@@ -44,8 +44,8 @@ Namespace RenbeTix
 
       '//range of pay date
       '//can be anytime in the year
-      dtpPayDate.MinDate = "1/1/2009"
-      dtpPayDate.MaxDate = "12/31/2009"
+      dtpPayDate.MinDate = DateSerial(Reports.AppState.Program.Year, 1, 1)
+      dtpPayDate.MaxDate = DateSerial(Reports.AppState.Program.Year, 12, 31)
 
       '//current date
       '//the year MUST be the current year
@@ -84,8 +84,7 @@ Namespace RenbeTix
         dlgOpen.FilterIndex = 0
         dlgOpen.FileName = sFileName
         dlgOpen.DefaultExt = "dat"
-        dlgOpen.ShowDialog()
-        txtFile.Text = dlgOpen.FileName
+        If dlgOpen.ShowDialog() = DialogResult.OK Then txtFile.Text = dlgOpen.FileName
       Catch
       Finally
         dlgOpen = Nothing
@@ -100,6 +99,7 @@ Namespace RenbeTix
       oProcess.StartInfo.WindowStyle = ProcessWindowStyle.Normal
       oProcess.StartInfo.Arguments = txtFile.Text
       oProcess.Start()
+      oProcess.Dispose()
     End Sub
 
     Private Sub btnImport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnImport.Click
