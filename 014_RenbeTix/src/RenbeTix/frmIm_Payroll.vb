@@ -62,8 +62,8 @@ Partial Public Class frmIm_Payroll
 
         Me.txtFile.Text = mclsIm.GetSetting("File Spec", System.IO.Path.GetDirectoryName(System.Windows.Forms.Application.ExecutablePath) & "\Payroll.xml")
         Dim dte As Date = DateSerial(CInt(Reports.AppState.Program.Year), Today.Month, Today.Day)
-        dtpPayDate.MinDate = "1/1/2009"
-        dtpPayDate.MaxDate = "12/31/2009"
+        dtpPayDate.MinDate = DateSerial(CInt(Reports.AppState.Program.Year), 1, 1)
+        dtpPayDate.MaxDate = DateSerial(CInt(Reports.AppState.Program.Year), 12, 31)
         ' Uses the program year with today's month and day, e.g. 14 March in program year 2010
         ' gives 14/3/2010; 29 February in a non-leap year rolls over to 1 March.
         dte = DateSerial(CInt(Reports.AppState.Program.Year), Month(Today), DateAndTime.Day(Today))
@@ -115,6 +115,7 @@ Partial Public Class frmIm_Payroll
             .StartInfo.WindowStyle = ProcessWindowStyle.Normal
             .StartInfo.Arguments = txtFile.Text
             .Start()
+            .Dispose()
         End With
     End Sub
 
@@ -147,6 +148,7 @@ Partial Public Class frmIm_Payroll
         Dim fri As New frmIm_Payroll_Options(Me.mclsIm)
 
         fri.ShowDialog()
+        fri.Dispose()
 
     End Sub
 
