@@ -128,6 +128,7 @@ Public Class frmIm_Timesheet
         ' reaches Notepad as one argument.
         lc_Notepad.StartInfo.Arguments = """" & Me.txtFile.Text.Replace("""", "") & """"
         lc_Notepad.Start()
+        lc_Notepad.Dispose()
 
     End Sub
 
