@@ -128,6 +128,7 @@ Public Class frmMM1099Process
         Dim lfrm As New frmMM1099Transmitter
 
         lfrm.ShowDialog()
+        lfrm.Dispose()
     End Sub
 
     Private Sub btnCreate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCreate.Click
@@ -151,6 +152,7 @@ Public Class frmMM1099Process
             ' If Notepad cannot be started, the exception is caught and the viewer message is
             ' shown.
             lprc.Start()
+            lprc.Dispose()
         Catch loEx As Exception
             MessageBox.Show("Unable to run the viewer.", "Invalid Viewer File Name", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
@@ -198,6 +200,7 @@ Public Class frmMM1099Process
         Dim MagMediaCoCount As Integer
         Dim CompanyIds() As Integer = Nothing
         Dim PriorCoId As Integer
+        Dim RestorePending As Boolean = False
         Dim i As Integer
         Dim j As Integer
         Dim N As Integer
@@ -205,8 +208,8 @@ Public Class frmMM1099Process
         Dim Count As Long
         Dim GoodList As List(Of TaxFormsReport.F1099ListType)
         Dim OneDrive As System.IO.DirectoryInfo
-        Dim fs As System.IO.FileStream
-        Dim w As System.IO.StreamWriter
+        Dim fs As System.IO.FileStream = Nothing
+        Dim w As System.IO.StreamWriter = Nothing
         Dim FormTypes As DataTable
         Dim FileSpec As String = ""
         Const ksMsgDiskFull As String = "The disk is full.  Please insert a new disk."
@@ -312,6 +315,7 @@ Public Class frmMM1099Process
 
                 '   Save the current company
                 PriorCoId = AppState.Company.Id
+                RestorePending = True
 
                 '   Write the "A" records
                 For i = 0 To CompanyIds.GetUpperBound(0)
@@ -521,6 +525,7 @@ Public Class frmMM1099Process
 
                 '   Restore the prior current company
                 clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.RestoreOldCurrentCo, PriorCoId, "")
+                RestorePending = False
 
                 ' The form is pushed before the log report is generated. Closing later pops one
                 ' entry.
@@ -546,6 +551,16 @@ Public Class frmMM1099Process
                 MessageBox.Show(ex.ToString)
                 Exit Sub
             Finally
+                If w IsNot Nothing Then
+                    Try
+                        w.Close()
+                    Catch
+                    End Try
+                End If
+                If fs IsNot Nothing Then fs.Close()
+                If RestorePending Then
+                    clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.RestoreOldCurrentCo, PriorCoId, "")
+                End If
                 AppState.MainForm.ProgressEnd()
                 Cursor.Current = Cursors.Default
             End Try
@@ -1328,12 +1343,12 @@ Public Class frmMM1099Process
         MessageSegment = MessageSegment.Replace(".", "").PadLeft(12, "0"c)
         Message.Insert(186, MessageSegment)
 
-        Me.ControlTotals.TotalD += Record.Section409ADeferrals
+        Me.ControlTotals.TotalD += 0
         MessageSegment = Format(0, "0.00")
         MessageSegment = MessageSegment.Replace(".", "").PadLeft(12, "0"c)
         Message.Insert(198, MessageSegment)
 
-        Me.ControlTotals.TotalE += Record.Section409AIncome
+        Me.ControlTotals.TotalE += 0
         MessageSegment = Format(0, "0.00")
         MessageSegment = MessageSegment.Replace(".", "").PadLeft(12, "0"c)
         Message.Insert(210, MessageSegment)
@@ -2154,55 +2169,55 @@ Public Class frmMM1099Process
 
         ' The decimal point is removed and the result zero-padded to 18. For example, "1575.25"
         ' becomes "157525", then "000000000000157525".
-        MessageSegment = CStr(Me.ControlTotals.Total1).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.Total1, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(15, MessageSegment)
 
-        MessageSegment = CStr(Me.ControlTotals.Total2).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.Total2, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(33, MessageSegment)
 
-        MessageSegment = CStr(Me.ControlTotals.Total3).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.Total3, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(51, MessageSegment)
 
-        MessageSegment = CStr(Me.ControlTotals.Total4).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.Total4, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(69, MessageSegment)
 
-        MessageSegment = CStr(Me.ControlTotals.Total5).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.Total5, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(87, MessageSegment)
 
-        MessageSegment = CStr(Me.ControlTotals.Total6).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.Total6, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(105, MessageSegment)
 
-        MessageSegment = CStr(Me.ControlTotals.Total7).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.Total7, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(123, MessageSegment)
 
-        MessageSegment = CStr(Me.ControlTotals.Total8).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.Total8, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(141, MessageSegment)
 
-        MessageSegment = CStr(Me.ControlTotals.Total9).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.Total9, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(159, MessageSegment)
 
-        MessageSegment = CStr(Me.ControlTotals.TotalA).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.TotalA, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(177, MessageSegment)
-        MessageSegment = CStr(Me.ControlTotals.TotalB).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.TotalB, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(195, MessageSegment)
-        MessageSegment = CStr(Me.ControlTotals.TotalC).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.TotalC, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(213, MessageSegment)
-        MessageSegment = CStr(Me.ControlTotals.TotalD).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.TotalD, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(231, MessageSegment)
-        MessageSegment = CStr(Me.ControlTotals.TotalE).Replace(".", "")
+        MessageSegment = Format(Me.ControlTotals.TotalE, "0.00").Replace(".", "")
         MessageSegment = MessageSegment.PadLeft(18, "0"c)
         Message.Insert(249, MessageSegment)
 
@@ -2252,8 +2267,8 @@ Public Class frmMM1099Process
     ''' <summary>
     ''' Returns how many records fit on the drive named by the first two characters of the path, for
     ''' example "A:" from "A:\IRSTAX". 750 is one 748-character record plus the two-character line
-    ''' break that WriteLine adds. For example, a reading of 1,457,664 gives 1943.55, which CLng
-    ''' rounds to 1944. A result of 0 comes back only when the user cancels the prompt, and callers
+    ''' break that WriteLine adds. For example, a reading of 1,457,664 gives 1943.55, which is
+    ''' rounded down to 1943. A result of 0 comes back only when the user cancels the prompt, and callers
     ''' treat 0 as a stop.
     ''' </summary>
     Private Function GetDiskSpace(ByVal as_DriveSpec As String) As Long
@@ -2262,7 +2277,7 @@ Public Class frmMM1099Process
         Do
             ' The check is repeated after every OK, so inserting a disk and pressing OK retries.
             ' Only Cancel leaves the loop with 0.
-            Space = CLng(PGeneral.GetDiskSpace(as_DriveSpec.Substring(0, 2)) / 750)
+            Space = CLng(Math.Floor(PGeneral.GetDiskSpace(as_DriveSpec.Substring(0, 2)) / 750))
             If Space = 0 Then
                 If MessageBox.Show("There is either no disk in the drive or no space available on the disk.  If you are using a removable disk then insert a clean disk.", "Disk Not Available", MessageBoxButtons.OKCancel, MessageBoxIcon.Question) <> Windows.Forms.DialogResult.OK Then Exit Do
             End If
