@@ -98,8 +98,12 @@ Public Class frmMM1099Sel
     '  MOUSE UP - LIST BOX
     ' ***********************************************************
     Private Sub lst_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lst.MouseUp
-        ' The Check All and Clear All links do not call SetOKButton, so OK may stay as it was
-        ' after using them.
+        ' The Check All link does not call SetOKButton, so OK may stay as it was
+        ' after using it.
+        SetOKButton()
+    End Sub
+
+    Private Sub lst_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lst.KeyUp
         SetOKButton()
     End Sub
 
@@ -164,6 +168,7 @@ Public Class frmMM1099Sel
         For x = 0 To lst.Items.Count - 1
             lst.SetItemChecked(x, False)
         Next x
+        SetOKButton()
     End Sub
 
     ' ***********************************************************
@@ -194,25 +199,28 @@ Public Class frmMM1099Sel
 
         ' Open database
         AppState.Program.Connection.Open()
+        Try
 
-        ' Build command to get data
-        cmd = New OleDbCommand
-        cmd.Connection = AppState.Program.Connection
-        ' Only active companies are read, in ListPosition order, which is the order they appear in
-        ' the list.
-        cmd.CommandText = "SELECT Id, Name, MMInclude FROM aCompany " & _
-            "WHERE Status = " & CStr(cEnum.CoStatus.Active) & _
-            " ORDER BY ListPosition"
+            ' Build command to get data
+            cmd = New OleDbCommand
+            cmd.Connection = AppState.Program.Connection
+            ' Only active companies are read, in ListPosition order, which is the order they appear in
+            ' the list.
+            cmd.CommandText = "SELECT Id, Name, MMInclude FROM aCompany " & _
+                "WHERE Status = " & CStr(cEnum.CoStatus.Active) & _
+                " ORDER BY ListPosition"
 
-        ' Get data
-        da = New OleDbDataAdapter
-        da.SelectCommand = cmd
-        dt = New DataTable
-        da.Fill(dt)
+            ' Get data
+            da = New OleDbDataAdapter
+            da.SelectCommand = cmd
+            dt = New DataTable
+            da.Fill(dt)
 
-        ' Close database
-        If AppState.Program.Connection.State = ConnectionState.Open Then _
-            AppState.Program.Connection.Close()
+        Finally
+            ' Close database
+            If AppState.Program.Connection.State = ConnectionState.Open Then _
+                AppState.Program.Connection.Close()
+        End Try
 
         ' Load up list box
         lst.DisplayMember = "Display"
@@ -251,42 +259,45 @@ Public Class frmMM1099Sel
 
         ' In one-company mode only the current company is set to 1; other companies keep their
         ' existing flags.
-        If rdoOne.Checked = True Then
-            ' Save option value to registry
-            AppState.Program.SaveSetting("Magnetic Media", "Company Option", CStr(cEnum.MMCoOption.CurrentCo))
+        Try
+            If rdoOne.Checked = True Then
+                ' Save option value to registry
+                AppState.Program.SaveSetting("Magnetic Media", "Company Option", CStr(cEnum.MMCoOption.CurrentCo))
 
-            ' Open database
-            AppState.Program.Connection.Open()
+                ' Open database
+                AppState.Program.Connection.Open()
 
-            ' Set Include flag for this company
-            cmd.CommandText = "UPDATE aCompany SET MMInclude = 1 " & _
-                "WHERE Id = " & CStr(AppState.Company.Id)
-            cmd.ExecuteNonQuery()
-        Else
-            ' Save option value to registry
-            AppState.Program.SaveSetting("Magnetic Media", "Company Option", CStr(cEnum.MMCoOption.MultipleCo))
-
-            ' Open database
-            AppState.Program.Connection.Open()
-
-            ' Set or clear the include flag for each listed company
-            For x = 0 To lst.Items.Count - 1
-                ' Each listed company gets its own UPDATE, writing 1 if checked and 0 if not, so
-                ' every listed flag matches the list exactly.
-                If lst.GetItemCheckState(x) = CheckState.Checked Then
-                    cmd.CommandText = "UPDATE aCompany SET MMInclude = 1 " & _
-                        "WHERE Id = " & CStr(CType(lst.Items(x), cListItem).Id)
-                Else
-                    cmd.CommandText = "UPDATE aCompany SET MMInclude = 0 " & _
-                        "WHERE Id = " & CStr(CType(lst.Items(x), cListItem).Id)
-                End If
+                ' Set Include flag for this company
+                cmd.CommandText = "UPDATE aCompany SET MMInclude = 1 " & _
+                    "WHERE Id = " & CStr(AppState.Company.Id)
                 cmd.ExecuteNonQuery()
-            Next x
-        End If
+            Else
+                ' Save option value to registry
+                AppState.Program.SaveSetting("Magnetic Media", "Company Option", CStr(cEnum.MMCoOption.MultipleCo))
 
-        ' Close database
-        If AppState.Program.Connection.State = ConnectionState.Open Then _
-            AppState.Program.Connection.Close()
+                ' Open database
+                AppState.Program.Connection.Open()
+
+                ' Set or clear the include flag for each listed company
+                For x = 0 To lst.Items.Count - 1
+                    ' Each listed company gets its own UPDATE, writing 1 if checked and 0 if not, so
+                    ' every listed flag matches the list exactly.
+                    If lst.GetItemCheckState(x) = CheckState.Checked Then
+                        cmd.CommandText = "UPDATE aCompany SET MMInclude = 1 " & _
+                            "WHERE Id = " & CStr(CType(lst.Items(x), cListItem).Id)
+                    Else
+                        cmd.CommandText = "UPDATE aCompany SET MMInclude = 0 " & _
+                            "WHERE Id = " & CStr(CType(lst.Items(x), cListItem).Id)
+                    End If
+                    cmd.ExecuteNonQuery()
+                Next x
+            End If
+
+        Finally
+            ' Close database
+            If AppState.Program.Connection.State = ConnectionState.Open Then _
+                AppState.Program.Connection.Close()
+        End Try
     End Sub
 #End Region
 
