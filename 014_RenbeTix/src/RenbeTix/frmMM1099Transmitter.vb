@@ -196,6 +196,7 @@ Public Class frmMM1099Transmitter
             strAgentPostalCode = fxmt.txtPostalCode.Text
         End If
 
+        fxmt.Dispose()
         fxmt = Nothing
 
     End Sub
