@@ -23,8 +23,6 @@ Public Class frmMMLabels
 
 		Dim report As Reports.MagMediaLabelsReport = New Reports.MagMediaLabelsReport
 		report.Generate()
-
-		Reports.AppState.FormStack.Push(Me)
 	End Sub
 
 	Private Sub btnClose_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnClose.Click
@@ -34,6 +32,7 @@ Public Class frmMMLabels
 	Private Sub btnStart_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnStart.Click
 		Dim frmStartingPosition As RenbeTix.frmRxLabel_Start = New RenbeTix.frmRxLabel_Start()
 		frmStartingPosition.ShowDialog()
+		frmStartingPosition.Dispose()
 	End Sub
 
 	Private Sub frmMMLabels_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
