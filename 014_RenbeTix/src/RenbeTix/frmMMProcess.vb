@@ -126,6 +126,7 @@ Public Class frmMMProcess
             prsViewer.StartInfo.WindowStyle = ProcessWindowStyle.Normal
             prsViewer.StartInfo.Arguments = sFileName
             prsViewer.Start()
+            prsViewer.Dispose()
 
 
         Catch ex As Exception
@@ -183,6 +184,7 @@ Public Class frmMMProcess
         Dim frmThisForm As New frmMMSubmitter
         'display the dialog
         frmThisForm.ShowDialog()
+        frmThisForm.Dispose()
     End Sub
     Private Sub Close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
 
@@ -1073,12 +1075,14 @@ Public Class frmMMProcess
                 sFileInfo = sFileInfo + "File: " + sPath
                 MessageBox.Show(sFileInfo, "Drive Not Ready", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Application.DoEvents()
+                If iCurrentIdCo <> 0 Then clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.MMProcessingRestore, iCurrentIdCo, "")
                 Return
 
             Catch ex As Exception
 
                 'show any errors raised when writing the mag media file
                 MessageBox.Show(ex.ToString)
+                If iCurrentIdCo <> 0 Then clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.MMProcessingRestore, iCurrentIdCo, "")
                 Return
 
             Finally
@@ -1491,7 +1495,7 @@ Public Class frmMMProcess
 
         sData = zAddress.Street1.ToUpper.PadRight(22, " ")
         If sData.Length > 22 Then sData = sData.Substring(0, 22)
-        If sData.Length = 0 Then
+        If sData.Trim.Length = 0 Then
             'error: missing company's address line 1
             mrsResults.AddItem("  Error: Company address is missing.")
         End If
@@ -1500,7 +1504,7 @@ Public Class frmMMProcess
         'set the company's city
         sData = zAddress.City.ToUpper.PadRight(22, " ")
         If sData.Length > 22 Then sData = sData.Substring(0, 22)
-        If sData.Length = 0 Then
+        If sData.Trim.Length = 0 Then
             'error: missing company's city
             mrsResults.AddItem("  Error: Company's city is missing.")
         End If
@@ -1621,7 +1625,7 @@ Public Class frmMMProcess
                 sbRecord.Insert(496, Format(Now, "yyyyMMdd"))
 
                 'set the time
-                sbRecord.Insert(504, Format(Now, "hhmmss") & "22")
+                sbRecord.Insert(504, Format(Now, "HHmmss") & "22")
 
             ' Default: 291 blanks take the record from 221 to 512.
             Case Else 'option default
@@ -2106,7 +2110,7 @@ Public Class frmMMProcess
         If sState = "CT" Or sState = "MA" Then
             ' For CT and MA, the first two amount fields carry state totals instead of federal
             ' ones, and positions 39 onward are blank.
-            sData = Format(mdcRVGrossWage, "0.00")
+            sData = Format(mdcRSGrossWage, "0.00")
             sData = sData.Replace(".", "")
             sData = sData.PadLeft(15, "0")
         Else
@@ -2541,7 +2545,11 @@ Public Class frmMMProcess
                 End If
             Case ppRSSource.State1, ppRSSource.Combo1
                 sState = zW2.State1
-                sControl = ControlNumber(sState)
+                If sState = "MD" Then
+                    sControl = "  "
+                Else
+                    sControl = ControlNumber(sState)
+                End If
             Case ppRSSource.Local1
                 sState = zW2.State1
                 If sState = "OH" Then
@@ -2770,7 +2778,6 @@ Public Class frmMMProcess
                     sControl = clsCoState.GetAccountWH("AL").PadLeft(10, "0")
                     sControl = sControl & Reports.AppState.Company.atx("Federal", "EIN", "").Replace("-", "").PadLeft(9, "0")
                     sControl = sControl & " "
-                    sbRecord.Insert(247, sControl)
                 Case "GA"
                     'individual State WH records were combined into the RT record
                     sControl = New String(" ", 20)
@@ -3032,7 +3039,7 @@ Public Class frmMMProcess
                 'set the company's city
                 sControl = zAddress.City.ToUpper.PadRight(22, " ")
                 If sControl.Length > 22 Then sControl = sControl.Substring(0, 22)
-                If sControl.Length = 0 Then
+                If sControl.Trim.Length = 0 Then
                     'error: missing company's city 
                     mrsResults.AddItem("  Error: Company's city is missing.")
                 End If
@@ -3255,7 +3262,7 @@ Public Class frmMMProcess
             ' record.
             sbRecord.Insert(487, New String(" ", 10))
             sbRecord.Insert(496, Format(Now, "yyyyMMdd"))
-            sbRecord.Insert(504, Format(Now, "hhmmss") & "22")
+            sbRecord.Insert(504, Format(Now, "HHmmss") & "22")
         Else
             sbRecord.Insert(487, New String(" ", 25))
         End If
@@ -3305,7 +3312,7 @@ Public Class frmMMProcess
         sbRecord.Insert(9, sData)
 
         'total NE tax
-        sData = Format(mdcRVTaxWithheld, "0.00")
+        sData = Format(mdcRSTaxWithheld, "0.00")
         sData = sData.Replace(".", "")
         sData = sData.PadLeft(15, "0")
         sbRecord.Insert(24, sData)
@@ -3879,7 +3886,7 @@ Public Class frmMMProcess
         sbRecord.Insert(496, Format(Now, "yyyyMMdd"))
 
         'set the time
-        sbRecord.Insert(504, Format(Now, "hhmmss") & "22")
+        sbRecord.Insert(504, Format(Now, "HHmmss") & "22")
 
         'clean up record length
         sbRecord.Length = 512
@@ -4068,8 +4075,8 @@ Public Class frmMMProcess
     ''' <summary>
     ''' Returns how many records of iFileLength fit in the free space on the drive named by the
     ''' first two characters of sFileDrive, such as "C:". Each record counts two extra bytes, the CR
-    ''' LF that WriteLine adds. Example: 1,457,664 free bytes / (512 + 2) = 2835.9, which CLng
-    ''' rounds to 2836. The prompt repeats while the result is 0, and Cancel returns 0.
+    ''' LF that WriteLine adds. Example: 1,457,664 free bytes / (512 + 2) = 2835.9, which is
+    ''' rounded down to 2835. The prompt repeats while the result is 0, and Cancel returns 0.
     ''' </summary>
     Private Function LengthOfFile(ByVal sFileDrive As String, ByVal iFileLength As Integer) As Long
 
@@ -4080,7 +4087,7 @@ Public Class frmMMProcess
         Dim lSize As Long
 
         Do
-            lSize = CLng(PGeneral.GetDiskSpace(sFileDrive.Substring(0, 2)) / (iFileLength + 2))
+            lSize = CLng(Math.Floor(PGeneral.GetDiskSpace(sFileDrive.Substring(0, 2)) / (iFileLength + 2)))
             If lSize = 0 Then
                 Select Case MessageBox.Show("There is either no disk in the drive or no space available" & _
                         " on the disk.  If you are using a removable disk then insert a clean disk.", "Disk Not Available", MessageBoxButtons.OKCancel, MessageBoxIcon.Question)
