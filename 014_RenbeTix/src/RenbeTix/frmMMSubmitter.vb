@@ -186,6 +186,7 @@ Public Class frmMMSubmitter
 
         End If
 
+        advForm.Dispose()
         advForm = Nothing
 
     End Sub
@@ -196,6 +197,7 @@ Public Class frmMMSubmitter
     Private Sub btnState_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnState.Click
         Dim stateForm As New frmMMSubmitterState(Me.Location)
         stateForm.ShowDialog()
+        stateForm.Dispose()
     End Sub
 
     ''' <summary>
