@@ -314,9 +314,9 @@ Namespace RenbeTix
                     rdoCA_Disk.Checked = True
                 End If
                 chkCA_Test.Checked = CBool(AppState.Program.GetSetting("Mag Media Submitter", "CA Test", "0"))
+                txtCA_DE166_Inventory.Text = AppState.Program.GetSetting("Mag Media Submitter", "Inventory Number", "1")
                 _caLoaded = False
             End If
-            txtCA_DE166_Inventory.Text = AppState.Program.GetSetting("Mag Media Submitter", "Inventory Number", "1")
             pnlCA.Parent = Me
             pnlCA.Location = tbs.Location
             pnlCA.Size = tbs.Size
@@ -483,6 +483,7 @@ Namespace RenbeTix
                 Else
                     rdoIL_Taxable.Checked = True
                 End If
+                _ilLoaded = False
             End If
             pnlIL.Parent = Me
             pnlIL.Location = tbs.Location
@@ -490,7 +491,7 @@ Namespace RenbeTix
             pnlIL.Visible = True
         End Sub
 
-        Private Sub MarkIlChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rdoIL_Modem.CheckedChanged, rdoIL_Disk.CheckedChanged, txtIL_Account.TextChanged
+        Private Sub MarkIlChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rdoIL_Modem.CheckedChanged, rdoIL_Disk.CheckedChanged, rdoIL_Reimbursable.CheckedChanged, rdoIL_Taxable.CheckedChanged, txtIL_Account.TextChanged
             _ilLoaded = True
         End Sub
 
@@ -654,6 +655,10 @@ Namespace RenbeTix
             pnlNH.Location = tbs.Location
             pnlNH.Size = tbs.Size
             pnlNH.Visible = True
+        End Sub
+
+        Private Sub MarkNhChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtNH_Account.TextChanged
+            _nhLoaded = True
         End Sub
 
         Private Sub SaveNhSettings()
