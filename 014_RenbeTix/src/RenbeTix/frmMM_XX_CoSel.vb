@@ -50,20 +50,23 @@ Public Class frmMM_XX_CoSel
 
 		lst.Items.Clear()
 
-        AppState.Program.Connection.Open()
-        Dim Qry As OleDbCommand
-        Qry = New OleDbCommand
-        Qry.Connection = AppState.Program.Connection
-        Qry.CommandText = "SELECT Id, Name, MMInclude FROM aCompany WHERE Status = " & RenbeTix.Support.cEnum.BASRecordStatus.ACTIVE & " ORDER BY ListPosition"
-        Dim Ad As OleDbDataAdapter = New OleDbDataAdapter
-        Ad.SelectCommand = Qry
-
         Dim Dt As New DataTable
-        Ad.Fill(Dt)
+        AppState.Program.Connection.Open()
+        Try
+            Dim Qry As OleDbCommand
+            Qry = New OleDbCommand
+            Qry.Connection = AppState.Program.Connection
+            Qry.CommandText = "SELECT Id, Name, MMInclude FROM aCompany WHERE Status = " & RenbeTix.Support.cEnum.BASRecordStatus.ACTIVE & " ORDER BY ListPosition"
+            Dim Ad As OleDbDataAdapter = New OleDbDataAdapter
+            Ad.SelectCommand = Qry
 
-        If AppState.Program.Connection.State = ConnectionState.Open Then
-            AppState.Program.Connection.Close()
-        End If
+            Ad.Fill(Dt)
+
+        Finally
+            If AppState.Program.Connection.State = ConnectionState.Open Then
+                AppState.Program.Connection.Close()
+            End If
+        End Try
 
         lst.DisplayMember = "Display"
 
@@ -92,33 +95,36 @@ Public Class frmMM_XX_CoSel
         Dim Qry As OleDbCommand
         Qry = New OleDbCommand
         Qry.Connection = AppState.Program.Connection
-        If rdoOne.Checked Then
-            AppState.Program.SaveSetting("State Mag Media", "Include Company Option", 1)
+        Try
+            If rdoOne.Checked Then
+                AppState.Program.SaveSetting("State Mag Media", "Include Company Option", 1)
 
-            AppState.Program.Connection.Open()
-            ' Only the current company's flag is set; the other companies keep whatever flags they
-            ' already had.
-            Qry.CommandText = "UPDATE aCompany SET MMInclude = 1 WHERE Id = " & CType(AppState.Company.Id, Integer)
-            Qry.ExecuteNonQuery()
-        Else
-            AppState.Program.SaveSetting("State Mag Media", "Include Company Option", 2)
-
-            AppState.Program.Connection.Open()
-            Dim i As Integer
-            ' Every listed company's flag is rewritten, so an unchecked item clears a flag that
-            ' was set before.
-            For i = 0 To lst.Items.Count - 1
-                If lst.GetItemCheckState(i) = CheckState.Checked Then
-                    Qry.CommandText = "UPDATE aCompany SET MMInclude = 1 WHERE Id = " & CType(CType(lst.Items.Item(i), cListItem).Id, Integer)
-                Else
-                    Qry.CommandText = "UPDATE aCompany SET MMInclude = 0 WHERE Id = " & CType(CType(lst.Items.Item(i), cListItem).Id, Integer)
-                End If
+                AppState.Program.Connection.Open()
+                ' Only the current company's flag is set; the other companies keep whatever flags they
+                ' already had.
+                Qry.CommandText = "UPDATE aCompany SET MMInclude = 1 WHERE Id = " & CType(AppState.Company.Id, Integer)
                 Qry.ExecuteNonQuery()
-            Next
-        End If
-        If AppState.Program.Connection.State = ConnectionState.Open Then
-            AppState.Program.Connection.Close()
-        End If
+            Else
+                AppState.Program.SaveSetting("State Mag Media", "Include Company Option", 2)
+
+                AppState.Program.Connection.Open()
+                Dim i As Integer
+                ' Every listed company's flag is rewritten, so an unchecked item clears a flag that
+                ' was set before.
+                For i = 0 To lst.Items.Count - 1
+                    If lst.GetItemCheckState(i) = CheckState.Checked Then
+                        Qry.CommandText = "UPDATE aCompany SET MMInclude = 1 WHERE Id = " & CType(CType(lst.Items.Item(i), cListItem).Id, Integer)
+                    Else
+                        Qry.CommandText = "UPDATE aCompany SET MMInclude = 0 WHERE Id = " & CType(CType(lst.Items.Item(i), cListItem).Id, Integer)
+                    End If
+                    Qry.ExecuteNonQuery()
+                Next
+            End If
+        Finally
+            If AppState.Program.Connection.State = ConnectionState.Open Then
+                AppState.Program.Connection.Close()
+            End If
+        End Try
     End Sub
 
 	Private Sub rdoMany_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoOne.CheckedChanged, rdoMany.CheckedChanged
@@ -155,6 +161,10 @@ Public Class frmMM_XX_CoSel
 	''' current here.
 	''' </summary>
 	Private Sub lst_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lst.MouseUp
+		OKButtonEnable()
+	End Sub
+
+	Private Sub lst_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lst.KeyUp
 		OKButtonEnable()
 	End Sub
 
