@@ -35,8 +35,8 @@ Public Class frmMM_XX_Label
         ) Handles Me.Closing
 
         Call SaveSettings()
-        ' Pops one entry per close. Entries are pushed in btnOK_Click and lnkLayout_LinkClicked,
-        ' once per click.
+        ' Pops the entry of the form that opened this one. The pushes in btnOK_Click and
+        ' lnkLayout_LinkClicked are popped when the report or layout window closes.
         AppState.Session.FormStack.Pop()
     End Sub
 
@@ -50,6 +50,7 @@ Public Class frmMM_XX_Label
         Dim xfrm As New frmRxLabel_Start
         With xfrm
             Call .ShowDialog()
+            Call .Dispose()
         End With
     End Sub
 
@@ -277,7 +278,7 @@ Public Class frmMM_XX_Label
                 Dim xo As New NevadaMagMediaLabels
                 Call xo.ShowLayoutEditor(False)
             Case RpIdentifier.MM_DistrictOfColumbia_Labels
-                Dim xo As New ColoradoMagMediaLabels
+                Dim xo As New DistrictOfColumbiaMagMediaLabels
                 Call xo.ShowLayoutEditor(False)
             Case RpIdentifier.MM_Delaware_Labels
                 Dim xo As New DelawareMagMediaLabels
