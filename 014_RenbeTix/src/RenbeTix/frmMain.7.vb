@@ -276,11 +276,13 @@ Partial Public Class frmMain
                 ' if you have deleted the current company - close the database to allow its removal
                 ' remove the company file from the file system
                 Try
-                    ' The file is deleted only after the company is closed and unlocked. Any
-                    ' exception is swallowed, so a file that cannot be removed stays on disk while
-                    ' the recent slot is still cleared and Init still runs.
+                    ' The file is deleted only after the company is closed and unlocked. If the
+                    ' file cannot be removed the user is told it stays on disk, and the recent slot
+                    ' is still cleared and Init still runs.
                     System.IO.File.Delete(ls_Msg)
                 Catch ex As Exception
+                    Cursor.Current = Cursors.Default
+                    MessageBox.Show("The company data file could not be removed and remains on disk:" & vbNewLine & ls_Msg & vbNewLine & vbNewLine & ex.Message, "Delete Company", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End Try
                 ' clear the last four indexes properties
                 _lastFourSlot0 = 0
