@@ -79,6 +79,7 @@ Public Class frmMainEFTPSRegistrationSel
             End While
             lReader.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "EFTPS Batch Registrations", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             If lCmd.Connection.State = ConnectionState.Open Then lCmd.Connection.Close()
         End Try
@@ -121,6 +122,7 @@ Public Class frmMainEFTPSRegistrationSel
             lCmd.Parameters.AddWithValue("@Id", CType(lst.SelectedItem, cListItem).Id)
             lCmd.ExecuteNonQuery()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "EFTPS Batch Registrations", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             If lCmd.Connection.State = ConnectionState.Open Then lCmd.Connection.Close()
         End Try
@@ -152,6 +154,8 @@ Public Class frmMainEFTPSRegistrationSel
                 lCmd.ExecuteNonQuery()
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "EFTPS Batch Registrations", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
         Finally
             If lCmd.Connection.State = ConnectionState.Open Then lCmd.Connection.Close()
         End Try
