@@ -38,11 +38,7 @@ Public Class frmMainPassword
 	Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 		Dim strMessage As String
 
-		Me.mintPasswordCountdown -= 1
-		If Me.mintPasswordCountdown <= 0 Then
-			Me.DialogResult = DialogResult.No
-			Me.Close()
-		ElseIf Me.PasswordBox.Text.ToUpper = "HELP" Then
+		If Me.PasswordBox.Text.ToUpper = "HELP" Then
 			MessageBox.Show("Pass this code to RenbeTix Technical Support -->" & " " & Me.mstrPassword & " " & "<--", "Password Code", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
 			Me.PasswordBox.Text = ""
 			Me.PasswordBox.Focus()
@@ -50,10 +46,16 @@ Public Class frmMainPassword
 			Me.DialogResult = DialogResult.Yes
 			Me.Close()
 		Else
-			strMessage = "The password you entered is incorrect.  Please enter the correct password."
-			MessageBox.Show(strMessage, "Invalid Password", MessageBoxButtons.OK, MessageBoxIcon.Error)
-			Me.PasswordBox.Text = ""
-			Me.PasswordBox.Focus()
+			Me.mintPasswordCountdown -= 1
+			If Me.mintPasswordCountdown <= 0 Then
+				Me.DialogResult = DialogResult.No
+				Me.Close()
+			Else
+				strMessage = "The password you entered is incorrect.  Please enter the correct password."
+				MessageBox.Show(strMessage, "Invalid Password", MessageBoxButtons.OK, MessageBoxIcon.Error)
+				Me.PasswordBox.Text = ""
+				Me.PasswordBox.Focus()
+			End If
 		End If
 	End Sub
 
