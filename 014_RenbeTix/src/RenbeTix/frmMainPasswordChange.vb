@@ -30,7 +30,7 @@ Public Class frmMainPasswordChange
 				Me.lblHeading.Text = "Enter the current company password for '" & AppState.Company.Name & "', then enter and verify a new company password."
 				Me.mstrPassword = AppState.Company.GetSetting("Program", "Control", "")
 
-			Case RenbeTix.Support.cEnum.PasswordType.User
+			Case RenbeTix.Support.cEnum.PasswordType.User, RenbeTix.Support.cEnum.PasswordType.UserNext
 				Me.lblHeading.Text = "User name:  " & User.DisplayName & Chr(13) & Chr(10) & "Enter your current password, then enter and verify a new password."
 				Me.mstrPassword = User.Password
 
