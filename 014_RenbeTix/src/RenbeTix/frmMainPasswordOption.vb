@@ -126,6 +126,7 @@ Public Class frmMainPasswordOption
                             clsPMain.Init()
                             Me.Close()
                         End If
+                        frmMainPasswordNew.Dispose()
 
                     Else
                         'Remember our choice.
@@ -159,6 +160,7 @@ Public Class frmMainPasswordOption
                                 clsPMain.Init()
                                 Me.Close()
                             End If
+                            frmMainPasswordNew.Dispose()
                         Else
                             'Remember our choice.
                             AppState.Program.SaveSetting("Program", "Authorization", intOption)
@@ -208,7 +210,7 @@ Public Class frmMainPasswordOption
         Dim objCommand As OleDb.OleDbCommand
         Dim objReader As OleDb.OleDbDataReader
         Dim intResult As OpenCoResults
-        Dim intIdCo() As Integer
+        Dim intIdCo() As Integer = New Integer() {}
         Dim intCount As Integer
         Dim intIdCu As Integer
 
@@ -242,7 +244,7 @@ Public Class frmMainPasswordOption
 
         ' The upper bound is passed, not the count. For example, 3 companies give 2, matching
         ' updates 0 to 2.
-        AppState.MainForm.ProgressStart("Processing:", intIdCo.GetUpperBound(0))
+        AppState.MainForm.ProgressStart("Processing:", Math.Max(intIdCo.GetUpperBound(0), 0))
 
         ' The open company is remembered so it can be reopened after the loop closes every
         ' company.
