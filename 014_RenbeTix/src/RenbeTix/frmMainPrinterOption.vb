@@ -173,9 +173,14 @@ Public Class frmMainPrinterOption
     Private Sub lnk_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkUser.LinkClicked
 
         'shortcut to the user settings
-        SavePrinterOption()
-        Me.Close()
-        frmUserSettings.DefInstance.Show()
+        If SavePrinterOption() Then
+            Me.Close()
+            frmUserSettings.DefInstance.Show()
+        Else
+            Using printerdialog As New frmUACNotice(Reports.AppState.Session.fPrimary)
+                printerdialog.ShowDialog()
+            End Using
+        End If
 
     End Sub
 
@@ -197,8 +202,10 @@ Public Class frmMainPrinterOption
         'save the printer name
         Reports.AppState.Program.Persisted.PrinterName = Me.cboPrinter.Text
         'save the bin
-        Reports.AppState.Program.Persisted.PaperSource = CType(Me.cboPaperSource.SelectedItem, cListItem).Id
-        Reports.AppState.Program.Persisted.PaperSourceName = CType(Me.cboPaperSource.SelectedItem, cListItem).Display
+        If Me.cboPaperSource.SelectedItem IsNot Nothing Then
+            Reports.AppState.Program.Persisted.PaperSource = CType(Me.cboPaperSource.SelectedItem, cListItem).Id
+            Reports.AppState.Program.Persisted.PaperSourceName = CType(Me.cboPaperSource.SelectedItem, cListItem).Display
+        End If
 
         ' On a failed save the form stays open for another try.
         lb_Saved = Reports.AppState.Program.SavePersistedData
@@ -212,8 +219,9 @@ Public Class frmMainPrinterOption
         If SavePrinterOption() Then
             Me.Close()
         Else
-            Dim printerdialog As New frmUACNotice(Reports.AppState.Session.fPrimary)
-            printerdialog.ShowDialog()
+            Using printerdialog As New frmUACNotice(Reports.AppState.Session.fPrimary)
+                printerdialog.ShowDialog()
+            End Using
         End If
 
     End Sub
