@@ -356,11 +356,12 @@ Public Class frmMainStartWizard
 		Else
 
 			' no, redo the folder
+			Call zzHide_JETMakeDatabase()
 			zzShow_JETCommonFolder()
 
 		End If
 
-		btnPrevious.Enabled = True
+		btnPrevious.Enabled = (mcPanel = "JETMakeDatabase")
 
 		btnClose.Enabled = True
 
