@@ -82,6 +82,8 @@ Namespace RenbeTix
 				' next Process.
 				mo_BatchRowsAL.Clear()
 				btnReport.Enabled = False
+				mabo_Processed = False
+				modified = False
 				koStandard()
 			End If
 		End Sub
@@ -255,6 +257,7 @@ Namespace RenbeTix
 			Cursor.Current = Cursors.WaitCursor
 			' One step per grid row, plus one for the totals line.
 			AppState.MainForm.ProgressStart("Processing Batch Data", grd.Rows + 1)
+			mo_BatchRowsAL.Clear()
 			objBatchRow = New BatchReport.BatchRowType
 			objBatchRow.Index = 0
 			objBatchRow.Name = "Name"
