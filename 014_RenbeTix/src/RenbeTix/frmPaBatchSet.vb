@@ -55,9 +55,13 @@ Public Class frmPaBatchSet
 
         'retrieve all items
         maItems = Reports.ReportItemBase.LoadRpItems(RpIdentifier.PaBatch1099Entry, True)
-        ' The column count follows the number of loaded items and must stay within the control's
-        ' range of 1 to 12. Changing Value raises ValueChanged, which runs ColumnSetup.
-        nudColumns.Value = maItems.Count
+        ' The column count follows the highest column of the loaded items and must stay within the
+        ' control's range of 1 to 12. Changing Value raises ValueChanged, which runs ColumnSetup.
+        Dim intCols As Integer = 0
+        For Each itm As clsRpItem In maItems
+            If itm.ColNumber >= intCols Then intCols = itm.ColNumber + 1
+        Next
+        nudColumns.Value = Math.Max(nudColumns.Minimum, Math.Min(nudColumns.Maximum, CDec(intCols)))
 
         ' Only rows with Status 1 are offered, in ListPosition order.
         Reports.AppState.Session.Co.Cmd.CommandText = "SELECT Id, Title, Abbreviation, Calculation FROM aCoCmp WHERE Status = " & 1 & " ORDER BY ListPosition"
@@ -312,8 +316,12 @@ Public Class frmPaBatchSet
     Private Sub ReportDragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles _cellBox0.DragEnter, _cellBox1.DragEnter, _
         _cellBox2.DragEnter, _cellBox3.DragEnter, _cellBox4.DragEnter, _cellBox5.DragEnter, _cellBox6.DragEnter, _cellBox7.DragEnter, _cellBox8.DragEnter, _cellBox9.DragEnter, _cellBox10.DragEnter, _cellBox11.DragEnter
 
-        'get the copy effect
-        e.Effect = DragDropEffects.Copy
+        'get the copy effect; data in any other format is refused
+        If e.Data.GetDataPresent(moFormat.Name) Then
+            e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
+        End If
 
     End Sub
 
@@ -349,7 +357,7 @@ Public Class frmPaBatchSet
         item.RpIdentifier = cEnum.RpIdentifier.PaBatch1099Entry
 
         'add new item to array
-        maItems.Add(item)
+        If Not maItems.Contains(item) Then maItems.Add(item)
 
         'load items
         RpLoad()
