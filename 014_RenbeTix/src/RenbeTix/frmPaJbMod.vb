@@ -96,6 +96,7 @@ Public Class frmPaJbMod
             Call Me.mSetJobFields(Me.mDefaultJob)
         Else
             For Each udtJob In Me.udtPaFile.Jobs
+                If udtJob.Index > Me.lngMaxIndex Then Me.lngMaxIndex = udtJob.Index
                 Me.alsJb.Add(New Reports.PayJob(udtJob))
             Next
             For I = 0 To Me.alsJb.Count - 1
@@ -351,21 +352,27 @@ Public Class frmPaJbMod
 
     ''' <summary>
     ''' Commits the editor job to the list only when it has a nonzero amount or hours, giving it a
-    ''' new Index. All three combos need a selected item here.
+    ''' new Index. A combo with no selected item leaves that job Id and title as they were.
     ''' </summary>
     Private Function mJobChange() As Boolean
         Dim udtl1 As cListItem
 
         If Me.udtJob.TotalAmount <> 0 Or Me.udtJob.TotalHours <> 0 Then
             udtl1 = CType(Me.JobCodeCombo.SelectedItem, cListItem)
-            Me.udtJob.IdJ1 = udtl1.Id
-            Me.udtJob.J1Title = udtl1.Display
+            If udtl1 IsNot Nothing Then
+                Me.udtJob.IdJ1 = udtl1.Id
+                Me.udtJob.J1Title = udtl1.Display
+            End If
             udtl1 = CType(Me.JobClassCombo.SelectedItem, cListItem)
-            Me.udtJob.IdJ2 = udtl1.Id
-            Me.udtJob.J2Title = udtl1.Display
+            If udtl1 IsNot Nothing Then
+                Me.udtJob.IdJ2 = udtl1.Id
+                Me.udtJob.J2Title = udtl1.Display
+            End If
             udtl1 = CType(Me.JobCategoryCombo.SelectedItem, cListItem)
-            Me.udtJob.IdJ3 = udtl1.Id
-            Me.udtJob.J3Title = udtl1.Display
+            If udtl1 IsNot Nothing Then
+                Me.udtJob.IdJ3 = udtl1.Id
+                Me.udtJob.J3Title = udtl1.Display
+            End If
             Me.lngMaxIndex += 1
             Me.udtJob.Index = Me.lngMaxIndex
             ' From here Me.udtJob is also in alsJb. Each caller must load a new editor job next,
