@@ -414,6 +414,7 @@ Public Class frmPaMod
         txtRecipient.Text = fRecipient
 
         'dp
+        cboDp.SelectedIndex = -1
         For i = 0 To cboDp.Items.Count - 1
             If CType(cboDp.Items(i), cListItem).Id = PayRecord.IdDp Then
                 cboDp.SelectedIndex = i
@@ -766,7 +767,9 @@ Public Class frmPaMod
         PayRecord.EndDate = dtpEndDate.Value
 
         'Job dp
-        PayRecord.IdDp = CType(cboDp.SelectedItem, cListItem).Id
+        If cboDp.SelectedItem IsNot Nothing Then
+            PayRecord.IdDp = CType(cboDp.SelectedItem, cListItem).Id
+        End If
 
         If RecalculateAndCheckNumber Then
             Cursor.Current = Cursors.WaitCursor
