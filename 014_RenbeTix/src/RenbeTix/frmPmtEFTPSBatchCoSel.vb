@@ -93,6 +93,8 @@ Public Class frmPmtEFTPSBatchCoSel
             Next
 
         Catch
+        Finally
+            If AppState.Program.Connection.State = ConnectionState.Open Then AppState.Program.Connection.Close()
         End Try
 
     End Sub
@@ -114,29 +116,32 @@ Public Class frmPmtEFTPSBatchCoSel
         lo_Cmd.Connection = AppState.Program.Connection
         ' The connection is opened once and reused for every UPDATE in the loop.
         AppState.Program.Connection.Open()
+        Try
 
-        ' Every listed company is written back, ticked or not, so clearing a tick resets a stored
-        ' include flag to 0. Companies not shown in this list are left untouched.
-        For li_Co = 0 To lst.Items.Count - 1
+            ' Every listed company is written back, ticked or not, so clearing a tick resets a
+            ' stored include flag to 0. Companies not shown in this list are left untouched.
+            For li_Co = 0 To lst.Items.Count - 1
 
-            ' Only a fully checked item counts as included; any other check state saves 0.
-            If lst.GetItemCheckState(li_Co) = CheckState.Checked Then
+                ' Only a fully checked item counts as included; any other check state saves 0.
+                If lst.GetItemCheckState(li_Co) = CheckState.Checked Then
 
-                lo_Cmd.CommandText = "UPDATE aCompany SET EFTPSInclude = 1 " & _
-                    "WHERE Id = " & CType(lst.Items(li_Co), cListItem).Id
+                    lo_Cmd.CommandText = "UPDATE aCompany SET EFTPSInclude = 1 " & _
+                        "WHERE Id = " & CType(lst.Items(li_Co), cListItem).Id
 
-            Else
+                Else
 
-                lo_Cmd.CommandText = "UPDATE aCompany SET EFTPSInclude = 0 " & _
-                    "WHERE Id = " & CType(lst.Items(li_Co), cListItem).Id
+                    lo_Cmd.CommandText = "UPDATE aCompany SET EFTPSInclude = 0 " & _
+                        "WHERE Id = " & CType(lst.Items(li_Co), cListItem).Id
 
-            End If
+                End If
 
-            lo_Cmd.ExecuteNonQuery()
+                lo_Cmd.ExecuteNonQuery()
 
-        Next
+            Next
 
-        If AppState.Program.Connection.State = ConnectionState.Open Then AppState.Program.Connection.Close()
+        Finally
+            If AppState.Program.Connection.State = ConnectionState.Open Then AppState.Program.Connection.Close()
+        End Try
 
     End Sub
 
