@@ -19,7 +19,13 @@ Public Class frmPmtEFTPSBatchPrep
     ''' return. DisplayCoSetup runs second so the status has the last word on btnSet.
     ''' </summary>
     Private Sub frmPmtEFTPSBatchPrep_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+        Dim oSel As cListItem = TryCast(cboRegistration.SelectedItem, cListItem)
         DisplayRegistrations()
+        If oSel IsNot Nothing Then
+            For Each oItem As cListItem In cboRegistration.Items
+                If oItem.Id = oSel.Id Then cboRegistration.SelectedItem = oItem : Exit For
+            Next
+        End If
         DisplayCoSetup()
         btnSet.Focus()
     End Sub
@@ -35,8 +41,8 @@ Public Class frmPmtEFTPSBatchPrep
         End If
     End Sub
     ''' <summary>
-    ''' Returns False, saving nothing, only when the status is Ready and the PIN or registration is
-    ''' invalid. Database errors are swallowed and still return True.
+    ''' Returns False, saving nothing, when the status is Ready and the PIN or registration is
+    ''' invalid, or when the registration update fails.
     ''' </summary>
     Private Function SaveCoSetup() As Boolean
         Dim ocmd As OleDb.OleDbCommand
@@ -66,6 +72,8 @@ Public Class frmPmtEFTPSBatchPrep
             ocmd.CommandText = "UPDATE aCompany SET EFTPSIdRegistration = " & iReg & " WHERE Id = " & Reports.AppState.Company.Id
             ocmd.ExecuteNonQuery()
         Catch ex As Exception
+            MessageBox.Show("The registration could not be saved. " & ex.Message, "Save Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
         Finally
             ' Open may throw before the connection opens, so it is closed only if open.
             If ocmd.Connection.State = ConnectionState.Open Then ocmd.Connection.Close()
@@ -215,8 +223,8 @@ Public Class frmPmtEFTPSBatchPrep
 #End Region
 #Region "  Button Events  "
     Private Sub btnProcess_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnProcess.Click
-        ' The process screen opens whatever the save returns.
-        SaveCoSetup()
+        ' The process screen opens only after a successful save.
+        If Not SaveCoSetup() Then Return
         Dim ofrm As New frmPmtEFTPSBatchProcess(oParent)
         ofrm.MdiParent = Reports.AppState.Session.fPrimary
         ofrm.Show()
