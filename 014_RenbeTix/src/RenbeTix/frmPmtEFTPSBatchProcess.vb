@@ -85,6 +85,10 @@ Public Class frmPmtEFTPSBatchProcess
             ' registration is then selected instead.
             OpenCoCo_Id = CInt(cm.ExecuteScalar)
 
+            ' Closed before SelectedIndex is set, because SelectedIndexChanged calls
+            ' LoadCompanies, which opens the same connection.
+            cm.Connection.Close()
+
             Dim bFound As Boolean
             Dim iLoop As Integer
 
@@ -236,6 +240,9 @@ Public Class frmPmtEFTPSBatchProcess
 
         Dim aiCo_Ids() As Integer = Nothing
 
+        Dim iEnviroCompanyId As Integer = 0
+        Dim bCompanySwitched As Boolean = False
+
         Try
             ' *****************************************************************************
             ' * Make sure file can be created                                             *
@@ -307,7 +314,8 @@ Public Class frmPmtEFTPSBatchProcess
             ' Remembered so the user's company can be reopened after the batch. OpenCompany
             ' replaces AppState.Company for each listed company, and the EIN and PIN below are
             ' read from it.
-            Dim iEnviroCompanyId As Integer = AppState.Company.Id
+            iEnviroCompanyId = AppState.Company.Id
+            bCompanySwitched = True
 
             For iIndexId As Integer = 0 To aiCo_Ids.GetUpperBound(0)
                 ' The per-company subtotal is logged when the next company starts.
@@ -381,6 +389,10 @@ Public Class frmPmtEFTPSBatchProcess
                             ' Variable Initialization
 
                             dTotalPayment = .PaymentAmount
+
+                            sTotalTaxAmount_Line_1 = ""
+                            sTotalTaxAmount_Line_2 = ""
+                            sTotalTaxAmount_Line_3 = ""
 
                             ' Dashes are removed from the EIN. An empty setting stays empty and
                             ' fails the check below.
@@ -636,6 +648,8 @@ Public Class frmPmtEFTPSBatchProcess
                         End With
                     Loop
 
+                    dr.Close()
+
                 End If
             Next
 
@@ -652,6 +666,7 @@ Public Class frmPmtEFTPSBatchProcess
             ' *************************************************************************
 
             clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.VB6, iEnviroCompanyId, "")
+            bCompanySwitched = False
 
             ' *****************************************************************************
             ' * End logfile methods                                                       *
@@ -705,6 +720,10 @@ Public Class frmPmtEFTPSBatchProcess
         Finally
             If Not swBatchFile Is Nothing Then
                 swBatchFile.Close()
+            End If
+
+            If bCompanySwitched Then
+                clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.VB6, iEnviroCompanyId, "")
             End If
         End Try
 
@@ -840,12 +859,12 @@ Public Class frmPmtEFTPSBatchProcess
             oProcess.StartInfo.FileName = Me.txtProgram.Text
             oProcess.StartInfo.WindowStyle = System.Diagnostics.ProcessWindowStyle.Normal
             ' A missing or non-executable file raises Win32Exception. Any other exception is
-            ' ignored.
+            ' reported as well.
             oProcess.Start()
         Catch excC32 As ComponentModel.Win32Exception
             MessageBox.Show("Can't find: " & Me.txtProgram.Text.Trim() & ", or else it is not an executable program.", "Unable to Execute Program", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Catch excE As Exception
-
+            MessageBox.Show("Unable to run the program: " & Me.txtProgram.Text.Trim() & ".", "Unable to Execute Program", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub
