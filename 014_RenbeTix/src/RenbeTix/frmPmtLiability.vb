@@ -228,6 +228,7 @@ Public Class frmPmtLiability
             LatestPayDate = CDate(CurrCmd.ExecuteScalar)
 
         End If
+        CurrCmd.Dispose()
 
         If LatestPayDate = New Date(1753, 1, 1) Then
             LatestPayDate = Today
