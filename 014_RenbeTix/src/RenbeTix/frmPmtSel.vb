@@ -268,44 +268,47 @@ Public Class frmPmtSel
 
         Dim row as integer
         Dim vId As Integer
-        While olerdr.Read
-            lvi = New ListViewItem
-            lvi.SubItems(0).Text = olerdr.Item("Title")
-            lvi.SubItems.Add(cGen.QuarterAsString3(olerdr.Item("QuarterApply")))
-            lvi.SubItems.Add(cGen.MonthsAsString3(olerdr.Item("MonthApply")))
-            lvi.SubItems.Add(Format(CDate(olerdr.Item("DateOfPayment")), AppState.Company.DateFormat))
+        Try
+            While olerdr.Read
+                lvi = New ListViewItem
+                lvi.SubItems(0).Text = olerdr.Item("Title")
+                lvi.SubItems.Add(cGen.QuarterAsString3(olerdr.Item("QuarterApply")))
+                lvi.SubItems.Add(cGen.MonthsAsString3(olerdr.Item("MonthApply")))
+                lvi.SubItems.Add(Format(CDate(olerdr.Item("DateOfPayment")), AppState.Company.DateFormat))
 
-            'Set the CheckColumn String if it's an EFTPS payment or if its a check payment
-            If olerdr.Item("EFTPSIsActive") Then
-                'Set the EFTPS Returned Number if it has one
-                CheckColumn = olerdr.Item("EFTPSNumber")
-            Else
-                'Set the CheckNumber and if -1 Set CheckColumn to "None", if -2 to EFTPS, otherwise use the CheckNumber
-                CheckNumber = olerdr.Item("CheckNumber")
-
-                ' A check number of -1 means no check and -2 means an EFTPS payment. Other values
-                ' are shown as the number.
-                If CheckNumber = -1 Then
-                    CheckColumn = "None"
-                ElseIf CheckNumber = -2 Then
-                    CheckColumn = "EFTPS"
+                'Set the CheckColumn String if it's an EFTPS payment or if its a check payment
+                If olerdr.Item("EFTPSIsActive") Then
+                    'Set the EFTPS Returned Number if it has one
+                    CheckColumn = olerdr.Item("EFTPSNumber")
                 Else
-                    CheckColumn = CheckNumber
-                End If
-            End If
-            lvi.SubItems.Add(CheckColumn)
+                    'Set the CheckNumber and if -1 Set CheckColumn to "None", if -2 to EFTPS, otherwise use the CheckNumber
+                    CheckNumber = olerdr.Item("CheckNumber")
 
-            lvi.SubItems.Add(Format(CDec(olerdr.Item("PaymentAmount")), "0.00"))
-            lvi.SubItems.Add(CStr(olerdr.Item("Id")))
-            PaymentListView.Items.Add(lvi)
-            vId = olerdr.Item("Id")
-            If vId = clsPMain.IdSelected Then
-                ' Reselects the record last modified. If that Id is not in the list, row stays 0
-                ' and the first item is selected.
-                row = PaymentListView.Items.Count - 1
-            End If
-        End While
-        olerdr.Close()
+                    ' A check number of -1 means no check and -2 means an EFTPS payment. Other values
+                    ' are shown as the number.
+                    If CheckNumber = -1 Then
+                        CheckColumn = "None"
+                    ElseIf CheckNumber = -2 Then
+                        CheckColumn = "EFTPS"
+                    Else
+                        CheckColumn = CheckNumber
+                    End If
+                End If
+                lvi.SubItems.Add(CheckColumn)
+
+                lvi.SubItems.Add(Format(CDec(olerdr.Item("PaymentAmount")), "0.00"))
+                lvi.SubItems.Add(CStr(olerdr.Item("Id")))
+                PaymentListView.Items.Add(lvi)
+                vId = olerdr.Item("Id")
+                If vId = clsPMain.IdSelected Then
+                    ' Reselects the record last modified. If that Id is not in the list, row stays 0
+                    ' and the first item is selected.
+                    row = PaymentListView.Items.Count - 1
+                End If
+            End While
+        Finally
+            olerdr.Close()
+        End Try
         If PaymentListView.Items.Count > 0 Then
             btnModify.Enabled = True
             btnDelete.Enabled = mCanModify
