@@ -101,6 +101,8 @@ Public Class frmPyBatch
             ' Process runs again.
             paBatchAL.Clear()
             btnReport.Enabled = False
+            pbProcessAlreadyRun = False
+            pbDataHasntBeenProcessed = False
             LoadFormData()
         End If
     End Sub
@@ -205,13 +207,12 @@ Public Class frmPyBatch
             ' Index links the item to its grid column. Processing reads the entries through it.
             plRpItem.Index = piCurColIndex
         Next plRpItem
-        piLastColIndex = piCurColIndex
+        piLastColIndex = Math.Min(piCurColIndex, piColMax)
         grd.ColumnCalc()
 
         piCurRowIndex = -1
         For Each plListItem In paToPayAL
             piCurRowIndex = piCurRowIndex + 1
-            If piCurColIndex > 14 Then Exit For
             ' Add a row and load the employee's ID number, Last and First names.
             grd.Rows = piCurRowIndex + 1
             grd.Row(piCurRowIndex).Cell(0).Text = plListItem.Id
@@ -282,6 +283,7 @@ Public Class frmPyBatch
         ' The maximum is Rows + 1: one step for each employee row plus one for the totals row.
         AppState.MainForm.ProgressStart("Processing Batch Data", grd.Rows + 1)
         ' ***** Build the Header Row for the Report
+        paBatchAL.Clear()
         plBatchRow = New BatchReport.BatchRowType
         ' The header is report row 0, employees are rows 1 to n, and totals are row n + 1.
         plBatchRow.Index = 0
@@ -499,8 +501,8 @@ Public Class frmPyBatch
             plBatchItem = New BatchReport.BatchItemType
             plBatchItem.Index = plRpItem.ColNumber + 2
             ' Rates are not totalled, because summing them has no meaning.
-            If paColumnTypes(piScrapColumnIndex) = ppColumnType.Amount Or _
-                                    paColumnTypes(piScrapColumnIndex) = ppColumnType.Hours Then
+            If piScrapColumnIndex <= piColMax AndAlso (paColumnTypes(piScrapColumnIndex) = ppColumnType.Amount Or _
+                                    paColumnTypes(piScrapColumnIndex) = ppColumnType.Hours) Then
                 plBatchItem.Text = Format(pdColTotals(piScrapColumnIndex), "0.00")
             Else
                 plBatchItem.Text = ""
