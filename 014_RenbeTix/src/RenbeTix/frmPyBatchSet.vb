@@ -74,7 +74,11 @@ Partial Public Class frmPyBatchSet
     ' The designer caps nudColumns at 12, one per ColumnDrop slot, and NumericUpDown throws for a
     ' value outside 0 to 12. A changed value fires nudColumns_ValueChanged, which enables the
     ' slots.
-    nudColumns.Value = rpItems.Count()
+    Dim maxCol As Integer = -1
+    For Each rpi In rpItems
+      If rpi.Status = cSys.Active AndAlso rpi.ColNumber > maxCol Then maxCol = rpi.ColNumber
+    Next
+    nudColumns.Value = Math.Min(maxCol + 1, Convert.ToInt32(nudColumns.Maximum))
 
     Reports.AppState.Session.Co.Cmd.CommandText = "SELECT Id, Title, Abbreviation, Calculation FROM " & _
                                 "aCoInc WHERE Status = " & cSys.Active & " ORDER BY " & _
@@ -439,8 +443,12 @@ Partial Public Class frmPyBatchSet
                                           ColumnDrop2.DragEnter, ColumnDrop0.DragEnter
 
     ' Copy must be among the effects DoDragDrop allows. Both drag sources allow only Copy, so any
-    ' other effect here would refuse the drop.
-    e.Effect = DragDropEffects.Copy
+    ' other effect here would refuse the drop. Data in any other format is refused.
+    If e.Data.GetDataPresent(rpItemFormat.Name) Then
+      e.Effect = DragDropEffects.Copy
+    Else
+      e.Effect = DragDropEffects.None
+    End If
 
   End Sub
 
@@ -486,7 +494,7 @@ Partial Public Class frmPyBatchSet
     '***********************************************************************
     ' ** Add the item to the collection...
     '***********************************************************************
-    rpItems.Add(txt)
+    If Not rpItems.Contains(txt) Then rpItems.Add(txt)
 
     '***********************************************************************
     ' ** Show the change to the User...
@@ -518,6 +526,7 @@ Partial Public Class frmPyBatchSet
         Exit For
       End If
     Next
+    If t Is Nothing OrElse t.Index <> target.RpItem.Index Then Exit Sub
     ' Clear the source drop box
     target.RpItem = New clsRpItem
 
