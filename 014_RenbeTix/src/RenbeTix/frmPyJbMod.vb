@@ -96,6 +96,7 @@ Partial Public Class frmPyJbMod
 
             For Each jb In m_pyhd.JobEntries
                 m_alJb.Add(New PayrollJob(jb))
+                If jb.Index > m_intIndex Then m_intIndex = jb.Index
             Next
 
             ' Each job gets fresh totals. The first goes into the editor and the rest go to the
@@ -492,19 +493,25 @@ Partial Public Class frmPyJbMod
         ' nothing was stored.
         If m_jb.TotalAmount <> 0 Or m_jb.TotalHours <> 0 Then
             item = CType(cboJ1.SelectedItem, cListItem)
-            m_jb.Dimension1Id = item.Id
-            m_jb.J1Title = item.Display
+            If item IsNot Nothing Then
+                m_jb.Dimension1Id = item.Id
+                m_jb.J1Title = item.Display
+            End If
 
             item = CType(cboJ2.SelectedItem, cListItem)
-            m_jb.Dimension2Id = item.Id
-            m_jb.J2Title = item.Display
+            If item IsNot Nothing Then
+                m_jb.Dimension2Id = item.Id
+                m_jb.J2Title = item.Display
+            End If
 
             item = CType(cboJ3.SelectedItem, cListItem)
-            m_jb.Dimension3Id = item.Id
-            m_jb.J3Title = item.Display
+            If item IsNot Nothing Then
+                m_jb.Dimension3Id = item.Id
+                m_jb.J3Title = item.Display
+            End If
 
-            ' Every save takes the next number, starting at 1 in each form. A job that is edited
-            ' and saved again gets a new number.
+            ' Every save takes the next number, following the highest loaded job number. A job
+            ' that is edited and saved again gets a new number.
             m_intIndex += 1
             m_jb.Index = m_intIndex
 
@@ -566,6 +573,8 @@ Partial Public Class frmPyJbMod
     Private Sub GetJobToEdit()
 
         Dim jb As PayrollJob = Nothing, Index As Int32
+
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
 
         ' The job on screen is stored first so that loading the selected one doesn't drop it. If
         ' the job on screen is empty, it is discarded.
@@ -645,6 +654,8 @@ Partial Public Class frmPyJbMod
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
 
         Dim Index As Int32, jb As PayrollJob
+
+        If lsv.SelectedItems.Count = 0 Then Exit Sub
 
         Index = CInt(lsv.SelectedItems.Item(0).SubItems(4).Text)
 
