@@ -377,6 +377,7 @@ Public Class frmPyMod
                 cboFrequency.SelectedIndex = 7
         End Select
 
+        cboDp.SelectedIndex = -1
         For yr = 0 To cboDp.Items.Count - 1
             If CType(cboDp.Items(yr), cListItem).Id = payroll.IdDp Then
                 cboDp.SelectedIndex = yr
@@ -933,7 +934,9 @@ Public Class frmPyMod
         Else
             payroll.Weeks = 0D
         End If
-        payroll.IdDp = CType(cboDp.SelectedItem, cListItem).Id
+        If cboDp.SelectedItem IsNot Nothing Then
+            payroll.IdDp = CType(cboDp.SelectedItem, cListItem).Id
+        End If
 
         lb_Save = True
 
@@ -1475,15 +1478,17 @@ Public Class frmPyMod
         Dim m_Txt As String
         Dim m_ReportViewer As Reports.CheckSelectionForm
 
-        ' Printing needs PyCkPrint for this employee. The record is saved first, and the Save
-        ' result is not checked.
+        ' Printing needs PyCkPrint for this employee. The record is saved first, and nothing is
+        ' printed unless the save goes ahead.
         If Not clsCMain.CheckPermissions(Reports.AppState.Permissions, Reports.Employee.ywb(payroll.IdEm), cEnum.UserPermission.PyCkPrint) Then
             m_Txt = "You don't have permission to print this check.  Check with your system administrator."
             MessageBox.Show(m_Txt, "No Permission", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If
 
-        Save(True)
+        If Not Save(True) Then
+            Exit Sub
+        End If
         btnCancel.Text = "Close"
         btnDelete.Enabled = True
         m_ReportViewer = New Reports.CheckSelectionForm(cEnum.CkFamily.Check, payroll.Id)
@@ -1817,6 +1822,13 @@ Public Class frmPyMod
                     ' The smallest hours step is the number of hours that moves pay by one cent at
                     ' this rate. At a rate of 20.00 that is 0.01 / 20 = 0.0005 hours. For
                     ' amount-based incomes the floor is 0.01 directly.
+                    If dr_Inc.Rate = 0D Then
+                        Cursor.Current = Cursors.Default
+                        MessageBox.Show("The selected income has no rate, so it cannot be grossed up.", "Gross Up", _
+                            MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        fm_Gu.Dispose()
+                        Exit Sub
+                    End If
                     dr_Rat = CDec(0.01 / CDbl(dr_Inc.Rate))
                 Case Else
                     lf_Hours = False
