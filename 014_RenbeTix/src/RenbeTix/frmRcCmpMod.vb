@@ -179,10 +179,15 @@ Namespace RenbeTix
 
         Private Function SaveChanges() As Boolean
 
+            If Not IsNumeric(Me.txtRate.Text) Then
+                MessageBox.Show("Please enter a valid number.", Me.Text)
+                Me.txtRate.Focus()
+                Return False
+            End If
+
             With Me.mobjComp
                 ' Hourly, Piece and Percent store the entry in Rate and the other methods store it
-                ' in Basis; the other field keeps its old value. Empty or non-numeric text makes
-                ' the Decimal conversion throw.
+                ' in Basis; the other field keeps its old value.
                 .Calculation = CType(CType(Me.cboCalculation.SelectedItem, cListItem).Id, CmpCalculation)
                 Select Case .Calculation
                     Case CmpCalculation.Hourly, CmpCalculation.Piece, CmpCalculation.Percent
