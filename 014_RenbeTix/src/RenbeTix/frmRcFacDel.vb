@@ -21,7 +21,10 @@ Public Class frmRcFacDel
 
       ' For a factor with no Case here, the caption stays empty and the label keeps the designer
       ' text "Compensation:".
-      Case Support.cEnum.PayrollFactor.Compensation
+      Case Support.cEnum.PayrollFactor.Compensation, _
+           Support.cEnum.PayrollFactor.Pension, _
+           Support.cEnum.PayrollFactor.Vacation, _
+           Support.cEnum.PayrollFactor.Sick_Leave
         If ab_Multiple Then
           Me.Text = " Delete Compensations"
         Else
@@ -115,8 +118,7 @@ Public Class frmRcFacDel
     ' Display the help based on the ae_Factor.
     Select Case Me.m_Factor
 
-      ' Pension, Vacation and Sick_Leave share the compensation help topic, although the
-      ' constructor gives them no caption or label of their own.
+      ' Pension, Vacation and Sick_Leave share the compensation help topic.
       Case Support.cEnum.PayrollFactor.Compensation, _
            Support.cEnum.PayrollFactor.Pension, _
            Support.cEnum.PayrollFactor.Vacation, _
