@@ -216,38 +216,40 @@ Partial Public Class frmRcFacSel
 
 			Case cEnum.PayrollFactor.pyCpCoTaxWh
 				Try
-					' The call runs before the modify form opens; an exception from it, or from
-					' anything else in this block, shows the list-full message.
+					' The call runs before the modify form opens; an exception from it shows the
+					' list-full message.
 					Dim Id As Integer = cDbCompany.Find_NextIdCoTax(AppHost.AppContext.Company.Connection)
-					Dim frm As frmCoTaxMod
-					Dim coTax As New clsCoTax(cEnum.TaxDeductionKind.Tax)
-					frm = New frmCoTaxMod(coTax)
-					If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-						mId = frm.Id
-						ListRefresh()
-					End If
 				Catch ex As Exception
 					MessageBox.Show("You have entered the maximum number of taxes and deductions.  You must " & _
 					  "delete a tax or deduction before you can add any more.", "Tax and Deduction List Full", _
 					  MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+					Exit Sub
 				End Try
+				Dim frm As frmCoTaxMod
+				Dim coTax As New clsCoTax(cEnum.TaxDeductionKind.Tax)
+				frm = New frmCoTaxMod(coTax)
+				If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+					mId = frm.Id
+					ListRefresh()
+				End If
 
 			Case cEnum.PayrollFactor.pyCpCoDeductionCo
 				Try
 					' If there are not too many...
 					Dim Id As Integer = cDbCompany.Find_NextIdCoTax(AppHost.AppContext.Company.Connection)
-					Dim frm As frmCoTaxMod
-					Dim coTax As New clsCoTax(cEnum.TaxDeductionKind.Ded)
-					frm = New frmCoTaxMod(coTax)
-					If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-						mId = frm.Id
-						ListRefresh()
-					End If
 				Catch ex As Exception
 					MessageBox.Show("You have entered the maximum number of taxes and deductions.  You must " & _
 					  "delete a tax or deduction before you can add any more.", "Tax and Deduction List Full", _
 					  MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+					Exit Sub
 				End Try
+				Dim frm As frmCoTaxMod
+				Dim coTax As New clsCoTax(cEnum.TaxDeductionKind.Ded)
+				frm = New frmCoTaxMod(coTax)
+				If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+					mId = frm.Id
+					ListRefresh()
+				End If
 		End Select
 	End Sub
 	Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
