@@ -560,11 +560,12 @@ Partial Public Class frmRcMod
             Else
                 lblStatusStateFiling.Visible = False
                 cboStatusStateFiling.Visible = False
+                cboStatusStateFiling.Items.Clear()
                 cboStatusStateFiling.Items.Add("None")
-                ' Order matters: B takes A's old position before A moves up into the hidden
-                ' filing-status slot. Swapping these lines would put both on the same spot.
-                lblStatusExemptionsB.Location = lblStatusExemptionsA.Location
-                txtStatusExemptionsB.Location = txtStatusExemptionsA.Location
+                ' B takes the row 32 pixels below the hidden filing-status slot, and A moves up
+                ' into that slot.
+                lblStatusExemptionsB.Location = New Point(lblStatusStateFiling.Location.X, lblStatusStateFiling.Location.Y + 32)
+                txtStatusExemptionsB.Location = New Point(cboStatusStateFiling.Location.X, cboStatusStateFiling.Location.Y + 32)
                 lblStatusExemptionsA.Location = lblStatusStateFiling.Location
                 txtStatusExemptionsA.Location = cboStatusStateFiling.Location
             End If
