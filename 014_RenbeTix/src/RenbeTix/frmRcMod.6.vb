@@ -34,6 +34,7 @@ Partial Public Class frmRcMod
       Dim vacFactor As Reports.TaxItem
       Dim vacNewFactor As Reports.TaxItem
       Dim vatFound As Boolean
+      Dim vatAdded As Boolean = False
 
       ' add the tax for each of the selected taxes
       For Each vapTax In frmDialog.lst.SelectedItems
@@ -61,6 +62,7 @@ Partial Public Class frmRcMod
             ' Keeps TaxAL in its sort order after each add.
             _recipient.TaxAL.Sort()
             _taxDirty = True
+            vatAdded = True
          End If
 
          ' apply the tax to all other recipients
@@ -95,7 +97,7 @@ Partial Public Class frmRcMod
       Next
 
       ' set the dirty flag
-      If vatFound Then
+      If vatAdded Then
          _isDirty = False
          LoadDeductionItems()
       End If
@@ -131,7 +133,8 @@ Partial Public Class frmRcMod
 
       ' find the desired factor
       For Each vacFactor In _recipient.TaxAL
-         If vacFactor.IdCoTax = vnIdTax Then
+         If (vacFactor.IdCoTax = vnIdTax) AndAlso _
+         (vacFactor.Status <> cEnum.Status.Deleted) Then
             _lastIndex = vnIdTax
             Exit For
          End If
@@ -171,6 +174,11 @@ Partial Public Class frmRcMod
          ReadNameFields()
       End If
 
+      ' nothing selected means nothing to delete
+      If lsvDed.SelectedItems.Count = 0 Then
+         Return
+      End If
+
       ' determine whether multiple taxes are selected
       If lsvDed.SelectedItems.Count > 1 Then
          vstrTaxTitle = "Multiple Taxes"
@@ -202,7 +210,7 @@ Partial Public Class frmRcMod
          ' current recipient's entries are only marked below.
          If frmDialog.rdoAll.Checked Then
             ' remove this tax from all other recipients
-            For Each vapListViewItem In Me.lsvTax.SelectedItems
+            For Each vapListViewItem In Me.lsvDed.SelectedItems
                ' create the command for remove all other datapoints
                vacStatus = New OleDbCommand
                vacStatus.Connection = Reports.AppState.Company.Connection
