@@ -62,7 +62,7 @@ Public Class frmRcModAdvAddress
    End Sub
 
    ' activate the country code
-   Private Sub chkCountryCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub chkCountryCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkCountryCode.CheckedChanged
       lblCountryCode.Enabled = chkCountryCode.Checked
       txtCountryCode.Enabled = chkCountryCode.Checked
    End Sub
