@@ -149,6 +149,12 @@ Partial Public Class frmRcTaxMod
         Dim thR As DataRow
         Dim otherTax As TaxItem
 
+        If Not IsNumeric(Me.txtRate.Text) Then
+            Windows.Forms.MessageBox.Show("Please enter a numeric value.", Me.Text, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Exclamation)
+            Me.txtRate.Focus()
+            Return False
+        End If
+
         rcTax.Calculation = CType(Me.cboCalculation.SelectedItem, cListItem).Id
 
         ' Only one of Rate or Basis is taken from the box, and the other keeps its loaded value.
