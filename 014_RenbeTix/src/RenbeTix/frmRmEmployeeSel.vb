@@ -153,6 +153,12 @@ Public Class frmRmEmployeeSel
             If ms.Result = Result.SessionDead Then
                 AppSession.CurrentUserValid = False
                 If Not (AppSession.CurrentUserIsValid()) Then Exit Sub
+            ElseIf ms.Result <> Result.OK Then
+                Call System.Windows.Forms.MessageBox.Show("The employee data set could not be retrieved.", _
+                                                          "Process Failed", _
+                                                          MessageBoxButtons.OK, _
+                                                          MessageBoxIcon.Error)
+                Exit Sub
             Else
                 Exit Do
             End If
@@ -328,6 +334,12 @@ Public Class frmRmEmployeeSel
             If savResult = RenbeTix.PSR.Result.SessionDead Then
                 AppSession.CurrentUserValid = False
                 If Not (AppSession.CurrentUserIsValid()) Then Exit Sub
+            ElseIf savResult <> RenbeTix.PSR.Result.OK Then
+                Call System.Windows.Forms.MessageBox.Show("The employee was added, but the employee data set could not be marked as processed.", _
+                                                          "Update Failed", _
+                                                          MessageBoxButtons.OK, _
+                                                          MessageBoxIcon.Error)
+                Exit Sub
             Else
                 Exit Do
             End If

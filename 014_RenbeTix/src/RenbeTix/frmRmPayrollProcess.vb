@@ -108,6 +108,10 @@ Namespace RenbeTix
                     Else
                         Continue Do
                     End If
+                ElseIf lclsPySet.Result <> PSR.Result.OK Then
+                    System.Windows.Forms.MessageBox.Show("The payroll data set could not be retrieved.", "Process Failed", _
+                                                         MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End If
 
                 ' The pay date comes from the fetched set, not from txtPayDate, which is only for
