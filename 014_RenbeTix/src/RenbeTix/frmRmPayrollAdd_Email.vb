@@ -80,7 +80,7 @@ Public Class frmRmPayrollAdd_Email
                 For intRow = 0 To Me.lst.Items.Count - 1
                     If CType(Me.lst.Items(intRow), cListItem).Id = Me.mlngIdVisible Then
                         Me.lst.SetItemChecked(intRow, True)
-                        Exit Sub
+                        Exit For
                     End If
                 Next intRow
 
@@ -90,7 +90,8 @@ Public Class frmRmPayrollAdd_Email
 
         Catch
 
-            'do nothing
+            'still apply the Status locks to the form
+            pPermission()
 
         End Try
 
@@ -132,6 +133,10 @@ Public Class frmRmPayrollAdd_Email
 
         pPermission()
 
+    End Sub
+
+    Private Sub lst_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles lst.ItemCheck
+        Me.BeginInvoke(New MethodInvoker(AddressOf pPermission))
     End Sub
 
     ''' <summary>
@@ -261,6 +266,8 @@ Public Class frmRmPayrollAdd_Email
 
                     SMTPServer.Send(msg)
                     lngSent += 1
+                    msg.Dispose()
+                    SMTPServer.Dispose()
 
                 End If
 
@@ -273,6 +280,11 @@ Public Class frmRmPayrollAdd_Email
             ' Any failure stops the remaining sends; messages already sent stay counted in
             ' lngSent.
             MessageBox.Show(ex.ToString)
+
+        Finally
+
+            If msg IsNot Nothing Then msg.Dispose()
+            If SMTPServer IsNot Nothing Then SMTPServer.Dispose()
 
         End Try
 
