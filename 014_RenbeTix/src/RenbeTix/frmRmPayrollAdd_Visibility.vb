@@ -29,8 +29,9 @@ Public Class frmRmPayrollAdd_Visibility
             ' Preselect the first entry so OK has a selected item whenever the list was filled.
             ClientList.SelectedIndex = 0
 
-        Catch
-
+        Catch ex As Exception
+            btnOK.Enabled = False
+            System.Windows.Forms.MessageBox.Show(Me, "The client list could not be loaded." & vbCrLf & ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
 
     End Sub
