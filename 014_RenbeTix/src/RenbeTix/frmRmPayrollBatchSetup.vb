@@ -420,9 +420,9 @@ Public Class frmRmPayrollBatchSetup
         ' ensure that no items are outside the allowable bounds
         Dim Count As Integer = 0
         For Each RpItem In AzBatchItem
-            ' Deleted entries are checked too. Example: with 4 columns the limit is ColNumber 3,
+            ' Only active entries are checked. Example: with 4 columns the limit is ColNumber 3,
             ' so an entry in column 5 is out of bounds.
-            If RpItem.ColNumber > Convert.ToInt32(nudColumns.Value) - 1 Then
+            If RpItem.Status = Status.Active AndAlso RpItem.ColNumber > Convert.ToInt32(nudColumns.Value) - 1 Then
                 Count = 1
                 Exit For
             End If
