@@ -17,6 +17,7 @@ Public Class frmRmPayrollOptions
         Me.chkIncludeDp.Checked = CBool(Reports.AppState.Session2.CompanyFormats.GetSetting("Payroll", "Remote Include Departments", "1"))
         Me.chkIncludeJb.Checked = CBool(Reports.AppState.Session2.CompanyFormats.GetSetting("Payroll", "Remote Allow Job Costing", "1"))
         Me.chkBatch.Checked = CBool(Reports.AppState.Session2.CompanyFormats.GetSetting("Payroll", "Remote Allow Batch", "1"))
+        btnBatch.Enabled = chkBatch.Checked
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
