@@ -340,7 +340,8 @@ Namespace RenbeTix
                             lclsEmployee.TerminationReason = lnodEmployees.SelectSingleNode("TermReason").InnerText
                             lclsEmployee.Status = cEnum.Status.Inactive
                             lclsEmployee.mUpd()
-                            lstrNotes = "Terminated: (This employee was terminated by the client)" & vbCrLf
+                            If lstrNotes.Length > 0 Then lstrNotes = lstrNotes & vbCrLf
+                            lstrNotes = lstrNotes & "Terminated: (This employee was terminated by the client)" & vbCrLf
                         End If
                     End If
 
