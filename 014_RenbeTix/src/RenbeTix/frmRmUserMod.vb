@@ -74,6 +74,14 @@ Public Class frmRmUserMod
             Return
         End If
 
+        If IsNumeric(txtUserName.Text) Then
+            mex_Error.SetError(txtUserName, "Invalid User Name")
+            MessageBox.Show _
+            ("The user name must contain at least one alphabetic character.", "Invalid User Name", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            txtUserName.Focus()
+            Return
+        End If
+
         If txtLastName.Text.Trim.Length = 0 Then
             mex_Error.SetError _
             (txtLastName, "Blank Last Name")
@@ -151,6 +159,7 @@ Public Class frmRmUserMod
                 "user name."
                 MessageBox.Show _
                 (as_Message, "Duplicate User Name", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                If mew_User.Id <> 0 Then RestoreUser(ado_User)
                 txtUserName.Focus()
                 Return
 
@@ -160,6 +169,7 @@ Public Class frmRmUserMod
                 "The client could not be added or modified."
                 MessageBox.Show _
                 (as_Message, "Access Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                If mew_User.Id <> 0 Then RestoreUser(ado_User)
                 Return
 
             Case PSR.Result.AddedOK
@@ -237,6 +247,18 @@ Public Class frmRmUserMod
                 Exit Sub
 
         End Select
+
+    End Sub
+    '****************************************************************************************** ' 
+    Private Sub RestoreUser(ByVal ao_Original As About.PSR.cUser)
+
+        mew_User.UserName = ao_Original.UserName
+        mew_User.Prefix = ao_Original.Prefix
+        mew_User.FirstName = ao_Original.FirstName
+        mew_User.LastName = ao_Original.LastName
+        mew_User.Organization = ao_Original.Organization
+        mew_User.Telephone = ao_Original.Telephone
+        mew_User.Email = ao_Original.Email
 
     End Sub
     '****************************************************************************************** ' 
@@ -353,31 +375,33 @@ Public Class frmRmUserMod
             as_SmtpServer = _
             AppState.RegistrySettings.GetSetting("Email", "SMTP Server", "")
             If as_SmtpServer.Length = 0 Then
-                Dim af_Setup As New frmMainEmailSetup
-                If af_Setup.ShowDialog = DialogResult.OK Then
-                    as_SmtpServer = _
-                    AppState.RegistrySettings.GetSetting("Email", "SMTP Server", "")
-                    If as_SmtpServer.Length = 0 Then
+                Using af_Setup As New frmMainEmailSetup
+                    If af_Setup.ShowDialog = DialogResult.OK Then
+                        as_SmtpServer = _
+                        AppState.RegistrySettings.GetSetting("Email", "SMTP Server", "")
+                        If as_SmtpServer.Length = 0 Then
+                            Return "No Server"
+                        End If
+                    Else
                         Return "No Server"
                     End If
-                Else
-                    Return "No Server"
-                End If
+                End Using
             End If
 
             as_From = _
             AppState.AppSettings2.GetValue("Settings", "Email From Address", "")
             If as_From.Length = 0 Then
-                Dim af_Co As New frmCoModEmail
-                af_Co.txt.Text = as_From
-                If af_Co.ShowDialog = DialogResult.OK Then
-                    as_From = af_Co.txt.Text
-                    If as_From.Length = 0 Then
+                Using af_Co As New frmCoModEmail
+                    af_Co.txt.Text = as_From
+                    If af_Co.ShowDialog = DialogResult.OK Then
+                        as_From = af_Co.txt.Text
+                        If as_From.Length = 0 Then
+                            Return "No From"
+                        End If
+                    Else
                         Return "No From"
                     End If
-                Else
-                    Return "No From"
-                End If
+                End Using
             End If
 
             If txtEmail.Text.Length = 0 Then
@@ -446,6 +470,8 @@ Public Class frmRmUserMod
 
         Finally
             Cursor.Current = Cursors.Default
+            If ams_Mail IsNot Nothing Then ams_Mail.Dispose()
+            If ams_SmtpClient IsNot Nothing Then ams_SmtpClient.Dispose()
 
         End Try
 
