@@ -141,8 +141,8 @@ Public Class frmRmUserSel
         Do
             Dim u As cUser = AppSession.Service.User_GetById(id)
 
-            ' Only SessionDead is retried. Any other result still opens the edit form with the
-            ' returned user.
+            ' Only SessionDead is retried. A failed result shows a message instead of opening
+            ' the edit form.
             If u.Result = Result.SessionDead Then
                 'this return dataset is the way we know that the
                 'credentials were bad and had to be refreshed.
@@ -153,8 +153,16 @@ Public Class frmRmUserSel
                     'try the call again
                     Continue Do
                 Else
+                    Reports.AppState.Session.FormStack.Pop()
                     Exit Do
                 End If
+            ElseIf u.Result <> Result.OK Then
+                Reports.AppState.Session.FormStack.Pop()
+                MessageBox.Show("Unable to load the client", _
+                                "Modify Client Failed", _
+                                MessageBoxButtons.OK, _
+                                MessageBoxIcon.Exclamation)
+                Exit Do
             End If
 
             f = New frmRmUserMod(u)
