@@ -341,8 +341,13 @@ Public Class frmRmPayrollBatchSetup
 
     Private Sub zDragEnterOption(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles drp1.DragEnter, drp2.DragEnter, drp3.DragEnter, drp4.DragEnter, drp5.DragEnter, drp6.DragEnter, drp7.DragEnter, drp8.DragEnter, drp9.DragEnter, drp10.DragEnter, drp11.DragEnter, drp0.DragEnter
 
-        ' Both drag sources allow only Copy, so any other effect here would refuse the drop.
-        e.Effect = DragDropEffects.Copy
+        ' Both drag sources allow only Copy, so any other effect here would refuse the drop. Data
+        ' that carries no item, such as a file, is refused.
+        If e.Data.GetDataPresent(zmDataFormatObject.Name) Then
+            e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
+        End If
 
     End Sub
 

@@ -1636,10 +1636,15 @@ Public Class frmRpStackMod
     End Sub
 
     ''' <summary>
-    ''' Sets Copy, the only effect tree_MouseDown offers, so the drop is allowed.
+    ''' Sets Copy, the only effect tree_MouseDown offers, when the data carries a stack item, so
+    ''' the drop is allowed. Other data gets no effect.
     ''' </summary>
     Private Sub lst_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles StackList.DragEnter
-        e.Effect = DragDropEffects.Copy
+        If e.Data.GetDataPresent(ofDrag.Name) Then
+            e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
+        End If
     End Sub
 
     ''' <summary>
