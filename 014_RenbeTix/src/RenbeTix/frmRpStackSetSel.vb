@@ -3,8 +3,8 @@ Imports Reports
 
 Namespace RenbeTix
 	''' <summary>
-	''' Lists the stack sets. Reordering only changes the list box until the form closes, when every
-	''' row's ListPosition is rewritten from the list order.
+	''' Lists the stack sets. Every row's ListPosition is rewritten from the list order when the form
+	''' closes, and before any add, modify or delete reloads the list.
 	''' </summary>
 	Public Class frmRpStackSetSel
 
@@ -73,8 +73,26 @@ Namespace RenbeTix
 
 		End Sub
 
+		''' <summary>
+		''' Writes the current list order to ListPosition. The shared connection must be closed on entry.
+		''' </summary>
+		Private Sub SaveListOrder()
+			Dim lv_oCmd As New OleDb.OleDbCommand
+			lv_oCmd.Connection = AppState.Program.Connection
+			lv_oCmd.Connection.Open()
+			Dim i As Integer
+			For i = 0 To Me.lst.Items.Count - 1
+				' Positions are renumbered from zero, which removes gaps left by deletes. For
+				' example, three sets get 0, 1 and 2.
+				lv_oCmd.CommandText = "UPDATE aStackSet SET ListPosition = " & CStr(i) & " WHERE Id =" & CStr(DirectCast(Me.lst.Items(i), cListItem).Id)
+				lv_oCmd.ExecuteNonQuery()
+			Next
+			lv_oCmd.Connection.Close()
+		End Sub
+
 		Private Sub btnAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAdd.Click
 			AppState.FormStack.Push(Me)
+			Call SaveListOrder()
 			Dim f As New frmRpStackSetMod(0)
 			' The list is reloaded only when the dialog returns OK.
 			If f.ShowDialog = DialogResult.OK Then
@@ -85,6 +103,7 @@ Namespace RenbeTix
 		Private Sub btnModify_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnModify.Click
 			Dim li_Id As Integer = DirectCast(Me.lst.SelectedItem, cListItem).Id
 			AppState.FormStack.Push(Me)
+			Call SaveListOrder()
 			Dim f As New frmRpStackSetMod(li_Id)
 			If f.ShowDialog = DialogResult.OK Then
 				Call FillSetList()
@@ -98,6 +117,7 @@ Namespace RenbeTix
 			MessageBoxDefaultButton.Button1) = DialogResult.Yes Then
 				Dim li_Id As Integer = DirectCast(Me.lst.SelectedItem, cListItem).Id
 				Dim lo_RpStackSet As New ReportOptions(li_Id)
+				Call SaveListOrder()
 				Call lo_RpStackSet.Delete()
 
 				Call FillSetList()
@@ -106,7 +126,8 @@ Namespace RenbeTix
 		End Sub
 
 		''' <summary>
-		''' Moves happen only in the list box. Nothing reaches the database until the form closes.
+		''' Moves happen only in the list box. Nothing reaches the database until the form closes or
+		''' an add, modify or delete saves the list order.
 		''' </summary>
 		Private Sub rptUp_Click() Handles rptUp.Click
 			Dim li_index As Integer = Me.lst.SelectedIndex
@@ -153,19 +174,7 @@ Namespace RenbeTix
 			'Save the sort option
 			AppState.Program.SaveSetting("Reports:Stack Sets", "Sort Order", CStr(Me.chkSort.Checked))
 			'Save the list order in the database
-			Dim lv_oCmd As New OleDb.OleDbCommand
-			lv_oCmd.Connection = AppState.Program.Connection
-			lv_oCmd.Connection.Open()
-
-			Dim i As Integer
-			For i = 0 To Me.lst.Items.Count - 1
-				' Positions are renumbered from zero, which removes gaps left by deletes. For
-				' example, three sets get 0, 1 and 2.
-				lv_oCmd.CommandText = "UPDATE aStackSet SET ListPosition = " & CStr(i) & " WHERE Id =" & CStr(DirectCast(Me.lst.Items(i), cListItem).Id)
-				lv_oCmd.ExecuteNonQuery()
-			Next
-
-			lv_oCmd.Connection.Close()
+			Call SaveListOrder()
 			System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
 		End Sub
