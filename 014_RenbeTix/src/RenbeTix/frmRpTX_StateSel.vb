@@ -152,7 +152,7 @@ Public Class frmRpTX_StateSel
                              cEnum.RpIdentifier.StateFL, cEnum.RpIdentifier.StateGA_PartII, cEnum.RpIdentifier.StateHI, cEnum.RpIdentifier.StateIA, _
                              cEnum.RpIdentifier.StateID, cEnum.RpIdentifier.StateIL, cEnum.RpIdentifier.StateIN_UC1, cEnum.RpIdentifier.StateIN_UC5, _
                              cEnum.RpIdentifier.StateKS, cEnum.RpIdentifier.StateKY, cEnum.RpIdentifier.StateLA, cEnum.RpIdentifier.StateMA_Contribution, _
-                             cEnum.RpIdentifier.StateMA_Wage, cEnum.RpIdentifier.StateMA_HealthInsurance, cEnum.RpIdentifier.StateMD_UI, cEnum.RpIdentifier.StateMD_Withholding, _
+                             cEnum.RpIdentifier.StateOH_Wage, cEnum.RpIdentifier.StateMA_HealthInsurance, cEnum.RpIdentifier.StateMD_UI, cEnum.RpIdentifier.StateMD_Withholding, _
                              cEnum.RpIdentifier.StateME, cEnum.RpIdentifier.StateMI, cEnum.RpIdentifier.StateMN, cEnum.RpIdentifier.StateMO, _
                              cEnum.RpIdentifier.StateMS, cEnum.RpIdentifier.StateMT, cEnum.RpIdentifier.StateNC, cEnum.RpIdentifier.StateND, _
                              cEnum.RpIdentifier.StateNE, cEnum.RpIdentifier.StateNH, cEnum.RpIdentifier.StateNJ, cEnum.RpIdentifier.StateNM, _
@@ -165,7 +165,7 @@ Public Class frmRpTX_StateSel
                             llEnabled = ReportPrinterBase.CheckIdentifier(laryValues(liPass))
                         ' These rows are always built with llEnabled False, whatever
                         ' CheckIdentifier would return.
-                        Case cEnum.RpIdentifier.StateGA_PartI, cEnum.RpIdentifier.StateNJ_Wage, cEnum.RpIdentifier.StateOH_Wage, cEnum.RpIdentifier.StatePA_UC2A, cEnum.RpIdentifier.StatePA_UC2A_Form
+                        Case cEnum.RpIdentifier.StateGA_PartI, cEnum.RpIdentifier.StateNJ_Wage, cEnum.RpIdentifier.StateMA_Wage, cEnum.RpIdentifier.StatePA_UC2A, cEnum.RpIdentifier.StatePA_UC2A_Form
                             lsName = ReportPrinterBase.ResolveTitle(laryValues(liPass), 0, "")
                             llEnabled = False
                         Case cEnum.RpIdentifier.StateGenericUI, cEnum.RpIdentifier.StateGenericWageList, cEnum.RpIdentifier.StateGenericWithholding
@@ -195,7 +195,7 @@ Public Class frmRpTX_StateSel
                              cEnum.RpIdentifier.StateFL, cEnum.RpIdentifier.StateGA_PartII, cEnum.RpIdentifier.StateHI, cEnum.RpIdentifier.StateIA, _
                              cEnum.RpIdentifier.StateID, cEnum.RpIdentifier.StateIL, cEnum.RpIdentifier.StateIN_UC1, cEnum.RpIdentifier.StateIN_UC5, _
                              cEnum.RpIdentifier.StateKS, cEnum.RpIdentifier.StateKY, cEnum.RpIdentifier.StateLA, cEnum.RpIdentifier.StateMA_Contribution, _
-                             cEnum.RpIdentifier.StateMA_Wage, cEnum.RpIdentifier.StateMA_HealthInsurance, cEnum.RpIdentifier.StateMD_UI, cEnum.RpIdentifier.StateMD_Withholding, _
+                             cEnum.RpIdentifier.StateOH_Wage, cEnum.RpIdentifier.StateMA_HealthInsurance, cEnum.RpIdentifier.StateMD_UI, cEnum.RpIdentifier.StateMD_Withholding, _
                              cEnum.RpIdentifier.StateME, cEnum.RpIdentifier.StateMI, cEnum.RpIdentifier.StateMO, cEnum.RpIdentifier.StateMN, _
                              cEnum.RpIdentifier.StateMS, cEnum.RpIdentifier.StateMT, cEnum.RpIdentifier.StateNC, cEnum.RpIdentifier.StateND, _
                              cEnum.RpIdentifier.StateNE, cEnum.RpIdentifier.StateNH, cEnum.RpIdentifier.StateNJ, cEnum.RpIdentifier.StateNM, _
@@ -206,7 +206,7 @@ Public Class frmRpTX_StateSel
                              cEnum.RpIdentifier.StateWI, cEnum.RpIdentifier.StateWV
                             lsName = ReportPrinterBase.ResolveTitle(laryValues(liReport), 0, "")
                             llEnabled = ReportPrinterBase.CheckIdentifier(laryValues(liReport))
-                        Case cEnum.RpIdentifier.StateGA_PartI, cEnum.RpIdentifier.StateNJ_Wage, cEnum.RpIdentifier.StateOH_Wage, cEnum.RpIdentifier.StatePA_UC2A, cEnum.RpIdentifier.StatePA_UC2A_Form
+                        Case cEnum.RpIdentifier.StateGA_PartI, cEnum.RpIdentifier.StateNJ_Wage, cEnum.RpIdentifier.StateMA_Wage, cEnum.RpIdentifier.StatePA_UC2A, cEnum.RpIdentifier.StatePA_UC2A_Form
                             lsName = ReportPrinterBase.ResolveTitle(laryValues(liReport), 0, "")
                             llEnabled = False
                         Case cEnum.RpIdentifier.StateGenericUI, cEnum.RpIdentifier.StateGenericWageList, cEnum.RpIdentifier.StateGenericWithholding
@@ -292,6 +292,8 @@ Public Class frmRpTX_StateSel
     ''' not btnOK is enabled.
     ''' </summary>
     Private Sub Run(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click, ReportList.DoubleClick
+
+        If ReportList.SelectedItem Is Nothing Then Exit Sub
 
         ' The form is pushed before the report is created. Layout pushes it too; Setup does not.
         AppState.Session.FormStack.Push(Me)
