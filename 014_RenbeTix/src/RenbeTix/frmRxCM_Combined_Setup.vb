@@ -609,6 +609,7 @@ Public Class frmRxCM_Combined_Setup
         Dim rp_Item As New clsRpItem
         ' Get ref to drop box
         Dim drp As RenbeTix.Controls.DropBox = CType(sender, RenbeTix.Controls.DropBox)
+        If Not e.Data.GetDataPresent(af_Format.Name) Then Return
         ' Look for a matching control that already has this same
         ' rpItem value and mark it for deletion
         For Each rp_Item In Me.ae_Report._rpItems
@@ -676,15 +677,19 @@ Public Class frmRxCM_Combined_Setup
         rp_Item.Index = Me.int_Item
         rp_Item.Status = cEnum.Status.aDeleted
         ' Mark the existing item for deletion
+        Dim bln_Found As Boolean = False
         For Each rp_Delete As clsRpItem In Me.ae_Report._rpItems
             If rp_Delete.Index = drp_Source.RpItem.Index Then
                 rp_Delete.Status = cEnum.Status.aDeleted
                 ' The DragEnter handlers read ae_Family, so it has to be set here, before
                 ' DoDragDrop starts.
                 Me.ae_Family = rp_Delete.Family
+                bln_Found = True
                 Exit For
             End If
         Next
+        ' An empty box has nothing to drag
+        If Not bln_Found Then Return
         ' Clear the source drop box
         drp_Source.RpItem = New clsRpItem
         ' Create a DataObject
