@@ -67,19 +67,24 @@ Public Class frmRxCN_CoSel
 
     'Fill the data table
     Reports.AppState.Session.SettingsStore.Connection.Open()
-    lo_Cmd = New OleDb.OleDbCommand
-    lo_Cmd.Connection = Reports.AppState.Session.SettingsStore.Connection
-    ' Only companies with Status 1 are read. ListPosition sets the list order, and so the order of
-    ' the IDs after the primary company.
-    ls_SQL = "SELECT * FROM aCompany " & _
-             "WHERE Status = " & CStr(1) & " " & _
-             "ORDER BY ListPosition"
-    lo_Cmd.CommandText = ls_SQL
-    lo_Dap = New OleDb.OleDbDataAdapter
-    lo_Dap.SelectCommand = lo_Cmd
-    lt_Co = New DataTable
-    lo_Dap.Fill(lt_Co)
-    Reports.AppState.Session.SettingsStore.Connection.Close()
+    Try
+      lo_Cmd = New OleDb.OleDbCommand
+      lo_Cmd.Connection = Reports.AppState.Session.SettingsStore.Connection
+      ' Only companies with Status 1 are read. ListPosition sets the list order, and so the order of
+      ' the IDs after the primary company.
+      ls_SQL = "SELECT * FROM aCompany " & _
+               "WHERE Status = " & CStr(1) & " " & _
+               "ORDER BY ListPosition"
+      lo_Cmd.CommandText = ls_SQL
+      lo_Dap = New OleDb.OleDbDataAdapter
+      lo_Dap.SelectCommand = lo_Cmd
+      lt_Co = New DataTable
+      lo_Dap.Fill(lt_Co)
+    Finally
+      If lo_Dap IsNot Nothing Then lo_Dap.Dispose()
+      If lo_Cmd IsNot Nothing Then lo_Cmd.Dispose()
+      Reports.AppState.Session.SettingsStore.Connection.Close()
+    End Try
 
     'Populate the list
     With Me.CompanyList
