@@ -359,6 +359,7 @@ Public Class frmRxDP_Department_Setup
         ' The breakout list is replaced with the child dialog's result whatever result the dialog
         ' closed with. The list box and check box captions are then rebuilt from it.
         aoBreakouts = objBreakoutModify._resultItems
+        objBreakoutModify.Dispose()
         ModifyBreakoutItems()
 
     End Sub
@@ -567,6 +568,7 @@ Public Class frmRxDP_Department_Setup
         Dim objSwapItem2 As New clsRpItem
 
         stcBox = CType(sender, Controls.DropBox)
+        If Not e.Data.GetDataPresent(_DragItemFormat.Name) Then Return
         For Each objSwapItem2 In objReportTemplate._rpItems
             ' A drop replaces whatever heading the box holds. The current occupant is found by its
             ' Index and marked Deleted, and only the first match is changed.
@@ -607,6 +609,13 @@ Public Class frmRxDP_Department_Setup
         Dim DragDataObject As DataObject
 
         stcBox = CType(sender, Controls.DropBox)
+
+        ' An empty box holds no item from the list, so there is nothing to drag.
+        Dim badHeld As Boolean = False
+        For Each objSwapItem2 In objReportTemplate._rpItems
+            If objSwapItem2 Is stcBox.RpItem Then badHeld = True
+        Next
+        If Not badHeld Then Return
 
         intDragItemIndex += 1
         objSwapItem = New clsRpItem()
