@@ -444,6 +444,7 @@ Public Class frmRxDP_Department_Setup_1099
 
         ' Get breakout array...
         mar_Breakout = lif._resultItems
+        lif.Dispose()
 
         ' Display breakout
         display_breakout()
@@ -687,7 +688,11 @@ Public Class frmRxDP_Department_Setup_1099
     Private Sub RL_DragDataDragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles drp00.DragEnter, drp01.DragEnter, drp02.DragEnter, drp03.DragEnter, drp04.DragEnter, drp05.DragEnter, drp06.DragEnter, drp07.DragEnter, drp08.DragEnter, drp09.DragEnter, drp010.DragEnter, drp10.DragEnter, drp11.DragEnter, drp12.DragEnter, drp13.DragEnter, drp14.DragEnter, drp15.DragEnter, drp16.DragEnter, drp17.DragEnter, drp18.DragEnter, drp19.DragEnter, drp110.DragEnter, drp20.DragEnter, drp21.DragEnter, drp22.DragEnter, drp23.DragEnter, drp24.DragEnter, drp25.DragEnter, drp26.DragEnter, drp27.DragEnter, drp28.DragEnter, drp29.DragEnter, drp210.DragEnter
         ' PURPOSE: Set effect property for data grid type
 
-        e.Effect = DragDropEffects.Copy
+        If e.Data.GetDataPresent(mo_Format.Name) Then
+            e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
+        End If
 
     End Sub
 
@@ -699,8 +704,16 @@ Public Class frmRxDP_Department_Setup_1099
         Dim li As clsRpItem
         Dim ldo_data As DataObject
         Dim di As RenbeTix.Controls.DropBox
+        Dim lb As Boolean
 
         di = CType(sender, RenbeTix.Controls.DropBox)
+
+        ' An empty cell shows no heading from the report list, so there is nothing to drag.
+        lb = False
+        For Each li In RL._rpItems
+            If li Is di.RpItem Then lb = True
+        Next li
+        If lb = False Then Exit Sub
 
         ' Increment counter...
         ml_Index += 1
