@@ -73,45 +73,47 @@ Public Class frmRxDP_Department_Setup_1099_Supp
         Me.lstCmp.Items.Clear()
         Me.lstCmp.DisplayMember = "Title"
         Dim oItem As clsRpItem
-        While oReader.Read()
-            oItem = New clsRpItem
-            oItem.Title = CStr(oReader("Title"))
-            oItem.Abbreviation = CStr(oReader("Abbreviation"))
-            oItem.Family = Support.cEnum.RpItemFamily.Cmp_Base
-            ' The Id column is narrowed through CShort, so values outside the Int16 range throw
-            ' here.
-            oItem.IdItem = CInt(CShort(oReader("Id")))
-            Me.lstCmp.Items.Add(oItem)
-            ' Calculation codes 1, 2 and 5 add a second entry under the same Id, in the Cmp_Value
-            ' family. That entry carries the hours, pieces or sales instead of dollars.
-            Select Case CInt(oReader("Calculation"))
-                Case 1
-                    oItem = New clsRpItem
-                    oItem.Title = CStr(oReader("Title")) & " (Hours)"
-                    ' Substring(0, 3) needs an abbreviation of at least three characters,
-                    ' otherwise it throws. The result is the prefix followed by the first three
-                    ' characters.
-                    oItem.Abbreviation = "Hrs: " & CStr(oReader("Abbreviation")).Substring(0, 3)
-                    oItem.Family = Support.cEnum.RpItemFamily.Cmp_Value
-                    oItem.IdItem = CInt(CShort(oReader("Id")))
-                    Me.lstCmp.Items.Add(oItem)
-                Case 2
-                    oItem = New clsRpItem
-                    oItem.Title = CStr(oReader("Title")) & " (Pieces)"
-                    oItem.Abbreviation = "Pcs: " & CStr(oReader("Abbreviation")).Substring(0, 3)
-                    oItem.Family = Support.cEnum.RpItemFamily.Cmp_Value
-                    oItem.IdItem = CInt(CShort(oReader("Id")))
-                    Me.lstCmp.Items.Add(oItem)
-                Case 5
-                    oItem = New clsRpItem
-                    oItem.Title = CStr(oReader("Title")) & " (Sales)"
-                    oItem.Abbreviation = "Sls: " & CStr(oReader("Abbreviation")).Substring(0, 3)
-                    oItem.Family = Support.cEnum.RpItemFamily.Cmp_Value
-                    oItem.IdItem = CInt(CShort(oReader("Id")))
-                    Me.lstCmp.Items.Add(oItem)
-            End Select
-        End While
-        oReader.Close()
+        Try
+            While oReader.Read()
+                oItem = New clsRpItem
+                oItem.Title = CStr(oReader("Title"))
+                oItem.Abbreviation = CStr(oReader("Abbreviation"))
+                oItem.Family = Support.cEnum.RpItemFamily.Cmp_Base
+                ' The Id column is narrowed through CShort, so values outside the Int16 range throw
+                ' here.
+                oItem.IdItem = CInt(CShort(oReader("Id")))
+                Me.lstCmp.Items.Add(oItem)
+                ' Calculation codes 1, 2 and 5 add a second entry under the same Id, in the Cmp_Value
+                ' family. That entry carries the hours, pieces or sales instead of dollars.
+                Select Case CInt(oReader("Calculation"))
+                    Case 1
+                        oItem = New clsRpItem
+                        oItem.Title = CStr(oReader("Title")) & " (Hours)"
+                        ' At most the first three characters of the abbreviation are used. The result
+                        ' is the prefix followed by those characters.
+                        oItem.Abbreviation = "Hrs: " & Microsoft.VisualBasic.Left(CStr(oReader("Abbreviation")), 3)
+                        oItem.Family = Support.cEnum.RpItemFamily.Cmp_Value
+                        oItem.IdItem = CInt(CShort(oReader("Id")))
+                        Me.lstCmp.Items.Add(oItem)
+                    Case 2
+                        oItem = New clsRpItem
+                        oItem.Title = CStr(oReader("Title")) & " (Pieces)"
+                        oItem.Abbreviation = "Pcs: " & Microsoft.VisualBasic.Left(CStr(oReader("Abbreviation")), 3)
+                        oItem.Family = Support.cEnum.RpItemFamily.Cmp_Value
+                        oItem.IdItem = CInt(CShort(oReader("Id")))
+                        Me.lstCmp.Items.Add(oItem)
+                    Case 5
+                        oItem = New clsRpItem
+                        oItem.Title = CStr(oReader("Title")) & " (Sales)"
+                        oItem.Abbreviation = "Sls: " & Microsoft.VisualBasic.Left(CStr(oReader("Abbreviation")), 3)
+                        oItem.Family = Support.cEnum.RpItemFamily.Cmp_Value
+                        oItem.IdItem = CInt(CShort(oReader("Id")))
+                        Me.lstCmp.Items.Add(oItem)
+                End Select
+            End While
+        Finally
+            oReader.Close()
+        End Try
 
         ' Form 1099 Boxes
         Me.lstBox.Items.Clear()
@@ -321,28 +323,34 @@ Public Class frmRxDP_Department_Setup_1099_Supp
 
         Me.lstTax.Items.Clear()
         Me.lstTax.DisplayMember = "Title"
-        While oReader.Read()
-            oItem = New clsRpItem
-            oItem.Title = CStr(oReader("Title"))
-            oItem.Abbreviation = CStr(oReader("Abbreviation"))
-            oItem.Family = Support.cEnum.RpItemFamily.Tax_Base
-            oItem.IdItem = CInt(CShort(oReader("Id")))
-            Me.lstTax.Items.Add(oItem)
-        End While
-        oReader.Close()
+        Try
+            While oReader.Read()
+                oItem = New clsRpItem
+                oItem.Title = CStr(oReader("Title"))
+                oItem.Abbreviation = CStr(oReader("Abbreviation"))
+                oItem.Family = Support.cEnum.RpItemFamily.Tax_Base
+                oItem.IdItem = CInt(CShort(oReader("Id")))
+                Me.lstTax.Items.Add(oItem)
+            End While
+        Finally
+            oReader.Close()
+        End Try
 
         oCmd.CommandText = "SELECT Id, Title, Abbreviation FROM aCoTax WHERE TaxDed = " & Support.cEnum.TaxDed.Ded & " AND Status = " & Support.cEnum.Status.Active & " ORDER BY ListPosition"
         oReader = oCmd.ExecuteReader
 
-        While oReader.Read()
-            oItem = New clsRpItem
-            oItem.Title = CStr(oReader("Title"))
-            oItem.Abbreviation = CStr(oReader("Abbreviation"))
-            oItem.Family = Support.cEnum.RpItemFamily.Ded_Base
-            oItem.IdItem = CInt(CShort(oReader("Id")))
-            Me.lstTax.Items.Add(oItem)
-        End While
-        oReader.Close()
+        Try
+            While oReader.Read()
+                oItem = New clsRpItem
+                oItem.Title = CStr(oReader("Title"))
+                oItem.Abbreviation = CStr(oReader("Abbreviation"))
+                oItem.Family = Support.cEnum.RpItemFamily.Ded_Base
+                oItem.IdItem = CInt(CShort(oReader("Id")))
+                Me.lstTax.Items.Add(oItem)
+            End While
+        Finally
+            oReader.Close()
+        End Try
 
         ' Other Items
         Me.lstOther.Items.Clear()
@@ -450,6 +458,7 @@ Public Class frmRxDP_Department_Setup_1099_Supp
         Dim frm As New frmRxDP_Breakout_Setup(Me.alBreakout, Me.rpid)
         frm.ShowDialog()
         Me.alBreakout = frm._resultItems
+        frm.Dispose()
         Me.LoadBreakoutListBox()
     End Sub
 
@@ -643,6 +652,7 @@ Public Class frmRxDP_Department_Setup_1099_Supp
         Dim oItem As New clsRpItem
 
         Dim dropBox As RenbeTix.Controls.DropBox = CType(sender, RenbeTix.Controls.DropBox)
+        If Not e.Data.GetDataPresent(Me.oDataFormat.Name) Then Exit Sub
         For Each oItem In oReport._rpItems
             If oItem.Index = dropBox.RpItem.Index Then oItem.Status = Support.cEnum.Status.Deleted : Exit For
         Next
@@ -665,12 +675,13 @@ Public Class frmRxDP_Department_Setup_1099_Supp
     End Sub
 
     ''' <summary>
-    ''' Any mouse down on a heading box, even an empty one, clears the box and marks its current
-    ''' item Deleted before the drag starts. Releasing the drag outside a box therefore removes the
-    ''' heading, and dropping it on another box moves it.
+    ''' A mouse down on a heading box that shows an item clears the box and marks that item
+    ''' Deleted before the drag starts. Releasing the drag outside a box therefore removes the
+    ''' heading, and dropping it on another box moves it. An empty box starts no drag.
     ''' </summary>
     Private Sub DropItem_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles drp00.MouseDown, drp01.MouseDown, drp02.MouseDown, drp03.MouseDown, drp04.MouseDown, drp05.MouseDown, drp06.MouseDown, drp07.MouseDown, drp08.MouseDown, drp09.MouseDown, drp010.MouseDown
         Dim dropBox As RenbeTix.Controls.DropBox = CType(sender, RenbeTix.Controls.DropBox)
+        If Not oReport._rpItems.Contains(dropBox.RpItem) Then Exit Sub
         Me.lngNewItemIndex = Me.lngNewItemIndex + 1
         Dim oItem As New clsRpItem, oRp As clsRpItem
         oItem.Family = dropBox.RpItem.Family
