@@ -357,6 +357,7 @@ Public Class frmRxDP_Department_Setup_Supp
         Dim oBreakout_Setup As New frmRxDP_Breakout_Setup(moBreakout, moIdentifier)
         oBreakout_Setup.ShowDialog()
         moBreakout = oBreakout_Setup._resultItems
+        oBreakout_Setup.Dispose()
         RefreshBreakouts()
     End Sub
     ''' <summary>
@@ -531,6 +532,7 @@ Public Class frmRxDP_Department_Setup_Supp
         Dim oHazard As RenbeTix.Controls.DropBox
 
         oHazard = CType(sender, RenbeTix.Controls.DropBox)
+        If Not e.Data.GetDataPresent(mForm_Format.Name) Then Exit Sub
         For Each oRpItem In moReport._rpItems
             If oRpItem.Index = oHazard.RpItem.Index Then
                 oRpItem.Status = cEnum.Status.DELETED
@@ -562,6 +564,7 @@ Public Class frmRxDP_Department_Setup_Supp
         Dim oDataObject As DataObject
 
         oDropBox = CType(sender, RenbeTix.Controls.DropBox)
+        If Not moReport._rpItems.Contains(oDropBox.RpItem) Then Exit Sub
         miHeaderNum += 1
         oItem = New clsRpItem
         oItem.Family = oDropBox.RpItem.Family
