@@ -54,19 +54,22 @@ Public Class frmRxLV_Balances_Setup
       cmd.CommandText = "SELECT Id, Title, ShortTitle FROM aCoLv WHERE Status = " & _
             Status.Active & " AND RecordType <> " & RecordType.Ot & " ORDER BY ListPosition"
       dr = cmd.ExecuteReader()
-      lstLv.Items.Clear()
-      lstLv.DisplayMember = "Title"
-      Dim rpi As clsRpItem
-      Do While dr.Read
-         rpi = New clsRpItem
-         rpi.Title = CType(dr("Title"), String)
-         rpi.Abbreviation = CType(dr("ShortTitle"), String)
-         rpi.Family = RpItemFamily.LV
-         ' An Id outside the Short range makes this conversion fail.
-         rpi.IdItem = CType(dr("Id"), Short)
-         lstLv.Items.Add(rpi)
-      Loop
-      dr.Close()
+      Try
+         lstLv.Items.Clear()
+         lstLv.DisplayMember = "Title"
+         Dim rpi As clsRpItem
+         Do While dr.Read
+            rpi = New clsRpItem
+            rpi.Title = CType(dr("Title"), String)
+            rpi.Abbreviation = CType(dr("ShortTitle"), String)
+            rpi.Family = RpItemFamily.LV
+            ' An Id outside the Short range makes this conversion fail.
+            rpi.IdItem = CType(dr("Id"), Short)
+            lstLv.Items.Add(rpi)
+         Loop
+      Finally
+         dr.Close()
+      End Try
 
       RefreshDropBoxes()
 
@@ -85,6 +88,7 @@ Public Class frmRxLV_Balances_Setup
          ' Drag a new copy rather than the list entry, so one leave type can sit in several
          ' columns, each with its own Index.
          Dim rpi As New RenbeTix.Support.clsRpItem
+         rpi.Title = rpiFrom.Title
          rpi.Abbreviation = rpiFrom.Abbreviation
          rpi.Family = rpiFrom.Family
          rpi.IdItem = rpiFrom.IdItem
@@ -105,6 +109,7 @@ Public Class frmRxLV_Balances_Setup
 
       Dim rpi As New clsRpItem, drp As RenbeTix.Controls.DropBox
       drp = CType(sender, RenbeTix.Controls.DropBox)
+      If Not e.Data.GetDataPresent(m_format.Name) Then Exit Sub
 
       ' Retire whatever item already holds this column first, so each column shows at most one NW
       ' item after the refresh.
@@ -143,6 +148,11 @@ Public Class frmRxLV_Balances_Setup
          drp010.MouseDown, drp011.MouseDown
 
       Dim drp As RenbeTix.Controls.DropBox = CType(sender, RenbeTix.Controls.DropBox)
+
+      ' A blank box holds no report item, so there is nothing to drag.
+      If Not m_hw.RpItemAL.Contains(drp.RpItem) Then
+         Exit Sub
+      End If
 
       ' Each drag gets a fresh Index. drp_DragDrop finds the item to retire by matching Index, so
       ' copies must never share one.
@@ -271,9 +281,9 @@ Public Class frmRxLV_Balances_Setup
       Dim rpi As clsRpItem
       Dim bOutsideRange As Boolean = False
       For Each rpi In m_hw.RpItemAL
-         ' The check counts every item, including retired ones. For example, with 4 columns an
+         ' The check counts only shown (NW) items. For example, with 4 columns an
          ' item in column 6 triggers the prompt.
-         If rpi.ColNumber > Convert.ToInt32(nudColumns.Value) Then
+         If rpi.Status = Status.NW AndAlso rpi.ColNumber > Convert.ToInt32(nudColumns.Value) Then
             bOutsideRange = True
             Exit For
          End If
