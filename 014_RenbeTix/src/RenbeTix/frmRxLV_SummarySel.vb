@@ -22,10 +22,6 @@ Public Class frmRxLV_SummarySel
     End Sub
 #End Region
 
-    Private Sub frmRxLV_SummarySel_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        Global.Reports.AppState.Session.FormStack.Pop()
-    End Sub
-
     Private Sub frmRxLV_SummarySel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim cmd As New OleDbCommand
         cmd.Connection = Global.Reports.AppState.Company.Connection
@@ -50,9 +46,15 @@ Public Class frmRxLV_SummarySel
         End While
         dta.Close()
 
-        ' The buttons all read the selected item, so this assumes the query returned at least one
-        ' row; index 0 is out of range on an empty list.
-        lst.SelectedIndex = 0
+        ' The buttons all read the selected item, so the first row is selected, or with no rows
+        ' the buttons are disabled.
+        If lst.Items.Count > 0 Then
+            lst.SelectedIndex = 0
+        Else
+            btnOK.Enabled = False
+            btnLayout.Enabled = False
+            btnSetup.Enabled = False
+        End If
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
