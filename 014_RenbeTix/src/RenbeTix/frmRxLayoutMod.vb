@@ -68,8 +68,7 @@ Public Class frmRxLayoutMod
 
     ''' <summary>
     ''' Fills every control from mo_Layout and the printer settings. It runs on load and again after
-    ''' Page Setup, so it also resets copies, the checkboxes and the title style to what mo_Layout
-    ''' holds.
+    ''' Page Setup, which then puts back the copies, checkboxes and title style shown before.
     ''' </summary>
     Private Sub GetCustomPageSetup()
         Dim lo_Pgs As PageSettings = New PageSettings
@@ -218,7 +217,7 @@ Public Class frmRxLayoutMod
         Dim lo_PSz As PaperSize = Nothing
         Dim lo_PSr As PaperSource = Nothing
         Dim lo_Pgr As PrinterSettings = New PrinterSettings
-        lo_Pgr.PrinterName = Reports.AppState.Session2.User.PrinterName
+        lo_Pgr.PrinterName = If(Reports.AppState.Session2.SettingsStore.GetSetting("Program", "Printer Option", "User") = "User", Reports.AppState.Session2.User.PrinterName, Reports.AppState.Session2.SettingsStore.Persisted.PrinterName)
         ' A For Each over a variable declared outside the loop leaves it on the last item when
         ' nothing matches. In that case the printer's last paper size or source is used.
         For Each lo_PSz In lo_Pgr.PaperSizes
@@ -265,8 +264,17 @@ Public Class frmRxLayoutMod
                 Reports.AppState.Session2.SettingsStore.Persisted.PaperSource = mo_Layout.PaperSourceKind
                 Reports.AppState.Session2.SettingsStore.Persisted.PaperSourceName = mo_Layout.PaperSourceName
             End If
-            ' This refresh reloads all controls from mo_Layout, not only the page setup fields.
+            ' This refresh reloads all controls from mo_Layout, so the unsaved control values are
+            ' kept and put back afterwards.
+            Dim ld_Copies = nudCopies.Value
+            Dim lb_DateStamp = chkDateStamp.Checked
+            Dim lb_PageNumber = chkPageNumber.Checked
+            Dim li_Style = cboTitleStyle.SelectedIndex
             GetCustomPageSetup()
+            nudCopies.Value = ld_Copies
+            chkDateStamp.Checked = lb_DateStamp
+            chkPageNumber.Checked = lb_PageNumber
+            cboTitleStyle.SelectedIndex = li_Style
         End If
 
     End Sub
@@ -288,6 +296,7 @@ Public Class frmRxLayoutMod
                 txtTitleFont.Text = cGen.FontDescription(lo_FntD.Font, False)
             End If
         End If
+        lo_FntD.Dispose()
     End Sub
 
     Private Sub btnHeadingFont_Click(ByVal ac_Sender As Object, ByVal ac_E As System.EventArgs) Handles btnHeadingFont.Click
@@ -306,6 +315,7 @@ Public Class frmRxLayoutMod
                 txtHeadingFont.Text = cGen.FontDescription(lo_FntD.Font, False)
             End If
         End If
+        lo_FntD.Dispose()
     End Sub
 
     Private Sub btnBodyFont_Click(ByVal ac_Sender As Object, ByVal ac_E As System.EventArgs) Handles btnBodyFont.Click
@@ -324,6 +334,7 @@ Public Class frmRxLayoutMod
                 txtBodyFont.Text = cGen.FontDescription(lo_FntD.Font, False)
             End If
         End If
+        lo_FntD.Dispose()
     End Sub
 
     Private Sub btnPreview_Click(ByVal ac_Sender As Object, ByVal ac_E As System.EventArgs) Handles btnPreview.Click
