@@ -109,6 +109,7 @@ Public Class frmRxLayoutMod_Mini
                 txtBodyFont.Text = cGen.FontDescription(lo_Font.Font, False)
             End If
         End If
+        lo_Font.Dispose()
 
     End Sub
 
