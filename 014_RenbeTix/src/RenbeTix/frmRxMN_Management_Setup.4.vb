@@ -521,45 +521,54 @@ Partial Public Class frmRxMN_Management_Setup
         cmd.Connection = AppState.Company.Connection
         cmd.CommandText = "SELECT Id, Title, Abbreviation FROM aCoInc WHERE Status = " & AccountStatus.Active & " ORDER BY ListPosition"
         reader = cmd.ExecuteReader
-        lstInc.Items.Clear()
-        lstInc.DisplayMember = "Title"
-        Do While reader.Read
-            rpItem = New clsRpItem
-            rpItem.Title = reader("Title")
-            rpItem.Abbreviation = reader("Abbreviation")
-            rpItem.Family = RpItemFamily.EmployeeIncome
-            rpItem.IdItem = CType(reader("Id"), Short)
-            lstInc.Items.Add(rpItem)
-        Loop
-        reader.Close()
+        Try
+            lstInc.Items.Clear()
+            lstInc.DisplayMember = "Title"
+            Do While reader.Read
+                rpItem = New clsRpItem
+                rpItem.Title = reader("Title")
+                rpItem.Abbreviation = reader("Abbreviation")
+                rpItem.Family = RpItemFamily.EmployeeIncome
+                rpItem.IdItem = CType(reader("Id"), Short)
+                lstInc.Items.Add(rpItem)
+            Loop
+        Finally
+            reader.Close()
+        End Try
 
         cmd.CommandText = "SELECT Id, Title, Abbreviation FROM aCoDed WHERE Status = " & AccountStatus.Active & " AND TaxDed = " & DeductionTaxStatus.RegisterDeduction & " ORDER BY ListPosition"
         reader = cmd.ExecuteReader
-        lstDed.Items.Clear()
-        lstDed.DisplayMember = "Title"
-        Do While reader.Read
-            rpItem = New clsRpItem
-            rpItem.Title = reader("Title")
-            rpItem.Abbreviation = reader("Abbreviation")
-            rpItem.Family = RpItemFamily.EmployeeDeduction
-            rpItem.IdItem = CType(reader("Id"), Short)
-            lstDed.Items.Add(rpItem)
-        Loop
-        reader.Close()
+        Try
+            lstDed.Items.Clear()
+            lstDed.DisplayMember = "Title"
+            Do While reader.Read
+                rpItem = New clsRpItem
+                rpItem.Title = reader("Title")
+                rpItem.Abbreviation = reader("Abbreviation")
+                rpItem.Family = RpItemFamily.EmployeeDeduction
+                rpItem.IdItem = CType(reader("Id"), Short)
+                lstDed.Items.Add(rpItem)
+            Loop
+        Finally
+            reader.Close()
+        End Try
 
         cmd.CommandText = "SELECT Id, Title, Abbreviation FROM aCoLv WHERE Status = " & AccountStatus.Active & " AND RecordType <> " & LeaveRecordType.Hours & " ORDER BY ListPosition"
         reader = cmd.ExecuteReader
-        lstLv.Items.Clear()
-        lstLv.DisplayMember = "Title"
-        Do While reader.Read
-            rpItem = New clsRpItem
-            rpItem.Title = reader("Title")
-            rpItem.Abbreviation = reader("Abbreviation")
-            rpItem.Family = RpItemFamily.EmployeeLv
-            rpItem.IdItem = CType(reader("Id"), Short)
-            lstLv.Items.Add(rpItem)
-        Loop
-        reader.Close()
+        Try
+            lstLv.Items.Clear()
+            lstLv.DisplayMember = "Title"
+            Do While reader.Read
+                rpItem = New clsRpItem
+                rpItem.Title = reader("Title")
+                rpItem.Abbreviation = reader("Abbreviation")
+                rpItem.Family = RpItemFamily.EmployeeLv
+                rpItem.IdItem = CType(reader("Id"), Short)
+                lstLv.Items.Add(rpItem)
+            Loop
+        Finally
+            reader.Close()
+        End Try
         _dragIndex = 100
         RefreshDropBoxes()
 
