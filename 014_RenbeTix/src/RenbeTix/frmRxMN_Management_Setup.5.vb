@@ -198,7 +198,11 @@ Partial Public Class frmRxMN_Management_Setup
       DropBox30.DragEnter, DropBox31.DragEnter, DropBox32.DragEnter, DropBox33.DragEnter, DropBox34.DragEnter, _
       DropBox35.DragEnter
 
-    e.Effect = DragDropEffects.Copy
+    If e.Data.GetDataPresent(_itemFormat.Name) Then
+      e.Effect = DragDropEffects.Copy
+    Else
+      e.Effect = DragDropEffects.None
+    End If
 
   End Sub
 
@@ -217,6 +221,13 @@ Partial Public Class frmRxMN_Management_Setup
     _dragIndex += 1
 
     Dim oItm As clsRpItem
+
+    '_____Only a box that holds a report item can be dragged from
+    Dim bHeld As Boolean = False
+    For Each oItm In _reportItems._rpItems
+      If oItm Is oObj.RpItem Then bHeld = True : Exit For
+    Next
+    If Not bHeld Then Return
 
     '_____Copy the item held by the drop box
     Dim oRpTemp As New clsRpItem()
@@ -541,6 +552,7 @@ Partial Public Class frmRxMN_Management_Setup
     Dim frmHR As frmRxMN_Management_Setup_NewHire
     frmHR = New frmRxMN_Management_Setup_NewHire
     frmHR.ShowDialog()
+    frmHR.Dispose()
   End Sub
 
 #End Region
