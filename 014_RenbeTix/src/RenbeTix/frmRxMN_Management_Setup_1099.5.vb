@@ -98,6 +98,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
         Dim dropped As New clsRpItem
         Dim targetBox As Controls.DropBox = CType(s, Controls.DropBox)
+        If Not t.Data.GetDataPresent(_dataFormat.Name) Then Exit Sub
         ' For the selected report item, look in the item list
         ' for an item with this index.  If found, set the Item Level
         ' of the list Item to DELETE.
@@ -207,6 +208,13 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
         Dim dragData As DataObject
         Dim dragged As Controls.DropBox = CType(s, Controls.DropBox)
+
+        ' Only a box holding an item from the list starts a drag.
+        Dim isFilled As Boolean = False
+        For Each listItem As clsRpItem In _managementOptions._rpItems
+            If listItem Is dragged.RpItem Then isFilled = True
+        Next listItem
+        If Not isFilled Then Exit Sub
 
         _nextItemIndex += 1
         Dim item As New clsRpItem
