@@ -60,11 +60,11 @@ Namespace RenbeTix
         End Sub
 
         Private Sub chkWH_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkWH.CheckedChanged
-            cboWH.Enabled = chkWH.Checked
+            cboWH.Enabled = chkIdentification.Checked And chkWH.Checked
         End Sub
 
         Private Sub chkUI_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkUI.CheckedChanged
-            cboUI.Enabled = chkUI.Checked
+            cboUI.Enabled = chkIdentification.Checked And chkUI.Checked
         End Sub
 
         Private Sub btnOK_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOK.Click
