@@ -51,6 +51,7 @@ Public Class frmRxOT_CoAddress_Setup
         For i = 1 To 21
             e.Graphics.DrawLine(Pen, 0, CInt(pnlPaper.Height / 22) * i, pnlPaper.Width, CInt(pnlPaper.Height / 22) * i)
         Next
+        Pen.Dispose()
     End Sub
 
     Private Sub ScrollBar_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles ScrollBar.Scroll
