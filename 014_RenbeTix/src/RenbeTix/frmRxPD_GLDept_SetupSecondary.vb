@@ -102,6 +102,7 @@ Public Class frmRxPD_GLDept_SetupSecondary
             frm = New frmRxPD_GLDept_SetupSecondary(mo, Me.Location)
         End If
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
