@@ -961,6 +961,7 @@ Public Class frmRxSM_Summary_Setup_1099 : Inherits System.Windows.Forms.Form
       ' drag that ends outside the grid leaves nothing behind.
       l_O = CType(l_ListBox.Items(l_ItemIdx), clsRpItem)
       l_RpItm = New clsRpItem()
+      l_RpItm.Title = l_O.Title
       l_RpItm.Abbreviation = l_O.Abbreviation
       l_RpItm.Family = l_O.Family
       l_RpItm.IdItem = l_O.IdItem
@@ -1025,6 +1026,7 @@ Public Class frmRxSM_Summary_Setup_1099 : Inherits System.Windows.Forms.Form
     Dim lo_RpItem As clsRpItem
 
     l_DropBox = CType(ao_Sender, DropBox)
+    If Not ae_E.Data.GetDataPresent(Me.m_Format.Name) Then Exit Sub
 
     ' The item the target cell holds is found by Index and marked Deleted, so a drop replaces
     ' whatever the cell showed. If no list item has that Index, nothing is marked.
@@ -1142,6 +1144,7 @@ Public Class frmRxSM_Summary_Setup_1099 : Inherits System.Windows.Forms.Form
 
     ' Get the selected item.
     l_DropBox = CType(ao_Sender, DropBox)
+    If Not Me.m_RxSummaryOL.RpItemAL.Contains(l_DropBox.RpItem) Then Exit Sub
 
     ' Create the report item.
     Me.m_dragCounter += 1
