@@ -508,13 +508,18 @@ Public Class frmRxTX_Retirement_Setup
         ' * Write the report setup values.
         ' *******************************************************************
 
-        intTemp = CType(cboRpBase.SelectedItem, cListItem).Id
-        ' Each combo needs a selected item here, because SelectedItem is cast and its Id read
-        ' directly.
-        Reports.ReportPrinterBase.WriteDefaultSetting(mrpi, "Id Base Deduction", CStr(intTemp))
+        If cboRpBase.SelectedItem IsNot Nothing Then
+            intTemp = CType(cboRpBase.SelectedItem, cListItem).Id
+            ' A deduction setting is left as it was when its combo has nothing selected. The name
+            ' format combo needs a selected item here, because SelectedItem is cast and its Id read
+            ' directly.
+            Reports.ReportPrinterBase.WriteDefaultSetting(mrpi, "Id Base Deduction", CStr(intTemp))
+        End If
 
-        intTemp = CType(cboRpMatch.SelectedItem, cListItem).Id
-        Reports.ReportPrinterBase.WriteDefaultSetting(mrpi, "Id Match Deduction", CStr(intTemp))
+        If cboRpMatch.SelectedItem IsNot Nothing Then
+            intTemp = CType(cboRpMatch.SelectedItem, cListItem).Id
+            Reports.ReportPrinterBase.WriteDefaultSetting(mrpi, "Id Match Deduction", CStr(intTemp))
+        End If
 
         intTemp = CType(cboEmFormat.SelectedItem, cListItem).Id
         Reports.ReportPrinterBase.WriteDefaultSetting(mrpi, "Name Format", CStr(intTemp))
@@ -700,7 +705,11 @@ Public Class frmRxTX_Retirement_Setup
 
     Private Sub DropGrpItem_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles drp03.DragEnter, drp02.DragEnter, drp01.DragEnter, drp13.DragEnter, drp12.DragEnter, drp11.DragEnter, drp10.DragEnter, drp00.DragEnter, drp04.DragEnter, drp24.DragEnter, drp23.DragEnter, drp22.DragEnter, drp21.DragEnter, drp20.DragEnter, drp14.DragEnter
         ' Only open cells get here, because closed cells have AllowDrop False.
-        e.Effect = DragDropEffects.Copy
+        If e.Data.GetDataPresent(mfmt.Name) Then
+            e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
+        End If
     End Sub
 
 #End Region
@@ -719,6 +728,18 @@ Public Class frmRxTX_Retirement_Setup
         Dim obj As DataObject
 
         drp = CType(sender, DropBox)
+
+        ' An empty cell holds a blank item that is not in the list, so no drag starts from it.
+        Dim blnInList As Boolean = False
+        For Each rpiFrom In mlst._rpItems
+            If rpiFrom Is drp.RpItem Then
+                blnInList = True
+                Exit For
+            End If
+        Next
+        If Not blnInList Then
+            Exit Sub
+        End If
 
         ' The moved copy gets a new Index so that it is distinct from the source entry being
         ' marked Removed below.
