@@ -53,7 +53,11 @@ Public Class frmRxTX_US_W2_Options
     End Sub
 
     Private Sub lblPos_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lblPos00.DragEnter, lblPos01.DragEnter, lblPos10.DragEnter, lblPos11.DragEnter
-        e.Effect = DragDropEffects.Copy
+        If e.Data.GetDataPresent(PosFormatId.Name) Then
+            e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
+        End If
     End Sub
 
     Private Sub lblPos_DragDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lblPos00.DragDrop, lblPos01.DragDrop, lblPos10.DragDrop, lblPos11.DragDrop
