@@ -183,9 +183,11 @@ Public Class frmRxTX_US_W2_Setup
         ' They stay saved even if this dialog is then cancelled.
         SaveData()
 
-        Dim lo_SickPayDialog As New frmRxTX_US_W2_SickPay(myW2)
+        Using lo_SickPayDialog As New frmRxTX_US_W2_SickPay(myW2)
 
-        lo_SickPayDialog.ShowDialog()
+            lo_SickPayDialog.ShowDialog()
+
+        End Using
 
     End Sub
 
