@@ -164,10 +164,10 @@ Public Class frmRxToFile
             sd.DefaultExt = "txt"
 
             ' Display the save dialog
-            sd.ShowDialog()
-
-            ' Get the file name
-            txtFile.Text = sd.FileName
+            If sd.ShowDialog() = DialogResult.OK Then
+                ' Get the file name
+                txtFile.Text = sd.FileName
+            End If
         Catch
             ' User must have canceled out
         Finally
@@ -209,10 +209,10 @@ Public Class frmRxToFile
             cd.DefaultExt = "exe"
 
             ' Display the open dialog
-            cd.ShowDialog()
-
-            ' Get the file name
-            txtRun.Text = cd.FileName
+            If cd.ShowDialog() = DialogResult.OK Then
+                ' Get the file name
+                txtRun.Text = cd.FileName
+            End If
         Catch
             ' User must have canceled out
         Finally
