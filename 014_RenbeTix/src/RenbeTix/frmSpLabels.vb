@@ -111,18 +111,21 @@ Public Class frmSpLabels
                 iCB.Connection = Reports.AppState.Company.Connection
                 iCB.CommandText = lsSQL
                 iRd = iCB.ExecuteReader
-                Me.lst.Items.Clear()
-                Me.lst.DisplayMember = "Display"
-                Do While iRd.Read = True
-                    lId = CInt(iRd.Item("Id"))
-                    ' Every name column must be non-null here, because CStr of a DBNull throws.
-                    lsName = cGen.FormatName(Reports.AppState.Company.NameFormat, CStr(iRd.Item("FirstName")), CStr(iRd.Item("MiddleName")), CStr(iRd.Item("LastName")), CStr(iRd.Item("Prefix")), CStr(iRd.Item("Suffix")))
-                    liPos = lst.Items.Add(New cListItem(lsName, lId))
-                    If lId = clsPMain.IdSelected Then
-                        lst.SelectedIndex = liPos
-                    End If
-                Loop
-                iRd.Close()
+                Try
+                    Me.lst.Items.Clear()
+                    Me.lst.DisplayMember = "Display"
+                    Do While iRd.Read = True
+                        lId = CInt(iRd.Item("Id"))
+                        ' First and last name must be non-null here, because CStr of a DBNull throws.
+                        lsName = cGen.FormatName(Reports.AppState.Company.NameFormat, CStr(iRd.Item("FirstName")), iRd.Item("MiddleName").ToString, CStr(iRd.Item("LastName")), iRd.Item("Prefix").ToString, iRd.Item("Suffix").ToString)
+                        liPos = lst.Items.Add(New cListItem(lsName, lId))
+                        If lId = clsPMain.IdSelected Then
+                            lst.SelectedIndex = liPos
+                        End If
+                    Loop
+                Finally
+                    iRd.Close()
+                End Try
             Case RpIdentifier.Person
                 lsSQL = "SELECT Id, Prefix, LastName, FirstName, MiddleName, Suffix FROM aRc "
                 lsSQL &= "WHERE Status = " & 1 & " "
@@ -133,17 +136,20 @@ Public Class frmSpLabels
                 iCB.Connection = Reports.AppState.Company.Connection
                 iCB.CommandText = lsSQL
                 iRd = iCB.ExecuteReader
-                Me.lst.Items.Clear()
-                Me.lst.DisplayMember = "Display"
-                Do While iRd.Read = True
-                    lId = CInt(iRd.Item("Id"))
-                    lsName = cGen.FormatName(Reports.AppState.Company.NameFormat, CStr(iRd.Item("FirstName")), CStr(iRd.Item("MiddleName")), CStr(iRd.Item("LastName")), CStr(iRd.Item("Prefix")), CStr(iRd.Item("Suffix")))
-                    liPos = lst.Items.Add(New cListItem(lsName, lId))
-                    If lId = clsPMain.IdSelected Then
-                        lst.SelectedIndex = liPos
-                    End If
-                Loop
-                iRd.Close()
+                Try
+                    Me.lst.Items.Clear()
+                    Me.lst.DisplayMember = "Display"
+                    Do While iRd.Read = True
+                        lId = CInt(iRd.Item("Id"))
+                        lsName = cGen.FormatName(Reports.AppState.Company.NameFormat, CStr(iRd.Item("FirstName")), iRd.Item("MiddleName").ToString, CStr(iRd.Item("LastName")), iRd.Item("Prefix").ToString, iRd.Item("Suffix").ToString)
+                        liPos = lst.Items.Add(New cListItem(lsName, lId))
+                        If lId = clsPMain.IdSelected Then
+                            lst.SelectedIndex = liPos
+                        End If
+                    Loop
+                Finally
+                    iRd.Close()
+                End Try
         End Select
         ' If no row matched IdSelected, the first row is selected so Preview and Print have
         ' something to work on.
