@@ -377,9 +377,9 @@ Public Class frmSpLabelsSet
                 End Select
 
                 lstLabel.Items.Add(obj)
-                ' The name format is enabled only while an active item with IdItem 2 is on the
-                ' label. The family of the item is not checked.
-                If obj.IdItem = 2 Then f = True 'employee name is selected
+                ' The name format is enabled only while an active management item with IdItem 2
+                ' is on the label.
+                If obj.Family = cEnum.RpItemFamily.rpmanItz AndAlso obj.IdItem = 2 Then f = True 'employee name is selected
             End If
         Next
 
@@ -421,7 +421,11 @@ Public Class frmSpLabelsSet
         ' Nothing is added unless an item is selected.
         If lstItems.SelectedIndex < 0 Then Exit Sub
 
-        Dim obj As clsRpItem = CType(lstItems.SelectedItem, clsRpItem)
+        Dim objSrc As clsRpItem = CType(lstItems.SelectedItem, clsRpItem)
+        Dim obj As New clsRpItem()
+        obj.Title = objSrc.Title
+        obj.Family = objSrc.Family
+        obj.IdItem = objSrc.IdItem
 
         _NewItemIndex += 1
         ' A fresh Index lets Remove and OK tell this entry apart from the others.
@@ -537,6 +541,7 @@ Public Class frmSpLabelsSet
 
         ' Reads the clsRpItem stored under the same format name in lstItems_MouseDown.
         o = CType(e.Data.GetData(_Format.Name), clsRpItem)
+        If o Is Nothing Then Exit Sub
 
         'prepare for insert
         o.LinNumber = 0
