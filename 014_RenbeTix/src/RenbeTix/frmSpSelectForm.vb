@@ -179,14 +179,15 @@ Public Class frmSpSelectForm
     End Sub
 
     ''' <summary>
-    ''' A double-click on the list confirms the entry the same way as OK. Double-click is not
-    ''' blocked when OK is disabled.
+    ''' A double-click on the list confirms the entry the same way as OK. Double-click does
+    ''' nothing when no entry is selected.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As System.Object, _
                             ByVal e As System.EventArgs) Handles btnOK.Click, lst.DoubleClick
 
         ' The caller's selection is changed before the form closes, so the caller sees the new
         ' selection as soon as the dialog returns.
+        If lst.SelectedItem Is Nothing Then Exit Sub
         doSelect()
         Me.Close()
 
@@ -222,7 +223,7 @@ Public Class frmSpSelectForm
         ' The chosen entry's Id is the match key. For the two group lists it is the fixed index 0
         ' to 7 and is passed to Support.cGen.BitCheck with each row's Groups value; for the other
         ' lists it is the table Id and is compared for equality with the row's IdDp, IdJ1, IdJ2 or
-        ' IdJ3 value. When the list is empty, SelectedItem is Nothing and reading Id throws.
+        ' IdJ3 value.
         liContext = CType(lst.SelectedItem, cListItem).Id
         ' This one command on the shared connection is reused for every row with new CommandText.
         ' That costs one database round trip per item in the calling list, so a list of 500 rows
