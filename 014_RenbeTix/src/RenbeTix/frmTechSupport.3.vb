@@ -137,7 +137,7 @@ Namespace RenbeTix
             Dim p As New Process
 
             p.StartInfo.FileName = "cmd"
-            p.StartInfo.Arguments = System.IO.Path.GetDirectoryName(txtProgCommon.Text)
+            p.StartInfo.WorkingDirectory = System.IO.Path.GetDirectoryName(txtProgCommon.Text)
             p.Start()
 
         End Sub
@@ -284,7 +284,7 @@ Namespace RenbeTix
             Dim p As New Process
 
             p.StartInfo.FileName = "cmd"
-            p.StartInfo.Arguments = System.IO.Path.GetDirectoryName(txtCoDatabase.Text)
+            p.StartInfo.WorkingDirectory = System.IO.Path.GetDirectoryName(txtCoDatabase.Text)
             p.Start()
 
         End Sub
@@ -547,8 +547,12 @@ Namespace RenbeTix
             Dim em As Integer, pd As Date
             Dim dr As OleDbDataReader, cmd As OleDbCommand
 
-            ' This assumes both an employee and a date are selected. It is reached only through
+            ' This assumes an employee is selected whenever a date is. It is reached only through
             ' the date list's SelectedIndexChanged.
+            If lstPyDates.SelectedIndex = -1 Then
+                Return
+            End If
+
             em = DirectCast(lstPyEmployees.SelectedItem, cListItem).Id
             pd = DirectCast(lstPyDates.SelectedItem, cListDate).ListDate
             txtPy.Text = ""
@@ -595,10 +599,10 @@ Namespace RenbeTix
 
         Private Sub UpdatePayRecordButtons(ByVal sender As Object, ByVal e As EventArgs) Handles txtPy.TextChanged
 
-            ' IsNumeric accepts text such as "2.5" or a value past the Integer range. CInt in the
-            ' handler then rounds "2.5" to 2 (banker's rounding) or throws OverflowException on
-            ' the large value.
-            If IsNumeric(txtPy.Text) Then
+            ' Only whole numbers within the Integer range enable rpbPy, so CInt in the handler
+            ' always converts the text exactly.
+            Dim n As Integer
+            If Integer.TryParse(txtPy.Text, n) Then
                 rpbPy.Enabled = True
             Else
                 rpbPy.Enabled = False
@@ -866,6 +870,10 @@ Namespace RenbeTix
             Dim em As Integer, pd As Date
             Dim dr As OleDbDataReader, cmd As OleDbCommand
 
+            If lstPaDates.SelectedIndex = -1 Then
+                Return
+            End If
+
             em = DirectCast(lstPaRecipients.SelectedItem, cListItem).Id
             pd = DirectCast(lstPaDates.SelectedItem, cListDate).ListDate
             txtPa.Text = ""
@@ -907,9 +915,10 @@ Namespace RenbeTix
 
         Private Sub UpdatePaRecordButtons(ByVal sender As Object, ByVal e As EventArgs) Handles txtPa.TextChanged
 
-            ' The same IsNumeric gate applies as for payroll ids, so fractional or too-large text
-            ' reaches CInt in OpenPaRecord.
-            If IsNumeric(txtPa.Text) Then
+            ' The same whole-number gate applies as for payroll ids, so only text within the
+            ' Integer range reaches CInt in OpenPaRecord.
+            Dim n As Integer
+            If Integer.TryParse(txtPa.Text, n) Then
                 rpbPa.Enabled = True
             Else
                 rpbPa.Enabled = False
