@@ -12,7 +12,6 @@ Partial Public Class frmTechSupport
 
     Private Sub RemoveTimesheetData() Handles rpbAction_Time.ClickRun
 
-        ' If the delete throws, no message is shown and the error is dropped.
         Try
 
             Dim dbCmd As New OleDb.OleDbCommand
@@ -26,6 +25,7 @@ Partial Public Class frmTechSupport
             MessageBox.Show("Timesheet data associated with modified payroll records removed", "Timesheet Data", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
+            MessageBox.Show("Timesheet data could not be removed." & vbCrLf & ex.Message, "Timesheet Data", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -76,6 +76,7 @@ Partial Public Class frmTechSupport
             MessageBox.Show("Company Income GUIDs updated.", "Company Income Records", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
+            MessageBox.Show("Company Income GUIDs could not be updated." & vbCrLf & ex.Message, "Company Income Records", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -103,6 +104,7 @@ Partial Public Class frmTechSupport
             MessageBox.Show("Company Compensation GUIDs updated.", "Company Compensation Records", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
+            MessageBox.Show("Company Compensation GUIDs could not be updated." & vbCrLf & ex.Message, "Company Compensation Records", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -128,6 +130,7 @@ Partial Public Class frmTechSupport
             MessageBox.Show("Department GUIDs updated.", "Department Records", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
+            MessageBox.Show("Department GUIDs could not be updated." & vbCrLf & ex.Message, "Department Records", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -153,6 +156,7 @@ Partial Public Class frmTechSupport
             MessageBox.Show("Employee GUIDs updated.", "Employee Records", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
+            MessageBox.Show("Employee GUIDs could not be updated." & vbCrLf & ex.Message, "Employee Records", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -178,6 +182,7 @@ Partial Public Class frmTechSupport
             MessageBox.Show("Recipient GUIDs updated.", "Recipient Records", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
+            MessageBox.Show("Recipient GUIDs could not be updated." & vbCrLf & ex.Message, "Recipient Records", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -203,6 +208,7 @@ Partial Public Class frmTechSupport
             MessageBox.Show("Company Deductions GUIDs updated.", "Company Deduction Records", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
+            MessageBox.Show("Company Deductions GUIDs could not be updated." & vbCrLf & ex.Message, "Company Deduction Records", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -230,6 +236,7 @@ Partial Public Class frmTechSupport
                 MessageBox.Show("All employees reset", "Reset Monthly Employment", MessageBoxButtons.OK)
 
             Catch ex As Exception
+                MessageBox.Show("Monthly employment could not be reset." & vbCrLf & ex.Message, "Reset Monthly Employment", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             End Try
 
@@ -307,6 +314,9 @@ Partial Public Class frmTechSupport
                 MessageBox.Show("Calculation Complete", "Calculate", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             Catch ex As Exception
+                Reports.AppState.MainForm.ProgressEnd()
+                Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
+                MessageBox.Show("Calculation stopped; " & Math.Max(pyCount - 1, 0) & " payroll record(s) were calculated and saved." & vbCrLf & ex.Message, "Calculate", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             End Try
 
