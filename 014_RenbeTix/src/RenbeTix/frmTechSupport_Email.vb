@@ -11,7 +11,7 @@ Public Class frmTechSupport_Email
     Private Sub btnSend_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSend.Click
 
         'This is set below...
-        Dim vMail As System.Net.Mail.MailMessage
+        Dim vMail As System.Net.Mail.MailMessage = Nothing
         Dim vSMTP As System.Net.Mail.SmtpClient
         Dim vAttachment As System.Net.Mail.Attachment = Nothing
         Dim vBackupFile As String = ""
@@ -134,6 +134,13 @@ Public Class frmTechSupport_Email
         Catch ex As Exception
             MessageBox.Show(ex.ToString)
         Finally
+            ' Releases the backup file if sending did not complete, then removes it.
+            If vAttachment IsNot Nothing Then vAttachment.Dispose()
+            If vMail IsNot Nothing Then vMail.Dispose()
+            Try
+                If File.Exists(vBackupFile) Then File.Delete(vBackupFile)
+            Catch
+            End Try
             Cursor.Current = Cursors.Default
         End Try
 
