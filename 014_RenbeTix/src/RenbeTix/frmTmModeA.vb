@@ -37,6 +37,7 @@ Public Class frmTmModeA
     ''' </summary>
     Dim mv_Filled As Boolean         ' Screen has been filled
     Dim mv_Changed As Boolean        ' changes to the screen have been made
+    Dim mv_LoadedDate As Date
 
 #End Region
 
@@ -88,21 +89,30 @@ Public Class frmTmModeA
         '
         DateInput.Value = Now
         mv_Filled = True
+        Call RefreshData()
         cGen.SendTab()
         mv_Changed = False
 
     End Sub
     ''' <summary>
     ''' Reloading the grid throws away unsaved edits, which is why the day buttons save before they
-    ''' change the date.
+    ''' change the date, and a date picked here asks first.
     ''' </summary>
     Private Sub DatePicker1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateInput.ValueChanged
+        If mv_Changed Then
+            If DateInput.Value.Date = mv_LoadedDate.Date Then Return
+            If MessageBox.Show("Discard the unsaved changes?", "Timesheet Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+                DateInput.Value = mv_LoadedDate
+                Return
+            End If
+        End If
         '
         ' Refresh Weekday and data
         '
         DayOfWeekBox.Text = DateInput.Value.DayOfWeek.ToString()
         Call RefreshData()
         mv_Changed = False
+        mv_LoadedDate = DateInput.Value
 
     End Sub
 
@@ -351,8 +361,8 @@ Public Class frmTmModeA
 
             ElseIf IsNumeric(vp_Hrs) Then
                 vp_Hours = CDec(vp_Hrs)
-                ' Only values above 24 are rejected here, so 24 itself is accepted.
-                If vp_Hours > 24 Then
+                ' Values below 0 or above 24 are rejected here, so 24 itself is accepted.
+                If vp_Hours > 24 OrElse vp_Hours < 0 Then
                     vp_Ok = False
                 Else
                     vp_Ok = True
@@ -465,7 +475,7 @@ Public Class frmTmModeA
             EntryGrid.Row(pa_Row).Cell(5).ForeColor = SystemColors.ControlText
         ElseIf IsNumeric(vp_Hrs) Then
             vp_Hours = CDec(vp_Hrs)
-            If vp_Hours > 24 Then
+            If vp_Hours > 24 OrElse vp_Hours < 0 Then
                 vp_Status(1) = cEnum.Status.cBadHours
                 EntryGrid.Row(pa_Row).Cell(5).ForeColor = Color.Red
             Else
@@ -478,7 +488,7 @@ Public Class frmTmModeA
             vp_Status(1) = cEnum.Status.cBadHours
             EntryGrid.Row(pa_Row).Cell(5).ForeColor = Color.Red
         End If
-        EntryGrid.Row(pa_Row).Cell(4).Text = CInt(vp_Status(0))
+        EntryGrid.Row(pa_Row).Cell(4).Text = CInt(vp_Status(1))
         EntryGrid.Row(pa_Row).Cell(0).Text = TGeneral.GetOverallStatus(vp_Status)
         '
         ' Set the red flag for the status
