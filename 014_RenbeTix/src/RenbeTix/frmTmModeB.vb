@@ -35,6 +35,7 @@ Public Class frmTmModeB
     Dim mo_ClockOption As ppTmClockOption
     Dim mo_RoundOption As ppTmRoundOption
     Dim mo_EmAL As ArrayList            'list of employees
+    Dim md_LoadedDate As Date
 
 #End Region
 
@@ -84,18 +85,27 @@ Public Class frmTmModeB
         DateSelector.Value = Now
 
         mb_InUse = True
+        ShowValues()
         Support.cGen.SendTab()
         mb_ValuesUpdated = False
     End Sub
 
     ''' <summary>
-    ''' Changing the date reloads the grid, so any unsaved edits for the old date are dropped; the
-    ''' arrow and Save buttons save before they change it.
+    ''' Changing the date reloads the grid; unsaved edits for the old date are dropped only when the
+    ''' user agrees. The arrow and Save buttons save before they change it.
     ''' </summary>
     Private Sub dtp_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateSelector.ValueChanged
+        If mb_InUse AndAlso mb_ValuesUpdated Then
+            If DateSelector.Value.Date = md_LoadedDate.Date Then Return
+            If MessageBox.Show("Discard the unsaved changes?", "Timesheet Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+                DateSelector.Value = md_LoadedDate
+                Return
+            End If
+        End If
         DayOfWeekTextBox.Text = CType(DateSelector.Value.DayOfWeek, DayOfWeek).ToString
         ShowValues()
         mb_ValuesUpdated = False
+        md_LoadedDate = DateSelector.Value
     End Sub
 
     Private Sub Form_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
@@ -296,6 +306,7 @@ Public Class frmTmModeB
                         o_Tm.PunchOut = New Date(Me.DateSelector.Value.Year, Me.DateSelector.Value.Month, Me.DateSelector.Value.Day, CInt(s_Date.Substring(0, 2)), CInt(s_Date.Substring(3, 2)), CInt(s_Date.Substring(6, 2)))
                         o_Tm.Hours = CDec(c_Hours)     'Hours
                         o_Tm.Save()
+                        EntryGrid.Row(i_Row).Cell(3).Text = CStr(o_Tm.Id)
                     End If
                 Else
                     o_Tm = New TimeEntry(j_Id_aTm)
