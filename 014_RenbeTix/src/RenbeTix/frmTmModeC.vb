@@ -63,6 +63,7 @@ Public Class frmTmModeC
     Private mppTmClockOption As ppTmClockOption
     Private mppTmRoundOption As ppTmRoundOption
     Private mao_EmAL As ArrayList
+    Private mdt_LoadedDate As Date
 
 #End Region
 
@@ -123,6 +124,7 @@ Public Class frmTmModeC
 
         dtp.Value = Now
         mbln_OkToSave = True
+        GridLoad()
         cGen.SendTab()
         ' Cleared last so that nothing raised during setup leaves the form marked as changed.
         mbln_DataHasChanged = False
@@ -130,10 +132,18 @@ Public Class frmTmModeC
     End Sub
 
     ''' <summary>
-    ''' The buttons that step the date save first; this handler itself only reloads from the
-    ''' database and clears the change flag.
+    ''' The buttons that step the date save first; this handler asks before dropping unsaved
+    ''' edits, then reloads from the database and clears the change flag.
     ''' </summary>
     Private Sub DateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtp.ValueChanged
+
+        If mbln_OkToSave AndAlso mbln_DataHasChanged Then
+            If dtp.Value.Date = mdt_LoadedDate.Date Then Return
+            If MessageBox.Show("Discard the unsaved changes?", "Timesheet Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+                dtp.Value = mdt_LoadedDate
+                Return
+            End If
+        End If
 
         'update the multiple emp grid
         Me.txtDayOfWeek.Text = CType(dtp.Value.DayOfWeek, System.DayOfWeek).ToString
@@ -141,6 +151,7 @@ Public Class frmTmModeC
 
         'reload the screen based on the new date
         mbln_DataHasChanged = False
+        mdt_LoadedDate = dtp.Value
 
     End Sub
 
