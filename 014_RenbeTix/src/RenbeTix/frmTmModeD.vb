@@ -63,6 +63,7 @@ Partial Public Class frmTmModeD
     Private mf_RoundOption As TGeneral.ppTmRoundOption
     Private mf_EmAL As ArrayList
     Private mf_CurRowIndex As Integer
+    Private mf_LoadedDate As Date
     Private mf_PregressStatus() As Status
     Private mf_ModeAR() As TGeneral.ppTmMode
     Private mc_RpIc As New ArrayList
@@ -70,7 +71,7 @@ Partial Public Class frmTmModeD
 
     Private Sub FormatForm(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' Held False while columns are built and the date is first set, so GetTimesheet does
+        ' Held False while columns are built, so GetTimesheet does
         ' nothing meanwhile.
         mf_Loading = False
 
@@ -133,10 +134,10 @@ Partial Public Class frmTmModeD
         lo_Bitmap = New System.Drawing.Bitmap(btnRight.Image)
         lo_Bitmap.MakeTransparent(Color.White)
         btnRight.Image = lo_Bitmap
-        DateSelector.Value = Now()
 
         ' From here on a date change reloads the grid.
         mf_Loading = True
+        DateSelector.Value = Now()
 
         cGen.SendTab()
 
@@ -287,7 +288,7 @@ Partial Public Class frmTmModeD
                             ln_Hours = CDec(ls_Message)
                             ' Only hourly items are capped. The test is greater than 24, so
                             ' exactly 24 is accepted.
-                            If ln_Hours > 24 Then
+                            If ln_Hours > 24 OrElse ln_Hours < 0 Then
                                 lf_DataIsValid = False
                             Else
                                 lf_DataIsValid = True
@@ -442,7 +443,7 @@ Partial Public Class frmTmModeD
         Dim lo_Rp As clsRpItem
 
         ' Stays off until FormatForm has built the columns. Date changes raised earlier, including
-        ' the designer's initial Value and the Now() assignment, do not load rows.
+        ' the designer's initial Value, do not load rows.
         If Not mf_Loading Then Exit Sub
 
         Cursor.Current = Cursors.WaitCursor
@@ -460,6 +461,7 @@ Partial Public Class frmTmModeD
         ln_Rows = -1
 
         EntryGrid.Clear()
+        mf_CurRowIndex = -1
 
         For Each lo_Item In mf_EmAL
 
@@ -583,7 +585,7 @@ Partial Public Class frmTmModeD
             Dim ln_Hours As Decimal = CDec(ls_Cell)
             Select Case mf_ModeAR(ln_Index)
                 Case TGeneral.ppTmMode.DHourly_Mode
-                    If ln_Hours > 24 Then
+                    If ln_Hours > 24 OrElse ln_Hours < 0 Then
                         mf_PregressStatus(ln_Index) = Status.Invalid
                         EntryGrid.Row(ai_Row).Cell(3 + (ln_Index - 1) * 3 + 2).ForeColor = Color.Red
                     Else
@@ -621,11 +623,26 @@ Partial Public Class frmTmModeD
 
     End Sub
 
+    Private Sub EntryGrid_DataChanged() Handles EntryGrid.DataChanged
+
+        mf_DataChange = True
+
+    End Sub
+
     Private Sub DateSelector_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateSelector.ValueChanged
+
+        If mf_Loading AndAlso mf_DataChange Then
+            If DateSelector.Value.Date = mf_LoadedDate.Date Then Return
+            If MessageBox.Show("Discard the unsaved changes?", "Timesheet Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+                DateSelector.Value = mf_LoadedDate
+                Return
+            End If
+        End If
 
         DayOfWeekBox.Text = DateSelector.Value.DayOfWeek.ToString
         GetTimesheet()
         mf_DataChange = False
+        mf_LoadedDate = DateSelector.Value
 
     End Sub
 
