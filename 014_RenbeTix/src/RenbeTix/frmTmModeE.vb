@@ -202,6 +202,10 @@ Public Class frmTmModeE
       Call RowReFresh()
       grd.EnterAtBottom = False
       grd.Focus()
+    Else
+      RemoveHandler dtp.ValueChanged, AddressOf dtp_ValueChanged
+      dtp.Value = md_StartDate
+      AddHandler dtp.ValueChanged, AddressOf dtp_ValueChanged
     End If
   End Sub
 
@@ -278,7 +282,7 @@ Public Class frmTmModeE
         l_Valid = True
       ElseIf IsNumeric(ls_Hr) Then
         Val = CDec(ls_Hr)
-        If Val > 24 Then
+        If Val > 24 OrElse Val < 0D Then
           l_Valid = False
         Else
           l_Valid = True
@@ -361,7 +365,7 @@ Public Class frmTmModeE
       grd.Row(p_Row).Cell(5).ForeColor = SystemColors.ControlText
     ElseIf IsNumeric(s_Hr) Then
       Hours = CDec(s_Hr)
-      If Hours > 24 Then
+      If Hours > 24 OrElse Hours < 0D Then
           eStatus(1) = cEnum.Status.xxAddError
           grd.Row(p_Row).Cell(5).ForeColor = Color.Red
       Else
