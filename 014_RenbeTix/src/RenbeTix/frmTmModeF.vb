@@ -226,12 +226,14 @@ Public Class frmTmModeF
         'results of save or no is handled in EnterData.
         Dim lbSkipSave As Boolean   'keeps track of weather we should save data.
 
-        ' True means reload for the new date. Nothing is saved in this handler. mdStartDate
+        ' True means reload for the new date. Yes saves through EnterData before the reload. mdStartDate
         ' changes only together with a reload, so EnterData's row dates match the rows shown.
         lbSkipSave = True
         If mbEdit = True Then
             If MessageBox.Show("Do you want to save the current data?", "Save Current Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then
                 lbSkipSave = False
+            Else
+                lbSkipSave = EnterData()
             End If
         End If
         If lbSkipSave Then
@@ -239,6 +241,8 @@ Public Class frmTmModeF
             InitDateData()
             EntryGrid.EnterAtBottom = False
             EntryGrid.Focus()
+        Else
+            StartDatePicker.Value = mdStartDate
         End If
     End Sub
 
