@@ -333,6 +333,8 @@ Public Class frmTmModeG
             ' Any answer but Yes leaves wvk_StartDate and the grid as they were.
             If li_Ans <> System.Windows.Forms.DialogResult.Yes Then
                 lb_Change = False
+            ElseIf fb_ProcessChanges() = False Then
+                lb_Change = False
             End If
         End If
         '----------------------------------------------------------------------
@@ -344,6 +346,8 @@ Public Class frmTmModeG
             sb_Display()
             EntryGrid.EnterAtBottom = False
             EntryGrid.Focus()
+        Else
+            StartDatePicker.Value = wvk_StartDate
         End If
 
     End Sub
@@ -434,8 +438,8 @@ Public Class frmTmModeG
                 '--------------------------------------------------------------
                 le_Mode = wva_Mode(li_Field)
                 ' An Id of 0 means the cell has no stored record: a nonzero value inserts a new
-                ' entry, and zero saves nothing. Any other Id loads that record, and then zero
-                ' marks it ToBeDeleted while any other value updates its Hours.
+                ' entry, and zero saves nothing. Any other Id that is not locked loads that record,
+                ' and then zero marks it ToBeDeleted while any other value updates its Hours.
                 li_Id = CType(EntryGrid.Row(li_Em).Cell(3 + (li_Field - 1) * 3).Text, Integer)
                 ls_Temp = EntryGrid.Row(li_Em).Cell(3 + (li_Field - 1) * 3 + 2).Text
 
@@ -449,7 +453,7 @@ Public Class frmTmModeG
                             lu_Hours = CType(ls_Temp, Decimal)
                             ' Only hourly items are capped, at 24 per day. Piece, sales and other
                             ' items accept any number.
-                            If lu_Hours > 24 Then
+                            If lu_Hours > 24 OrElse lu_Hours < 0 Then
                                 lb_ValidEntry = False
                             Else
                                 lb_ValidEntry = True
@@ -513,7 +517,7 @@ Public Class frmTmModeG
                                     lc_Tm.Save()
                                 End If
                         End Select
-                    Else
+                    ElseIf EntryGrid.Row(li_Em).Cell(3 + (li_Field - 1) * 3 + 1).Text <> CType(Status.Locked, String) Then
                         lc_Tm = New TimeEntry(li_Id)
                         If lu_Hours = 0 Then
                             lc_Tm.Status = Status.ToBeDeleted
@@ -581,12 +585,15 @@ Public Class frmTmModeG
         Dim ls_Temp As String
         Dim li_Item As Integer
 
-        ' The status array is kept for one row at a time. Moving to another row starts it fresh,
-        ' so the Status column sums up only the cells edited since entering this row.
+        ' The status array is rebuilt from this row's status cells, so the Status column sums up
+        ' every cell of the row.
         If wvi_OldRow <> ai_CurRow Then
-            ReDim wva_Status(wvc_RpItemAL.Count)
             wvi_OldRow = ai_CurRow
         End If
+        ReDim wva_Status(wvc_RpItemAL.Count)
+        For li_Item = 1 To wvc_RpItemAL.Count
+            wva_Status(li_Item) = CType(CType(EntryGrid.Row(ai_CurRow).Cell(3 + ((li_Item - 1) * 3) + 1).Text, Integer), Status)
+        Next
 
         If EntryGrid.Row(ai_CurRow).Cell(ai_CurCol).Text Is Nothing Then
             ls_Temp = ""
@@ -606,7 +613,7 @@ Public Class frmTmModeG
             lu_Hours = CType(ls_Temp, Decimal)
             Select Case wva_Mode(li_Item)
                 Case ppTmMode.GHourly_Mode
-                    If lu_Hours > 24 Then
+                    If lu_Hours > 24 OrElse lu_Hours < 0 Then
                         wva_Status(li_Item) = Status.BadHours
                         ' Out-of-range text is left as typed and only shown in red.
                         ' fb_ProcessChanges checks it again and counts it as an error.
@@ -639,6 +646,10 @@ Public Class frmTmModeG
         End If
         EntryGrid.Refresh()
 
+    End Sub
+
+    Private Sub EntryGrid_DataChanged() Handles EntryGrid.DataChanged
+        wvl_SaveCount = True
     End Sub
 
     Private Sub btnSaveClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSaveClose.Click
