@@ -219,7 +219,7 @@ Public Class frmTmModeH
 
         'Set Date
         ld_Bg = CDate(Reports.AppState.Company.atx( _
-                                         "Timesheet", "Current Date", CStr(ld_Bg)))
+                                         "Timesheet", "Mode H Current Date", CStr(ld_Bg)))
         dtpDate.Value = ld_Bg
 
         chkEnding.Checked = CBool(Reports.AppState.Company.atx( _
@@ -532,8 +532,8 @@ Public Class frmTmModeH
 
     ''' <summary>
     ''' Turns txtHours into one or two entries in mal_Tm. It returns True when the text is blank
-    ''' (nothing added) or when entries were added. Zero or non-numeric text returns False, so
-    ''' callers that check it neither save nor move on.
+    ''' (nothing added) or when entries were added. Zero, negative or non-numeric text returns
+    ''' False, so callers that check it neither save nor move on.
     ''' </summary>
     Private Function Validate_Entry() As Boolean
         '----- Define Local Variables
@@ -544,7 +544,7 @@ Public Class frmTmModeH
         Dim lco_In As Integer
 
         '----- Validate New Hours
-        If IsNumeric(txtHours.Text) AndAlso CDec(txtHours.Text) <> 0 Then
+        If IsNumeric(txtHours.Text) AndAlso CDec(txtHours.Text) > 0 Then
             ldc_Ht = CDec(txtHours.Text)
             ldc_Ed = 0
             ldc_Ew = 0
@@ -691,7 +691,7 @@ Public Class frmTmModeH
                         Dim ldc_OT As Decimal
                         Dim ldc_Rg As Decimal
 
-                        If ldc_Ew > md_CutPayroll Then 'A: OT
+                        If ldc_Ew >= md_CutPayroll Then 'A: OT
                             'Regular: None
                             'Overtime: This
                             Add_Normal()
@@ -725,11 +725,11 @@ Public Class frmTmModeH
                             'Regular
                             'Overtime
                             ldc_OT = ldc_Ew + ldc_Ht - md_CutPayroll
-                            ' ldc_Rg counts only the new entry's hours over the daily cutoff, not
-                            ' earlier hours that day. With cutoff 8 and 10 new hours it is 2. With
-                            ' 6 new hours it is 0.
-                            If ldc_Ht >= md_CutDaily Then
-                                ldc_Rg = ldc_Ht - md_CutDaily
+                            ' ldc_Rg counts the day's hours over the daily cutoff, including
+                            ' earlier hours that day. With cutoff 8, none earlier and 10 new hours
+                            ' it is 2. With 6 new hours it is 0.
+                            If ldc_Ed + ldc_Ht >= md_CutDaily Then
+                                ldc_Rg = ldc_Ed + ldc_Ht - md_CutDaily
                             Else
                                 ldc_Rg = 0
                             End If
@@ -1084,6 +1084,10 @@ Public Class frmTmModeH
             dtpEnding.Value = dtpBeginning.Value
         End If
 
+        '----- Set Current Date MinMax
+        dtpDate.MinDate = New Date(1753, 1, 1)
+        dtpDate.MaxDate = New Date(2100, 12, 31)
+
         '----- Force Current Date to be between Beginning and Ending
         If dtpDate.Value < dtpBeginning.Value Then
             dtpDate.Value = dtpBeginning.Value
@@ -1092,9 +1096,6 @@ Public Class frmTmModeH
             dtpDate.Value = dtpEnding.Value
         End If
 
-        '----- Set Current Date MinMax
-        dtpDate.MinDate = "1/1/1753"
-        dtpDate.MaxDate = "12/31/2100"
         dtpDate.MinDate = dtpBeginning.Value
         dtpDate.MaxDate = dtpEnding.Value
 
@@ -1262,10 +1263,10 @@ Public Class frmTmModeH
         Dim ls_Abbreviation As String = Reports.JobRecord.GetAbbreviation(li_New, RenbeTix.Support.cEnum.JobType.Department)
         For Each lob_Tm In mal_Tm
             With lob_Tm
-                ' Every other entry takes the new department, including loaded and Discarded ones.
-                ' mal_Tm must already exist when cboDp first gets a selection. RefreshForm assigns
-                ' mal_Tm before FillAsCurrent selects.
-                If .Status <> RenbeTix.Support.cEnum.Status.Custom_Readonly Then
+                ' Only entries not yet saved (Id 0) take the new department. Entries loaded from
+                ' the database keep their own. mal_Tm must already exist when cboDp first gets a
+                ' selection. RefreshForm assigns mal_Tm before FillAsCurrent selects.
+                If .Id = 0 Then
                     .IdDp = li_New
                     .DpAbbreviation = ls_Abbreviation
                 End If
