@@ -196,7 +196,7 @@ Public Class frmTmModeJ
             dtpBeginning.Value = Today
         End If
 
-        ldt_Date = AppState.Company.atx("Timesheet", "Current Date", ldt_Date)
+        ldt_Date = AppState.Company.atx("Timesheet", "Mode J Current Date", ldt_Date)
         dtpDate.Value = ldt_Date
 
         chkEnding.Checked = AppState.Company.atx("Timesheet", "Mode J Ending Lock", "0")
@@ -784,8 +784,8 @@ Public Class frmTmModeJ
 
         ' The bounds are widened first so the new minimum is never set against an old maximum
         ' below it, or the reverse.
-        dtpDate.MinDate = "1/1/1753"
-        dtpDate.MaxDate = "12/31/2100"
+        dtpDate.MinDate = New Date(1753, 1, 1)
+        dtpDate.MaxDate = New Date(2100, 12, 31)
 
         dtpDate.MinDate = dtpBeginning.Value
         dtpDate.MaxDate = dtpEnding.Value
@@ -954,9 +954,9 @@ Public Class frmTmModeJ
         lst_DpAb = JobRecord.GetAbbreviation(lin_IdDp, JobType.Department)
 
         For Each lob_Tm In mal_Tr
-            ' The new department is applied to every entry except those in OldVoid status,
-            ' including ones loaded from the database, so it is saved with them.
-            If lob_Tm.Status <> Status.OldVoid Then
+            ' Only entries not yet saved (Id 0) take the new department. Entries loaded from
+            ' the database keep their own.
+            If lob_Tm.Id = 0 Then
                 lob_Tm.IdDp = lin_IdDp
                 lob_Tm.DpAbbreviation = lst_DpAb
             End If
@@ -1068,6 +1068,8 @@ Public Class frmTmModeJ
             ' The calculator result is written back to the current cell with two decimals.
             IncomeGrid.CurrentText = Format(lsp_Calculator.Value, "0.00")
         End If
+
+        lsp_Calculator.Dispose()
 
     End Sub
 
