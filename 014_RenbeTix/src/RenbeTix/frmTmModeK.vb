@@ -175,7 +175,7 @@ Public Class frmTmModeK
         If chkBeginning.Checked _
         Then dtpBeginning.Value = dt1 _
         Else dtpBeginning.Value = Today
-        dt1 = CDate(AppState.Company.GetSetting("Timesheet", "Current Date", CStr(dt1)))
+        dt1 = CDate(AppState.Company.GetSetting("Timesheet", "Mode K Current Date", CStr(dt1)))
         dtpDate.Value = dt1
         chkEnding.Checked = CBool(AppState.Company.GetSetting("Timesheet", "Mode K Ending Lock", "0"))
         dt1 = CDate(AppState.Company.GetSetting("Timesheet", "Mode K Ending Date", CStr(dt1.AddDays(4))))
@@ -546,6 +546,7 @@ Public Class frmTmModeK
         Dim F_Inc As Income2
         Dim ModeE As TGeneral.ppTmMode
         Dim Tm1 As TimeEntry
+        Dim StartCount As Integer = DifferI.Count
         For Row = 0 To grd.Rows - 1
 
             ' * Get row info.
@@ -605,6 +606,7 @@ Public Class frmTmModeK
                                 Else
                                     ' Returns before grd.Clear, so the typed values stay in the
                                     ' grid for correction.
+                                    DifferI.RemoveRange(StartCount, DifferI.Count - StartCount)
                                     Return False
                                 End If
 
@@ -616,6 +618,7 @@ Public Class frmTmModeK
                                     ' Punch out uses the same date as punch in.
                                     Tm1.PunchOut = New DateTime(dtpDate.Value.Year, dtpDate.Value.Month, dtpDate.Value.Day, CType(NewTimeS.Substring(0, 2), Integer), CType(NewTimeS.Substring(3, 2), Integer), CType(NewTimeS.Substring(6, 2), Integer))
                                 Else
+                                    DifferI.RemoveRange(StartCount, DifferI.Count - StartCount)
                                     Return False
                                 End If
 
@@ -819,7 +822,8 @@ Public Class frmTmModeK
 
     Private Sub Btn_RightDate()
         ' * Right date.
-        If GetDifferL() Then ShowDifferL()
+        If Not GetDifferL() Then Return
+        ShowDifferL()
         Dim NewDate As DateTime = dtpDate.Value.AddDays(1)
         If NewDate <= dtpEnding.Value Then dtpDate.Value = NewDate
         ShowIncome()
@@ -828,7 +832,8 @@ Public Class frmTmModeK
 
     Private Sub lblLeftDate_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLeftDate.Click
         ' * Left date.
-        If GetDifferL() Then ShowDifferL()
+        If Not GetDifferL() Then Return
+        ShowDifferL()
         Dim NewDate As DateTime = dtpDate.Value.AddDays(-1)
         If NewDate >= dtpBeginning.Value Then dtpDate.Value = NewDate
         ShowIncome()
@@ -1047,9 +1052,9 @@ Public Class frmTmModeK
         Dim Tm1 As TimeEntry
         Dim DpAbbreviation As String = JobRecord.GetAbbreviation(IdDp, cEnum.JobType.Department)
         For Each Tm1 In DifferI
-            ' Every entry not marked ToBeDeleted follows the new department, including entries
-            ' loaded from the database.
-            If Tm1.Status <> cEnum.Status.ToBeDeleted Then
+            ' Only entries not yet saved (Id 0) follow the new department. Entries loaded from
+            ' the database keep their own.
+            If Tm1.Id = 0 Then
                 Tm1.IdDp = IdDp
                 Tm1.DpAbbreviation = DpAbbreviation
             End If
@@ -1209,6 +1214,8 @@ Public Class frmTmModeK
             ' The result is written back with two decimals, so 12.5 becomes "12.50".
             grd.CurrentText = Format(frmCalc.Value, "0.00")
         End If
+
+        frmCalc.Dispose()
 
     End Sub
 
