@@ -105,10 +105,12 @@ Public Class frmTmModeL
 
         'Get the answer from the user, if appropriate.
         lb_Continue = True
-        ' Only a Yes answer moves to the new date. With any other answer m_d_StartDate and the
-        ' grid stay as they were.
+        ' Only a Yes answer moves to the new date. With any other answer m_d_StartDate, the grid
+        ' and the picker stay as they were.
         If m_b_DataChanged Then
             If MessageBox.Show("Do you want to save the current data?", "Save Current Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) <> DialogResult.Yes Then
+                lb_Continue = False
+            ElseIf Not SaveData() Then
                 lb_Continue = False
             End If
         End If
@@ -119,6 +121,8 @@ Public Class frmTmModeL
             LoadData()
             Me.grd.EnterAtBottom = False
             Me.grd.Focus()
+        Else
+            Me.dtp.Value = m_d_StartDate
         End If
 
     End Sub
@@ -530,6 +534,8 @@ Public Class frmTmModeL
         Dim ls_Hours1, ls_Hours2 As String
 
         'Validate and process the time.
+        lae_StatusArray(1) = CType(CInt(Me.grd.Row(row).Cell(4).Text), Status)
+        lae_StatusArray(2) = CType(CInt(Me.grd.Row(row).Cell(9).Text), Status)
         If col = 5 Or col = 6 Then
 
             'Get and validate the time.
