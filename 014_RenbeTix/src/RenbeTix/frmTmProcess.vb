@@ -43,7 +43,7 @@ Public Class frmTmProcess
         dtpStart.Value = Today.Subtract(New TimeSpan(6, 0, 0, 0))
         dtpEnd.Value = Today
         ' The pay date year must equal AppState.Program.Year, or OK rejects it.
-        dtpPayDate.Value = New Date(CInt("2009"), Today.Month, Today.Day)
+        dtpPayDate.Value = New Date(CInt(AppState.Program.Year), Today.Month, Math.Min(Today.Day, Date.DaysInMonth(CInt(AppState.Program.Year), Today.Month)))
     End Sub
 
     Private Sub dtpStart_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpStart.ValueChanged
@@ -178,7 +178,7 @@ Public Class frmTmProcess
             lbProcess = True
 
             If lbSkipExisting Then
-                AppState.Session.Co.Cmd.CommandText = "SELECT Count(*) as Total FROM aPy WHERE IdEm = " & lik.Id & " AND Status = " & CInt(cEnum.Status.Active) & " AND PayDate = #" & dtpPayDate.Value & "#"
+                AppState.Session.Co.Cmd.CommandText = "SELECT Count(*) as Total FROM aPy WHERE IdEm = " & lik.Id & " AND Status = " & CInt(cEnum.Status.Active) & " AND PayDate = #" & dtpPayDate.Value.ToString("MM\/dd\/yyyy HH\:mm\:ss") & "#"
                 If CInt(AppState.Session.Co.Cmd.ExecuteScalar) > 0 Then
                     lbProcess = False
                     lhg.Result = "Skipped, existing payroll record found."
@@ -237,7 +237,7 @@ Public Class frmTmProcess
                     ' Only Closed punches are selected. Marking them Processed after a successful
                     ' save keeps them out of any later run. ORDER BY PunchIn is required by the
                     ' daily grouping in ProcessHours.
-                    AppState.Session.Co.Cmd.CommandText = "SELECT * FROM aTm WHERE Status = " & CInt(cEnum.Status.Closed) & " AND IdEm = " & lik.Id & " AND PunchIn BETWEEN #" & ldtStartBeg & "# AND #" & ldtEndBeg & "# ORDER BY PunchIn"
+                    AppState.Session.Co.Cmd.CommandText = "SELECT * FROM aTm WHERE Status = " & CInt(cEnum.Status.Closed) & " AND IdEm = " & lik.Id & " AND PunchIn BETWEEN #" & ldtStartBeg.ToString("MM\/dd\/yyyy HH\:mm\:ss") & "# AND #" & ldtEndBeg.ToString("MM\/dd\/yyyy HH\:mm\:ss") & "# ORDER BY PunchIn"
 
                     lda = New System.Data.OleDb.OleDbDataAdapter
                     lda.SelectCommand = AppState.Session.Co.Cmd
