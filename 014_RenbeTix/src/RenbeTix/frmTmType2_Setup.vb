@@ -355,7 +355,7 @@ Partial Public Class frmTmType2_Setup
       ObsoleteItem.Status = RenbeTix.Support.cEnum.Status.Active
       ObsoleteItem.RpIdentifier = RpIdentifier.TimesheetData
 
-      mItems.Add(ObsoleteItem)
+      If Not mItems.Contains(ObsoleteItem) Then mItems.Add(ObsoleteItem)
 
       Display()
 
@@ -373,14 +373,17 @@ Partial Public Class frmTmType2_Setup
 
       DrpBox = CType(sender, RenbeTix.Controls.DropBox)
 
-      For Each ObsoleteItem In mItems
-         If ObsoleteItem.Index = DrpBox.RpItem.Index Then
+      For Each item As RenbeTix.Support.clsRpItem In mItems
+         If item.Index = DrpBox.RpItem.Index Then
 
+            ObsoleteItem = item
             ObsoleteItem.Status = RenbeTix.Support.cEnum.Status.ToDelete
             Exit For
 
          End If
       Next
+
+      If ObsoleteItem Is Nothing Then Exit Sub
 
       DrpBox.RpItem = New clsRpItem
 
@@ -481,16 +484,17 @@ Partial Public Class frmTmType2_Setup
 
    Private Sub DoHelp()
 
-      ' DOther_Mode shares the Tm_ModeG topic; GOther_Mode matches no case and opens no topic.
+      ' The modes are grouped as in the constructor.
       Select Case mMode
          Case TGeneral.ppTmMode.DHourly_Mode, _
               TGeneral.ppTmMode.DPiece_Mode, _
-              TGeneral.ppTmMode.DSales_Mode
+              TGeneral.ppTmMode.DSales_Mode, _
+              TGeneral.ppTmMode.DOther_Mode
             cGen.ShowHelpTopic(AppState.MainForm, "Tm_ModeD")
-         Case TGeneral.ppTmMode.DOther_Mode, _
-              TGeneral.ppTmMode.GHourly_Mode, _
+         Case TGeneral.ppTmMode.GHourly_Mode, _
               TGeneral.ppTmMode.GPiece_Mode, _
-              TGeneral.ppTmMode.GSales_Mode
+              TGeneral.ppTmMode.GSales_Mode, _
+              TGeneral.ppTmMode.GOther_Mode
             cGen.ShowHelpTopic(AppState.MainForm, "Tm_ModeG")
       End Select
 
