@@ -48,13 +48,17 @@ Public Class frmTmType4_Setup
         Next
     End Sub
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Dim zClockOption As TGeneral.ppTmClockOption = _
-            CType(cboClockOption.SelectedItem, cListItem).Id
-        ' Saved in the same integer-text form that Load reads back.
-        AppState.Company.SaveSetting("Timesheet", "Type-4 Clock Option", CStr(zClockOption))
-        Dim zRoundOption As TGeneral.ppTmRoundOption = _
-            CType(cboRoundOption.SelectedItem, cListItem).Id
-        AppState.Company.SaveSetting("Timesheet", "Type-4 Round Option", CStr(zRoundOption))
+        If cboClockOption.SelectedItem IsNot Nothing Then
+            Dim zClockOption As TGeneral.ppTmClockOption = _
+                CType(cboClockOption.SelectedItem, cListItem).Id
+            ' Saved in the same integer-text form that Load reads back.
+            AppState.Company.SaveSetting("Timesheet", "Type-4 Clock Option", CStr(zClockOption))
+        End If
+        If cboRoundOption.SelectedItem IsNot Nothing Then
+            Dim zRoundOption As TGeneral.ppTmRoundOption = _
+                CType(cboRoundOption.SelectedItem, cListItem).Id
+            AppState.Company.SaveSetting("Timesheet", "Type-4 Round Option", CStr(zRoundOption))
+        End If
         Me.Close()
     End Sub
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
