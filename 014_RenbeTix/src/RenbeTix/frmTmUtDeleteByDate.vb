@@ -1,7 +1,7 @@
 Namespace RenbeTix
 ''' <summary>
 ''' Lists timesheet dates and, after confirmation, deletes every aTm record whose PunchIn falls on a
-''' selected date.
+''' selected date and whose Status is not 11.
 ''' </summary>
 Public Class frmTmUtDeleteByDate
     Public Sub New()
@@ -29,8 +29,9 @@ Public Class frmTmUtDeleteByDate
             ' Each date runs as its own statement with no transaction, so an error part way leaves
             ' earlier dates already deleted.
             For Each lbDate As cListDate In lst.SelectedItems
-                ' DateValue drops the time part, so every punch on that calendar day matches.
-                cmd.CommandText = "DELETE FROM aTm WHERE DateValue(PunchIn) = ?"
+                ' DateValue drops the time part, so every punch on that calendar day matches unless
+                ' its Status is 11.
+                cmd.CommandText = "DELETE FROM aTm WHERE DateValue(PunchIn) = ? AND Status <> " & CStr(11)
                 cmd.Parameters.Clear()
                 cmd.Parameters.Add("?", OleDb.OleDbType.Date).Value = lbDate.ListDate
                 cmd.ExecuteNonQuery()
