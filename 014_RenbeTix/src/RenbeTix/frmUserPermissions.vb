@@ -63,6 +63,7 @@ Public Class frmUserPermissions
         mUseEvents = False
         Call LoadCompanies()
         If cbo.Items.Count > 0 Then
+            If cbo.SelectedIndex < 0 Then cbo.SelectedIndex = 0
             ' Events are enabled before LoadData so that later combo changes save and reload. The
             ' Calc methods switch them off and on around each tri-state update.
             Me.Show()
@@ -119,7 +120,7 @@ Public Class frmUserPermissions
 
     ''' <summary>
     ''' Fills the combo with active companies in ListPosition order and preselects the company
-    ''' currently open. Any error is swallowed and leaves the list as far as it was filled. An empty
+    ''' currently open. Any error is reported and leaves the list as far as it was filled. An empty
     ''' list makes LoadUser report that there are no companies.
     ''' </summary>
     Private Function LoadCompanies() As Boolean
@@ -149,6 +150,7 @@ Public Class frmUserPermissions
             rdr.Close()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             ' The shared program connection is opened here, so it is closed on every path, but
             ' only if the open succeeded.
