@@ -802,10 +802,12 @@ Partial Public Class frmMain
             ' display new password form
             lfrm_PWNew = New frmMainPasswordNew(cEnum.PasswordType.SystemWide)
             lfrm_PWNew.ShowDialog()
+            lfrm_PWNew.Dispose()
         Else
             ' display change password form
             lfrm_PW = New frmMainPasswordChange(cEnum.PasswordType.SystemWide)
             lfrm_PW.ShowDialog()
+            lfrm_PW.Dispose()
         End If
     End Sub
 
@@ -821,10 +823,12 @@ Partial Public Class frmMain
             ' display new password form
             lfrm_PWNew = New frmMainPasswordNew(cEnum.PasswordType.CompanyWide)
             lfrm_PWNew.ShowDialog()
+            lfrm_PWNew.Dispose()
         Else
             ' display change password form
             lfrm_PW = New frmMainPasswordChange(cEnum.PasswordType.CompanyWide)
             lfrm_PW.ShowDialog()
+            lfrm_PW.Dispose()
         End If
     End Sub
 

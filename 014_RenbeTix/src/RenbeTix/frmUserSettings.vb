@@ -153,8 +153,9 @@ Public Class frmUserSettings
         ' This form stays on FormStack while the password dialog is modal. Push and Pop must stay
         ' paired.
         Reports.AppState.FormStack.Push(Me)
-        Dim nf As New frmMainPasswordNew(cEnum.PasswordType.User)
-        nf.ShowDialog()
+        Using nf As New frmMainPasswordNew(cEnum.PasswordType.User)
+            nf.ShowDialog()
+        End Using
         Reports.AppState.FormStack.Pop()
     End Sub
 
