@@ -39,6 +39,7 @@ Public Class frmUtBackup_Setup
         If i > 100 Or i <= 0 Then
             MessageBox.Show("The maximum file size should be a number greater than zero but less than 100.", "Invalid Max File Size", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             txtMaxSize.Focus()
+            e.Cancel = True
             Exit Sub
         End If
 
