@@ -75,9 +75,9 @@ Namespace RenbeTix
 			Dim ld_FirstDate As Date
 			Dim lo_Cmd As OleDbCommand
 			Dim ld_Select As Date
-			' Pay dates cannot be changed to date in another year.
-			DateCalendar.MinDate = "1/1/2009"
-			DateCalendar.MaxDate = "12/31/2009"
+			' Clear the previous bounds before the new ones are set.
+			DateCalendar.MinDate = DateTimePicker.MinimumDateTime
+			DateCalendar.MaxDate = DateTimePicker.MaximumDateTime
 
 			If PayDateList.SelectedItems.Count > 0 Then
 				btnOK.Enabled = True
@@ -94,7 +94,7 @@ Namespace RenbeTix
 				lo_Cmd.Parameters.Add("@PayDate", OleDbType.Date).Value = ld_Select
 				' MAX over no rows gives DBNull, so the range starts on Jan 1 of the program year.
 				If IsDBNull(lo_Cmd.ExecuteScalar) Then
-					ld_FirstDate = "1/1/" & AppState.Program.Year
+					ld_FirstDate = New Date(CInt(AppState.Program.Year), 1, 1)
 				Else
 					ld_FirstDate = CType(lo_Cmd.ExecuteScalar, Date).AddDays(1)
 				End If
@@ -103,7 +103,7 @@ Namespace RenbeTix
 					"WHERE Status = " & 1 & " " & _
 					"AND PayDate > ?"
 				If IsDBNull(lo_Cmd.ExecuteScalar) Then
-					ld_LastDate = "12/31/" & AppState.Program.Year
+					ld_LastDate = New Date(CInt(AppState.Program.Year), 12, 31)
 				Else
 					ld_LastDate = CType(lo_Cmd.ExecuteScalar, Date).AddDays(-1)
 				End If
@@ -114,6 +114,8 @@ Namespace RenbeTix
 				' Set min and max values to prevent changes out of bounds.
 				DateCalendar.MinDate = ld_FirstDate
 				DateCalendar.MaxDate = ld_LastDate
+			Else
+				btnOK.Enabled = False
 			End If
 
 		End Sub
