@@ -84,11 +84,22 @@ Public Class frmVALSANEX_SignIn
         '
         '  Attempt to log on to the service
         '
+        Dim li_CustomerNo As Integer
         Try
-            ' CInt throws on an empty or non-numeric customer number. That exception goes to the
-            ' general handler below, and the service is never called.
+            ' CInt throws on an empty or non-numeric customer number. The user is told the number
+            ' is invalid, and the service is never called.
+            li_CustomerNo = CInt(txtUserName.Text)
+        Catch ex As Exception When TypeOf ex Is InvalidCastException OrElse TypeOf ex Is OverflowException
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            MessageBox.Show("You did not enter a valid customer number.", "Invalid Customer Number", _
+            MessageBoxButtons.OK, MessageBoxIcon.Error)
+            txtUserName.Focus()
+            Exit Sub
+        End Try
+
+        Try
             lc_VALSANEXUser = cVALSANEX.Service.User_LogInPayroll( _
-            CInt(txtUserName.Text), _
+            li_CustomerNo, _
             txtPassword.Text)
 
             ' Only BadSignIn and OK are acted on. Any other Result leaves the dialog open and
