@@ -389,4 +389,27 @@ Public Class ImportExportTests
 
         Assert.Contains("""Net Pay""", File.ReadAllText(ls_Out))
     End Sub
+
+    <Fact>
+    Public Sub FixedWidthSetupGivesAPositionTypedAfterABlankColumnToThatColumnsItem()
+        ' A Universal Export layout with its second column left blank: Pay Date first, Net Pay third.
+        Dim lo_Header As New Panel
+        For li_Col As Integer = 0 To 2
+            lo_Header.Controls.Add(New RenbeTix.Controls.DropBox With {.ColNumber = li_Col})
+        Next
+        Dim lo_NetPay As New clsRpItem With {.Title = "Net Pay", .ColNumber = 2, .Id = 10, .Status = cEnum.Status.Active}
+        Dim lo_Items As New ArrayList
+        lo_Items.Add(New clsRpItem With {.Title = "Pay Date", .ColNumber = 0, .Id = 0, .Status = cEnum.Status.Active})
+        lo_Items.Add(lo_NetPay)
+        Using lo_Form As New frmExFixedWidth_Expand(New ExportProfile(cEnum.ExIdentifier.Expand), cEnum.ExCategory.Payroll, lo_Header)
+            lo_Form.RpItemAL = lo_Items
+            lo_Form.GetHeaderWidth()
+            ' Net Pay fills the grid's second row; its position is typed there.
+            Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "grd"), RenbeTix.Controls.Grid)
+            lo_Grid.Row(1).Cell(2).Text = "21"
+            Invoke(lo_Form, "ColTextChanged", 1, 2)
+        End Using
+
+        Assert.Equal(21, lo_NetPay.Id)
+    End Sub
 End Class
