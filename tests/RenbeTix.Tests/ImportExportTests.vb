@@ -412,4 +412,19 @@ Public Class ImportExportTests
 
         Assert.Equal(21, lo_NetPay.Id)
     End Sub
+
+    <Fact>
+    Public Sub FileFormatSetupKeepsTheFormTypeColumnOfASavedForm1099Layout()
+        ' The Universal Export's Form 1099 layout: one column, the recipient's form type.
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Expand)
+        lo_Profile.WriteSetting("Header CounterPa", "0")
+        lo_Profile.WriteSetting("Header ItemPa0", CInt(cEnum.ppExpandExport.FormType) & ":0")
+        ' The layout is opened and saved unchanged with OK.
+        Using lo_Form As New frmExFileFormat_Expand(cEnum.ExCategory.Form1099, lo_Profile, Point.Empty)
+            Invoke(lo_Form, "OnFormLoad", Nothing, EventArgs.Empty)
+            Invoke(lo_Form, "OnOkClicked", Nothing, EventArgs.Empty)
+        End Using
+
+        Assert.Equal(CInt(cEnum.ppExpandExport.FormType) & ":0", lo_Profile.ReadSetting("Header ItemPa0", ""))
+    End Sub
 End Class
