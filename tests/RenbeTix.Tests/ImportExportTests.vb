@@ -427,4 +427,24 @@ Public Class ImportExportTests
 
         Assert.Equal(CInt(cEnum.ppExpandExport.FormType) & ":0", lo_Profile.ReadSetting("Header ItemPa0", ""))
     End Sub
+
+    <Fact>
+    Public Sub LegacyRecipientLimitedExportHeadsEachColumnOfItsRows()
+        Dim lo_Rc As New Recipient(cEnum.Form1099Type.MISC)
+        lo_Rc.Name.Last = "Hall"
+        lo_Rc.Save()
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Recipient.Dat")
+        AppState.Company.SaveSetting("LegacyExportRcLtd", "File Spec", ls_Out)
+        AppState.Company.SaveSetting("LegacyExportRcLtd", "Include Heading", "True")
+        AppState.Program.ProgramMode = cEnum.ProgramMode.Recipient
+        ' Form 1099 mode's Legacy Exports > Recipient Limited, the listed recipient selected, Create.
+        Using lo_Form As New frmEx_LegacyEmData(cEnum.MenuItem.m_Rc1099LegExpLim)
+            Invoke(lo_Form, "frmEx_LegacyEmData_Load", Nothing, EventArgs.Empty)
+            Assert.True(CBool(Invoke(lo_Form, "CreateRcFile")))
+        End Using
+
+        ' The heading names as many columns as the recipient's row holds.
+        Dim la_Lines() As String = File.ReadAllLines(ls_Out)
+        Assert.Equal(la_Lines(1).Split(","c).Length, la_Lines(0).Split(","c).Length)
+    End Sub
 End Class
