@@ -200,6 +200,7 @@ Public Class frmIm_Employees
         pr.StartInfo.WindowStyle = ProcessWindowStyle.Normal
         pr.StartInfo.Arguments = Me.txtFile.Text
         pr.Start()
+        pr.Dispose()
 
     End Sub
 
@@ -213,12 +214,21 @@ Public Class frmIm_Employees
         ' a file error.
         cmd_Save()
 
-        Select Case AppState.Program.ProgramMode
-            Case cEnum.ProgramMode.Py
-                ImportEmployees()
-            Case cEnum.ProgramMode.Pa
-                ImportRecipients()
-        End Select
+        Try
+            Select Case AppState.Program.ProgramMode
+                Case cEnum.ProgramMode.Py
+                    ImportEmployees()
+                Case cEnum.ProgramMode.Pa
+                    ImportRecipients()
+            End Select
+        Catch
+            AppState.MainForm.ProgressEnd()
+            Cursor.Current = Cursors.Default
+            System.Windows.Forms.MessageBox.Show("Unable to process the import file", _
+                                                 "Import Error", _
+                                                 MessageBoxButtons.OK, _
+                                                 MessageBoxIcon.Information)
+        End Try
 
     End Sub
 
@@ -433,9 +443,8 @@ Public Class frmIm_Employees
             If Not IsNothing(node.SelectSingleNode("State")) Then py.Address.State = node.SelectSingleNode("State").InnerText
             If Not IsNothing(node.SelectSingleNode("PostalCode")) Then py.Address.PostalCode = node.SelectSingleNode("PostalCode").InnerText
             ' CType to Boolean or Date throws InvalidCastException on text it cannot convert, and
-            ' dates are parsed in the current culture. Nothing in the loop catches this, so the
-            ' import stops at that record. Records already saved are not rolled back here, and the
-            ' progress display is not ended.
+            ' dates are parsed in the current culture. btnImport_Click catches this, so the import
+            ' stops at that record. Records already saved are not rolled back here.
             If Not IsNothing(node.SelectSingleNode("IncludeCountry")) Then py.Address.IncludeCountry = CType(node.SelectSingleNode("IncludeCountry").InnerText, Boolean)
             If Not IsNothing(node.SelectSingleNode("Country")) Then py.Address.Country = node.SelectSingleNode("Country").InnerText
             If Not IsNothing(node.SelectSingleNode("DateOfBirth")) Then py.DateOfBirth = CType(node.SelectSingleNode("DateOfBirth").InnerText, Date)
@@ -909,7 +918,7 @@ Public Class frmIm_Employees
             End If
 
             'Set or update personal information
-            pa.SSAN = ssan
+            If ssan <> "" Then pa.SSAN = ssan
             ' This uses the raw element text, not the validated feinno. A FEIN that failed
             ' validation is still stored as given, even though the record was not matched by it.
             If Not IsNothing(node.SelectSingleNode("FederalEIN")) Then pa.FederalEIN = node.SelectSingleNode("FederalEIN").InnerText
