@@ -289,4 +289,18 @@ Public Class TaxFormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheForm1099FileControlRecordGivesAWholeDollarTotalInCents()
+        Using lo_Form As New frmMM1099Process(cEnum.MMCoOption.One)
+            ' The rents of the block's B records add up to 1,000 dollars even.
+            Dim lo_Field As FieldInfo = GetType(frmMM1099Process).GetField("ControlTotals", BindingFlags.Instance Or BindingFlags.NonPublic)
+            Dim lo_Totals As ValueType = CType(lo_Field.GetValue(lo_Form), ValueType)
+            lo_Totals.GetType().GetField("Total1").SetValue(lo_Totals, 1000D)
+            lo_Field.SetValue(lo_Form, lo_Totals)
+            Dim ls_Record As String = GetType(frmMM1099Process).GetMethod("CRecord", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Form, New Object() {1}).ToString()
+            ' C, the count, six blanks, then the first total in cents, 18 digits from position 16.
+            Assert.Equal("000000000000100000", ls_Record.Substring(15, 18))
+        End Using
+    End Sub
+
 End Class
