@@ -303,4 +303,16 @@ Public Class TaxFormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheConnecticutW2FileTotalRecordOfASecondCompanyGivesItsOwnStateWages()
+        Using lo_Form As New frmMMProcess(cEnum.MMCoOption.Many)
+            ' The first company paid 1,000.00 in CT wages, the second 500.00.
+            GetType(frmMMProcess).GetField("mdcRVGrossWage", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(lo_Form, 1500D)
+            GetType(frmMMProcess).GetField("mdcRSGrossWage", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(lo_Form, 500D)
+            Dim ls_Record As String = GetType(frmMMProcess).GetMethod("gcGetRecRT", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Form, New Object() {New W2FormController.W2Type, 1, "CT", 0}).ToString()
+            ' RT, the count, then the state wages in cents, 15 digits from position 10.
+            Assert.Equal("000000000050000", ls_Record.Substring(9, 15))
+        End Using
+    End Sub
+
 End Class
