@@ -190,4 +190,14 @@ Public Class DataEntryTests
             Threading.Thread.CurrentThread.CurrentCulture = lo_Culture
         End Try
     End Sub
+
+    <Fact>
+    Public Sub The1099BatchSetupOpensBeforeAnyItemIsPlaced()
+        ' The 1099 batch layout emptied, as Clear and then OK in its setup leave it; the setup shows one column.
+        Exec("DELETE FROM aRpItem WHERE RpIdentifier = ?", CInt(cEnum.RpIdentifier.PaBatch1099Entry))
+        Using lo_Form As New frmPaBatchSet()
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Assert.Equal(1D, CType(Field(lo_Form, "nudColumns"), NumericUpDown).Value)
+        End Using
+    End Sub
 End Class
