@@ -200,4 +200,32 @@ Public Class DataEntryTests
             Assert.Equal(1D, CType(Field(lo_Form, "nudColumns"), NumericUpDown).Value)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub PayrollEntrySavesTheNextEmployeesInactiveDepartment()
+        ' Kim is in <None>; Lee in a department since made inactive, which the form's list leaves out.
+        Dim li_IdKim As Integer = AddHourlyEmployee("Kim")
+        Dim li_IdLee As Integer = AddHourlyEmployee("Lee")
+        Exec("UPDATE aEm SET IdDp = ? WHERE Id = ?", CInt(Scalar("SELECT MIN(Id) FROM aDp")), li_IdKim)
+        Exec("INSERT INTO aDp (SId, Status, RecordType, Title, Abbreviation, ListPosition) VALUES (1, ?, 1, 'Shop', 'Shop', 1)", CInt(cEnum.Status.Inactive))
+        Dim li_IdDp As Integer = LastId("aDp")
+        Exec("UPDATE aEm SET IdDp = ? WHERE Id = ?", li_IdDp, li_IdLee)
+        Dim ld_PayDate As New Date(CInt(AppState.Program.Year), 3, 13)
+        Dim lo_ToPay As New ArrayList
+        lo_ToPay.Add(New cListItem("Kim, Ann", li_IdKim, 0))
+        lo_ToPay.Add(New cListItem("Lee, Ann", li_IdLee, 0))
+
+        Using lo_Form As New frmPyMod(lo_ToPay, ld_PayDate, ld_PayDate.AddDays(-6), ld_PayDate)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            lo_Form.Fill()
+            ' Skip moves on to Lee; 40 hours are typed and the record is saved.
+            Invoke(lo_Form, "GoNext")
+            Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "grdInc"), RenbeTix.Controls.Grid)
+            lo_Grid.Row(0).Cell(1).Text = "40"
+            Invoke(lo_Form, "inc_Leave", 0, 1)
+            Assert.True(CBool(Invoke(lo_Form, "Save", True)))
+        End Using
+
+        Assert.Equal(li_IdDp, CInt(Scalar("SELECT IdDp FROM aPy WHERE IdEm = ?", li_IdLee)))
+    End Sub
 End Class
