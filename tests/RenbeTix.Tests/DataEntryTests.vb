@@ -228,4 +228,34 @@ Public Class DataEntryTests
 
         Assert.Equal(li_IdDp, CInt(Scalar("SELECT IdDp FROM aPy WHERE IdEm = ?", li_IdLee)))
     End Sub
+
+    <Fact>
+    Public Sub A1099PaymentSavesTheNextRecipientsInactiveDepartment()
+        ' Kim is in <None>; Nash in a department since made inactive, which the form's list leaves out.
+        Dim lo_ToPay As New ArrayList
+        For Each ls_Last As String In New String() {"Kim", "Nash"}
+            Dim lo_Rc As New Recipient(cEnum.Form1099Type.Misc)
+            lo_Rc.Name.Last = ls_Last
+            lo_Rc.Save()
+            lo_ToPay.Add(New cListItem(ls_Last, True, lo_Rc.Id, 0))
+        Next
+        Exec("UPDATE aRc SET IdDp = ?", CInt(Scalar("SELECT MIN(Id) FROM aDp")))
+        Exec("INSERT INTO aDp (SId, Status, RecordType, Title, Abbreviation, ListPosition) VALUES (1, ?, 1, 'Shop', 'Shop', 1)", CInt(cEnum.Status.Inactive))
+        Dim li_IdDp As Integer = LastId("aDp")
+        Exec("UPDATE aRc SET IdDp = ? WHERE LastName = 'Nash'", li_IdDp)
+        Dim ld_PayDate As New Date(CInt(AppState.Program.Year), 3, 13)
+
+        Using lo_Form As New frmPaMod(lo_ToPay, ld_PayDate, ld_PayDate.AddDays(-6), ld_PayDate)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            lo_Form.FirstTry()
+            ' Skip moves on to Nash; 1500.25 is typed as his Rent and the record is saved.
+            Invoke(lo_Form, "Proceed")
+            Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "grdCmp"), RenbeTix.Controls.Grid)
+            lo_Grid.Row(0).Cell(3).Text = "1500.25"
+            Invoke(lo_Form, "grdCmp_EditComplete", 0, 3)
+            Invoke(lo_Form, "Save", True)
+        End Using
+
+        Assert.Equal(li_IdDp, CInt(Scalar("SELECT IdDp FROM aPa WHERE IdRc = ?", LastId("aRc"))))
+    End Sub
 End Class
