@@ -352,6 +352,9 @@ Public Class frmRcWorksheetSet
         Dim Lpi As New clsRpItem
         Dim Bxc As RenbeTix.Controls.DropBox 'Place To Drop Item
         Bxc = CType(sender, RenbeTix.Controls.DropBox)
+        Lpi = CType(e.Data.GetData(zvDataFormat.Name), clsRpItem)
+        ' Data not in the RpItem format is ignored.
+        If Lpi Is Nothing Then Exit Sub
         'Find Item in ArrayList
         For Each Rpi As clsRpItem In zvColRpItem
             If Rpi.Index = Bxc.RpItem.Index Then
@@ -359,9 +362,6 @@ Public Class frmRcWorksheetSet
                 Exit For
             End If
         Next
-        Lpi = CType(e.Data.GetData(zvDataFormat.Name), clsRpItem)
-        ' Data not in the RpItem format is ignored.
-        If Lpi Is Nothing Then Exit Sub
         Lpi.LinNumber = Bxc.LinNumber 'Set Values
         Lpi.ColNumber = Bxc.ColNumber 'Where To Put it
         Lpi.Status = cEnum.Status.Editable
