@@ -39,4 +39,15 @@ Public Class LabelSetupTests
         Assert.Equal(New String() {"Cole, Dan", "12 Oak Road"}, Lines(New Form1099LabelReport(), "BuildLabelDocument", LastId("aRc")).Take(2))
     End Sub
 
+    <Fact>
+    Public Sub ANameAddedTwiceIsSavedAndPrintedTwice()
+        Dim lo_Setup As New frmSpLabelsSet(cEnum.RpIdentifier.rpCOLabels)
+        Dim lo_Items As ListBox = CType(Field(lo_Setup, "lstItems"), ListBox)
+        lo_Items.SelectedIndex = lo_Items.Items.Cast(Of clsRpItem)().ToList().FindIndex(Function(o) o.Title = "Name")
+        Invoke(lo_Setup, "btnAdd_Click", Nothing, EventArgs.Empty)
+        Invoke(lo_Setup, "btnAdd_Click", Nothing, EventArgs.Empty)
+        Invoke(lo_Setup, "btnOK_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(New String() {"Acme", "Acme"}, Lines(New CompanyLabelReport(), "BuildLabels", AppState.Company.Id))
+    End Sub
+
 End Class
