@@ -256,4 +256,15 @@ Public Class ReportsTests
         lo_File.Save()
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aRpFile WHERE RpIdentifier = ?", CInt(cEnum.RpIdentifier.PD_Totals))))
     End Sub
+
+    <Fact>
+    Public Sub TheRetirementPlanSetupSavesWithNoBaseDeductionToPick()
+        ' Acme has no deduction flagged as a retirement base, so the base list has nothing selected.
+        Using lo_Form As New frmRxTX_Retirement_Setup()
+            Invoke(lo_Form, "frmRxTX_Retirement_Setup_Load", lo_Form, EventArgs.Empty)
+            lo_Form.txtRpTitle.Text = "Plan Summary"
+            Invoke(lo_Form, "btnOK_Click", lo_Form, EventArgs.Empty)
+        End Using
+        Assert.Equal("Plan Summary", ReportPrinterBase.ReadDefaultSetting(cEnum.RpIdentifier.RxTX_Retirement_Setup, "Title", ""))
+    End Sub
 End Class
