@@ -267,4 +267,13 @@ Public Class ReportsTests
         End Using
         Assert.Equal("Plan Summary", ReportPrinterBase.ReadDefaultSetting(cEnum.RpIdentifier.RxTX_Retirement_Setup, "Title", ""))
     End Sub
+
+    <Fact>
+    Public Sub TheLeaveSummarySelectionOpensWithNoLeaveLayouts()
+        Exec("UPDATE aCoLv SET Status = ?", CInt(cEnum.Status.Deleted))
+        Using lo_Form As New frmRxLV_SummarySel()
+            Invoke(lo_Form, "frmRxLV_SummarySel_Load", lo_Form, EventArgs.Empty)
+            Assert.Equal(0, lo_Form.lst.Items.Count)
+        End Using
+    End Sub
 End Class
