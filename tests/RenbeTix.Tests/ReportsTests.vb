@@ -276,4 +276,13 @@ Public Class ReportsTests
             Assert.Equal(0, lo_Form.lst.Items.Count)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TheSupplementalSetupListsAnHourlyCompensationWithAShortAbbreviation()
+        Exec("UPDATE aCoCmp SET Abbreviation = 'OT', Calculation = 1 WHERE Id = ?", CInt(Scalar("SELECT MIN(Id) FROM aCoCmp WHERE Status = ?", CInt(cEnum.Status.Active))))
+        Using lo_Form As New frmRxDP_Department_Setup_1099_Supp(cEnum.RpIdentifier.Supplemental0)
+            Invoke(lo_Form, "frmRxDP_Department_Setup_1099_Supp_Load", lo_Form, EventArgs.Empty)
+            Assert.Contains("Hrs: OT", lo_Form.lstCmp.Items.Cast(Of clsRpItem)().Select(Function(ao_Item) ao_Item.Abbreviation))
+        End Using
+    End Sub
 End Class
