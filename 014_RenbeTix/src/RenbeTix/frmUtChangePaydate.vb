@@ -87,6 +87,8 @@ Public Class frmUtChangePaydate
 			cal.MinDate = dBefore
 			cal.MaxDate = dAfter
 
+		Else
+			btnOK.Enabled = False
 		End If
 	End Sub
 
@@ -147,7 +149,7 @@ Public Class frmUtChangePaydate
             strMessage = strMessage & ".  "
         End If
         'Test for setting of the period ending date.
-        If (Not chkBeginning.Checked) And chkEnding.Checked Then strMessage = strMessage & ".  It "
+        If (Not chkBeginning.Checked) And chkEnding.Checked Then strMessage = strMessage & "It "
         If chkEnding.Checked Then
             strMessage = strMessage & "will set the period ending date to " & _
                 Format(dtpEnding.Value, Reports.AppState.Company.DateFormat) & ".  "
@@ -175,7 +177,7 @@ Public Class frmUtChangePaydate
                 cmdText = cmdText & ", EndDate = ?"
                 cmd.Parameters.Add("EndDate", System.Data.OleDb.OleDbType.Date).Value = dtpEnding.Value
             End If
-            cmdText = cmdText & " WHERE PayDate = ?"
+            cmdText = cmdText & " WHERE PayDate = ? AND Status = " & 1
             cmd.Parameters.Add("OldPayDate", System.Data.OleDb.OleDbType.Date).Value = old.ListDate
 
             cmd.Connection = Reports.AppState.Company.Connection
