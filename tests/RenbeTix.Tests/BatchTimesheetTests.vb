@@ -90,4 +90,26 @@ Public Class BatchTimesheetTests
         ' 8:59:30 on the 12-hour clock rounds to the next whole minute.
         Assert.Equal("9:00", TGeneral.FormatFromDate(New Date(2009, 3, 13, 8, 59, 30), TGeneral.ppTmClockOption.Hour12))
     End Sub
+
+    <Fact>
+    Public Sub PunchedRowSavedAgainStaysOneRecord()
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        Dim lo_Employees As New ArrayList
+        lo_Employees.Add(New cListItem("Lee", lo_Em.Id))
+
+        ' Enter Timesheet Data, mode B: in at 8:00, out at 12:00 on 03/09/2009, saved, then saved again from the same screen.
+        Using lo_Form As New frmTmModeB(lo_Employees)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Field(lo_Form, "DateSelector").Value = New Date(2009, 3, 9)
+            Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "EntryGrid"), RenbeTix.Controls.Grid)
+            lo_Grid.Row(0).Cell(5).Text = "8:00"
+            lo_Grid.Row(0).Cell(6).Text = "12:00"
+            Invoke(lo_Form, "ValuesVerify", 0, 6)
+            Assert.True(CBool(Invoke(lo_Form, "ValuesSave")))
+            Assert.True(CBool(Invoke(lo_Form, "ValuesSave")))
+        End Using
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ?", lo_Em.Id)))
+    End Sub
 End Class
