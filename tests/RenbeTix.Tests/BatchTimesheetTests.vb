@@ -112,4 +112,35 @@ Public Class BatchTimesheetTests
         End Using
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ?", lo_Em.Id)))
     End Sub
+
+    <Fact>
+    Public Sub ADayPastItsCutoffInAPeriodPastItsCutoffPaysTheDaysOvertime()
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        Dim lo_Employees As New ArrayList
+        lo_Employees.Add(New cListItem("Lee", lo_Em.Id))
+        AppState.Company.SaveSetting("Timesheet", "Type-3 Overtime Option", CStr(CInt(TGeneral.ppTmOTOption.Both)))
+
+        ' Mode H, overtime past 8 hours a day and 40 a period: 10 hours on each of three days, then 6 and 6
+        ' more on the fourth. The last 6 make that day 12 hours and the period 42: 2 regular and 4 overtime.
+        Using lo_Form As New frmTmModeH(lo_Employees)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Dim ld_Day As Date = Field(lo_Form, "dtpBeginning").Value
+            Dim la_Days() As Integer = {0, 1, 2, 3, 3}
+            Dim la_Hours() As String = {"10", "10", "10", "6", "6"}
+            For li_Entry As Integer = 0 To 4
+                Field(lo_Form, "dtpDate").Value = ld_Day.AddDays(la_Days(li_Entry))
+                CType(Field(lo_Form, "txtHours"), TextBox).Text = la_Hours(li_Entry)
+                Invoke(lo_Form, "AddEntry")
+            Next
+            Dim lo_Entries As ArrayList = CType(Field(lo_Form, "mal_Tm"), ArrayList)
+            Dim lo_Regular As TimeEntry = CType(lo_Entries(lo_Entries.Count - 2), TimeEntry)
+            Dim lo_Overtime As TimeEntry = CType(lo_Entries(lo_Entries.Count - 1), TimeEntry)
+            Assert.Equal(TGeneral.ppTmIncType.Straight, lo_Regular.IncType)
+            Assert.Equal(2D, lo_Regular.Hours)
+            Assert.Equal(TGeneral.ppTmIncType.Overtime, lo_Overtime.IncType)
+            Assert.Equal(4D, lo_Overtime.Hours)
+        End Using
+    End Sub
 End Class
