@@ -285,4 +285,15 @@ Public Class ReportsTests
             Assert.Contains("Hrs: OT", lo_Form.lstCmp.Items.Cast(Of clsRpItem)().Select(Function(ao_Item) ao_Item.Abbreviation))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ADoubleClickOnTheEmptyStateReportListRunsNothing()
+        ' Acme has no states, so Tax > State Tax Reports lists no report; a double-click on the list runs Run.
+        AppState.Session.FormStack = AppState.FormStack
+        Using lo_Form As New frmRpTX_StateSel()
+            Invoke(lo_Form, "Form_Load", lo_Form, EventArgs.Empty)
+            Assert.Equal(0, lo_Form.ReportList.Items.Count)
+            Invoke(lo_Form, "Run", lo_Form, EventArgs.Empty)
+        End Using
+    End Sub
 End Class
