@@ -358,8 +358,8 @@ Public Class frmVALSANEX_Manager
                 .EmGUID = sGUID
                 .IdRole = 2
                 .CanAccessSystem = True
-                .IsEmployee = True
-                .IsRecipient = False
+                .IsEmployee = False
+                .IsRecipient = True
                 .Status = VALSANEX.Status.Active
 
                 .Prefix = oRc.Name.Prefix
@@ -413,7 +413,7 @@ Public Class frmVALSANEX_Manager
 
         Next
 
-        LoadActiveEmployees()
+        LoadActiveRecipients()
     End Sub
 
 #End Region
@@ -633,6 +633,7 @@ Public Class frmVALSANEX_Manager
                 Else
                     bmp1 = New Drawing.Bitmap(img, img.Width, img.Height)
                 End If
+                img.Dispose()
                 img = Nothing
 
                 If bmp1.Height > 50 Then
@@ -661,6 +662,9 @@ Public Class frmVALSANEX_Manager
             Catch ex As Exception
                 MessageBox.Show("The image could not be loaded. Make sure that it is a valid image file. It should have a *.PNG extension.", "Unable to Load Image File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
+                If Not IsNothing(img) Then img.Dispose()
+                If Not IsNothing(bmp2) AndAlso Not bmp2 Is bmp1 Then bmp2.Dispose()
+                If Not IsNothing(bmp1) Then bmp1.Dispose()
                 ' The file dialog can change the process's current directory. This puts it back to
                 ' the executable's folder whether or not the load succeeded.
                 Dim sFile As String = Application.ExecutablePath
@@ -682,6 +686,7 @@ Public Class frmVALSANEX_Manager
                 iff = (50 - bmp.Height) / 2
             End If
             e.Graphics.DrawImage(bmp, 0, iff)
+            bmp.Dispose()
         End If
 
     End Sub
@@ -719,6 +724,7 @@ Public Class frmVALSANEX_Manager
                 Else
                     bmp1 = New Drawing.Bitmap(img, img.Width, img.Height)
                 End If
+                img.Dispose()
                 img = Nothing
 
                 If bmp1.Height > 50 Then
@@ -743,6 +749,9 @@ Public Class frmVALSANEX_Manager
             Catch ex As Exception
                 MessageBox.Show("The image could not be loaded. Make sure that it is a valid image file. It should have a *.PNG extension.", "Unable to Load Image File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
+                If Not IsNothing(img) Then img.Dispose()
+                If Not IsNothing(bmp2) AndAlso Not bmp2 Is bmp1 Then bmp2.Dispose()
+                If Not IsNothing(bmp1) Then bmp1.Dispose()
                 Dim sFile As String = Application.ExecutablePath
                 sFile = System.IO.Path.GetDirectoryName(sFile)
                 Directory.SetCurrentDirectory(sFile)
@@ -761,6 +770,7 @@ Public Class frmVALSANEX_Manager
             ' Right-aligns the logo in the 150-wide box. For example, a 100-wide image starts at x
             ' = 50.
             e.Graphics.DrawImage(bmp, 150 - bmp.Width, iff)
+            bmp.Dispose()
         End If
 
     End Sub
