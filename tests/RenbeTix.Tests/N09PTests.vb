@@ -148,4 +148,18 @@ Public Class N09PTests
         Assert.True(Reports.AppState.Permissions.Checked(cEnum.UserPermission.OpenCompany))
     End Sub
 
+    <Fact>
+    Public Sub CompanyPermissionsOpenOnTheFirstCompanyWhenNoCompanyIsOpen()
+        ' A company on file, none open.
+        MakeCompany("Acme")
+        Reports.AppState.Company = New Reports.CompanyData
+        Dim lo_Form As New frmUserPermissions
+        Try
+            lo_Form.LoadUser(Reports.AppState.User)
+            Assert.Equal(0, lo_Form.cbo.SelectedIndex)
+        Finally
+            lo_Form.Dispose()
+        End Try
+    End Sub
+
 End Class
