@@ -162,4 +162,17 @@ Public Class N09PTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PasswordOptionsWithNoCompanyOnFileProcessNoCompany()
+        ' A new common database, before any company is made.
+        Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ms_Folder))
+        Reports.AppState.Program.Persisted.JETCommonFolder = ms_Folder
+        Assert.True(Reports.AppState.Program.SetCmnConnection())
+        Reports.AppState.Session.Pg = Reports.AppState.Program
+        Using lo_Form As New frmMainPasswordOption
+            GetType(frmMainPasswordOption).GetMethod("ProcessCompanies", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lo_Form, New Object() {cEnum.PasswordOption.None})
+        End Using
+        Assert.False(Reports.AppState.Company.IsOpen)
+    End Sub
+
 End Class
