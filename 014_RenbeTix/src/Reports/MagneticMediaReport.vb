@@ -2512,10 +2512,9 @@ InsertNewDisk:
 GetDrive:
         ' Each record takes RecordLength bytes plus 2 for the CR LF that WriteLine adds, so this
         ' is the number of records that fit. Example: 1,457,664 free bytes with 275-byte records
-        ' gives 1,457,664 / 277 = 5262.3, and CLng makes that 5262. CLng rounds to the nearest
-        ' whole number, with .5 going to the even neighbour, rather than truncating. The 2 bytes
+        ' gives 1,457,664 / 277 = 5262.3, which is rounded down to 5262. The 2 bytes
         ' are counted even when WriteWithoutNewLine is set.
-        TotalSectors = CLng(PGeneral.GetDiskSpace(DriveSpec.Substring(0, 2)) / (BytesPerSector + 2))
+        TotalSectors = CLng(Math.Floor(PGeneral.GetDiskSpace(DriveSpec.Substring(0, 2)) / (BytesPerSector + 2)))
         ' The prompt repeats until space is found or the user picks Cancel. Cancel returns 0,
         ' which callers treat as drive not ready.
         If TotalSectors = 0 Then
