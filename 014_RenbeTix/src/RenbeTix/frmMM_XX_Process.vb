@@ -166,6 +166,7 @@ Public Class frmMM_XX_Process
             prsViewer.StartInfo.WindowStyle = ProcessWindowStyle.Normal
             prsViewer.StartInfo.Arguments = txtFile.Text
             prsViewer.Start()
+            prsViewer.Dispose()
         Catch ex As Exception
             MessageBox.Show("Unable to run the viewer.", "Invalid Viewer File Name", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
@@ -174,11 +175,13 @@ Public Class frmMM_XX_Process
     Private Sub btnCompanies_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCompanies.Click
         Dim frmThisForm As New frmMM_XX_CoSel
         frmThisForm.ShowDialog()
+        frmThisForm.Dispose()
     End Sub
 
     Private Sub btnTransmitter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTransmitter.Click
         Dim frmThisForm As New frmMM_XX_TransmitterSetup(meIdentifier)
         frmThisForm.ShowDialog()
+        frmThisForm.Dispose()
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
