@@ -48,8 +48,8 @@ Public Class frmTmUtDeleteByEmployee
             For Each li In lstEmployees.SelectedItems
                 For Each ld In lstDates.SelectedItems
                     ' DateValue drops the time part, so every punch on that calendar day matches
-                    ' the selected date.
-                    cmdDelete.CommandText = "DELETE FROM aTm WHERE DateValue(PunchIn) = ? AND IdEm = ?"
+                    ' the selected date unless its Status is 11.
+                    cmdDelete.CommandText = "DELETE FROM aTm WHERE DateValue(PunchIn) = ? AND IdEm = ? AND Status <> " & 11
                     cmdDelete.Parameters.Clear()
                     ' OleDb binds "?" placeholders by position, not by name, so these two Adds
                     ' must stay in the same order as the placeholders in the SQL.
