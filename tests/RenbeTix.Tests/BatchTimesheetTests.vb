@@ -143,4 +143,32 @@ Public Class BatchTimesheetTests
             Assert.Equal(4D, lo_Overtime.Hours)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub DeletingAnEmployeesDayKeepsItsProcessedTime()
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        ' 03/09/2009: a morning not yet paid, and an afternoon already processed into a payroll (Status 11).
+        Exec("INSERT INTO aTm (IdEm, Status, PunchIn, PunchOut, Hours) VALUES (?, 1, ?, ?, 4)", lo_Em.Id, New Date(2009, 3, 9, 8, 0, 0), New Date(2009, 3, 9, 12, 0, 0))
+        Exec("INSERT INTO aTm (IdEm, Status, PunchIn, PunchOut, Hours) VALUES (?, 11, ?, ?, 4)", lo_Em.Id, New Date(2009, 3, 9, 13, 0, 0), New Date(2009, 3, 9, 17, 0, 0))
+
+        ' Utilities, Delete Timesheet Data by Employee: Lee and 03/09 selected, OK, "Are you absolutely sure?" answered Yes.
+        Using lo_Form As New frmTmUtDeleteByEmployee()
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            CType(Field(lo_Form, "lstEmployees"), ListBox).SetSelected(0, True)
+            CType(Field(lo_Form, "lstDates"), ListBox).SetSelected(0, True)
+            Dim lo_Timer As New Timer With {.Interval = 200}
+            AddHandler lo_Timer.Tick, Sub()
+                                          For Each lo_Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                              If lo_Open IsNot lo_Form AndAlso lo_Open.Modal Then lo_Open.DialogResult = DialogResult.Yes : Exit For
+                                          Next
+                                      End Sub
+            lo_Timer.Start()
+            Invoke(Field(lo_Form, "btnOK"), "OnClick", EventArgs.Empty)
+            lo_Timer.Stop()
+        End Using
+        Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ? AND Status <> 11", lo_Em.Id)))
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ? AND Status = 11", lo_Em.Id)))
+    End Sub
 End Class
