@@ -158,7 +158,7 @@ Public Class cEnum
         IsDeleted = Deleted
         Drag = IsNew
         Dropped = IsNew
-        NW = IsNew
+        NW = Active
         NewRecord = IsNew
         ' TimeEntry (aTm) writes a row only while StartNew, and the timesheet forms and frmTmProcess
         ' read a saved row as Active (1).
@@ -171,7 +171,7 @@ Public Class cEnum
         aActive = Active
         sActive = Active
         stActive = Active
-        OL = Active
+        OL = Deleted
         Inc = Active
         USED = Active
         DISPLAY = Active
