@@ -296,4 +296,27 @@ Public Class ReportsTests
             Invoke(lo_Form, "Run", lo_Form, EventArgs.Empty)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ALeaveTypePlacedInTheLeaveBalancesSetupIsSavedAndShownOnReopen()
+        ' A company whose leave balances report has no columns yet.
+        Exec("DELETE FROM aRpItem WHERE RpIdentifier = ?", CInt(cEnum.RpIdentifier.LV_Balances))
+        Dim li_IdLv As Integer
+        Using lo_Form As New frmRxLV_Balances_Setup()
+            Invoke(lo_Form, "Frm_Load", lo_Form, EventArgs.Empty)
+            ' The first leave type dropped on the first column, as lst_MouseDown hands it over.
+            Dim lo_Item As clsRpItem = CType(lo_Form.lstLv.Items(0), clsRpItem)
+            li_IdLv = lo_Item.IdItem
+            lo_Item.Index = 1
+            Invoke(lo_Form, "drp_DragDrop", lo_Form.drp01, New System.Windows.Forms.DragEventArgs( _
+                New System.Windows.Forms.DataObject("RpItemFormat", lo_Item), 0, 0, 0, System.Windows.Forms.DragDropEffects.Copy, System.Windows.Forms.DragDropEffects.Copy))
+            Invoke(lo_Form, "Btn_OK_Click", lo_Form, EventArgs.Empty)
+        End Using
+        Assert.Equal(li_IdLv, CInt(Scalar("SELECT IdItem FROM aRpItem WHERE RpIdentifier = ? AND ColNumber = 1", CInt(cEnum.RpIdentifier.LV_Balances))))
+
+        Using lo_Form As New frmRxLV_Balances_Setup()
+            Invoke(lo_Form, "Frm_Load", lo_Form, EventArgs.Empty)
+            Assert.Equal(li_IdLv, lo_Form.drp01.RpItem.IdItem)
+        End Using
+    End Sub
 End Class
