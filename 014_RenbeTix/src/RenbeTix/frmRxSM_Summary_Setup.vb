@@ -721,6 +721,7 @@ Public Class frmRxSM_Summary_Setup
         Dim lro_ExistItem As clsRpItem
 
         lro_Drop = CType(sender, RenbeTix.Controls.DropBox)
+        If Not e.Data.GetDataPresent(mo_ItemFormat.Name) Then Exit Sub
         ' A drop replaces whatever the target cell holds. The old item stays in RpItemAL flagged
         ' Deleted, and btnOK_Click still passes it to Save.
         For Each lro_ExistItem In mro_Report.RpItemAL
@@ -754,6 +755,7 @@ Public Class frmRxSM_Summary_Setup
         Dim lro_Item As clsRpItem
 
         lro_Drop = CType(sender, RenbeTix.Controls.DropBox)
+        If Not mro_Report.RpItemAL.Contains(lro_Drop.RpItem) Then Exit Sub
         mi_ItemIndex += 1
         lro_Save = New clsRpItem
         lro_Save.Family = lro_Drop.RpItem.Family
