@@ -837,6 +837,7 @@ Public Class frmRxCM_Combined_Setup_1099
 
         Dim o_RpItmTarget As New clsRpItem
         Dim drpTarget As DropBox = CType(e_Sender, DropBox)
+        If Not e.Data.GetDataPresent(oDataFormat.Name) Then Exit Sub
         '-- Check first to see if the item being dragged already exists
         '   if so, remove the original
         Dim o_Obj As clsRpItem
@@ -925,6 +926,7 @@ Public Class frmRxCM_Combined_Setup_1099
                                       drp30.MouseDown
 
         Dim drpSource As DropBox = CType(e_Sender, DropBox)
+        If Not mRp._rpItems.Contains(drpSource.RpItem) Then Exit Sub
         mcOrdinal += 1
 
         '-- Create a new object for drag target
@@ -942,7 +944,7 @@ Public Class frmRxCM_Combined_Setup_1099
         Dim o_RpItemFromObject As clsRpItem
         ' Moving a cell's item marks the original Deleted before the drag starts. If the drop does
         ' not land in an open cell, the item stays Deleted, so dragging it off the grid removes
-        ' it. If no item matches, meRpItemFamily_Drag keeps the family of the previous drag.
+        ' it.
         For Each o_RpItemFromObject In mRp._rpItems
             If o_RpItemFromObject.Index = drpSource.RpItem.Index Then
                 o_RpItemFromObject.Status = Status.Deleted
