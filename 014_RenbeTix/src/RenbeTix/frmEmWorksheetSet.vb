@@ -566,6 +566,7 @@ Public Class frmEmWorksheetSet
 
         'set dropbox object variable to current dropbox
         drpDrop = CType(sender, RenbeTix.Controls.DropBox)
+        If Not e.Data.GetDataPresent(mdfItem.Name) Then Exit Sub
 
         'remove item from collection if being moved out of an existing collection
         For Each RpItem In marrDisplayed
