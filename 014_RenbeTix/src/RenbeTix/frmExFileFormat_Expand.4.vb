@@ -145,6 +145,7 @@ Partial Public Class frmExFileFormat_Expand
         Dim dropbox2 As RenbeTix.Controls.DropBox
 
         dropbox2 = CType(cpExpand, RenbeTix.Controls.DropBox)
+        If Not cupayroll.Data.GetDataPresent(_itemFormat.Name) Then Exit Sub
 
         'change source dropbox to not used
         For Each struOldUnion In _reportItems
