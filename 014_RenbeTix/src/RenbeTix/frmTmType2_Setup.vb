@@ -103,12 +103,16 @@ Partial Public Class frmTmType2_Setup
       '......................................................................
       mItems = ReportItemBase.LoadRpItems(RpIdentifier.TimesheetData, True)
 
-      ' With no saved items the dialog starts at two columns. LoadRpItems must return no more than
-      ' eight items, the Maximum of nudColumns, or this assignment throws.
+      ' With no saved items the dialog starts at two columns. Otherwise it shows up to the highest
+      ' saved column, within the Maximum of nudColumns (eight).
       If mItems.Count <= 0 Then
          nudColumns.Value = 2
       Else
-         nudColumns.Value = mItems.Count
+         Dim iCols As Integer = 0
+         For Each item In mItems
+            If item.ColNumber >= iCols Then iCols = item.ColNumber + 1
+         Next
+         nudColumns.Value = Math.Min(nudColumns.Maximum, CDec(iCols))
       End If
 
       '......................................................................
@@ -338,6 +342,7 @@ Partial Public Class frmTmType2_Setup
       Dim DrpBox As RenbeTix.Controls.DropBox
 
       DrpBox = CType(sender, RenbeTix.Controls.DropBox)
+      If Not e.Data.GetDataPresent(mRpItemFormat.Name) Then Exit Sub
 
       For Each ObsoleteItem In mItems
          If ObsoleteItem.Index = DrpBox.RpItem.Index Then
@@ -405,10 +410,10 @@ Partial Public Class frmTmType2_Setup
 
       bWarning = False
 
-      ' Columns count from 0, so with 3 columns any item in column 3 or above is outside the
-      ' limit. Items already marked ToDelete are checked too.
+      ' Columns count from 0, so with 3 columns any shown item in column 3 or above is outside the
+      ' limit.
       For Each item In mItems
-         If item.ColNumber > Convert.ToInt32(nudColumns.Value) - 1 Then
+         If item.Status = RenbeTix.Support.cEnum.Status.Active AndAlso item.ColNumber > Convert.ToInt32(nudColumns.Value) - 1 Then
             bWarning = True
             Exit For
          End If
