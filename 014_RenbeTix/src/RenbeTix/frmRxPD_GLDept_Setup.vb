@@ -240,6 +240,7 @@ Public Class frmRxPD_GLDept_Setup
                 'Establish Rounding 'up' or 'down'
                 objFormR = New frmRxPD_GLDept_SetupRound(cGL, Me.Location)
                 objFormR.ShowDialog()
+                objFormR.Dispose()
             Case Else
                 ctrLoop = 0
                 ' Only active breakouts take a level. Inactive ones are skipped without leaving a
@@ -256,9 +257,11 @@ Public Class frmRxPD_GLDept_Setup
                 If cGL.CurrentLevel = cGL.TopLevel Then
                     objForm = New frmRxPD_GLDept_SetupFinal(cGL, Me.Location)
                     Call objForm.ShowDialog()
+                    objForm.Dispose()
                 Else
                     Dim objFormS As New frmRxPD_GLDept_SetupSecondary(cGL, Me.Location)
                     Call objFormS.ShowDialog()
+                    objFormS.Dispose()
                 End If
         End Select
     End Sub
