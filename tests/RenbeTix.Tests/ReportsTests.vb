@@ -319,4 +319,17 @@ Public Class ReportsTests
             Assert.Equal(li_IdLv, lo_Form.drp01.RpItem.IdItem)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TextDroppedOnASummarySetupCellLeavesTheCellsItem()
+        Using lo_Form As New frmRxSM_Summary_Setup(cEnum.RpIdentifier.Summary_Income)
+            Invoke(lo_Form, "frmRxSMSumSetup_Load", lo_Form, EventArgs.Empty)
+            Dim lo_Item As clsRpItem = lo_Form.drp00.RpItem
+            ' Text dragged in from another program onto the first cell.
+            Invoke(lo_Form, "Dropbox_DDrop", lo_Form.drp00, New System.Windows.Forms.DragEventArgs( _
+                New System.Windows.Forms.DataObject(System.Windows.Forms.DataFormats.Text, "Wages"), 0, 0, 0, System.Windows.Forms.DragDropEffects.Copy, System.Windows.Forms.DragDropEffects.Copy))
+            Assert.Same(lo_Item, lo_Form.drp00.RpItem)
+            Assert.Equal(cEnum.Status.Active, lo_Item.Status)
+        End Using
+    End Sub
 End Class
