@@ -171,4 +171,15 @@ Public Class BatchTimesheetTests
         Assert.Equal(0, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ? AND Status <> 11", lo_Em.Id)))
         Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ? AND Status = 11", lo_Em.Id)))
     End Sub
+
+    <Fact>
+    Public Sub TheTimesheetColumnsSetupOpensWithEveryColumnThatHoldsAnItem()
+        ' The seeded timesheet columns (the first two) and an income saved in the sixth, the two between left empty.
+        Exec("INSERT INTO aRpItem (RpIdentifier, Family, IdItem, LinNumber, ColNumber) VALUES (?, ?, ?, 0, 5)", _
+             CInt(cEnum.RpIdentifier.TimesheetData), CInt(cEnum.RpItemFamily.ActiveTime), CInt(Scalar("SELECT MIN(Id) FROM aCoInc WHERE Status = ?", CInt(cEnum.Status.Active))))
+        Using lo_Form As New frmTmType2_Setup(TGeneral.ppTmMode.DHourly_Mode)
+            Invoke(lo_Form, "Form_Load", lo_Form, EventArgs.Empty)
+            Assert.Equal(6D, lo_Form.nudColumns.Value)
+        End Using
+    End Sub
 End Class
