@@ -720,9 +720,12 @@ Public Class frmCkEdit_BlockEdit
 #Region " Drag and Drop "
 
     Private Sub pnl_DragEnter(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pnl.DragEnter
-        ' Every drag over pnl is offered as Copy. pnl_DragDrop expects data in the CkElementFormat
-        ' format to be present.
-        e.Effect = DragDropEffects.Copy
+        ' Only a drag in the CkElementFormat, which pnl_DragDrop reads, is offered as Copy.
+        If e.Data.GetDataPresent(Me.dataFormat.Name) Then
+            e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
+        End If
     End Sub
 
     Private Sub pnl_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles pnl.DragDrop
