@@ -402,8 +402,19 @@ SignIn:
         ' get the PySetId
         Dim pId As Integer = CInt(lsvPy.SelectedItems(0).SubItems(0).Text)
 
+SignIn:
         ' open the payroll to export
         Dim py As About.PSR.cPySet = AppSession.Service.PySet_GetById(pId)
+        If py.Result = About.PSR.Result.SessionDead Then
+            ' force one more relogon attempt
+            AppSession.CurrentUserValid = False
+            If AppSession.CurrentUserIsValid() = True Then GoTo SignIn
+            Exit Sub
+        ElseIf py.Result <> About.PSR.Result.OK Then
+            MessageBox.Show("The payroll data set could not be retrieved.", "Payroll Notes", _
+                MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
         ' CDate parses PayDateString using the current culture's date rules.
         Dim payDate As Date = CDate(py.PayDateString)
 
