@@ -12,7 +12,7 @@ Public Class frmTechSupport_Email
 
         'This is set below...
         Dim vMail As System.Net.Mail.MailMessage = Nothing
-        Dim vSMTP As System.Net.Mail.SmtpClient
+        Dim vSMTP As System.Net.Mail.SmtpClient = Nothing
         Dim vAttachment As System.Net.Mail.Attachment = Nothing
         Dim vBackupFile As String = ""
 
@@ -124,7 +124,7 @@ Public Class frmTechSupport_Email
             vMail.Dispose() : vMail = Nothing
             If vAttachment IsNot Nothing Then vAttachment.Dispose()
             vAttachment = Nothing
-            vSMTP = Nothing
+            vSMTP.Dispose() : vSMTP = Nothing
 
             If File.Exists(vBackupFile) Then File.Delete(vBackupFile)
             Cursor.Current = Cursors.Default
@@ -137,6 +137,7 @@ Public Class frmTechSupport_Email
             ' Releases the backup file if sending did not complete, then removes it.
             If vAttachment IsNot Nothing Then vAttachment.Dispose()
             If vMail IsNot Nothing Then vMail.Dispose()
+            If vSMTP IsNot Nothing Then vSMTP.Dispose()
             Try
                 If File.Exists(vBackupFile) Then File.Delete(vBackupFile)
             Catch
