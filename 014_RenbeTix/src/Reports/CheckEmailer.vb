@@ -90,8 +90,8 @@ Friend Class CheckEmailer
         Dim port As Integer
         Dim dpo As DpoRecord
         Dim checkEmployee As Employee
-        Dim message As System.Net.Mail.MailMessage
-        Dim client As System.Net.Mail.SmtpClient
+        Dim message As System.Net.Mail.MailMessage = Nothing
+        Dim client As System.Net.Mail.SmtpClient = Nothing
         Dim form1099Pay As PayRecord
         Dim deposit As TaxDeposit
         Dim paycheckRecord As PayCheck
@@ -300,6 +300,9 @@ Friend Class CheckEmailer
                 ' reject, is reported as "Failed: Unknown" with no detail.
                 If numbered Then restoreNumber = True
                 result.Status = "Failed: Unknown"
+            Finally
+                If message IsNot Nothing Then message.Dispose()
+                If client IsNot Nothing Then client.Dispose()
             End Try
         End If
 
