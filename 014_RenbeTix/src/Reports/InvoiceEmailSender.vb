@@ -423,6 +423,8 @@ Friend Class InvoiceEmailSender
     Dim rsPassword As String
 
     Dim rxEmailAuthentication As Support.cEnum.EmailAuthentication
+    Dim rxMessage As System.Net.Mail.MailMessage = Nothing
+    Dim rxSMTP As System.Net.Mail.SmtpClient = Nothing
 
     Dim rxIn As New Invoice.cIn(vInvoiceNumber)
     rxIn.Calculate()
@@ -440,7 +442,7 @@ Friend Class InvoiceEmailSender
 
       Try
 
-        Dim rxMessage As New System.Net.Mail.MailMessage
+        rxMessage = New System.Net.Mail.MailMessage
 
         rxMessage.From = New System.Net.Mail.MailAddress(rsFrom)
 
@@ -505,7 +507,7 @@ Friend Class InvoiceEmailSender
 
         rxMessage.Body = rxIn.GetHTML
 
-        Dim rxSMTP As New System.Net.Mail.SmtpClient
+        rxSMTP = New System.Net.Mail.SmtpClient
         rxSMTP.Host = AppState.Session.Pg.GetSetting("Email", "SMTP Server", "")
 
         ' The port falls back to 25 when the setting is not numeric. The client's port is set only
@@ -543,6 +545,9 @@ Friend Class InvoiceEmailSender
           doEmail = "Failed: " & ex3.Message
         End If
 
+      Finally
+        If rxMessage IsNot Nothing Then rxMessage.Dispose()
+        If rxSMTP IsNot Nothing Then rxSMTP.Dispose()
       End Try
 
     End If
