@@ -174,7 +174,12 @@ Friend Class DeductionSetupForm
     End Sub
 
     Private Sub drp_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles FirstDropBox.DragEnter, SecondDropBox.DragEnter
-        e.Effect = DragDropEffects.Copy
+        ' Data that carries no item, such as text or a file from another program, is refused.
+        If e.Data.GetDataPresent(rpItemFormat.Name) Then
+            e.Effect = DragDropEffects.Copy
+        Else
+            e.Effect = DragDropEffects.None
+        End If
     End Sub
 
     Private Sub drp1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles FirstDropBox.MouseDown
