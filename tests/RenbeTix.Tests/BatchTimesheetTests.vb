@@ -182,4 +182,20 @@ Public Class BatchTimesheetTests
             Assert.Equal(6D, lo_Form.nudColumns.Value)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TextDroppedFromAnotherProgramLeavesTheCertifiedDeductionAsItWas()
+        ' Certified Payroll, Deductions: text dragged from another program onto the first box, then OK.
+        Dim lo_Project As New cCertifiedProject()
+        Using lo_Form As New DeductionSetupForm(lo_Project)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Dim lo_Box As Object = Field(lo_Form, "FirstDropBox")
+            Dim lo_Drag As New DragEventArgs(New DataObject(DataFormats.Text, "Union dues"), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
+            Invoke(lo_Form, "drp_DragEnter", lo_Box, lo_Drag)
+            ' Windows Forms drops only where DragEnter allowed an effect.
+            If lo_Drag.Effect <> DragDropEffects.None Then Invoke(lo_Form, "drp1_DragDrop", lo_Box, lo_Drag)
+            Invoke(lo_Form, "btnOK_Click", lo_Form, EventArgs.Empty)
+        End Using
+        Assert.Equal(1001, lo_Project.IdCoDed_1)
+    End Sub
 End Class
