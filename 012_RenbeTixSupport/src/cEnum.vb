@@ -128,7 +128,7 @@ Public Class cEnum
         ' Add2/Chg2 the company status the conversion leaves, OutOfBusiness a row not carried
         ' forward, _Missing a record that is not found (no row holds it).
         Ok = Active
-        Add = IsNew
+        Add = Active
         Chg = Modified
         Del = Deleted
         Add2 = Active
