@@ -112,4 +112,20 @@ Public Class NullSeedTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub ATaxAddedToARecipientAndSavedIsListedWhenTheRecipientIsOpenedAgain()
+        Dim lo_Rc As New Recipient()
+        lo_Rc.Name.Last = "Dale"
+        lo_Rc.FormType = cEnum.Form1099Type.MISC
+        ' As frmRcMod's Add builds it, from the company's first tax.
+        Dim li_IdCoTax As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoTax WHERE TaxDed = ?", CInt(cEnum.TaxDed.Tax)))
+        lo_Rc.TaxAL.Add(New TaxItem(0, li_IdCoTax, lo_Rc.FormType))
+        lo_Rc.Save()
+        Using lo_Form As New frmRcMod(New Recipient(lo_Rc.Id))
+            Invoke(lo_Form, "LoadTaxItems")
+            Dim lo_Row As ListViewItem = Assert.Single(CType(Field(lo_Form, "lsvTax"), ListView).Items.Cast(Of ListViewItem)())
+            Assert.Equal(CStr(li_IdCoTax), lo_Row.SubItems(3).Text)
+        End Using
+    End Sub
+
 End Class
