@@ -710,7 +710,7 @@ Partial Public Class frmRcMod
         ' Column 3 holds IdCoTax.
         taxId = CType(Me.lsvTax.SelectedItems(0).SubItems(3).Text, Integer)
         For Each tax In Me._recipient.TaxAL
-            If tax.IdCoTax = taxId Then
+            If tax.IdCoTax = taxId AndAlso tax.Status <> Status.Deleted Then
                 Me._lastIndex = taxId
                 selected = tax
                 Exit For
@@ -737,6 +737,7 @@ Partial Public Class frmRcMod
         Dim tax As TaxItem
 
         If Me._isPayrollLocked Then Me.ReadNameFields()
+        If Me.lsvTax.SelectedItems.Count = 0 Then Exit Sub
         If Me.lsvTax.SelectedItems.Count > 1 Then
             'Multiple selections are not necessarily part of the global tax list.
             title = "Multiple Taxes"
