@@ -706,6 +706,28 @@ Public Class cGen
         Return ls_Data
     End Function
 
+    ''' <summary>
+    ''' Doubling each double quote lets the text sit inside a double-quoted CSV field, so 5" pipe
+    ''' becomes 5"" pipe.
+    ''' </summary>
+    Public Shared Function CsvText(ByVal as_Data As String) As String
+        Return Strings.Replace(as_Data, """", """""")
+    End Function
+
+    ''' <summary>
+    ''' The text of a Jet date literal (between # marks): month first, whatever the culture.
+    ''' </summary>
+    Public Shared Function SqlDate(ByVal ad_Date As Date) As String
+        Return ad_Date.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
+    End Function
+
+    ''' <summary>
+    ''' Reads a date saved with Format(…, "MM/dd/yyyy") on this machine.
+    ''' </summary>
+    Public Shared Function SavedDate(ByVal as_Date As String) As Date
+        Return Date.ParseExact(as_Date, "MM/dd/yyyy", System.Globalization.CultureInfo.CurrentCulture)
+    End Function
+
 #End Region
 
 #End Region

@@ -139,7 +139,7 @@ Public Class clsEx_GenericGLS_Summary
                 ' as "1234.50".
                 sr.Write(Chr(34) & Format(PyAddup.IncData(IncD).Amount, "0.00") & Chr(34) & ",")
                 sr.Write(Chr(34) & Chr(34) & ",")
-                sr.WriteLine(Chr(34) & CsvText(clsCoInc.GetTitle(IncD)) & Chr(34))
+                sr.WriteLine(Chr(34) & cGen.CsvText(clsCoInc.GetTitle(IncD)) & Chr(34))
 
               End If
             Next
@@ -160,7 +160,7 @@ Public Class clsEx_GenericGLS_Summary
                 sr.Write(Chr(34) & strDate & Chr(34) & ",")
                 sr.Write(Chr(34) & Format(PyAddup.DedData(DedD).Amount, "0.00") & Chr(34) & ",")
                 sr.Write(Chr(34) & Chr(34) & ",")
-                sr.WriteLine(Chr(34) & CsvText(Deduction.GetTitle(DedD)) & Chr(34))
+                sr.WriteLine(Chr(34) & cGen.CsvText(Deduction.GetTitle(DedD)) & Chr(34))
 
               End If
             Next
@@ -196,7 +196,7 @@ Public Class clsEx_GenericGLS_Summary
                 sr.Write(Chr(34) & strDate & Chr(34) & ",")
                 sr.Write(Chr(34) & Chr(34) & ",")
                 sr.Write(Chr(34) & Format(PyAddup.DedData(DedD).Amount, "0.00") & Chr(34) & ",")
-                sr.WriteLine(Chr(34) & CsvText(Deduction.GetTitle(DedD)) & Chr(34))
+                sr.WriteLine(Chr(34) & cGen.CsvText(Deduction.GetTitle(DedD)) & Chr(34))
 
               End If
             Next
@@ -218,7 +218,7 @@ Public Class clsEx_GenericGLS_Summary
                 sr.Write(Chr(34) & strDate & Chr(34) & ",")
                 sr.Write(Chr(34) & Chr(34) & ",")
                 sr.Write(Chr(34) & Format(PyAddup.IncData(IncD).Amount, "0.00") & Chr(34) & ",")
-                sr.WriteLine(Chr(34) & CsvText(clsCoInc.GetTitle(IncD)) & Chr(34))
+                sr.WriteLine(Chr(34) & cGen.CsvText(clsCoInc.GetTitle(IncD)) & Chr(34))
 
               End If
             Next
@@ -285,7 +285,7 @@ Public Class clsEx_GenericGLS_Summary
                     sr.Write(Chr(34) & strDate & Chr(34) & ",")
                     sr.Write(Chr(34) & Format(DpoAddup.CoDpoData(DpoD).LineData(LineD).Amount, "0.00") & Chr(34) & ",")
                     sr.Write(Chr(34) & Chr(34) & ",")
-                    sr.WriteLine(Chr(34) & CsvText(DpoLineRecord.GetLineTitle(LineD)) & Chr(34))
+                    sr.WriteLine(Chr(34) & cGen.CsvText(DpoLineRecord.GetLineTitle(LineD)) & Chr(34))
 
                   End If
                 Next
@@ -320,7 +320,7 @@ Public Class clsEx_GenericGLS_Summary
                     sr.Write(Chr(34) & strDate & Chr(34) & ",")
                     sr.Write(Chr(34) & Chr(34) & ",")
                     sr.Write(Chr(34) & Format(DpoAddup.CoDpoData(DpoD).LineData(LineD).Amount, "0.00") & Chr(34) & ",")
-                    sr.WriteLine(Chr(34) & CsvText(DpoLineRecord.GetLineTitle(LineD)) & Chr(34))
+                    sr.WriteLine(Chr(34) & cGen.CsvText(DpoLineRecord.GetLineTitle(LineD)) & Chr(34))
 
                   End If
                 Next
@@ -387,7 +387,7 @@ Public Class clsEx_GenericGLS_Summary
                     sr.Write(Chr(34) & strDate & Chr(34) & ",")
                     sr.Write(Chr(34) & Format(DpoAddup.CoDpoData(DpoD).LineData(LineD).Amount, "0.00") & Chr(34) & ",")
                     sr.Write(Chr(34) & Chr(34) & ",")
-                    sr.WriteLine(Chr(34) & CsvText(DpoLineRecord.GetLineTitle(LineD)) & Chr(34))
+                    sr.WriteLine(Chr(34) & cGen.CsvText(DpoLineRecord.GetLineTitle(LineD)) & Chr(34))
 
                   End If
                 Next
@@ -420,7 +420,7 @@ Public Class clsEx_GenericGLS_Summary
                     sr.Write(Chr(34) & strDate & Chr(34) & ",")
                     sr.Write(Chr(34) & Chr(34) & ",")
                     sr.Write(Chr(34) & Format(DpoAddup.CoDpoData(DpoD).LineData(LineD).Amount, "0.00") & Chr(34) & ",")
-                    sr.WriteLine(Chr(34) & CsvText(DpoLineRecord.GetLineTitle(LineD)) & Chr(34))
+                    sr.WriteLine(Chr(34) & cGen.CsvText(DpoLineRecord.GetLineTitle(LineD)) & Chr(34))
 
                   End If
                 Next
@@ -481,7 +481,7 @@ Public Class clsEx_GenericGLS_Summary
                 sr.Write(Chr(34) & strDate & Chr(34) & ",")
                 sr.Write(Chr(34) & Format(AddupType.CmpData(CmpL).Amount, "0.00") & Chr(34) & ",")
                 sr.Write(Chr(34) & Chr(34) & ",")
-                sr.WriteLine(Chr(34) & CsvText(ComparisonRecord.GetTitle(CmpL)) & Chr(34))
+                sr.WriteLine(Chr(34) & cGen.CsvText(ComparisonRecord.GetTitle(CmpL)) & Chr(34))
 
               End If
             Next
@@ -515,7 +515,7 @@ Public Class clsEx_GenericGLS_Summary
                 sr.Write(Chr(34) & strDate & Chr(34) & ",")
                 sr.Write(Chr(34) & Chr(34) & ",")
                 sr.Write(Chr(34) & Format(AddupType.TaxData(TaxD).Amount, "0.00") & Chr(34) & ",")
-                sr.WriteLine(Chr(34) & CsvText(clsCoTax.GetTitle(TaxD)) & Chr(34))
+                sr.WriteLine(Chr(34) & cGen.CsvText(clsCoTax.GetTitle(TaxD)) & Chr(34))
 
               End If
             Next
@@ -538,7 +538,7 @@ Public Class clsEx_GenericGLS_Summary
                 sr.Write(Chr(34) & strDate & Chr(34) & ",")
                 sr.Write(Chr(34) & Chr(34) & ",")
                 sr.Write(Chr(34) & Format(AddupType.CmpData(CmpL).Amount, "0.00") & Chr(34) & ",")
-                sr.WriteLine(Chr(34) & CsvText(ComparisonRecord.GetTitle(CmpL)) & Chr(34))
+                sr.WriteLine(Chr(34) & cGen.CsvText(ComparisonRecord.GetTitle(CmpL)) & Chr(34))
 
               End If
             Next
@@ -599,9 +599,6 @@ Public Class clsEx_GenericGLS_Summary
 
   End Sub
 
-  Private Shared Function CsvText(ByVal Value As String) As String
-    Return Strings.Replace(Value, """", """""")
-  End Function
 
 End Class
 End Namespace

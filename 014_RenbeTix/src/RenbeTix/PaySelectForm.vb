@@ -70,21 +70,21 @@ Public Class PaySelectForm
         If chkPayDate.Checked Then
             ' The stored pay date is used only when locked. Begin and end dates below are always
             ' read from the store; their locks only enable or disable the pickers.
-            dtpPayDate.Value = Date.ParseExact(Reports.AppState.Company.InitGet("Payroll 1099", _
-                        "Pay Date", Format(DefPayDate, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
+            dtpPayDate.Value = cGen.SavedDate(Reports.AppState.Company.InitGet("Payroll 1099", _
+                        "Pay Date", Format(DefPayDate, "MM/dd/yyyy")))
         Else
             dtpPayDate.Value = DefPayDate
         End If
         ' ..get begin date.
         chkBeginDate.Checked = CType(Reports.AppState.Company.InitGet("Payroll 1099", _
                     "Begin Lock", "0"), Boolean)
-        dtpBeginDate.Value = Date.ParseExact(Reports.AppState.Company.InitGet("Payroll 1099", _
-                    "Begin Date", Format(DefPayDate, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
+        dtpBeginDate.Value = cGen.SavedDate(Reports.AppState.Company.InitGet("Payroll 1099", _
+                    "Begin Date", Format(DefPayDate, "MM/dd/yyyy")))
         ' ..get end date.
         chkEndDate.Checked = CType(Reports.AppState.Company.InitGet("Payroll 1099", _
                     "End Lock", "0"), Boolean)
-        dtpEndDate.Value = Date.ParseExact(Reports.AppState.Company.InitGet("Payroll 1099", _
-                    "End Date", Format(DefPayDate, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
+        dtpEndDate.Value = cGen.SavedDate(Reports.AppState.Company.InitGet("Payroll 1099", _
+                    "End Date", Format(DefPayDate, "MM/dd/yyyy")))
 
         ' ..set sort field.
         lstToBePaid.Tag = CStr(2111)

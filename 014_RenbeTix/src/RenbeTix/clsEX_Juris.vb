@@ -756,9 +756,6 @@ Public Class clsEX_Juris
       report.Export()
    End Sub
 
-   Private Shared Function CsvText(ByVal Value As String) As String
-      Return Strings.Replace(Value, """", """""")
-   End Function
 
 End Class
 End Namespace

@@ -147,12 +147,12 @@ Namespace RenbeTix
                         ' when numbers are assigned, which check gets which number.
                         Cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy" & _
                             " ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN #" & _
-                            SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# " & _
+                            cGen.SqlDate(DateStart) & "# AND #" & cGen.SqlDate(DateEnd) & "# " & _
                             "ORDER BY aPy.PayDate, aEm.ListPosition"
                     Else
                         Cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy" & _
                             " ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN #" & _
-                            SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# " & _
+                            cGen.SqlDate(DateStart) & "# AND #" & cGen.SqlDate(DateEnd) & "# " & _
                             "AND aPy.IdCkAct = " & CStr(CkActCount) & _
                             " ORDER BY aPy.PayDate, aEm.ListPosition"
                     End If
@@ -242,10 +242,10 @@ Namespace RenbeTix
                                         Srw.Write("""" & Strings.Format(Inc. _
                                             Amount * D, "0.00") & """" & ",")
                                         Srw.Write("""""" & ",")
-                                        Srw.Write("""" & CsvText(Inc.Title) & """" & ",")
+                                        Srw.Write("""" & cGen.CsvText(Inc.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            CsvText(Empr.Name.FormattedAs(FmtName)) & _
+                                            cGen.CsvText(Empr.Name.FormattedAs(FmtName)) & _
                                             """")
                                         If IncSSAN Then Srw.Write("," & """" _
                                             & Empr.SSAN & """")
@@ -282,11 +282,11 @@ Namespace RenbeTix
                                             Srw.Write("""" & Strings.Format(Amount _
                                                 * D, "0.00") & """" & ",")
                                             Srw.Write("""""" & ",")
-                                            Srw.Write("""" & CsvText(Ded.Title) & """" & _
+                                            Srw.Write("""" & cGen.CsvText(Ded.Title) & """" & _
                                                 ",")
                                             Srw.Write("""" & ExportDetail & """")
                                             If IncName Then Srw.Write("," & _
-                                                """" & CsvText(Empr.Name.FormattedAs( _
+                                                """" & cGen.CsvText(Empr.Name.FormattedAs( _
                                                 FmtName)) & """")
                                             If IncSSAN Then Srw.Write("," & """" _
                                                 & Empr.SSAN & """")
@@ -316,7 +316,7 @@ Namespace RenbeTix
                                         D, "0.00") & """" & ",")
                                     Srw.Write("""Net Pay""" & ",")
                                     Srw.Write("""" & ExportDetail & """")
-                                    If IncName Then Srw.Write("," & """" & CsvText(Empr. _
+                                    If IncName Then Srw.Write("," & """" & cGen.CsvText(Empr. _
                                         Name.FormattedAs(FmtName)) & """")
                                     If IncSSAN Then Srw.Write("," & """" & Empr. _
                                         SSAN & """")
@@ -347,9 +347,9 @@ Namespace RenbeTix
                                         Srw.Write("""""" & ",")
                                         Srw.Write("""" & Strings.Format(Amount * _
                                             D, "0.00") & """" & ",")
-                                        Srw.Write("""" & CsvText(Ded.Title) & """" & ",")
+                                        Srw.Write("""" & cGen.CsvText(Ded.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
-                                        If IncName Then Srw.Write("," & """" & CsvText(Empr. _
+                                        If IncName Then Srw.Write("," & """" & cGen.CsvText(Empr. _
                                             Name.FormattedAs(FmtName)) & """")
                                         If IncSSAN Then Srw.Write("," & """" & Empr. _
                                             SSAN & """")
@@ -375,9 +375,9 @@ Namespace RenbeTix
                                         Srw.Write("""""" & ",")
                                         Srw.Write("""" & Strings.Format(Inc.Amount _
                                             * D, "0.00") & """" & ",")
-                                        Srw.Write("""" & CsvText(Inc.Title) & """" & ",")
+                                        Srw.Write("""" & cGen.CsvText(Inc.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
-                                        If IncName Then Srw.Write("," & """" & CsvText(Empr. _
+                                        If IncName Then Srw.Write("," & """" & cGen.CsvText(Empr. _
                                             Name.FormattedAs(FmtName)) & """")
                                         If IncSSAN Then Srw.Write("," & """" & Empr. _
                                             SSAN & """")
@@ -405,14 +405,14 @@ Namespace RenbeTix
                         ' row order the provider returns.
                         Cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo" & _
                             " INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                            " WHERE DateOfPayment BETWEEN #" & SqlDate(DateStart) & _
-                            "# AND #" & SqlDate(DateEnd) & "# " & _
+                            " WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(DateStart) & _
+                            "# AND #" & cGen.SqlDate(DateEnd) & "# " & _
                             "AND aCoDpo.TaxDed = " & CStr(cEnum.DpoTaxDed.Tax)
                     Else
                         Cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo" & _
                             " INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                            " WHERE DateOfPayment BETWEEN #" & SqlDate(DateStart) & _
-                            "# AND #" & SqlDate(DateEnd) & "# " & _
+                            " WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(DateStart) & _
+                            "# AND #" & cGen.SqlDate(DateEnd) & "# " & _
                             "AND aPmt.IdCkAct = " & CStr(CkActCount) & " " & _
                             "AND aCoDpo.TaxDed = " & CStr(cEnum.DpoTaxDed.Tax)
                     End If
@@ -480,11 +480,11 @@ Namespace RenbeTix
                                         Srw.Write("""" & Strings.Format(Dpr. _
                                             Amount * D, "0.00") & """" & ",")
                                         Srw.Write("""""" & ",")
-                                        Srw.Write("""" & CsvText(Dpr.Title) & """" & _
+                                        Srw.Write("""" & cGen.CsvText(Dpr.Title) & """" & _
                                             ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            CsvText(Ppd.Payee) & """")
+                                            cGen.CsvText(Ppd.Payee) & """")
                                         ' Payment rows have no SSAN or number, so empty quoted
                                         ' fields keep the same column count as payroll rows.
                                         If IncSSAN Then Srw.Write("," & """""")
@@ -510,7 +510,7 @@ Namespace RenbeTix
                                     * D, "0.00") & """" & ",")
                                 Srw.Write("""Deposit Amount""" & ",")
                                 Srw.Write("""" & ExportDetail & """")
-                                If IncName Then Srw.Write("," & """" & CsvText(Ppd.Payee) & """")
+                                If IncName Then Srw.Write("," & """" & cGen.CsvText(Ppd.Payee) & """")
                                 If IncSSAN Then Srw.Write("," & """""")
                                 If IncNumber Then Srw.Write("," & """""")
                                 Srw.WriteLine()
@@ -535,10 +535,10 @@ Namespace RenbeTix
                                         Srw.Write("""""" & ",")
                                         Srw.Write("""" & Strings.Format(Dpr. _
                                             Amount * D, "0.00") & """" & ",")
-                                        Srw.Write("""" & CsvText(Dpr.Title) & """" & ",")
+                                        Srw.Write("""" & cGen.CsvText(Dpr.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            CsvText(Ppd.Payee) & """")
+                                            cGen.CsvText(Ppd.Payee) & """")
                                         If IncSSAN Then Srw.Write("," & """""")
                                         If IncNumber Then Srw.Write("," & """""")
                                         Srw.WriteLine()
@@ -560,14 +560,14 @@ Namespace RenbeTix
                     If CkActCount = 0 Then
                         Cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo" & _
                             " INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                            " WHERE DateOfPayment BETWEEN #" & SqlDate(DateStart) & _
-                            "# AND #" & SqlDate(DateEnd) & "# " & _
+                            " WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(DateStart) & _
+                            "# AND #" & cGen.SqlDate(DateEnd) & "# " & _
                             "AND aCoDpo.TaxDed = " & CStr(cEnum.DpoTaxDed.Ded)
                     Else
                         Cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo" & _
                             " INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                            " WHERE DateOfPayment BETWEEN #" & SqlDate(DateStart) & _
-                            "# AND #" & SqlDate(DateEnd) & "# " & _
+                            " WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(DateStart) & _
+                            "# AND #" & cGen.SqlDate(DateEnd) & "# " & _
                             "AND aPmt.IdCkAct = " & CStr(CkActCount) & " " & _
                             "AND aCoDpo.TaxDed = " & CStr(cEnum.DpoTaxDed.Ded)
                     End If
@@ -631,10 +631,10 @@ Namespace RenbeTix
                                         Srw.Write("""" & Strings.Format(Dpr. _
                                             Amount * D, "0.00") & """" & ",")
                                         Srw.Write("""""" & ",")
-                                        Srw.Write("""" & CsvText(Dpr.Title) & """" & ",")
+                                        Srw.Write("""" & cGen.CsvText(Dpr.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            CsvText(Ppd.Payee) & """")
+                                            cGen.CsvText(Ppd.Payee) & """")
                                         If IncSSAN Then Srw.Write("," & """""")
                                         If IncNumber Then Srw.Write("," & """""")
                                         Srw.WriteLine()
@@ -656,7 +656,7 @@ Namespace RenbeTix
                                     * D, "0.00") & """" & ",")
                                 Srw.Write("""Deposit Amount""" & ",")
                                 Srw.Write("""" & ExportDetail & """")
-                                If IncName Then Srw.Write("," & """" & CsvText(Ppd.Payee) & """")
+                                If IncName Then Srw.Write("," & """" & cGen.CsvText(Ppd.Payee) & """")
                                 If IncSSAN Then Srw.Write("," & """""")
                                 If IncNumber Then Srw.Write("," & """""")
                                 Srw.WriteLine()
@@ -678,10 +678,10 @@ Namespace RenbeTix
                                         Srw.Write("""""" & ",")
                                         Srw.Write("""" & Strings.Format(Dpr. _
                                             Amount * D, "0.00") & """" & ",")
-                                        Srw.Write("""" & CsvText(Dpr.Title) & """" & ",")
+                                        Srw.Write("""" & cGen.CsvText(Dpr.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            CsvText(Ppd.Payee) & """")
+                                            cGen.CsvText(Ppd.Payee) & """")
                                         If IncSSAN Then Srw.Write("," & """""")
                                         If IncNumber Then Srw.Write("," & """""")
                                         Srw.WriteLine()
@@ -700,12 +700,12 @@ Namespace RenbeTix
                     If CkActCount = 0 Then
                         Cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa" & _
                             " ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & _
-                            SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# " & _
+                            cGen.SqlDate(DateStart) & "# AND #" & cGen.SqlDate(DateEnd) & "# " & _
                             "ORDER BY aPa.PayDate, aRc.ListPosition"
                     Else
                         Cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa" & _
                             " ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & _
-                            SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# " & _
+                            cGen.SqlDate(DateStart) & "# AND #" & cGen.SqlDate(DateEnd) & "# " & _
                             "AND aPa.IdCkAct = " & CStr(CkActCount) & _
                             " ORDER BY aPa.PayDate, aRc.ListPosition"
                     End If
@@ -771,10 +771,10 @@ Namespace RenbeTix
                                         Srw.Write("""" & Strings.Format(Cmp. _
                                             Amount * D, "0.00") & """" & ",")
                                         Srw.Write("""""" & ",")
-                                        Srw.Write("""" & CsvText(Cmp.Title) & """" & ",")
+                                        Srw.Write("""" & cGen.CsvText(Cmp.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            CsvText(I1099.Name.FormattedAs(FmtName)) & """")
+                                            cGen.CsvText(I1099.Name.FormattedAs(FmtName)) & """")
                                         If IncSSAN Then Srw.Write("," & """" & _
                                             I1099.SSAN & """")
                                         ' For recipients the number column carries Account.
@@ -800,7 +800,7 @@ Namespace RenbeTix
                                     "0.00") & """" & ",")
                                 Srw.Write("""Net Pay""" & ",")
                                 Srw.Write("""" & ExportDetail & """")
-                                If IncName Then Srw.Write("," & """" & CsvText(I1099.Name. _
+                                If IncName Then Srw.Write("," & """" & cGen.CsvText(I1099.Name. _
                                     FormattedAs(FmtName)) & """")
                                 If IncSSAN Then Srw.Write("," & """" & I1099.SSAN & _
                                     """")
@@ -823,9 +823,9 @@ Namespace RenbeTix
                                     Srw.Write("""""" & ",")
                                     Srw.Write("""" & Strings.Format(Trm.Amount * D, _
                                         "0.00") & """" & ",")
-                                    Srw.Write("""" & CsvText(Trm.Title) & """" & ",")
+                                    Srw.Write("""" & cGen.CsvText(Trm.Title) & """" & ",")
                                     Srw.Write("""" & ExportDetail & """")
-                                    If IncName Then Srw.Write("," & """" & CsvText(I1099. _
+                                    If IncName Then Srw.Write("," & """" & cGen.CsvText(I1099. _
                                         Name.FormattedAs(FmtName)) & """")
                                     If IncSSAN Then Srw.Write("," & """" & I1099. _
                                         SSAN & """")
@@ -848,10 +848,10 @@ Namespace RenbeTix
                                         Srw.Write("""""" & ",")
                                         Srw.Write("""" & Strings.Format(Cmp.Amount * _
                                             D, "0.00") & """" & ",")
-                                        Srw.Write("""" & CsvText(Cmp.Title) & """" & ",")
+                                        Srw.Write("""" & cGen.CsvText(Cmp.Title) & """" & ",")
                                         Srw.Write("""" & ExportDetail & """")
                                         If IncName Then Srw.Write("," & """" & _
-                                            CsvText(I1099.Name.FormattedAs(FmtName)) & """")
+                                            cGen.CsvText(I1099.Name.FormattedAs(FmtName)) & """")
                                         If IncSSAN Then Srw.Write("," & """" & _
                                             I1099.SSAN & """")
                                         If IncNumber Then Srw.Write("," & """" & _
@@ -928,13 +928,7 @@ Namespace RenbeTix
             Rpt.Export()
         End Sub
 
-        Private Shared Function SqlDate(ByVal Value As Date) As String
-            Return Value.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
-        End Function
 
-        Private Shared Function CsvText(ByVal Value As String) As String
-            Return Strings.Replace(Value, """", """""")
-        End Function
 
     End Class
 End Namespace

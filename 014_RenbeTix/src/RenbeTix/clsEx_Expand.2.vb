@@ -450,9 +450,9 @@ Partial Public Class clsEx_Expand
 				If idCkAct = 0 Then 'No account selection:
 					' Rows are ordered by pay date, then employee list position. This sets the
 					' order of detail lines and of queued summary rows.
-					cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & "WHERE PayDate BETWEEN #" & _startTime.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & _endTime.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# ORDER BY aPy.PayDate, aEm.ListPosition"
+					cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & "WHERE PayDate BETWEEN #" & cGen.SqlDate(_startTime) & "# AND " & "#" & cGen.SqlDate(_endTime) & "# ORDER BY aPy.PayDate, aEm.ListPosition"
 				Else 'Select checking account
-					cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & "WHERE PayDate BETWEEN #" & _startTime.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & _endTime.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPy.IdCkAct = " & idCkAct & " " & "ORDER BY aPy.PayDate, aEm.ListPosition"
+					cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & "WHERE PayDate BETWEEN #" & cGen.SqlDate(_startTime) & "# AND " & "#" & cGen.SqlDate(_endTime) & "# AND aPy.IdCkAct = " & idCkAct & " " & "ORDER BY aPy.PayDate, aEm.ListPosition"
 				End If
 				'Open and load payroll data set with payroll item ids.
 				da = New OleDbDataAdapter
@@ -1881,9 +1881,9 @@ Partial Public Class clsEx_Expand
 					' Both queries keep only tax-kind deposits. An idCkAct of 0 takes every
 					' checking account; otherwise only that account's payments are taken. BETWEEN
 					' includes both end dates.
-					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Tax)
+					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(dateStart) & "# AND " & "#" & cGen.SqlDate(dateEnd) & "# AND aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Tax)
 				Else 'Select checking account
-					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPmt.IdCkAct = " & idCkAct & " AND " & "aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Tax)
+					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(dateStart) & "# AND " & "#" & cGen.SqlDate(dateEnd) & "# AND aPmt.IdCkAct = " & idCkAct & " AND " & "aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Tax)
 				End If
 
 				da = New OleDbDataAdapter
@@ -2098,9 +2098,9 @@ Partial Public Class clsEx_Expand
 				End If
 
 				If idCkAct = 0 Then 'No account selection:
-					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Deduction)
+					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(dateStart) & "# AND " & "#" & cGen.SqlDate(dateEnd) & "# AND aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Deduction)
 				Else 'Select checking account
-					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPmt.IdCkAct = " & idCkAct & " AND " & "aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Deduction)
+					cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON " & "aCoDpo.Id = aPmt.IdCoDpo WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(dateStart) & "# AND " & "#" & cGen.SqlDate(dateEnd) & "# AND aPmt.IdCkAct = " & idCkAct & " AND " & "aCoDpo.TaxDed = " & CStr(cEnum.TaxDeductionKind.Deduction)
 				End If
 
 				da = New OleDbDataAdapter
@@ -2453,9 +2453,9 @@ Partial Public Class clsEx_Expand
 				End If
 
 				If idCkAct = 0 Then 'No account selection:
-					cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# ORDER BY aPa.PayDate, aRc.ListPosition"
+					cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & cGen.SqlDate(dateStart) & "# AND " & "#" & cGen.SqlDate(dateEnd) & "# ORDER BY aPa.PayDate, aRc.ListPosition"
 				Else 'Select checking account
-					cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & dateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND " & "#" & dateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPa.IdCkAct = " & idCkAct & " ORDER BY aPa.PayDate, aRc.ListPosition"
+					cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc WHERE PayDate BETWEEN #" & cGen.SqlDate(dateStart) & "# AND " & "#" & cGen.SqlDate(dateEnd) & "# AND aPa.IdCkAct = " & idCkAct & " ORDER BY aPa.PayDate, aRc.ListPosition"
 				End If
 				'Open and load data set with Form 1099 item ids.
 				da = New OleDbDataAdapter

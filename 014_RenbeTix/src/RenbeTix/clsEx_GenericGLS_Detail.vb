@@ -100,7 +100,7 @@ Public Class clsEx_GenericGLS_Detail
             If ExDef.ReadSetting("Include Payroll", "1") Then
                 ExLog.IsPyActive = True
                 cmd.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm" & _
-                    " WHERE PayDate BETWEEN #" & DateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND #" & DateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPy.Status = " & PyStatus.Active & _
+                    " WHERE PayDate BETWEEN #" & SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# AND aPy.Status = " & PyStatus.Active & _
                     " ORDER BY aEm.ListPosition"
                 adp = New OleDb.OleDbDataAdapter
                 adp.SelectCommand = cmd
@@ -255,7 +255,7 @@ Public Class clsEx_GenericGLS_Detail
             If ExDef.ReadSetting("Include Tax Deposits", "0") Then
                 ExLog.IsPmtTaxActive = True
                 cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                    " WHERE DateOfPayment BETWEEN #" & DateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND #" & DateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aCoDpo.TaxDed = " & DedTaxDed.Tax & _
+                    " WHERE DateOfPayment BETWEEN #" & SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# AND aCoDpo.TaxDed = " & DedTaxDed.Tax & _
                     " AND aPmt.Status = " & PyStatus.Active
                 adp = New OleDb.OleDbDataAdapter
                 adp.SelectCommand = cmd
@@ -351,7 +351,7 @@ Public Class clsEx_GenericGLS_Detail
                 ' Deduction payments are read with the same deposit class as tax deposits. Only
                 ' the TaxDed filter and the account category differ.
                 cmd.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo" & _
-                    " WHERE DateOfPayment BETWEEN #" & DateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND #" & DateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aCoDpo.TaxDed = " & DedTaxDed.Deduction & _
+                    " WHERE DateOfPayment BETWEEN #" & SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# AND aCoDpo.TaxDed = " & DedTaxDed.Deduction & _
                     " AND aPmt.Status = " & PyStatus.Active
                 adp = New OleDb.OleDbDataAdapter
                 adp.SelectCommand = cmd
@@ -441,7 +441,7 @@ Public Class clsEx_GenericGLS_Detail
                 ' Sorted by pay date first, then by recipient position. Payroll is sorted by
                 ' employee position only.
                 cmd.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc" & _
-                    " WHERE PayDate BETWEEN #" & DateStart.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND #" & DateEnd.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPa.Status = " & PyStatus.Active & _
+                    " WHERE PayDate BETWEEN #" & SqlDate(DateStart) & "# AND #" & SqlDate(DateEnd) & "# AND aPa.Status = " & PyStatus.Active & _
                     " ORDER BY aPa.PayDate, aRc.ListPosition"
                 adp = New OleDb.OleDbDataAdapter
                 adp.SelectCommand = cmd
@@ -600,9 +600,6 @@ Public Class clsEx_GenericGLS_Detail
         rpt.Export()
     End Sub
 
-    Private Shared Function CsvText(ByVal Value As String) As String
-        Return Strings.Replace(Value, """", """""")
-    End Function
 
 End Class
 End Namespace

@@ -730,9 +730,6 @@ Public Class clsEx_SoftwareTechnology
   ''' </summary>
   Private Shared esz As Reports.ExportLogReport.ExLogType
 
-  Private Shared Function CsvText(ByVal Value As String) As String
-    Return Strings.Replace(Value, """", """""")
-  End Function
 
 End Class
 End Namespace

@@ -95,10 +95,10 @@ Public Class frmEmWorksheetSel
         dtpPayDate.Value = #1/1/1753#
         ' The period dates come from the Payroll settings, stored as MM/dd/yyyy text, with
         ' 1/1/1753 when none is saved.
-        dtpBeginning.Value = Date.ParseExact(Reports.AppState.Company.GetSetting _
-         ("Payroll", "Begin Date", Format(#1/1/1753#, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
-        dtpEnding.Value = Date.ParseExact(Reports.AppState.Company.GetSetting _
-         ("Payroll", "End Date", Format(#1/1/1753#, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
+        dtpBeginning.Value = cGen.SavedDate(Reports.AppState.Company.GetSetting _
+         ("Payroll", "Begin Date", Format(#1/1/1753#, "MM/dd/yyyy")))
+        dtpEnding.Value = cGen.SavedDate(Reports.AppState.Company.GetSetting _
+         ("Payroll", "End Date", Format(#1/1/1753#, "MM/dd/yyyy")))
 
         txtText.Text = Reports.AppState.Company.GetSetting _
          ("Employee", "Worksheet Text", "")

@@ -112,8 +112,8 @@ Public Class frmRcWorksheetSel
 
         Me.dtpPayDate.Value = #1/1/1753#
         ' Falls back to 1/1/1753, the same value the designer gives every date picker.
-        Me.dtpBeginning.Value = Date.ParseExact(AppState.Company.ReadSetting("Payroll 1099", "Begin Date", Format(#1/1/1753#, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
-        Me.dtpEnding.Value = Date.ParseExact(AppState.Company.ReadSetting("Payroll 1099", "End Date", Format(#1/1/1753#, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
+        Me.dtpBeginning.Value = cGen.SavedDate(AppState.Company.ReadSetting("Payroll 1099", "Begin Date", Format(#1/1/1753#, "MM/dd/yyyy")))
+        Me.dtpEnding.Value = cGen.SavedDate(AppState.Company.ReadSetting("Payroll 1099", "End Date", Format(#1/1/1753#, "MM/dd/yyyy")))
 
         Me.txtText.Text = AppState.Company.ReadSetting("Recipient", "Worksheet Text", "")
 

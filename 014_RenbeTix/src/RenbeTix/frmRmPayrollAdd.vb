@@ -24,9 +24,9 @@ Public Class frmRmPayrollAdd
 
     ' Set default date values
     Dim defaultDate As Date = DateSerial(CInt(AppState.Program.Year), Month(Today), DateAndTime.Day(Today))
-    dtpPayDate.Value = Date.ParseExact(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Pay Date", Format(defaultDate, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
-    dtpBeginDate.Value = Date.ParseExact(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Begin Date", Format(defaultDate, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
-    dtpEndDate.Value = Date.ParseExact(AppState.Session2.CompanyFormats.GetSetting("Payroll", "End Date", Format(defaultDate, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
+    dtpPayDate.Value = cGen.SavedDate(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Pay Date", Format(defaultDate, "MM/dd/yyyy")))
+    dtpBeginDate.Value = cGen.SavedDate(AppState.Session2.CompanyFormats.GetSetting("Payroll", "Begin Date", Format(defaultDate, "MM/dd/yyyy")))
+    dtpEndDate.Value = cGen.SavedDate(AppState.Session2.CompanyFormats.GetSetting("Payroll", "End Date", Format(defaultDate, "MM/dd/yyyy")))
     txtTitle.Text = AppState.Session2.CompanyFormats.GetSetting("Payroll", "Remote Title", "Regular Payroll")
 
     ' Fill the employee list

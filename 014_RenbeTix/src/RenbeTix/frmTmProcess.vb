@@ -134,8 +134,8 @@ Public Class frmTmProcess
         ' ones. In every other case the entered dates are saved as the new default period without
         ' asking. The long constant is the fallback used when no date has been saved.
         If (CBool(AppState.Company.GetSetting("Payroll", "Begin Lock", "0")) Or CBool(AppState.Company.GetSetting("Payroll", "End Lock", "0"))) _
-                And (Date.ParseExact(AppState.Company.GetSetting("Payroll", "Begin Date", Format$(New Date(552877920000000000), "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture).CompareTo(dtpStart.Value) <> 0 _
-                Or Date.ParseExact(AppState.Company.GetSetting("Payroll", "End Date", Format$(New Date(552877920000000000), "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture).CompareTo(dtpEnd.Value) <> 0) Then
+                And (cGen.SavedDate(AppState.Company.GetSetting("Payroll", "Begin Date", Format$(New Date(552877920000000000), "MM/dd/yyyy"))).CompareTo(dtpStart.Value) <> 0 _
+                Or cGen.SavedDate(AppState.Company.GetSetting("Payroll", "End Date", Format$(New Date(552877920000000000), "MM/dd/yyyy"))).CompareTo(dtpEnd.Value) <> 0) Then
             If MessageBox.Show("The default payroll period dates are locked.  Would you like to save the dates you have entered here as the default period beginning and ending dates?", "Default Payroll Period", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                 lbSaveDates = True
             Else

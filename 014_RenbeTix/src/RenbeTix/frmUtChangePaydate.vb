@@ -15,8 +15,8 @@ Public Class frmUtChangePaydate
 		' Centers the calendar horizontally in its panel.
 		cal.Left = CInt((pnlCal.Width / 2) - (cal.Width / 2))
 		' Falls back to today when no setting is stored.
-		dtpBeginning.Value = Date.ParseExact(Reports.AppState.Company.ReadSetting("Payroll", "Begin Date", Format(Today, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
-		dtpEnding.Value = Date.ParseExact(Reports.AppState.Company.ReadSetting("Payroll", "End Date", Format(Today, "MM/dd/yyyy")), "MM/dd/yyyy", Globalization.CultureInfo.CurrentCulture)
+		dtpBeginning.Value = cGen.SavedDate(Reports.AppState.Company.ReadSetting("Payroll", "Begin Date", Format(Today, "MM/dd/yyyy")))
+		dtpEnding.Value = cGen.SavedDate(Reports.AppState.Company.ReadSetting("Payroll", "End Date", Format(Today, "MM/dd/yyyy")))
 		FillList()
 	End Sub
 
