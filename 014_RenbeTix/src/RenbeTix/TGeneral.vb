@@ -523,5 +523,22 @@ Public Class TGeneral
 
     End Function
 
+    ''' <summary>
+    ''' The prompt a timesheet form shows before a date picked while it holds unsaved edits reloads
+    ''' the grid. True means stay on the loaded date: the picker already shows that day, or the user
+    ''' answered No and the picker has been set back to ad_Loaded (which raises its ValueChanged
+    ''' again, and that call returns here as the same day).
+    ''' </summary>
+    Friend Shared Function KeepsUnsavedEdits(ByVal ao_Picker As RenbeTix.Controls.DatePicker, ByVal ad_Loaded As Date) As Boolean
+
+        If ao_Picker.Value.Date = ad_Loaded.Date Then Return True
+        If MessageBox.Show("Discard the unsaved changes?", "Timesheet Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
+            ao_Picker.Value = ad_Loaded
+            Return True
+        End If
+        Return False
+
+    End Function
+
 End Class
 End Namespace

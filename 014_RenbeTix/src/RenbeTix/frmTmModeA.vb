@@ -99,13 +99,7 @@ Public Class frmTmModeA
     ''' change the date, and a date picked here asks first.
     ''' </summary>
     Private Sub DatePicker1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DateInput.ValueChanged
-        If mv_Changed Then
-            If DateInput.Value.Date = mv_LoadedDate.Date Then Return
-            If MessageBox.Show("Discard the unsaved changes?", "Timesheet Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
-                DateInput.Value = mv_LoadedDate
-                Return
-            End If
-        End If
+        If mv_Changed AndAlso TGeneral.KeepsUnsavedEdits(DateInput, mv_LoadedDate) Then Return
         '
         ' Refresh Weekday and data
         '

@@ -95,13 +95,7 @@ Public Class frmTmModeB
     ''' user agrees. The arrow and Save buttons save before they change it.
     ''' </summary>
     Private Sub dtp_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateSelector.ValueChanged
-        If mb_InUse AndAlso mb_ValuesUpdated Then
-            If DateSelector.Value.Date = md_LoadedDate.Date Then Return
-            If MessageBox.Show("Discard the unsaved changes?", "Timesheet Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
-                DateSelector.Value = md_LoadedDate
-                Return
-            End If
-        End If
+        If mb_InUse AndAlso mb_ValuesUpdated AndAlso TGeneral.KeepsUnsavedEdits(DateSelector, md_LoadedDate) Then Return
         DayOfWeekTextBox.Text = CType(DateSelector.Value.DayOfWeek, DayOfWeek).ToString
         ShowValues()
         mb_ValuesUpdated = False

@@ -137,13 +137,7 @@ Public Class frmTmModeC
     ''' </summary>
     Private Sub DateChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dtp.ValueChanged
 
-        If mbln_OkToSave AndAlso mbln_DataHasChanged Then
-            If dtp.Value.Date = mdt_LoadedDate.Date Then Return
-            If MessageBox.Show("Discard the unsaved changes?", "Timesheet Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
-                dtp.Value = mdt_LoadedDate
-                Return
-            End If
-        End If
+        If mbln_OkToSave AndAlso mbln_DataHasChanged AndAlso TGeneral.KeepsUnsavedEdits(dtp, mdt_LoadedDate) Then Return
 
         'update the multiple emp grid
         Me.txtDayOfWeek.Text = CType(dtp.Value.DayOfWeek, System.DayOfWeek).ToString

@@ -631,13 +631,7 @@ Partial Public Class frmTmModeD
 
     Private Sub DateSelector_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DateSelector.ValueChanged
 
-        If mf_Loading AndAlso mf_DataChange Then
-            If DateSelector.Value.Date = mf_LoadedDate.Date Then Return
-            If MessageBox.Show("Discard the unsaved changes?", "Timesheet Data", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
-                DateSelector.Value = mf_LoadedDate
-                Return
-            End If
-        End If
+        If mf_Loading AndAlso mf_DataChange AndAlso TGeneral.KeepsUnsavedEdits(DateSelector, mf_LoadedDate) Then Return
 
         DayOfWeekBox.Text = DateSelector.Value.DayOfWeek.ToString
         GetTimesheet()
