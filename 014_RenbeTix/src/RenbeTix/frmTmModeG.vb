@@ -14,7 +14,6 @@ Public Class frmTmModeG
     Private wvl_SaveCount As Boolean
     Private wvl_SaveCountErr As Boolean
 
-    Private wvi_OldRow As Integer
     Private wva_Mode() As ppTmMode
     Private wva_Status() As Status
     Private wvc_RpItemAL As New ArrayList
@@ -83,7 +82,6 @@ Public Class frmTmModeG
         '----------------------------------------------------------------------
         ' Initialize the grid.
         '----------------------------------------------------------------------
-        wvi_OldRow = -1
         EntryGrid.Clear()
 
         '======================================================================
@@ -587,9 +585,6 @@ Public Class frmTmModeG
 
         ' The status array is rebuilt from this row's status cells, so the Status column sums up
         ' every cell of the row.
-        If wvi_OldRow <> ai_CurRow Then
-            wvi_OldRow = ai_CurRow
-        End If
         ReDim wva_Status(wvc_RpItemAL.Count)
         For li_Item = 1 To wvc_RpItemAL.Count
             wva_Status(li_Item) = CType(CType(EntryGrid.Row(ai_CurRow).Cell(3 + ((li_Item - 1) * 3) + 1).Text, Integer), Status)
