@@ -611,11 +611,7 @@ Public Class frmRxDP_Department_Setup
         stcBox = CType(sender, Controls.DropBox)
 
         ' An empty box holds no item from the list, so there is nothing to drag.
-        Dim badHeld As Boolean = False
-        For Each objSwapItem2 In objReportTemplate._rpItems
-            If objSwapItem2 Is stcBox.RpItem Then badHeld = True
-        Next
-        If Not badHeld Then Return
+        If Not objReportTemplate._rpItems.Contains(stcBox.RpItem) Then Return
 
         intDragItemIndex += 1
         objSwapItem = New clsRpItem()
