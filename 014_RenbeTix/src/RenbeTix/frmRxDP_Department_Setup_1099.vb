@@ -704,16 +704,11 @@ Public Class frmRxDP_Department_Setup_1099
         Dim li As clsRpItem
         Dim ldo_data As DataObject
         Dim di As RenbeTix.Controls.DropBox
-        Dim lb As Boolean
 
         di = CType(sender, RenbeTix.Controls.DropBox)
 
         ' An empty cell shows no heading from the report list, so there is nothing to drag.
-        lb = False
-        For Each li In RL._rpItems
-            If li Is di.RpItem Then lb = True
-        Next li
-        If lb = False Then Exit Sub
+        If Not RL._rpItems.Contains(di.RpItem) Then Exit Sub
 
         ' Increment counter...
         ml_Index += 1
