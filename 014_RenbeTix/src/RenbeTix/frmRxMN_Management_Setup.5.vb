@@ -223,11 +223,7 @@ Partial Public Class frmRxMN_Management_Setup
     Dim oItm As clsRpItem
 
     '_____Only a box that holds a report item can be dragged from
-    Dim bHeld As Boolean = False
-    For Each oItm In _reportItems._rpItems
-      If oItm Is oObj.RpItem Then bHeld = True : Exit For
-    Next
-    If Not bHeld Then Return
+    If Not _reportItems._rpItems.Contains(oObj.RpItem) Then Return
 
     '_____Copy the item held by the drop box
     Dim oRpTemp As New clsRpItem()
