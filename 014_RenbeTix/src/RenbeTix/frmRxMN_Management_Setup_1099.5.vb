@@ -210,11 +210,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
         Dim dragged As Controls.DropBox = CType(s, Controls.DropBox)
 
         ' Only a box holding an item from the list starts a drag.
-        Dim isFilled As Boolean = False
-        For Each listItem As clsRpItem In _managementOptions._rpItems
-            If listItem Is dragged.RpItem Then isFilled = True
-        Next listItem
-        If Not isFilled Then Exit Sub
+        If Not _managementOptions._rpItems.Contains(dragged.RpItem) Then Exit Sub
 
         _nextItemIndex += 1
         Dim item As New clsRpItem
