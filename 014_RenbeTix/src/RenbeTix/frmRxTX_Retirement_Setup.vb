@@ -730,16 +730,7 @@ Public Class frmRxTX_Retirement_Setup
         drp = CType(sender, DropBox)
 
         ' An empty cell holds a blank item that is not in the list, so no drag starts from it.
-        Dim blnInList As Boolean = False
-        For Each rpiFrom In mlst._rpItems
-            If rpiFrom Is drp.RpItem Then
-                blnInList = True
-                Exit For
-            End If
-        Next
-        If Not blnInList Then
-            Exit Sub
-        End If
+        If Not mlst._rpItems.Contains(drp.RpItem) Then Exit Sub
 
         ' The moved copy gets a new Index so that it is distinct from the source entry being
         ' marked Removed below.
