@@ -508,11 +508,11 @@ Public Class frmRxTX_Retirement_Setup
         ' * Write the report setup values.
         ' *******************************************************************
 
+        ' A deduction setting is left as it was when its combo has nothing selected. The name
+        ' format combo needs a selected item here, because SelectedItem is cast and its Id read
+        ' directly.
         If cboRpBase.SelectedItem IsNot Nothing Then
             intTemp = CType(cboRpBase.SelectedItem, cListItem).Id
-            ' A deduction setting is left as it was when its combo has nothing selected. The name
-            ' format combo needs a selected item here, because SelectedItem is cast and its Id read
-            ' directly.
             Reports.ReportPrinterBase.WriteDefaultSetting(mrpi, "Id Base Deduction", CStr(intTemp))
         End If
 
