@@ -49,21 +49,13 @@ Namespace RenbeTix
 
         End Sub
 
-        Private Sub chkIdentification_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkIdentification.CheckedChanged
+        Private Sub chkIdentification_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkIdentification.CheckedChanged, chkWH.CheckedChanged, chkUI.CheckedChanged
             chkCoName.Enabled = chkIdentification.Checked
             chkCoAddress.Enabled = chkIdentification.Checked
             chkFEIN.Enabled = chkIdentification.Checked
             chkWH.Enabled = chkIdentification.Checked
             cboWH.Enabled = chkIdentification.Checked And chkWH.Checked
             chkUI.Enabled = chkIdentification.Checked
-            cboUI.Enabled = chkIdentification.Checked And chkUI.Checked
-        End Sub
-
-        Private Sub chkWH_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkWH.CheckedChanged
-            cboWH.Enabled = chkIdentification.Checked And chkWH.Checked
-        End Sub
-
-        Private Sub chkUI_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles chkUI.CheckedChanged
             cboUI.Enabled = chkIdentification.Checked And chkUI.Checked
         End Sub
 
