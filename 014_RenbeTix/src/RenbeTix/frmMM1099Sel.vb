@@ -97,13 +97,9 @@ Public Class frmMM1099Sel
     ' ***********************************************************
     '  MOUSE UP - LIST BOX
     ' ***********************************************************
-    Private Sub lst_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lst.MouseUp
+    Private Sub lst_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst.MouseUp, lst.KeyUp
         ' The Check All link does not call SetOKButton, so OK may stay as it was
         ' after using it.
-        SetOKButton()
-    End Sub
-
-    Private Sub lst_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lst.KeyUp
         SetOKButton()
     End Sub
 
