@@ -160,11 +160,7 @@ Public Class frmMM_XX_CoSel
 	''' MouseUp comes after CheckOnClick has toggled the item, so the checked count is already
 	''' current here.
 	''' </summary>
-	Private Sub lst_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lst.MouseUp
-		OKButtonEnable()
-	End Sub
-
-	Private Sub lst_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles lst.KeyUp
+	Private Sub lst_MouseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst.MouseUp, lst.KeyUp
 		OKButtonEnable()
 	End Sub
 
