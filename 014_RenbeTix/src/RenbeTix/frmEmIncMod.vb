@@ -465,11 +465,7 @@ Public Class frmEmIncMod
     ''' With CheckOnClick, a click both selects and toggles an item, so a selection change or a
     ''' check change is taken as an edit.
     ''' </summary>
-    Private Sub DeductionCheckList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeductionCheckList.SelectedIndexChanged
-        Me.m_dataChanged = True
-    End Sub
-
-    Private Sub DeductionCheckList_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles DeductionCheckList.ItemCheck
+    Private Sub DeductionCheckList_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DeductionCheckList.SelectedIndexChanged, DeductionCheckList.ItemCheck
         Me.m_dataChanged = True
     End Sub
 
