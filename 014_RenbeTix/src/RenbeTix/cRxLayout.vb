@@ -218,8 +218,6 @@ Public Class cRxLayout
                     mf_StartPosition = mf_StartPosition + 12
             End Select
 
-        Catch ex As Exception
-            Throw
 
         Finally
             If lodr_Layout IsNot Nothing AndAlso lodr_Layout.IsClosed = False Then lodr_Layout.Close()
