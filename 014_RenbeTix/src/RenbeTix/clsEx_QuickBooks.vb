@@ -27,8 +27,7 @@ Public Class clsEx_QuickBooks
 		Dim dr As OleDbDataReader
 		Dim dt As DataTable
 		Dim row As DataRow
-		' Indexed directly by check account Id. Its upper bound is the highest active account Id,
-		' or 0 if there are none. For example, active Ids 2 and 5 give slots 0 to 5.
+		' Indexed by check account Id, up to the highest Id of any account, active or not (0 if none).
 		Dim nextCheck() As Integer = New Integer(0) {}
 		Dim idx As Integer
 		Dim lastLine As Integer
