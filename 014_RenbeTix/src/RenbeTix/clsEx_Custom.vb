@@ -176,7 +176,7 @@ Namespace RenbeTix
                             Current AndAlso cGen.BitCheck(Ckr.Switches, cEnum. _
                             PySwitches.NotActivated) Then Ckr.Switches = cGen.BitReset _
                             (Ckr.Switches, cEnum.PySwitches.NotActivated)
-                        ' The mark tested here is the one set at the end of each exported item.
+                        ' The mark tested here is set on exported items once the whole file is written.
                         ' Marked items produce no rows.
                         If Not cGen.BitCheck(Ckr.Switches, cEnum.PySwitches. _
                             NotActivated) Then
