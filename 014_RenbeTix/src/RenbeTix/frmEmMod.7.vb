@@ -220,8 +220,7 @@ Partial Public Class frmEmMod
 
             For Each lvi In lsvTax.SelectedItems
                 idCoDed = lvi.SubItems(2).Text
-                ' Reset for each selected tax. Only income withholding taxes turn off the delete
-                ' from other employees.
+                ' Reset per tax. Withholding taxes and a critical tax whose delete is declined turn off the delete from others.
                 blnAll = True
                 For Each oDed In _employee.DedAL
                     If oDed.IdCoDed = idCoDed Then
