@@ -48,8 +48,7 @@ Namespace Reports
         End Sub
 
         ''' <summary>
-        ''' Loads an existing aRcDD row through the company connection. Status comes from the stored
-        ''' row, not from Add.
+        ''' Loads a stored aRcDD row with its stored Status; an Active row reads as Add, so Save writes it back.
         ''' </summary>
         Public Sub New(ByRef ao_CNN As OleDb.OleDbConnection, ByVal ai_Id As Integer)
 
@@ -64,8 +63,7 @@ Namespace Reports
 
             mi_Id = ai_Id
             mi_IdRc = SqlRead("IdRc")
-            ' Save acts only on Add or Del, so a row loaded with any other stored status is not
-            ' written back.
+            ' Save acts on Add (equal to Active) or Del, so a loaded Active row is written back.
             mi_Status = SqlRead("Status")
             mi_ListPosition = SqlRead("ListPosition")
             ms_BankACH = SqlRead("BankACH")
