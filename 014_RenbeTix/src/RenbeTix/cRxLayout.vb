@@ -218,7 +218,6 @@ Public Class cRxLayout
                     mf_StartPosition = mf_StartPosition + 12
             End Select
 
-
         Finally
             If lodr_Layout IsNot Nothing AndAlso lodr_Layout.IsClosed = False Then lodr_Layout.Close()
         End Try

@@ -139,7 +139,8 @@ Partial Public Class clsEx_Expand
       End If
    End Sub
    ''' <summary>
-   ''' Works like BuildPyHeaders for PaHeaderColumns and "Header ItemPa", but starts iColWidthPrev at 0, not -1.
+   ''' Works like BuildPyHeaders, but for PaHeaderColumns and the "Header ItemPa" settings. It
+   ''' starts iColWidthPrev at 0, not -1.
    ''' </summary>
    Private Shared Sub BuildPaHeaders()
       Dim iCol As Integer, iSts As Integer, ePxg() As [Support].cEnum.ppExpandExport, iShowTitle As Integer, ssDelPxg() As String, iPxg As Integer, sDelPxg As String, sPrevDelPxg As String

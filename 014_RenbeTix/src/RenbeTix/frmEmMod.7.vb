@@ -220,7 +220,8 @@ Partial Public Class frmEmMod
 
             For Each lvi In lsvTax.SelectedItems
                 idCoDed = lvi.SubItems(2).Text
-                ' Reset per tax. Withholding taxes and a critical tax whose delete is declined turn off the delete from others.
+                ' Reset for each selected tax. Income withholding taxes, and a critical tax whose
+                ' delete is declined, turn off the delete from other employees.
                 blnAll = True
                 For Each oDed In _employee.DedAL
                     If oDed.IdCoDed = idCoDed Then
