@@ -48,7 +48,8 @@ Namespace Reports
         End Sub
 
         ''' <summary>
-        ''' Loads a stored aRcDD row with its stored Status; an Active row reads as Add, so Save writes it back.
+        ''' Loads an existing aRcDD row through the company connection, with its stored Status. An
+        ''' Active row reads as Add, so Save writes it back.
         ''' </summary>
         Public Sub New(ByRef ao_CNN As OleDb.OleDbConnection, ByVal ai_Id As Integer)
 
