@@ -176,10 +176,6 @@ Public Class frmMainPrinterOption
         If SavePrinterOption() Then
             Me.Close()
             frmUserSettings.DefInstance.Show()
-        Else
-            Using printerdialog As New frmUACNotice(Reports.AppState.Session.fPrimary)
-                printerdialog.ShowDialog()
-            End Using
         End If
 
     End Sub
@@ -207,8 +203,13 @@ Public Class frmMainPrinterOption
             Reports.AppState.Program.Persisted.PaperSourceName = CType(Me.cboPaperSource.SelectedItem, cListItem).Display
         End If
 
-        ' On a failed save the form stays open for another try.
+        ' On a failed save the notice is shown and the form stays open for another try.
         lb_Saved = Reports.AppState.Program.SavePersistedData
+        If Not lb_Saved Then
+            Using printerdialog As New frmUACNotice(Reports.AppState.Session.fPrimary)
+                printerdialog.ShowDialog()
+            End Using
+        End If
 
         Return lb_Saved
 
@@ -218,10 +219,6 @@ Public Class frmMainPrinterOption
 
         If SavePrinterOption() Then
             Me.Close()
-        Else
-            Using printerdialog As New frmUACNotice(Reports.AppState.Session.fPrimary)
-                printerdialog.ShowDialog()
-            End Using
         End If
 
     End Sub
