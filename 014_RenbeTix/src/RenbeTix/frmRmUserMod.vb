@@ -96,13 +96,7 @@ Public Class frmRmUserMod
         ab_Prop = False
 
         If mew_User.Id <> 0 Then
-            ado_User.UserName = mew_User.UserName
-            ado_User.Prefix = mew_User.Prefix
-            ado_User.FirstName = mew_User.FirstName
-            ado_User.LastName = mew_User.LastName
-            ado_User.Organization = mew_User.Organization
-            ado_User.Telephone = mew_User.Telephone
-            ado_User.Email = mew_User.Email
+            CopyUserFields(mew_User, ado_User)
         End If
 
         If mew_User.UserName <> txtUserName.Text Then
@@ -159,7 +153,7 @@ Public Class frmRmUserMod
                 "user name."
                 MessageBox.Show _
                 (as_Message, "Duplicate User Name", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                If mew_User.Id <> 0 Then RestoreUser(ado_User)
+                If mew_User.Id <> 0 Then CopyUserFields(ado_User, mew_User)
                 txtUserName.Focus()
                 Return
 
@@ -169,7 +163,7 @@ Public Class frmRmUserMod
                 "The client could not be added or modified."
                 MessageBox.Show _
                 (as_Message, "Access Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                If mew_User.Id <> 0 Then RestoreUser(ado_User)
+                If mew_User.Id <> 0 Then CopyUserFields(ado_User, mew_User)
                 Return
 
             Case PSR.Result.AddedOK
@@ -250,15 +244,15 @@ Public Class frmRmUserMod
 
     End Sub
     '****************************************************************************************** ' 
-    Private Sub RestoreUser(ByVal ao_Original As About.PSR.cUser)
+    Private Sub CopyUserFields(ByVal ao_From As About.PSR.cUser, ByVal ao_To As About.PSR.cUser)
 
-        mew_User.UserName = ao_Original.UserName
-        mew_User.Prefix = ao_Original.Prefix
-        mew_User.FirstName = ao_Original.FirstName
-        mew_User.LastName = ao_Original.LastName
-        mew_User.Organization = ao_Original.Organization
-        mew_User.Telephone = ao_Original.Telephone
-        mew_User.Email = ao_Original.Email
+        ao_To.UserName = ao_From.UserName
+        ao_To.Prefix = ao_From.Prefix
+        ao_To.FirstName = ao_From.FirstName
+        ao_To.LastName = ao_From.LastName
+        ao_To.Organization = ao_From.Organization
+        ao_To.Telephone = ao_From.Telephone
+        ao_To.Email = ao_From.Email
 
     End Sub
     '****************************************************************************************** ' 
