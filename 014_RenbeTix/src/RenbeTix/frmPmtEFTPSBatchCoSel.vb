@@ -61,10 +61,6 @@ Public Class frmPmtEFTPSBatchCoSel
             lo_Dt = New DataTable
             lo_Da.Fill(lo_Dt)
 
-            ' The connection is shared through AppState, so it is closed straight after the fill
-            ' to leave it free for the next Open.
-            If AppState.Program.Connection.State = ConnectionState.Open Then AppState.Program.Connection.Close()
-
             ' -----------------
             ' We need to identify which column to show in the list box.
             ' -----------------
@@ -94,6 +90,8 @@ Public Class frmPmtEFTPSBatchCoSel
 
         Catch
         Finally
+            ' The connection is shared through AppState, so it is closed here to leave it free for
+            ' the next Open.
             If AppState.Program.Connection.State = ConnectionState.Open Then AppState.Program.Connection.Close()
         End Try
 
