@@ -86,14 +86,14 @@ Public Class frmRmPayrollAdd_Email
 
             End If
 
-            pPermission()
-
         Catch
 
-            'still apply the Status locks to the form
-            pPermission()
+            'do nothing
 
         End Try
+
+        'the Status locks apply even when the list failed to load
+        pPermission()
 
     End Sub
 
@@ -126,15 +126,9 @@ Public Class frmRmPayrollAdd_Email
     End Sub
 
     ''' <summary>
-    ''' CheckOnClick is True, so a click also changes the check state, and the Send button is
-    ''' refreshed here.
+    ''' Every check change, by click, key or code, passes through here. ItemCheck is raised before
+    ''' the new state is stored, so the Send button is refreshed once the change is in place.
     ''' </summary>
-    Private Sub lst_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst.SelectedIndexChanged
-
-        pPermission()
-
-    End Sub
-
     Private Sub lst_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles lst.ItemCheck
         Me.BeginInvoke(New MethodInvoker(AddressOf pPermission))
     End Sub
