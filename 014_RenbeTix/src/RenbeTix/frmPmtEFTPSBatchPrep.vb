@@ -19,13 +19,7 @@ Public Class frmPmtEFTPSBatchPrep
     ''' return. DisplayCoSetup runs second so the status has the last word on btnSet.
     ''' </summary>
     Private Sub frmPmtEFTPSBatchPrep_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
-        Dim oSel As cListItem = TryCast(cboRegistration.SelectedItem, cListItem)
         DisplayRegistrations()
-        If oSel IsNot Nothing Then
-            For Each oItem As cListItem In cboRegistration.Items
-                If oItem.Id = oSel.Id Then cboRegistration.SelectedItem = oItem : Exit For
-            Next
-        End If
         DisplayCoSetup()
         btnSet.Focus()
     End Sub
@@ -120,9 +114,11 @@ Public Class frmPmtEFTPSBatchPrep
     End Sub
     ''' <summary>
     ''' Rebuilds the list ordered by ListPosition and reselects the saved registration; an unknown
-    ''' or zero id selects the first item, and an empty list disables btnSet.
+    ''' or zero id selects the first item, and an empty list disables btnSet. A registration picked
+    ''' before the rebuild and still listed is then selected again.
     ''' </summary>
     Private Sub DisplayRegistrations()
+        Dim oSel As cListItem = TryCast(cboRegistration.SelectedItem, cListItem)
         Dim oCmd As New OleDb.OleDbCommand
         Dim oDR As OleDb.OleDbDataReader
         Dim iReg As Integer
@@ -159,6 +155,11 @@ Public Class frmPmtEFTPSBatchPrep
         Finally
             If oCmd.Connection.State = ConnectionState.Open Then oCmd.Connection.Close()
         End Try
+        If oSel IsNot Nothing Then
+            For Each oItem As cListItem In cboRegistration.Items
+                If oItem.Id = oSel.Id Then cboRegistration.SelectedItem = oItem : Exit For
+            Next
+        End If
     End Sub
     ''' <summary>
     ''' Exported keeps Set enabled so a deposit can be marked Ready again.
