@@ -744,6 +744,33 @@ Public Class cPrBase
     End Function
 
     ''' <summary>
+    ''' Disposes the font a layout is done with, if any, and returns the one that replaces it.
+    ''' </summary>
+    ''' <param name="ab_Old">The font being replaced, or Nothing</param>
+    ''' <param name="ab_New">The font to use from now on</param>
+    ''' <returns>ab_New</returns>
+    ''' <remarks></remarks>
+    Protected Shared Function SwitchFont(ByVal ab_Old As Font, ByVal ab_New As Font) As Font
+
+        If ab_Old IsNot Nothing Then ab_Old.Dispose()
+        Return ab_New
+
+    End Function
+
+    ''' <summary>
+    ''' Disposes each of the given fonts, pens, brushes and the like that is not Nothing.
+    ''' </summary>
+    ''' <param name="ab_Items">The objects a layout is done with</param>
+    ''' <remarks></remarks>
+    Protected Shared Sub DisposeAll(ByVal ParamArray ab_Items() As IDisposable)
+
+        For Each lo_Item As IDisposable In ab_Items
+            If lo_Item IsNot Nothing Then lo_Item.Dispose()
+        Next
+
+    End Sub
+
+    ''' <summary>
     ''' The dotted line function that prints the drop down lines after fields.
     ''' </summary>
     ''' <param name="ab_To_X">Where the line ends</param>

@@ -86,7 +86,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = subPrintCompLine("", "", "None")
         sglX = gclsPrPrnBowlRegionCX
         Call subPrintMailLine(sglX, sglY)
-        Call subDisposeAll(Pen_LightGray, Pen_1pt, Pen_2pt, Pen_Green, BrushBlack, BrushWhite, BrushGreen)
+        Call DisposeAll(Pen_LightGray, Pen_1pt, Pen_2pt, Pen_Green, BrushBlack, BrushWhite, BrushGreen)
         Exit Sub
       End If
 
@@ -134,7 +134,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         MA_Workforce.Dispose()
 
         'Notices
-        Call subSwapFont(loFont, New Font("Arial", 8, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 8, FontStyle.Bold))
         sglX = sglMarginX + 133.875F
         sglY = sglMarginY + 51.875F - 6
         .DrawString("DEPARTMENT OF WORKFORCE DEVELOPMENT", loFont, BrushBlack, sglX, sglY)
@@ -159,7 +159,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
           Case Else
             slTitle = "Fourth Quarter " + moPrArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText
         End Select
-        Call subSwapFont(loFont, New Font("Arial", 14.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Arial", 14.5F, FontStyle.Regular))
         sglX = sglMarginX + 556.875F
         sglY = sglMarginY + 50.875F
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
@@ -184,7 +184,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawLine(Pen_2pt, sglX, sglY + 50, sglX + 235 + 12.5F, sglY + 50)
         .DrawLine(Pen_2pt, sglX + 114.375F, sglY + 50, sglX + 114.375F, sglY + 74)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 12, FontStyle.Bold))
         sglX = sglMarginX + 567.5F
         sglY = sglMarginY + 105.375F
         .DrawString("DUA Account #", loFont, BrushBlack, sglX, sglY)
@@ -195,7 +195,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 155.375F
         .DrawString("Due Date:", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Bold))
         ' CDate parses DateDue using the current culture and throws InvalidCastException on text
         ' it cannot read. The printed month name also follows the current culture.
         slTitle = Format(CDate(moPrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText), "MMMM dd, yyyy").Trim
@@ -204,7 +204,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 161.125F
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 8, FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 8, FontStyle.Italic))
         sglX = sglMarginX + 560.75F
         sglY = sglMarginY + 184.125F
         .DrawString("File your report even when you owe nothing.", loFont, BrushBlack, sglX, sglY)
@@ -218,12 +218,12 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         '====================================================================================
         'Show USE NOTE
         '====================================================================================
-        Call subSwapFont(loFont, New Font("Times New Roman", 9, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9, FontStyle.Bold))
         sglX = sglMarginX + 30.75F
         sglY = sglMarginY + 270.625F
         .DrawString("Use Black or Blue Ink ONLY!", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 7, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 7, FontStyle.Regular))
         sglX = sglMarginX + 291.75F
         sglY = sglMarginY + 272.625F
         .DrawString("File online at https://wfb.dor.state.ma.us/Webfile", loFont, BrushBlack, sglX, sglY)
@@ -238,7 +238,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 292.5F
         .DrawLine(Pen_1pt, sglX, sglY, sglX, sglY + 53.125F)
 
-        Call subSwapFont(loFont, New Font("Arial", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10, FontStyle.Bold))
         sglX = sglMarginX + 39
         sglY = sglMarginY + 298.75F
         .DrawString("Employee", loFont, BrushBlack, sglX, sglY)
@@ -246,7 +246,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 317.875F
         .DrawString("Count", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 7, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 7, FontStyle.Regular))
         sglX = sglMarginX + 155
         sglY = sglMarginY + 299.75F
         .DrawString("For each month during the quarter enter the number of covered", loFont, BrushBlack, sglX, sglY)
@@ -254,12 +254,12 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 313.75F
         .DrawString("employees who worked during", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 7, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 7, FontStyle.Bold))
         sglX = sglMarginX + 280
         sglY = sglMarginY + 313.75F
         .DrawString("OR", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 7, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 7, FontStyle.Regular))
         sglX = sglMarginX + 300
         sglY = sglMarginY + 313.75F
         .DrawString("received pay for the payroll", loFont, BrushBlack, sglX, sglY)
@@ -312,7 +312,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
             .DrawString("December", loFont, BrushBlack, sglX, sglY)
         End Select
 
-        Call subSwapFont(loFont, New Font("Arial", 7.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 7.5F, FontStyle.Bold))
         sglX = sglMarginX + 581.25F
         sglY = sglMarginY + 350.875F
         .DrawString("Round to nearest whole dollar", loFont, BrushGreen, sglX, sglY)
@@ -330,7 +330,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 364.375F
         .DrawLine(Pen_1pt, sglX, sglY, sglX, sglY + 212.5F)
 
-        Call subSwapFont(loFont, New Font("Arial", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10, FontStyle.Bold))
         sglX = sglMarginX + 39
         sglY = sglMarginY + 379
         .DrawString("Quarterly", loFont, BrushBlack, sglX, sglY)
@@ -339,23 +339,23 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString("Contribution", loFont, BrushBlack, sglX, sglY)
 
         'A.
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 379
         .DrawString("A.", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 170
         sglY = sglMarginY + 381
         .DrawString("Enter Total Gross Wages Paid this quarter.", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         ' The small dot and the two fixed "0" digits form the cents part of line A's box. The
         ' dollar figure is drawn in the right-side block. The same dot-and-two-zeros pattern
         ' repeats for the other amount lines.
         sglX = sglMarginX + 764
         sglY = sglMarginY + 400
         .FillEllipse(BrushBlack, sglX, sglY, 3, 3)
-        Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
         sglX = sglMarginX + 773.125F
         sglY = sglMarginY + 381.125F
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
@@ -364,11 +364,11 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
 
         'B.
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 417 - 6.25F
         .DrawString("B.", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 170
         sglY = sglMarginY + 411 + 3
         .DrawString("Enter wages paid this quarter in excess of", loFont, BrushBlack, sglX, sglY)
@@ -377,16 +377,16 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglX = sglMarginX + 170
         sglY = sglMarginY + 427 + 3
         .DrawString("per employee this year", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9, FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9, FontStyle.Italic))
         sglX = sglMarginX + 302
         sglY = sglMarginY + 427 + 3
         .DrawString("(see explanation on reverse side)", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 764
         sglY = sglMarginY + 439
         .FillEllipse(BrushBlack, sglX, sglY, 3, 3)
-        Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
         sglX = sglMarginX + 773.125F
         sglY = sglMarginY + 422.125F
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
@@ -395,45 +395,45 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
 
         'C.
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 453
         .DrawString("C.", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 170
         sglY = sglMarginY + 454.125F
         .DrawString("Subtract", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 217
         sglY = sglMarginY + 451.25F
         .DrawString("B", loFont, BrushGreen, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 232
         sglY = sglMarginY + 454.125F
         .DrawString("from", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 260
         sglY = sglMarginY + 451.125F
         .DrawString("A", loFont, BrushGreen, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 275
         sglY = sglMarginY + 454.125F
         .DrawString("and enter amount in", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 385
         sglY = sglMarginY + 451.125F
         .DrawString("C.", loFont, BrushGreen, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 8.7F, FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 8.7F, FontStyle.Italic))
         sglX = sglMarginX + 177
         sglY = sglMarginY + 470
         .DrawString("These are your Wages Subject to Contribution", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 764
         sglY = sglMarginY + 478
         .FillEllipse(BrushBlack, sglX, sglY, 3, 3)
-        Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
         sglX = sglMarginX + 773.125F
         sglY = sglMarginY + 462.125F
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
@@ -442,19 +442,19 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
 
         'D.
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 492.125F
         .DrawString("D.", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 170
         sglY = sglMarginY + 495.125F
         .DrawString("Multiply", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 217
         sglY = sglMarginY + 492.125F
         .DrawString("C", loFont, BrushGreen, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 232
         sglY = sglMarginY + 495.125F
         .DrawString("by", loFont, BrushBlack, sglX, sglY)
@@ -467,21 +467,21 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 495.125F
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 432
         sglY = sglMarginY + 492.125F
         .DrawString("D.", loFont, BrushGreen, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 8.7F, FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 8.7F, FontStyle.Italic))
         sglX = sglMarginX + 177
         sglY = sglMarginY + 514.25F
         .DrawString("This is your Workforce Training Fund Contribution", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 764
         sglY = sglMarginY + 524.25F
         .FillEllipse(BrushBlack, sglX, sglY, 3, 3)
-        Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
         sglX = sglMarginX + 773.125F
         sglY = sglMarginY + 507.25F
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
@@ -490,19 +490,19 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
 
         'E.
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 535
         .DrawString("E.", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 170
         sglY = sglMarginY + 539
         .DrawString("Multiply", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 217
         sglY = sglMarginY + 536
         .DrawString("C", loFont, BrushGreen, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 232
         sglY = sglMarginY + 539
         .DrawString("by", loFont, BrushBlack, sglX, sglY)
@@ -512,21 +512,21 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglX = sglMarginX + 341
         sglY = sglMarginY + 539
         .DrawString("and enter amount in", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 452
         sglY = sglMarginY + 536
         .DrawString("E.", loFont, BrushGreen, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 8.7F, FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 8.7F, FontStyle.Italic))
         sglX = sglMarginX + 177
         sglY = sglMarginY + 554
         .DrawString("This is your Unemployment Insurance Contribution.", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 764
         sglY = sglMarginY + 564.25F
         .FillEllipse(BrushBlack, sglX, sglY, 3, 3)
-        Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
         sglX = sglMarginX + 773.125F
         sglY = sglMarginY + 546.25F
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
@@ -544,7 +544,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 583.125F + 2
         .DrawLine(Pen_1pt, sglX, sglY, sglX, sglY + 114.5F)
 
-        Call subSwapFont(loFont, New Font("Arial", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10, FontStyle.Bold))
         sglX = sglMarginX + 39
         sglY = sglMarginY + 595
         .DrawString("Quarterly", loFont, BrushBlack, sglX, sglY)
@@ -555,17 +555,17 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 629
         .DrawString("Option", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Arial", 8, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 8, FontStyle.Bold))
         sglX = sglMarginX + 39
         sglY = sglMarginY + 652.25F
         .DrawString("(see reverse)", loFont, BrushBlack, sglX, sglY)
 
         'F.
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 595.625F
         .DrawString("F.", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         ' F follows the quarter. Quarters 1 and 4 show a fixed "000000.00". Quarters 2 and 3 print
         ' only the ". 0 0" cents and take the dollar figure from PreviousDeferral in the left-side
         ' block, so the quarter test there must stay in step with this one.
@@ -577,7 +577,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
             sglX = sglMarginX + 170
             sglY = sglMarginY + 615.625F
             .DrawString("option to defer was not available in the previous quarter.", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 11, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 11, FontStyle.Bold))
             sglX = sglMarginX + 710 + 15.625F
             sglY = sglMarginY + 602.5F
             .DrawString("000000.00", loFont, BrushBlack, sglX, sglY)
@@ -585,14 +585,14 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
             sglX = sglMarginX + 170
             sglY = sglMarginY + 600.625F
             .DrawString("This is your Previous Quarter Deferral Amount.", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
             sglX = sglMarginX + 767.5F
             sglY = sglMarginY + 614
             .DrawString(". 0 0", loFont, BrushBlack, sglX, sglY)
         End Select
 
         'G.
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 638.75F
         .DrawString("G.", loFont, BrushBlack, sglX, sglY)
@@ -602,15 +602,15 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         ' at all.
         Select Case slQrtr
           Case "1"
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 170
             sglY = sglMarginY + 643.75F
             .DrawString("Multiply", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 220
             sglY = sglMarginY + 640.75F
             .DrawString("E", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 237
             sglY = sglMarginY + 643.75F
             .DrawString("by .34 (34%). This is your maximum deferral", loFont, BrushBlack, sglX, sglY)
@@ -620,7 +620,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
             sglX = sglMarginX + 170
             sglY = sglMarginY + 676.875F
             .DrawString("maximum deferral amount in", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 326
             sglY = sglMarginY + 673.875F
             .DrawString("G.", loFont, BrushGreen, sglX, sglY)
@@ -631,7 +631,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
             .FillEllipse(BrushBlack, sglX, sglY, 3, 3)
 
             'Numbers
-            Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
             sglX = sglMarginX + 770.5F
             sglY = sglMarginY + 660
             .DrawString("0", loFont, BrushBlack, sglX, sglY)
@@ -640,23 +640,23 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
             .DrawString("0", loFont, BrushBlack, sglX, sglY)
 
           Case "2"
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 170
             sglY = sglMarginY + 643.75F
             .DrawString("Add", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 195
             sglY = sglMarginY + 640.75F
             .DrawString("E", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 207
             sglY = sglMarginY + 643.75F
             .DrawString("and", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 228
             sglY = sglMarginY + 640.75F
             .DrawString("F", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 239
             sglY = sglMarginY + 643.75F
             .DrawString(". Multiply the total by .34 (34%). This is your", loFont, BrushBlack, sglX, sglY)
@@ -673,7 +673,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
             .FillEllipse(BrushBlack, sglX, sglY, 3, 3)
 
             'Numbers
-            Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
             sglX = sglMarginX + 770.5F
             sglY = sglMarginY + 660
             .DrawString("0", loFont, BrushBlack, sglX, sglY)
@@ -683,14 +683,14 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
 
           Case "3"
             sglX = sglMarginX + 170
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglY = sglMarginY + 643.75F
             .DrawString("This deferral option is not available in the Third Quarter.", loFont, BrushBlack, sglX, sglY)
             sglY = sglMarginY + 643.75F + 17
             .DrawString("The Quarterly Deferral Amount will equal zero.", loFont, BrushBlack, sglX, sglY)
 
             'Numbers
-            Call subSwapFont(loFont, New Font("Arial", 10, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10, FontStyle.Bold))
             ' The terms add up to 728.875 past the margin, the left edge of the fixed "000000.00".
             sglX = sglMarginX + 710 - 28 - 6.25F + 31.25F + 21.875F
             sglY = sglMarginY + 645 + 15.625F
@@ -698,14 +698,14 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
 
           Case "4"
             sglX = sglMarginX + 170
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglY = sglMarginY + 643.75F
             .DrawString("This deferral option is not available in the Fourth Quarter.", loFont, BrushBlack, sglX, sglY)
             sglY = sglMarginY + 643.75F + 17
             .DrawString("The Quarterly Deferral Amount will equal zero.", loFont, BrushBlack, sglX, sglY)
 
             'Numbers
-            Call subSwapFont(loFont, New Font("Arial", 10, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10, FontStyle.Bold))
             sglX = sglMarginX + 710 - 28 - 6.25F + 31.25F + 21.875F
             sglY = sglMarginY + 645 + 15.625F
             .DrawString("000000.00", loFont, BrushBlack, sglX, sglY)
@@ -720,7 +720,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglX = sglMarginX + 142.375F
         .DrawLine(Pen_1pt, sglX, sglY, sglX, sglY + 118.75F)
 
-        Call subSwapFont(loFont, New Font("Arial", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10, FontStyle.Bold))
         sglX = sglMarginX + 39
         sglY = sglMarginY + 720.625F
         .DrawString("Calculate", loFont, BrushBlack, sglX, sglY)
@@ -732,7 +732,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString("Payment Due", loFont, BrushBlack, sglX, sglY)
 
         'H.
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 725
         .DrawString("H.", loFont, BrushBlack, sglX, sglY)
@@ -741,123 +741,123 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         ' are left out there.
         Select Case slQrtr
           Case "1"
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 170
             ' In the quarter 1 text each operator word is drawn 2 units below the green letters.
             ' Each word adds 2 and each letter takes it back, so sglY returns to the letter row
             ' after every letter.
             sglY += 2
             .DrawString("Add", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 198
             sglY -= 2
             .DrawString("D", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 212
             sglY += 2
             .DrawString("and", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 235
             sglY -= 2
             .DrawString("E", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 247
             sglY += 2
             .DrawString("then subtract", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 317
             sglY -= 2
             .DrawString("G", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 332
             sglY += 2
             .DrawString("and enter this amount in", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 463
             sglY -= 2
             .DrawString("H.", loFont, BrushGreen, sglX, sglY)
           Case "2"
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 170
             sglY += 2
             .DrawString("Add", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 198
             sglY -= 2
             .DrawString("D, E", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 228
             sglY += 2
             .DrawString("and", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 250
             sglY -= 2
             .DrawString("F", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 262
             sglY += 2
             .DrawString("then subtract", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 333
             sglY -= 2
             .DrawString("G", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 347
             sglY += 2
             .DrawString("and enter this amount in", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 170
             ' The quarter 2 sentence continues on a second row. "H." moves down to the left text
             ' column rather than following "amount in".
             sglY = sglY - 2 + 17
             .DrawString("H.", loFont, BrushGreen, sglX, sglY)
           Case "3"
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 170
             sglY += 2
             .DrawString("Add", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 198
             sglY -= 2
             .DrawString("D, E", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 257 - 28
             sglY += 2
             .DrawString("and", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 279 - 28
             sglY -= 2
             .DrawString("F", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 291 - 28
             sglY += 2
             .DrawString("and enter this amount in", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 425 - 28
             sglY -= 2
             .DrawString("H.", loFont, BrushGreen, sglX, sglY)
           Case "4"
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 170
             sglY += 2
             .DrawString("Add", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 198
             sglY -= 2
             .DrawString("D", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 243 - 28
             sglY += 2
             .DrawString("and", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 265 - 28
             sglY -= 2
             .DrawString("E", loFont, BrushGreen, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
             sglX = sglMarginX + 277 - 28
             sglY += 2
             .DrawString("and enter this amount in", loFont, BrushBlack, sglX, sglY)
-            Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+            loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
             sglX = sglMarginX + 410 - 28
             sglY -= 2
             .DrawString("H.", loFont, BrushGreen, sglX, sglY)
@@ -869,7 +869,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglX = sglMarginX + 752 - 28 + 37.5F
         sglY = sglMarginY + 715 + 25
         .FillEllipse(BrushBlack, sglX, sglY, 3, 3)
-        Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
         sglX = sglMarginX + 761 - 28 + 37.5F
         sglY = sglMarginY + 698 + 25
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
@@ -878,66 +878,66 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
 
         'I.
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 733 + 25
         .DrawString("I.", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 170
         sglY = sglMarginY + 735 + 25
         .DrawString("This is your DUA Approved Credit amount.", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
         sglX = sglMarginX + 767.5F
         sglY = sglMarginY + 735 + 25
         .DrawString(". 0 0", loFont, BrushBlack, sglX, sglY)
 
         'J.
-        Call subSwapFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10.5F, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 766 + 25
         .DrawString("J.", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 170
         sglY = sglMarginY + 768 + 25
         .DrawString("Subtract", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 245 - 28
         sglY = sglMarginY + 765 + 25
         .DrawString("I", loFont, BrushGreen, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 254 - 28
         sglY = sglMarginY + 768 + 25
         .DrawString("from", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 280 - 28
         sglY = sglMarginY + 765 + 25
         .DrawString("H", loFont, BrushGreen, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         sglX = sglMarginX + 295 - 28
         sglY = sglMarginY + 768 + 25
         .DrawString("and enter your", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 12, FontStyle.Bold))
         sglX = sglMarginX + 372 - 28
         sglY = sglMarginY + 765 + 25
         .DrawString("Total Payment Due", loFont, BrushGreen, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Arial", 9, FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Arial", 9, FontStyle.Italic))
         sglX = sglMarginX + 210 - 28
         sglY = sglMarginY + 782 + 25
         .DrawString("If", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 222 - 28
         sglY = sglMarginY + 779 + 25
         .DrawString("I", loFont, BrushGreen, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 9, FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Arial", 9, FontStyle.Italic))
         sglX = sglMarginX + 232 - 28
         sglY = sglMarginY + 782 + 25
         .DrawString("is greater than", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 12, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 12, FontStyle.Bold))
         sglX = sglMarginX + 315 - 28
         sglY = sglMarginY + 779 + 25
         .DrawString("H", loFont, BrushGreen, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 9, FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Arial", 9, FontStyle.Italic))
         sglX = sglMarginX + 328 - 28
         sglY = sglMarginY + 782 + 25
         .DrawString(", enter zero.", loFont, BrushBlack, sglX, sglY)
@@ -947,7 +947,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglX = sglMarginX + 752 - 28 + 37.5F
         sglY = sglMarginY + 790 + 25
         .FillEllipse(BrushBlack, sglX, sglY, 3, 3)
-        Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
         sglX = sglMarginX + 761 - 28 + 37.5F
         sglY = sglMarginY + 770 + 25
         .DrawString("0", loFont, BrushBlack, sglX, sglY)
@@ -965,7 +965,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 832
         .DrawLine(Pen_1pt, sglX, sglY, sglX, sglY + 81.25F)
 
-        Call subSwapFont(loFont, New Font("Arial", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10, FontStyle.Bold))
         sglX = sglMarginX + 39
         sglY = sglMarginY + 820 + 25
         .DrawString("Sign", loFont, BrushBlack, sglX, sglY)
@@ -973,7 +973,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 836 + 25
         .DrawString("and Certify", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 7.5F, FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 7.5F, FontStyle.Italic))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 814 + 25 + 3.125F
         .DrawString("I certify this report is true and correct. No part of contributions was deducted from any employee's wages.", loFont, BrushBlack, sglX, sglY)
@@ -1048,7 +1048,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 923.75F - 3.125F
         .DrawLine(Pen_1pt, sglX, sglY, sglX, sglY + 140.625F)
 
-        Call subSwapFont(loFont, New Font("Arial", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 10, FontStyle.Bold))
         sglX = sglMarginX + 39
         sglY = sglMarginY + 902 + 31.875F
         .DrawString("Return this", loFont, BrushBlack, sglX, sglY)
@@ -1056,7 +1056,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 919 + 31.875F
         .DrawString("form by", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 8, FontStyle.Bold Or FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 8, FontStyle.Bold Or FontStyle.Italic))
         ' Parses DateDue again the same way as in the account box, so both printed due dates come
         ' from the same node.
         slTitle = Format(CDate(moPrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText), "MMMM dd, yyyy").Trim
@@ -1064,7 +1064,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 940 + 31.875F
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Arial", 7, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 7, FontStyle.Bold))
         sglX = sglMarginX + 39
         sglY = sglMarginY + 968 + 31.875F
         .DrawString("File a report", loFont, BrushBlack, sglX, sglY)
@@ -1075,38 +1075,38 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 992 + 31.875F
         .DrawString("owe nothing", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 9, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 892 + 31.875F
         .DrawString("1.", loFont, BrushBlack, sglX, sglY)
         sglX = sglMarginX + 170
         sglY = sglMarginY + 892 + 31.875F
         .DrawString("Make check payable to:", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 9, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Arial", 9, FontStyle.Regular))
         sglX = sglMarginX + 170
         sglY = sglMarginY + 908 + 31.875F
         .DrawString("MA Division of Unemployment Assistance", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 9, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 933 + 31.875F
         .DrawString("2.", loFont, BrushBlack, sglX, sglY)
         sglX = sglMarginX + 170
         sglY = sglMarginY + 933 + 31.875F
         .DrawString("Write your", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 9, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Arial", 9, FontStyle.Regular))
         sglX = sglMarginX + 265 - 28
         sglY = sglMarginY + 933 + 31.875F
         .DrawString("DUA Account Number on the check", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 9, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9, FontStyle.Bold))
         sglX = sglMarginX + 150
         sglY = sglMarginY + 958 + 31.875F
         .DrawString("3.", loFont, BrushBlack, sglX, sglY)
         sglX = sglMarginX + 170
         sglY = sglMarginY + 958 + 31.875F
         .DrawString("Mail check and Contribution Report to:", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 9, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Arial", 9, FontStyle.Regular))
         sglX = sglMarginX + 170
         sglY = sglMarginY + 975 + 31.875F
         .DrawString("Division of Unemployment Assistance", loFont, BrushBlack, sglX, sglY)
@@ -1118,7 +1118,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString("Boston, MA 02241-3269", loFont, BrushBlack, sglX, sglY)
 
         '-- Sample check --------------------------
-        Call subSwapFont(loFont, New Font("Arial", 9, FontStyle.Bold Or FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Arial", 9, FontStyle.Bold Or FontStyle.Italic))
         sglX = sglMarginX + 540
         sglY = sglMarginY + 893 + 31.875F
         .DrawString("Do Not Staple your Check to this Form", loFont, BrushBlack, sglX, sglY)
@@ -1130,7 +1130,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglX = sglMarginX + 536
         sglY = sglMarginY + 916 + 31.875F
         .DrawRectangle(Pen_LightGray, sglX, sglY, 250, 93)
-        Call subSwapFont(loFont, New Font("Times New Roman", 4.3F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 4.3F, FontStyle.Regular))
         sglX = sglMarginX + 540
         sglY = sglMarginY + 920 + 31.875F
         .DrawString("Pat Sample", loFont, BrushBlack, sglX, sglY)
@@ -1155,7 +1155,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglX = sglMarginX + 540
         sglY = sglMarginY + 954 + 31.875F
         .DrawString("ORDER OF", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 5.3F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 5.3F, FontStyle.Bold))
         sglX = sglMarginX + 600
         sglY = sglMarginY + 981.875F
         .DrawString("MA Division of Unemployment Assistance", loFont, BrushBlack, sglX, sglY)
@@ -1165,25 +1165,25 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglX = sglMarginX + 749
         sglY = sglMarginY + 950 + 31.875F
         .DrawString("$100.00", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 4.3F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 4.3F, FontStyle.Regular))
         sglX = sglMarginX + 745
         sglY = sglMarginY + 961 + 31.875F
         .DrawString("DOLLARS", loFont, BrushBlack, sglX, sglY)
         sglX = sglMarginX + 740
         sglY = sglMarginY + 953 + 31.875F
         .DrawLine(Pen_Green, sglX, sglY, sglX, sglY + 11)
-        Call subSwapFont(loFont, New Font("Times New Roman", 5.3F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 5.3F, FontStyle.Bold))
         sglX = sglMarginX + 580
         sglY = sglMarginY + 968 + 31.875F
         .DrawString("One Hundred and 00/100", loFont, BrushBlack, sglX, sglY)
         sglX = sglMarginX + 543
         sglY = sglMarginY + 978 + 31.875F
         .DrawLine(Pen_LightGray, sglX, sglY, sglX + 230, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 6.2F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 6.2F, FontStyle.Bold))
         sglX = sglMarginX + 545
         sglY = sglMarginY + 984 + 31.875F
         .DrawString("First State Bank", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 4.3F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 4.3F, FontStyle.Regular))
         sglX = sglMarginX + 562
         sglY = sglMarginY + 1026.875F
         .DrawString("16-39076-9", loFont, BrushBlack, sglX, sglY)
@@ -1202,20 +1202,20 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         sglY = sglMarginY + 980.875F
         .DrawLine(Pen_Green, sglX, sglY, sglMarginX + 532, sglMarginY + 1006.875F)
 
-        Call subSwapFont(loFont, New Font("Arial", 8, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Arial", 8, FontStyle.Regular))
         sglX = sglMarginX + 55 - 43 + 10
         sglY = sglMarginY + 1042 + 12 + 30 - 3.125F
         .DrawString("Form 1 - Rev. 12/07", loFont, BrushBlack, sglX, sglY)
 
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Bold Or FontStyle.Italic))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Bold Or FontStyle.Italic))
         sglX = sglMarginX + 445
         sglY = sglMarginY + 1025 + 35 + 5 - 3.125F
         .DrawString("Contact us at:", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Arial", 7.2F, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Arial", 7.2F, FontStyle.Bold))
         sglX = sglMarginX + 535
         sglY = sglMarginY + 1029 + 35 + 4 - 3.125F
         .DrawString("(617) 626-5243 or www.mass.gov/dwd", loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9, FontStyle.Regular))
         sglX = sglMarginX + 580
         sglY = sglMarginY + 1039 + 35 + 7 - 3.125F
         .DrawString("See reverse for further instructions:", loFont, BrushBlack, sglX, sglY)
@@ -1231,7 +1231,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         '======================================================================================
         '-- Scanline
         slTitle = moPrArgs.RpXML.SelectSingleNode("//Company/ScanLine").InnerText
-        Call subSwapFont(loFont, New Font(moPrArgs.FontFamily_OCRA, 8.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font(moPrArgs.FontFamily_OCRA, 8.5F, FontStyle.Regular))
         ' The scanline is right-aligned to end at 785.125 + 30 = 815.125 past the margin, measured
         ' in the same OCR font it is drawn in. It uses the layout origin even though it sits in
         ' the pbPrMailLine block.
@@ -1282,14 +1282,14 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString(slTitle, gcReportFont, BrushBlack, sglX, sglY)
 
         'Wage Base, rate
-        Call subSwapFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 10, FontStyle.Bold))
         ' "$###,###" groups thousands and drops cents: 15000 prints "$15,000" and 15000.6 rounds
         ' to "$15,001". Zero prints as "$" alone, because # placeholders drop zero digits.
         slTitle = Format(CDec(moPrArgs.RpXML.SelectSingleNode("//UIData/UI_Wagebase").InnerText), "$###,###")
         sglX = gclsPrPrnBowlRegionCX + 399 + 16
         sglY = gclsPrPrnBowlRegionCY + 412
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
-        Call subSwapFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         ' UI_Rate is a percentage. It is shown as a fraction with five or six decimals and as a
         ' percent with three or four. For 2.42, the fraction 0.0242 formats as ".02420" and the
         ' percent as "2.420", giving ".02420 (2.420%)". A rate below 1 loses its leading zero in
@@ -1302,7 +1302,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '-- Previous Quarter's Deferral Amount -------------------------
-        Call subSwapFont(loFont, New Font(gcReportFont.Name, 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font(gcReportFont.Name, 10, FontStyle.Bold))
         ' The previous deferral prints only for quarters 2 and 3, the ones whose line F shows ". 0
         ' 0" cents. It is right-aligned to end at 763, just left of those cents.
         Select Case slQrtr
@@ -1329,7 +1329,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         '======================================================================================
         'Right Side
         '======================================================================================
-        Call subSwapFont(loFont, New Font(gcReportFont.Name, 10, FontStyle.Bold))
+        loFont = SwitchFont(loFont, New Font(gcReportFont.Name, 10, FontStyle.Bold))
 
         '-- Employee Count per Month
         slTitle = moPrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
@@ -1405,7 +1405,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '*** CONTACT ***************************************************************************
-        Call subSwapFont(loFont, New Font(gcReportFont.Name, 8, FontStyle.Regular))
+        loFont = SwitchFont(loFont, New Font(gcReportFont.Name, 8, FontStyle.Regular))
         '-- Signatory Title
         slTitle = moPrArgs.RpXML.SelectSingleNode("//Signatory/Title").InnerText
         sglX = gclsPrPrnBowlRegionCX + 443
@@ -1451,20 +1451,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
 
       End If
     End With
-    Call subDisposeAll(Pen_LightGray, Pen_1pt, Pen_2pt, Pen_Green, BrushBlack, BrushWhite, BrushGreen, loFont)
-  End Sub
-
-  '========================================================
-  Private Sub subDisposeAll(ByVal ParamArray aoItems() As IDisposable)
-    For Each loItem As IDisposable In aoItems
-      If loItem IsNot Nothing Then loItem.Dispose()
-    Next
-  End Sub
-
-  '========================================================
-  Private Sub subSwapFont(ByRef aoFont As Font, ByVal aoNewFont As Font)
-    If aoFont IsNot Nothing Then aoFont.Dispose()
-    aoFont = aoNewFont
+    Call DisposeAll(Pen_LightGray, Pen_1pt, Pen_2pt, Pen_Green, BrushBlack, BrushWhite, BrushGreen, loFont)
   End Sub
 
 End Class

@@ -132,19 +132,19 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 45
 			lo_Graphics.DrawString("Form WR-1", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 15, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 15, FontStyle.Bold))
 			af_X_ = xg_OrigX + 209
 			af_Y_ = xg_OrigY + 68
 			lo_Graphics.DrawString("Employer's Quarterly Report of Wages Paid", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 8, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 8, FontStyle.Regular))
 			af_X_ = xg_OrigX + 742
 			af_Y_ = xg_OrigY + 18
 			lo_Graphics.DrawString("Rev. 5/08", lo_Font, xg_Brush, af_X_, af_Y_)
 			af_X_ = xg_OrigX + 742
 			af_Y_ = xg_OrigY + 33
 			lo_Graphics.DrawLine(lr_WagePen, af_X_, af_Y_, af_X_ + 90, af_Y_)
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 8.5, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 8.5, FontStyle.Bold))
 			af_X_ = xg_OrigX + 742
 			af_Y_ = xg_OrigY + 39
 			lo_Graphics.DrawString("Massachusetts", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -168,7 +168,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 97
 			lo_Graphics.DrawLine(lr_BorderPen, af_X_, af_Y_, af_X_ + 806, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 28
 			af_Y_ = xg_OrigY + 122
 			lo_Graphics.DrawString("For calendar quarter/year", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -200,18 +200,18 @@ Public Class cPrTX_MA_WR1
 			af_X_ = xg_OrigX + 25
 			af_Y_ = xg_OrigY + 204
 			lo_Graphics.DrawString("(include", lo_Font, xg_Brush, af_X_, af_Y_)
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_X_ = xg_OrigX + 62
 			lo_Graphics.DrawString("complete", lo_Font, xg_Brush, af_X_, af_Y_)
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 106
 			lo_Graphics.DrawString("Social Security number)", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_Y_ = xg_OrigY + 222
 			af_X_ = xg_OrigX + 25
 			lo_Graphics.DrawString("Mail to", lo_Font, xg_Brush, af_X_, af_Y_)
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 25 + 37
 			lo_Graphics.DrawString("DOR Wage Reporting Unit, PO Box 7029,", lo_Font, xg_Brush, af_X_, af_Y_)
 			af_Y_ = xg_OrigY + 234
@@ -224,17 +224,17 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 262
 			lo_Graphics.DrawString("For taxpayer security, preprinted forms contain only the last four digits of employee Social Security Numbers.", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 8, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 8, FontStyle.Bold))
 			af_X_ = xg_OrigX + 25
 			af_Y_ = xg_OrigY + 277
 			lo_Graphics.DrawString("New employees not listed on the preprinted Form WR-1 must have the full Social Security number recorded.", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 8, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 8, FontStyle.Bold))
 			af_X_ = xg_OrigX + 252
 			af_Y_ = xg_OrigY + 129
 			lo_Graphics.DrawString("Name and address:", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 615 + 6
 			af_Y_ = xg_OrigY + 130 - 7
 			lo_Graphics.DrawString("Total number of pages:", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -264,7 +264,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 238
 			lo_Graphics.DrawString("Total wages reported", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 8, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 8, FontStyle.Bold))
 			af_X_ = xg_OrigX + 628
 			af_Y_ = xg_OrigY + 255
 			lo_Graphics.DrawString("$", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -273,7 +273,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 297 - 5
 			lo_Graphics.DrawLine(lr_WagePen, af_X_, af_Y_, af_X_ + 812, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7.8, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7.8, FontStyle.Bold))
 			af_X_ = xg_OrigX + 25
 			af_Y_ = xg_OrigY + 297
 			lo_Graphics.DrawString("Complete ALL fields below in full for each employee. Form WR-1 is due by the last day of the month following the end of the quarter.", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -313,11 +313,11 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 1014
 			lo_Graphics.DrawLine(lr_WagePen, af_X_, af_Y_, af_X_ + 812, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_X_ = xg_OrigX + 57
 			af_Y_ = xg_OrigY + 315
 			lo_Graphics.DrawString("Employee Social Security Number", lo_Font, xg_Brush, af_X_, af_Y_)
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 49
 			af_Y_ = xg_OrigY + 330
 			lo_Graphics.DrawString("123", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -328,15 +328,15 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 330
 			lo_Graphics.DrawString("6789", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_X_ = xg_OrigX + 294
 			af_Y_ = xg_OrigY + 315
 			lo_Graphics.DrawString("Name of employee", lo_Font, xg_Brush, af_X_, af_Y_)
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 384
 			lo_Graphics.DrawString("(please print or type)", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_X_ = xg_OrigX + 479
 			lo_Graphics.DrawString("List only one employee per line.", lo_Font, xg_Brush, af_X_, af_Y_)
 
@@ -358,7 +358,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 330
 			lo_Graphics.DrawString("Cents", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 25
 			af_Y_ = xg_OrigY + 993 - 3
 			lo_Graphics.DrawString("This form may be reproduced.", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -380,7 +380,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 1005 - 3
 			lo_Graphics.DrawString("reported on this page:", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 8, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 8, FontStyle.Regular))
 			af_X_ = xg_OrigX + 25
 			af_Y_ = xg_OrigY + 1020
 			lo_Graphics.DrawString("I declare that I have examined this report and to the best of my knowledge and belief it is true, correct and complete.", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -388,7 +388,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 1024 + 10
 			lo_Graphics.DrawLine(lr_WagePen, af_X_, af_Y_, af_X_ + 812, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 25
 			af_Y_ = xg_OrigY + 1027 + 10
 			lo_Graphics.DrawString("Signature", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -647,7 +647,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 40
 			lo_Graphics.DrawString("Form WR-2", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 15, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 15, FontStyle.Bold))
 			af_X_ = xg_OrigX + 308
 			af_Y_ = xg_OrigY + 61
 			lo_Graphics.DrawString("Continuation Sheet for", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -655,14 +655,14 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 82
 			lo_Graphics.DrawString("Employer's Quarterly Report of Wages Paid", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 8, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 8, FontStyle.Regular))
 			af_X_ = xg_OrigX + 730
 			af_Y_ = xg_OrigY + 34
 			lo_Graphics.DrawString("Rev. 2/04", lo_Font, xg_Brush, af_X_, af_Y_)
 			af_X_ = xg_OrigX + 730
 			af_Y_ = xg_OrigY + 49
 			lo_Graphics.DrawLine(lr_WagePen, af_X_, af_Y_, af_X_ + 90, af_Y_)
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 8.5, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 8.5, FontStyle.Bold))
 			af_X_ = xg_OrigX + 730
 			af_Y_ = xg_OrigY + 52
 			lo_Graphics.DrawString("Massachusetts", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -709,12 +709,12 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = (xg_OrigY + 203) - 10
 			lo_Graphics.DrawLine(lr_WagePen, af_X_, af_Y_, af_X_, af_Y_ + 807)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 9, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 9, FontStyle.Regular))
 			af_X_ = xg_OrigX + 25
 			af_Y_ = xg_OrigY + 117
 			lo_Graphics.DrawString("Please print or type.", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 25
 			af_Y_ = xg_OrigY + 138
 			lo_Graphics.DrawString("Name of employer", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -725,11 +725,11 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 138
 			lo_Graphics.DrawString("Page number", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_X_ = xg_OrigX + 48
 			af_Y_ = xg_OrigY + 171
 			lo_Graphics.DrawString("Employee Social Security Number", lo_Font, xg_Brush, af_X_, af_Y_)
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 40
 			af_Y_ = xg_OrigY + 190
 			lo_Graphics.DrawString("123", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -740,16 +740,16 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 190
 			lo_Graphics.DrawString("6789", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_X_ = xg_OrigX + 360
 			af_Y_ = xg_OrigY + 171
 			lo_Graphics.DrawString("Name of employee", lo_Font, xg_Brush, af_X_, af_Y_)
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 450
 			af_Y_ = xg_OrigY + 171
 			lo_Graphics.DrawString("(please print or type)", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Bold))
 			af_X_ = xg_OrigX + 278
 			af_Y_ = xg_OrigY + 190
 			lo_Graphics.DrawString("Last name", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -770,7 +770,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 190
 			lo_Graphics.DrawString("Cents", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 7, FontStyle.Regular))
 			af_X_ = xg_OrigX + 242
 			af_Y_ = xg_OrigY + 974
 			lo_Graphics.DrawString("Total number of employees", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -787,7 +787,7 @@ Public Class cPrTX_MA_WR1
 			af_Y_ = xg_OrigY + 985
 			lo_Graphics.DrawString("reported on this page:", lo_Font, xg_Brush, af_X_, af_Y_)
 
-			lo_Font = SwapFont(lo_Font, New Font("Arial", 8, FontStyle.Bold))
+			lo_Font = SwitchFont(lo_Font, New Font("Arial", 8, FontStyle.Bold))
 			af_X_ = xg_OrigX + 290
 			af_Y_ = xg_OrigY + 1005
 			lo_Graphics.DrawString("Attach to Employer's Quarterly Report Form WR-1.", lo_Font, xg_Brush, af_X_, af_Y_)
@@ -907,11 +907,6 @@ Public Class cPrTX_MA_WR1
 		lo_Graphics = Nothing
 
 	End Sub
-
-	Private Function SwapFont(ByVal ao_Old As Font, ByVal ao_New As Font) As Font
-		ao_Old.Dispose()
-		Return ao_New
-	End Function
 
 
 End Class

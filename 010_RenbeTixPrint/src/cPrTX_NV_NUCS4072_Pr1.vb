@@ -69,19 +69,19 @@ Partial Public Class cPrTX_NV_NUCS4072
                 '************************************************************************************
 
                 'Draw top notice
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
                 S = "Page 1"
                 ' Right-aligned to end at 784, so a label 30 wide starts at 754.
                 X = bn_PrLeft + 784 - .MeasureString(S, FontObj).Width
                 Y = bo_PrTop + 12.5F
                 .DrawString(S, FontObj, GetFormBrush, X, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
                 X = bn_PrLeft + 34.5F
                 Y = bo_PrTop + 18.75F
                 .DrawString("DO NOT STAPLE THIS FORM", FontObj, TextBrush, X, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 12, Drawing.FontStyle.Bold))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 12, Drawing.FontStyle.Bold))
                 X = bn_PrLeft + 239.25F
                 Y = bo_PrTop + 45
                 .DrawString("EMPLOYER'S QUARTERLY CONTRIBUTION", FontObj, GetFormBrush, X, Y)
@@ -89,7 +89,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 64.125F
                 .DrawString("AND WAGE REPORT", FontObj, GetFormBrush, X, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 87.5F
                 Y = bo_PrTop + 42.1875F
                 .DrawString("State of Nevada", FontObj, GetFormBrush, X, Y)
@@ -114,7 +114,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 ' down. The full-width rules below reuse the 9.375 start and the 778.125 length.
                 .DrawRectangle(PenBox, X, Y, 778.125F, 937.5F)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
                 X = bn_PrLeft + 14.625F
                 Y = bo_PrTop + 106.375F
                 .DrawString("PLEASE CORRECT ANY NAME OR ADDRESS INFORMATION BELOW.", FontObj, TextBrush, X, Y)
@@ -135,7 +135,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 277.125F
                 .DrawLine(PenBox, X, Y, X + 778.125F, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 404
                 Y = bo_PrTop + 108.125F
                 .DrawString("1b. ", FontObj, GetFormBrush, X, Y)
@@ -175,12 +175,12 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 221.125F
                 .DrawString("YOUR RATES", FontObj, GetFormBrush, X, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 12, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 12, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 650
                 Y = bo_PrTop + 169
                 .DrawString("IMPORTANT", FontObj, GetFormBrush, X, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 633
                 Y = bo_PrTop + 190
                 .DrawString("FOR YOUR PROTECTION, VERIFY", FontObj, GetFormBrush, X, Y)
@@ -194,7 +194,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 218
                 .DrawString("CORRECT NUMBER HERE:", FontObj, GetFormBrush, X, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
                 X = bn_PrLeft + 612.5F
                 Y = bo_PrTop + 255.125F
                 ' The fill must come before the text, or the box would cover the white lettering.
@@ -203,7 +203,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 262.125F
                 .DrawString("A REPORT MUST BE FILED", FontObj, Brushes.White, X, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 497
                 Y = bo_PrTop + 277.125F
                 .DrawString("Dollars", FontObj, GetFormBrush, X, Y)
@@ -228,7 +228,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                     Y = bo_PrTop + 277.125F + LineHeight + (N * LineHeight)
                     .DrawLine(PenBox, X, Y, X + 603.125F, Y)
                 Next
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 14.625F
                 Y = bo_PrTop + 282
                 .DrawString("3.", FontObj, GetFormBrush, X, Y)
@@ -376,7 +376,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 X = bn_PrLeft + 31.25F
                 Y = bo_PrTop + 607
                 .DrawString("EMPLOYMENT SECURITY DIVISION.", FontObj, GetFormBrush, X, Y)
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 245.25F
                 Y = bo_PrTop + 607
                 .DrawString("Please enter Employer Account Number on check.", FontObj, TextBrush, X, Y)
@@ -385,7 +385,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 277.125F
                 ' The amount column line runs from the header band down to 931.125.
                 .DrawLine(PenBox, X, Y, X, Y + 654)
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 12.625F
                 Y = bo_PrTop + 625.75F
                 .DrawString("13.", FontObj, GetFormBrush, X, Y)
@@ -416,7 +416,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 625.75F
                 .DrawString("EMPLOYEE NAME", FontObj, GetFormBrush, X, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Bold))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Bold))
                 X = bn_PrLeft + 162.375F
                 Y = bo_PrTop + 641.375F
                 .DrawString("Do not make adjustments to prior quarters.", FontObj, TextBrush, X, Y)
@@ -426,7 +426,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 .DrawLine(PenBox, X, Y, X, Y + 309.375F)
 
                 'EMPLOYEES SMALL BOXES
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 346.75F
                 Y = bo_PrTop + 625.75F
                 .DrawString("15.", FontObj, GetFormBrush, X, Y)
@@ -454,7 +454,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 641.375F
                 .DrawString("WAGES INCLUDING TIPS", FontObj, GetFormBrush, X, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 368.125F
                 Y = bo_PrTop + 656.4F
                 .DrawString("Dollars", FontObj, GetFormBrush, X, Y)
@@ -473,7 +473,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 656.4F
                 .DrawLine(PenDotHalf, X, Y, X, Y + 275)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 12.625F
                 Y = bo_PrTop + 900.75F
                 .DrawString("19.", FontObj, GetFormBrush, X, Y)
@@ -588,7 +588,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 Y = bo_PrTop + 1044
                 .DrawString("NUC-4072 (Rev.9-06)", FontObj, GetFormBrush, X, Y)
 
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 624.5F
                 Y = bo_PrTop + 283.375F
                 .DrawString("INSTRUCTIONS ENCLOSED", FontObj, GetFormBrush, X, Y)
@@ -601,11 +601,11 @@ Partial Public Class cPrTX_NV_NUCS4072
                 X = bn_PrLeft + 618.75F
                 Y = bo_PrTop + 300.875F
                 .DrawString("2.", FontObj, GetFormBrush, X, Y)
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
                 X = bn_PrLeft + 637.5F
                 Y = bo_PrTop + 300.875F
                 .DrawString("REPORT OF CHANGES", FontObj, GetFormBrush, X, Y)
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 618.75F
                 Y = bo_PrTop + 313.375F
                 .DrawString("If any if the following changes", FontObj, GetFormBrush, X, Y)
@@ -732,7 +732,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                 X = bn_PrLeft + 775
                 Y = bo_PrTop + 887.55F
                 .DrawLine(PenBox, X, Y, X, Y + 37.5F)
-                FontObj = NextFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
+                FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
                 X = bn_PrLeft + 634.375F
                 Y = bo_PrTop + 884.425F
                 .DrawString("1 MO", FontObj, GetFormBrush, X, Y)
@@ -1127,10 +1127,5 @@ Partial Public Class cPrTX_NV_NUCS4072
         WhiteBrush.Dispose()
 
     End Sub
-
-    Private Shared Function NextFont(ByVal OldFont As Drawing.Font, ByVal NewFont As Drawing.Font) As Drawing.Font
-        If OldFont IsNot Nothing Then OldFont.Dispose()
-        Return NewFont
-    End Function
 
 End Class

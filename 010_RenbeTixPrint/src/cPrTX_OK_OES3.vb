@@ -143,28 +143,28 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 2)
         g.DrawString("DO NOT STAPLE OR SUBMIT COPIES", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 7, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 7, FontStyle.Regular))
         xVal = PrintDocLeft + 692
         yVal = PrintDocTop + (yMul * 2)
         g.DrawString("OES-3 Rev 07/04", Font, Brush, xVal, yVal)
         'Heading info
 
-        Font = NextFont(Font, New Font("Arial", 10.1, FontStyle.Bold))
+        Font = SwitchFont(Font, New Font("Arial", 10.1, FontStyle.Bold))
         xVal = PrintDocLeft + 240
         yVal = PrintDocTop + (yMul * 3)
         g.DrawString("OKLAHOMA EMPLOYMENT SECURITY COMMISSION", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
         xVal = PrintDocLeft + 260
         yVal = PrintDocTop + (yMul * 4)
         g.DrawString("Cashier:  P O Box 52004  Oklahoma City, OK  73152-2004", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 8.3, FontStyle.Bold))
+        Font = SwitchFont(Font, New Font("Arial", 8.3, FontStyle.Bold))
         xVal = PrintDocLeft + 270
         yVal = PrintDocTop + (yMul * 5)
         g.DrawString("EMPLOYERS QUARTERLY CONTRIBUTION REPORT", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
         xVal = PrintDocLeft + 210
         yVal = PrintDocTop + (yMul * 6)
         g.DrawString("To  File by  Diskette  or  Obtain  Form  Instructions  Visit:  www.oesc.state.ok.us", Font, Brush, xVal, yVal)
@@ -189,7 +189,7 @@ Public Class cPrTX_OK_OES3
 
 
         'Social security and names and their labels
-        Font = NextFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
         xVal = PrintDocLeft + 62
         yVal = PrintDocTop + (yMul * 7)
         g.DrawString("Cartridge / Diskette Submitted", Font, Brush, xVal, yVal)
@@ -202,7 +202,7 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 7)
         g.DrawString("Of", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
         xVal = PrintDocLeft + 62
         yVal = PrintDocTop + (yMul * 9)
         g.DrawString("1. Social Security No", Font, Brush, xVal, yVal)
@@ -229,7 +229,7 @@ Public Class cPrTX_OK_OES3
         '----------------------------
 
         'Page totals
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 346
         yVal = PrintDocTop + (yMul * 30)
         g.DrawString("PAGE TOTALS", Font, Brush, xVal, yVal)
@@ -245,7 +245,7 @@ Public Class cPrTX_OK_OES3
         'Line About Periods...
         g.DrawLine(LineP3, xVal, yVal, xVal, yVal + 290)
 
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 32)
         g.DrawString("13. Monthly count of all full and part-time", Font, Brush, xVal, yVal)
@@ -260,7 +260,7 @@ Public Class cPrTX_OK_OES3
         g.DrawString("period that includes the 12th of the month.", Font, Brush, xVal, yVal)
 
 
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 37)
         g.DrawString("Month 1", Font, Brush, xVal, yVal)
@@ -271,7 +271,7 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 37)
         g.DrawString("Month 3", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 39)
         g.DrawString("Oklahoma Acct #", Font, Brush, xVal, yVal)
@@ -279,7 +279,7 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 39)
         g.DrawString("Qtr / Yr", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 41)
         g.DrawString("Federal I.D. #", Font, Brush, xVal, yVal)
@@ -288,7 +288,7 @@ Public Class cPrTX_OK_OES3
         g.DrawString("Due Date", Font, Brush, xVal, yVal)
 
 
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 44)
         g.DrawString("Taxable Amount For", Font, Brush, xVal, yVal)
@@ -297,7 +297,7 @@ Public Class cPrTX_OK_OES3
         g.DrawString("IS", Font, Brush, xVal, yVal)
 
 
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 320
         yVal = PrintDocTop + (yMul * 32)
         g.DrawString("5.", Font, Brush, xVal, yVal)
@@ -354,14 +354,14 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 46)
         g.DrawString("PAY THIS AMOUNT", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 9.5, FontStyle.Bold))
+        Font = SwitchFont(Font, New Font("Arial", 9.5, FontStyle.Bold))
         xVal = PrintDocLeft + 315
         yVal = PrintDocTop + (yMul * 48)
         g.DrawString("MAKE CHECK PAYABLE TO: Oklahoma Employment Security Commission", Font, Brush, xVal, yVal)
 
         'Payment Stub
         'STATE EMPLOYER ACCOUNT NUMBER IN THE UPPER RIGHT OF CHECK FOR IDENTIFICATION PURPOSES.
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 49)
         g.DrawString("Company Name", Font, Brush, xVal, yVal)
@@ -405,17 +405,17 @@ Public Class cPrTX_OK_OES3
         barcode.AutoSize = True
         barcode.DrawOnCanvas(PrArgsVar.Graphics, New PointF(xVal, yVal), 2.07)
         barcode.Dispose()
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 163
         yVal = PrintDocTop + (yMul * 59) + 4
         g.DrawString(sVal, Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 7, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 7, FontStyle.Regular))
         xVal = PrintDocLeft + 440
         yVal = PrintDocTop + (yMul * 56)
         g.DrawString("I certify this report is correct and that no contribution is paid by any employee", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 440
         yVal = PrintDocTop + (yMul * 58)
         g.DrawString("Signature", Font, Brush, xVal, yVal)
@@ -445,7 +445,7 @@ Public Class cPrTX_OK_OES3
         g.DrawLine(LineP, xVal, yVal, xVal + 145, yVal)
 
 
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 340
         yVal = PrintDocTop + (yMul * 60)
         g.DrawString("FDN", Font, Brush, xVal, yVal)
@@ -467,14 +467,14 @@ Public Class cPrTX_OK_OES3
         g.FillRectangle(Brush, xVal - 5, yVal - 25, 5.0!, 25.0!)
 
 
-        Font = NextFont(Font, New Font("Arial", 7, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 7, FontStyle.Regular))
         xVal = PrintDocLeft + 220
         yVal = PrintDocTop + (yMul * 61)
         g.DrawString("Auxilliary aids and services are available, upon request, to individuals with disabilities.", Font, Brush, xVal, yVal)
 
         '---------------------------------
 
-        Font = NextFont(Font, New Font("Courier New", 11, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Courier New", 11, FontStyle.Regular))
 
         ' CBool accepts True or False text, or a number where zero means False. Other text throws,
         ' and a missing UI_Disk node fails before the check.
@@ -792,28 +792,28 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 2)
         g.DrawString("DO NOT STAPLE OR SUBMIT COPIES", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 7, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 7, FontStyle.Regular))
         xVal = PrintDocLeft + 692
         yVal = PrintDocTop + (yMul * 2)
         g.DrawString("OES-3A Rev 10/04", Font, Brush, xVal, yVal)
         'Heading info
 
-        Font = NextFont(Font, New Font("Arial", 10.1, FontStyle.Bold))
+        Font = SwitchFont(Font, New Font("Arial", 10.1, FontStyle.Bold))
         xVal = PrintDocLeft + 240
         yVal = PrintDocTop + (yMul * 3)
         g.DrawString("OKLAHOMA EMPLOYMENT SECURITY COMMISSION", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
         xVal = PrintDocLeft + 260
         yVal = PrintDocTop + (yMul * 4)
         g.DrawString("Cashier:  P O Box 52004  Oklahoma City, OK  73152-2004", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 8.3, FontStyle.Bold))
+        Font = SwitchFont(Font, New Font("Arial", 8.3, FontStyle.Bold))
         xVal = PrintDocLeft + 270
         yVal = PrintDocTop + (yMul * 5)
         g.DrawString("EMPLOYERS QUARTERLY CONTRIBUTION REPORT", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8.5, FontStyle.Regular))
         xVal = PrintDocLeft + 210
         yVal = PrintDocTop + (yMul * 6)
         g.DrawString("To  File by  Diskette  or  Obtain  Form  Instructions  Visit:  www.oesc.state.ok.us", Font, Brush, xVal, yVal)
@@ -832,7 +832,7 @@ Public Class cPrTX_OK_OES3
 
 
         'Social security and names and their labels
-        Font = NextFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
 
         xVal = PrintDocLeft + 662
         yVal = PrintDocTop + (yMul * 7)
@@ -842,7 +842,7 @@ Public Class cPrTX_OK_OES3
         yVal = PrintDocTop + (yMul * 7)
         g.DrawString("Of", Font, Brush, xVal, yVal)
 
-        Font = NextFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 7.5, FontStyle.Regular))
         xVal = PrintDocLeft + 62
         yVal = PrintDocTop + (yMul * 9)
         g.DrawString("1. Social Security No", Font, Brush, xVal, yVal)
@@ -869,7 +869,7 @@ Public Class cPrTX_OK_OES3
         '----------------------------
 
         'Page totals
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 346
         yVal = PrintDocTop + (yMul * 47)
         g.DrawString("PAGE TOTALS", Font, Brush, xVal, yVal)
@@ -881,7 +881,7 @@ Public Class cPrTX_OK_OES3
 
         '------------------------------------
 
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 60
         yVal = PrintDocTop + (yMul * 49)
         g.DrawString("Company Name", Font, Brush, xVal, yVal)
@@ -932,13 +932,13 @@ Public Class cPrTX_OK_OES3
         barcode.AutoSize = True
         barcode.DrawOnCanvas(PrArgsVar.Graphics, New PointF(xVal, yVal), 2.07)
         barcode.Dispose()
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 163
         yVal = PrintDocTop + (yMul * 59) + 4
         g.DrawString(sVal, Font, Brush, xVal, yVal)
 
 
-        Font = NextFont(Font, New Font("Arial", 8, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 8, FontStyle.Regular))
         xVal = PrintDocLeft + 340
         yVal = PrintDocTop + (yMul * 60)
         g.DrawString("FDN", Font, Brush, xVal, yVal)
@@ -954,7 +954,7 @@ Public Class cPrTX_OK_OES3
         g.FillRectangle(Brush, xVal - 25, yVal - 5, 25.0!, 5.0!)
         g.FillRectangle(Brush, xVal - 5, yVal - 25, 5.0!, 25.0!)
 
-        Font = NextFont(Font, New Font("Arial", 7, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Arial", 7, FontStyle.Regular))
         xVal = PrintDocLeft + 220
         yVal = PrintDocTop + (yMul * 61)
         g.DrawString("Auxilliary aids and services are available, upon request, to individuals with disabilities.", Font, Brush, xVal, yVal)
@@ -962,7 +962,7 @@ Public Class cPrTX_OK_OES3
         '----------------------------------------
         'Print the Data in the wagelist page
 
-        Font = NextFont(Font, New Font("Courier New", 11, FontStyle.Regular))
+        Font = SwitchFont(Font, New Font("Courier New", 11, FontStyle.Regular))
 
         'Set Page number
         xVal = WordDocLeft + 730
@@ -1120,10 +1120,5 @@ Public Class cPrTX_OK_OES3
         LineP3.Dispose()
 
     End Sub
-
-    Private Function NextFont(ByVal ao_Old As Font, ByVal ao_New As Font) As Font
-        ao_Old.Dispose()
-        Return ao_New
-    End Function
 
 End Class

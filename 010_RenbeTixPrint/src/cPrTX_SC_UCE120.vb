@@ -121,7 +121,7 @@ Public Class cPrTX_SC_UCE120
 
       If PrArgs.IsDisplayed Or pb_PrintPage1 Then
         'Top Lines
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 6.5, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 6.5, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 300
         lrn_DataPort.Y = mn_GlobalOffsetY + 0
@@ -131,7 +131,7 @@ Public Class cPrTX_SC_UCE120
         .DrawString("P.O. BOX 7103       COLUMBIA, SC 29202", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'Form Number
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 7, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 7, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 55
         lrn_DataPort.Y = mn_GlobalOffsetY + 13
@@ -140,13 +140,13 @@ Public Class cPrTX_SC_UCE120
         lrn_DataPort.Y = mn_GlobalOffsetY + 23
         .DrawString("REV. 5/94", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 8.7, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 8.7, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 235
         lrn_DataPort.Y = mn_GlobalOffsetY + 25
         .DrawString("EMPLOYER QUARTERLY CONTRIBUTION AND WAGE REPORTS", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 8.6, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 8.6, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 162
         lrn_DataPort.Y = mn_GlobalOffsetY + 74
@@ -160,29 +160,29 @@ Public Class cPrTX_SC_UCE120
         lrn_DataPort.Y = mn_GlobalOffsetY + 74
         .DrawString("3. QUARTER ENDING DATE", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 7.3, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 7.3, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 478
         lrn_DataPort.Y = mn_GlobalOffsetY + 122
         .DrawString("4. TOTAL NO. PAGES", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 5.2, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 5.2, FontStyle.Bold))
         lrn_DataPort.X = mn_GlobalOffsetX + 476
         lrn_DataPort.Y = mn_GlobalOffsetY + 131
         .DrawString("(Including Continuation Sheets)", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 7.8, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 7.8, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 655
         lrn_DataPort.Y = mn_GlobalOffsetY + 124
         .DrawString("5. TOTAL NO. OF EMPLOYEES", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 7.4, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 7.4, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 50
         lrn_DataPort.Y = mn_GlobalOffsetY + 185
         .DrawString("6. EMPLOYEE'S SOCIAL SECURITY NUMBER", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 7.8, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 7.8, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 367
         lrn_DataPort.Y = mn_GlobalOffsetY + 190
@@ -192,7 +192,7 @@ Public Class cPrTX_SC_UCE120
         lrn_DataPort.Y = mn_GlobalOffsetY + 190
         .DrawString("8. TOTAL WAGES", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 7.8, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 7.8, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 50
         lrn_DataPort.Y = mn_GlobalOffsetY + 599
@@ -211,25 +211,25 @@ Public Class cPrTX_SC_UCE120
         ' "Cut" label.
         .DrawLine(lo_Pen, lrn_DataPort.X, lrn_DataPort.Y, lrn_DataPort.X + 850, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 7, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 7, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 400
         lrn_DataPort.Y = mn_GlobalOffsetY + 662
         .DrawString("Cut", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 6.5, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 6.5, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 41
         lrn_DataPort.Y = mn_GlobalOffsetY + 672
         .DrawString("FORM UCE-101", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 6.5, FontStyle.Regular)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 6.5, FontStyle.Regular))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 41
         lrn_DataPort.Y = mn_GlobalOffsetY + 682
         .DrawString("Name, Address", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 6.3, FontStyle.Regular)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 6.3, FontStyle.Regular))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 368
         lrn_DataPort.Y = mn_GlobalOffsetY + 685
@@ -244,7 +244,7 @@ Public Class cPrTX_SC_UCE120
         .DrawString("CURRENT F.E.I.N.", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'ATTACH CHECK text rotated
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 14, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 14, FontStyle.Bold))
         ' RotateTransform(-90) turns the axes so that X runs up the page and Y runs to the right.
         ' A point (x, y) in this frame lands on the page at (y, -x). The text therefore starts at
         ' page position (mn_GlobalOffsetX + 20, mn_GlobalOffsetY + 985) and reads from bottom to
@@ -257,7 +257,7 @@ Public Class cPrTX_SC_UCE120
         .RotateTransform(90)
 
         '// Item 1
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 6.5, FontStyle.Regular)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 6.5, FontStyle.Regular))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 43
         lrn_DataPort.Y = mn_GlobalOffsetY + 868
@@ -284,7 +284,7 @@ Public Class cPrTX_SC_UCE120
         lrn_DataPort.Y = mn_GlobalOffsetY + 901
         .DrawString("MONTH 3", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 6.3, FontStyle.Regular)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 6.3, FontStyle.Regular))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 40
         lrn_DataPort.Y = mn_GlobalOffsetY + 947
@@ -296,7 +296,7 @@ Public Class cPrTX_SC_UCE120
         lrn_DataPort.Y = mn_GlobalOffsetY + 948
         .DrawString("DATE", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 6.1, FontStyle.Regular)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 6.1, FontStyle.Regular))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 43
         lrn_DataPort.Y = mn_GlobalOffsetY + 971
@@ -319,7 +319,7 @@ Public Class cPrTX_SC_UCE120
         lrn_DataPort.Y = mn_GlobalOffsetY + 1018
         .DrawString("DEDUCTED FROM THE EMPLOYEE'S WAGES.", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 6.1, FontStyle.Regular)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 6.1, FontStyle.Regular))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 355
         lrn_DataPort.Y = mn_GlobalOffsetY + 739
@@ -905,7 +905,7 @@ Public Class cPrTX_SC_UCE120
       If PrArgs.IsDisplayed Or pb_PrintPage1 Then
 
         'Top Lines
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 6.5, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 6.5, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 300
         lrn_DataPort.Y = mn_GlobalOffsetY + 0
@@ -915,7 +915,7 @@ Public Class cPrTX_SC_UCE120
         .DrawString("P.O. BOX 7103       COLUMBIA, SC 29202", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'Form Number
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 7, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 7, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 43
         lrn_DataPort.Y = mn_GlobalOffsetY + 11
@@ -924,13 +924,13 @@ Public Class cPrTX_SC_UCE120
         lrn_DataPort.Y = mn_GlobalOffsetY + 21
         .DrawString("REV. 6/93", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 8.7, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 8.7, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 280
         lrn_DataPort.Y = mn_GlobalOffsetY + 29
         .DrawString("EMPLOYER QUARTERLY CONTINUATION SHEET", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 8.6, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 8.6, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 162
         lrn_DataPort.Y = mn_GlobalOffsetY + 74
@@ -948,13 +948,13 @@ Public Class cPrTX_SC_UCE120
         lrn_DataPort.Y = mn_GlobalOffsetY + 124
         .DrawString("PAGE NUMBER", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 7.2, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 7.2, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 45
         lrn_DataPort.Y = mn_GlobalOffsetY + 185
         .DrawString("6. EMPLOYEE'S SOCIAL SECURITY NUMBER", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
-        lfn_Font = psm_NewFont(lfn_Font, "Arial", 8, FontStyle.Bold)
+        lfn_Font = SwitchFont(lfn_Font, New Font("Arial", 8, FontStyle.Bold))
 
         lrn_DataPort.X = mn_GlobalOffsetX + 350
         lrn_DataPort.Y = mn_GlobalOffsetY + 187
@@ -1050,14 +1050,6 @@ Public Class cPrTX_SC_UCE120
     If lfn_Font IsNot Nothing Then lfn_Font.Dispose()
 
   End Sub
-
-  ''' <summary>
-  ''' Releases ao_Old, if any, and returns a new font with the given family, size and style.
-  ''' </summary>
-  Private Shared Function psm_NewFont(ByVal ao_Old As Font, ByVal as_Family As String, ByVal an_Size As Single, ByVal ae_Style As FontStyle) As Font
-    If ao_Old IsNot Nothing Then ao_Old.Dispose()
-    Return New Font(as_Family, an_Size, ae_Style)
-  End Function
 
   ''' <summary>
   ''' Computes one check digit. Spaces and any other non-digit characters are skipped without

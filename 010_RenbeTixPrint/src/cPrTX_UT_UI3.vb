@@ -133,7 +133,7 @@ Public Class cPrTX_UT_UI3
         ' primary. Output types 2 and 3 print the values alone.
         If PrArgs.IsDisplayed Or p_IsPrimaryPageType Then
 
-            loFont = NewFont(loFont, "Times New Roman", 9.5, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5, FontStyle.Bold))
 
             lnX = ModMarginX + 35
             lnY = ModMarginY + 11
@@ -143,7 +143,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 26
             laGraph.DrawString("Workforce Services", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Times New Roman", 9.5, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5, FontStyle.Regular))
 
             lnX = ModMarginX + 35
             lnY = ModMarginY + 42
@@ -165,7 +165,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 102
             laGraph.DrawString("TEL (801) 526-9400", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.7, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.7, FontStyle.Regular))
 
             lnX = ModMarginX + 232
             lnY = ModMarginY + 14
@@ -188,7 +188,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 55
             laGraph.DrawString("YR", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 8.3, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 8.3, FontStyle.Bold))
 
             lnX = ModMarginX + 470
             lnY = ModMarginY + 7
@@ -202,7 +202,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 5
             laGraph.DrawRectangle(LinePen, lnX, lnY, 16, 16)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 426
             lnY = ModMarginY + 26
@@ -263,7 +263,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 85
             laGraph.DrawLine(LinePen, lnX, lnY, lnX + 60, lnY - 16)
 
-            loFont = NewFont(loFont, "Times New Roman", 43, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Times New Roman", 43, FontStyle.Bold))
 
             lnX = ModMarginX + 87
             lnY = ModMarginY + 112
@@ -275,19 +275,19 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 112
             laGraph.DrawString("COPY", loFont, loBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 426
             lnY = ModMarginY + 104
             laGraph.DrawString("3.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 445
             lnY = ModMarginY + 104
             laGraph.DrawString("TOTAL WAGES", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 507
             lnY = ModMarginY + 104
@@ -297,7 +297,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 112
             laGraph.DrawString("(ROUND TO NEAREST DOLLAR)", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
             lnX = ModMarginX + 605
             lnY = ModMarginY + 106
@@ -306,13 +306,13 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 120
             laGraph.DrawLine(LinePen, lnX, lnY, lnX + 113, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 426
             lnY = ModMarginY + 121
             laGraph.DrawString("4.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 445
             lnY = ModMarginY + 121
@@ -320,13 +320,13 @@ Public Class cPrTX_UT_UI3
             ' 600, just left of the "$" drawn at 605.
             laGraph.DrawString("WAGES IN EXCESS OF $", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 445
             lnY = ModMarginY + 129
             laGraph.DrawString("(SEE INSTRUCTION 4)", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
             lnX = ModMarginX + 605
             lnY = ModMarginY + 124
@@ -335,19 +335,19 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 138
             laGraph.DrawLine(LinePen, lnX, lnY, lnX + 113, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 426
             lnY = ModMarginY + 146
             laGraph.DrawString("5.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 445
             lnY = ModMarginY + 146
             laGraph.DrawString("WAGES SUBJECT TO CONTRIBUTION", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
             lnX = ModMarginX + 605
             lnY = ModMarginY + 142
@@ -365,7 +365,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 104
             laGraph.FillRectangle(loBrush, lnX, lnY, 33, 52)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             ' The fourth point repeats the first, so the arrow is a closed triangle. Its tip is 16
             ' to the right and 8 below the first point.
@@ -390,25 +390,25 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 173
             laGraph.FillPolygon(TextBrush, loPoints)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 510
             lnY = ModMarginY + 176
             laGraph.DrawString("CONTRIBUTION RATE", loFont, loBrushWhite, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 489
             lnY = ModMarginY + 215
             laGraph.DrawString("7.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 510
             lnY = ModMarginY + 215
             laGraph.DrawString("CONTRIBUTION DUE", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
             lnX = ModMarginX + 605
             lnY = ModMarginY + 209
@@ -417,19 +417,19 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 222
             laGraph.DrawLine(LinePen, lnX, lnY, lnX + 147, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 489
             lnY = ModMarginY + 232
             laGraph.DrawString("8.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 510
             lnY = ModMarginY + 232
             laGraph.DrawString("INTEREST", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
             lnX = ModMarginX + 605
             lnY = ModMarginY + 226
@@ -438,25 +438,25 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 239
             laGraph.DrawLine(LinePen, lnX, lnY, lnX + 147, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 489
             lnY = ModMarginY + 240
             laGraph.DrawString("9.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 510
             lnY = ModMarginY + 240
             laGraph.DrawString("PENALTY", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5, FontStyle.Regular))
 
             lnX = ModMarginX + 510
             lnY = ModMarginY + 248
             laGraph.DrawString("MINIMUM PENALTY $25.00", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
             lnX = ModMarginX + 605
             lnY = ModMarginY + 245
@@ -471,7 +471,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 203
             laGraph.DrawLine(LinePen, lnX, lnY, lnX, lnY + 54)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 489
             lnY = ModMarginY + 265
@@ -481,13 +481,13 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 295
             laGraph.DrawString("11.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 510
             lnY = ModMarginY + 295
             laGraph.DrawString("TOTAL PAYMENT DUE", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
             lnX = ModMarginX + 605
             lnY = ModMarginY + 286
@@ -503,7 +503,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 285
             laGraph.DrawLine(LinePen, lnX, lnY, lnX, lnY + 17)
 
-            loFont = NewFont(loFont, "Arial", 7.5, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 7.5, FontStyle.Regular))
 
             lnX = ModMarginX + 496
             lnY = ModMarginY + 341
@@ -523,7 +523,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 620
             PrintPageNumber(lnX, lnY, 12, 0)
 
-            loFont = NewFont(loFont, "Arial", 10, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 10, FontStyle.Regular))
             lnX = ModMarginX + 380
             lnY = ModMarginY + 700
             laGraph.DrawString("CUT HERE", loFont, TextBrush, lnX, lnY)
@@ -548,7 +548,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 729
             laGraph.FillRectangle(TextBrush, lnX, lnY, 6, 25)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             ' The lower half repeats the labels at its own Y values, which are not a fixed offset
             ' from the upper half. Each one must be moved on its own.
@@ -569,19 +569,19 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 801
             laGraph.DrawString("NO. OF NEW HIRES NO LONGER REQUIRED", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 428
             lnY = ModMarginY + 839
             laGraph.DrawString("3.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 448
             lnY = ModMarginY + 839
             laGraph.DrawString("TOTAL WAGES", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 508
             lnY = ModMarginY + 839
@@ -591,43 +591,43 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 847
             laGraph.DrawString("(ROUND TO NEAREST DOLLAR)", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 428
             lnY = ModMarginY + 856
             laGraph.DrawString("4.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 448
             lnY = ModMarginY + 856
             laGraph.DrawString("WAGES IN EXCESS OF $", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 448
             lnY = ModMarginY + 864
             laGraph.DrawString("(SEE INSTRUCTION 4)", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 428
             lnY = ModMarginY + 881
             laGraph.DrawString("5.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 448
             lnY = ModMarginY + 881
             laGraph.DrawString("WAGES SUBJECT TO CONTRIBUTION", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
             ReDim loPoints(3)
 
             loPoints(0) = New Point(CInt(ModMarginX) + 600, CInt(ModMarginY) + 905)
@@ -647,59 +647,59 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 905
             laGraph.FillPolygon(TextBrush, loPoints)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 508
             lnY = ModMarginY + 909
             laGraph.DrawString("CONTRIBUTION RATE", loFont, loBrushWhite, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 489
             lnY = ModMarginY + 947
             laGraph.DrawString("7.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 511
             lnY = ModMarginY + 947
             laGraph.DrawString("CONTRIBUTION DUE", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 489
             lnY = ModMarginY + 964
             laGraph.DrawString("8.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 511
             lnY = ModMarginY + 964
             laGraph.DrawString("INTEREST", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 489
             lnY = ModMarginY + 972
             laGraph.DrawString("9.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 511
             lnY = ModMarginY + 972
             laGraph.DrawString("PENALTY", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5, FontStyle.Regular))
 
             lnX = ModMarginX + 511
             lnY = ModMarginY + 981
             laGraph.DrawString("MINIMUM PENALTY $25.00", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Regular))
 
             lnX = ModMarginX + 489
             lnY = ModMarginY + 999
@@ -709,15 +709,15 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 1028
             laGraph.DrawString("11.", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.6, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.6, FontStyle.Bold))
 
             lnX = ModMarginX + 510
             lnY = ModMarginY + 1028
             laGraph.DrawString("TOTAL PAYMENT DUE", loFont, TextBrush, lnX, lnY)
 
-            loFont = NewFont(loFont, "Arial", 10.2, FontStyle.Bold)
+            loFont = SwitchFont(loFont, New Font("Arial", 10.2, FontStyle.Bold))
 
-            loFont = NewFont(loFont, "Arial", 8, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 8, FontStyle.Regular))
 
             lnX = ModMarginX + 40
             lnY = ModMarginY + 871
@@ -759,7 +759,7 @@ Public Class cPrTX_UT_UI3
             lnY = ModMarginY + 963
             laGraph.DrawLine(LinePen, lnX, lnY, lnX + 77, lnY)
 
-            loFont = NewFont(loFont, "Arial", 5.7, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 5.7, FontStyle.Regular))
             lnX = ModMarginX + 40
             lnY = ModMarginY + 1004
             laGraph.DrawString("I CERTIFY THAT THIS", loFont, TextBrush, lnX, lnY)
@@ -845,7 +845,7 @@ Public Class cPrTX_UT_UI3
 
             'Wage base
             lcText = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Wagebase").InnerText
-            loFont = NewFont(loFont, "Arial", 8, FontStyle.Regular)
+            loFont = SwitchFont(loFont, New Font("Arial", 8, FontStyle.Regular))
             ' Printed in 8pt Arial instead of the default font. It is right-aligned to 600 so that
             ' it ends just before the "$" of item 4.
             lnX = ModMarginRX + 600 - laGraph.MeasureString(lcText, loFont).Width
@@ -1169,11 +1169,5 @@ Public Class cPrTX_UT_UI3
         laGraph = Nothing
     End Sub
 #End Region
-
-    ' Releases the previous font and returns a new one with the given settings.
-    Private Function NewFont(ByVal aoOld As Font, ByVal acFamily As String, ByVal anSize As Single, ByVal aeStyle As FontStyle) As Font
-        If aoOld IsNot Nothing Then aoOld.Dispose()
-        Return New Font(acFamily, anSize, aeStyle)
-    End Function
 
 End Class

@@ -137,7 +137,7 @@ Public Class cPrTX_VA_FC20
         logFormFont = New Font("Times New Roman", 12.1!, FontStyle.Regular)
         lnPrecent = mnFormX + 52!
         .DrawString("VIRGINIA EMPLOYMENT COMMISSION", logFormFont, cbBlack, lnPrecent, mnFormY + 30)
-        logFormFont = SwapFont(logFormFont, New Font("Times New Roman", 8.0!, FontStyle.Regular))
+        logFormFont = SwitchFont(logFormFont, New Font("Times New Roman", 8.0!, FontStyle.Regular))
         lnPrecent = mnFormX + 88!
         .DrawString("EMPLOYER'S   QUARTERLY   TAX   REPORT", logFormFont, cbBlack, lnPrecent, mnFormY + 55)
 
@@ -145,7 +145,7 @@ Public Class cPrTX_VA_FC20
         lnPrecent = mnFormX + 380!
         .DrawRectangle(cpBlack1, lnPrecent, mnFormY + 33, 447, 44)
 
-        logFormFont = SwapFont(logFormFont, New Font("Times New Roman", 8.9!, FontStyle.Regular))
+        logFormFont = SwitchFont(logFormFont, New Font("Times New Roman", 8.9!, FontStyle.Regular))
         .DrawString("If remitting payment:", logFormFont, cbBlack, mnFormX + 386, mnFormY + 40)
         .DrawString("VEC, PO Box 1174, Richmond, VA 23218-1174", logFormFont, cbBlack, mnFormX + 536, mnFormY + 40)
         .DrawString("If no payment:", logFormFont, cbBlack, mnFormX + 386, mnFormY + 58)
@@ -166,24 +166,24 @@ Public Class cPrTX_VA_FC20
         lbmSeal.Dispose()
 
         '   Employer Address Box
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Regular))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Regular))
         .DrawString("EMPLOYER NAME AND ANDRESS", logFormFont, cbBlack, mnFormX + 51, mnFormY + 182)
 
         lnPrecent = mnFormX + 55
         .DrawRectangle(cpBlack1, lnPrecent, mnFormY + 200, 305, 133)
 
         '   Tax Quarter Ending Dates Box
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 10.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 10.0!, FontStyle.Bold))
         lnPrecent = mnFormX + 55
         .DrawString("TAX REPORT FOR QUARTER ENDING:", logFormFont, cbBlack, lnPrecent, mnFormY + 342)
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Bold))
         lnPrecent = mnFormX + 340
         .DrawString("Calendar Qtr. Ending, if different:", logFormFont, cbBlack, lnPrecent, mnFormY + 342)
 
         lnPrecent = mnFormX + 345
         .DrawRectangle(cpBlack1, lnPrecent, mnFormY + 365, 211, 25)
 
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 10.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 10.0!, FontStyle.Bold))
         lnPrecent = mnFormX + 565
         .DrawString("TO AVOID PENALTY, FILE REPORT BY:", logFormFont, cbBlack, lnPrecent, mnFormY + 342)
         lnPrecent = mnFormX + 57
@@ -242,7 +242,7 @@ Public Class cPrTX_VA_FC20
         lnPrecent = mnFormX + 745
         .DrawLine(cpBlack1, lnPrecent, mnFormY + 440, mnFormX + 745, mnFormY + 460)
 
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Bold))
         .DrawString("INDUSTRY", logFormFont, cbBlack, mnFormX + 65, mnFormY + 403)
         .DrawString("AREA", logFormFont, cbBlack, mnFormX + 175, mnFormY + 403)
         .DrawString("ACCOUNT NO.", logFormFont, cbBlack, mnFormX + 262, mnFormY + 403)
@@ -254,7 +254,7 @@ Public Class cPrTX_VA_FC20
         .DrawString("2nd Month", logFormFont, cbBlack, mnFormX + 662, mnFormY + 443)
         .DrawString("3rd Month", logFormFont, cbBlack, mnFormX + 751, mnFormY + 443)
 
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Regular))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Regular))
         .DrawString("A.", logFormFont, cbBlack, mnFormX + 62, mnFormY + 444)
         .DrawString("For each month, report the total number of covered employees (full- and", logFormFont, cbBlack, mnFormX + 143, mnFormY + 443)
         .DrawString("part-time) who worked during, or received pay for, any part of the payroll", logFormFont, cbBlack, mnFormX + 143, mnFormY + 458)
@@ -300,16 +300,16 @@ Public Class cPrTX_VA_FC20
         .DrawString("AMOUNT ENCLOSED --- Total amount of check; if no check, leave", logFormFont, cbBlack, mnFormX + 156, mnFormY + 776)
         .DrawString("blank.", logFormFont, cbBlack, mnFormX + 158, mnFormY + 793)
         '
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Bold))
         .DrawString("CERTIFICATION", logFormFont, cbBlack, mnFormX + 388, mnFormY + 824)
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 8.0!, FontStyle.Regular))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 8.0!, FontStyle.Regular))
         .DrawString("I (or we) certify that the information contained in this report, required by the Virginia Unemployment Compensation Act, is true and correct; and that no", logFormFont, cbBlack, mnFormX + 60, mnFormY + 838)
         .DrawString("part of the tax reported was, or is to be, deducted from the worker's wages. In the event any unemployment tax or reimbursable payments are unpaid on", logFormFont, cbBlack, mnFormX + 60, mnFormY + 851)
         .DrawString("the date they are due and payable, I am (or we are) liable for any late penalty, interest, as well as all fees and civil action costs incurred in their collection,", logFormFont, cbBlack, mnFormX + 60, mnFormY + 865)
         .DrawString("in addition to the unpaid taxes or reimburseable payments.", logFormFont, cbBlack, mnFormX + 60, mnFormY + 878)
 
         '-------------------------------------------------------------------------------------------------------------------------
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Regular))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Regular))
 
         '=================== Start first under line  =================
         lnPrecent = mnFormX + 62
@@ -334,12 +334,12 @@ Public Class cPrTX_VA_FC20
         .DrawString("Employer's e-mail address", logFormFont, cbBlack, mnFormX + 484, mnFormY + 984)
         '-------------------------------------------------------------------------------------------------------------------------
 
-        logFormFont = SwapFont(logFormFont, New Font("Times New Roman", 8.6!, FontStyle.Italic))
+        logFormFont = SwitchFont(logFormFont, New Font("Times New Roman", 8.6!, FontStyle.Italic))
         .DrawString("Equal Opportunity Employer/Program. Auxiliary", logFormFont, cbBlack, mnFormX + 307, mnFormY + 1013)
         .DrawString("aids and services are available upon request to", logFormFont, cbBlack, mnFormX + 320, mnFormY + 1028)
         .DrawString("individuals with disabilities", logFormFont, cbBlack, mnFormX + 364, mnFormY + 1043)
 
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 9.5!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 9.5!, FontStyle.Bold))
         .DrawString("FORM  VEC-FC-20  (3/07)", logFormFont, cbBlack, mnFormX + 650, mnFormY + 1043)
 
 
@@ -393,7 +393,7 @@ Public Class cPrTX_VA_FC20
         '   Report Ending Date
         ldDateTime = CDate(PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
         lsPrData = Format(ldDateTime, masDateFormat)
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 13.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 13.0!, FontStyle.Bold))
         .DrawString(lsPrData, logFormFont, cbBlack, mnDataX + 115, mnDataY + 367)
 
         '   Report Due Date
@@ -533,7 +533,7 @@ Public Class cPrTX_VA_FC20
         .DrawString("PAYROLL REPORT", logFormFont, cbBlack, lnPrecent, mnFormY + 17)
 
         '     Employer Address Box
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 10.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 10.0!, FontStyle.Bold))
         lnPrecent = mnFormX + 17!
         .DrawString("EMPLOYER NAME AND ANDRESS", logFormFont, cbBlack, lnPrecent, mnFormY + 55)
 
@@ -541,7 +541,7 @@ Public Class cPrTX_VA_FC20
         .DrawRectangle(cpBlack1, lnPrecent, mnFormY + 73, 265, 86)
 
         '     Account Number
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 6.5!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 6.5!, FontStyle.Bold))
         lnPrecent = mnFormX + 350
         .DrawString("Virginia  Employment  Commission  Account  No.", logFormFont, cbBlack, lnPrecent, mnFormY + 57)
 
@@ -549,7 +549,7 @@ Public Class cPrTX_VA_FC20
         .DrawRectangle(cpBlack1, lnPrecent, mnFormY + 70, 178, 20)
 
         '=====================================================================
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 9.0!, FontStyle.Bold))
         lnPrecent = mnFormX + 634
         .DrawString("Federal  EIN", logFormFont, cbBlack, lnPrecent, mnFormY + 54)
         lnPrecent = mnFormX + 350
@@ -557,7 +557,7 @@ Public Class cPrTX_VA_FC20
         lnPrecent = mnFormX + 350
         .DrawString("QTR. ENDING", logFormFont, cbBlack, lnPrecent, mnFormY + 106)
 
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 8.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 8.0!, FontStyle.Bold))
         lnPrecent = mnFormX + 350
         .DrawString("Calendar Qtr. Ending, if", logFormFont, cbBlack, lnPrecent, mnFormY + 123)
         lnPrecent = mnFormX + 350
@@ -566,7 +566,7 @@ Public Class cPrTX_VA_FC20
         lnPrecent = mnFormX + 514
         .DrawRectangle(cpBlack1, lnPrecent, mnFormY + 124, 247, 25)
 
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 10.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 10.0!, FontStyle.Bold))
         lnPrecent = mnFormX + 78
         .DrawString("EMPLOYEE SOCIAL SECURITY NO.", logFormFont, cbBlack, lnPrecent, mnFormY + 166)
         lnPrecent = mnFormX + 335
@@ -618,7 +618,7 @@ Public Class cPrTX_VA_FC20
         lnPrecent = mnFormX + 417
         .DrawString("B-1 of Tax Return)", logFormFont, cbBlack, lnPrecent, mnFormY + 1026)
 
-        logFormFont = SwapFont(logFormFont, New Font("Times New Roman", 8.5!, FontStyle.Italic))
+        logFormFont = SwitchFont(logFormFont, New Font("Times New Roman", 8.5!, FontStyle.Italic))
         lnPrecent = mnFormX + 80
         .DrawString("Equal Opportunity Employer/Program. Auxiliary", logFormFont, cbBlack, lnPrecent, mnFormY + 1015)
         lnPrecent = mnFormX + 80
@@ -627,7 +627,7 @@ Public Class cPrTX_VA_FC20
         .DrawString("individuals with disabilities", logFormFont, cbBlack, lnPrecent, mnFormY + 1043)
 
         '=============================================================================================================================
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 10.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 10.0!, FontStyle.Bold))
         lnPrecent = mnFormX + 620
         .DrawString("FORM VEC-FC-21 (3/07)", logFormFont, cbBlack, lnPrecent, mnFormY + 1043)
 
@@ -671,7 +671,7 @@ Public Class cPrTX_VA_FC20
         'Quarter Ending
         ldDateTime = CDate(PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
         lsPrData = Format(ldDateTime, masDateFormat)
-        logFormFont = SwapFont(logFormFont, New Font("Arial", 12.0!, FontStyle.Bold))
+        logFormFont = SwitchFont(logFormFont, New Font("Arial", 12.0!, FontStyle.Bold))
         lnPrecent = mnDataX + 482
         .DrawString(lsPrData, logFormFont, cbBlack, lnPrecent, mnDataY + 97)
 
@@ -733,13 +733,6 @@ Public Class cPrTX_VA_FC20
     lpnBlackWide.Dispose()
 
   End Sub 'Print_Detail_Page
-
-  '=================================================================================================
-  '===  Release the current font and return its replacement
-  Private Function SwapFont(ByVal aoOld As Font, ByVal aoNew As Font) As Font
-    If aoOld IsNot Nothing Then aoOld.Dispose()
-    Return aoNew
-  End Function 'SwapFont
 
 
 End Class 'cPrTX_VA_FC20

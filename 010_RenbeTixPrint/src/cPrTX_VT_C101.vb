@@ -1331,10 +1331,4 @@ Public Class cPrTX_VT_C101
 		g = Nothing
 	End Sub
 
-	Private Shared Sub DisposeAll(ByVal ParamArray items() As IDisposable)
-		For Each item As IDisposable In items
-			If item IsNot Nothing Then item.Dispose()
-		Next
-	End Sub
-
 End Class

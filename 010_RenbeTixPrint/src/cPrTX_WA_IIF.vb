@@ -115,7 +115,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 105
 			g.DrawString("INSURANCE SERVICES.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 40
 			lf_CurrY = Me.Offset_CurrY + 124
 			g.DrawString("You may process your report and payment online at:", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -135,7 +135,7 @@ Public Class cPrTX_WA_IIF
 			ro_Seal.Dispose()
 
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 14, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 14, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 480
 			lf_CurrY = Me.Offset_CurrY + 103
 			g.DrawString("EMPLOYER'S QUARTERLY REPORT", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -147,7 +147,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 151
 			g.DrawString("(WORKER'S COMPENSATION)", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 36
 			lf_CurrY = Me.Offset_CurrY + 164
 			g.DrawRectangle(ro_Pen, lf_CurrX, lf_CurrY, 14, 14)
@@ -156,7 +156,7 @@ Public Class cPrTX_WA_IIF
 			g.DrawString("Check here if changes are made on reverse of white copy.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Times New Roman", 16, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Times New Roman", 16, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 56
 			lf_CurrY = Me.Offset_CurrY + 182
 			g.DrawString("Please note - you MUST submit a Quarterly", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -190,7 +190,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 347
 			g.DrawLine(ro_Pen, lf_CurrX, lf_CurrY, lf_CurrX + 182, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 10, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 10, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 556
 			lf_CurrY = Me.Offset_CurrY + 225
 			g.DrawString("UBI Number", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -205,7 +205,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 258
 			g.DrawString(":", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 548
 			lf_CurrY = Me.Offset_CurrY + 285
 			g.DrawString("This Report is for", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -216,7 +216,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 290
 			g.DrawString(":", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 5.5, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 5.5, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 490
 			lf_CurrY = Me.Offset_CurrY + 318
 			g.DrawString("To AVOID PENALTY-This Report MUST be", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -279,7 +279,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 760
 			g.DrawLine(ro_Pen, lf_CurrX, lf_CurrY, lf_CurrX + 667, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 45
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("1.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -305,7 +305,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrX = Me.Offset_CurrX + 448
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("4.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 475
 			lf_CurrY = Me.Offset_CurrY + 370
 			g.DrawString("GROSS", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -316,27 +316,27 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 384
 			g.DrawString("(NEAREST DOLLAR)", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 535
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("5.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 565
 			lf_CurrY = Me.Offset_CurrY + 372
 			g.DrawString("WORKER", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 			lf_CurrX = Me.Offset_CurrX + 555
 			lf_CurrY = Me.Offset_CurrY + 380
 			g.DrawString("HOURS/UNITS", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 625
 			lf_CurrY = Me.Offset_CurrY + 380
 			g.DrawString("X", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 638
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("6.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 649
 			lf_CurrY = Me.Offset_CurrY + 370
 			g.DrawString("COMPOSIT", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -347,16 +347,16 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 384
 			g.DrawString("HOUR.UNIT", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 705
 			lf_CurrY = Me.Offset_CurrY + 375
 			g.DrawString("=", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 715
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("7.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7.5, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7.5, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 745
 			lf_CurrY = Me.Offset_CurrY + 375
 			g.DrawString("PREMIUM", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -369,12 +369,12 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 960
 			g.DrawLine(ro_Pen, lf_CurrX, lf_CurrY, lf_CurrX + 270, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 542
 			lf_CurrY = Me.Offset_CurrY + 770
 			g.DrawString("1.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 565
 			lf_CurrY = Me.Offset_CurrY + 765
 			g.DrawString("TOTAL OF", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -386,31 +386,31 @@ Public Class cPrTX_WA_IIF
 			g.DrawString("$", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 542
 			lf_CurrY = Me.Offset_CurrY + 803
 			g.DrawString("2.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 5.8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 5.8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 565
 			lf_CurrY = Me.Offset_CurrY + 798
 			g.DrawString("PENALTY FOR LATE REPORTING", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 			lf_CurrX = Me.Offset_CurrX + 565
 			lf_CurrY = Me.Offset_CurrY + 808
 			g.DrawString("(SEE BACK OF CANARY COPY)", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 700
 			lf_CurrY = Me.Offset_CurrY + 803
 			g.DrawString("$", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
 
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 542
 			lf_CurrY = Me.Offset_CurrY + 836
 			g.DrawString("3.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 565
 			lf_CurrY = Me.Offset_CurrY + 831
 			g.DrawString("INTEREST - 1% FOR EACH", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -421,12 +421,12 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 836
 			g.DrawString("$", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 542
 			lf_CurrY = Me.Offset_CurrY + 869
 			g.DrawString("4.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 565
 			lf_CurrY = Me.Offset_CurrY + 864
 			g.DrawString("AMOUNT DUE", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -437,12 +437,12 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 869
 			g.DrawString("$", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 542
 			lf_CurrY = Me.Offset_CurrY + 902
 			g.DrawString("5.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 565
 			lf_CurrY = Me.Offset_CurrY + 897
 			g.DrawString("PREVIOUS BALANCE", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -453,12 +453,12 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 902
 			g.DrawString("$", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 542
 			lf_CurrY = Me.Offset_CurrY + 935
 			g.DrawString("6.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 565
 			lf_CurrY = Me.Offset_CurrY + 930
 			g.DrawString("GRAND TOTAL TO BE SUB-", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -469,7 +469,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 935
 			g.DrawString("$", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 11, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 11, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 560
 			lf_CurrY = Me.Offset_CurrY + 965
 			g.DrawString("MAKE CHECK PAYABLE", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -477,12 +477,12 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 980
 			g.DrawString("TO LABOR & INDUSTRIES", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6.5, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 6.5, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 560
 			lf_CurrY = Me.Offset_CurrY + 1005
 			g.DrawString("For Dept. use only", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 5.5, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 5.5, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 560
 			lf_CurrY = Me.Offset_CurrY + 1030
 			g.DrawString("Remit # . . . . . . . . . . . . . . . . . .", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -509,12 +509,12 @@ Public Class cPrTX_WA_IIF
 			' y = Offset_CurrX + 30 put the text start at page (Offset_CurrX + 30,
 			' Offset_CurrY + 895), and the text runs upward from there.
 			g.RotateTransform(-90)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6.5, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 6.5, FontStyle.Bold))
 			lf_CurrX = -Me.Offset_CurrY - 895
 			lf_CurrY = Me.Offset_CurrX + 30
 			g.DrawString("SIGNATURE - INFORMATION", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6.2, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 6.2, FontStyle.Regular))
 			' This uses the same mapping. This string starts lower, at page y Offset_CurrY +
 			' 1040.
 			lf_CurrX = -Me.Offset_CurrY - 1040
@@ -524,7 +524,7 @@ Public Class cPrTX_WA_IIF
 			' below would come out rotated.
 			g.RotateTransform(90)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 53
 			lf_CurrY = Me.Offset_CurrY + 762
 			g.DrawString("Report prepared by (print name)", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -532,11 +532,11 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 762
 			g.DrawString("Preparer's telephone number", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 53
 			lf_CurrY = Me.Offset_CurrY + 795
 			g.DrawString("Official position", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 330
 			lf_CurrY = Me.Offset_CurrY + 795
 			g.DrawString("Check type of organization", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -575,7 +575,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 814
 			g.DrawString("Other", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 53
 			lf_CurrY = Me.Offset_CurrY + 828
 			g.DrawString("I declare under the penalty of perjury of the laws of the State of Washington (RCW 9A.72.020)", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -583,7 +583,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 843
 			g.DrawString("that the information contained in this report and any attachment is true and correct", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 53
 			lf_CurrY = Me.Offset_CurrY + 861
 			g.DrawString("Employers Phone #", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -593,7 +593,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrX = Me.Offset_CurrX + 290
 			lf_CurrY = Me.Offset_CurrY + 861
 			g.DrawString("Signature", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 10, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 10, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 290
 			lf_CurrY = Me.Offset_CurrY + 875
 			g.DrawString("X", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -870,7 +870,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 105
 			g.DrawString("INSURANCE SERVICES.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 40
 			lf_CurrY = Me.Offset_CurrY + 124
 			g.DrawString("You may process your report and payment online at:", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -888,7 +888,7 @@ Public Class cPrTX_WA_IIF
 			ro_Seal.Dispose()
 
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 14, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 14, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 480
 			lf_CurrY = Me.Offset_CurrY + 103
 			g.DrawString("EMPLOYER'S QUARTERLY REPORT", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -900,7 +900,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 151
 			g.DrawString("(WORKER'S COMPENSATION)", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 36
 			lf_CurrY = Me.Offset_CurrY + 164
 			g.DrawRectangle(ro_Pen, lf_CurrX, lf_CurrY, 14, 14)
@@ -909,7 +909,7 @@ Public Class cPrTX_WA_IIF
 			g.DrawString("Check here if changes are made on reverse of white copy.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Times New Roman", 16, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Times New Roman", 16, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 56
 			lf_CurrY = Me.Offset_CurrY + 182
 			g.DrawString("Please note - you MUST submit a Quarterly", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -940,7 +940,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 347
 			g.DrawLine(ro_Pen, lf_CurrX, lf_CurrY, lf_CurrX + 182, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 10, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 10, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 556
 			lf_CurrY = Me.Offset_CurrY + 225
 			g.DrawString("UBI Number", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -955,7 +955,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 258
 			g.DrawString(":", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 548
 			lf_CurrY = Me.Offset_CurrY + 285
 			g.DrawString("This Report is for", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -966,7 +966,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 290
 			g.DrawString(":", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 5.5, FontStyle.Regular))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 5.5, FontStyle.Regular))
 			lf_CurrX = Me.Offset_CurrX + 490
 			lf_CurrY = Me.Offset_CurrY + 318
 			g.DrawString("To AVOID PENALTY-This Report MUST be", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -1026,7 +1026,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 1059
 			g.DrawLine(ro_Pen, lf_CurrX, lf_CurrY, lf_CurrX + 782, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 45
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("1.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -1052,7 +1052,7 @@ Public Class cPrTX_WA_IIF
 			lf_CurrX = Me.Offset_CurrX + 448
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("4.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 475
 			lf_CurrY = Me.Offset_CurrY + 370
 			g.DrawString("GROSS", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -1063,27 +1063,27 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 384
 			g.DrawString("(NEAREST DOLLAR)", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 535
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("5.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 565
 			lf_CurrY = Me.Offset_CurrY + 372
 			g.DrawString("WORKER", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 			lf_CurrX = Me.Offset_CurrX + 555
 			lf_CurrY = Me.Offset_CurrY + 380
 			g.DrawString("HOURS/UNITS", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 625
 			lf_CurrY = Me.Offset_CurrY + 380
 			g.DrawString("X", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 638
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("6.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 6, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 649
 			lf_CurrY = Me.Offset_CurrY + 370
 			g.DrawString("COMPOSIT", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -1094,16 +1094,16 @@ Public Class cPrTX_WA_IIF
 			lf_CurrY = Me.Offset_CurrY + 384
 			g.DrawString("HOUR.UNIT", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 8, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 8, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 705
 			lf_CurrY = Me.Offset_CurrY + 375
 			g.DrawString("=", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
 
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 715
 			lf_CurrY = Me.Offset_CurrY + 371
 			g.DrawString("7.", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
-			ro_Font = ReplaceFont(ro_Font, New Font("Arial", 7.5, FontStyle.Bold))
+			ro_Font = SwitchFont(ro_Font, New Font("Arial", 7.5, FontStyle.Bold))
 			lf_CurrX = Me.Offset_CurrX + 745
 			lf_CurrY = Me.Offset_CurrY + 375
 			g.DrawString("PREMIUM", ro_Font, gb_Brush, lf_CurrX, lf_CurrY)
@@ -1204,10 +1204,5 @@ Public Class cPrTX_WA_IIF
 		g = Nothing
 
 	End Sub
-
-	Private Function ReplaceFont(ByVal ao_Old As Font, ByVal ao_New As Font) As Font
-		If ao_Old IsNot Nothing Then ao_Old.Dispose()
-		Return ao_New
-	End Function
 
 End Class

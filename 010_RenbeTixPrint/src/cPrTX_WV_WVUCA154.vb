@@ -133,19 +133,19 @@ Public Class cPrTX_WV_WVUCA154
             l_Graphics.DrawLine(l_LinePen, l_positionX, l_positionY, l_positionX, l_positionY + 46)
 
             'Print the title block
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 9.2, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 9.2, FontStyle.Regular))
             l_Text = "West Virginia Unemployment Compensation"
             l_positionX = PrXposition + 308.0F
             l_positionY = PrYposition + 90.0F
             l_Graphics.DrawString(l_Text, l_Font, Br, l_positionX, l_positionY)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 9.5, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 9.5, FontStyle.Regular))
             l_positionX = PrXposition + 346.0F
             l_positionY = PrYposition + 110.0F
             l_Graphics.DrawString("CONTRIBUTION REPORT", l_Font, Br, l_positionX, l_positionY)
 
             l_Text = "See more instructions on separate sheet."
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 7.1, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 7.1, FontStyle.Regular))
             l_positionX = PrXposition + 40.0F
             l_positionY = PrYposition + 131.0F
             l_Graphics.DrawString(l_Text, l_Font, Br, l_positionX, l_positionY)
@@ -192,7 +192,7 @@ Public Class cPrTX_WV_WVUCA154
             l_positionY = PrYposition + 265.0F
             l_Graphics.DrawRectangle(Lp, l_positionX, l_positionY, 175, 30)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
             l_positionX = PrXposition + 32.0F
             l_positionY = PrYposition + 162.0F
             l_Graphics.DrawString("1)", l_Font, Br, l_positionX, l_positionY)
@@ -224,7 +224,7 @@ Public Class cPrTX_WV_WVUCA154
             l_positionY = PrYposition + 215.0F
             l_Graphics.DrawString("DUE DATE", l_Font, Br, l_positionX, l_positionY)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 7.9, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 7.9, FontStyle.Regular))
             l_positionX = PrXposition + 461.0F
             l_positionY = PrYposition + 262.0F
             l_Graphics.DrawString("If your Federal ID No.", l_Font, Br, l_positionX, l_positionY)
@@ -245,7 +245,7 @@ Public Class cPrTX_WV_WVUCA154
             l_positionY = PrYposition + 310
             l_Graphics.DrawLine(Lp, l_positionX, l_positionY, l_positionX + 800, l_positionY)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
             l_positionX = PrXposition + 27.0F
             l_positionY = PrYposition + 317.0F
             l_Graphics.DrawString("6)", l_Font, Br, l_positionX, l_positionY)
@@ -320,14 +320,14 @@ Public Class cPrTX_WV_WVUCA154
             l_Graphics.DrawString("less than", l_Font, Br, l_positionX, l_positionY)
             ' Only the two dollar amounts are bold. The font switches back to regular for the
             ' words between them, so "or more than" is positioned by hand between $50 and $500.
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Bold))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Bold))
             l_positionX = PrXposition + 83.0F
             l_positionY = PrYposition + 592.0F
             l_Graphics.DrawString("$50", l_Font, Br, l_positionX, l_positionY)
             l_positionX = PrXposition + 165.0F
             l_positionY = PrYposition + 592.0F
             l_Graphics.DrawString("$500", l_Font, Br, l_positionX, l_positionY)
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
             l_positionX = PrXposition + 103.0F
             l_positionY = PrYposition + 592.0F
             l_Graphics.DrawString("or more than", l_Font, Br, l_positionX, l_positionY)
@@ -367,7 +367,7 @@ Public Class cPrTX_WV_WVUCA154
             l_positionX = PrXposition + 22.0F
             l_positionY = PrYposition + 718.0F
             l_Graphics.DrawString("14)", l_Font, Br, l_positionX, l_positionY)
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Bold))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Bold))
             l_Text = "Enter the Exact Amount of Payment"
             l_positionX = PrXposition + 40.0F
             l_positionY = PrYposition + 718.0F
@@ -385,7 +385,7 @@ Public Class cPrTX_WV_WVUCA154
             l_positionY = PrYposition + 754.0F
             l_Graphics.DrawString(l_Text, l_Font, Br, l_positionX, l_positionY)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
             l_positionX = PrXposition + 22.0F
             l_positionY = PrYposition + 780.0F
             l_Graphics.DrawString("15)", l_Font, Br, l_positionX, l_positionY)
@@ -393,7 +393,7 @@ Public Class cPrTX_WV_WVUCA154
             l_positionX = PrXposition + 40.0F
             l_positionY = PrYposition + 780.0F
             l_Graphics.DrawString(l_Text, l_Font, Br, l_positionX, l_positionY)
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Bold))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Bold))
             l_positionX = PrXposition + 40.0F
             l_positionY = PrYposition + 792.0F
             l_Graphics.DrawString("(See instructions)", l_Font, Br, l_positionX, l_positionY)
@@ -404,7 +404,7 @@ Public Class cPrTX_WV_WVUCA154
             l_positionY = PrYposition + 823.0F
             l_Graphics.DrawRectangle(Lp, l_positionX, l_positionY, 150, 34)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
             l_positionX = PrXposition + 550.0F
             l_positionY = PrYposition + 331.0F
             l_Graphics.DrawString("16)", l_Font, Br, l_positionX, l_positionY)
@@ -495,7 +495,7 @@ Public Class cPrTX_WV_WVUCA154
             l_positionY = PrYposition + 892.0F
             l_Graphics.DrawString("AND YOUR CHECK TO:", l_Font, Br, l_positionX, l_positionY)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 7.9, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 7.9, FontStyle.Regular))
             l_positionX = PrXposition + 74.0F
             l_positionY = PrYposition + 950.0F
             l_Graphics.DrawString("UNEMPLOYMENT COMPENSATION DIVISION", l_Font, Br, l_positionX, l_positionY)
@@ -512,7 +512,7 @@ Public Class cPrTX_WV_WVUCA154
             l_positionY = PrYposition + 1006.0F
             l_Graphics.DrawString("CHARLESTON, WV 25321-0106", l_Font, Br, l_positionX, l_positionY)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
             l_positionX = PrXposition + 486.0F
             l_positionY = PrYposition + 935.0F
             l_Graphics.DrawString("OFFICE USE ONLY", l_Font, Br, l_positionX, l_positionY)
@@ -579,11 +579,11 @@ Public Class cPrTX_WV_WVUCA154
                 ' scaled by 1.32. No control is placed on a form.
                 l_Barcode.DrawOnCanvas(PrArgs.Graphics, New PointF(l_positionX, l_positionY), 1.32)
             Else
-                l_Font = SwapFont(l_Font, New Font("Arial", 10, FontStyle.Bold))
+                l_Font = SwitchFont(l_Font, New Font("Arial", 10, FontStyle.Bold))
                 l_positionX = PrXposition + 261.0F
                 l_positionY = PrYposition + 23.0F
                 l_Graphics.DrawString("--- WARNING: DO NOT FILE THIS FORM ---", l_Font, Br, l_positionX, l_positionY)
-                l_Font = SwapFont(l_Font, New Font("Arial", 10, FontStyle.Regular))
+                l_Font = SwitchFont(l_Font, New Font("Arial", 10, FontStyle.Regular))
                 l_Text = "RenbeTix Payroll has detected that the State UI Account # entered in the Company Setup does not match West Virginia "
                 l_positionX = PrXposition + 30.0F
                 l_positionY = PrYposition + 42.0F
@@ -823,18 +823,18 @@ Public Class cPrTX_WV_WVUCA154
             l_Graphics.DrawLine(l_LinePen, l_PositionX, l_PositionY, l_PositionX, l_PositionY + 41)
 
             'Print the title block
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 9.2, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 9.2, FontStyle.Regular))
             l_Text = "West Virginia Unemployment Compensation"
             l_PositionX = PrXposition + 338
             l_PositionY = PrYposition + 93
             l_Graphics.DrawString(l_Text, l_Font, Br, l_PositionX, l_PositionY)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 9.5, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 9.5, FontStyle.Regular))
             l_PositionX = PrXposition + 406
             l_PositionY = PrYposition + 112
             l_Graphics.DrawString("WAGE REPORT", l_Font, Br, l_PositionX, l_PositionY)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 6.6, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 6.6, FontStyle.Regular))
             l_Text = "See more instructions on separate sheet."
             l_PositionX = PrXposition + 100
             l_PositionY = PrYposition + 134
@@ -873,7 +873,7 @@ Public Class cPrTX_WV_WVUCA154
             l_Graphics.DrawRectangle(Lp, l_PositionX, l_PositionY, 100, 27)
 
             'Print the box labels
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
             l_PositionX = PrXposition + 91
             l_PositionY = PrYposition + 164
             l_Graphics.DrawString("1)", l_Font, Br, l_PositionX, l_PositionY)
@@ -902,7 +902,7 @@ Public Class cPrTX_WV_WVUCA154
             l_PositionY = PrYposition + 217.0F
             l_Graphics.DrawString("DUE DATE", l_Font, Br, l_PositionX, l_PositionY)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8, FontStyle.Regular))
             l_PositionX = PrXposition + 22
             l_PositionY = PrYposition + 314
             l_Graphics.DrawString("Office Only", l_Font, Br, l_PositionX, l_PositionY)
@@ -942,13 +942,13 @@ Public Class cPrTX_WV_WVUCA154
             l_PositionY = PrYposition + 959.0F
             l_Graphics.FillEllipse(Br, l_PositionX, l_PositionY, 4, 4)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8.2, FontStyle.Regular))
             l_Text = "YOUR QUARTERLY CONTRIBUTION REPORT MUST ACCOMPANY THIS FORM"
             l_PositionX = PrXposition + 58.0F
             l_PositionY = PrYposition + 954.0F
             l_Graphics.DrawString(l_Text, l_Font, Br, l_PositionX, l_PositionY)
 
-            l_Font = SwapFont(l_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+            l_Font = SwitchFont(l_Font, New Font("Times New Roman", 8, FontStyle.Regular))
             l_PositionX = PrXposition + 42.0F
             l_PositionY = PrYposition + 980.0F
             l_Graphics.DrawString("8)", l_Font, Br, l_PositionX, l_PositionY)
@@ -1017,11 +1017,11 @@ Public Class cPrTX_WV_WVUCA154
                 l_Barcode.AutoSize = True
                 l_Barcode.DrawOnCanvas(PrArgs.Graphics, New PointF(l_PositionX, l_PositionY), 1.32)
             Else
-                l_Font = SwapFont(l_Font, New Font("Arial", 10, FontStyle.Bold))
+                l_Font = SwitchFont(l_Font, New Font("Arial", 10, FontStyle.Bold))
                 l_PositionX = PrXposition + 261.0F
                 l_PositionY = PrYposition + 23.0F
                 l_Graphics.DrawString("--- WARNING: DO NOT FILE THIS FORM ---", l_Font, Br, l_PositionX, l_PositionY)
-                l_Font = SwapFont(l_Font, New Font("Arial", 10, FontStyle.Regular))
+                l_Font = SwitchFont(l_Font, New Font("Arial", 10, FontStyle.Regular))
                 l_Text = "RenbeTix Payroll has detected that the State UI Account # entered in the Company Setup does not match West Virginia "
                 l_PositionX = PrXposition + 30.0F
                 l_PositionY = PrYposition + 42.0F
@@ -1170,10 +1170,5 @@ Public Class cPrTX_WV_WVUCA154
         l_LinePen.Dispose()
 
     End Sub
-
-    Private Shared Function SwapFont(ByVal ao_Old As Font, ByVal ao_New As Font) As Font
-        If ao_Old IsNot Nothing Then ao_Old.Dispose()
-        Return ao_New
-    End Function
 
 End Class
