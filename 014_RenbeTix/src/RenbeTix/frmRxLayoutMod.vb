@@ -64,11 +64,29 @@ Public Class frmRxLayoutMod
             .Items.Add(New cListItem(cGen.RpTitleStyleAsString(RpTitleStyle.LeftAlignedAboveHeaders), RpTitleStyle.LeftAlignedAboveHeaders))
         End With
         GetCustomPageSetup()
+
+        nudCopies.Value = CDec(mo_Layout.Copies)
+        chkDateStamp.Checked = mo_Layout.IncludeDateStamp
+        chkPageNumber.Checked = mo_Layout.IncludePageNumber
+
+        For li_Style As Integer = 0 To cboTitleStyle.Items.Count - 1
+            If DirectCast(cboTitleStyle.Items(li_Style), cListItem).Id = CInt(mo_Layout.TitleStyle) Then
+                cboTitleStyle.SelectedIndex = li_Style
+                Exit For
+            End If
+        Next
+
+        ' If no style matches, the first one is chosen. This guarantees SelectedItem is set when
+        ' OK and Preview cast it.
+        If cboTitleStyle.SelectedIndex = -1 Then
+            cboTitleStyle.SelectedIndex = 0
+        End If
     End Sub
 
     ''' <summary>
-    ''' Fills every control from mo_Layout and the printer settings. It runs on load and again after
-    ''' Page Setup, which then puts back the copies, checkboxes and title style shown before.
+    ''' Fills the printer, page setup and font controls from mo_Layout and the printer settings. It
+    ''' runs on load and again after Page Setup. Copies, the checkboxes and the title style are
+    ''' loaded once, on load, so Page Setup keeps what the user has changed there.
     ''' </summary>
     Private Sub GetCustomPageSetup()
         Dim lo_Pgs As PageSettings = New PageSettings
@@ -120,30 +138,12 @@ Public Class frmRxLayoutMod
         txtRight.Text = CStr(mo_Layout.RightMargin / 100)
         txtBottom.Text = CStr(mo_Layout.BottomMargin / 100)
 
-        nudCopies.Value = CDec(mo_Layout.Copies)
-        chkDateStamp.Checked = mo_Layout.IncludeDateStamp
-        chkPageNumber.Checked = mo_Layout.IncludePageNumber
-
         txtTitleFont.Font = mo_Layout.TitleFont
         txtTitleFont.Text = cGen.FontDescription(mo_Layout.TitleFont, True)
         txtHeadingFont.Font = mo_Layout.HeadingFont
         txtHeadingFont.Text = cGen.FontDescription(mo_Layout.HeadingFont, True)
         txtBodyFont.Font = mo_Layout.BodyFont
         txtBodyFont.Text = cGen.FontDescription(mo_Layout.BodyFont, True)
-
-        ' li_PSor is reused here as a loop index; its paper source value is no longer needed.
-        For li_PSor = 0 To cboTitleStyle.Items.Count - 1
-            If DirectCast(cboTitleStyle.Items(li_PSor), cListItem).Id = CInt(mo_Layout.TitleStyle) Then
-                cboTitleStyle.SelectedIndex = li_PSor
-                Exit For
-            End If
-        Next
-
-        ' If no style matches, the first one is chosen. This guarantees SelectedItem is set when
-        ' OK and Preview cast it.
-        If cboTitleStyle.SelectedIndex = -1 Then
-            cboTitleStyle.SelectedIndex = 0
-        End If
     End Sub
 
 #End Region
@@ -264,17 +264,8 @@ Public Class frmRxLayoutMod
                 Reports.AppState.Session2.SettingsStore.Persisted.PaperSource = mo_Layout.PaperSourceKind
                 Reports.AppState.Session2.SettingsStore.Persisted.PaperSourceName = mo_Layout.PaperSourceName
             End If
-            ' This refresh reloads all controls from mo_Layout, so the unsaved control values are
-            ' kept and put back afterwards.
-            Dim ld_Copies = nudCopies.Value
-            Dim lb_DateStamp = chkDateStamp.Checked
-            Dim lb_PageNumber = chkPageNumber.Checked
-            Dim li_Style = cboTitleStyle.SelectedIndex
+            ' This refresh leaves copies, the checkboxes and the title style as the user set them.
             GetCustomPageSetup()
-            nudCopies.Value = ld_Copies
-            chkDateStamp.Checked = lb_DateStamp
-            chkPageNumber.Checked = lb_PageNumber
-            cboTitleStyle.SelectedIndex = li_Style
         End If
 
     End Sub
