@@ -213,25 +213,12 @@ Partial Public Class frmCoMod
             ByVal y As System.EventArgs _
     ) Handles btnOK.Click
 
-        ' ValidateInput saves before Close runs. The flags are then cleared, so the close prompt
-        ' does not ask again about those sections.
+        ' ValidateInput saves before Close runs, and each save clears its own flag. SaveSettings
+        ' clears none and SaveStateSettings keeps _dirty while no state is chosen, so those two are
+        ' cleared here and the close prompt does not ask again about any section.
         If ValidateInput() Then
-            _identityDirty = False
-            _addressDirty = False
-            _federalDirty = False
-            _contactDirty = False
             _settingsDirty = False
             _dirty = False
-            _directDepositDirty = False
-            _directDepositDirty2 = False
-            _retireDirty = False
-            _departmentListDirty = False
-            _isDeleting = False
-            _isDefaultSettings = False
-            _jobCategoryListDirty = False
-            _signatoryDirty = False
-            _preparerDirty = False
-            _thirdPartyDirty = False
             Me.Close()
         End If
 
