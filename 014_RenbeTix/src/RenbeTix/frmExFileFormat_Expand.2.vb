@@ -6,7 +6,6 @@ Partial Public Class frmExFileFormat_Expand
     Inherits System.Windows.Forms.Form
 
 #Region "Private Variables"
-    Private _formatSaved As Boolean
 #End Region
 
     Private Sub HandleEnterAsTab(ByVal sender As Object, _
@@ -328,8 +327,7 @@ Partial Public Class frmExFileFormat_Expand
         '****************************************************************************************
         'Write user changes to ini
         '****************************************************************************************
-        SaveFormatSettings()
-        If Not _formatSaved Then
+        If Not SaveFormatSettings() Then
             Exit Sub
         End If
 
@@ -368,16 +366,15 @@ Partial Public Class frmExFileFormat_Expand
 
     ''' <summary>
     ''' Writes the column layout and the flags derived from it. If the user declines to delete
-    ''' out-of-range items, it returns before writing anything.
+    ''' out-of-range items, it returns False before writing anything; otherwise True.
     ''' </summary>
-    Private Sub SaveFormatSettings()
+    Private Function SaveFormatSettings() As Boolean
         Dim i As Integer
         Dim chkNumIncluded As Boolean = False
         Dim recMarkerIncluded As Boolean = False
         Dim isItemOutsideColRange As Boolean = False
         Dim ctl As Control
         Dim rpit As clsRpItem
-        _formatSaved = True
 
         '****************************************************************************************
         'Check for items outside of the column range
@@ -395,8 +392,7 @@ Partial Public Class frmExFileFormat_Expand
                 " Do you want to delete these items?"
             If MessageBox.Show(msg, "Invalid Item Location", MessageBoxButtons.YesNo, _
                     MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) = DialogResult.No Then
-                _formatSaved = False
-                Exit Sub
+                Return False
             Else
                 For Each rpit In _reportItems
                     If rpit.ColNumber > Convert.ToInt32(nudColumns.Value) - 1 Then
@@ -467,7 +463,8 @@ Partial Public Class frmExFileFormat_Expand
                     _logger.WriteSetting("Include Record MarkerPa", "0")
                 End If
         End Select
-    End Sub 'SaveFormatSettings
+        Return True
+    End Function 'SaveFormatSettings
 
     ''' <summary>
     ''' Only clears the in-memory items and redraws. Nothing is saved until OK.

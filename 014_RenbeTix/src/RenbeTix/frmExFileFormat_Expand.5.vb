@@ -700,8 +700,7 @@ Partial Public Class frmExFileFormat_Expand
         progress += 1
         Reports.AppState.MainForm.ProgressUpdate(progress, "")
         ' Save must come before LoadColumns, which rebuilds _reportItems from the format.
-        SaveFormatSettings()
-        If Not _formatSaved Then
+        If Not SaveFormatSettings() Then
             Reports.AppState.MainForm.ProgressEnd()
             Exit Sub
         End If
