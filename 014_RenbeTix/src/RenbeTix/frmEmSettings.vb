@@ -246,15 +246,16 @@ Public Class frmEmSettings
             "FROM aEm " & _
             "ORDER BY ListPosition"
 
+        ' The list is cleared first so repeated calls do not duplicate entries.
+        cboDefaultEm.Items.Clear()
+        cboDefaultEm.DisplayMember = "Display"
+
+        ' The "None Selected" entry has Id 0, which matches the stored default of 0.
+        cboDefaultEm.Items.Add(New cListItem("None Selected", 0))
+
         Try
             CMD = New OleDb.OleDbCommand(SQL, AppState.Company.Connection)
             RS = CMD.ExecuteReader
-            ' The list is cleared first so repeated calls do not duplicate entries.
-            cboDefaultEm.Items.Clear()
-            cboDefaultEm.DisplayMember = "Display"
-
-            ' The "None Selected" entry has Id 0, which matches the stored default of 0.
-            cboDefaultEm.Items.Add(New cListItem("None Selected", 0))
 
             Do While RS.Read
                 emNumber = CInt(RS.Item("Id"))
@@ -269,27 +270,19 @@ Public Class frmEmSettings
                 End If
             Loop
 
-            RS.Close()
-            ' If the stored Id is not in the list, the first entry is selected. This keeps
-            ' SelectedItem set for btnOK_Click.
-            If cboDefaultEm.SelectedIndex = -1 AndAlso cboDefaultEm.Items.Count > 0 Then
-                cboDefaultEm.SelectedIndex = 0
-            End If
-
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Employee List", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            If cboDefaultEm.Items.Count = 0 Then
-                cboDefaultEm.DisplayMember = "Display"
-                cboDefaultEm.Items.Add(New cListItem("None Selected", 0))
-            End If
-            If cboDefaultEm.SelectedIndex = -1 Then
-                cboDefaultEm.SelectedIndex = 0
-            End If
         Finally
             If RS IsNot Nothing AndAlso Not RS.IsClosed Then
                 RS.Close()
             End If
         End Try
+
+        ' If the stored Id is not in the list, or the list could not be read, the first entry is
+        ' selected. This keeps SelectedItem set for btnOK_Click.
+        If cboDefaultEm.SelectedIndex = -1 AndAlso cboDefaultEm.Items.Count > 0 Then
+            cboDefaultEm.SelectedIndex = 0
+        End If
     End Sub
     Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
 
