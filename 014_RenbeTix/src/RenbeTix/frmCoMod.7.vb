@@ -437,7 +437,6 @@ Partial Public Class frmCoMod
 				grdState.Row(row).Cell(5).Text = wageBase
 				grdState.Row(row).Cell(5).EditStatus = cEnum.EditStatus.Table
 			End While
-			reader.Close()
 			grdState.Refresh()
 		Catch ex As Exception
 			MessageBox.Show("The state tax table could not be loaded." & vbCrLf & ex.Message, "Load State Taxes", MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -451,7 +451,6 @@ Partial Public Class frmCoMod
             Do While drJob.Read
                 lstJob.Items.Add(New cListItem(CStr(drJob("Title")), CInt(drJob("Id"))))
             Loop
-            drJob.Close()
         Catch exc As Exception
         Finally
             If drJob IsNot Nothing AndAlso Not drJob.IsClosed Then drJob.Close()
