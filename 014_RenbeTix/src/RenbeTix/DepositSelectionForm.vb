@@ -63,10 +63,7 @@ Public Class DepositSelectionForm
       ' Without SetupTaxes permission OK stays disabled, so nothing is written. The user can only
       ' Cancel.
       btnOK.Enabled = mblnCanModify
-      TaxUpButton.Enabled = Not TaxSortCheck.Checked And mblnCanModify
-      rptTaxDown.Enabled = Not TaxSortCheck.Checked And mblnCanModify
-      DedUpButton.Enabled = Not DedSortCheck.Checked And mblnCanModify
-      rptDedDOWN.Enabled = Not DedSortCheck.Checked And mblnCanModify
+      EnableMoveButtons()
 
     End Sub
    Private Sub RefreshListboxes()
@@ -492,18 +489,23 @@ Public Class DepositSelectionForm
    End Sub
 
 
-   Private Sub chkSort_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TaxSortCheck.CheckedChanged
+   Private Sub EnableMoveButtons()
       ' The move buttons work only when the list is unsorted and the user has permission.
       TaxUpButton.Enabled = Not TaxSortCheck.Checked And mblnCanModify
       rptTaxDown.Enabled = Not TaxSortCheck.Checked And mblnCanModify
+      DedUpButton.Enabled = Not DedSortCheck.Checked And mblnCanModify
+      rptDedDOWN.Enabled = Not DedSortCheck.Checked And mblnCanModify
+   End Sub
+
+   Private Sub chkSort_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TaxSortCheck.CheckedChanged
+      EnableMoveButtons()
       ' RefreshListboxes reloads both lists from the database, so unsaved moves made in either
       ' list are lost when either sort box changes.
       RefreshListboxes()
    End Sub
 
    Private Sub chkSort2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DedSortCheck.CheckedChanged
-      DedUpButton.Enabled = Not DedSortCheck.Checked And mblnCanModify
-      rptDedDOWN.Enabled = Not DedSortCheck.Checked And mblnCanModify
+      EnableMoveButtons()
       RefreshListboxes()
    End Sub
 
