@@ -503,8 +503,7 @@ Public Class Deduction
     ' New anchors continue after the highest one in the table and are never below 1000. For
     ' example, a highest anchor of 250 gives 1000, and one of 1204 gives 1205.
     Dim lo_AnchorMax As Object = clsCmd.ExecuteScalar
-    If lo_AnchorMax Is Nothing OrElse IsDBNull(lo_AnchorMax) Then lo_AnchorMax = 0
-    li_AnchorMax = CInt(lo_AnchorMax) + 1
+    li_AnchorMax = If(IsDBNull(lo_AnchorMax), 0, CInt(lo_AnchorMax)) + 1
     If li_AnchorMax < 1000 Then li_AnchorMax = 1000
 
 
