@@ -124,9 +124,10 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         ACTIVE_CURRENT = Active
         cStatus_Active = Active
-        ' Names the setup program (015) uses; Add, Chg and Del are a record's edit state,
-        ' Add2/Chg2 the company status the conversion leaves, OutOfBusiness a row not carried
-        ' forward, _Missing a record that is not found (no row holds it).
+        ' Names the setup program (015) uses; Add, Chg and Del are a record's edit state (Add is
+        ' Active, as new records are saved Active), Add2/Chg2 the company status the conversion
+        ' leaves, OutOfBusiness a row not carried forward, _Missing a record that is not found (no
+        ' row holds it).
         Ok = Active
         Add = Active
         Chg = Modified
@@ -136,7 +137,8 @@ Public Class cEnum
         OutOfBusiness = Deleted
         _Missing = -1
         ' Names 014 gives the members above. Report-setup placeholder items (designers) are Blank;
-        ' list items dropped in are IsNew and removed ones Deleted.
+        ' list items dropped in are IsNew and removed ones Deleted, except in
+        ' frmRxLV_Balances_Setup, where a placed item is NW (Active) and a retired one OL (Deleted).
         NotUsed = Blank
         Busy = Blank
         Unassigned = Blank
