@@ -225,24 +225,24 @@ Friend Class AbbreviationReport
 
             ' Item Title
             lcNode = MyBase.Document.CreateElement("Title")
-            ' InnerText receives the column value through VB's implicit conversion to String. A
-            ' NULL Title, Abbreviation or Id arrives as DBNull, which throws InvalidCastException
-            ' here and ends the build. The same applies to every section below.
-            lcNode.InnerText = rcCoInc("Title")
+            ' InnerText receives the column value as text through ToString. A NULL Title,
+            ' Abbreviation or Id arrives as DBNull, whose ToString gives an empty string.
+            ' The same applies to every section below.
+            lcNode.InnerText = rcCoInc("Title").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Abbreviation
             '
             lcNode = MyBase.Document.CreateElement("Abbreviation")
-            lcNode.InnerText = rcCoInc("Abbreviation")
+            lcNode.InnerText = rcCoInc("Abbreviation").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Id
             '
             lcNode = MyBase.Document.CreateElement("Id")
-            lcNode.InnerText = rcCoInc("Id")
+            lcNode.InnerText = rcCoInc("Id").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             ' Append the Item to the Block.
@@ -337,21 +337,21 @@ Friend Class AbbreviationReport
 
             ' Item Title
             lcNode = MyBase.Document.CreateElement("Title")
-            lcNode.InnerText = rcCoLv("Title")
+            lcNode.InnerText = rcCoLv("Title").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Abbreviation
             '
             lcNode = MyBase.Document.CreateElement("Abbreviation")
-            lcNode.InnerText = rcCoLv("Abbreviation")
+            lcNode.InnerText = rcCoLv("Abbreviation").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Id
             '
             lcNode = MyBase.Document.CreateElement("Id")
-            lcNode.InnerText = rcCoLv("Id")
+            lcNode.InnerText = rcCoLv("Id").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             ' Append the Item to the Block.
@@ -363,13 +363,13 @@ Friend Class AbbreviationReport
             '
             ' Determine if the next detail item will exceed the page size.
             '
-            If lcPageHeight > MyBase.Layout.UsableHeight - 50 Then
+            If lcPageHeight > MyBase.Layout.UsableHeight - 70 Then
 
                 'Append the Block to the page and add the page to the Report Data.
                 lcXmlPage.AppendChild(lcXmlSection)
-                ' Leave types close a page once the height passes UsableHeight - 50, while every
-                ' other section uses UsableHeight - 70. A page that ends inside this section can
-                ' therefore take rows up to 20 units further down.
+                ' Leave types close a page once the height passes UsableHeight - 70, as every
+                ' other section does. A page that ends inside this section therefore takes rows
+                ' no further down than elsewhere.
                 lcReportData.AppendChild(lcXmlPage)
 
                 ' Reset flags.
@@ -446,21 +446,21 @@ Friend Class AbbreviationReport
 
             ' Item Title
             lcNode = MyBase.Document.CreateElement("Title")
-            lcNode.InnerText = rcCoDedTax("Title")
+            lcNode.InnerText = rcCoDedTax("Title").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Abbreviation
             '
             lcNode = MyBase.Document.CreateElement("Abbreviation")
-            lcNode.InnerText = rcCoDedTax("Abbreviation")
+            lcNode.InnerText = rcCoDedTax("Abbreviation").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Id
             '
             lcNode = MyBase.Document.CreateElement("Id")
-            lcNode.InnerText = rcCoDedTax("Id")
+            lcNode.InnerText = rcCoDedTax("Id").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             ' Append the Item to the Block.
@@ -543,21 +543,21 @@ Friend Class AbbreviationReport
 
             ' Item Title
             lcNode = MyBase.Document.CreateElement("Title")
-            lcNode.InnerText = rcCoDedDed("Title")
+            lcNode.InnerText = rcCoDedDed("Title").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Abbreviation
             '
             lcNode = MyBase.Document.CreateElement("Abbreviation")
-            lcNode.InnerText = rcCoDedDed("Abbreviation")
+            lcNode.InnerText = rcCoDedDed("Abbreviation").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Id
             '
             lcNode = MyBase.Document.CreateElement("Id")
-            lcNode.InnerText = rcCoDedDed("Id")
+            lcNode.InnerText = rcCoDedDed("Id").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             ' Append the Item to the Block.
@@ -649,21 +649,21 @@ Friend Class AbbreviationReport
                 ' Item Title
                 '
                 lcNode = MyBase.Document.CreateElement("Title")
-                lcNode.InnerText = rcCoCmpMisc("Title")
+                lcNode.InnerText = rcCoCmpMisc("Title").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Abbreviation
                 '
                 lcNode = MyBase.Document.CreateElement("Abbreviation")
-                lcNode.InnerText = rcCoCmpMisc("Abbreviation")
+                lcNode.InnerText = rcCoCmpMisc("Abbreviation").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Id
                 '
                 lcNode = MyBase.Document.CreateElement("Id")
-                lcNode.InnerText = rcCoCmpMisc("Id")
+                lcNode.InnerText = rcCoCmpMisc("Id").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 ' Append the Item to the Block.
@@ -746,21 +746,21 @@ Friend Class AbbreviationReport
                 ' Item Title
                 '
                 lcNode = MyBase.Document.CreateElement("Title")
-                lcNode.InnerText = rcCoCmpInt("Title")
+                lcNode.InnerText = rcCoCmpInt("Title").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Abbreviation
                 '
                 lcNode = MyBase.Document.CreateElement("Abbreviation")
-                lcNode.InnerText = rcCoCmpInt("Abbreviation")
+                lcNode.InnerText = rcCoCmpInt("Abbreviation").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Id
                 '
                 lcNode = MyBase.Document.CreateElement("Id")
-                lcNode.InnerText = rcCoCmpInt("Id")
+                lcNode.InnerText = rcCoCmpInt("Id").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 ' Append the Item to the Block.
@@ -843,21 +843,21 @@ Friend Class AbbreviationReport
                 ' Item Title
                 '
                 lcNode = MyBase.Document.CreateElement("Title")
-                lcNode.InnerText = rcCoCmpDiv("Title")
+                lcNode.InnerText = rcCoCmpDiv("Title").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Abbreviation
                 '
                 lcNode = MyBase.Document.CreateElement("Abbreviation")
-                lcNode.InnerText = rcCoCmpDiv("Abbreviation")
+                lcNode.InnerText = rcCoCmpDiv("Abbreviation").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Id
                 '
                 lcNode = MyBase.Document.CreateElement("Id")
-                lcNode.InnerText = rcCoCmpDiv("Id")
+                lcNode.InnerText = rcCoCmpDiv("Id").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 ' Append the Item to the Block.
@@ -940,21 +940,21 @@ Friend Class AbbreviationReport
                 ' Item Title
                 '
                 lcNode = MyBase.Document.CreateElement("Title")
-                lcNode.InnerText = rcCoCmpR("Title")
+                lcNode.InnerText = rcCoCmpR("Title").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Abbreviation
                 '
                 lcNode = MyBase.Document.CreateElement("Abbreviation")
-                lcNode.InnerText = rcCoCmpR("Abbreviation")
+                lcNode.InnerText = rcCoCmpR("Abbreviation").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Id
                 '
                 lcNode = MyBase.Document.CreateElement("Id")
-                lcNode.InnerText = rcCoCmpR("Id")
+                lcNode.InnerText = rcCoCmpR("Id").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 ' Append the Item to the Block.
@@ -1039,21 +1039,21 @@ Friend Class AbbreviationReport
                 ' Item Title
                 '
                 lcNode = MyBase.Document.CreateElement("Title")
-                lcNode.InnerText = rcCoTax("Title")
+                lcNode.InnerText = rcCoTax("Title").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Abbreviation
                 '
                 lcNode = MyBase.Document.CreateElement("Abbreviation")
-                lcNode.InnerText = rcCoTax("Abbreviation")
+                lcNode.InnerText = rcCoTax("Abbreviation").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Id
                 '
                 lcNode = MyBase.Document.CreateElement("Id")
-                lcNode.InnerText = rcCoTax("Id")
+                lcNode.InnerText = rcCoTax("Id").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 ' Append the Item to the Block.
@@ -1136,21 +1136,21 @@ Friend Class AbbreviationReport
                 ' Item Title
                 '
                 lcNode = MyBase.Document.CreateElement("Title")
-                lcNode.InnerText = rcCoDeduction("Title")
+                lcNode.InnerText = rcCoDeduction("Title").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Abbreviation
                 '
                 lcNode = MyBase.Document.CreateElement("Abbreviation")
-                lcNode.InnerText = rcCoDeduction("Abbreviation")
+                lcNode.InnerText = rcCoDeduction("Abbreviation").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 '
                 ' Id
                 '
                 lcNode = MyBase.Document.CreateElement("Id")
-                lcNode.InnerText = rcCoDeduction("Id")
+                lcNode.InnerText = rcCoDeduction("Id").ToString()
                 lcXmlItem.AppendChild(lcNode)
 
                 ' Append the Item to the Block.
@@ -1235,7 +1235,7 @@ Friend Class AbbreviationReport
 
             ' Item Title
             lcNode = MyBase.Document.CreateElement("Title")
-            lcNode.InnerText = rcCheckingAccount("Title")
+            lcNode.InnerText = rcCheckingAccount("Title").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             ' Abbreviation
@@ -1251,7 +1251,7 @@ Friend Class AbbreviationReport
             ' Id
             '
             lcNode = MyBase.Document.CreateElement("Id")
-            lcNode.InnerText = rcCheckingAccount("Id")
+            lcNode.InnerText = rcCheckingAccount("Id").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             ' Append the Item to the Block.
@@ -1339,21 +1339,21 @@ Friend Class AbbreviationReport
 
             ' Item Title
             lcNode = MyBase.Document.CreateElement("Title")
-            lcNode.InnerText = rcDepartment("Title")
+            lcNode.InnerText = rcDepartment("Title").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Abbreviation
             '
             lcNode = MyBase.Document.CreateElement("Abbreviation")
-            lcNode.InnerText = rcDepartment("Abbreviation")
+            lcNode.InnerText = rcDepartment("Abbreviation").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Id
             '
             lcNode = MyBase.Document.CreateElement("Id")
-            lcNode.InnerText = rcDepartment("Id")
+            lcNode.InnerText = rcDepartment("Id").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             ' Append the Item to the Block.
@@ -1435,21 +1435,21 @@ Friend Class AbbreviationReport
             ' Item Title
             '
             lcNode = MyBase.Document.CreateElement("Title")
-            lcNode.InnerText = rcJobCode("Title")
+            lcNode.InnerText = rcJobCode("Title").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Abbreviation
             '
             lcNode = MyBase.Document.CreateElement("Abbreviation")
-            lcNode.InnerText = rcJobCode("Abbreviation")
+            lcNode.InnerText = rcJobCode("Abbreviation").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Id
             '
             lcNode = MyBase.Document.CreateElement("Id")
-            lcNode.InnerText = rcJobCode("Id")
+            lcNode.InnerText = rcJobCode("Id").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             ' Append the Item to the Block.
@@ -1529,21 +1529,21 @@ Friend Class AbbreviationReport
             ' Item Title
             '
             lcNode = MyBase.Document.CreateElement("Title")
-            lcNode.InnerText = rcJobClass("Title")
+            lcNode.InnerText = rcJobClass("Title").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Abbreviation
             '
             lcNode = MyBase.Document.CreateElement("Abbreviation")
-            lcNode.InnerText = rcJobClass("Abbreviation")
+            lcNode.InnerText = rcJobClass("Abbreviation").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Id
             '
             lcNode = MyBase.Document.CreateElement("Id")
-            lcNode.InnerText = rcJobClass("Id")
+            lcNode.InnerText = rcJobClass("Id").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             ' Append the Item to the Block.
@@ -1622,21 +1622,21 @@ Friend Class AbbreviationReport
             ' Item Title
             '
             lcNode = MyBase.Document.CreateElement("Title")
-            lcNode.InnerText = rcJobCategory("Title")
+            lcNode.InnerText = rcJobCategory("Title").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Abbreviation
             '
             lcNode = MyBase.Document.CreateElement("Abbreviation")
-            lcNode.InnerText = rcJobCategory("Abbreviation")
+            lcNode.InnerText = rcJobCategory("Abbreviation").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             '
             ' Id
             '
             lcNode = MyBase.Document.CreateElement("Id")
-            lcNode.InnerText = rcJobCategory("Id")
+            lcNode.InnerText = rcJobCategory("Id").ToString()
             lcXmlItem.AppendChild(lcNode)
 
             ' Append the Item to the Block.
@@ -1713,7 +1713,7 @@ SkipDepartments:
         Dim lcMyFile As New RenbeTix.cRpFile(MyBase.Identifier2)
 
         ' Declare variables.
-        Dim lcStreamWriter As System.IO.StreamWriter
+        Dim lcStreamWriter As System.IO.StreamWriter = Nothing
         ' Writes the Blocks already present in MyBase.Document to the file and in the format held
         ' by cRpFile for this report's Identifier2. It does not rebuild the document, so the file
         ' matches the last build.
@@ -1808,6 +1808,9 @@ SkipDepartments:
             ' This general clause is tested after the two above, so those cases keep their own
             ' messages. Any other failure shows the full exception text.
             System.Windows.Forms.MessageBox.Show(ex.ToString)
+
+        Finally
+            If lcStreamWriter IsNot Nothing Then lcStreamWriter.Close()
 
         End Try
 
