@@ -28,14 +28,14 @@ Namespace Reports
             Dim nPage As Integer = 1                    '/ page increment
             Dim nRec As Integer = 0                     '/ number of records
             '/ variables to read text file
-            Dim R As IO.StreamReader
+            Dim R As IO.StreamReader = Nothing
             Dim Sline As String
             Dim el As XmlElement = Nothing
             '/ variables used for formatting data
             Dim chk As Single = Layout.StartPosition
             ' Substring throws on any line shorter than the furthest field read, including an
-            ' empty line at Substring(0, 1). The Catch then ends the loop, and the remaining lines
-            ' are not read.
+            ' empty line at Substring(0, 1). The exception then ends the loop and is passed on to
+            ' the caller, and the remaining lines are not read.
             Try
                 '/ loop through text file for each record
                 R = New IO.StreamReader(FName)
@@ -52,20 +52,22 @@ Namespace Reports
                     If Sline.Substring(0, 1) = "T" Then el = ProcessRecordT(Sline) : bodytot = 4 : chk = chk + (Layout.BodyHeight * bodytot)
                     If Sline.Substring(0, 1) = "F" Then el = ProcessRecordF(Sline) : bodytot = 4 : chk = chk + (Layout.BodyHeight * bodytot)
                     '/ reset body total to zero and check for page breaks
-                    bodytot = 0
                     ' The break runs before AddAttachment, so the record that pushed chk past
                     ' BreakPosition is attached after StartPage3 and lands on the new page. chk is
-                    ' reset to StartPosition without that record's height.
-                    If chk > Layout.BreakPosition Then nPage = nPage + 1 : chk = Layout.StartPosition : StartPage3(nPage)
+                    ' reset to StartPosition plus that record's height.
+                    If chk > Layout.BreakPosition Then nPage = nPage + 1 : chk = Layout.StartPosition + (Layout.BodyHeight * bodytot) : StartPage3(nPage)
+                    bodytot = 0
                     '/ set document content
                     AddAttachment(el)
                 End While
                 R.Close()
             Catch ex As Exception
-
+                Throw
+            Finally
+                If R IsNot Nothing Then R.Close()
             End Try
-            ' This is set outside the Try, so it holds the last page number reached even when
-            ' parsing stops early.
+            ' This is set after the Try, so it is reached only when the whole file has been
+            ' parsed.
             LastPage2 = nPage
         End Sub
         ''' <summary>
@@ -316,7 +318,7 @@ Namespace Reports
     End Class
     ''' <summary>
     ''' Builds journal entries for a file of E and S records only, with the page break tested
-    ''' against the tallest record before each one is attached.
+    ''' after each record's height is added, before it is attached.
     ''' </summary>
     Friend Class UiQuarterlyRecordBuilder : Inherits MagneticMediaJournalReport
         Private CsetNum As Integer = 0
@@ -334,7 +336,7 @@ Namespace Reports
             Dim nPage As Integer = 1                    '/ page increment
             Dim nRec As Integer = 0                     '/ number of records
             '/ variables to read text file
-            Dim R As IO.StreamReader
+            Dim R As IO.StreamReader = Nothing
             Dim Sline As String
             Dim el As XmlElement = Nothing
             '/ variables used for formatting data
@@ -347,17 +349,19 @@ Namespace Reports
                     If Sline.Substring(0, 1) = "E" Then el = ProcessRecordE(Sline) : bodytot = 5 : chk = chk + (Layout.BodyHeight * bodytot)
                     If Sline.Substring(0, 1) = "S" Then el = ProcessRecordS(Sline) : bodytot = 7 : chk = chk + (Layout.BodyHeight * bodytot)
                     '/ reset body total to zero and check for page breaks
+                    ' The check runs after the record's height is added and before it is attached,
+                    ' so a record that runs past BreakPosition starts the new page, and chk then
+                    ' counts its height there.
+                    If chk > Layout.BreakPosition Then nPage = nPage + 1 : chk = Layout.StartPosition + (Layout.BodyHeight * bodytot) : StartPage3(nPage)
                     bodytot = 0
-                    ' The check looks ahead by 7 body lines, the height of the tallest record here
-                    ' (S), so a page breaks before the next record could run past BreakPosition
-                    ' rather than after it has.
-                    If chk + (Layout.BodyHeight * 7) > Layout.BreakPosition Then nPage = nPage + 1 : chk = Layout.StartPosition : StartPage3(nPage)
                     '/ set document content
                     AddAttachment(el)
                 End While
                 R.Close()
             Catch ex As Exception
-
+                Throw
+            Finally
+                If R IsNot Nothing Then R.Close()
             End Try
             LastPage2 = nPage
         End Sub
@@ -455,7 +459,7 @@ Namespace Reports
             If s.Substring(60, 1).Trim = "" Then
                 ch.InnerText = s.Substring(32, 16).Trim & ", " & s.Substring(48, 12).Trim
             Else
-                ch.InnerText = s.Substring(32, 16).Trim & ", " & s.Substring(48, 12) & " " & s.Substring(60, 1).Trim
+                ch.InnerText = s.Substring(32, 16).Trim & ", " & s.Substring(48, 12).Trim & " " & s.Substring(60, 1).Trim
             End If
             el.AppendChild(ch)
             ch = Document.CreateElement("GrossWages")
@@ -502,7 +506,7 @@ Namespace Reports
             Dim nPage As Integer = 1                    '/ page increment
             Dim nRec As Integer = 0                     '/ number of records
             '/ variables to read text file
-            Dim R As IO.StreamReader
+            Dim R As IO.StreamReader = Nothing
             Dim Sline As String
             Dim el As XmlElement = Nothing
             '/ variables used for formatting data
@@ -515,14 +519,16 @@ Namespace Reports
                     If Sline.Substring(0, 2) = "RE" Then el = ProcessRecordRE(Sline) : bodytot = 6 : chk = chk + (Layout.BodyHeight * bodytot)
                     If Sline.Substring(0, 2) = "RS" Then el = ProcessRecordRS(Sline) : bodytot = 5 : chk = chk + (Layout.BodyHeight * bodytot)
                     '/ reset body total to zero and check for page breaks
+                    If chk > Layout.BreakPosition Then nPage = nPage + 1 : chk = Layout.StartPosition + (Layout.BodyHeight * bodytot) : StartPage3(nPage)
                     bodytot = 0
-                    If chk > Layout.BreakPosition Then nPage = nPage + 1 : chk = Layout.StartPosition : StartPage3(nPage)
                     '/ set document content
                     AddAttachment(el)
                 End While
                 R.Close()
             Catch ex As Exception
-
+                Throw
+            Finally
+                If R IsNot Nothing Then R.Close()
             End Try
             LastPage2 = nPage
         End Sub
