@@ -115,6 +115,12 @@ Friend Class AddupCalculator
         cmd.Parameters.Add("@EndDate", OleDb.OleDbType.Date).Value = endDate
     End Sub
 
+    '--- returns the upper bound for an Id-indexed array from a MAX(Id) result
+    Private Shared Function MaxId(ByVal value As Object) As Integer
+        If value Is Nothing OrElse Convert.IsDBNull(value) Then Return 0
+        Return CType(value, Integer)
+    End Function
+
     '--- this function adds-up data necessary for pay-related government reports
     Friend Shared Function BuildPayrollAddup(ByVal startDate As Date, ByVal endDate As Date, ByVal addSsc As Boolean, ByVal addMedIns As Boolean) As PyAddupType
 
@@ -155,10 +161,10 @@ Friend Class AddupCalculator
         cmd.Connection = AppState.Company.Connection
         cmd.CommandText = "SELECT MAX(Id) FROM aCoInc"
         ' ReDim takes an upper bound, so MAX(Id) = 40 gives slots 0 to 40 and any stored Id
-        ' indexes directly. An empty table returns DBNull here, and the Integer cast then throws.
-        ReDim result.IncData(CType(cmd.ExecuteScalar, Integer))
+        ' indexes directly. An empty table returns DBNull here, which gives a single slot 0.
+        ReDim result.IncData(MaxId(cmd.ExecuteScalar))
         cmd.CommandText = "SELECT MAX(Id) FROM aCoDed"
-        ReDim result.DedData(CType(cmd.ExecuteScalar, Integer))
+        ReDim result.DedData(MaxId(cmd.ExecuteScalar))
 
         '--- initialize arrays
         ReDim result.Daily941(2, 31)
@@ -520,10 +526,10 @@ Friend Class AddupCalculator
         cmd.CommandText = "SELECT MAX(Id) FROM aCoDpo"
         ' Every deposit entry gets a line array sized to the highest line Id, whichever lines
         ' belong to it, so a line Id indexes directly inside any deposit.
-        ReDim result.CoDpoData(CType(cmd.ExecuteScalar, Integer))
+        ReDim result.CoDpoData(MaxId(cmd.ExecuteScalar))
         For i As Integer = 0 To result.CoDpoData.GetUpperBound(0)
             cmd.CommandText = "SELECT MAX(Id) FROM aCoDpoLine"
-            ReDim result.CoDpoData(i).LineData(CType(cmd.ExecuteScalar, Integer))
+            ReDim result.CoDpoData(i).LineData(MaxId(cmd.ExecuteScalar))
         Next
 
         '--- gather up the deposit tax totals for the period
@@ -601,9 +607,9 @@ Friend Class AddupCalculator
         cmd = New OleDb.OleDbCommand
         cmd.Connection = AppState.Company.Connection
         cmd.CommandText = "SELECT MAX(Id) FROM aCoCmp"
-        ReDim result.CmpData(CType(cmd.ExecuteScalar, Integer))
+        ReDim result.CmpData(MaxId(cmd.ExecuteScalar))
         cmd.CommandText = "SELECT MAX(Id) FROM aCoTax"
-        ReDim result.TaxData(CType(cmd.ExecuteScalar, Integer))
+        ReDim result.TaxData(MaxId(cmd.ExecuteScalar))
 
         '--- initialize the daily array for the 945
         ReDim result.Daily945(11, 31)
