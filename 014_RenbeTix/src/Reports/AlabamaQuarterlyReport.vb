@@ -11,7 +11,7 @@ Friend Class AlabamaQuarterlyReport
 	Inherits WageListReportBase
 
     Private Shared msPropTitle As String = "AL UC CR4/CR4A Employer Quarterly Contribution and Wage Report"
-	Private Shared miPropPermission As RenbeTix.Support.cEnum.UserPermission = RenbeTix.Support.cEnum.UserPermission.TaxReportsAK
+	Private Shared miPropPermission As RenbeTix.Support.cEnum.UserPermission = RenbeTix.Support.cEnum.UserPermission.TaxReportsAL
 	Private Shared msPropRxName As String = "RpTX_AL_UCCR4"
 
 
