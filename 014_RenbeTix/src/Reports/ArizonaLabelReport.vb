@@ -72,15 +72,15 @@ Namespace Reports
 
       '  Use the wage and tax file to get the total number of records
       Try
-         Dim oTaxText As StreamReader = New StreamReader(sFileNi)
+         Using oTaxText As StreamReader = New StreamReader(sFileNi)
          Dim sline As String
          While oTaxText.Peek() >= 0
             sline = oTaxText.ReadLine()
-            If sline.Substring(0, 2) = "RS" Then
+            If sline.StartsWith("RS", StringComparison.Ordinal) Then
                nLineCount += 1
             End If
          End While
-         oTaxText.Close()
+         End Using
       Catch exErr As Exception
       End Try
 
