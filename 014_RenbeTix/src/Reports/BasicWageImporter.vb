@@ -34,7 +34,7 @@ Namespace Reports
             Dim lineCount As Integer
             Dim pageNumber As Integer = 1
             Dim recordIndex As Integer = 0
-            Dim reader As IO.StreamReader
+            Dim reader As IO.StreamReader = Nothing
             Dim line As String
             Dim record As XmlElement = Nothing
             Dim position As Single = Layout.StartPosition
@@ -70,15 +70,15 @@ Namespace Reports
 
                     End If
 
-                    lineCount = 0
-
                     ' Breaks early, keeping room for 8 more rows, the height of an S record. A
                     ' record that fits but leaves less than 8 rows still moves to the new page.
                     If position + Layout.BodyHeight * 8 > Layout.BreakPosition Then
                         pageNumber += 1
-                        position = Layout.StartPosition
+                        position = Layout.StartPosition + Layout.BodyHeight * lineCount
                         StartPage3(pageNumber)
                     End If
+
+                    lineCount = 0
 
                     AppendRecord(record)
 
@@ -87,6 +87,8 @@ Namespace Reports
                 reader.Close()
 
             Catch ex As System.Exception
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
 
             ' Set after the Try, so it holds the pages started even if reading stops early.
