@@ -60,6 +60,7 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
                 ' Every other company is opened and its DE 6 data is rebuilt.
                 If CompanyIds(companyIndex) = companyId Then
                     companyXml = currentXml
+                    If companyIndex > 0 Then result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, companyId, "")
                 Else
                     result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(companyIndex), "")
                     If result = RenbeTix.Support.cEnum.OpenCoResults.caOK Or result = RenbeTix.Support.cEnum.OpenCoResults.caExists Then
@@ -69,6 +70,8 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
                         caReport.SetDates(PeriodStart, PeriodEnd)
                         caReport.BuildReport()
                         companyXml = caReport.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ' 
