@@ -119,7 +119,7 @@ Friend Class CertifiedPayrollReport : Inherits ReportBase
                 tIdCoIncTypeK1 = CInt(AppState.Session.Co.GetSetting("Timesheet", "Type-1 OTDaily Regular", CStr(iIdInc)))
                 iIdInc = clsCoInc.GetIdByAnchor(IncAnchor.Overtime)
                 tIdCoIncTypeK2 = CInt(AppState.Session.Co.GetSetting("Timesheet", "Type-1 OTDaily Overtime", CStr(iIdInc)))
-                tK2CutoffDaily = CDec(AppState.Session.Co.GetSetting("Timesheet", "Type-1 OTDaily CutDaily", "40"))
+                tK2CutoffDaily = CDec(AppState.Session.Co.GetSetting("Timesheet", "Type-1 OTDaily CutDaily", "8"))
             Case ppTmOTOption.Both
                 iIdInc = clsCoInc.GetIdByAnchor(IncAnchor.Regular)
                 tIdCoIncTypeK1 = CInt(AppState.Session.Co.GetSetting("Timesheet", "Type-1 OTBoth Regular", CStr(iIdInc)))
