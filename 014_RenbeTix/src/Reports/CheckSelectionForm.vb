@@ -335,6 +335,10 @@ Friend Class CheckSelectionForm
 
         End If
 
+        If Not Me.OkTOPrint Then
+            Exit Sub
+        End If
+
         Dim l As New List(Of CheckXmlBuilder.CkType)
         ' Posting builds the check from mCkNumber as it currently stands.
         Dim t As CheckXmlBuilder.CkType
@@ -446,9 +450,9 @@ Friend Class CheckSelectionForm
         sum.PrintAll(l)
 
 
-        ' set the next checknumber and reload
-        Me.DecrementNextCheckNO()
+        ' reload and set the next checknumber
         Me.LoadCkAct()
+        Me.DecrementNextCheckNO()
 
         Me.Close()
 
@@ -481,9 +485,9 @@ Friend Class CheckSelectionForm
         Dim sum As New CheckSummaryPrinter(Me.mCkAct)
         sum.PostAll(l)
 
-        ' set the next checknumber and reload
-        Me.DecrementNextCheckNO()
+        ' reload and set the next checknumber
         Me.LoadCkAct()
+        Me.DecrementNextCheckNO()
 
     End Sub
     Private Sub SummaryEmailButtonClicked(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSummaryEmail.Click
@@ -498,7 +502,7 @@ Friend Class CheckSelectionForm
         l.Add(t)
 
         If CBool(AppState.Company.Setting("Summary Options", _
-                            "Assign Numbers", "0")) Then
+                            "Assign Numbers Email", "0")) Then
 
             If Not Me.OkTOPrint Then
                 Me.erp.SetError(Me.txtNumber, "Enter Number")
@@ -614,7 +618,8 @@ Friend Class CheckSelectionForm
 
 
     ''' <summary>
-    ''' Pops the stack entry pushed by the display, email or options buttons.
+    ''' Pops the entry that the opening form (frmPyMod, frmPaMod, frmPmtMod) pushed, which shows
+    ''' it again; the windows that the display, email and options buttons open pop their own.
     ''' </summary>
     Private Sub CheckOrSummary_FormClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Closed
 
