@@ -918,6 +918,7 @@ Friend Class CheckSummaryPrinter
                     pageNumber = pageNumber + 1
                     page = Document.CreateElement("Page")
                     page.SetAttribute("Number", CStr(pageNumber))
+                    newPage = False
 
                     If pageNumber <> 1 Then
                         y = startY
@@ -1313,7 +1314,8 @@ Friend Class CheckSummaryPrinter
 
         taxLines = cRxCK_SummaryData.GetCompanyTaxLines(payment)
 
-        ' A list with a single tax line produces no tax section.
+        ' The list always ends with its Totals line, so a single line means no tax lines and no
+        ' tax section.
         If taxLines.Count > 1 Then
 
             y = y + CSng(Layout.HeadingHeight * 1.3)
@@ -1914,6 +1916,8 @@ Friend Class CheckSummaryPrinter
                 current = ""
             End If
         Next
+
+        canvas.Dispose()
 
         'grab the last string if overflow didn't happen
         If Not current.Length = 0 Then
