@@ -22,7 +22,7 @@ Namespace Reports
             Dim lineCount As Integer
             Dim pageNumber As Integer = 1
             Dim recordCount As Integer = 0
-            Dim reader As System.IO.StreamReader
+            Dim reader As System.IO.StreamReader = Nothing
             Dim line As String
             Dim record As System.Xml.XmlElement = Nothing
             Dim position As Single = Layout.StartPosition
@@ -62,8 +62,9 @@ Namespace Reports
                     End If
                     AppendRecord(record)
                 Loop
-                reader.Close()
             Catch ex As Exception
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
             ' Set after the Try block, so it holds the last page reached even when reading stopped
             ' early.
@@ -271,7 +272,7 @@ Namespace Reports
             Dim lineCount As Integer
             Dim pageNumber As Integer = 1
             Dim recordCount As Integer = 0
-            Dim reader As System.IO.StreamReader
+            Dim reader As System.IO.StreamReader = Nothing
             Dim line As String
             Dim record As System.Xml.XmlElement = Nothing
             Dim position As Single = Layout.StartPosition
@@ -306,18 +307,19 @@ Namespace Reports
                         lineCount = 4
                         position += Layout.BodyHeight * lineCount
                     End If
-                    lineCount = 0
                     ' Unlike the transmitter layout, this check runs after the advance and
                     ' reserves nothing for the next record.
                     If position > Layout.BreakPosition Then
                         pageNumber = pageNumber + 1
-                        position = Layout.StartPosition
+                        position = Layout.StartPosition + Layout.BodyHeight * lineCount
                         StartPage3(pageNumber)
                     End If
+                    lineCount = 0
                     AppendRecord(record)
                 Loop
-                reader.Close()
             Catch ex As Exception
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
             LastPage2 = pageNumber
         End Sub
@@ -486,7 +488,7 @@ Namespace Reports
             Dim lineCount As Integer
             Dim pageNumber As Integer
             Dim recordCount As Integer
-            Dim reader As System.IO.StreamReader
+            Dim reader As System.IO.StreamReader = Nothing
             Dim line As String = ""
             pageNumber = 1
             recordCount = 0
@@ -507,10 +509,11 @@ Namespace Reports
                         position = Layout.StartPosition
                         StartPage3(pageNumber)
                     End If
-                    AppendRecord(record)
+                    If record IsNot Nothing Then AppendRecord(record)
                 Loop
-                reader.Close()
             Catch ex As Exception
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
             LastPage2 = pageNumber
         End Sub
