@@ -81,6 +81,8 @@ Friend Class CoWageReport : Inherits MagneticMediaReport
                         uitrReport.BuildUitrData()
                         '
                         companyXml = uitrReport.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ' 
@@ -102,7 +104,7 @@ Friend Class CoWageReport : Inherits MagneticMediaReport
             Next
             '
             ' Write company totals record 
-            WriteRecord(BuildTotalRecord(companyXml))
+            If companyXml IsNot Nothing Then WriteRecord(BuildTotalRecord(companyXml))
             '
         End If
         '
