@@ -107,6 +107,7 @@ Friend Class CompanyListReport
         Dim ItemOnPage As Boolean = True
         Dim xmlPage As XmlElement = Nothing
         Dim Y As Single
+        Try
         Do While objRdr.Read
             ' A True value means the next row must start a new page. Because it starts True, the
             ' first row opens page 1.
@@ -150,11 +151,13 @@ Friend Class CompanyListReport
                 ItemOnPage = True
             End If
         Loop
-        objRdr.Close()
+        Finally
+            objRdr.Close()
+            If AppState.Session.Pg.Connection.State = ConnectionState.Open Then AppState.Session.Pg.Connection.Close()
+        End Try
         ' This appends the last partly filled page. With no rows, there are no Page elements and
         ' PageNumber stays 0.
         If Not ItemOnPage Then xmlReportData.AppendChild(xmlPage)
-        If AppState.Session.Pg.Connection.State = ConnectionState.Open Then AppState.Session.Pg.Connection.Close()
 
         Document.DocumentElement.AppendChild(xmlReportData)
         ' LastPage2 is 0 when no company matched.
@@ -168,7 +171,7 @@ Friend Class CompanyListReport
         Dim IncludeId As Boolean = CBool(Document.SelectSingleNode("//ReportData/IncludeId").InnerText)
 
         Dim RpFile As New cRpFile(Identifier2)
-        Dim objStream As System.IO.StreamWriter
+        Dim objStream As System.IO.StreamWriter = Nothing
         Dim Delimiter As String
         Dim Quotes As String
         If RpFile.OptionQuotes Then
@@ -247,6 +250,8 @@ Friend Class CompanyListReport
             System.Windows.Forms.MessageBox.Show("Access to the file was denied", "Access Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         Catch ex As Exception
             System.Windows.Forms.MessageBox.Show(ex.ToString)
+        Finally
+            If objStream IsNot Nothing Then objStream.Close()
         End Try
 
     End Sub
