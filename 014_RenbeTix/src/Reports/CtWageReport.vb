@@ -42,6 +42,7 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
         '
         InitializeReport(currentXml)
         '
+        Try
         If OpenOutputFile() Then
             ' 
             For companyIndex = 0 To CompanyIds.GetUpperBound(0)
@@ -56,6 +57,8 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
                         uc2Report.BuildUc2Data()
                         '
                         companyXml = uc2Report.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ' 
@@ -80,8 +83,10 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
                 '
             Next
         End If
+        Finally
         '
         CloseFile(companyId, False)
+        End Try
         '
     End Sub
     Private Function BuildCompanyHeader(ByVal companyXml As Xml.XmlDocument) As System.Text.StringBuilder
@@ -105,7 +110,7 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
         record.Remove(148, 5)
         record.Insert(148, "-")
         field = ExtractPart(4, companyXml.SelectSingleNode("//Company/PostalCode").InnerText)
-        If field.Length = 4 Then field = ""
+        If field.Length <> 4 Then field = ""
         record.Insert(149, field.PadLeft(4, " "))
         record.Remove(153, 5)
         field = ExtractPart(5, companyXml.SelectSingleNode("//Company/PostalCode").InnerText)
