@@ -187,6 +187,8 @@ Friend Class DcMagneticMediaReport
         Catch eX_IO As System.IO.IOException
             MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch eX As Exception
+        Finally
+            If lstrm_General IsNot Nothing Then lstrm_General.Close()
         End Try
         '--------------------------------------------------------------------------------------------
         lint_PageCounter = 1 : lint_PageLineCounter = 0
