@@ -56,6 +56,8 @@ Friend Class DcWageReport
                         EEE.SetDates(PeriodStart, PeriodEnd)
                         EEE.BuildReportXml14()
                         oXML = EEE.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.WriteToFilingHistoryLog("")
