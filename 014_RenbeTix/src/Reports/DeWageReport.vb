@@ -51,6 +51,8 @@ Friend Class DeWageReport
                         EEE.SetDates(PeriodStart, PeriodEnd)
                         EEE.BuildReportXml15()
                         oXML = EEE.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.WriteToFilingHistoryLog("")
@@ -159,8 +161,9 @@ Friend Class DeWageReport
 
         sSource = Me.GetStateCode(sSource)
 
-        ' There is no Remove before this insert. The Remove at 125 drops the two displaced
-        ' characters, so the length holds only if GetStateCode returns exactly two characters.
+        ' The state code replaces two characters at 123, so the length holds only if
+        ' GetStateCode returns exactly two characters.
+        sb.Remove(123, 2)
         sb.Insert(123, sSource)
         sb.Remove(125, 2)
         sb.Insert(125, New String(" "c, 2))
