@@ -82,11 +82,14 @@ Friend Class Deduction2
     ' that entry with its aCoDed definition.
     x_Cmd.CommandText = "SELECT Title, Abbreviation, Anchor, ListPosition, IdHook, IsPaired, Payer, TaxDed, Wagebase, ReportCode, TaxState, IsLocalTax, Rate0, Rate1, Rate2, Rate3, aEmDed.IdEm, aEmDed.IdCoDed, aEmDed.Calculation, aEmDed.Rate, aEmDed.Basis, aEmDed.MaritalStatus, aEmDed.ExemptionsA, aEmDed.ExemptionsB, aEmDed.Flags, aEmDed.UseCutoff, aEmDed.Cutoff FROM aCoDed LEFT JOIN aEmDed ON aCoDed.Id = aEmDed.IdCoDed WHERE (aEmDed.Id = " & ai_IdEmDed & ")"
     Dim x_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
+    Dim l_IdEm As Integer
+    Dim x_IsLocalTax As Boolean
+    Try
     ' The result of Read is not checked. With no matching row, the Item reads below throw.
     x_DataReader.Read()
 
     ' IdEm is kept for the switches lookup, which runs after the reader is closed.
-    Dim l_IdEm As Integer = x_DataReader.Item("IdEm")
+    l_IdEm = x_DataReader.Item("IdEm")
 
     mo_Id = 0
     mo_IdPy = 0
@@ -141,7 +144,7 @@ Friend Class Deduction2
     mo_TaxState = x_DataReader.Item("TaxState")
     mo_ReportCode = x_DataReader.Item("ReportCode")
 
-    Dim x_IsLocalTax As Boolean = x_DataReader.Item("IsLocalTax")
+    x_IsLocalTax = x_DataReader.Item("IsLocalTax")
 
     ' When UseCutoff is on, the employee's cutoff replaces the company wagebase.
     Dim x_Cutoff As Boolean = x_DataReader.Item("UseCutoff")
@@ -152,7 +155,9 @@ Friend Class Deduction2
     End If
 
     ' Closed here because the same command and connection run the scalar queries below.
-    x_DataReader.Close()
+    Finally
+      x_DataReader.Close()
+    End Try
 
     '  Default rounding...
     Dim x_Round As String
@@ -293,7 +298,7 @@ Friend Class Deduction2
       Case cEnum.DedCalculation.Basis, cEnum.DedCalculation.Formula
         mo_Amount = x_DataReader.Item("Basis")
 
-      Case cEnum.DedCalculation.Points, cEnum.DedCalculation.Seasonal
+      Case cEnum.DedCalculation.Points, cEnum.DedCalculation.Seasonal, cEnum.DedCalculation.Level
         Select Case ai_Quarter
           Case 0 : mo_Rate = x_DataReader.Item("Rate0")
           Case 1 : mo_Rate = x_DataReader.Item("Rate1")
