@@ -63,6 +63,7 @@ Friend Class DeductionSetupForm
                 & " AND Anchor <> " & 11 _
                 & " ORDER BY ListPosition"
         dr = AppState.Session2.CompanyFormats.Cmd.ExecuteReader
+        Try
         Do While dr.Read
             rpItem = New clsRpItem
             rpItem.Title = dr.Item("Title")
@@ -72,9 +73,11 @@ Friend Class DeductionSetupForm
             rpItem.IdItem = CType(dr.Item("Id"), Short)
             DeductionList.Items.Add(rpItem)
         Loop
+        Finally
         ' The reader is closed before the form moves on, because the command it came from is
         ' shared through AppState.
         dr.Close()
+        End Try
 
         'Blank
         rpItem = New clsRpItem
