@@ -267,6 +267,7 @@ Friend Class DepositRequirementReport2
     End Select
     ' This StreamWriter constructor overwrites any existing file at FileSpec.
     Dim sw As New System.IO.StreamWriter(oRpFile.FileSpec)
+    Try
     If oRpFile.OptionHeading Then
       'write the field headers
 
@@ -312,7 +313,9 @@ Friend Class DepositRequirementReport2
       Next
     Next
 
-    sw.Close()
+    Finally
+      sw.Close()
+    End Try
     MessageBox.Show("The report file has been created successfully.", "Report to File", MessageBoxButtons.OK, MessageBoxIcon.Information)
   End Sub
 #End Region
