@@ -55,7 +55,7 @@ Namespace Reports
 
             Dim PageNumber As Integer = 0
             Dim PageFree As Boolean = True
-            Dim ds As IO.StreamReader
+            Dim ds As IO.StreamReader = Nothing
             Dim heightUsed As Single
 
             Dim el As XmlElement : Dim elPage As XmlElement = Nothing
@@ -96,13 +96,13 @@ Namespace Reports
                             Case "1"
                                 elLine = LoadLineData("", "", "", "", "", "")
                             Case "5"
-                                ' A batch header record must be at least 69 characters, because
-                                ' the date read ends at offset 68. A shorter record throws and
+                                ' A batch header record must be at least 75 characters, because
+                                ' the date read ends at offset 74. A shorter record throws and
                                 ' lands in the Catch.
                                 value = "--- " + dataline.Substring(4, 36).Trim + " (" + dataline.Substring(50, 3) + " - " + dataline.Substring(53, 10).Trim + ")"
-                                ' The two-digit year at offset 63 is read as 2000 plus its value.
-                                ' Month and day follow at offsets 65 and 67.
-                                datevar = New DateTime(2000 + CInt(dataline.Substring(63, 2)), CInt(dataline.Substring(65, 2)), CInt(dataline.Substring(67, 2)))
+                                ' The two-digit year at offset 69 is read as 2000 plus its value.
+                                ' Month and day follow at offsets 71 and 73.
+                                datevar = New DateTime(2000 + CInt(dataline.Substring(69, 2)), CInt(dataline.Substring(71, 2)), CInt(dataline.Substring(73, 2)))
                                 elLine = LoadLineData(value, "", "", "", "", "Effective:  " + Format(datevar, "MM/dd/yyyy").Trim)
                             Case "6"
                                 ' The amount is ten digits in cents with no decimal point, so
@@ -136,11 +136,15 @@ Namespace Reports
                                 If dataline <> New String("9"c, 94) Then
                                     elLine = LoadLineData("Total Debits: " + Format(CDec(dataline.Substring(31, 12)) / 100, "0.00"), "Total Credits: " + Format(CDec(dataline.Substring(43, 12)) / 100, "0.00") _
                                                           , "", "", "Total Entries/Addenda: " + CStr(CInt(dataline.Substring(13, 8))), "")
+                                Else
+                                    Continue While
                                 End If
                             ' Record types not listed above are shown whole after "Header: ".
                             Case Else
                                 elLine = LoadLineData("Header: " + dataline, "", "", "", "", "")
                         End Select
+                    Else
+                        Continue While
                     End If
 
                     heightUsed += Layout.BodyHeight
@@ -159,20 +163,27 @@ Namespace Reports
                 End While
             Catch ex As Exception
                 ' This also runs when a record fails to parse partway through. Pages already added
-                ' to elDoc remain, and the message page follows them numbered 1.
-                PageNumber = 1
+                ' to elDoc remain, the open page is kept, and the message page follows them.
+                If Not PageFree Then elDoc.AppendChild(elPage)
+                PageNumber += 1
 
                 elPage = Document.CreateElement("Page")
                 elPage.SetAttribute("Number", PageNumber)
 
                 elLine = LoadLineData("", "", "", "", "", "")
                 elPage.AppendChild(elLine)
-                value = "The direct deposit file could not be opened."
+                If ds Is Nothing Then
+                    value = "The direct deposit file could not be opened."
+                Else
+                    value = "The direct deposit file could not be read."
+                End If
                 elLine = LoadLineData("", value, "", "", "", "")
                 elPage.AppendChild(elLine)
 
                 PageFree = False
 
+            Finally
+                If ds IsNot Nothing Then ds.Close()
             End Try
 
             ' close report
