@@ -399,11 +399,11 @@ Friend Class EducationTrainingReport
 		End Select
 
 		'------------------------------------------------------------------------------------------
-		intColumnsPerPage = Document.SelectSingleNode("//ColumnsPerPage").InnerText
-		intLinesPerRow = Document.SelectSingleNode("//LinesPerRow").InnerText
 
 		'------------------------------------------------------------------------------------------
 		Try
+			intColumnsPerPage = Document.SelectSingleNode("//ColumnsPerPage").InnerText
+			intLinesPerRow = Document.SelectSingleNode("//LinesPerRow").InnerText
 			objFile = New IO.StreamWriter(objReport.FileSpec)
 			' The heading line is written only when OptionHeading is set.
 			If objReport.OptionHeading Then
