@@ -83,7 +83,7 @@ Friend Class EftpsBatchJournal
 		' A line shorter than 77 characters makes Substring throw. The Catch then ends the
 		' reading, and the pages built so far are kept.
 		Try
-			Dim lc_sr As New System.IO.StreamReader(Me.ms_batchFile)
+			Using lc_sr As New System.IO.StreamReader(Me.ms_batchFile)
 
 			While lc_sr.Peek >= 0
 				' Get a line & increment the recordNumber
@@ -119,7 +119,7 @@ Friend Class EftpsBatchJournal
 				' Insert the record
 				Me.mp_addRecordElementToReportData(lo_record)
 			End While
-			lc_sr.Close()
+			End Using
 		Catch lo_err As System.Exception
 
 		End Try
@@ -266,6 +266,8 @@ Friend Class EftpsBatchJournal
 					lo_element = Document.CreateElement("Sub3")
 					lo_element.SetAttribute("Label", "Fed Code/Amount:")
 					ls_text = as_line.Substring(80, 13) & "." & as_line.Substring(93, 2)
+				Else
+					lo_element = Nothing
 				End If
 				Dim li_cnt1 As Integer
 				For li_cnt1 = 0 To ls_text.Length - 1
@@ -275,8 +277,10 @@ Friend Class EftpsBatchJournal
 					End If
 				Next li_cnt1
 				' This is shown as code, slash and trimmed amount, e.g. "001 / 250.00".
-				lo_element.InnerText = as_line.Substring(77, 3) & " / " & ls_text
-				lo_record.AppendChild(lo_element)
+				If lo_element IsNot Nothing Then
+					lo_element.InnerText = as_line.Substring(77, 3) & " / " & ls_text
+					lo_record.AppendChild(lo_element)
+				End If
 			End If
 
 			If as_line.Length > 95 Then
@@ -293,6 +297,8 @@ Friend Class EftpsBatchJournal
 					lo_element = Document.CreateElement("Sub3")
 					lo_element.SetAttribute("Label", "Fed Code/Amount:")
 					ls_text = as_line.Substring(98, 13) & "." & as_line.Substring(111, 2)
+				Else
+					lo_element = Nothing
 				End If
 				Dim li_cnt2 As Integer
 				For li_cnt2 = 0 To ls_text.Length - 1
@@ -301,8 +307,10 @@ Friend Class EftpsBatchJournal
 						Exit For
 					End If
 				Next li_cnt2
-				lo_element.InnerText = as_line.Substring(95, 3) & " / " & ls_text
-				lo_record.AppendChild(lo_element)
+				If lo_element IsNot Nothing Then
+					lo_element.InnerText = as_line.Substring(95, 3) & " / " & ls_text
+					lo_record.AppendChild(lo_element)
+				End If
 
 			End If
 
@@ -320,6 +328,8 @@ Friend Class EftpsBatchJournal
 					lo_element = Document.CreateElement("Sub3")
 					lo_element.SetAttribute("Label", "Fed Code/Amount:")
 					ls_text = as_line.Substring(116, 13) & "." & as_line.Substring(129, 2)
+				Else
+					lo_element = Nothing
 				End If
 				Dim li_cnt3 As Integer
 				For li_cnt3 = 0 To ls_text.Length - 1
@@ -328,8 +338,10 @@ Friend Class EftpsBatchJournal
 						Exit For
 					End If
 				Next li_cnt3
-				lo_element.InnerText = as_line.Substring(113, 3) & " / " & ls_text
-				lo_record.AppendChild(lo_element)
+				If lo_element IsNot Nothing Then
+					lo_element.InnerText = as_line.Substring(113, 3) & " / " & ls_text
+					lo_record.AppendChild(lo_element)
+				End If
 			End If
 
 		End If
