@@ -32,7 +32,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
         Dim height As Integer
         Dim pageNumber As Integer = 1 'start at 1 so is current page
         Dim linesWritten As Integer = 0 'which lines have be written to the report already
-        Dim reader As System.IO.StreamReader
+        Dim reader As System.IO.StreamReader = Nothing
         Dim line As String
         Dim record As System.Xml.XmlElement = Nothing
         Dim position As Single = Layout.StartPosition
@@ -40,6 +40,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
             reader = New System.IO.StreamReader(fileName)
             While reader.Peek >= 0
                 line = reader.ReadLine()
+                record = Nothing
 
                 If line.Substring(0, 1) = "A" Then 'transmitter section
                     record = BuildTransmitterRecord(line)
@@ -79,10 +80,12 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                     ' into whichever page is current after the break.
                     Me.StartPage3(pageNumber)
                 End If
-                AppendRecord(record)
+                If record IsNot Nothing Then AppendRecord(record)
             End While
             reader.Close()
         Catch ex As Exception
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
         ' Runs even when reading stopped early, so it holds the number of pages actually started.
         LastPage2 = pageNumber
