@@ -185,7 +185,7 @@ Friend Class EmployeeRosterReport
         SortItem = CInt(ReadDefaultSetting(Identifier2, "Sort Item", CStr(RpManagementItem.ManagementLastName)))
         SortFamily = CInt(ReadDefaultSetting(Identifier2, "Sort Family", CStr(RpItemFamily.Management)))
         ' Unlike the other options, this one is read without the report identifier. The value is
-        ' written into the document and limits the columns that ExportReportFile writes.
+        ' written into the document as the ColumnsPerPage node.
         ColumnsPerPage = CInt(ReadDefaultSetting("Columns Per Page", "2"))
 
         ' Fill internal structures
@@ -916,9 +916,9 @@ Friend Class EmployeeRosterReport
 
 
             End Select
-            If Add Then Sql &= ", "
-            Add = True
-            Sql &= strFields
+            If Add Then Sql &= ", " & strFields
+            Add = False
+            strFields = ""
         Next RpItem
 
         Select Case CType(SortFamily, RpItemFamily)
@@ -1623,10 +1623,10 @@ Friend Class EmployeeRosterReport
             For Each XmlRow In Document.SelectNodes("//Page/Row")
                 If XmlRow.Attributes("Type").Value = "Data" Or RpFile.OptionTotals Then
                     Data = False
-                    ' Data cells are looked up by column number from 0 to ColumnsPerPage - 1, so
-                    ' with the default of 2 only columns 0 and 1 reach the file. A column with no
-                    ' Item writes nothing, not even its delimiter.
-                    For ColNumber = 0 To ColumnsPerPage - 1
+                    ' Data cells are looked up by column number, one for each heading item, so
+                    ' every report column reaches the file. A column with no Item writes nothing,
+                    ' not even its delimiter.
+                    For ColNumber = 0 To Document.SelectNodes("//Heading/Item").Count - 1
                         XmlItem = XmlRow.SelectSingleNode("Item[@Column=" & CStr(ColNumber) & "]")
                         If Not XmlItem Is Nothing Then
                             If Data Then
