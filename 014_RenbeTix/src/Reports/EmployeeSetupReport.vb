@@ -976,7 +976,7 @@ Friend Class EmployeeSetupReport
         End If
 
         '----- Leaves
-        If bbPage2 And Not bbPage3 Then
+        If bbPage1 And bbPage2 And Not bbPage3 Then
           bbPage3 = True
           Dim LeavesNode As XmlElement = Document.CreateElement("Leaves")
           iLine += Layout.HeadingHeight
@@ -1001,7 +1001,7 @@ Friend Class EmployeeSetupReport
         End If
 
         '----- Educations
-        If bbPage3 And Not bbPage4 Then
+        If bbPage1 And bbPage2 And bbPage3 And Not bbPage4 Then
           bbPage4 = True
           Dim EduNode As XmlElement = Document.CreateElement("Educations")
           iLine += Layout.HeadingHeight
