@@ -30,7 +30,7 @@ Friend Class EmployerListReport
 
     Friend Sub ReadEmployerRecords(ByVal fileName As String)
         Dim RecordType As Integer
-        Dim StreamObj As StreamReader
+        Dim StreamObj As StreamReader = Nothing
         Dim DataLine As String, EmployerNumber As String
         Dim xeChild As XmlElement = Nothing
         EmployerNumber = ""
@@ -50,7 +50,6 @@ Friend Class EmployerListReport
                     xeChild = Me.CreateEmployerRecord(DataLine)
                     RecordType = 1
 
-                    _currentPosition = _currentPosition + (MyBase.Layout.BodyHeight * RecordType)
                     AddRecord(xeChild, RecordType)
                 End If
 
@@ -58,9 +57,10 @@ Friend Class EmployerListReport
 
             End While
 
-            StreamObj.Close()
         Catch ex As Exception
             'Error in processing the search file
+        Finally
+            If StreamObj IsNot Nothing Then StreamObj.Close()
         End Try
 
         ' The page count comes from _pageNumber, which AddRecord advances on each break.
@@ -103,18 +103,18 @@ Friend Class EmployerListReport
         Dim k As Integer
         Dim RecordType As Integer
         Dim TempString As String
-        Dim TempEmpNum As String = employerNumber
+        Dim TempEmpNum As String = employerNumber.Trim()
         Dim ln As Integer
 
         rowCount = 1
         ln = dataLine.Length
         If 734 > ln Then
-            rowCount = 1
+            rowCount = 0
         Else
             ln = ln - 734
-            ' "/" yields a Double, which is rounded to the nearest whole number when stored in the
-            ' Integer. For example, length 2212 gives 1478 / 739 = 2, so blocks 0 to 2 are read.
-            rowCount = (ln / 739)
+            ' "\" is integer division, so any remainder is dropped. For example, length 2212
+            ' gives 1478 \ 739 = 2, so blocks 0 to 2 are read.
+            rowCount = (ln \ 739)
         End If
 
         For i = 0 To rowCount
