@@ -22,7 +22,7 @@ Class EmployerReportWriter
         Dim iPage As Integer = 1
         Dim lTotalLines As Integer = 0
 
-        Dim objFile As System.IO.StreamReader
+        Dim objFile As System.IO.StreamReader = Nothing
         Dim strRecord As String
         Dim objRec As System.Xml.XmlElement = Nothing
 
@@ -34,7 +34,7 @@ Class EmployerReportWriter
                 strRecord = objFile.ReadLine()
                 ' Only E and S lines are read; any other line adds no height. Here RecCtr also
                 ' counts the RecordType element: E adds five elements and S adds six.
-                Select Case strRecord.Substring(0, 1)
+                Select Case strRecord.PadRight(1).Substring(0, 1)
                     Case "E"
                         objRec = CreateRecord_E(strRecord)
                         RecCtr = 5
@@ -43,24 +43,26 @@ Class EmployerReportWriter
                         objRec = CreateRecord_S(strRecord)
                         RecCtr = 6
                         curJobY = curJobY + (Layout.BodyHeight * RecCtr)
+                    Case Else
+                        Continue Do
                 End Select
-                RecCtr = 0
 
                 'CHECK WHETHER NEW PAGE
                 If curJobY > Layout.BreakPosition Then
                     iPage = iPage + 1
-                    curJobY = Layout.StartPosition
+                    curJobY = Layout.StartPosition + (Layout.BodyHeight * RecCtr)
                     'FORCE NEW PAGE TO BE SHOWN
                     StartPage3(iPage)
                 End If
+                RecCtr = 0
 
                 AddW7Record(objRec)
             Loop
 
-            objFile.Close()
-
         Catch ex As Exception
             Dim strError As String = ex.Message
+        Finally
+            If objFile IsNot Nothing Then objFile.Close()
         End Try
         LastPage2 = iPage
     End Sub
@@ -144,7 +146,7 @@ Class EmployerReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
