@@ -48,7 +48,7 @@ Namespace Reports
             Dim iRecCount As Integer = 0
             Dim iPageCnt As Integer = 1
             Dim iRowCount As Integer
-            Dim srReader As System.IO.StreamReader
+            Dim srReader As System.IO.StreamReader = Nothing
             Dim statusln As String
             Dim elRecord As Xml.XmlElement = Nothing
 
@@ -90,8 +90,6 @@ Namespace Reports
                         x += Layout.BodyHeight * iRowCount
                     End If
 
-                    iRowCount = 0
-
                     ' Control the number of lines (records) that fall on each page
                     If x > Layout.BreakPosition - 25 Then
                         ' The test runs after the record's height is added. A page breaks once the
@@ -99,9 +97,11 @@ Namespace Reports
                         ' AddRecord, so the record that crossed the limit is added after the new
                         ' page is started.
                         iPageCnt += 1
-                        x = Layout.StartPosition
+                        x = Layout.StartPosition + Layout.BodyHeight * iRowCount
                         StartPage3(iPageCnt)
                     End If
+
+                    iRowCount = 0
 
                     AddRecord(elRecord)
 
@@ -111,6 +111,10 @@ Namespace Reports
 
             Catch exp As Exception
 
+            Finally
+                If Not srReader Is Nothing Then
+                    srReader.Close()
+                End If
             End Try
 
             ' Assign the Page Count one time
