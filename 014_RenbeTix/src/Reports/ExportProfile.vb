@@ -944,12 +944,12 @@ Friend Class ExportProfile
 					mLastIdDpo = CInt(mDataRow("IdDpo"))
 					mLastTitleDpo = CStr(mDataRow("TitleDpo"))
 				Next
-				' The amount entry for the last group is titled "Payment Amount". Entries for
-				' earlier groups, added inside the loop, are titled "Deposit Amount".
+				' The amount entry for the last group is titled "Deposit Amount", like the entries
+				' for earlier groups added inside the loop.
 				If FillNetPay Then
 					mAccount = New clsExAccount(m_Identifier, Category, _
 					 Support.cEnum.ExFamily.Co_DepositAmount, mLastIdDpo, _
-					 "Payment Amount", mLastTitleDpo)
+					 "Deposit Amount", mLastTitleDpo)
 					m_DpoDedAL.Add(mAccount)
 				End If
 				For Each mDataRow2 In mDataTable.Rows
