@@ -82,7 +82,7 @@ Friend Class ExportReport
 				Select Case CInt(exp.ReadSetting("Export Job", 6))
 					Case 5 : alBr.Add(New clsRpBreakout(cEnum.BreakoutFamily.general, 1, cEnum.Breakout.aDep))
 					Case 6 : alBr.Add(New clsRpBreakout(cEnum.BreakoutFamily.general, 1, cEnum.Breakout.aJb1))
-					Case 7 : alBr.Add(New clsRpBreakout(cEnum.BreakoutFamily.general, 1, cEnum.Breakout.aJb3))
+					Case 7 : alBr.Add(New clsRpBreakout(cEnum.BreakoutFamily.general, 1, cEnum.Breakout.aJb2))
 					Case 8 : alBr.Add(New clsRpBreakout(cEnum.BreakoutFamily.general, 1, cEnum.Breakout.aJb3))
 				End Select
 			Case cEnum.ExIdentifier.glo : alBr = ReportItemBase.LoadBreakouts(cEnum.RpIdentifier.doi) 'RpPD_GLDept
