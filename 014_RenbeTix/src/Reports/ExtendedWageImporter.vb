@@ -34,7 +34,7 @@ Namespace Reports
             Dim lineCount As Integer
             Dim pageNumber As Integer = 1
             Dim recordIndex As Integer = 0
-            Dim reader As IO.StreamReader
+            Dim reader As IO.StreamReader = Nothing
             Dim line As String
             Dim record As XmlElement = Nothing
             Dim position As Single = Layout.StartPosition
@@ -82,15 +82,15 @@ Namespace Reports
 
                     End If
 
-                    lineCount = 0
-
                     ' The check runs after this record's height is added, so a record that would
                     ' cross the break goes onto the new page.
                     If position > Layout.BreakPosition Then
                         pageNumber += 1
-                        position = Layout.StartPosition
+                        position = Layout.StartPosition + Layout.BodyHeight * lineCount
                         StartPage3(pageNumber)
                     End If
+
+                    lineCount = 0
 
                     AppendRecord(record)
 
@@ -99,6 +99,8 @@ Namespace Reports
                 reader.Close()
 
             Catch ex As System.Exception
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
 
             ' Set after the Try, so it holds the number of pages started even if reading stops
