@@ -31,7 +31,7 @@ Friend Class FixedWidthReport
         Dim PageNumber As Integer = 1
         Dim LineCount As Integer = 0
 
-        Dim StreamObj As StreamReader
+        Dim StreamObj As StreamReader = Nothing
         Dim DataLine As String
         Dim FunctionReturn As XmlElement = Nothing
 
@@ -54,18 +54,20 @@ Friend Class FixedWidthReport
                     FunctionReturn = Me.CreateEmployeeRecord(DataLine)
                     RecordType = 4
                     iCount = iCount + (MyBase.Layout.BodyHeight * (RecordType))
+                Else
+                    Continue While
                 End If
 
-                RecordType = 0
                 ' This check runs after the position has already been advanced for the current
                 ' record, and it keeps 4 more lines of headroom. On a break, the record just read
-                ' goes on the new page, and the position restarts at StartPosition without that
+                ' goes on the new page, and the position restarts at StartPosition plus that
                 ' record's lines.
                 If iCount + (MyBase.Layout.BodyHeight * 4) > MyBase.Layout.BreakPosition Then
                     PageNumber += 1
-                    iCount = MyBase.Layout.StartPosition
+                    iCount = MyBase.Layout.StartPosition + (MyBase.Layout.BodyHeight * (RecordType))
                     MyBase.StartPage3(PageNumber)
                 End If
+                RecordType = 0
 
                 AppendRecord(FunctionReturn)
             End While
@@ -73,6 +75,8 @@ Friend Class FixedWidthReport
             StreamObj.Close()
         Catch ex As Exception
             'Error in processing the search file
+        Finally
+            If StreamObj IsNot Nothing Then StreamObj.Close()
         End Try
 
         ' Runs even after a read error, so the pages already built are still counted.
