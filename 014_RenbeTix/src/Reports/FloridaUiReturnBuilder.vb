@@ -62,8 +62,8 @@ Friend Class FloridaUiReturnBuilder     'FLUCT.vb
 				rlt = RenbeTix.clsCMain.OpenCompany( _
 					cEnum.OpenCoCaller.cMagneticMedia, _
 					CompanyIds(cnt), "")
-				' Only these two open results produce a new report. For any other result, d0 keeps
-				' whatever it held before.
+				' Only these two open results produce a new report. For any other result, the
+				' company is logged and skipped.
 				If rlt = cEnum.OpenCoResults.UpdatingData Or _
 					rlt = cEnum.OpenCoResults.NewData Then
 
@@ -72,6 +72,10 @@ Friend Class FloridaUiReturnBuilder     'FLUCT.vb
 					report.SetDates(PeriodStart, PeriodEnd)
 					report.BuildReportXml16()
 					d0 = report.RpXML
+				Else
+					ReportLogger.WriteLine("  Error: Company " & CStr(CompanyIds(cnt)) & " could not be opened.")
+					ReportLogger.WriteLine("")
+					Continue For
 				End If
 			End If
 
@@ -82,7 +86,7 @@ Friend Class FloridaUiReturnBuilder     'FLUCT.vb
 			Document.SelectSingleNode("//TransmissionHeader/Jurisdiction").InnerText = "Florida"
 			' The transmission header nodes are overwritten for every company, so the last
 			' company's values are the ones that remain.
-			Document.SelectSingleNode("//TransmissionHeader/TransmissionId").InnerText = "FLUCTVEN"
+			Document.SelectSingleNode("//TransmissionHeader/TransmissionId").InnerText = TransmissionId
 			Document.SelectSingleNode("//TransmissionHeader/ProcessType").InnerText = "P"
 			' Dashes are removed before validation, so "A00-12345" is checked as "A0012345".
 			Dim s As String = RenbeTix.cMM_XX_Transmitter.GetFlAgentId().Replace("-", "")
