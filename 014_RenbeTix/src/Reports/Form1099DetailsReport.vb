@@ -357,7 +357,7 @@ Namespace Reports
 					xe_Compensation.AppendChild(xe_Item)
 
 					xe_Item = Document.CreateElement("Hours")
-					' The total's hours cell shows one sum, or two sums joined by "/" for mixed
+					' The total's hours cell shows one sum, or the sums joined by "/" for mixed
 					' types. For example, mask 5 with 40 regular and 2.5 override hours gives
 					' "40.00/2.50".
 					Select Case l_HoursType
@@ -373,6 +373,10 @@ Namespace Reports
 							l_Value = Format(l_HoursOver, "0.00")
 						Case 5
 							l_Value = Format(l_HoursRegular, "0.00") & "/" & Format(l_HoursOver, "0.00")
+						Case 6
+							l_Value = Format(l_HoursBonus, "0.00") & "/" & Format(l_HoursOver, "0.00")
+						Case 7
+							l_Value = Format(l_HoursRegular, "0.00") & "/" & Format(l_HoursBonus, "0.00") & "/" & Format(l_HoursOver, "0.00")
 					End Select
 					xe_Item.InnerText = l_Value
 					xe_Compensation.AppendChild(xe_Item)
