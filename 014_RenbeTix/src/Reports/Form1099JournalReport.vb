@@ -59,7 +59,7 @@ Class Form1099JournalReport
     ''' Reads every line into mFileLines, then builds the report. The wait cursor covers both steps.
     ''' </summary>
     Private Sub ReadFileToArrayList()
-        Dim strmF As System.IO.StreamReader
+        Dim strmF As System.IO.StreamReader = Nothing
         Dim sFileIn As String = ""
         Cursor.Current = Cursors.WaitCursor
 
@@ -73,11 +73,14 @@ Class Form1099JournalReport
             While strmF.Peek >= 0    'is there more data
                 mFileLines.Add(strmF.ReadLine())
             End While
-            strmF.Close()
         Catch ex As Exception
             ' Any failure while opening or reading ends the read. Lines already read stay, and
             ' this single Z line is added, so the journal still builds and ends in a Z entry.
             mFileLines.Add("Z No File")
+        Finally
+            If strmF IsNot Nothing Then
+                strmF.Close()
+            End If
         End Try
         NewCreateReport()
         Cursor.Current = Cursors.Default
