@@ -598,7 +598,7 @@ Friend Class Form1099Report
                         sSqlString = sSqlString & " FROM aRc"
                 End Select
             Case 10
-                sSqlString = sSqlString & " FROM aRc LEFT JOIN aEmCustom ON aRc.Id = aRcCustom.IdRc"
+                sSqlString = sSqlString & " FROM aRc LEFT JOIN aRcCustom ON aRc.Id = aRcCustom.IdRc"
         End Select
 
         ' Status filter from the two flags: both set gives Active or Inside, only one gives that
