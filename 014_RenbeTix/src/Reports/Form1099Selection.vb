@@ -162,11 +162,13 @@ Friend Class Form1099Selection
       ' payee only.
       Dim lo_1099 As TaxFormsReport.F1099ListType = _
          CType(Me.lst.SelectedItem, TaxFormsReport.F1099ListType)
+      If Me.lst.SelectedItem Is Nothing Then Exit Sub
       ' Permission is checked against this payee's ID before the setup dialog opens.
       If RenbeTix.clsCMain.CheckPermissions(AppState.Permissions, Recipient.zcr(lo_1099.IdRc), _
             RenbeTix.Support.cEnum.UserPermission.IndividualAccess) Then
-         Dim lo_RC As New RecipientSetupForm2(Me.mo_Form1099RC, lo_1099.IdRc)
-         lo_RC.ShowDialog()
+         Using lo_RC As New RecipientSetupForm2(Me.mo_Form1099RC, lo_1099.IdRc)
+            lo_RC.ShowDialog()
+         End Using
       Else
          Dim ls_Message As String = "Sorry, but you do not have permission " + _
             "to view this employee's setup.  Check with your system " + _
