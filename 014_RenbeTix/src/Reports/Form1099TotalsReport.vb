@@ -311,6 +311,7 @@ Namespace Reports
 
                             ' Create section shell (first and subsequent pages)
                             xS = Document.CreateElement("Section")
+                            pagePosition += (MyBase.Layout.HeadingHeight + CSng(MyBase.Layout.BodyHeight / 3))
 
                             ' Add type for section
                             xT = Document.CreateElement("Type")
@@ -333,7 +334,7 @@ Namespace Reports
 
                             ' Add calculation elements
                             xT = Document.CreateElement("Amount")
-                            xT.InnerText = CStr(rs.Item("TotalAmount"))
+                            xT.InnerText = CStr(Format(CDec(totalAmount), "0.00"))
                             xI.AppendChild(xT)
 
                             ' Update section total and add item to page
@@ -409,6 +410,7 @@ Namespace Reports
 
                             ' Create section shell (first and subsequent pages)
                             xS = Document.CreateElement("Section")
+                            pagePosition += (MyBase.Layout.HeadingHeight + CSng(MyBase.Layout.BodyHeight / 3))
 
                             ' Add type for section
                             xT = Document.CreateElement("Type")
@@ -431,7 +433,7 @@ Namespace Reports
 
                             ' Add calculation elements
                             xT = Document.CreateElement("Amount")
-                            xT.InnerText = CStr(rs.Item("TotalAmount"))
+                            xT.InnerText = CStr(Format(CDec(totalAmount), "0.00"))
                             xI.AppendChild(xT)
 
                             ' Update section total and add item to page
