@@ -233,6 +233,7 @@ Friend Class Form940Report2
         wdtmDate = DateEnd2.AddMonths(1)
 
         'Initialize
+        mstrctState = New Form940DataType
         mstrctState.StateAL = New ArrayList
         ' Both lists are replaced here, so a recalculation starts them empty.
         mstrctState.ReductionStateAL = New ArrayList
@@ -484,6 +485,7 @@ Friend Class Form940Report2
         End If
 
         '==Worksheet==
+        mwksState = New WorksheetType
         mwksState.CreditStateAL = New ArrayList
 
         'Maximum credit
