@@ -596,7 +596,7 @@ Namespace Reports
             ' Calculate the Sick Pay Adjustment to taxes on reported taxable wages.
             '----------------------------------------------------------------------
 
-            If mrForm941Data.HolderForSSCSickPayAmount = Nothing Then
+            If mrForm941Data.HolderForSSCSickPayAmount = Nothing AndAlso mrForm941Data.HolderForSickPayAmount = Nothing Then
                 sick_pay_adjustment = 0
             Else
 
