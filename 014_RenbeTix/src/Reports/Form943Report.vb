@@ -141,8 +141,9 @@ Class Form943Report
 
       If Setup.ShowDialog = Windows.Forms.DialogResult.OK Then
 
-         ' The report is rebuilt without calling Calculate, so only settings read in BuildReport
-         ' take effect.
+         ' The report is recalculated before it is rebuilt, so the adjustment is applied to fresh
+         ' liability arrays.
+         Calculate()
          BuildReport()
          ShowDisplayWindow(False)
 
@@ -482,7 +483,7 @@ Class Form943Report
 
       'Page 3 - Checklist for Semiweekly Schedule Depositors
       If ReadDefaultSetting("Deposit Schedule", "Monthly") = "Semiweekly" And _
-         FormData.NetTaxes > 2500 Then
+         FormData.NetTaxes >= 2500 Then
          LastPage2 += 2
       End If
       BuildReportXml()
@@ -804,7 +805,7 @@ Class Form943Report
                          "FROM aPy " & _
                          "WHERE Status = " & cEnum.RecordStatus.CurrentActive & _
                            " AND aPy.PayDate " & _
-                            "BETWEEN #1/1/2009# AND #12/31/2009#"
+                            "BETWEEN #1/1/" & AppState.Program.Year & "# AND #12/31/" & AppState.Program.Year & "#"
 
       Dim da_Period As New OleDbDataAdapter()
       da_Period.SelectCommand = AppState.Session.Co.Cmd
