@@ -127,6 +127,9 @@ Friend Class Form945Report
         ReDim mnyEditMonDep(11)
         mnyTotalDep = 0
         mnyEditAnnDep = 0
+        mnyPriorAdj = 0
+        q945.IncomeTaxWithheld = 0
+        q945.BackupTaxWithheld = 0
 
         'Get totals for the company year
         Dim p As AddupCalculator.PaAddupType = AddupCalculator.BuildPayTotals(CDate("1/1/" & AppState.Program.Year), CDate("12/31/" & AppState.Program.Year), True)
@@ -204,7 +207,7 @@ Friend Class Form945Report
                 mnyEditAnnDep += nAdjAdd
             Else
                 'A decrease reduces the liabilities from the adjustment date on until it is used up
-                Dim nAdjRem As Decimal = -q945.AdjustmentsToTaxes
+                Dim nAdjRem As Decimal = -nAdjAdd
                 Dim iStartDay As Integer
                 Dim iFirstMonth As Integer = d.Month - 1
                 For iMonth As Integer = iFirstMonth To 11
@@ -224,10 +227,10 @@ Friend Class Form945Report
                                 nAdjRem = 0
                             Else
                                 'adjustment covers this entire day, so remove day/month/ann
+                                mnyEditMonDep(iMonth) -= mnyEditDayDep(iMonth, iDay)
+                                mnyEditAnnDep -= mnyEditDayDep(iMonth, iDay)
+                                nAdjRem -= mnyEditDayDep(iMonth, iDay)
                                 mnyEditDayDep(iMonth, iDay) = 0
-                                mnyEditMonDep(iMonth) -= mnyDayDep(iMonth, iDay)
-                                mnyEditAnnDep -= mnyDayDep(iMonth, iDay)
-                                nAdjRem -= mnyDayDep(iMonth, iDay)
                             End If
                         End If
                     Next
