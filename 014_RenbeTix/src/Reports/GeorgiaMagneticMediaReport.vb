@@ -180,9 +180,9 @@ Friend Class GeorgiaMagneticMediaReport
                     End If
                 Else
                     If lstr_Line.Substring(0, 1) = "Y" Then
-                        ' The untrimmed columns 2-9 must equal the stored trimmed account. A Y
+                        ' The trimmed columns 2-9 must equal the stored trimmed account. A Y
                         ' record before any N record meets an unset account and is not counted.
-                        If lstr_Line.Substring(1, 8) = lstru_Employer.UIAcct Then
+                        If lstr_Line.Substring(1, 8).Trim() = lstru_Employer.UIAcct Then
                             lstru_Employer.Employees += 1
                             ' The overall total counts only Y records matched to an employer, so
                             ' it equals the sum of the per-employer counts.
@@ -199,6 +199,8 @@ Friend Class GeorgiaMagneticMediaReport
         Catch eX_IO As System.IO.IOException
             MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch eX As Exception
+        Finally
+            If lstrm_General IsNot Nothing Then lstrm_General.Close()
         End Try
         '--------------------------------------------------------------------------------------------
         lint_PageCounter = 1 : lint_PageLineCounter = 0
