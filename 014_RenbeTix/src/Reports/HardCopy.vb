@@ -38,7 +38,7 @@ Namespace Reports
 
             Dim tmpPage As Integer = 1
             Dim RecLength As Integer = 0
-            Dim reader As IO.StreamReader
+            Dim reader As IO.StreamReader = Nothing
             Dim strLine As String
             Dim elNew As System.Xml.XmlElement = Nothing
             ' Vertical print position. Each record advances it by BodyHeight times its line count.
@@ -80,8 +80,9 @@ Namespace Reports
                     End If
                     CreateSection2(elNew)
                 Loop
-                reader.Close()
             Catch ex As Exception
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
             LastPage2 = tmpPage
 
@@ -369,7 +370,7 @@ Namespace Reports
 
             Dim tmpPage As Integer = 1
             Dim RecLength As Integer = 0
-            Dim reader As IO.StreamReader
+            Dim reader As IO.StreamReader = Nothing
             Dim strLine As String
             Dim elNew As System.Xml.XmlElement = Nothing
             Dim xLocation As Single = Layout.StartPosition
@@ -407,8 +408,10 @@ Namespace Reports
                     CreateSection2(elNew)
 
                 Loop
-                reader.Close()
             Catch ex As Exception
+                Throw
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
             LastPage2 = tmpPage
 
@@ -602,7 +605,7 @@ Namespace Reports
 
             Dim tmpPage As Integer = 1
             Dim RecLength As Integer = 0
-            Dim reader As IO.StreamReader
+            Dim reader As IO.StreamReader = Nothing
             Dim strLine As String
             Dim elNew As System.Xml.XmlElement = Nothing
             Dim xLocation As Single = Layout.StartPosition
@@ -639,8 +642,10 @@ Namespace Reports
                     CreateSection2(elNew)
 
                 Loop
-                reader.Close()
             Catch ex As Exception
+                Throw
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
             LastPage2 = tmpPage
 
