@@ -90,6 +90,7 @@ Friend Class HiUcB6Report
         If PromptDates("") = DialogResult.OK Then
             frmR = New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             frmR.ShowDialog()
+            frmR.Dispose()
         End If
     End Sub
 
@@ -103,6 +104,7 @@ Friend Class HiUcB6Report
             UpdateTotals()
             ShowDisplayWindow(False)
         End If
+        frmR.Dispose()
     End Sub
 
     ' This function just shells the processing of the run section.
