@@ -47,12 +47,13 @@ Friend Class IdahoLabelReport
 
         LoadOptions(CType(1275, cEnum.RpIdentifier))
 
-        ' If the file can't be opened, or a line is shorter than 40 characters, the scan stops.
+        ' If the file can't be opened, the scan stops. Lines shorter than 40 characters are skipped.
         ' MultiPage keeps the value it had reached.
         Try
             sr = New IO.StreamReader(FileName)
             Do While sr.Peek >= 0
                 TempString = sr.ReadLine
+                If TempString.Length < 40 Then Continue Do
                 ' Columns 30-39 hold the account number. Any line whose account differs from the
                 ' line before it marks the file as holding several companies.
                 NewAcctNo = TempString.Substring(30, 10)
@@ -67,6 +68,8 @@ Friend Class IdahoLabelReport
             sr.Close()
         Catch ex As Exception
 
+        Finally
+            If sr IsNot Nothing Then sr.Close()
         End Try
 
         TransmitterName = cMM_XX_Transmitter.GetTransmitterName
@@ -555,6 +558,8 @@ Friend Class KentuckyLabelReport
             sr.Close()
         Catch ex As Exception
 
+        Finally
+            If sr IsNot Nothing Then sr.Close()
         End Try
 
         ' The account prints after "KEIN: ". The transmitter setting wins and the XML is used only
