@@ -260,7 +260,7 @@ Friend Class IllinoisUi340Report
 		nodOutputTypes.AppendChild(nodType)
 
 		nodType = Me.Document.CreateElement("Output")
-		nodType.SetAttribute("Type", "1")
+		nodType.SetAttribute("Type", "2")
 		nodType.SetAttribute("Tabs", "111")
 		nodType.SetAttribute("FormsPerPage", "1")
 		nodType.InnerText = "Fill-in the data on an existing form."
