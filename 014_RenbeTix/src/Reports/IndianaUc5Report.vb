@@ -12,7 +12,7 @@ Friend Class IndianaUc5Report
 
 	Private Shared FormTitle As String = "IN Form UC-5 Quarterly Payroll Report"
 	Private Shared FormPermission As UserPermission = UserPermission.rpStateForms
-	Private Shared FormCode As String = "RpTX_IN_UC1"
+	Private Shared FormCode As String = "RpTX_IN_UC5"
 
 #Region " Report Setup "
 	Public Sub New()
