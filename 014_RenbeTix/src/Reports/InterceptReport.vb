@@ -20,8 +20,9 @@ Friend Class InterceptReport
 	End Sub
 	'
 	Public Sub Run()
-		' False is treated as no data, so the report is reset rather than built from the document.
-		If Not CanChangeLayout Then
+		' False, a missing document, or one without report data is treated as no data, so the
+		' report is reset rather than built from the document.
+		If Not CanChangeLayout OrElse mXmlDoc Is Nothing OrElse mXmlDoc.SelectSingleNode("//xdoc") Is Nothing Then
 			' Report with No Data
 			ResetReport()
 			Me.ShowDisplayWindow(True)
