@@ -70,7 +70,7 @@ Friend Class InvoicingReport
     ''' with a BodyHeight of 15 a noted row moves yPos down by 45.
     ''' </summary>
     Friend Sub BuildInvoiceReport()
-        Dim dr As OleDb.OleDbDataReader
+        Dim dr As OleDb.OleDbDataReader = Nothing
         Dim FirstOnPage As Boolean
         Dim GrandTotal As Decimal
         Dim intLinePageCounter As Integer
@@ -123,7 +123,7 @@ Friend Class InvoicingReport
 
                 'Note
                 xeItem = Document.CreateElement("Note")
-                Note = CStr(dr.Item("ExternalNote"))
+                Note = dr.Item("ExternalNote").ToString()
                 xeItem.InnerText = Note
                 xeDetail.AppendChild(xeItem)
                 
@@ -160,6 +160,8 @@ Friend Class InvoicingReport
             ' any row conversion error, ends here with a page count of 1, keeping whatever pages
             ' were already added.
             intLinePageCounter = 1
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
         Document.DocumentElement.AppendChild(xeReportData)
         LastPage2 = intLinePageCounter
