@@ -68,6 +68,7 @@ Namespace Reports
 
             dr = cmd.ExecuteReader
 
+            Try
             dr.Read()
             Me.mi_Id = ai_Id
             Me.mi_SId = dr.Item("SId")
@@ -84,8 +85,10 @@ Namespace Reports
                 Me.ms_DpGUID = dr.Item("DpGUID")
             End If
 
-            ' Closed here so the shared company connection is free for the next command.
-            dr.Close()
+            Finally
+                ' Closed here so the shared company connection is free for the next command.
+                dr.Close()
+            End Try
         End Sub
 
 #End Region
