@@ -113,7 +113,7 @@ Friend Class KansasMagneticMediaReport
         Dim lint_PageLineCounter As Integer
         Dim lint_PageCounter As Integer = 1
         Dim larr_Processed_Companies As New ArrayList
-        Dim lstrm_General As System.IO.StreamReader
+        Dim lstrm_General As System.IO.StreamReader = Nothing
         Dim lstr_Line As String
         Dim lstru_Employer As EmployerType
         '--------------------------------------------------
@@ -152,7 +152,7 @@ Friend Class KansasMagneticMediaReport
             While lstrm_General.Peek >= 0
                 lstr_Line = lstrm_General.ReadLine()
                 ' An empty line throws on Substring here. Errors other than IOException end
-                ' reading silently and drop the employer in progress.
+                ' reading with a warning and drop the employer in progress.
                 If lstr_Line.Substring(0, 1) = "E" Then
                     If lbln_HaveAnyCompaniesBeenRead = True Then
                         larr_Processed_Companies.Add(lstru_Employer)
@@ -175,6 +175,9 @@ Friend Class KansasMagneticMediaReport
         Catch eX_IO As System.IO.IOException
             MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch eX As Exception
+            MessageBox.Show("The magnetic media file could not be read completely. Some employers may be missing from the form.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Finally
+            If lstrm_General IsNot Nothing Then lstrm_General.Close()
         End Try
         '--------------------------------------------------------------------------------------------
         lint_PageCounter = 1 : lint_PageLineCounter = 0
