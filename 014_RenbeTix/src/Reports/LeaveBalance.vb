@@ -83,7 +83,7 @@ Friend Class LeaveBalance
          " AND UseEarn = " & 1 & _
          " AND IdEm = " & employeeId & _
          " AND Status = " & 1 & _
-         " AND PayDate <= #" & asOfDate & "#"
+         " AND PayDate <= #" & cGen.SqlDate(asOfDate) & "#"
 
         '-- check for a NULL value.
         If IsDBNull(command.ExecuteScalar) Then
@@ -108,7 +108,7 @@ Friend Class LeaveBalance
          " AND UseEarn = " & 2 & _
          " AND IdEm = " & employeeId & _
          " AND Status = " & 1 & _
-         " AND PayDate <= #" & asOfDate & "#"
+         " AND PayDate <= #" & cGen.SqlDate(asOfDate) & "#"
 
         '-- check for null value.
         If IsDBNull(command.ExecuteScalar) Then
@@ -166,9 +166,7 @@ Friend Class LeaveBalance
 
             Dim periods As Integer
             Dim nextDate As Date
-            ' Built as text and converted using the current culture, so that culture must read
-            ' month/day/year.
-            Dim yearEnd As Date = "12/31/" & AppState.RegistrySettings.Year
+            Dim yearEnd As Date = New Date(CInt(AppState.RegistrySettings.Year), 12, 31)
 
             Select Case earnCalculation
 
