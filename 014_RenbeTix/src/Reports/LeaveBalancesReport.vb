@@ -108,6 +108,9 @@ Namespace Reports
                     vlSql += "IdCoLv = " & yy.IdItem & " "
                     SWFirstWhere = True
                 Next
+                If Not SWFirstWhere Then
+                    vlSql += "1 = 0 "
+                End If
                 vlSql += ") "
                 If (CBool(ReadDefaultSetting(Global.RenbeTix.Support.cEnum.RpIdentifier.RpLeaveBalances, _
                         "Include Inactive", "0"))) Then
@@ -256,7 +259,7 @@ Namespace Reports
 
         Private Sub bf_File_ClickCreateFile() Handles bf_File.ClickCreateFile
             Dim hlCo As New cRpFile(Identifier2)
-            Dim voStreamWriter As IO.StreamWriter
+            Dim voStreamWriter As IO.StreamWriter = Nothing
             Dim vlColumn As Integer
             Dim vlDelim As String = ""
             Dim vlQuote As String
@@ -332,6 +335,8 @@ Namespace Reports
                 MessageBox.Show("Access to the file was denied", "Access Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Catch ex As Exception
                 MessageBox.Show(ex.ToString)
+            Finally
+                If voStreamWriter IsNot Nothing Then voStreamWriter.Close()
             End Try
         End Sub
 
