@@ -767,7 +767,7 @@ Partial Friend Class LeaveDetailsReport
                                 position += Layout.BodyHeight
 
                                 '-- check for current page.
-                                If (position + Layout.BodyHeight) > Layout.BreakPosition Then
+                                If (position + Layout.BodyHeight) > Layout.BreakPosition And earnedIndex < earnedList.Count - 1 Then
 
                                     '-- set the page break.
                                     pageBreak = True
@@ -867,7 +867,7 @@ Partial Friend Class LeaveDetailsReport
                                 position += Layout.BodyHeight
 
                                 '-- check for current page.
-                                If (position + Layout.BodyHeight) > Layout.BreakPosition Then
+                                If (position + Layout.BodyHeight) > Layout.BreakPosition And usedIndex < usedList.Count - 1 Then
 
                                     '-- set the page break.
                                     pageBreak = True
