@@ -35,7 +35,7 @@ Friend Class LegacyWageImporter
         Dim intPageNumber As Integer = 1
         Dim intPageCount As Integer = 0
         'Holds each transmission line in the file as it is read in 
-        Dim infileText As System.IO.StreamReader
+        Dim infileText As System.IO.StreamReader = Nothing
         Dim inrecordtext As String
         Dim strLine_Type As String
         Dim valueElement As Xml.XmlElement = Nothing
@@ -89,11 +89,12 @@ Friend Class LegacyWageImporter
                 AppendRecord(valueElement)
 
             Loop
-            'Closes the file 
-            infileText.Close()
 
         Catch errExc As Exception
 
+        Finally
+            'Closes the file 
+            If infileText IsNot Nothing Then infileText.Close()
         End Try
 
         'Sets the Total Page count to equal the number of Logical Pages 
