@@ -328,7 +328,7 @@ Friend Class LiabilityReport
 
     Friend Sub ExportToTextFile() Handles bf_File.ClickCreateFile
         Dim RpFile As New RenbeTix.cRpFile(Identifier2)
-        Dim sw As System.IO.StreamWriter
+        Dim sw As System.IO.StreamWriter = Nothing
         Dim strDelimiter, strQuote As String
 
         If RpFile.OptionQuotes Then
@@ -384,6 +384,10 @@ Friend Class LiabilityReport
             MessageBox.Show("Access to the file was denied", "Access Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
         Catch exOther As Exception
             MessageBox.Show(exOther.ToString())
+        Finally
+            If sw IsNot Nothing Then
+                sw.Dispose()
+            End If
         End Try
     End Sub
 
