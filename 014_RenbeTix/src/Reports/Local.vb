@@ -397,6 +397,14 @@ Friend Class LocalTaxByEmployeeReport
 		Catch lo_Ex As Exception
 			MessageBox.Show(lo_Ex.ToString)
 
+		Finally
+			If lo_StreamWriter IsNot Nothing Then
+				Try
+					lo_StreamWriter.Close()
+				Catch
+				End Try
+			End If
+
 		End Try
 
 	End Sub
@@ -945,6 +953,14 @@ Friend Class LocalTaxByEmployeeAddressReport
 
 		Catch lo_Ex As Exception
 			MessageBox.Show(lo_Ex.ToString)
+
+		Finally
+			If lo_StreamWriter IsNot Nothing Then
+				Try
+					lo_StreamWriter.Close()
+				Catch
+				End Try
+			End If
 
 		End Try
 
