@@ -264,6 +264,7 @@ Friend Class LocalTaxReportSelectForm
             Case Support.cEnum.RpIdentifier.LocalSummary
                 rf_Setup = New IncomeTaxReportSetupForm(Support.cEnum.RpIdentifier.LocalSummary, "**", in_DeptId)
                 rf_Setup.ShowDialog()
+                rf_Setup.Dispose()
 
         End Select
 
