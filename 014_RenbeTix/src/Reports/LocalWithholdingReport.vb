@@ -229,7 +229,7 @@ Friend Class LocalWithholdingReport
                               & " FROM aCoDed INNER JOIN (aPy INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy) ON aCoDed.Id = aPyDed.IdCoDed" _
                               & " WHERE aCoDed.IdHook = " & IdRef _
                               & " AND aPy.Status = " & 1 _
-                              & " AND aPy.PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "#" _
+                              & " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "#" _
                               & " GROUP BY PayDate ORDER BY PayDate"
 
     sqlDbReader = AppState.Session.Co.Cmd.ExecuteReader()
@@ -258,7 +258,7 @@ Friend Class LocalWithholdingReport
                                & " FROM aCoDed INNER JOIN (aPy INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy) ON aCoDed.Id = aPyDed.IdCoDed" _
                                & " WHERE aCoDed.IdHook = " & IdRef _
                                & " AND aPy.Status = " & 1 _
-                               & " AND aPy.PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "#" _
+                               & " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "#" _
                                & " GROUP BY PayDate ORDER BY PayDate"
     sqlDbReader = AppState.Session.Co.Cmd.ExecuteReader()
     While (sqlDbReader.Read())
@@ -543,9 +543,9 @@ Friend Class LocalWithholdingReport
     ' Pages that filled up were appended already. Only a page still open is appended here.
     If bMakeNewPage = False Then
       Document.DocumentElement.AppendChild(xmlPage)
-      LastPage2 = iPageNo
 
     End If
+    LastPage2 = iPageNo
 
   End Sub
 
