@@ -21,6 +21,7 @@ Friend Class LogOnSummaryReport
         ReportTitle = TitleText
 
         ' With usual Permissions
+        PermissionGranted = AppState.Session2.Permissions.Checked(RenbeTix.Support.cEnum.UserPermission.TimeOnLine)
         Me.CanChangeLayout = PermissionGranted
 
         IsPageNumbered = False
@@ -38,6 +39,7 @@ Friend Class LogOnSummaryReport
     End Function
 
     Public Shared Function HasPermission() As Boolean
+        PermissionGranted = AppState.Session2.Permissions.Checked(RenbeTix.Support.cEnum.UserPermission.TimeOnLine)
         Return PermissionGranted
     End Function
 
