@@ -37,14 +37,14 @@ Namespace Reports
         ''' <summary>
         ''' Reads the work file line by line until Peek returns -1 at the end of the stream. It
         ''' builds one element per line, tracks the vertical position to count pages, and starts
-        ''' each new page through StartPage3. Any exception ends the read quietly.
+        ''' each new page through StartPage3. Any exception ends the read and is passed to the caller.
         ''' </summary>
         Friend Sub ProcessFile(ByVal sFilename As String)
 
             Dim iSubLines As Integer
             Dim iPageNum As Integer = 1
             Dim iCount As Integer = 0
-            Dim sIn As StreamReader
+            Dim sIn As StreamReader = Nothing
             Dim sLine As String
             Dim oItem As XmlElement = Nothing
 
@@ -97,19 +97,19 @@ Namespace Reports
                     ' starts only once the position has already passed BreakPosition, so the
                     ' record that crossed it is appended to the new page. No room is reserved
                     ' ahead for the next record, unlike the other writers in this file.
-                    iSubLines = 0
 
                     ' Check to see if we are about to print at the bottom of the page
                     If sglPosition > Layout.BreakPosition Then
                         ' Keep track of how many pages we are keeping.
                         iPageNum += 1
 
-                        ' Set our position back to the top of the page
-                        sglPosition = Layout.StartPosition
+                        ' Set our position back to the top of the page, below this record
+                        sglPosition = Layout.StartPosition + Layout.BodyHeight * iSubLines
 
                         ' Tell the document to break pages
                         StartPage3(iPageNum)
                     End If
+                    iSubLines = 0
 
                     ' Add the item to the list on the document
                     AddItemToList(oItem)
@@ -120,11 +120,16 @@ Namespace Reports
                 sIn.Close()
 
             Catch ex As Exception
-                ' Take no action
+                ' Pass the error on to the caller
+                Throw
 
+            Finally
+                If Not sIn Is Nothing Then
+                    sIn.Close()
+                End If
             End Try
-            ' This runs both after a full read and after an exception swallowed above. LastPage2
-            ' therefore holds the page count reached when reading stopped, and is at least 1.
+            ' This runs only after a full read. LastPage2
+            ' therefore holds the page count for the whole file, and is at least 1.
             LastPage2 = iPageNum
 
         End Sub
@@ -437,7 +442,7 @@ Namespace Reports
 
             ' Create the wrapper elements
             Dim record As XmlElement = Document.CreateElement("Record")
-            Dim oItem As XmlElement = Document.CreateElement("Record")
+            Dim oItem As XmlElement = Document.CreateElement("RecordType")
             oItem.InnerText = "F"
             record.AppendChild(oItem)
 
@@ -543,7 +548,7 @@ Namespace Reports
             Dim iSubLines As Integer
             Dim iPageNum As Integer = 1
             Dim iCount As Integer = 0
-            Dim sIn As StreamReader
+            Dim sIn As StreamReader = Nothing
             Dim sLine As String
             Dim oItem As XmlElement = Nothing
 
@@ -580,19 +585,19 @@ Namespace Reports
                     ' fires when position + 6 × BodyHeight exceeds BreakPosition. So whenever
                     ' fewer than six lines of room would remain, the record just built is placed
                     ' on the fresh page.
-                    iSubLines = 0
 
                     ' Check to see if we are about to print at the bottom of the page
                     If sglPosition + (Layout.BodyHeight * 6) > Layout.BreakPosition Then
                         ' Keep track of how many pages we are keeping.
                         iPageNum += 1
 
-                        ' Set our position back to the top of the page
-                        sglPosition = Layout.StartPosition
+                        ' Set our position back to the top of the page, below this record
+                        sglPosition = Layout.StartPosition + Layout.BodyHeight * iSubLines
 
                         ' Tell the document to break pages
                         StartPage3(iPageNum)
                     End If
+                    iSubLines = 0
 
                     ' Add the item to the list on the document
                     AddItemToList(oItem)
@@ -603,8 +608,13 @@ Namespace Reports
                 sIn.Close()
 
             Catch ex As Exception
-                ' Take no action
+                ' Pass the error on to the caller
+                Throw
 
+            Finally
+                If Not sIn Is Nothing Then
+                    sIn.Close()
+                End If
             End Try
             LastPage2 = iPageNum
 
@@ -753,7 +763,7 @@ Namespace Reports
             Dim iSubLines As Integer
             Dim iPageNum As Integer = 1
             Dim iCount As Integer = 0
-            Dim sIn As StreamReader
+            Dim sIn As StreamReader = Nothing
             Dim sLine As String
             Dim oItem As XmlElement = Nothing
 
@@ -796,19 +806,19 @@ Namespace Reports
                     ' As in EmployeeRecordWriter, a new page starts once fewer than six body lines
                     ' of room would remain. The record just built is then appended to the new
                     ' page.
-                    iSubLines = 0
 
                     ' Check to see if we are about to print at the bottom of the page
                     If sglPosition + (Layout.BodyHeight * 6) > Layout.BreakPosition Then
                         ' Keep track of how many pages we are keeping.
                         iPageNum += 1
 
-                        ' Set our position back to the top of the page
-                        sglPosition = Layout.StartPosition
+                        ' Set our position back to the top of the page, below this record
+                        sglPosition = Layout.StartPosition + Layout.BodyHeight * iSubLines
 
                         ' Tell the document to break pages
                         StartPage3(iPageNum)
                     End If
+                    iSubLines = 0
 
                     ' Add the item to the list on the document
                     AddItemToList(oItem)
@@ -819,8 +829,13 @@ Namespace Reports
                 sIn.Close()
 
             Catch ex As Exception
-                ' Take no action
+                ' Pass the error on to the caller
+                Throw
 
+            Finally
+                If Not sIn Is Nothing Then
+                    sIn.Close()
+                End If
             End Try
             LastPage2 = iPageNum
 
