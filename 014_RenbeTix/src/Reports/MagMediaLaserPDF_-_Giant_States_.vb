@@ -143,7 +143,7 @@ Friend Class NevadaMagMediaLabels : Inherits LabelPrinter
 		Dim line As XmlElement = Nothing
 		Dim employerCount, labelNo, pageCount As Int32
 		Dim totalsLine, record As String
-		Dim reader As IO.StreamReader
+		Dim reader As IO.StreamReader = Nothing
 		Dim period, street, cityStateZip, companyName As String
 		Dim newPage As Boolean
 		Dim page As XmlElement = Nothing ' page header
@@ -173,6 +173,8 @@ Friend Class NevadaMagMediaLabels : Inherits LabelPrinter
 			End While
 			reader.Close()
 		Catch exc As Exception
+		Finally
+			If reader IsNot Nothing Then reader.Close()
 		End Try
 		' Each of these paths must exist in doc. SelectSingleNode returns Nothing for a missing
 		' node, and reading InnerText then throws.
