@@ -237,9 +237,10 @@ Friend MustInherit Class MagneticMediaReport
             _sql.CommandText = "SELECT Id FROM aCompany WHERE MMInclude <> 0 AND Status = 1 ORDER BY ListPosition"
             _reader = _sql.ExecuteReader()
 
-            ' Starts at -1 so the first row goes into slot 0. With no rows, CompanyIds is not
-            ' reassigned and keeps its earlier value, which is Nothing on a new instance.
+            ' Starts at -1 so the first row goes into slot 0. With no rows, CompanyIds stays an
+            ' empty array.
             _index = -1
+            ReDim CompanyIds(_index)
             Do While _reader.Read()
                 _index += 1
                 ReDim Preserve CompanyIds(_index)
@@ -463,6 +464,8 @@ InsertNewDisk:
                     outputWriter = New StreamWriter(outputStream)
                 Catch ex As Exception
                     MessageBox.Show(ex.ToString)
+                    FileSequence -= 1
+                    GoTo InsertNewDisk
                 End Try
             End If
         End If
@@ -1096,7 +1099,7 @@ InsertNewDisk:
 
         ' Employee Termination Quarter
         nm = CDate(xDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, ZeroPad)
-        strbldr.Insert(214, nm & "2009")
+        strbldr.Insert(214, nm & CDate(xDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Year.ToString)
 
         ' Claimant/employee's federal military Wage Credit
         strbldr.Insert(220, New String(" "c, 6))
@@ -2369,7 +2372,7 @@ InsertNewDisk:
         note.InnerText = "you@somewhere.com"
         contact.AppendChild(note)
         n2 = Document.CreateElement("EmailAddress")
-        pay.AppendChild(n2)
+        pay.AppendChild(contact)
 
     End Sub
 #Region "Tools"
