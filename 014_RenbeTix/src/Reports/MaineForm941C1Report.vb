@@ -103,6 +103,7 @@ Friend Class MaineForm941C1Report
             ComputeTotals()
             ShowDisplayWindow(False)
         End If
+        setupForm.Dispose()
     End Sub
 
     '''<summary>
