@@ -84,12 +84,13 @@ Friend Class MarylandOuiReport
     ''' Setup button clicked
     ''' </summary>
     Private Sub Display_ClickSetup() Handles bf_Display.ClickSetup
-        Dim setupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
+        Using setupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
         ' Only the totals are recomputed after setup; the employee and wage data are not rebuilt.
         If setupForm.ShowDialog = DialogResult.OK Then
             ComputeTotals()
             ShowDisplayWindow(False)
         End If
+        End Using
     End Sub
 
     '''<summary>
