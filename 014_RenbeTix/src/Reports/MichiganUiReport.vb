@@ -51,6 +51,9 @@ Friend Class MichiganUiReport : Inherits MagneticMediaReport
                         oWork.SetDates(PeriodStart, PeriodEnd)
                         oWork.BuildMiReport()
                         oXML_e = oWork.RpXML
+                    Else
+                        ReportLogger.WriteLine("  Error: Company " & CompanyIds(lLast) & " could not be opened.")
+                        Continue For
                     End If
                 End If
                 ReportLogger.WriteLine("")
@@ -122,7 +125,7 @@ Friend Class MichiganUiReport : Inherits MagneticMediaReport
         UIA1017.Insert(8, sSub)
 
         ' 3.    Quarter End Year N 4
-        UIA1017.Insert(11, "2009")
+        UIA1017.Insert(11, CDate(PeriodEnd).Year.ToString)
 
         '   Quarter End Month N 2
         sSub = oXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
@@ -202,7 +205,7 @@ Friend Class MichiganUiReport : Inherits MagneticMediaReport
         UIA1017.Insert(8, sSub)
 
         ' 3.    Quarter End Year N 4
-        UIA1017.Insert(11, "2009")
+        UIA1017.Insert(11, CDate(PeriodEnd).Year.ToString)
 
         '   Quarter End Month N 2
         sSub = oXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
