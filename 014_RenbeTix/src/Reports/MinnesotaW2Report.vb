@@ -47,6 +47,8 @@ Friend Class MinnesotaW2Report : Inherits MagneticMediaReport
                         oWork.SetDates(PeriodStart, PeriodEnd)
                         oWork.BuildMnReport()
                         oXML_e = oWork.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.WriteLine("")
@@ -104,7 +106,7 @@ Friend Class MinnesotaW2Report : Inherits MagneticMediaReport
         ' Read again without stripping: this takes the last four characters of the raw number,
         ' less any dash, so "12345678-0001" gives "0001".
         sWork = oXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-        If sWork.Trim.Length < 3 Then
+        If sWork.Trim.Length < 4 Then
             sWork = "    "
         Else
             sWork = sWork.Substring(sWork.Length - 4, 4).Replace("-", "")
