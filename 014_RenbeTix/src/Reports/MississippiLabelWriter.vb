@@ -25,7 +25,7 @@ Friend Class MississippiLabelWriter
         Dim isMultiVolume As Boolean
         Dim reportId As RenbeTix.Support.cEnum.RpIdentifier
         Dim labelIndex, pageCount As Integer
-        Dim reader As System.IO.StreamReader
+        Dim reader As System.IO.StreamReader = Nothing
         Dim previousAccount, fileLine, periodText, accountText, companyName As String
         Dim labelElement, lineElement As System.Xml.XmlElement
 
@@ -72,6 +72,10 @@ Friend Class MississippiLabelWriter
 
 
         Catch xcpt As Exception
+        Finally
+            If reader IsNot Nothing Then
+                reader.Close()
+            End If
         End Try
 
         companyName = RenbeTix.cMM_XX_Transmitter.GetTransmitterName()
