@@ -45,6 +45,8 @@ Friend Class MississippiUiWageReport : Inherits MagneticMediaReport
                         oWork.SetDates(PeriodStart, PeriodEnd)
                         oWork.BuildMsUi2Xml()
                         oXML_e = oWork.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.WriteLine("")
