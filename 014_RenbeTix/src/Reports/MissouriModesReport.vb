@@ -65,12 +65,13 @@ Friend Class MissouriModesReport
   End Sub
 
   Private Sub ClickSetup() Handles bf_Display.ClickSetup
-    Dim MySetup As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")  ' it will allow the user to change some parameter values.
+    Using MySetup As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")  ' it will allow the user to change some parameter values.
 
     If MySetup.ShowDialog() = DialogResult.OK Then
       UpdateMoTotals()
       Me.ShowDisplayWindow(False)
     End If
+    End Using
   End Sub
 
   Public Sub RunMoReport()
