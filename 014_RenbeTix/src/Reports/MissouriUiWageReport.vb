@@ -57,6 +57,8 @@ Friend Class MissouriUiWageReport : Inherits MagneticMediaReport
                         oWork.SetDates(PeriodStart, PeriodEnd)
                         oWork.BuildMoReport()
                         oXML_e = oWork.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.WriteLine("")
@@ -107,6 +109,7 @@ Friend Class MissouriUiWageReport : Inherits MagneticMediaReport
             If sStr.Length > 6 Then
                 sStr = sStr.Substring(0, 6)
             End If
+            sStr = sStr.PadRight(6, " "c)
         End If
         If sStr = "" Then
             sStr = New String(" "c, 6)
