@@ -175,7 +175,7 @@ Namespace Reports
             Dim SubPgCount As Integer   ' Total companies printed on a page.
             Dim sText As String         ' General purpose text string
             Dim MyDoc As Xml.XmlDocument = Nothing ' XML Document reference.
-            Dim SR As System.IO.StreamReader    ' Reads the source magnetic media file as a text stream
+            Dim SR As System.IO.StreamReader = Nothing    ' Reads the source magnetic media file as a text stream
             Dim S As String
             ' EmployerType is a structure, so E1.Add stores a boxed copy. Replacing ERecord
             ' afterwards leaves the stored entry unchanged.
@@ -346,6 +346,8 @@ Namespace Reports
                 MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", _
                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Catch ex As Exception
+            Finally
+                If SR IsNot Nothing Then SR.Close()
             End Try
 
             '////////////////////////////////////////////////////////////////////////
