@@ -90,7 +90,7 @@ Friend Class NewHampshireMagMedia : Inherits ReportBase
 
         Dim maEmpr As New ArrayList
 
-        Dim msr As System.IO.StreamReader
+        Dim msr As System.IO.StreamReader = Nothing
 
         mSection = Document.CreateElement("XmitFormData")
         mItem = Document.CreateElement("DateEnd")
@@ -108,7 +108,7 @@ Friend Class NewHampshireMagMedia : Inherits ReportBase
                 mLine = msr.ReadLine()
                 ' Every line must have at least 2 characters, and an RE line at least 218 for the
                 ' Country field. A shorter line throws, and the general Catch below ends reading
-                ' silently. Only employers already stored are kept; the one in progress is lost.
+                ' with a message. Only employers already stored are kept; the one in progress is lost.
                 If mLine.Substring(0, 2) = "RE" Then
                     ' A structure is a value type, so ArrayList.Add boxes a copy of the finished
                     ' employer. Reassigning mEmp afterwards does not change entries already in the
@@ -153,7 +153,9 @@ Friend Class NewHampshireMagMedia : Inherits ReportBase
         Catch exi As System.IO.IOException
             System.Windows.Forms.MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show("The magnetic media file could not be read completely. The form may be incomplete.", "Magnetic Media File", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
+        Finally
+            If msr IsNot Nothing Then msr.Close()
         End Try
 
         'Print the wages
@@ -309,7 +311,7 @@ Friend Class NevadaMagMedia : Inherits ReportBase
 
         Dim maEmpr As New ArrayList
 
-        Dim msr As System.IO.StreamReader
+        Dim msr As System.IO.StreamReader = Nothing
 
         mSection = Document.CreateElement("XmitFormData")
         mItem = Document.CreateElement("TransmitterName")
@@ -387,7 +389,9 @@ Friend Class NevadaMagMedia : Inherits ReportBase
         Catch exi As System.IO.IOException
             System.Windows.Forms.MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show("The magnetic media file could not be read completely. The form may be incomplete.", "Magnetic Media File", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
+        Finally
+            If msr IsNot Nothing Then msr.Close()
         End Try
 
         'Print the wages
@@ -539,7 +543,7 @@ Friend Class NewYorkMagMedia : Inherits ReportBase
         Dim mCompanyCount As Integer = 0      'Page & Companies reported
         Dim mEmployeeCount As Integer = 0      ' Page & employee count
 
-        Dim msr As System.IO.StreamReader
+        Dim msr As System.IO.StreamReader = Nothing
         'Print the JF/JC
         mSection = Document.CreateElement("XmitFormData")
         mItem = Document.CreateElement("SubmitterName")
@@ -684,7 +688,9 @@ Friend Class NewYorkMagMedia : Inherits ReportBase
         Catch exi As System.IO.IOException
             System.Windows.Forms.MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show("The magnetic media file could not be read completely. The form may be incomplete.", "Magnetic Media File", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
+        Finally
+            If msr IsNot Nothing Then msr.Close()
         End Try
 
 
