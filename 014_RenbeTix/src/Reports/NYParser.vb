@@ -29,19 +29,19 @@ Namespace Reports
             Dim recordCount As Integer
             Dim pageCount As Integer = 1
             Dim pageRecordCount As Integer = 0
-            Dim objReader As System.IO.StreamReader
+            Dim objReader As System.IO.StreamReader = Nothing
             Dim sLine As String
             Dim objxmlRecord As System.Xml.XmlElement = Nothing
 
             Dim dtPrint As Single = Layout.StartPosition
             ' Any failure, including opening sFile or a line too short for its Substring calls, is
-            ' caught below and ends loading silently.
+            ' caught below, shown to the user, and ends loading.
             Try
                 objReader = New System.IO.StreamReader(sFile)
                 While objReader.Peek >= 0
                     sLine = objReader.ReadLine()
 
-                    ' An empty line makes Substring throw, and the empty Catch then ends reading
+                    ' An empty line makes Substring throw, and the Catch then ends reading
                     ' with the records imported so far kept. A line whose first letter matches
                     ' none of these keeps the previous objxmlRecord, which ImportRcd appends
                     ' again. AppendChild moves a node already in the document, so the record is
@@ -87,6 +87,9 @@ Namespace Reports
                 End While
                 objReader.Close()
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                If objReader IsNot Nothing Then objReader.Close()
             End Try
             ' This runs after the Try, so it also runs when reading failed. In that case it holds
             ' the pages started before the failure, or 1 if the file could not be opened.
@@ -402,7 +405,7 @@ Namespace Reports
 
             laxRcd = Document.CreateElement("Record")
 
-            laxFld = Document.CreateElement("Record")
+            laxFld = Document.CreateElement("RecordType")
             laxFld.InnerText = "F"
             laxRcd.AppendChild(laxFld)
 
@@ -503,13 +506,13 @@ Namespace Reports
             Dim recordCount As Integer
             Dim pageCount As Integer = 1
             Dim pageRecordCount As Integer = 0
-            Dim objReader As System.IO.StreamReader
+            Dim objReader As System.IO.StreamReader = Nothing
             Dim sLine As String
             Dim objxmlRecord As System.Xml.XmlElement = Nothing
 
             Dim dtPrint As Single = Layout.StartPosition
             ' Any failure, including opening sFile or a line shorter than 100 characters, is
-            ' caught below and ends loading silently.
+            ' caught below, shown to the user, and ends loading.
             Try
                 objReader = New System.IO.StreamReader(sFile)
                 While objReader.Peek >= 0
@@ -538,6 +541,9 @@ Namespace Reports
                 End While
                 objReader.Close()
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                If objReader IsNot Nothing Then objReader.Close()
             End Try
             ' This also runs after a failed read, keeping the page count reached so far.
             LastPage2 = pageCount
@@ -647,12 +653,12 @@ Namespace Reports
             Dim recordCount As Integer
             Dim pageCount As Integer = 1
             Dim pageRecordCount As Integer = 0
-            Dim objReader As System.IO.StreamReader
+            Dim objReader As System.IO.StreamReader = Nothing
             Dim sLine As String
             Dim objxmlRecord As System.Xml.XmlElement = Nothing
 
             Dim dtPrint As Single = Layout.StartPosition
-            ' Any failure, including opening sFile, is caught below and ends loading silently.
+            ' Any failure, including opening sFile, is caught below, shown to the user, and ends loading.
             Try
                 objReader = New System.IO.StreamReader(sFile)
                 ' Records are read as back-to-back 276-character blocks, not lines. Any line break
@@ -702,6 +708,9 @@ Namespace Reports
                 End While
                 objReader.Close()
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                If objReader IsNot Nothing Then objReader.Close()
             End Try
             ' This also runs after a failed read, keeping the page count reached so far.
             LastPage2 = pageCount
