@@ -51,6 +51,8 @@ Friend Class NevadaUiReport : Inherits MagneticMediaReport
 
                         xmlRE.BuildReportXml21()
                         r1 = xmlRE.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
 
@@ -142,8 +144,9 @@ Friend Class NevadaUiReport : Inherits MagneticMediaReport
         gResults = gResults.PadLeft(9, PaddingChar)
         reSP.Insert(247, gResults)
 
-        reSP.Remove(256, 21)
+        reSP.Remove(256, 81)
         reSP.Insert(256, New String(" "c, 81))
+        reSP.Remove(337, 9)
 
         gResults = reNode.SelectSingleNode("Tips").InnerText
         gResults = gResults.Replace(CStr(DecimalSeparator), "").PadLeft(9, PaddingChar)
@@ -217,9 +220,9 @@ Friend Class NevadaUiReport : Inherits MagneticMediaReport
         s.Insert(118, " ")
         s.Insert(119, xml.SelectSingleNode("//EmployeeCount/Month3").InnerText)
         s.Insert(126, " ")
-        ' TotalEmployees counts across every company written so far, not just this one. Y is
-        ' therefore set only while the file has no employee records yet.
-        If Me.TotalEmployees = 0 Then
+        ' ReservedCounter counts only this company's employee records. Y is
+        ' therefore set when this company has no employee records.
+        If Me.ReservedCounter = 0 Then
             s.Insert(127, "Y")
         Else
             s.Insert(127, " ")
