@@ -70,8 +70,9 @@ Friend Class NevadaWageDetailReport
     ''' </summary>
     Public Sub ShowSetupDialog()
         If Me.PromptDates("") = Windows.Forms.DialogResult.OK Then
-            Dim ofrmSetup As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
-            ofrmSetup.ShowDialog()
+            Using ofrmSetup As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
+                ofrmSetup.ShowDialog()
+            End Using
         End If
     End Sub
 
@@ -79,11 +80,12 @@ Friend Class NevadaWageDetailReport
     ''' Totals are recomputed only when setup closes with OK. Cancelling leaves the form unchanged.
     ''' </summary>
     Private Sub ClickSetup() Handles bf_Display.ClickSetup
-        Dim ofrmSetup As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
-        If ofrmSetup.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            UpdateTaxTotals()
-            Me.ShowDisplayWindow(False)
-        End If
+        Using ofrmSetup As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
+            If ofrmSetup.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                UpdateTaxTotals()
+                Me.ShowDisplayWindow(False)
+            End If
+        End Using
     End Sub
 
     ''' <summary>
