@@ -33,7 +33,7 @@ Namespace Reports
       Const noDefault As String = ""
       Dim employeeCount As Integer   ' Employees
       Dim volume As Integer
-      Dim reader As IO.StreamReader
+      Dim reader As IO.StreamReader = Nothing
       Dim fileLine As String
       Dim periodEnd As String
       Dim account, employerName As String
@@ -51,19 +51,23 @@ Namespace Reports
       '   Employees
       employeeCount = 0
       ' Employees are counted as input lines that begin with "RS32WAGE". Any exception is
-      ' swallowed, including a blank or missing path or a line shorter than eight characters, and
-      ' the count reached so far is kept. It stays zero if the file never opens.
+      ' swallowed, including a blank or missing path, and the count reached so far is kept. Lines
+      ' shorter than eight characters are skipped. It stays zero if the file never opens.
       Try
         reader = New IO.StreamReader(inputPath)
         Do While reader.Peek >= 0
           fileLine = reader.ReadLine
-          If fileLine.Substring(0, 8) = "RS32WAGE" Then
+          If fileLine.Length >= 8 AndAlso fileLine.Substring(0, 8) = "RS32WAGE" Then
             employeeCount += 1
           End If
         Loop
         reader.Close()
       Catch ex As Exception
 
+      Finally
+        If reader IsNot Nothing Then
+          reader.Close()
+        End If
       End Try
 
       '   UI
