@@ -62,6 +62,8 @@ Friend Class NewHampshireUiReport : Inherits MagneticMediaReport
 
                         xmlRE2.BuildWorksheetOutput()
                         r1 = xmlRE2.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
 
