@@ -95,6 +95,7 @@ Friend Class NewHampshireWageReport
         If Me.PromptDates("") = Windows.Forms.DialogResult.OK Then
             Dim setupForm As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
             Call setupForm.ShowDialog()
+            Call setupForm.Dispose()
         End If
 
     End Sub
@@ -108,6 +109,7 @@ Friend Class NewHampshireWageReport
             Me.ApplyLateTotals()
             Me.ShowDisplayWindow(False)
         End If
+        Call setupForm.Dispose()
 
 
     End Sub
