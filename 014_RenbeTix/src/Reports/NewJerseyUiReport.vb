@@ -49,6 +49,8 @@ Friend Class NewJerseyUiReport : Inherits MagneticMediaReport
 
                         xmlRE.BuildWrReport()
                         r1 = xmlRE.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
 
@@ -207,7 +209,7 @@ Friend Class NewJerseyUiReport : Inherits MagneticMediaReport
         End If
         s.Insert(1, gFN)
         '//Insert Name
-        s.Insert(10, gResults.ToUpper.PadRight(30, " "c))
+        s.Insert(10, gResults.ToUpper.PadRight(30, " "c).Substring(0, 30))
 
         'Wages
         gFN = reNode.SelectSingleNode("UIWages").InnerText
