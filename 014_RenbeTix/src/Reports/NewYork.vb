@@ -101,6 +101,8 @@ Namespace Reports
 				objSR.Close()
 			Catch e As Exception
 				' problem reading file
+			Finally
+				If objSR IsNot Nothing Then objSR.Close()
 			End Try
 
 			'return the number of pages
@@ -501,7 +503,7 @@ Namespace Reports
 			Dim intChildCount As Integer
 			Dim tmpVal As String
 			Dim xmlRow As XmlElement = Document.CreateElement("Record")
-			Dim xmlDetail As XmlElement = Document.CreateElement("Record")
+			Dim xmlDetail As XmlElement = Document.CreateElement("RecordType")
 			xmlDetail.InnerText = "F"
 			xmlRow.AppendChild(xmlDetail)
 
@@ -679,6 +681,8 @@ Namespace Reports
 				objSR.Close()
 			Catch e As Exception
 				' problem reading file
+			Finally
+				If objSR IsNot Nothing Then objSR.Close()
 			End Try
 
 			LastPage2 = intPageCount
@@ -893,6 +897,8 @@ Namespace Reports
 				objSR.Close()
 			Catch e As Exception
 				' problem reading file
+			Finally
+				If objSR IsNot Nothing Then objSR.Close()
 			End Try
 			'Returns the last page of the XML.
 			LastPage2 = intPageCount
