@@ -52,6 +52,9 @@ Friend Class NewYorkUiReport : Inherits MagneticMediaReport
 
                         xmlRE.BuildReportXml22()
                         r1 = xmlRE.RpXML
+                    Else
+                        ReportLogger.WriteLine("  Error: Company could not be opened.")
+                        Continue For
                     End If
                 End If
 
