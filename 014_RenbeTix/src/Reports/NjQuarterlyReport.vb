@@ -109,10 +109,11 @@ Friend Class NjQuarterlyReport
 		'   Launch the report setup window
 		If PromptDates("") = DialogResult.OK Then
 
-			Dim frmRxTX_XX_SetupInst As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
+			Using frmRxTX_XX_SetupInst As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
 
 			'Launch report setup window
 			frmRxTX_XX_SetupInst.ShowDialog()
+			End Using
 
 		End If
 
@@ -125,7 +126,7 @@ Friend Class NjQuarterlyReport
 	'==========================================================================================
 	Private Sub mehCallSetup() Handles bf_Display.ClickSetup
 
-		Dim frmRxTX_XX_SetupInst As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
+		Using frmRxTX_XX_SetupInst As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
 
 		' Stored settings are reapplied and the display refreshed only when the setup dialog
 		' returns OK. A cancel leaves the document as built.
@@ -137,6 +138,7 @@ Friend Class NjQuarterlyReport
 			ShowDisplayWindow(False)
 
 		End If
+		End Using
 
 	End Sub
 
