@@ -57,6 +57,8 @@ Friend Class NorthCarolinaLabelWriter
 
 
         Catch xcpt As Exception
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
         ' Always exactly six characters. Shorter remitter numbers get leading spaces and longer
