@@ -228,6 +228,8 @@ Friend Class NorthCarolinaMagneticMediaForm
             MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", _
             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex As Exception
+        Finally
+            If SR IsNot Nothing Then SR.Close()
         End Try
 
         '////////////////////////////////////////////////////////////////////////
