@@ -113,7 +113,7 @@ Friend Class NorthDakotaMagneticMediaForm
         Dim PgCount As Integer      ' Total number of pages
         Dim SubPgCount As Integer   ' Total companies printed on a page.
         Dim E1 As ArrayList
-        Dim SR As System.IO.StreamReader    ' Reads the source magnetic media file as a text stream
+        Dim SR As System.IO.StreamReader = Nothing    ' Reads the source magnetic media file as a text stream
         Dim S As String = ""
         Dim ERecord As EmployerType
 
@@ -238,6 +238,10 @@ Friend Class NorthDakotaMagneticMediaForm
             MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", _
             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex As Exception
+        Finally
+            If SR IsNot Nothing Then
+                SR.Close()
+            End If
         End Try
 
         '////////////////////////////////////////////////////////////////////////
