@@ -93,8 +93,9 @@ Friend Class NorthDakotaWageReport
 
         ' Give the user a Ui Setup Dialog
         If Me.PromptDates("") = Windows.Forms.DialogResult.OK Then
-            Dim setupForm As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
-            Call setupForm.ShowDialog()
+            Using setupForm As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
+                Call setupForm.ShowDialog()
+            End Using
         End If
 
     End Sub
@@ -105,11 +106,12 @@ Friend Class NorthDakotaWageReport
     ''' as built.
     ''' </summary>
     Private Sub New_DisplayIni() Handles bf_Display.ClickSetup
-        Dim setupForm As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
+        Using setupForm As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
         If setupForm.ShowDialog = Windows.Forms.DialogResult.OK Then
             Me.ApplyNdTotals()
             Me.ShowDisplayWindow(False)
         End If
+        End Using
 
 
     End Sub
