@@ -308,6 +308,9 @@ Friend Class NotesReport
         Dim yPos As Single
         Dim gGraphics As Graphics
         
+        If bf_Display IsNot Nothing AndAlso Not bf_Display.Visible Then
+            bf_Display.Dispose()
+        End If
         bf_Display = New frmRxDisplay
         ' These Graphics are used only to measure words in BodyFont.
         gGraphics = bf_Display.ppv.CreateGraphics
@@ -394,6 +397,8 @@ Friend Class NotesReport
                 End If
             End If
         Next
+        
+        gGraphics.Dispose()
         
         ' Words after the last paragraph end are still in strTemp and form the final line.
         If strTemp.Length > 0 Then
