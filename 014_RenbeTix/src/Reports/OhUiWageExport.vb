@@ -24,6 +24,9 @@ Inherits MagneticMediaReport
         ' The record stays 275 characters only while each inserted value fits its field. PadLeft
         ' never shortens a value, so an overlong one shifts every later position.
         RecordLength = 275
+        ' The amounts come from Format in the machine's culture, so its decimal separator is the
+        ' one the builders drop.
+        DecimalSeparator = CChar(System.Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator)
     End Sub
 
 #End Region
@@ -57,6 +60,8 @@ Inherits MagneticMediaReport
                         cReport.SetDates(PeriodStart, PeriodEnd)
                         cReport.BuildReport()
                         XmlDoc = cReport.RpXML
+                    Else
+                        Continue For
                     End If
 
                 End If
@@ -173,12 +178,12 @@ Inherits MagneticMediaReport
         sBuilder.Insert(1, wsValue)
         sBuilder.Remove(12, 14)
         wsValue = xmlDoc.SelectSingleNode("//WageList/UIWages").InnerText
-        wsValue = wsValue.Replace(".", "")
+        wsValue = wsValue.Replace(CStr(DecimalSeparator), "")
         wsValue = wsValue.PadLeft(14, PadChar)
         sBuilder.Insert(12, wsValue)
         sBuilder.Remove(26, 14)
         wsValue = xmlDoc.SelectSingleNode("//WageList/UIWages").InnerText
-        wsValue = wsValue.Replace(".", "")
+        wsValue = wsValue.Replace(CStr(DecimalSeparator), "")
         wsValue = wsValue.PadLeft(14, PadChar)
         sBuilder.Insert(26, wsValue)
         ' ReservedTotalA adds the covered wages (UIWages) of every company. The file total writes
@@ -186,13 +191,13 @@ Inherits MagneticMediaReport
         ReservedTotalA += CLng(wsValue)
         sBuilder.Remove(40, 14)
         wsValue = xmlDoc.SelectSingleNode("//WageList/UIExcessWages").InnerText
-        wsValue = wsValue.Replace(".", "")
+        wsValue = wsValue.Replace(CStr(DecimalSeparator), "")
         wsValue = wsValue.PadLeft(14, PadChar)
         sBuilder.Insert(40, wsValue)
         ReservedTotalB += CLng(wsValue)
         sBuilder.Remove(54, 14)
         wsValue = xmlDoc.SelectSingleNode("//WageList/UITaxableWages").InnerText
-        wsValue = wsValue.Replace(".", "")
+        wsValue = wsValue.Replace(CStr(DecimalSeparator), "")
         wsValue = wsValue.PadLeft(14, PadChar)
         sBuilder.Insert(54, wsValue)
         ReservedTotalC += CLng(wsValue)
@@ -205,7 +210,7 @@ Inherits MagneticMediaReport
 
         sBuilder.Remove(87, 13)
         wsValue = xmlDoc.SelectSingleNode("//UIData/UI_TaxDue").InnerText
-        wsValue = wsValue.Replace(".", "").PadLeft(13, PadChar)
+        wsValue = wsValue.Replace(CStr(DecimalSeparator), "").PadLeft(13, PadChar)
         sBuilder.Insert(87, wsValue)
         ' Three unused fields, at 111, 122 and 133, are filled with PadChar.
         sBuilder.Remove(111, 11)
@@ -216,7 +221,7 @@ Inherits MagneticMediaReport
         sBuilder.Insert(133, New String(PadChar, 41))
         sBuilder.Remove(174, 11)
         wsValue = xmlDoc.SelectSingleNode("//UIData/UI_TotalAmountDue").InnerText
-        wsValue = wsValue.Replace(".", "")
+        wsValue = wsValue.Replace(CStr(DecimalSeparator), "")
         wsValue = wsValue.PadLeft(11, PadChar)
         sBuilder.Insert(174, wsValue)
         sBuilder.Remove(185, 41)
