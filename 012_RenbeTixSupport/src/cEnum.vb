@@ -5499,6 +5499,7 @@ Public Class cEnum
         TaxReports = PyAgReports
         TaxReportsAR = PyAgReports
         TaxReportsAK = PyAgReports
+        TaxReportsAL = PyAgReports
         Tx_MA_Form1 = PyAgReports
         Tx_MD_MW508 = PyAgReports
         TX_MD_OUI15 = PyAgReports
