@@ -121,6 +121,15 @@ Friend Class clsRpTax
 
     End Sub
 
+    ''' <summary>
+    ''' The upper bound for an Id-indexed array from a MAX(Id) result. An empty table gives
+    ''' DBNull, and then a single slot 0.
+    ''' </summary>
+    Private Shared Function MaxId(ByVal ao_Value As Object) As Integer
+        If ao_Value Is Nothing OrElse IsDBNull(ao_Value) Then Return 0
+        Return CInt(ao_Value)
+    End Function
+
     Friend Shared Function PyAddup( _
           ByVal ad_DateStart As Date, _
           ByVal ad_DateEnd As Date, _
@@ -171,11 +180,11 @@ Friend Class clsRpTax
 
         ' Redim the array for this company
         lo_Cmd.CommandText = "SELECT MAX(Id) FROM aCoInc"
-        ' The array upper bound is MAX(Id), so every Id fits as a direct index. This assumes the
-        ' table has rows: on an empty table MAX returns NULL, and CInt cannot convert it.
-        ReDim lstr_PyAddup.IncData(CInt(lo_Cmd.ExecuteScalar))
+        ' The array upper bound is MAX(Id), so every Id fits as a direct index. On an empty table
+        ' MAX returns NULL, which gives a single slot 0.
+        ReDim lstr_PyAddup.IncData(MaxId(lo_Cmd.ExecuteScalar))
         lo_Cmd.CommandText = "SELECT MAX(Id) FROM aCoDed"
-        ReDim lstr_PyAddup.DedData(CInt(lo_Cmd.ExecuteScalar))
+        ReDim lstr_PyAddup.DedData(MaxId(lo_Cmd.ExecuteScalar))
         'Initialize the 941 data array
         ReDim lstr_PyAddup.Daily941(2, 31)
 
@@ -517,13 +526,13 @@ Friend Class clsRpTax
 
         ' Redim the CoDpo Array
         lo_Cmd.CommandText = "SELECT MAX(Id) FROM aCoDpo"
-        ReDim lpmt_Addup.CoDpoData(CInt(lo_Cmd.ExecuteScalar))
+        ReDim lpmt_Addup.CoDpoData(MaxId(lo_Cmd.ExecuteScalar))
         For lintI = 0 To lpmt_Addup.CoDpoData.GetUpperBound(0)
             ' Redim the CoDpoLine Array
             lo_Cmd.CommandText = "SELECT MAX(Id) FROM aCoDpoLine"
             ' Every CoDpo slot gets a LineData array sized to the table-wide MAX(Id) of
             ' aCoDpoLine. This is because the line Id, not a per-deposit position, is the index.
-            ReDim lpmt_Addup.CoDpoData(lintI).LineData(CInt(lo_Cmd.ExecuteScalar))
+            ReDim lpmt_Addup.CoDpoData(lintI).LineData(MaxId(lo_Cmd.ExecuteScalar))
         Next
 
         ' CoDpo Accumulation
@@ -603,11 +612,11 @@ Friend Class clsRpTax
 
         ' Redim the array CoCmp
         lo_Cmd.CommandText = "SELECT MAX(Id) FROM aCoCmp"
-        ReDim lpa_Addup.CmpData(CInt(lo_Cmd.ExecuteScalar))
+        ReDim lpa_Addup.CmpData(MaxId(lo_Cmd.ExecuteScalar))
 
         ' Redim the array CoTax
         lo_Cmd.CommandText = "SELECT MAX(Id) FROM aCoTax"
-        ReDim lpa_Addup.TaxData(CInt(lo_Cmd.ExecuteScalar))
+        ReDim lpa_Addup.TaxData(MaxId(lo_Cmd.ExecuteScalar))
 
         ' Initialize the 945 data array
         ReDim lpa_Addup.Daily945(11, 31)
