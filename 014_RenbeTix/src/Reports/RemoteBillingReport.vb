@@ -8,8 +8,8 @@ Friend Class RemoteBillingReport : Inherits ReportPrinterBase
 
 	Private Shared _reportTitle As String = "Remote Data Billing Report"
 	''' <summary>
-	''' Evaluated once, when the class is first used, and then shared by every instance and by
-	''' HasBillingPermission.
+	''' Evaluated when the class is first used, and read again for the user now logged on by each
+	''' new instance and by HasBillingPermission.
 	''' </summary>
 	Private Shared _hasPermission As Boolean = (AppState.Session2.Permissions.Checked(cEnum.UserPermission.accHasRemote))
 	Public Sub New()
@@ -17,6 +17,7 @@ Friend Class RemoteBillingReport : Inherits ReportPrinterBase
 
 		MyBase.Identifier2 = cEnum.RpIdentifier.RemoteBilling
 		MyBase.ReportTitle = RemoteBillingReport._reportTitle
+		RemoteBillingReport._hasPermission = AppState.Session2.Permissions.Checked(cEnum.UserPermission.accHasRemote)
 		MyBase.CanChangeLayout = RemoteBillingReport._hasPermission
 		MyBase.AllowableDates2 = cEnum.RpAllowableDates.anyFromPast
 		MyBase.DefaultDates2 = cEnum.RpDefaultDates.lastMonth
@@ -33,6 +34,7 @@ Friend Class RemoteBillingReport : Inherits ReportPrinterBase
 	End Function
 
 	Public Shared Function HasBillingPermission() As Boolean
+		RemoteBillingReport._hasPermission = AppState.Session2.Permissions.Checked(cEnum.UserPermission.accHasRemote)
 		HasBillingPermission = RemoteBillingReport._hasPermission
 	End Function
 
