@@ -188,7 +188,7 @@ Namespace RenbeTix.Invoice
                 'Get the invoice
                 ii_Id = CInt(DaR("Id"))
                 ie_Status = CType(DaR("Status"), Status)
-                is_ExternalNote = CStr(DaR("ExternalNote"))
+                is_ExternalNote = DaR("ExternalNote").ToString()
                 is_InvoiceNumber = CStr(DaR("InvoiceNumber"))
                 is_Suffix = CStr(DaR("Suffix"))
                 id_InvoiceDate = CDate(DaR("InvoiceDate"))
