@@ -67,17 +67,16 @@ Namespace Reports
                         xLocation += (Layout.BodyHeight * RecLength)
                     End If
 
-                    RecLength = 0
-
                     'Check for a page break
                     If xLocation > (Layout.BreakPosition - 15) Then
                         ' Reached when this record's bottom passes BreakPosition less 15. The test
                         ' comes after the advance and before CreateSection2, so the record that
                         ' crossed the limit goes on the new page.
                         tmpPage += 1
-                        xLocation = Layout.StartPosition
+                        xLocation = Layout.StartPosition + (Layout.BodyHeight * RecLength)
                         Me.StartPage3(tmpPage)
                     End If
+                    RecLength = 0
                     CreateSection2(elNew)
                 Loop
             Catch ex As Exception
@@ -396,15 +395,15 @@ Namespace Reports
                             xLocation += (Layout.BodyHeight * RecLength)
                     End Select
 
-                    RecLength = 0
                     'Check for a page break
                     If xLocation + (Layout.BodyHeight * 4) > Layout.BreakPosition Then
                         ' Reached when fewer than four BodyHeight lines remain below this record.
                         ' The record that triggered it goes on the new page.
                         tmpPage += 1
-                        xLocation = Layout.StartPosition
+                        xLocation = Layout.StartPosition + (Layout.BodyHeight * RecLength)
                         Me.StartPage3(tmpPage)
                     End If
+                    RecLength = 0
                     CreateSection2(elNew)
 
                 Loop
@@ -630,15 +629,15 @@ Namespace Reports
                             RecLength = 9
                             xLocation += (Layout.BodyHeight * RecLength)
                     End Select
-                    RecLength = 0
                     'Check for a page break
                     If xLocation > (Layout.BreakPosition) Then
                         ' No margin here: a break comes only once the record's bottom passes
                         ' BreakPosition itself.
                         tmpPage += 1
-                        xLocation = Layout.StartPosition
+                        xLocation = Layout.StartPosition + (Layout.BodyHeight * RecLength)
                         Me.StartPage3(tmpPage)
                     End If
+                    RecLength = 0
                     CreateSection2(elNew)
 
                 Loop
