@@ -332,4 +332,25 @@ Public Class ReportsTests
             Assert.Equal(cEnum.Status.Active, lo_Item.Status)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AnEmployeeSetupWithIncomesOverTwoPagesAndALeaveButNoDirectDepositEnds()
+        ' Incomes enough to run past the first continuation page, one leave, no direct deposit.
+        Dim lo_Em As New Employee()
+        lo_Em.Name.First = "Ann"
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        Dim li_IdEm As Integer = LastId("aEm")
+        For li_I As Integer = 1 To 150
+            Exec("INSERT INTO aEmInc (IdEm, IdCoInc, Calculation, Rate, Basis, Flags) VALUES (?, ?, ?, 20, 0, ?)", _
+                 li_IdEm, LastId("aCoInc"), CInt(cEnum.IncCalculation.Hourly), New String("0"c, 70))
+        Next
+        Exec("INSERT INTO aEmLv (IdCoLv, IdEm, Status, UseOrLoseAdjustment, BeginningBalance, Rate, MaxBalance, MaxCarryOver, AccrueDate) " & _
+             "VALUES (?, ?, 1, 0, 0, 0, -1, -1, ?)", LastId("aCoLv"), li_IdEm, #1/1/1753#)
+        Dim lo_Report As New EmployeeSetupReport()
+        Dim lo_Build As Threading.Tasks.Task = Threading.Tasks.Task.Run(Sub() lo_Report.LoadEmployeeReport(li_IdEm))
+        Assert.True(lo_Build.Wait(60000), "the report keeps adding pages")
+        Assert.Equal(150, ReportDocument(lo_Report).SelectNodes("//Incomes/Income").Count)
+        Assert.Equal(1, ReportDocument(lo_Report).SelectNodes("//Leaves/*").Count)
+    End Sub
 End Class
