@@ -165,7 +165,7 @@ Friend Class LocalTaxByEmployeeReport
 								"INNER JOIN aPyDed ON aPy.Id=aPyDed.IdPy " & _
 								"WHERE aPyDed.IdCoDed = " & IdRef & " " & _
 								"AND aPy.Status = " & cEnum.PySts.Checks & " " & _
-								"AND aPy.PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+								"AND aPy.PayDate BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "# " & _
 								"GROUP BY aEm.Id, aEm.Prefix, aEm.FirstName, aEm.MiddleName, " & _
 								"aEm.LastName, aEm.Suffix, aEm.SSAN, aEm.ListPosition " & _
 								"ORDER BY aEm.ListPosition"
@@ -563,7 +563,7 @@ Friend Class LocalTaxByEmployeeAddressReport
 								"INNER JOIN aPyDed ON aPy.Id=aPyDed.IdPy " & _
 								"WHERE aPyDed.IdCoDed = " & IdRef & " " & _
 								"AND aPy.Status = " & cEnum.PySts.Checks & " " & _
-								"AND aPy.PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+								"AND aPy.PayDate BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "# " & _
 								"GROUP BY aEm.Id, aEm.Prefix, aEm.FirstName, aEm.MiddleName, " & _
 								"aEm.LastName, aEm.Suffix, aEm.Street1, aEm.Street2, " & _
 								"aEm.City, aEm.State, aEm.PostalCode, aEm.IncludeCountry, " & _
