@@ -353,4 +353,20 @@ Public Class ReportsTests
         Assert.Equal(150, ReportDocument(lo_Report).SelectNodes("//Incomes/Income").Count)
         Assert.Equal(1, ReportDocument(lo_Report).SelectNodes("//Leaves/*").Count)
     End Sub
+    Public Sub UnderADayFirstCultureLeaveEarnedBeforeTheDateCountsInTheBalance()
+        ' 3 April 2009 is 03/04/2009 in en-GB; the leave earned on 20 March is before it.
+        Exec("INSERT INTO aEm (Status, LastName, Frequency) VALUES (1, 'Lee', ?)", CInt(cEnum.Frequency.Weekly))
+        Dim li_IdEm As Integer = LastId("aEm")
+        Dim li_IdLv As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoLv"))
+        Exec("INSERT INTO aPy (IdEm, Status, PayDate, Weeks, Switches) VALUES (?, 1, ?, 1, '00')", li_IdEm, New Date(2009, 3, 20))
+        Exec("INSERT INTO aPyLv (IdPy, IdCoLv, UseEarn, Amount) VALUES (?, ?, 1, 4)", LastId("aPy"), li_IdLv)
+        Dim lo_Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Assert.Equal(4D, New LeaveBalance(li_IdLv, li_IdEm, New Date(2009, 4, 3)).TotalEarned)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = lo_Culture
+        End Try
+    End Sub
+
 End Class
