@@ -369,4 +369,10 @@ Public Class ReportsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheLeaveBalancesOnlyWithLeaveAndNoLeaveColumnsListsNoEmployee()
+        Exec("DELETE FROM aRpItem WHERE RpIdentifier = ?", CInt(cEnum.RpIdentifier.LV_Balances))
+        ReportPrinterBase.WriteDefaultSetting(cEnum.RpIdentifier.LV_Balances, "Include Only with Leave", "1")
+        Assert.Empty(CType(Invoke(New LeaveBalancesReport(), "GetEmployeeIds"), List(Of Integer)))
+    End Sub
 End Class
