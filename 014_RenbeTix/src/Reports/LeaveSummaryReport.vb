@@ -378,7 +378,7 @@ Partial Friend Class LeaveSummaryReport
         Dim blnInUl As Boolean
 
         Dim bf_RpFl As New cRpFile(Identifier2)
-        Dim bf_Sw As System.IO.StreamWriter
+        Dim bf_Sw As System.IO.StreamWriter = Nothing
 
         Dim f_Ds As String
         Dim f_Tx As String
@@ -519,6 +519,8 @@ Partial Friend Class LeaveSummaryReport
             MessageBox.Show("Access to the file was denied", "Access Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch Ex As Exception
             MessageBox.Show(Ex.ToString)
+        Finally
+            If bf_Sw IsNot Nothing Then bf_Sw.Close()
         End Try
 
     End Sub
