@@ -572,7 +572,7 @@ Friend Class LocalWithholdingReport
 
     Dim clsFile As New cRpFile(Identifier2)
 
-    Dim sList As System.IO.StreamWriter
+    Dim sList As System.IO.StreamWriter = Nothing
 
     Dim sFileHdrD As String
     Dim sFileHdrQ As String
@@ -649,6 +649,8 @@ Friend Class LocalWithholdingReport
     Catch ex As Exception
       ' Any other failure shows the full exception text.
       MessageBox.Show(ex.ToString)
+    Finally
+      If sList IsNot Nothing Then sList.Close()
     End Try
 
   End Sub
