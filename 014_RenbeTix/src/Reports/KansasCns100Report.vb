@@ -73,6 +73,7 @@ Friend Class KansasCns100Report
 			Me.UpdateTotals()
 			Me.ShowDisplayWindow(False)
 		End If
+		f.Dispose()
 	End Sub
 
 	Public Sub RunReport()
