@@ -140,7 +140,7 @@ Friend Class UiWageFileBuilder     'GAUCT
 		BuildHeaderRecord.Insert(9, s)
 
 		'Tax Year
-		BuildHeaderRecord.Insert(10, "2009")
+		BuildHeaderRecord.Insert(10, PeriodEnd.Year.ToString)
 
 		'Employees In Month 1
 		s = nd.SelectSingleNode("//EmployeeCount/Month1").InnerText
@@ -217,7 +217,7 @@ Friend Class UiWageFileBuilder     'GAUCT
 		rec.Insert(1, s)
 
 		'Tax Year
-		rec.Insert(9, "2009")
+		rec.Insert(9, PeriodEnd.Year.ToString)
 
 		'Tax Quarter
 		s = companyDoc.SelectSingleNode("//ReportPeriod/Quarter").InnerText
