@@ -338,7 +338,7 @@ Friend Class ArkansasWageReport
 		Dim sb As New System.Text.StringBuilder(New String(" "c, 137))
 		sb.Insert(0, "1E") 'T1
 
-		sb.Insert(2, "2009") 'T2
+		sb.Insert(2, PeriodEnd.Year.ToString) 'T2
 
 		zSSAN = xCo.SelectSingleNode("//Company/FEIN").InnerText
 		' An invalid FEIN is logged but still written. It is padded to 9 characters and never cut.
