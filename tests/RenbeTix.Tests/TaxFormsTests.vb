@@ -315,4 +315,22 @@ Public Class TaxFormsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TheMinnesotaWageFileTakesAThreeCharacterUiAccount()
+        Dim lo_Report As New MinnesotaW2Report()
+        Dim lf As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        ' A Minnesota wage list's company, whose UI account has three characters, and its employee.
+        Dim lo_Doc As New Xml.XmlDocument()
+        lo_Doc.LoadXml("<Report><TaxState>MN</TaxState><Company><StateAccountUI>123</StateAccountUI></Company>" &
+            "<ReportPeriod><Quarter>1</Quarter><DateEnd>2009-03-31</DateEnd></ReportPeriod><Employee><SSAN>234-56-7890</SSAN>" &
+            "<LastName>Lee</LastName><FirstName>Ann</FirstName><MiddleName>B</MiddleName><Suffix></Suffix>" &
+            "<Address><Street1>1 Main St</Street1><Street2></Street2><City>Duluth</City><State>MN</State><PostalCode>55802</PostalCode>" &
+            "<UseCountryCode>False</UseCountryCode></Address><UIWages>1234.56</UIWages><DateHired>1753-01-01</DateHired>" &
+            "<DateTerminated>1753-01-01</DateTerminated><Month1>1</Month1><Month2>1</Month2><Month3>1</Month3><Hours>100</Hours>" &
+            "<Officer>False</Officer></Employee></Report>")
+        Dim ls_Record As String = GetType(MinnesotaW2Report).GetMethod("Print_RS_Employee", lf).Invoke(lo_Report, New Object() {lo_Doc, lo_Doc.SelectSingleNode("//Employee")}).ToString()
+        ' The account, padded to eight from position 248; the tax rate area after it is blank.
+        Assert.Equal("00000123    ", ls_Record.Substring(247, 12))
+    End Sub
+
 End Class
