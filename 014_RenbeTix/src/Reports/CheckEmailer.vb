@@ -168,10 +168,10 @@ Friend Class CheckEmailer
                     deposit.itv()
 
                     ' Unlike paychecks and 1099 payments, the account's last number is saved here
-                    ' before the message is sent. A failed send then restores only the deposit
-                    ' record's number, and the account stays advanced. Example: with last 1000 and
-                    ' step 1, a failed send puts the deposit back to its old number, but the next
-                    ' payee gets 1002.
+                    ' before the message is sent. A failed send then restores both the deposit
+                    ' record's number and the account's last number. Example: with last 1000 and
+                    ' step 1, a failed send puts the deposit back to its old number, and the next
+                    ' payee gets 1001.
                     checkAccount.LastCheckNumber = newNumber
                     checkAccount.SaveCheckNumber()
                     numbered = True
@@ -320,6 +320,8 @@ Friend Class CheckEmailer
                 Case Support.cEnum.CkFamily.Deposit, Support.cEnum.CkFamily.Payment
                     deposit.CheckNumber = oldNumber
                     deposit.itv()
+                    checkAccount.LastCheckNumber = newNumber - numberStep
+                    checkAccount.SaveCheckNumber()
             End Select
         End If
 
@@ -903,7 +905,7 @@ Friend Class CheckEmailer
         ' Recipient information
         sb.Append(tableTag)
         sb.Append("<TR>" & lineEnd)
-        sb.Append(cell50 & "<B>" & FixHtml(payee.Name.FormattedAs(AppState.Session2.CompanyFormats.GetSetting("Summary Options", "Form  Name Format", 23))) & "<B></TD>" & lineEnd)
+        sb.Append(cell50 & "<B>" & FixHtml(payee.Name.FormattedAs(AppState.Session2.CompanyFormats.GetSetting("Summary Options", "Form 1099 Name Format", 23))) & "<B></TD>" & lineEnd)
         sb.Append(cell15 & "Pay Date:</TD>" & lineEnd)
         sb.Append(cell15 & Format(pay.PayDate, AppState.Session2.CompanyFormats.DateFormat) & "</TD>" & lineEnd)
         sb.Append("</TR>" & lineEnd)
@@ -1402,11 +1404,11 @@ Friend Class CheckEmailer
         End If
 
         'Message
-        If AppState.Session2.CompanyFormats.GetSetting("Summary Options", "Form 1099 Include Message", "0") Then
+        If AppState.Session2.CompanyFormats.GetSetting("Summary Options", "Payment Include Message", "0") Then
             ' Get setting option
             Select Case dpo.MsgOption
-                ' This section is switched on by the "Form 1099 Include Message" setting, the same
-                ' one the 1099 body uses. Option 1 picks the deposit or payment message by the
+                ' This section is switched on by the "Payment Include Message" setting, like the
+                ' payment memo. Option 1 picks the deposit or payment message by the
                 ' payee's tax or deduction kind. Option 2 always loads the file under the Payment
                 ' family.
                 Case 0 : text = ""
