@@ -314,12 +314,14 @@ Namespace Reports
             End If
 
             ' A record always ends up with at least one line. When none are held, a default line
-            ' titled after the record is created. That line is not added to LineAL.
+            ' titled after the record is created. That line is added to LineAL.
             If Me.pal_CoDpoLine.Count = 0 Then
                 lo_CoDeposit = New DpoLineRecord
                 lo_CoDeposit.IdCoDpo = ibDpoId
                 lo_CoDeposit.Title = ips_Title
                 lo_CoDeposit.Save()
+                lo_CoDeposit.Index = 1
+                Me.pal_CoDpoLine.Add(lo_CoDeposit)
             Else
                 For Each lo_CoDeposit In Me.pal_CoDpoLine
                     ' Lines are re-pointed at this Id on every save, which new records need
