@@ -228,4 +228,27 @@ Public Class CheckDepositWageTests
         Dim ls_Header As String = Array.Find(File.ReadAllLines(lo_Org.DDFileSpec), Function(ls) ls.StartsWith("5"))
         Assert.Equal("ACME TOOLS INCOR" & New String(" "c, 20), ls_Header.Substring(4, 36))
     End Sub
+
+    <Fact>
+    Public Sub ADepositSummaryThatCannotBeEmailedLeavesTheAccountsLastNumberAsItWas()
+        ' The seeded Form 941 deposit type, with no e-mail address, paid from the checking account.
+        Dim li_IdCkAct As Integer = CheckingAccount()
+        Exec("UPDATE aCoDpo SET IdCkAct = ?, CheckMemoUI = '', CheckMemoWH = '', DDBankACH = '', DDAccount = '', DDTransactionCode = 22, " & _
+             "DDIdNumber = '', DDRelatedInfo = '', MsgFile = '' WHERE IdCkAct IS NULL", li_IdCkAct)
+        Exec("UPDATE aCkAct SET LastCheckNumber = 1000 WHERE Id = ?", li_IdCkAct)
+        Dim lo_Deposit As New TaxDeposit(CInt(Scalar("SELECT Id FROM aCoDpo WHERE Anchor = ? AND TaxState = '**'", CInt(cEnum.DpoAnchor.Form941))))
+        lo_Deposit.PaymentAmount = 100D
+        lo_Deposit.Save()
+
+        ' Email Summaries with numbers assigned: the send fails for want of an address.
+        Dim lo_Type As New CheckXmlBuilder.CkType
+        lo_Type.IdRecord = lo_Deposit.Id
+        lo_Type.Family = cEnum.CkFamily.Deposit
+        Dim lo_Emailer As New CheckEmailer(New RenbeTix.Check.cCkAct(AppState.Company.Connection, li_IdCkAct))
+        Dim lo_Result As CheckEmailer.ResultType = CType(GetType(CheckEmailer).GetMethod("EmailCheck", BindingFlags.Instance Or BindingFlags.NonPublic) _
+            .Invoke(lo_Emailer, New Object() {lo_Type, True, True}), CheckEmailer.ResultType)
+
+        Assert.Equal("Failed: No Payee Address", lo_Result.Status)
+        Assert.Equal(1000, CInt(Scalar("SELECT LastCheckNumber FROM aCkAct WHERE Id = ?", li_IdCkAct)))
+    End Sub
 End Class
