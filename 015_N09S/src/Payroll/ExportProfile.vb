@@ -828,7 +828,7 @@ Friend Class ExportProfile
                     sDpoTitle = CStr(cDataRow.Item("TitleDpo"))
                 Next
                 If bNetPay Then
-                    cExAccount = New clsExAccount(_identifier, iCategory, ExFamily.DepositAmount, iIdDpo, "Payment Amount", sDpoTitle)
+                    cExAccount = New clsExAccount(_identifier, iCategory, ExFamily.DepositAmount, iIdDpo, "Deposit Amount", sDpoTitle)
                     alDpoDed.Add(cExAccount)
                 End If
                 For Each cDataRowDpo In cDataTable.Rows
