@@ -68,22 +68,22 @@ Friend Class LegacyWageImporter
                     lngXPosition = lngXPosition + (Layout.BodyHeight * intPosition)
                 End If
 
-                intPosition = 0
-
                 'Checks for the end of the page according to the Physical page size 
                 If lngXPosition + (Layout.BodyHeight * 6) > Layout.BreakPosition Then
 
                     ' The check runs after this record's height is added and keeps room for one
                     ' more six-line record. When it trips, the new page starts before the append,
-                    ' so this record opens the new page and the position restarts without its
-                    ' height.
+                    ' so this record opens the new page and the position restarts just below this
+                    ' record.
                     intPageNumber = intPageNumber + 1
-                    lngXPosition = Layout.StartPosition
+                    lngXPosition = Layout.StartPosition + (Layout.BodyHeight * intPosition)
 
                     'Adds any required Page Break elements
                     StartPage3(intPageNumber)
 
                 End If
+
+                intPosition = 0
 
                 'Builds the XML
                 AppendRecord(valueElement)
