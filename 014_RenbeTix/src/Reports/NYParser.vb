@@ -75,14 +75,14 @@ Namespace Reports
                         recordCount = 5
                         dtPrint += (Layout.BodyHeight * (recordCount)) 'increase print pointer!
                     End If
-                    recordCount = 0
                     ' The pointer is advanced before this test, so the record that crosses
                     ' BreakPosition is the one that triggers the new page. After the reset, that
-                    ' record's own height is not added to the new page's count.
+                    ' record's own height is added to the new page's count.
                     If dtPrint > Layout.BreakPosition Then
-                        pageCount += 1 : dtPrint = Layout.StartPosition
+                        pageCount += 1 : dtPrint = Layout.StartPosition + (Layout.BodyHeight * (recordCount))
                         Call StartPage3(pageCount)
                     End If
+                    recordCount = 0
                     ImportRcd(objxmlRecord)
                 End While
                 objReader.Close()
@@ -534,7 +534,7 @@ Namespace Reports
                     ' hold fewer records. The reserve only affects this test and is never added to
                     ' dtPrint.
                     If dtPrint + (Layout.BodyHeight * iAddHdrRcds) > Layout.BreakPosition Then
-                        pageCount += 1 : dtPrint = Layout.StartPosition
+                        pageCount += 1 : dtPrint = Layout.StartPosition + (Layout.BodyHeight * (7))
                         Call StartPage3(pageCount)
                     End If
                     ImportRcd(objxmlRecord)
@@ -699,11 +699,11 @@ Namespace Reports
                         recordCount = 4
                         dtPrint += (Layout.BodyHeight * (recordCount)) 'increase print pointer!
                     End If
-                    recordCount = 0
                     If dtPrint > Layout.BreakPosition Then
-                        pageCount += 1 : dtPrint = Layout.StartPosition
+                        pageCount += 1 : dtPrint = Layout.StartPosition + (Layout.BodyHeight * (recordCount))
                         Call StartPage3(pageCount)
                     End If
+                    recordCount = 0
                     ImportRcd(objxmlRecord)
                 End While
                 objReader.Close()
