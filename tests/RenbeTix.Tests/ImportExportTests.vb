@@ -447,4 +447,20 @@ Public Class ImportExportTests
         Dim la_Lines() As String = File.ReadAllLines(ls_Out)
         Assert.Equal(la_Lines(1).Split(","c).Length, la_Lines(0).Split(","c).Length)
     End Sub
+
+    <Fact>
+    Public Sub ExportSetupReportBreaksOutByJobClassWhenJobClassTitlesAreChosen()
+        ' Export Job 7 is "Job Class Titles" in the export setup's title list.
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.doi)
+        lo_Profile.WriteSetting("Export Job", "7")
+        lo_Profile.WriteSetting("Include Payroll", "0")
+        lo_Profile.WriteSetting("Include Tax Deposits", "0")
+        lo_Profile.WriteSetting("Include Deduction Payments", "0")
+        lo_Profile.WriteSetting("Include Form 1099", "0")
+        Dim lo_Report As New ExportReport(cEnum.ExIdentifier.doi)
+
+        lo_Report.Run()
+
+        Assert.Equal("Job Class", ReportDocument(lo_Report).SelectSingleNode("//ReportData/Breakout/Break").InnerText)
+    End Sub
 End Class
