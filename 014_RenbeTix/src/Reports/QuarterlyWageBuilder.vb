@@ -47,7 +47,7 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
         Dim intPage As Integer = 1
         Dim nCount As Integer = 0
 
-        Dim objReader As IO.StreamReader
+        Dim objReader As IO.StreamReader = Nothing
         Dim strLine As String
         Dim intStartYpos As Single
         Dim xmlNode As System.Xml.XmlElement = Nothing
@@ -78,15 +78,14 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
                         intStartYpos = intStartYpos + (Layout.BodyHeight * intRecordCode)
                 End Select
 
-                intRecordCode = 0
-
                 ' The break is tested before the append, so the record that crossed BreakPosition
                 ' goes in after StartPage3 starts the next page.
                 If intStartYpos > Layout.BreakPosition Then
                     intPage = intPage + 1
-                    intStartYpos = Layout.StartPosition
+                    intStartYpos = Layout.StartPosition + (Layout.BodyHeight * intRecordCode)
                     StartPage3(intPage)
                 End If
+                intRecordCode = 0
 
                 AppendNodeToParent(xmlNode)
 
@@ -94,6 +93,8 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
             objReader.Close()
         Catch ex As Exception
 
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
 
         ' This is set even after an exception, so it reflects the pages started before reading
