@@ -33,7 +33,7 @@ Namespace Reports
         Friend Sub ParseFile(ByVal filePath As String)
 
             Dim lineCount, pageNumber, recordIndex As Integer
-            Dim reader As IO.StreamReader
+            Dim reader As IO.StreamReader = Nothing
             Dim line As String = ""
             pageNumber = 1
             recordIndex = 0
@@ -76,15 +76,15 @@ Namespace Reports
 
                     End If
 
-                    lineCount = 0
-
                     ' The check runs after this record's height is added, so a record crossing the
                     ' break goes onto the new page.
                     If position > Layout.BreakPosition Then
                         pageNumber += 1
-                        position = Layout.StartPosition
+                        position = Layout.StartPosition + Layout.BodyHeight * lineCount
                         StartPage3(pageNumber)
                     End If
+
+                    lineCount = 0
 
                     AppendRecord(record)
 
@@ -93,6 +93,8 @@ Namespace Reports
                 reader.Close()
 
             Catch ex As System.Exception
+            Finally
+                If reader IsNot Nothing Then reader.Close()
             End Try
 
             ' Set after the Try, so it holds the pages started even if reading stops early.
