@@ -46,7 +46,7 @@ Namespace Reports
             Dim iRecCount As Integer = 0
             Dim iPageCnt As Integer = 1
             Dim iRowCount As Integer
-            Dim srReader As System.IO.StreamReader
+            Dim srReader As System.IO.StreamReader = Nothing
             Dim statusln As String
             Dim elRecord As Xml.XmlElement = Nothing
 
@@ -84,8 +84,6 @@ Namespace Reports
 
                     End If
 
-                    iRowCount = 0
-
 
                     ' Control the number of pages; since wage reports don't have trailers, the
                     ' module will look to see if it can fit an additional 8 rows 
@@ -93,11 +91,13 @@ Namespace Reports
                     If (x + (Layout.BodyHeight * 8)) > Layout.BreakPosition Then
                         ' increment page count
                         iPageCnt += 1
-                        ' reset the control variable to its default setting
-                        x = Layout.StartPosition
+                        ' reset the control variable to its default setting, below this record
+                        x = Layout.StartPosition + Layout.BodyHeight * iRowCount
                         ' start the next page
                         StartPage3(iPageCnt)
                     End If
+
+                    iRowCount = 0
 
                     ' add record to element
                     AddRecord(elRecord)
@@ -108,6 +108,10 @@ Namespace Reports
 
             Catch exp As Exception
 
+            Finally
+                If Not srReader Is Nothing Then
+                    srReader.Close()
+                End If
             End Try
 
             ' Assign the Page Count one time
