@@ -74,8 +74,9 @@ Namespace Reports
       ' record by 24.
       Dim fBodyPosition As Single = Me.Layout.StartPosition
 
+      Dim oSR As StreamReader = Nothing
       Try
-         Dim oSR As StreamReader = New StreamReader(sFileNi)
+         oSR = New StreamReader(sFileNi)
          Dim sLine As String
          While oSR.Peek() >= 0
             sLine = oSR.ReadLine()
@@ -109,21 +110,23 @@ Namespace Reports
                   fBodyPosition += Me.Layout.BodyHeight * nLines
             End Select
 
-            nLines = 0
-
             ' The record's height is added before this check. When one more body line would pass
             ' BreakPosition, a new page starts, and the record just built goes onto that new page.
             If fBodyPosition + Layout.BodyHeight > Me.Layout.BreakPosition Then
                nCurrentPage += 1
-               fBodyPosition = Me.Layout.StartPosition
+               fBodyPosition = Me.Layout.StartPosition + Me.Layout.BodyHeight * nLines
                Me.StartPage3(nCurrentPage)
             End If
+
+            nLines = 0
 
             AddNodeToRecord(oNode)
 
          End While
          oSR.Close()
       Catch exErr As Exception
+      Finally
+         If oSR IsNot Nothing Then oSR.Close()
       End Try
 
       ' Stays 1 when the file fits on one page or cannot be read.
