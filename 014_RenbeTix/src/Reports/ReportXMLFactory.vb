@@ -49,7 +49,7 @@ Namespace Reports
 
             Dim CurrentPageHeight As Single = Layout.StartPosition
 
-            Dim objReader As System.IO.StreamReader
+            Dim objReader As System.IO.StreamReader = Nothing
 
 
             Try
@@ -92,18 +92,17 @@ Namespace Reports
                             CurrentPageHeight = CurrentPageHeight + (Layout.BodyHeight * iPageItemsCount)
                     End Select
 
-                    iPageItemsCount = 0
-
 
                     ' The break is tested after this record's rows are added and before the record
                     ' is appended. A record that runs past BreakPosition is therefore appended
                     ' only after StartPage3 has begun the next page, and the running height
-                    ' restarts at StartPosition.
+                    ' restarts at StartPosition plus that record's rows.
                     If CurrentPageHeight > Layout.BreakPosition Then
                         TotalPages = TotalPages + 1
-                        CurrentPageHeight = Layout.StartPosition
+                        CurrentPageHeight = Layout.StartPosition + (Layout.BodyHeight * iPageItemsCount)
                         StartPage3(TotalPages)
                     End If
+                    iPageItemsCount = 0
 
                     FillReportXML(xnRecord)
 
@@ -112,6 +111,8 @@ Namespace Reports
                 objReader.Close()
             Catch ex As Exception
 
+            Finally
+                If objReader IsNot Nothing Then objReader.Close()
             End Try
 
             ' Set after the Try so the page count is recorded even when reading stops early.
@@ -365,7 +366,7 @@ Namespace Reports
 
             Dim CurrentPageHeight As Single = Layout.StartPosition
 
-            Dim objReader As System.IO.StreamReader
+            Dim objReader As System.IO.StreamReader = Nothing
 
 
             Try
@@ -395,8 +396,6 @@ Namespace Reports
 
                     End Select
 
-                    iPageItemsCount = 0
-
 
                     ' This looks ahead by five rows, the height of the tallest record in this
                     ' format (E). A new page starts as soon as another five-row record might not
@@ -404,9 +403,10 @@ Namespace Reports
                     ' 660 already breaks, because 660 + 50 > 700.
                     If CurrentPageHeight + (Layout.BodyHeight * 5) > Layout.BreakPosition Then
                         TotalPages = TotalPages + 1
-                        CurrentPageHeight = Layout.StartPosition
+                        CurrentPageHeight = Layout.StartPosition + (Layout.BodyHeight * iPageItemsCount)
                         StartPage3(TotalPages)
                     End If
+                    iPageItemsCount = 0
 
                     FillReportXML(xnRecord)
 
@@ -416,6 +416,8 @@ Namespace Reports
 
             Catch ex As Exception
 
+            Finally
+                If objReader IsNot Nothing Then objReader.Close()
             End Try
 
             LastPage2 = TotalPages
@@ -593,7 +595,7 @@ Namespace Reports
 
             Dim CurrentPageHeight As Single = Layout.StartPosition
 
-            Dim objReader As System.IO.StreamReader
+            Dim objReader As System.IO.StreamReader = Nothing
 
 
             Try
@@ -633,14 +635,13 @@ Namespace Reports
 
                     End Select
 
-                    iPageItemsCount = 0
-
 
                     If CurrentPageHeight > Layout.BreakPosition Then
                         TotalPages = TotalPages + 1
-                        CurrentPageHeight = Layout.StartPosition
+                        CurrentPageHeight = Layout.StartPosition + (Layout.BodyHeight * iPageItemsCount)
                         StartPage3(TotalPages)
                     End If
+                    iPageItemsCount = 0
 
                     FillReportXML(xnRecord)
 
@@ -649,6 +650,8 @@ Namespace Reports
                 objReader.Close()
             Catch ex As Exception
 
+            Finally
+                If objReader IsNot Nothing Then objReader.Close()
             End Try
 
 
@@ -772,7 +775,7 @@ Namespace Reports
 
             Dim CurrentPageHeight As Single = Layout.StartPosition
 
-            Dim objReader As System.IO.StreamReader
+            Dim objReader As System.IO.StreamReader = Nothing
 
             Try
                 objReader = New IO.StreamReader(FileName)
@@ -795,16 +798,15 @@ Namespace Reports
 
                     End Select
 
-                    iPageItemsCount = 0
-
 
                     ' Breaks 15 units before BreakPosition, leaving that margin at the foot of
                     ' each page.
                     If CurrentPageHeight > Layout.BreakPosition - 15 Then
                         TotalPages = TotalPages + 1
-                        CurrentPageHeight = Layout.StartPosition
+                        CurrentPageHeight = Layout.StartPosition + (Layout.BodyHeight * iPageItemsCount)
                         StartPage3(TotalPages)
                     End If
+                    iPageItemsCount = 0
 
                     FillReportXML(xnRecord)
                 End While
@@ -813,6 +815,8 @@ Namespace Reports
 
             Catch ex As Exception
 
+            Finally
+                If objReader IsNot Nothing Then objReader.Close()
             End Try
 
             LastPage2 = TotalPages
