@@ -23,7 +23,7 @@ Friend Class Rs32ReportBuilder : Inherits MagneticMediaJournalReport
         Dim rowCount As Integer
         Dim pageNumber As Integer = 1
         Dim recordIndex As Integer = 0
-        Dim reader As IO.StreamReader
+        Dim reader As IO.StreamReader = Nothing
         Dim line As String
         Dim record As Xml.XmlElement = Nothing
         Dim position As Single = Layout.StartPosition
@@ -47,15 +47,17 @@ Friend Class Rs32ReportBuilder : Inherits MagneticMediaJournalReport
                 ElseIf line.Substring(0, 2) = "RF" Then
                     record = BuildRFRecord(line) : rowCount = 2 : position += Layout.BodyHeight * rowCount
                 End If
-                rowCount = 0 ' Always reset the row count
                 ' The record whose rows pushed the position past 50 units above BreakPosition is
                 ' placed at the top of the new page.
-                If position > Layout.BreakPosition - 50 Then pageNumber += 1 : position = Layout.StartPosition : Me.StartPage3(pageNumber) ' Make a new page if the next determined row
+                If position > Layout.BreakPosition - 50 Then pageNumber += 1 : position = Layout.StartPosition + Layout.BodyHeight * rowCount : Me.StartPage3(pageNumber) ' Make a new page if the next determined row
+                rowCount = 0 ' Always reset the row count
                 AppendRecord(record)
             End While
             reader.Close()
         Catch readError As Exception
 
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
         Me.LastPage2 = pageNumber
     End Sub
