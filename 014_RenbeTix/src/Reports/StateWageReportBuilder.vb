@@ -17,7 +17,7 @@ Friend Class StateWageReportBuilder : Inherits MagneticMediaJournalReport
         Dim rowCount As Integer
         Dim pageNumber As Integer = 1
         Dim recordIndex As Integer = 0
-        Dim reader As IO.StreamReader
+        Dim reader As IO.StreamReader = Nothing
         Dim line As String
         Dim record As Xml.XmlElement = Nothing
         Dim position As Single = Layout.StartPosition
@@ -40,16 +40,18 @@ Friend Class StateWageReportBuilder : Inherits MagneticMediaJournalReport
                 ElseIf line.Substring(0, 2) = "RF" Then
                     record = BuildFinalRecord(line) : rowCount = 2 : position += Layout.BodyHeight * rowCount
                 End If
-                rowCount = 0 ' Always reset the row count
                 ' Breaks when six more body rows would not fit. For example, with a BodyHeight of
                 ' 15 the position must stay at least 90 below BreakPosition; the record just read
                 ' opens the new page.
-                If position + (Layout.BodyHeight * 6) > Layout.BreakPosition Then pageNumber += 1 : position = Layout.StartPosition : Me.StartPage3(pageNumber) ' Make a new page if the next determined row
+                If position + (Layout.BodyHeight * 6) > Layout.BreakPosition Then pageNumber += 1 : position = Layout.StartPosition + Layout.BodyHeight * rowCount : Me.StartPage3(pageNumber) ' Make a new page if the next determined row
+                rowCount = 0 ' Always reset the row count
                 AppendRecord(record)
             End While
             reader.Close()
         Catch readError As Exception
 
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
         ' Set even when reading stopped early in the Catch.
         Me.LastPage2 = pageNumber
