@@ -47,7 +47,7 @@ Namespace Reports
             Dim iRecCount As Integer = 0
             Dim iPageCnt As Integer = 1
             Dim iRowCount As Integer
-            Dim srReader As System.IO.StreamReader
+            Dim srReader As System.IO.StreamReader = Nothing
             Dim statusln As String
             Dim elRecord As Xml.XmlElement = Nothing
 
@@ -111,18 +111,18 @@ Namespace Reports
 
                     End If
 
-                    iRowCount = 0
-
                     ' Control the number of pages; if another 5 rows will not fit
                     ' on the page, a page break will be inserted.
                     If (x + (Layout.BodyHeight * 5)) > Layout.BreakPosition Then
                         ' increment page count
                         iPageCnt += 1
-                        ' reset the control variable to its default setting
-                        x = Layout.StartPosition
+                        ' reset the control variable to its default setting, below this record
+                        x = Layout.StartPosition + Layout.BodyHeight * iRowCount
                         ' start the next page
                         StartPage3(iPageCnt)
                     End If
+
+                    iRowCount = 0
 
                     ' add record to element
                     AddRecord(elRecord)
@@ -133,6 +133,10 @@ Namespace Reports
 
             Catch exp As Exception
 
+            Finally
+                If Not srReader Is Nothing Then
+                    srReader.Close()
+                End If
             End Try
 
             ' Assign the Page Count one time
