@@ -32,7 +32,7 @@ Friend Class TransmitterReportWriter
         Dim iPage As Integer = 1
         Dim lTotalLines As Integer = 0
 
-        Dim objFile As System.IO.StreamReader
+        Dim objFile As System.IO.StreamReader = Nothing
         Dim strRecord As String
         Dim objRec As System.Xml.XmlElement = Nothing
 
@@ -73,15 +73,15 @@ Friend Class TransmitterReportWriter
                         RecCtr = 5
                         curJobY = curJobY + (Layout.BodyHeight * RecCtr)
                 End Select
-                RecCtr = 0
 
                 'CHECK WHETHER NEW PAGE
                 If curJobY > Layout.BreakPosition - 75 Then
                     iPage = iPage + 1
-                    curJobY = Layout.StartPosition
+                    curJobY = Layout.StartPosition + (Layout.BodyHeight * RecCtr)
                     'FORCE NEW PAGE TO BE SHOWN
                     StartPage3(iPage)
                 End If
+                RecCtr = 0
 
                 AddW2Record(objRec)
             Loop
@@ -90,6 +90,8 @@ Friend Class TransmitterReportWriter
 
         Catch ex As Exception
             Dim strError As String = ex.Message
+        Finally
+            If objFile IsNot Nothing Then objFile.Close()
         End Try
         ' Set after the Try so the page count is kept even when reading stopped early.
         LastPage2 = iPage
