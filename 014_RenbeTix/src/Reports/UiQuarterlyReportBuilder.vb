@@ -33,7 +33,7 @@ Friend Class UiQuarterlyReportBuilder : Inherits MagneticMediaJournalReport
         Dim height As Integer
         Dim pageNumber As Integer = 1 'start at 1 so is current page
         Dim linesWritten As Integer = 0 'which lines have be written to the report already
-        Dim reader As System.IO.StreamReader
+        Dim reader As System.IO.StreamReader = Nothing
         Dim line As String
         Dim record As System.Xml.XmlElement = Nothing
         Dim position As Single = Layout.StartPosition
@@ -59,7 +59,7 @@ Friend Class UiQuarterlyReportBuilder : Inherits MagneticMediaJournalReport
 
                 If position + (Layout.BodyHeight * extraHeight) > Layout.BreakPosition Then
                     pageNumber += 1
-                    position = Layout.StartPosition
+                    position = Layout.StartPosition + Layout.BodyHeight * 7
                     Me.StartPage3(pageNumber)
                 End If
 
@@ -67,6 +67,8 @@ Friend Class UiQuarterlyReportBuilder : Inherits MagneticMediaJournalReport
             End While
             reader.Close()
         Catch ex As Exception
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
         LastPage2 = pageNumber
     End Sub
