@@ -46,7 +46,7 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
         Dim intPage As Integer = 1
         Dim nCount As Integer = 0
 
-        Dim objReader As IO.StreamReader
+        Dim objReader As IO.StreamReader = Nothing
         Dim strLine As String
         Dim intStartYpos As Single
         Dim xmlNode As System.Xml.XmlElement = Nothing
@@ -96,15 +96,14 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                         intStartYpos = intStartYpos + (Layout.BodyHeight * intRecordCode)
                 End Select
 
-                intRecordCode = 0
-
                 ' The break is tested before the append, so the record that pushed the position
                 ' past BreakPosition is appended after StartPage3 begins the next page.
                 If intStartYpos > Layout.BreakPosition Then
                     intPage = intPage + 1
-                    intStartYpos = Layout.StartPosition
+                    intStartYpos = Layout.StartPosition + (Layout.BodyHeight * intRecordCode)
                     StartPage3(intPage)
                 End If
+                intRecordCode = 0
 
                 AppendNodeToParent(xmlNode)
 
@@ -112,6 +111,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
             objReader.Close()
         Catch ex As Exception
 
+        Finally
+            If objReader IsNot Nothing Then objReader.Close()
         End Try
 
         ' This is set even when reading stopped on an exception, so it counts the pages started up
