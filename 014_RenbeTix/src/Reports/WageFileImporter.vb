@@ -35,7 +35,7 @@ Friend Class WageFileImporter
         Dim intPageNumber As Integer = 1
         Dim intPageCount As Integer = 0
         'Holds each transmission line in the file as it is read in 
-        Dim infileText As System.IO.StreamReader
+        Dim infileText As System.IO.StreamReader = Nothing
         Dim inrecordtext As String
         Dim strLine_Type As String
         Dim valueElement As Xml.XmlElement = Nothing
@@ -90,22 +90,22 @@ Friend Class WageFileImporter
 
                 End If
 
-                intPosition = 0
-
                 'Checks for the End of the Page according to the Physical Page Size 
                 If lngXPosition + (Layout.BodyHeight * 10) > Layout.BreakPosition Then
 
                     ' Ten lines matches the tallest record, the T record, so the check keeps room
                     ' for any record that may follow. When it trips, the new page starts before
-                    ' the append, so this record opens that page and the position restarts without
-                    ' its height.
+                    ' the append, so this record opens that page and the position restarts just
+                    ' below it.
                     intPageNumber = intPageNumber + 1
-                    lngXPosition = Layout.StartPosition
+                    lngXPosition = Layout.StartPosition + (Layout.BodyHeight * intPosition)
 
                     'Adds Page Break element
                     StartPage3(intPageNumber)
 
                 End If
+
+                intPosition = 0
 
                 'Adds the record to the current page
                 AppendRecord(valueElement)
@@ -116,6 +116,8 @@ Friend Class WageFileImporter
 
         Catch errExc As Exception
 
+        Finally
+            If infileText IsNot Nothing Then infileText.Close()
         End Try
 
         'Sets the Total Page count to the amount of Logical Pages 
