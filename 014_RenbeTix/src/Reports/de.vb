@@ -36,7 +36,7 @@ Friend Class WageTapeAConverter
         Dim pageNumber As Integer = 1
         Dim recordIndex As Integer = 0
 
-        Dim reader As StreamReader
+        Dim reader As StreamReader = Nothing
         Dim line As String
 
         Dim element As XmlElement = Nothing
@@ -81,16 +81,16 @@ Friend Class WageTapeAConverter
                     lineCount = 2
                     position = position + (Layout.BodyHeight * lineCount)
                 End If
-                lineCount = 0
 
                 ' Seven body heights is the line count of an S record, the tallest type here, so a
                 ' new page starts whenever a record of that height would no longer fit above the
                 ' break.
                 If (position + (Layout.BodyHeight * 7)) > Layout.BreakPosition Then
                     pageNumber = pageNumber + 1
-                    position = Layout.StartPosition
+                    position = Layout.StartPosition + (Layout.BodyHeight * lineCount)
                     StartPage3(pageNumber)
                 End If
+                lineCount = 0
 
                 ' The record that triggered the break is appended after StartPage3, so it lands on
                 ' the new page.
@@ -101,6 +101,8 @@ Friend Class WageTapeAConverter
             reader.Close()
 
         Catch readError
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
         ' Set after the Try block, so the page count is recorded even when reading stopped early.
         LastPage2 = pageNumber
@@ -364,7 +366,7 @@ Friend Class WageTapeBConverter
         Dim pageNumber As Integer = 1
         Dim recordIndex As Integer = 0
 
-        Dim reader As StreamReader
+        Dim reader As StreamReader = Nothing
         Dim line As String
 
         Dim element As XmlElement = Nothing
@@ -396,15 +398,15 @@ Friend Class WageTapeBConverter
                     lineCount = 5
                     position = position + (Layout.BodyHeight * lineCount)
                 End If
-                lineCount = 0
 
                 ' This format starts a new page once one more body line would cross the break,
                 ' rather than reserving room for a whole record.
                 If position + Layout.BodyHeight > Layout.BreakPosition Then
                     pageNumber = pageNumber + 1
-                    position = Layout.StartPosition
+                    position = Layout.StartPosition + (Layout.BodyHeight * lineCount)
                     StartPage3(pageNumber)
                 End If
+                lineCount = 0
 
                 AppendRecord(element)
 
@@ -413,6 +415,8 @@ Friend Class WageTapeBConverter
             reader.Close()
 
         Catch readError
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
         LastPage2 = pageNumber
     End Sub
@@ -608,7 +612,7 @@ Friend Class RecordSetConverter
         Dim pageNumber As Integer = 1
         Dim recordIndex As Integer = 0
 
-        Dim reader As StreamReader
+        Dim reader As StreamReader = Nothing
         Dim line As String
 
         Dim element As XmlElement = Nothing
@@ -631,14 +635,14 @@ Friend Class RecordSetConverter
                     lineCount = 2
                     position = position + (Layout.BodyHeight * lineCount)
                 End If
-                lineCount = 0
 
                 ' A new page starts once the position comes within 50 units of the break.
                 If position > Layout.BreakPosition - 50 Then
                     pageNumber = pageNumber + 1
-                    position = Layout.StartPosition
+                    position = Layout.StartPosition + (Layout.BodyHeight * lineCount)
                     StartPage3(pageNumber)
                 End If
+                lineCount = 0
 
                 AppendRecord(element)
 
@@ -646,6 +650,8 @@ Friend Class RecordSetConverter
             reader.Close()
 
         Catch readError
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
         LastPage2 = pageNumber
     End Sub
