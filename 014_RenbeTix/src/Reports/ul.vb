@@ -35,7 +35,7 @@ Friend Class EmployeeRecordExporter2
         Dim linesUsed As Integer
         Dim pageNumber As Integer = 1
         Dim recordCount As Integer = 0
-        Dim receive As System.IO.StreamReader     ' reading one line.
+        Dim receive As System.IO.StreamReader = Nothing     ' reading one line.
         Dim lineText As String                   ' Holds the line once read.
         Dim rowElement As System.Xml.XmlElement = Nothing  ' Hold the last row formated as XML.
         ' Passed "Last row" to print footer at end of page instead
@@ -59,18 +59,18 @@ Friend Class EmployeeRecordExporter2
                 rowElement = BuildEmployeeRecord(lineText) : linesUsed = 4
                 lastY += (Layout.BodyHeight * linesUsed)
 
-                linesUsed = 0
                 ' Add break before hitting reg footer
                 If lastY + Layout.BodyHeight > Layout.BreakPosition Then
                     pageNumber = pageNumber + 1
                     ' Reset the main position
-                    lastY = Layout.StartPosition
+                    lastY = Layout.StartPosition + (Layout.BodyHeight * linesUsed)
 
                     ' This runs after the record's height is counted but before AddRecord, so the
                     ' record that crossed the limit is appended after StartPage3.
                     StartPage3(pageNumber)
 
                 End If
+                linesUsed = 0
                 ' Put the record on the buffer.
                 AddRecord(rowElement)
 
@@ -79,6 +79,8 @@ Friend Class EmployeeRecordExporter2
             receive.Close()
 
         Catch ex As Exception
+        Finally
+            If receive IsNot Nothing Then receive.Close()
         End Try
 
         ' store off page count
@@ -198,7 +200,7 @@ Friend Class MixedRecordExporter
         Dim linesUsed As Integer
         Dim pageNumber As Integer = 1
         Dim recordCount As Integer = 0
-        Dim reader As System.IO.StreamReader    ' reading one line.
+        Dim reader As System.IO.StreamReader = Nothing    ' reading one line.
         Dim lineText As String                   ' Holds the line once read.
         Dim rowElement As System.Xml.XmlElement = Nothing  ' Hold the last row formated as XML.
 
@@ -246,20 +248,22 @@ Friend Class MixedRecordExporter
                     lastY += (Layout.BodyHeight * linesUsed)
                 End If
 
-                linesUsed = 0
                 ' Add break before hitting reg footer
                 If lastY > Layout.BreakPosition Then
                     pageNumber = pageNumber + 1
                     ' Reset the main position
-                    lastY = Layout.StartPosition
+                    lastY = Layout.StartPosition + (Layout.BodyHeight * linesUsed)
                     StartPage3(pageNumber)
                 End If
+                linesUsed = 0
                 AddRecord(rowElement)
             Loop
 
             reader.Close()
 
         Catch ex As Exception
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
         ' store off page count
@@ -876,7 +880,7 @@ Friend Class SummaryRecordExporter
         Dim linesUsed As Integer
         Dim pageNumber As Integer = 1
         Dim recordCount As Integer = 0
-        Dim reader As System.IO.StreamReader     ' reading one line.
+        Dim reader As System.IO.StreamReader = Nothing     ' reading one line.
         Dim lineText As String                   ' Holds the line once read.
         Dim rowElement As System.Xml.XmlElement = Nothing  ' Hold the last row formated as XML.
         ' Passed "Last row" to print footer at end of page instead
@@ -905,14 +909,14 @@ Friend Class SummaryRecordExporter
                     lastY += (Layout.BodyHeight * linesUsed)
                 End If
 
-                linesUsed = 0
                 ' Add break before hitting reg footer
                 If lastY > Layout.BreakPosition Then
                     pageNumber += 1
                     ' Reset the main position
-                    lastY = Layout.StartPosition
+                    lastY = Layout.StartPosition + (Layout.BodyHeight * linesUsed)
                     StartPage3(pageNumber)
                 End If
+                linesUsed = 0
                 ' Put the record on the buffer.
                 AddRecord(rowElement)
 
@@ -921,6 +925,8 @@ Friend Class SummaryRecordExporter
             reader.Close()
 
         Catch ex As Exception
+        Finally
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
         ' store off page count
