@@ -242,6 +242,7 @@ Friend Class Deduction2
     x_Cmd.Connection = AppState.AppSettings2.Connection
     x_Cmd.CommandText = "SELECT Title, Abbreviation, Anchor, ListPosition, IdHook, IsPaired, Payer, TaxDed, ReportCode, TaxState, aPyDed.Id, aPyDed.IdPy, aPyDed.IdCoDed, aPyDed.Calculation, aPyDed.Pot, aPyDed.Rate, aPyDed.Amount, aPyDed.Basis, aPyDed.Wagebase, aPyDed.MaritalStatus, aPyDed.ExemptionsA, aPyDed.ExemptionsB, aPyDed.Switches, aPyDed.Flags FROM aCoDed LEFT JOIN aPyDed ON aCoDed.Id = aPyDed.IdCoDed WHERE aPyDed.Id = " & ai_Id & " ORDER BY ListPosition"
     Dim x_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
+    Try
     x_DataReader.Read()
 
     mo_Id = x_DataReader.Item("Id")
@@ -271,7 +272,9 @@ Friend Class Deduction2
     mo_IsPaired = x_DataReader.Item("IsPaired")
     mo_Wagebase = x_DataReader.Item("Wagebase")
 
-    x_DataReader.Close()
+    Finally
+      x_DataReader.Close()
+    End Try
     ' For a stored entry, Round and Withhold come from the saved switches and are not recalculated
     ' from current settings.
     mo_Round = cGen.BitCheck(mo_Switches, 1)
@@ -287,6 +290,7 @@ Friend Class Deduction2
     x_Cmd.Connection = AppState.AppSettings2.Connection
     x_Cmd.CommandText = "SELECT * FROM aCoDed WHERE Id = " & ai_IdCoDed
     Dim x_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
+    Try
     x_DataReader.Read()
 
     mo_Id = 0
@@ -339,7 +343,9 @@ Friend Class Deduction2
     mo_IsPaired = x_DataReader.Item("IsPaired")
     mo_Wagebase = x_DataReader.Item("Wagebase")
 
-    x_DataReader.Close()
+    Finally
+      x_DataReader.Close()
+    End Try
     mo_Round = cGen.BitCheck(mo_Switches, 1)
     mo_Withhold = cGen.BitCheck(mo_Switches, 2)
   End Sub
