@@ -1427,6 +1427,7 @@ Friend Class CheckSummaryPrinter
                     pageNumber = pageNumber + 1
                     page = Document.CreateElement("Page")
                     page.SetAttribute("Number", CStr(pageNumber))
+                    newPage = False
 
                     If pageNumber <> 1 Then
                         y = startY
