@@ -353,6 +353,8 @@ Public Class ReportsTests
         Assert.Equal(150, ReportDocument(lo_Report).SelectNodes("//Incomes/Income").Count)
         Assert.Equal(1, ReportDocument(lo_Report).SelectNodes("//Leaves/*").Count)
     End Sub
+
+    <Fact>
     Public Sub UnderADayFirstCultureLeaveEarnedBeforeTheDateCountsInTheBalance()
         ' 3 April 2009 is 03/04/2009 in en-GB; the leave earned on 20 March is before it.
         Exec("INSERT INTO aEm (Status, LastName, Frequency) VALUES (1, 'Lee', ?)", CInt(cEnum.Frequency.Weekly))
@@ -374,5 +376,35 @@ Public Class ReportsTests
         Exec("DELETE FROM aRpItem WHERE RpIdentifier = ?", CInt(cEnum.RpIdentifier.LV_Balances))
         ReportPrinterBase.WriteDefaultSetting(cEnum.RpIdentifier.LV_Balances, "Include Only with Leave", "1")
         Assert.Empty(CType(Invoke(New LeaveBalancesReport(), "GetEmployeeIds"), List(Of Integer)))
+    End Sub
+
+    <Fact>
+    Public Sub ACertifiedPayrollWithDailyOvertimeAndNoSavedCutoffShowsTheHoursPastEightAsOvertime()
+        ' Timesheet Type 1 set to overtime by the day; its daily cutoff was never saved.
+        Exec("INSERT INTO aCoSetting ([Section], [Key], [Value]) VALUES ('Timesheet', 'Type-1 Overtime Option', ?)", CStr(CInt(TGeneral.ppTmOTOption.Daily)))
+        Dim lo_Em As New Employee()
+        lo_Em.Name.First = "Ann"
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        Exec("INSERT INTO aPy (IdEm, IdDp, IdCkAct, IdUser, PayByJob, PayByTime, Status, PayDate, CheckNumber, Cleared, GrossPay, DDAmount, NetPay, BeginDate, EndDate, Weeks, Switches, Frequency) " & _
+             "VALUES (?, 1, 1, 1, 0, 1, ?, ?, 0, 0, 0, 0, 0, ?, ?, 1, '00', ?)", _
+             lo_Em.Id, CInt(cEnum.PayStatusType.Paid), New Date(2009, 3, 13), New Date(2009, 3, 7), New Date(2009, 3, 13), CInt(cEnum.Frequency.Weekly))
+        ' Ten hours on Monday 03/09/2009, entered in timesheet mode A.
+        Dim lo_Te As New TimeEntry(lo_Em.Id, TGeneral.ppTmMode.A_Mode)
+        lo_Te.IdPy = LastId("aPy")
+        lo_Te.PunchIn = New Date(2009, 3, 9, 8, 0, 0)
+        lo_Te.PunchOut = New Date(2009, 3, 9, 18, 0, 0)
+        lo_Te.Hours = 10D
+        lo_Te.Save()
+
+        Dim lo_Project As New cCertifiedProject()
+        lo_Project.WeekEnding = New Date(2009, 3, 13)
+        Dim lo_Report As New CertifiedPayrollReport()
+        Invoke(lo_Report, "ExecuteLocal", lo_Project, New List(Of cListItem) From {New cListItem("Lee", lo_Em.Id, LastId("aPy"))})
+
+        ' Monday is day 2 of the week that begins on Saturday 03/07: 8 straight hours and 2 overtime.
+        Dim lo_Line As Object = CType(Field(lo_Report, "tData"), System.Collections.IList)(0)
+        Assert.Equal(8D, CType(lo_Line.GetType().GetField("SHours").GetValue(lo_Line), Decimal())(2))
+        Assert.Equal(2D, CType(lo_Line.GetType().GetField("OHours").GetValue(lo_Line), Decimal())(2))
     End Sub
 End Class
