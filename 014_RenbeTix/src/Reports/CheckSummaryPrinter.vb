@@ -1109,7 +1109,7 @@ Friend Class CheckSummaryPrinter
         section = Document.CreateElement("Recipient")
         item = Document.CreateElement("Name")
         item.InnerText = _
-            payee.Name.FormattedAs(CInt(AppState.Session.Co.GetSetting("Summary Options", "Form  Name Format", CStr(23))))
+            payee.Name.FormattedAs(CInt(AppState.Session.Co.GetSetting("Summary Options", "Form 1099 Name Format", CStr(23))))
         section.AppendChild(item)
 
         addressY = addressY + Layout.HeadingHeight
