@@ -640,7 +640,7 @@ InsertNewDisk:
         strbldr.Insert(0, "A")
 
         ' Tax year
-        strbldr.Insert(1, "2009")
+        strbldr.Insert(1, PeriodEnd.Year.ToString)
 
         ' Filer Fein
         Dim FEIN As String = cMM_XX_Transmitter.GetTransmitterFein().Replace("-", "")
@@ -765,7 +765,7 @@ InsertNewDisk:
         strbldr.Insert(0, "B")
 
         ' Tax year
-        strbldr.Insert(1, "2009")
+        strbldr.Insert(1, PeriodEnd.Year.ToString)
 
         ' Fiscal Agent Fein
         strbldr.Insert(5, cMM_XX_Transmitter.GetTransmitterFein().Replace("-", ""))
@@ -845,7 +845,7 @@ InsertNewDisk:
         strbldr.Insert(0, "E")
 
         ' Tax year for the enclosed wage data
-        strbldr.Insert(1, "2009")
+        strbldr.Insert(1, CDate(xDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Year.ToString)
 
         Dim Fein As String = xDoc.SelectSingleNode("//Company/FEIN").InnerText
         ' The FEIN is checked before hyphens are removed. It is then padded to 9 but not cut.
@@ -1537,7 +1537,7 @@ InsertNewDisk:
         strbldr.Insert(0, "RE")
 
         ' Tax Year
-        strbldr.Insert(2, "2009")
+        strbldr.Insert(2, CDate(xDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Year.ToString)
 
         ' Filler
         strbldr.Insert(6, " ")
