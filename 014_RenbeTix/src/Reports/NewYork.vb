@@ -82,17 +82,17 @@ Namespace Reports
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
 					End If
 
-					'reset row count
-					intRowCount = 0
 					'if the current position plus 9 rows is past the break position
 					If lngPosition + (Layout.BodyHeight * 9) > Layout.BreakPosition Then
 						intPageCount = intPageCount + 1
-						'reset position to top
-						lngPosition = Layout.StartPosition
+						'reset position to top, below the record placed there
+						lngPosition = Layout.StartPosition + (Layout.BodyHeight * intRowCount)
 						' The record whose rows triggered the break is appended after StartPage3,
 						' so it goes onto the new page.
 						Call StartPage3(intPageCount)
 					End If
+					'reset row count
+					intRowCount = 0
 
 					'set the data to the xmlpage
 					Call SetData(xmlEle)
@@ -662,16 +662,16 @@ Namespace Reports
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
 					End If
 
-					'reset row count
-					intRowCount = 0
-
 					'if the current position is past the break position
 					If lngPosition > Layout.BreakPosition Then
 						intPageCount = intPageCount + 1
-						'reset position to top
-						lngPosition = Layout.StartPosition
+						'reset position to top, below the record placed there
+						lngPosition = Layout.StartPosition + (Layout.BodyHeight * intRowCount)
 						Call StartPage3(intPageCount)
 					End If
+
+					'reset row count
+					intRowCount = 0
 
 					'set the data to the xmlpage
 					Call SetData(xmlEle)
@@ -881,15 +881,15 @@ Namespace Reports
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
 					End If
 
-					intRowCount = 0
-
 					'if the current position plus 6 rows for every employee is past the break position
 					If lngPosition + (Layout.BodyHeight * 6) > Layout.BreakPosition Then
 						intPageCount = intPageCount + 1
-						lngPosition = Layout.StartPosition
+						lngPosition = Layout.StartPosition + (Layout.BodyHeight * intRowCount)
 						'Start a new page
 						Call StartPage3(intPageCount)
 					End If
+
+					intRowCount = 0
 
 					'Add the records
 					Call SetData(xmlEle)
