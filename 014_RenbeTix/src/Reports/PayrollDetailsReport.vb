@@ -403,6 +403,10 @@ Friend Class PayrollDetailsReport
                         HoursCounter = Format(SickHours, "0.00")
                     Case 5
                         HoursCounter = Format(RegHours, "0.00") & "/" & Format(SickHours, "0.00")
+                    Case 6
+                        HoursCounter = Format(VacHours, "0.00") & "/" & Format(SickHours, "0.00")
+                    Case 7
+                        HoursCounter = Format(RegHours, "0.00") & "/" & Format(VacHours, "0.00") & "/" & Format(SickHours, "0.00")
                 End Select
                 XeHeadings.InnerText = HoursCounter
                 Xn.AppendChild(XeHeadings)
