@@ -407,4 +407,14 @@ Public Class ReportsTests
         Assert.Equal(8D, CType(lo_Line.GetType().GetField("SHours").GetValue(lo_Line), Decimal())(2))
         Assert.Equal(2D, CType(lo_Line.GetType().GetField("OHours").GetValue(lo_Line), Decimal())(2))
     End Sub
+
+    <Fact>
+    Public Sub APayeeListSortedByACustomFieldIsBuilt()
+        Dim lo_Rc As New Recipient(cEnum.Form1099Type.Misc)
+        lo_Rc.Name.Last = "Cole"
+        lo_Rc.Save()
+        ' Reports > 1099 > Address List with its sort set to the payees' first custom field (family 10).
+        Dim lo_Report As New Form1099Report(cEnum.RpIdentifier.RpMN1099_AddressList)
+        Assert.Equal(1, lo_Report.QueryRows(True, True, False, 0, 10).Count)
+    End Sub
 End Class
