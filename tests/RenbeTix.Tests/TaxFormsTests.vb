@@ -333,4 +333,26 @@ Public Class TaxFormsTests
         Assert.Equal("00000123    ", ls_Record.Substring(247, 12))
     End Sub
 
+    <Fact>
+    Public Sub A945DecreaseConfirmedTwiceInTheSetupIsTakenOffTheLiabilitiesOnce()
+        ' A payee's federal withholding: 2,000.00 in March and 1,000.00 in June.
+        Dim lo_Rc As New Recipient(cEnum.Form1099Type.Misc)
+        lo_Rc.Name.Last = "Cole"
+        lo_Rc.Save()
+        Dim li_IdTax As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoTax WHERE Anchor = ?", CInt(cEnum.TaxAnchor.Cost)))
+        For Each lo_Pay As Object() In New Object()() {New Object() {New Date(2009, 3, 13), 2000D}, New Object() {New Date(2009, 6, 12), 1000D}}
+            Exec("INSERT INTO aPa (IdRc, Status, PayDate, GrossPay, NetPay, Switches) VALUES (?, ?, ?, 0, 0, '00')", lo_Rc.Id, CInt(cEnum.PaStatus.Stored), lo_Pay(0))
+            Exec("INSERT INTO aPaTax (IdPa, IdCoTax, Calculation, Pot, Rate, Basis, Amount, Switches) VALUES (?, ?, 0, 0, 0, 0, ?, '0')", LastId("aPa"), li_IdTax, lo_Pay(1))
+        Next
+        ' The 945 setup's adjustment: a decrease of 100.00 from March 1, as its OK saves it.
+        ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.RxTX_US_945, "**", 0, 5, "Adjustment", "-100.00")
+        ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.RxTX_US_945, "**", 0, 5, "Adjustment Date", CStr(New Date(2009, 3, 1)))
+
+        Dim lo_Report As New Form945Report()
+        lo_Report.ComputeTotals()
+        lo_Report.BuildXmlReport()
+        ' OK in the shown report's setup again rebuilds it (SetupClicked).
+        lo_Report.BuildXmlReport()
+        Assert.Equal("2900.00", ReportDocument(lo_Report).SelectSingleNode("//TotalLiability").InnerText)
+    End Sub
 End Class
