@@ -417,4 +417,28 @@ Public Class ReportsTests
         Dim lo_Report As New Form1099Report(cEnum.RpIdentifier.RpMN1099_AddressList)
         Assert.Equal(1, lo_Report.QueryRows(True, True, False, 0, 10).Count)
     End Sub
+
+    <Fact>
+    Public Sub The941SickPayAdjustmentTakesTheMedicareOnSickPayNotSubjectToSocialSecurity()
+        ' A first-quarter third-party sick pay of 1,000.00 with the employee's Medicare at 1.45%;
+        ' none of it is subject to social security (the employee is past its wage base).
+        Dim li_IdMed As Integer = AddCoDed("Medicare", cEnum.DedAnchor.FICA_Med, cEnum.TaxDed.Tax, cEnum.DedCalculation.Percent, 1.45D, "**")
+        Exec("INSERT INTO aCoInc (Status, ListPosition, Title, Abbreviation, Anchor, ReportCode, IdCoLv, Calculation, Rate, Basis, Flags) " & _
+             "VALUES (?, 1, 'Sick Pay', 'SCK', 0, ?, 1, ?, 0, 0, ?)", CInt(cEnum.Status.Active), CInt(cEnum.ReportCode.Item941SickPay), CInt(cEnum.IncCalculation.Hourly), New String("0"c, 70))
+        Dim lo_Em As New Employee()
+        lo_Em.Name.First = "Ann"
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        Exec("INSERT INTO aPy (IdEm, Status, PayDate, BeginDate, EndDate, GrossPay, NetPay, Switches, Frequency) VALUES (?, ?, ?, ?, ?, 1000, 985.50, '00', ?)", _
+             LastId("aEm"), CInt(cEnum.Status.Active), New Date(2009, 3, 13), New Date(2009, 3, 7), New Date(2009, 3, 13), CInt(cEnum.Frequency.Weekly))
+        Exec("INSERT INTO aPyInc (IdPy, IdCoInc, Calculation, Hours, Rate, Basis, Amount, Flags) VALUES (?, ?, 0, 0, 0, 0, 1000, ?)", LastId("aPy"), LastId("aCoInc"), New String("0"c, 70))
+        Exec("INSERT INTO aPyDed (IdPy, IdCoDed, Calculation, Pot, Wagebase, Rate, Basis, Amount, Switches, Flags) VALUES (?, ?, 0, 1000, 0, 1.45, 0, 14.50, '0', ?)", _
+             LastId("aPy"), li_IdMed, New String("0"c, 70))
+
+        Dim lo_Report As New Form941Report2()
+        SetDates(lo_Report, New Date(2009, 1, 1), New Date(2009, 3, 31), "1st Quarter 2009")
+        lo_Report.CalculateTotals()
+        lo_Report.BuildXmlDocument()
+        Assert.Equal("-14.50", ReportDocument(lo_Report).SelectSingleNode("//SickPayAdjustment").InnerText)
+    End Sub
 End Class
