@@ -52,6 +52,8 @@ Inherits MagneticMediaReport
                         cReport.SetDates(PeriodStart, PeriodEnd)
                         cReport.BuildOutputXml()
                         XmlDoc = cReport.RpXML
+                    Else
+                        Continue For
                     End If
 
                 End If
