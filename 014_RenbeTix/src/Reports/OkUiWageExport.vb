@@ -50,6 +50,8 @@ Inherits MagneticMediaReport
                         cReport.SetDates(PeriodStart, PeriodEnd)
                         cReport.BuildReport()
                         XmlDoc = cReport.RpXML
+                    Else
+                        Continue For
                     End If
 
                 End If
