@@ -64,6 +64,8 @@ Friend Class ScWageExporter : Inherits MagneticMediaReport
                         oW2XML.SetDates(PeriodStart, PeriodEnd)
                         oW2XML.BuildXml()
                         oOurXML = oW2XML.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
 
