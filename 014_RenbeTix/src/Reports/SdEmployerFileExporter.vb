@@ -61,6 +61,8 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
                         oW2XML.SetDates(PeriodStart, PeriodEnd)
                         oW2XML.BuildXml()
                         oOurXML = oW2XML.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
 
