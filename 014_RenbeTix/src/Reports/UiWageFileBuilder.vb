@@ -73,6 +73,8 @@ Friend Class UiWageFileBuilder     'GAUCT
 						report.SetDates(PeriodStart, PeriodEnd)
 						report.BuildPartIXml()
 						d0 = report.RpXML
+					Else
+						Continue For
 					End If
 				End If
 
