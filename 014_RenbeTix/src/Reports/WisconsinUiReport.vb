@@ -61,6 +61,8 @@ Friend Class WisconsinUiReport
                         uiRepXML.SetDates(PeriodStart, PeriodEnd)
                         uiRepXML.BuildReportData()
                         r = uiRepXML.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.Write("")
