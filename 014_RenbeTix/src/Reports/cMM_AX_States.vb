@@ -51,6 +51,8 @@ Friend Class AlabamaWageReport
 						rpObj.SetDates(PeriodStart, PeriodEnd)
 						rpObj.BuildXmlDocument()
 						coXml = rpObj.RpXML
+					Else
+						Continue For
 					End If
 				End If
 
@@ -298,6 +300,8 @@ Friend Class ArkansasWageReport
 						rpObj.SetDates(PeriodStart, PeriodEnd)
 						rpObj.BuildXmlDocument()
 						coXml = rpObj.RpXML
+					Else
+						Continue For
 					End If
 				End If
 
@@ -625,6 +629,8 @@ Friend Class ArizonaWageReport
 						rpObj.SetDates(PeriodStart, PeriodEnd)
 						rpObj.BuildReport()
 						coXml = rpObj.RpXML
+					Else
+						Continue For
 					End If
 				End If
 
