@@ -56,6 +56,8 @@ Friend Class LouisianaW2Report
                         q.SetDates(PeriodStart, PeriodEnd)
                         q.BuildReport()
                         utX = q.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 'This Section Builds the SA (Company) String
@@ -259,6 +261,8 @@ Friend Class MassachusettsQuarterlyWages
                         q.SetDates(PeriodStart, PeriodEnd)
                         q.BuildWageXml()
                         utX = q.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 'This Section Builds the SA (Company) String
@@ -473,6 +477,8 @@ Friend Class MarylandUiWages
                         q.SetDates(PeriodStart, PeriodEnd)
                         q.BuildReportData()
                         utX = q.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 'Write Transmittal Company Entry to XML
@@ -576,6 +582,8 @@ Friend Class MaineUiWages
                         q.SetDates(PeriodStart, PeriodEnd)
                         q.BuildReportData()
                         utX = q.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 'This Section Builds the SA (Company) String
