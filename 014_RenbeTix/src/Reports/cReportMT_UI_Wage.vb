@@ -72,6 +72,8 @@ Namespace Reports
                             myReport.BuildMtUi5Xml()
                             myReportXML = myReport.RpXML
 
+                        Else
+                            Continue For
                         End If
 
                     End If
@@ -383,6 +385,8 @@ Namespace Reports
                             myReport.BuildNcUi101Xml()
                             myReportXML = myReport.RpXML
 
+                        Else
+                            Continue For
                         End If
 
                     End If
@@ -615,6 +619,8 @@ Namespace Reports
                             myReport.BuildTaxOutput()
                             myReportXML = myReport.RpXML
 
+                        Else
+                            Continue For
                         End If
 
                     End If
@@ -832,6 +838,8 @@ Namespace Reports
                             myReport.BuildUiOutput()
                             myReportXML = myReport.RpXML
 
+                        Else
+                            Continue For
                         End If
 
                     End If
