@@ -49,6 +49,7 @@ Friend Class LouisianaW2Report
             For I = 0 To CompanyIds.GetUpperBound(0)
                 If CompanyIds(I) = CallingId Then
                     utX = RpXML
+                    If I > 0 Then State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CallingId, "")
                 Else
                     State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(I), "")
                     If State = cEnum.OpenCoResults.AlreadyOpen Or State = cEnum.OpenCoResults.Opened Then
