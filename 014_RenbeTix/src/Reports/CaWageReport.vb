@@ -53,6 +53,7 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
         '   "Payroll Express Program (PXP)".  Contact your Field Taxation office for more information on how to 
         '   apply as a PXP user to participant in this program."
         '
+        Try
         If OpenOutputFile() Then 'OK
             ' 
             For companyIndex = 0 To CompanyIds.GetUpperBound(0)
@@ -106,8 +107,10 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
                 '
             Next
         End If
+        Finally
         '
         CloseFile(companyId, False)
+        End Try
         '
     End Sub
     ''' <summary>
