@@ -65,6 +65,7 @@ Friend Class CoWageReport : Inherits MagneticMediaReport
         '
         InitializeReport(currentXml)
         '
+        Try
         If OpenOutputFile() Then
             ' 
             WriteRecord(BuildTransmitterHeader())
@@ -107,8 +108,10 @@ Friend Class CoWageReport : Inherits MagneticMediaReport
             If companyXml IsNot Nothing Then WriteRecord(BuildTotalRecord(companyXml))
             '
         End If
+        Finally
         '
         CloseFile(companyId, False)
+        End Try
         '
     End Sub
     ''' <summary>
