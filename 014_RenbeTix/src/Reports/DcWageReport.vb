@@ -39,6 +39,7 @@ Friend Class DcWageReport
         Dim nodeEmployee As Xml.XmlNode
         Dim EEE As DcUc30Report
         Dim iPage As Integer
+        Try
         If Me.OpenOutputFile() Then
 
             Me.WriteRecord(BuildTransmitterRecord())
@@ -86,7 +87,9 @@ Friend Class DcWageReport
             Me.WriteRecord(Me.eDC_FTotal(oXML))
 
         End If
+        Finally
         CloseFile(intX, False)
+        End Try
 
     End Sub
     Private Function UIeDC_Top_Arizona() As Text.StringBuilder '= Header Record
