@@ -37,6 +37,7 @@ Friend Class DeWageReport
         Dim nodeEmployee As Xml.XmlNode
         Dim EEE As DeUc8Report
         Dim iPage As Integer
+        Try
         If Me.OpenOutputFile() Then
 
             For iCo = 0 To CompanyIds.GetUpperBound(0)
@@ -71,7 +72,9 @@ Friend Class DeWageReport
             Next
 
         End If
+        Finally
         CloseFile(intX, False)
+        End Try
 
     End Sub
 #End Region
