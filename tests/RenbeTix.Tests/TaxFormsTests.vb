@@ -355,4 +355,15 @@ Public Class TaxFormsTests
         lo_Report.BuildXmlReport()
         Assert.Equal("2900.00", ReportDocument(lo_Report).SelectSingleNode("//TotalLiability").InnerText)
     End Sub
+    <Fact>
+    Public Sub TheConnecticutUiFileHeaderKeepsTheCompanysZipPlusFour()
+        Dim lo_Doc As New Xml.XmlDocument()
+        lo_Doc.LoadXml("<Report><TaxState>CT</TaxState><ReportPeriod><DateEnd>2009-03-31</DateEnd></ReportPeriod>" &
+            "<Company><FEIN>12-3456789</FEIN><Name>Sample Payroll Co</Name><Street1>1 Main St</Street1><Street2></Street2><City>Hartford</City>" &
+            "<State>CT</State><PostalCode>06103-1234</PostalCode><Type>C</Type><StateAccountUI>1234567</StateAccountUI><IsForeign>False</IsForeign></Company></Report>")
+        Dim ls_Record As String = GetType(CtWageReport).GetMethod("BuildCompanyHeader", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(New CtWageReport(), New Object() {lo_Doc}).ToString()
+        ' "-", the extension, then the zip, from position 149.
+        Assert.Equal("-123406103", ls_Record.Substring(148, 10))
+    End Sub
+
 End Class
