@@ -366,4 +366,28 @@ Public Class TaxFormsTests
         Assert.Equal("-123406103", ls_Record.Substring(148, 10))
     End Sub
 
+    <Fact>
+    Public Sub TheGeorgiaTransmittalCountsTheEmployeesOfAnAccountShorterThanEightCharacters()
+        ' An N record of account 12345 (columns 2-9, blank-padded) with wages 2,500.00, and two Y records of it.
+        Dim ls_File As String = Path.GetTempFileName()
+        File.WriteAllLines(ls_File, New String() {"N12345   " & New String(" "c, 20) & "00000250000", "Y12345   ", "Y12345   "})
+        Try
+            Dim lo_Report As New GeorgiaMagneticMediaReport()
+            Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+            GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Report, Nothing)
+            Dim lo_Doc As Xml.XmlDocument = ReportDocument(lo_Report)
+            Dim lx_Input As New Xml.XmlDocument()
+            lx_Input.LoadXml("<Report/>")
+            GetType(GeorgiaMagneticMediaReport).GetField("_inputDocument", le_Flags).SetValue(lo_Report, lx_Input)
+            GetType(GeorgiaMagneticMediaReport).GetField("_reportDataElement", le_Flags).SetValue(lo_Report, lo_Doc.CreateElement("ReportData"))
+            GetType(GeorgiaMagneticMediaReport).GetField("_currentPageElement", le_Flags).SetValue(lo_Report, lo_Doc.CreateElement("Page1"))
+            lo_Report.BuildEmployerPages(ls_File)
+            Dim lx_Data As Xml.XmlElement = CType(GetType(GeorgiaMagneticMediaReport).GetField("_reportDataElement", le_Flags).GetValue(lo_Report), Xml.XmlElement)
+            Assert.Equal("2", lx_Data.SelectSingleNode("Page1/Company/EmCount").InnerText)
+            Assert.Equal("2", lx_Data.SelectSingleNode("Page1/XmitFormData/EmployeeCount").InnerText)
+        Finally
+            File.Delete(ls_File)
+        End Try
+    End Sub
+
 End Class
