@@ -390,4 +390,17 @@ Public Class TaxFormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheIllinoisUi340OffersFillingInAnExistingFormAsItsOwnOutputType()
+        Dim lo_Report As New IllinoisUi340Report()
+        GetType(ReportPrinterBase).GetMethod("BuildReportXml", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Report, Nothing)
+        GetType(IllinoisUi340Report).GetMethod("LoadState_ExtraInit", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Report, New Object() {True, True, False})
+        ' cPrTX_IL_UI340 draws the blank form for OutputType 1 only.
+        Dim lo_Types As New List(Of String)
+        For Each lx_Output As Xml.XmlElement In ReportDocument(lo_Report).SelectNodes("//OutputTypes/Output")
+            lo_Types.Add(lx_Output.GetAttribute("Type"))
+        Next
+        Assert.Equal(New String() {"1", "2"}, lo_Types.ToArray())
+    End Sub
+
 End Class
