@@ -74,6 +74,7 @@ Friend Class AlabamaQuarterlyReport
             ' The dialog result is ignored here. The credit, interest and penalty it saves are
             ' read the next time UpdateTotals runs.
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -89,6 +90,7 @@ Friend Class AlabamaQuarterlyReport
             UpdateTotals()
             ShowDisplayWindow(False)
         End If
+        frm.Dispose()
     End Sub
 
     '*****************************************************************************
