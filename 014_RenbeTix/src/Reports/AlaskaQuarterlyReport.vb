@@ -83,6 +83,7 @@ Friend Class AlaskaQuarterlyReport
             ' The dialog result is ignored here. Whatever the dialog saves is read the next time
             ' BuildXmlDocument runs.
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -99,6 +100,7 @@ Friend Class AlaskaQuarterlyReport
             UpdateGeographicCode()
             ShowDisplayWindow(False)
         End If
+        frm.Dispose()
     End Sub
 
     '*****************************************************************************
