@@ -79,6 +79,7 @@ Friend Class ArkansasQuarterlyReport
             'Setup report through common dialog
             Dim frm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -94,6 +95,7 @@ Friend Class ArkansasQuarterlyReport
             FillAmountsAndBarCode()
             ShowDisplayWindow(False)
         End If
+        frm.Dispose()
     End Sub
 
     '*****************************************************************************
