@@ -74,6 +74,7 @@ Friend Class IllinoisUi340Report
 		If Me.PromptDates("") = DialogResult.OK Then
 			f = New frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
 			f.ShowDialog()
+			f.Dispose()
 		End If
 	End Sub
 	''' <summary>
@@ -87,6 +88,7 @@ Friend Class IllinoisUi340Report
 			Me.UpdateAmountDue()
 			Me.ShowDisplayWindow(False)
 		End If
+		f.Dispose()
 	End Sub
 
 	''' <summary>
