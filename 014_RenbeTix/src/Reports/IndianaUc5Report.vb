@@ -63,6 +63,7 @@ Friend Class IndianaUc5Report
 		If Me.PromptDates("") = DialogResult.OK Then
 			f = New frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
 			f.ShowDialog()
+			f.Dispose()
 		End If
 	End Sub
 
@@ -75,6 +76,7 @@ Friend Class IndianaUc5Report
 			Me.UpdateLocationFields()
 			Me.ShowDisplayWindow(False)
 		End If
+		f.Dispose()
 	End Sub
 
 	Public Sub RunReport()
