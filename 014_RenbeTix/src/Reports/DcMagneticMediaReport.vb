@@ -146,10 +146,10 @@ Friend Class DcMagneticMediaReport
             lstrm_General = New System.IO.StreamReader(pvalFilePath)
             While lstrm_General.Peek >= 0
                 lstr_Line = lstrm_General.ReadLine()
-                ' An empty line throws on Substring here. Any error other than IOException ends
+                ' An empty line matches no record type. Any error other than IOException ends
                 ' reading silently: employers already stored still print, but the one being read
                 ' is dropped.
-                If lstr_Line.Substring(0, 1) = "E" Then
+                If lstr_Line.StartsWith("E", StringComparison.Ordinal) Then
                     If lbln_HaveAnyCompaniesBeenRead = True Then
                         ' The previous employer is stored only when the next E record starts, so
                         ' its T record has already been applied to the copy that is kept.
@@ -164,12 +164,12 @@ Friend Class DcMagneticMediaReport
                     lstru_Employer.UIAcct = (lstr_Line.Substring(172, 15)).Trim()
                     lbln_HaveAnyCompaniesBeenRead = True
                 Else
-                    If lstr_Line.Substring(0, 1) = "S" Then
+                    If lstr_Line.StartsWith("S", StringComparison.Ordinal) Then
                         ' S records count toward the overall employee total only, not toward any
                         ' single employer.
                         lint_EmployeeCounter = lint_EmployeeCounter + 1
                     Else
-                        If lstr_Line.Substring(0, 1) = "T" Then
+                        If lstr_Line.StartsWith("T", StringComparison.Ordinal) Then
                             ' Columns 175-185 hold cents, so "00000123456" becomes 1234.56. A
                             ' second T record for the same employer replaces Remit but still adds
                             ' to the total.
