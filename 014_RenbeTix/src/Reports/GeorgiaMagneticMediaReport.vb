@@ -146,10 +146,10 @@ Friend Class GeorgiaMagneticMediaReport
             lstrm_General = New System.IO.StreamReader(pvalFilePath)
             While lstrm_General.Peek >= 0
                 lstr_Line = lstrm_General.ReadLine()
-                ' An empty line throws on Substring here. Errors other than IOException end
+                ' An empty line matches no record type. Errors other than IOException end
                 ' reading silently: employers already stored still print, but the one in progress
                 ' is dropped.
-                If lstr_Line.Substring(0, 1) = "N" Then
+                If lstr_Line.StartsWith("N", StringComparison.Ordinal) Then
                     If lbln_HaveAnyCompaniesBeenRead = True Then
                         larr_Processed_Companies.Add(lstru_Employer)
                     End If
@@ -179,7 +179,7 @@ Friend Class GeorgiaMagneticMediaReport
                         lstru_Employer.FEIN = "Unknown"
                     End If
                 Else
-                    If lstr_Line.Substring(0, 1) = "Y" Then
+                    If lstr_Line.StartsWith("Y", StringComparison.Ordinal) Then
                         ' The trimmed columns 2-9 must equal the stored trimmed account. A Y
                         ' record before any N record meets an unset account and is not counted.
                         If lstr_Line.Substring(1, 8).Trim() = lstru_Employer.UIAcct Then
