@@ -289,12 +289,12 @@ Public Class clsEx_CaltaNorSolutions
                 ' file.
                 If (intCkAct = 0) Then
                     objCommand.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & _
-                        "WHERE PayDate BETWEEN #" & CStr(prStartDate) & "# AND #" & _
-                        CStr(prStopDate) & "# ORDER BY aPy.PayDate, aEm.ListPosition"
+                        "WHERE PayDate BETWEEN #" & cGen.SqlDate(prStartDate) & "# AND #" & _
+                        cGen.SqlDate(prStopDate) & "# ORDER BY aPy.PayDate, aEm.ListPosition"
                 Else
                     objCommand.CommandText = "SELECT aPy.Id FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & _
-                        "WHERE PayDate BETWEEN #" & CStr(prStartDate) & "# AND #" & _
-                        CStr(prStopDate) & "# AND aPy.IdCkAct = " & CStr(intCkAct) & " ORDER BY aPy.PayDate, aEm.ListPosition"
+                        "WHERE PayDate BETWEEN #" & cGen.SqlDate(prStartDate) & "# AND #" & _
+                        cGen.SqlDate(prStopDate) & "# AND aPy.IdCkAct = " & CStr(intCkAct) & " ORDER BY aPy.PayDate, aEm.ListPosition"
                 End If
 
                 objDataAdapter = New OleDbDataAdapter
@@ -724,10 +724,10 @@ Public Class clsEx_CaltaNorSolutions
                 ' them.
                 If (intCkAct = 0) Then
                     objCommand.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo " & _
-                        "WHERE DateOfPayment BETWEEN #" & CStr(prStartDate) & "# AND #" & CStr(prStopDate) & "# AND aCoDpo.TaxDed = " & CStr(ecPmtTaxDed.Tax)
+                        "WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(prStartDate) & "# AND #" & cGen.SqlDate(prStopDate) & "# AND aCoDpo.TaxDed = " & CStr(ecPmtTaxDed.Tax)
                 Else
                     objCommand.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo " & _
-                        "WHERE DateOfPayment BETWEEN #" & CStr(prStartDate) & "# AND #" & CStr(prStopDate) & "# AND aPmt.IdCkAct = " & CStr(intCkAct) & " AND aCoDpo.TaxDed = " & CStr(ecPmtTaxDed.Tax)
+                        "WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(prStartDate) & "# AND #" & cGen.SqlDate(prStopDate) & "# AND aPmt.IdCkAct = " & CStr(intCkAct) & " AND aCoDpo.TaxDed = " & CStr(ecPmtTaxDed.Tax)
                 End If
 
                 objDataAdapter = New OleDbDataAdapter
@@ -869,10 +869,10 @@ Public Class clsEx_CaltaNorSolutions
 
                 If (intCkAct = 0) Then
                     objCommand.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo " & _
-                        "WHERE DateOfPayment BETWEEN #" & CStr(prStartDate) & "# AND #" & CStr(prStopDate) & "# AND aCoDpo.TaxDed = " & CStr(ecPmtTaxDed.Ded)
+                        "WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(prStartDate) & "# AND #" & cGen.SqlDate(prStopDate) & "# AND aCoDpo.TaxDed = " & CStr(ecPmtTaxDed.Ded)
                 Else
                     objCommand.CommandText = "SELECT aPmt.Id FROM aCoDpo INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo " & _
-                        "WHERE DateOfPayment BETWEEN #" & CStr(prStartDate) & "# AND #" & CStr(prStopDate) & "# AND aPmt.IdCkAct = " & CStr(intCkAct) & " AND aCoDpo.TaxDed = " & CStr(ecPmtTaxDed.Ded)
+                        "WHERE DateOfPayment BETWEEN #" & cGen.SqlDate(prStartDate) & "# AND #" & cGen.SqlDate(prStopDate) & "# AND aPmt.IdCkAct = " & CStr(intCkAct) & " AND aCoDpo.TaxDed = " & CStr(ecPmtTaxDed.Ded)
                 End If
 
                 objDataAdapter = New OleDbDataAdapter
@@ -1047,12 +1047,12 @@ Public Class clsEx_CaltaNorSolutions
 
                 If (intCkAct = 0) Then
                     objCommand.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc " & _
-                        "WHERE PayDate BETWEEN #" & CStr(prStartDate) & "# AND #" & _
-                        CStr(prStopDate) & "# ORDER BY aPa.PayDate, aRc.ListPosition"
+                        "WHERE PayDate BETWEEN #" & cGen.SqlDate(prStartDate) & "# AND #" & _
+                        cGen.SqlDate(prStopDate) & "# ORDER BY aPa.PayDate, aRc.ListPosition"
                 Else
                     objCommand.CommandText = "SELECT aPa.Id FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc " & _
-                        "WHERE PayDate BETWEEN #" & CStr(prStartDate) & "# AND #" & _
-                        CStr(prStopDate) & "# AND aPa.IdCkAct = " & CStr(intCkAct) & " ORDER BY aPa.PayDate, aRc.ListPosition"
+                        "WHERE PayDate BETWEEN #" & cGen.SqlDate(prStartDate) & "# AND #" & _
+                        cGen.SqlDate(prStopDate) & "# AND aPa.IdCkAct = " & CStr(intCkAct) & " ORDER BY aPa.PayDate, aRc.ListPosition"
                 End If
 
                 objDataAdapter = New OleDbDataAdapter
