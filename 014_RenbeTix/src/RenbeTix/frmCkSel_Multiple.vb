@@ -1063,7 +1063,7 @@ Public Class frmCkSel_Multiple
             cmdText = "SELECT aPy.Id, IdEm, CheckNumber, PayDate, Prefix, FirstName, " & _
               "MiddleName, LastName, Suffix, ListPosition, NetPay, DDAmount " & _
               "FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & _
-              "WHERE PayDate BETWEEN #" & dtpFrom.Value & "# AND #" & dtpTo.Value & "# " & _
+              "WHERE PayDate BETWEEN #" & Support.cGen.SqlDate(dtpFrom.Value) & "# AND #" & Support.cGen.SqlDate(dtpTo.Value) & "# " & _
               "AND aPy.IdCkAct = " & pCkAct.Id & " AND aPy.Status = " & 1
             If pShow = ppCkItemShow.WithoutNumbers Then
                 cmdText &= " AND CheckNumber < 0"
@@ -1118,7 +1118,7 @@ Public Class frmCkSel_Multiple
             cmdText = "SELECT aPa.Id, IdRc, CheckNumber, PayDate, Prefix, FirstName, " & _
               "MiddleName, LastName, Suffix, ListPosition, NetPay, DDAmount " & _
               "FROM aRc INNER JOIN aPa ON aRc.Id = aPa.IdRc " & _
-              "WHERE PayDate BETWEEN #" & dtpFrom.Value & "# AND #" & dtpTo.Value & "# " & _
+              "WHERE PayDate BETWEEN #" & Support.cGen.SqlDate(dtpFrom.Value) & "# AND #" & Support.cGen.SqlDate(dtpTo.Value) & "# " & _
               "AND aPa.IdCkAct = " & pCkAct.Id & " AND aPa.Status = " & 1
             If pShow = ppCkItemShow.WithoutNumbers Then
                 cmdText &= " AND CheckNumber < 0"
@@ -1167,7 +1167,7 @@ Public Class frmCkSel_Multiple
             cmdText = "SELECT aPmt.Id, CheckNumber, DateOfPayment, Title, Payee, " & _
               "PaymentAmount, ListPosition, aPmt.DDIsActive, DDAmount, EFTPSIsActive, EFTPSAmount " & _
               "FROM aCoDpo INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo " & _
-              "WHERE DateOfPayment BETWEEN #" & dtpFrom.Value & "# AND #" & dtpTo.Value & "# " & _
+              "WHERE DateOfPayment BETWEEN #" & Support.cGen.SqlDate(dtpFrom.Value) & "# AND #" & Support.cGen.SqlDate(dtpTo.Value) & "# " & _
               "AND aPmt.IdCkAct = " & pCkAct.Id & " AND aPmt.Status = " & 1 & " AND TaxDed = " & 1
             If pShow = ppCkItemShow.WithoutNumbers Then
                 cmdText &= " AND CheckNumber < 0"
@@ -1225,7 +1225,7 @@ Public Class frmCkSel_Multiple
             cmdText = "SELECT aPmt.Id, CheckNumber, DateOfPayment, Title, Payee, " & _
               "PaymentAmount, ListPosition, aPmt.DDIsActive, DDAmount, EFTPSIsActive, EFTPSAmount " & _
               "FROM aCoDpo INNER JOIN aPmt ON aCoDpo.Id = aPmt.IdCoDpo " & _
-              "WHERE DateOfPayment BETWEEN #" & dtpFrom.Value & "# AND #" & dtpTo.Value & "# " & _
+              "WHERE DateOfPayment BETWEEN #" & Support.cGen.SqlDate(dtpFrom.Value) & "# AND #" & Support.cGen.SqlDate(dtpTo.Value) & "# " & _
               "AND aPmt.IdCkAct = " & pCkAct.Id & " AND aPmt.Status = " & _
               1 & " AND TaxDed = " & 2
             If pShow = ppCkItemShow.WithoutNumbers Then
