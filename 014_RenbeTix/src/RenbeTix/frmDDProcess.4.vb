@@ -46,7 +46,7 @@ Partial Public Class frmDDProcess
         ' If payroll is not included, strFrom stays empty and nothing is written.
         If chkIncludePayroll.Checked Then
             strFrom &= "SELECT DISTINCT PayDate FROM aPy INNER JOIN aPyDD ON aPy.Id = aPyDD.IdPy " & _
-                        "WHERE PayDate BETWEEN #" & _startDate & "# AND #" & _endDate & "# AND Status = " & cEnum.PayrollStatus.Final & " "
+                        "WHERE PayDate BETWEEN #" & cGen.SqlDate(_startDate) & "# AND #" & cGen.SqlDate(_endDate) & "# AND Status = " & cEnum.PayrollStatus.Final & " "
             If chkExcludeProcessed.Checked Then
                 strFrom &= "AND IsProcessed = 0 "
             End If
@@ -156,7 +156,7 @@ Partial Public Class frmDDProcess
                 cmd.CommandText = "SELECT aEm.Id as IdEm, FirstName, MiddleName, LastName, SSAN, aPy.IdCkAct, aPyDD.Id as IdPyDD, " & _
                                     "BankACH, Account, Amount, TransactionCode, IsProcessed " & _
                                     "FROM aEm INNER JOIN (aPy INNER JOIN aPyDD ON aPy.Id = aPyDD.IdPy) ON aEm.Id = aPy.IdEm " & _
-                                    "WHERE aPy.Status = " & cEnum.PayrollStatus.Final & " AND aPy.PayDate = #" & dtmPayDates(intPayDates) & "# " & _
+                                    "WHERE aPy.Status = " & cEnum.PayrollStatus.Final & " AND aPy.PayDate = #" & cGen.SqlDate(dtmPayDates(intPayDates)) & "# " & _
                                     "ORDER BY aPy.IdCkAct, aEm.ListPosition"
 
                 dad = New OleDbDataAdapter
