@@ -41,7 +41,7 @@ Partial Public Class frmDDProcess
         If chkIncludeForm1099DIV.Checked Then
             strCmd &= "SELECT DISTINCT PayDate FROM aPa " & _
                             "INNER JOIN aPaDD ON aPa.Id = aPaDD.IdPa WHERE " & _
-                            "PayDate BETWEEN #" & _startDate & "# AND #" & _endDate & "# " & _
+                            "PayDate BETWEEN #" & cGen.SqlDate(_startDate) & "# AND #" & cGen.SqlDate(_endDate) & "# " & _
                             "AND Status = " & CInt(cEnum.CkActStatus.Processed) & _
                             " AND FormType = " & cEnum.CkActformType.Form1099DIV & " "
 
@@ -136,7 +136,7 @@ Partial Public Class frmDDProcess
                                     "aPaDD.Account, Amount, TransactionCode, IsProcessed FROM aRc " & _
                                     "INNER JOIN (aPa INNER JOIN aPaDD ON aPa.Id = aPaDD.IdPa) ON aRc.Id = aPa.IdRc WHERE " & _
                                     "aPa.Status = " & CInt(cEnum.CkActStatus.Processed) & " AND aPa.PayDate = #" & _
-                                    PaidDates(ndx) & "# AND aPa.FormType = " & cEnum.CkActformType.Form1099DIV & " " & _
+                                    cGen.SqlDate(PaidDates(ndx)) & "# AND aPa.FormType = " & cEnum.CkActformType.Form1099DIV & " " & _
                                     "ORDER BY aPa.IdCkAct, aRc.ListPosition"
                 Dim da As New OleDbDataAdapter
                 da.SelectCommand = Cmd
