@@ -748,11 +748,10 @@ Namespace Reports
                     "aPyInc.IdCoInc, aPyInc.Calculation, aPyInc.Hours, aPyInc.Amount " & _
                 "FROM aPy INNER JOIN (aCoInc INNER JOIN aPyInc ON aCoInc.Id = aPyInc.IdCoInc) " & _
                 "ON aPy.Id = aPyInc.IdPy " & _
-                "WHERE aPy.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & OldestYr & "# AND #" & CStr(Me.DateEnd2) & "# "
+                "WHERE aPy.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & OldestYr & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "# "
 
             ' Takes incidence lines on active payrolls dated from 1 January of the registry year
-            ' through DateEnd2. The # delimiters make the dates literals for the provider, and
-            ' CStr(DateEnd2) uses the current culture's date format.
+            ' through DateEnd2. The # delimiters make the dates literals for the provider.
             AppState.Session2.CompanyFormats.Cmd.CommandText = wString
             dr = AppState.Session2.CompanyFormats.Cmd.ExecuteReader()
 
@@ -1036,7 +1035,7 @@ Namespace Reports
                 "aCoDed.IdHook, aCoDed.TaxDed, aCoDed.Payer, aPyDed.Amount " & _
                 "FROM aPy INNER JOIN (aCoDed INNER JOIN aPyDed ON aCoDed.Id = aPyDed.IdCoDed) " & _
                 "ON aPy.Id = aPyDed.IdPy " & _
-                "WHERE aPy.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & OldestYr & "# AND #" & CStr(Me.DateEnd2) & "# "
+                "WHERE aPy.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & OldestYr & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "# "
 
             AppState.Session2.CompanyFormats.Cmd.CommandText = wString
             dr = AppState.Session2.CompanyFormats.Cmd.ExecuteReader()
@@ -1223,7 +1222,7 @@ Namespace Reports
                 "aPyLv.IdCoLv, aPyLv.UseEarn, aPyLv.Amount " & _
                 "FROM aPy INNER JOIN (aCoLv INNER JOIN aPyLv ON aCoLv.Id = aPyLv.IdCoLv) " & _
                 "ON aPy.Id = aPyLv.IdPy " & _
-                "WHERE aPy.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & OldestYr & "# AND #" & CStr(Me.DateEnd2) & "# "
+                "WHERE aPy.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & OldestYr & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "# "
 
             AppState.Session2.CompanyFormats.Cmd.CommandText = wString
             dr = AppState.Session2.CompanyFormats.Cmd.ExecuteReader()
@@ -1387,7 +1386,7 @@ Namespace Reports
             wString = "SELECT aPy.IdEm, aPy.PayDate, " & _
                 "aPy.NetPay, aPy.CheckNumber " & _
                 "FROM aPy WHERE aPy.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & _
-                        OldestYr & "# AND #" & CStr(Me.DateEnd2) & "# "
+                        OldestYr & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "# "
 
             ' Net pay is read from the paycheck table itself, one row per check, so each check's
             ' NetPay is added once. Reading it from the incidence join would repeat it for every
@@ -1784,7 +1783,7 @@ Namespace Reports
                     "aPaCmp.IdCoCmp, aPaCmp.Calculation, aPaCmp.Hours, aPaCmp.Amount " & _
                 "FROM aPa INNER JOIN (aCoCmp INNER JOIN aPaCmp ON aCoCmp.Id = aPaCmp.IdCoCmp) " & _
                 "ON aPa.Id = aPaCmp.IdPa " & _
-                "WHERE aPa.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & OldestYr & "# AND #" & CStr(Me.DateEnd2) & "# "
+                "WHERE aPa.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & OldestYr & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "# "
 
             ' Takes payment lines of active payments dated from 1 January of the registry year
             ' through DateEnd2.
@@ -1970,7 +1969,7 @@ Namespace Reports
                 "aCoTax.IdHook, aCoTax.TaxDed, aPaTax.Amount " & _
                 "FROM aPa INNER JOIN (aCoTax INNER JOIN aPaTax ON aCoTax.Id = aPaTax.IdCoTax) " & _
                 "ON aPa.Id = aPaTax.IdPa " & _
-                "WHERE aPa.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & OldestYr & "# AND #" & CStr(Me.DateEnd2) & "# "
+                "WHERE aPa.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & OldestYr & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "# "
 
             AppState.Session2.CompanyFormats.Cmd.CommandText = wString
             dr = AppState.Session2.CompanyFormats.Cmd.ExecuteReader()
@@ -2153,7 +2152,7 @@ Namespace Reports
             wString = "SELECT aPa.IdRc, aPa.PayDate, " & _
                 "aPa.NetPay, aPa.CheckNumber " & _
                 "FROM aPa WHERE aPa.Status = " & CStr(Status.Active) & " AND PayDate BETWEEN #" & _
-                        OldestYr & "# AND #" & CStr(Me.DateEnd2) & "# "
+                        OldestYr & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "# "
 
             ' NetPay is read from the payment table, one row per payment, so each payment counts
             ' once.
