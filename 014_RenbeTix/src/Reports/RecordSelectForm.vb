@@ -50,7 +50,7 @@ Friend Class RecordSelectForm
                     ' No message is set for All, so an empty result shows a blank message label.
                     strSQL = "SELECT aEm.Id as IdEm, aPy.Id AS IdPy, Prefix, LastName, FirstName, MiddleName, Suffix" & _
                              " FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm" & _
-                             " WHERE PayDate = #" & .PayDate & "#" & _
+                             " WHERE PayDate = #" & cGen.SqlDate(.PayDate) & "#" & _
                              " AND aPy.Status =" & CType(RenbeTix.Support.cEnum.Status.Regular, Integer) & _
                              " ORDER BY ListPosition"
 
@@ -58,7 +58,7 @@ Friend Class RecordSelectForm
 
                     strSQL = "SELECT aEm.Id as IdEm, aPy.Id AS IdPy, Prefix, LastName, FirstName, MiddleName, Suffix" & _
                              " FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm" & _
-                             " WHERE PayDate = #" & .PayDate & "#" & _
+                             " WHERE PayDate = #" & cGen.SqlDate(.PayDate) & "#" & _
                              " AND aPy.Status = " & CType(RenbeTix.Support.cEnum.Status.Regular, Integer) & _
                              " AND aPy.IdDp = " & .IdDpJb & _
                              " ORDER BY ListPosition"
@@ -74,7 +74,7 @@ Friend Class RecordSelectForm
                     strSQL = "SELECT DISTINCT aEm.Id as IdEm, aPy.Id AS IdPy, Prefix, LastName, FirstName, MiddleName, Suffix, ListPosition" & _
                              " FROM (aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm)" & _
                              " INNER JOIN aPyJb ON aPy.Id = aPyJb.IdPy" & _
-                             " WHERE PayDate = #" & .PayDate & "#" & _
+                             " WHERE PayDate = #" & cGen.SqlDate(.PayDate) & "#" & _
                              " AND aPy.Status = " & CType(RenbeTix.Support.cEnum.Status.Regular, Integer) & _
                              " AND aPyJb.IdJ1 = " & .IdDpJb & _
                              " ORDER BY ListPosition"
@@ -87,7 +87,7 @@ Friend Class RecordSelectForm
                     strSQL = "SELECT DISTINCT aEm.Id as IdEm, aPy.Id AS IdPy, Prefix, LastName, FirstName, MiddleName, Suffix, ListPosition" & _
                              " FROM (aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm)" & _
                              " INNER JOIN aPyJb ON aPy.Id = aPyJb.IdPy" & _
-                             " WHERE PayDate = #" & .PayDate & "#" & _
+                             " WHERE PayDate = #" & cGen.SqlDate(.PayDate) & "#" & _
                              " AND aPy.Status = " & CType(RenbeTix.Support.cEnum.Status.Regular, Integer) & _
                              " AND aPyJb.IdJ2 = " & .IdDpJb & _
                              " ORDER BY ListPosition"
@@ -100,7 +100,7 @@ Friend Class RecordSelectForm
                     strSQL = "SELECT DISTINCT aEm.Id as IdEm, aPy.Id AS IdPy, Prefix, LastName, FirstName, MiddleName, Suffix, ListPosition" & _
                              " FROM (aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm)" & _
                              " INNER JOIN aPyJb ON aPy.Id = aPyJb.IdPy" & _
-                             " WHERE PayDate = #" & .PayDate & "#" & _
+                             " WHERE PayDate = #" & cGen.SqlDate(.PayDate) & "#" & _
                              " AND aPy.Status = " & CType(RenbeTix.Support.cEnum.Status.Regular, Integer) & _
                              " AND aPyJb.IdJ3 = " & .IdDpJb & _
                              " ORDER BY ListPosition"
