@@ -208,7 +208,7 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
                "DateOfBirth, JobTitle, IncludeCountry, Country, UseCountryCode, CountryCode, Province, MonthlyEmployment, aEm.Switches, aEm.ListPosition " & _
                "FROM (aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm) INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy " & _
                "WHERE aPy.Status = " & PayStatus.Actual & _
-               " AND aPy.PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "# " & _
+               " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(Me.DateStart2) & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "# " & _
                "AND (aPyDed.IdCoDed = " & uiDedId & " OR aPyDed.IdCoDed = " & ficaDedId & ") " & _
                "ORDER BY aEm.ListPosition"
         ElseIf Me.Identifier2 = cEnum.RpIdentifier.IL_UIwl_LITE Or Me.Identifier2 = cEnum.RpIdentifier.OH_UIC Then
@@ -218,7 +218,7 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
                "DateOfBirth, JobTitle, IncludeCountry, Country, UseCountryCode, CountryCode, Province, MonthlyEmployment, aEm.Switches, aEm.ListPosition " & _
                "FROM (aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm) INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy " & _
                "WHERE aPy.Status = " & PayStatus.Actual & _
-               " AND aPy.PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "# " & _
+               " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(Me.DateStart2) & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "# " & _
                "AND aPyDed.IdCoDed = " & uiDedId & " " & _
                "ORDER BY aEm.SSAN"
 
@@ -241,7 +241,7 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
                "DateOfBirth, JobTitle, IncludeCountry, Country, UseCountryCode, CountryCode, Province, MonthlyEmployment, aEm.Switches, aEm.ListPosition " & _
                "FROM (aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm) INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy " & _
                "WHERE aPy.Status = " & PayStatus.Actual & _
-               " AND aPy.PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "# " & _
+               " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(Me.DateStart2) & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "# " & _
                "AND aPyDed.IdCoDed = " & uiDedId & " " & _
                "ORDER BY aEm.ListPosition"
 
@@ -331,7 +331,7 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
            "INNER JOIN (aCoInc INNER JOIN aPyInc ON aCoInc.Id = aPyInc.IdCoInc) ON aPy.Id = aPyInc.IdPy " & _
            "WHERE aPy.Status = " & PayStatus.Actual & _
            " AND aPyDed.IdCoDed = " & uiDedId & _
-           " AND aPy.PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "#" & _
+           " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(Me.DateStart2) & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "#" & _
            " AND aPy.IdEM = " & employeeId & _
            " ORDER BY aPy.Id"
 
@@ -427,7 +427,7 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
          "FROM aPy T1, aCoDed, aPyDed " & _
          "WHERE (aCoDed.Id = aPyDed.IdCoDed) AND (T1.Id = aPyDed.IdPy) " & _
          "AND (T1.Status =" & PayStatus.Actual & ") " & _
-         "AND (T1.PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "#) " & _
+         "AND (T1.PayDate BETWEEN #" & cGen.SqlDate(Me.DateStart2) & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "#) " & _
          "AND ((aCoDed.Payer = " & 1 & ") OR (aCoDed.TaxDed = " & 1 & ")) " & _
      "AND (T1.IdEm = " & Str(employeeId) & ")" & _
      " AND EXISTS " & _
@@ -484,7 +484,7 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
                        "FROM aCoDed INNER JOIN (aPy INNER JOIN aPyDed on aPy.Id = " & _
                        "aPyDed.IdPy) ON aCoDed.Id = aPyDed.IdCoDed " & _
                        "WHERE aPy.Status = " & PayStatus.Actual & _
-                       " AND aPy.PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "#" & _
+                       " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(Me.DateStart2) & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "#" & _
                        " AND aCoDed.IdHook = " & withholdingDedId & _
                        " AND aPy.IdEm = " & employeeId
             End Select
@@ -510,7 +510,7 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
                "FROM (aPy INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy) " & _
                "INNER JOIN (aCoInc INNER JOIN aPyInc ON aCoInc.Id = aPyInc.IdCoInc) ON aPy.Id = aPyInc.IdPy " & _
                "WHERE aPy.Status = " & PayStatus.Actual & _
-               " AND aPy.PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "#" & _
+               " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(Me.DateStart2) & "# AND #" & cGen.SqlDate(Me.DateEnd2) & "#" & _
                " AND aPy.IdEM = " & employeeId & _
                " AND aPyInc.Calculation = " & 1 & _
                " GROUP BY aPyInc.Calculation, aPyInc.Rate ORDER BY sum(apyinc.hours) DESC"
