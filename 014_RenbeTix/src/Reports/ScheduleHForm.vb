@@ -317,7 +317,7 @@ Friend Class ScheduleHForm
             & "FROM aPy INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy " _
             & "WHERE aPyDed.IdCoDed = " & aStateData.IdCoDed _
             & " AND aPy.Status = " & cEnum.RecordStatus.Active _
-            & " AND PayDate BETWEEN #" & aStateData.dFrom & "# AND #" & aStateData.PeriodEnd & "#"
+            & " AND PayDate BETWEEN #" & cGen.SqlDate(aStateData.dFrom) & "# AND #" & cGen.SqlDate(aStateData.PeriodEnd) & "#"
             If IsDBNull(AppState.Session.Co.Cmd.ExecuteScalar) Then
                 aStateData.cTaxable = 0
             Else
