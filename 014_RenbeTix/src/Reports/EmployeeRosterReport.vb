@@ -1113,7 +1113,7 @@ Friend Class EmployeeRosterReport
             Case RpIdentifier.MnNewHire
                 ' An employee counts as a new hire when either the hire date or the rehire date
                 ' falls inside the chosen report dates. BETWEEN includes both end dates.
-                Sql &= " AND (DateHired BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# OR DateReHired BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "#)"
+                Sql &= " AND (DateHired BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "# OR DateReHired BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "#)"
 
             Case RpIdentifier.MnTerminated
                 ' Any nonzero value counts as terminated, on top of the status filter above.
