@@ -375,7 +375,7 @@ Friend Class RegisterReport
         sSql = "SELECT aPy.Id, Cleared, PayDate, CheckNumber, NetPay, DDAmount, Prefix, FirstName, MiddleName, LastName, Suffix FROM " & _
          "aEm INNER JOIN aPy " & _
          "ON aEm.Id = aPy.IdEm WHERE aPy.Status = " & Support.cEnum.Status.Active & _
-         " AND PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+         " AND PayDate BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
          "AND aPy.IdCkAct = " & alsAct(iAct).Id & " "
         ' CheckNumber >= 0 selects numbered checks and the NoNum branch takes CheckNumber = -1.
         ' Payroll rows with any other negative number are selected by neither.
@@ -535,7 +535,7 @@ Friend Class RegisterReport
            "(aEm INNER JOIN aPy " & _
            "ON aEm.Id = aPy.IdEm) INNER JOIN aPyDD " & _
            "ON aPy.Id = aPyDD.IdPy WHERE aPy.Status = " & Support.cEnum.Status.Active & _
-           " AND PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+           " AND PayDate BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
            "AND aPy.IdCkAct = " & alsAct(iAct).Id & " AND Amount > 0 "
           If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Payroll:Act:DD:Proc", "1")) Then
             AppState.Session2.CompanyFormats.Cmd.CommandText = sSql + "AND IsProcessed <> 0"
@@ -604,7 +604,7 @@ Friend Class RegisterReport
         sSql = "SELECT aPy.Id, Cleared, PayDate, CheckNumber, NetPay, DDAmount, Prefix, FirstName, MiddleName, LastName, Suffix FROM " & _
          "aEm INNER JOIN aPy " & _
          "ON aEm.Id = aPy.IdEm WHERE aPy.Status = " & Support.cEnum.Status.Void & _
-         " AND PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+         " AND PayDate BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
          "AND aPy.IdCkAct = " & alsAct(iAct).Id & " "
         If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Payroll:Void:Num", "1")) Then
           sSql2 = sSql + "AND CheckNumber >= 0 "
@@ -739,7 +739,7 @@ Friend Class RegisterReport
            "(aEm INNER JOIN aPy " & _
            "ON aEm.Id = aPy.IdEm) INNER JOIN aPyDD " & _
            "ON aPy.Id = aPyDD.IdPy WHERE aPy.Status = " & Support.cEnum.Status.Void & _
-           " AND PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+           " AND PayDate BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
            "AND aPy.IdCkAct = " & alsAct(iAct).Id & " AND Amount > 0 "
           If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Payroll:Void:DD:Proc", "1")) Then
             AppState.Session2.CompanyFormats.Cmd.CommandText = sSql + "AND IsProcessed <> 0"
@@ -796,7 +796,7 @@ Friend Class RegisterReport
         sSql = "SELECT aPa.Id, Cleared, PayDate, CheckNumber, NetPay, DDAmount, Prefix, FirstName, MiddleName, LastName, Suffix FROM " & _
          "aRc INNER JOIN aPa " & _
          "ON aRc.Id = aPa.IdRc WHERE aPa.Status = " & Support.cEnum.Status.Active & _
-         " AND PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+         " AND PayDate BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
          "AND aPa.IdCkAct = " & alsAct(iAct).Id & " "
         If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "1099:Act:Num", "1")) Then
           sSql2 = sSql + "AND CheckNumber >= 0 "
@@ -943,7 +943,7 @@ Friend Class RegisterReport
            "(aRc INNER JOIN aPa " & _
            "ON aRc.Id = aPa.IdRc) INNER JOIN aPaDD " & _
            "ON aPa.Id = aPaDD.IdPa WHERE aPa.Status = " & Support.cEnum.Status.Active & _
-           " AND PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+           " AND PayDate BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
            "AND aPa.IdCkAct = " & alsAct(iAct).Id & " AND Amount > 0 "
           If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "1099:Act:DD:Proc", "1")) Then
             AppState.Session2.CompanyFormats.Cmd.CommandText = sSql + "AND IsProcessed <> 0"
@@ -1010,7 +1010,7 @@ Friend Class RegisterReport
         sSql = "SELECT aPa.Id, Cleared, PayDate, CheckNumber, NetPay, DDAmount, Prefix, FirstName, MiddleName, LastName, Suffix FROM " & _
          "aRc INNER JOIN aPa " & _
          "ON aRc.Id = aPa.IdRc WHERE aPa.Status = " & Support.cEnum.Status.Void & _
-         " AND PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+         " AND PayDate BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
          "AND aPa.IdCkAct = " & alsAct(iAct).Id & " "
         If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "1099:Void:Num", "1")) Then
           sSql2 = sSql + "AND CheckNumber >= 0 "
@@ -1143,7 +1143,7 @@ Friend Class RegisterReport
            "(aRc INNER JOIN aPa " & _
            "ON aRc.Id = aPa.IdRc) INNER JOIN aPaDD " & _
            "ON aPa.Id = aPaDD.IdPa WHERE aPa.Status = " & Support.cEnum.Status.Void & _
-           " AND PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+           " AND PayDate BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
            "AND aPa.IdCkAct = " & alsAct(iAct).Id & " AND Amount > 0 "
           If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "1099:Void:DD:Proc", "1")) Then
             AppState.Session2.CompanyFormats.Cmd.CommandText = sSql + "AND IsProcessed <> 0"
@@ -1200,7 +1200,7 @@ Friend Class RegisterReport
         sSql = "SELECT aPmt.Id, Cleared, DateOfPayment, CheckNumber, PaymentAmount, aPmt.DDIsActive, aPmt.DDAccount, DDAmount, DDCleared, EFTPSIsActive, EFTPSNumber, EFTPSAmount, EFTPSCleared, Title, Payee FROM " & _
          "aCoDpo INNER JOIN aPmt " & _
          "ON aCoDpo.Id = aPmt.IdCoDpo WHERE aPmt.Status = " & Support.cEnum.Status.Active & _
-         " AND TaxDed = " & Support.cEnum.PaymentType.Deposit & " AND DateOfPayment BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+         " AND TaxDed = " & Support.cEnum.PaymentType.Deposit & " AND DateOfPayment BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
          "AND aPmt.IdCkAct = " & alsAct(iAct).Id & " "
         If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Deposit:Act:Num", "1")) Then
           sSql2 = sSql + "AND CheckNumber >= 0 "
@@ -1478,7 +1478,7 @@ Friend Class RegisterReport
         sSql = "SELECT aPmt.Id, Cleared, DateOfPayment, CheckNumber, PaymentAmount, aPmt.DDIsActive, aPmt.DDAccount, DDAmount, DDCleared, EFTPSIsActive, EFTPSNumber, EFTPSAmount, EFTPSCleared, Title, Payee FROM " & _
          "aCoDpo INNER JOIN aPmt " & _
          "ON aCoDpo.Id = aPmt.IdCoDpo WHERE aPmt.Status = " & Support.cEnum.Status.Void & _
-         " AND TaxDed = " & Support.cEnum.PaymentType.Deposit & " AND DateOfPayment BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+         " AND TaxDed = " & Support.cEnum.PaymentType.Deposit & " AND DateOfPayment BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
          "AND aPmt.IdCkAct = " & alsAct(iAct).Id & " "
         If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Deposit:Void:Num", "1")) Then
           sSql2 = sSql + "AND CheckNumber >= 0 "
@@ -1686,7 +1686,7 @@ Friend Class RegisterReport
         sSql = "SELECT aPmt.Id, Cleared, DateOfPayment, CheckNumber, PaymentAmount, aPmt.DDIsActive, aPmt.DDAccount, DDAmount, DDCleared, EFTPSIsActive, EFTPSNumber, EFTPSAmount, EFTPSCleared, Title, Payee FROM " & _
          "aCoDpo INNER JOIN aPmt " & _
          "ON aCoDpo.Id = aPmt.IdCoDpo WHERE aPmt.Status = " & Support.cEnum.Status.Active & _
-         " AND TaxDed = " & Support.cEnum.PaymentType.Payment & " AND DateOfPayment BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+         " AND TaxDed = " & Support.cEnum.PaymentType.Payment & " AND DateOfPayment BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
          "AND aPmt.IdCkAct = " & alsAct(iAct).Id & " "
         If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Payment:Act:Num", "1")) Then
           sSql2 = sSql + "AND CheckNumber >= 0 "
@@ -1930,7 +1930,7 @@ Friend Class RegisterReport
         sSql = "SELECT aPmt.Id, Cleared, DateOfPayment, CheckNumber, PaymentAmount, aPmt.DDIsActive, aPmt.DDAccount, DDAmount, DDCleared, EFTPSIsActive, EFTPSNumber, EFTPSAmount, EFTPSCleared, Title, Payee FROM " & _
          "aCoDpo INNER JOIN aPmt " & _
          "ON aCoDpo.Id = aPmt.IdCoDpo WHERE aPmt.Status = " & Support.cEnum.Status.Void & _
-         " AND TaxDed = " & Support.cEnum.PaymentType.Payment & " AND DateOfPayment BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+         " AND TaxDed = " & Support.cEnum.PaymentType.Payment & " AND DateOfPayment BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# " & _
          "AND aPmt.IdCkAct = " & alsAct(iAct).Id & " "
         If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Payment:Void:Num", "1")) Then
           sSql2 = sSql + "AND CheckNumber >= 0 "
