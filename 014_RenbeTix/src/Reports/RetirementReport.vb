@@ -401,9 +401,9 @@ Friend Class RetirementReport
             Case 2
                 mStr = mStr & "FROM aEm INNER JOIN aEmDed ON aEm.Id = aEmDed.IdEm WHERE aEmDed.IdCoDed = " & mAmtDefaultBase & " AND (aEm.Status = " & tkStatus.Active & " OR aEm.Status = " & tkStatus.Leave & ") ORDER BY ListPosition"
             Case 3
-                mStr = mStr & "FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "# ORDER BY ListPosition"
+                mStr = mStr & "FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN #" & RenbeTix.Support.cGen.SqlDate(Me.DateStart2) & "# AND #" & RenbeTix.Support.cGen.SqlDate(Me.DateEnd2) & "# ORDER BY ListPosition"
             Case 4
-                mStr = mStr & "FROM (aEm INNER JOIN aEmDed ON aEm.Id = aEmDed.IdEm) INNER JOIN aPy ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "# AND aEmDed.IdCoDed = " & mAmtDefaultBase & " ORDER BY ListPosition"
+                mStr = mStr & "FROM (aEm INNER JOIN aEmDed ON aEm.Id = aEmDed.IdEm) INNER JOIN aPy ON aEm.Id = aPy.IdEm WHERE PayDate BETWEEN #" & RenbeTix.Support.cGen.SqlDate(Me.DateStart2) & "# AND #" & RenbeTix.Support.cGen.SqlDate(Me.DateEnd2) & "# AND aEmDed.IdCoDed = " & mAmtDefaultBase & " ORDER BY ListPosition"
         End Select
 
         ' Initialize query for employee and custom records
@@ -649,7 +649,7 @@ Friend Class RetirementReport
         End If
 
         ' Get aPyInc information
-        mStr = "SELECT aPy.IdEm, aCoInc.ReportCode, aPyInc.IdCoInc, aPyInc.Calculation, aPyInc.Hours, aPyInc.Amount FROM aPy INNER JOIN (aCoInc INNER JOIN aPyInc ON aCoInc.Id = aPyInc.IdCoInc) ON aPy.Id = aPyInc.IdPy WHERE aPy.Status = " & tkStatus.Active & " AND PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "# "
+        mStr = "SELECT aPy.IdEm, aCoInc.ReportCode, aPyInc.IdCoInc, aPyInc.Calculation, aPyInc.Hours, aPyInc.Amount FROM aPy INNER JOIN (aCoInc INNER JOIN aPyInc ON aCoInc.Id = aPyInc.IdCoInc) ON aPy.Id = aPyInc.IdPy WHERE aPy.Status = " & tkStatus.Active & " AND PayDate BETWEEN #" & RenbeTix.Support.cGen.SqlDate(Me.DateStart2) & "# AND #" & RenbeTix.Support.cGen.SqlDate(Me.DateEnd2) & "# "
 
         ' Initialize query
         AppState.Session.Co.Cmd.CommandText = mStr
@@ -719,7 +719,7 @@ Friend Class RetirementReport
         dr.Close()
 
         ' Get aPyDed Information
-        mStr = "SELECT aPy.IdEm, aCoDed.Id AS IdCoDed, aCoDed.IdHook, aCoDed.IsPaired, aCoDed.TaxDed, aCoDed.Payer, aPyDed.Pot, aPyDed.Amount FROM aPy INNER JOIN (aCoDed INNER JOIN aPyDed ON aCoDed.Id = aPyDed.IdCoDed) ON aPy.Id = aPyDed.IdPy WHERE aPy.Status = " & tkStatus.Active & " AND PayDate BETWEEN #" & Me.DateStart2 & "# AND #" & Me.DateEnd2 & "# "
+        mStr = "SELECT aPy.IdEm, aCoDed.Id AS IdCoDed, aCoDed.IdHook, aCoDed.IsPaired, aCoDed.TaxDed, aCoDed.Payer, aPyDed.Pot, aPyDed.Amount FROM aPy INNER JOIN (aCoDed INNER JOIN aPyDed ON aCoDed.Id = aPyDed.IdCoDed) ON aPy.Id = aPyDed.IdPy WHERE aPy.Status = " & tkStatus.Active & " AND PayDate BETWEEN #" & RenbeTix.Support.cGen.SqlDate(Me.DateStart2) & "# AND #" & RenbeTix.Support.cGen.SqlDate(Me.DateEnd2) & "# "
 
         ' Initialize query
         AppState.Session.Co.Cmd.CommandText = mStr
@@ -781,7 +781,7 @@ Friend Class RetirementReport
 
         ' Get aPyInc information
         ' Just ytd income
-        mStr = "SELECT aPy.IdEm, aCoInc.ReportCode, aPyInc.IdCoInc, aPyInc.Calculation, aPyInc.Hours, aPyInc.Amount FROM aPy INNER JOIN (aCoInc INNER JOIN aPyInc ON aCoInc.Id = aPyInc.IdCoInc) ON aPy.Id = aPyInc.IdPy WHERE aPy.Status = " & tkStatus.Active & " AND PayDate BETWEEN #1/1/" & AppState.Program.Year & "# AND #" & Me.DateEnd2 & "# "
+        mStr = "SELECT aPy.IdEm, aCoInc.ReportCode, aPyInc.IdCoInc, aPyInc.Calculation, aPyInc.Hours, aPyInc.Amount FROM aPy INNER JOIN (aCoInc INNER JOIN aPyInc ON aCoInc.Id = aPyInc.IdCoInc) ON aPy.Id = aPyInc.IdPy WHERE aPy.Status = " & tkStatus.Active & " AND PayDate BETWEEN #1/1/" & AppState.Program.Year & "# AND #" & RenbeTix.Support.cGen.SqlDate(Me.DateEnd2) & "# "
 
         ' Initialize query
         AppState.Session.Co.Cmd.CommandText = mStr
@@ -843,7 +843,7 @@ Friend Class RetirementReport
         dr.Close()
 
         ' Get aPyDed information
-        mStr = "SELECT aPy.IdEm, aCoDed.Id AS IdCoDed, aCoDed.IdHook, aCoDed.IsPaired, aCoDed.TaxDed, aCoDed.Payer, aPyDed.Pot, aPyDed.Amount FROM aPy INNER JOIN (aCoDed INNER JOIN aPyDed ON aCoDed.Id = aPyDed.IdCoDed) ON aPy.Id = aPyDed.IdPy WHERE aPy.Status = " & tkStatus.Active & " AND PayDate BETWEEN #1/1/" & AppState.Program.Year & "# AND #" & Me.DateEnd2 & "# "
+        mStr = "SELECT aPy.IdEm, aCoDed.Id AS IdCoDed, aCoDed.IdHook, aCoDed.IsPaired, aCoDed.TaxDed, aCoDed.Payer, aPyDed.Pot, aPyDed.Amount FROM aPy INNER JOIN (aCoDed INNER JOIN aPyDed ON aCoDed.Id = aPyDed.IdCoDed) ON aPy.Id = aPyDed.IdPy WHERE aPy.Status = " & tkStatus.Active & " AND PayDate BETWEEN #1/1/" & AppState.Program.Year & "# AND #" & RenbeTix.Support.cGen.SqlDate(Me.DateEnd2) & "# "
 
         ' Initialize query
         AppState.Session.Co.Cmd.CommandText = mStr
