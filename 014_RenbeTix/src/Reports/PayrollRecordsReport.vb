@@ -110,7 +110,7 @@ Class PayrollRecordsReport
 			NewPage = True
 			' This count only sizes the progress bar. BETWEEN includes both ends of the range, the
 			' same as the row query below.
-			AppState.Session.Co.Cmd.CommandText = "SELECT COUNT(Id) AS RCount FROM aPy WHERE PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# "
+			AppState.Session.Co.Cmd.CommandText = "SELECT COUNT(Id) AS RCount FROM aPy WHERE PayDate BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# "
 			DRc = AppState.Session.Co.Cmd.ExecuteReader
 			Do While DRc.Read
 				If DRc.HasRows Then
@@ -118,7 +118,7 @@ Class PayrollRecordsReport
 				End If
 			Loop 
 			DRc.Close()
-			AppState.Session.Co.Cmd.CommandText = "SELECT Id, Status, PayDate, PayByJob, PayByTime, IdEm, NetPay FROM aPy WHERE PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# ORDER BY PayDate, Id;"
+			AppState.Session.Co.Cmd.CommandText = "SELECT Id, Status, PayDate, PayByJob, PayByTime, IdEm, NetPay FROM aPy WHERE PayDate BETWEEN #" & Support.cGen.SqlDate(DateStart2) & "# AND #" & Support.cGen.SqlDate(DateEnd2) & "# ORDER BY PayDate, Id;"
 			DRc = AppState.Session.Co.Cmd.ExecuteReader
 			
 			If DRc.HasRows Then
