@@ -432,7 +432,7 @@ Class OregonCombinedPayrollTaxReport
           "SELECT DISTINCT aPy.Id, aPyInc.IdCoInc, aPyInc.Flags, aPyInc.Hours " & _
           "FROM ((aPy INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy) INNER JOIN aPyInc ON aPy.Id = aPyInc.IdPy) " & _
           "WHERE aPy.Status = " & cEnum.PyStatus.Complete & " AND (aPy.PayDate BETWEEN #" & _
-          DateStart2 & "# AND #" & DateEnd2 & "#) AND (aPyInc.Calculation = " _
+          cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "#) AND (aPyInc.Calculation = " _
           & cEnum.CoIncCalculation.Income & " OR aPyInc.Calculation = " & _
           cEnum.CoIncCalculation.Withholding_GrossUpNet & ") AND (aPyDed.IdCoDed = " & iOR_WBF & _
           " OR aPyDed.IdCoDed = " & iOR_150_303_414PSTU & ") "
@@ -613,7 +613,7 @@ Class OregonCombinedPayrollTaxReport
            "SELECT aPy.PayDate, aPyDed.Amount FROM aPy " & _
            "INNER JOIN aPyDed on aPy.Id = aPyDed.IdPy " & _
            "WHERE aPy.Status = " & cEnum.PyStatus.Complete & " AND aPy.PayDate BETWEEN #" & _
-           DateStart2 & "# AND #" & DateEnd2 & "# AND (aPyDed.IdCoDed = " & iOR_150_303_414 & _
+           cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "# AND (aPyDed.IdCoDed = " & iOR_150_303_414 & _
            " OR aPyDed.IdCoDed = " & iOR_150_303_414Trvstn & " OR aPyDed.IdCoDed = " & iOR_150_303_414LaneCounty & ")"
 
         oledbdr_Wages = AppState.Session2.CompanyFormats.Cmd.ExecuteReader
