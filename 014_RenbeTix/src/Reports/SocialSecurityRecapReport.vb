@@ -130,7 +130,7 @@ Namespace Reports
             AppState.Session.Co.Cmd.CommandText = _
              "SELECT DISTINCT aEm.Id, FirstName, MiddleName, LastName, Prefix, Suffix, ListPosition " & _
              "FROM aEm INNER JOIN aPy ON aEm.Id = aPy.IdEm " & _
-             "WHERE PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+             "WHERE PayDate BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "# " & _
                "AND aPy.Status = " & CInt(cEnum.PyStatus.Closed) & " " & _
              "ORDER BY aEm.ListPosition"
             rsCmd = New OleDb.OleDbDataAdapter
@@ -172,7 +172,7 @@ Namespace Reports
                 AppState.Session.Co.Cmd.CommandText = _
                  "SELECT aCoDed.Anchor, aPyDed.Pot, aPyDed.Amount " & _
                  "FROM aPy INNER JOIN (aCoDed INNER JOIN aPyDed ON aCoDed.Id = aPyDed.IdCoDed) ON aPy.Id = aPyDed.IdPy " & _
-                 "WHERE PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# " & _
+                 "WHERE PayDate BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "# " & _
                    "AND aPy.Status = " & CInt(cEnum.PyStatus.Closed) & " " & _
                    "AND (aCoDed.Anchor = " & CInt(cCoDedCode.eCoFica) & " " & _
                     "OR aCoDed.Anchor = " & CInt(cCoDedCode.eCoMedicare) & ") " & _
