@@ -172,7 +172,7 @@ Friend Class StateWithholdingReport2
             " WHERE ((aCoDed.IdHook = " & CStr(coDedHook) & ")" & _
             " AND (aCoDed.Anchor <> " & CStr(91) & "))" & _
             " AND (aPy.Status = " & CStr(1) & ")" & _
-            " AND aPy.PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 _
+            " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) _
             & "# GROUP BY PayDate ORDER BY PayDate"
         ' Dates sit between # as Jet date literals, and BETWEEN includes both ends. Only pay runs
         ' with Status 1 are summed.
@@ -198,7 +198,7 @@ Friend Class StateWithholdingReport2
             " FROM aCoDed INNER JOIN (aPy INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy) ON aCoDed.Id = aPyDed.IdCoDed" & _
             " WHERE aCoDed.IdHook = " & CStr(coDedHook) & _
             " AND aPy.Status = " & CStr(1) & _
-            " AND aPy.PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 _
+            " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) _
             & "# GROUP BY PayDate ORDER BY PayDate"
         ' Unlike the wage query, this one has no Anchor 91 exclusion, so its sums can include rows
         ' the wage sums leave out.
