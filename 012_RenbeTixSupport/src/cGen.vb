@@ -1630,7 +1630,7 @@ Public Class cGen
 
         ' First loop through the months and determine if we are hired yet
         For li_Counter = 1 To 12
-            If ad_DateHired <= CDate(CStr(li_Counter) & "/12/2009") Then
+            If ad_DateHired <= New Date(2009, li_Counter, 12) Then
                 ls_Status = cGen.BitSet(ls_Status, li_Counter)
             Else
                 ls_Status = cGen.BitReset(ls_Status, li_Counter)
@@ -1640,7 +1640,7 @@ Public Class cGen
         ' Now loop through the months and determine if we have been terminated
         If ab_IsTerminated And (ad_DateTerminated <> #1/1/1753#) Then
             For li_Counter = 1 To 12
-                If ad_DateTerminated < CDate(CStr(li_Counter) & "/12/2009") Then
+                If ad_DateTerminated < New Date(2009, li_Counter, 12) Then
                     ls_Status = cGen.BitReset(ls_Status, li_Counter)
                 End If
             Next
@@ -1811,20 +1811,20 @@ Public Class cGen
         '   ai_Month: Integer representing the month
         '
         Select Case ai_Month
-            Case 1 : Return CDate("01/01/2009")
-            Case 2 : Return CDate("02/01/2009")
-            Case 3 : Return CDate("03/01/2009")
-            Case 4 : Return CDate("04/01/2009")
-            Case 5 : Return CDate("05/01/2009")
-            Case 6 : Return CDate("06/01/2009")
-            Case 7 : Return CDate("07/01/2009")
-            Case 8 : Return CDate("08/01/2009")
-            Case 9 : Return CDate("09/01/2009")
-            Case 10 : Return CDate("10/01/2009")
-            Case 11 : Return CDate("11/01/2009")
-            Case 12 : Return CDate("12/01/2009")
+            Case 1 : Return #1/1/2009#
+            Case 2 : Return #2/1/2009#
+            Case 3 : Return #3/1/2009#
+            Case 4 : Return #4/1/2009#
+            Case 5 : Return #5/1/2009#
+            Case 6 : Return #6/1/2009#
+            Case 7 : Return #7/1/2009#
+            Case 8 : Return #8/1/2009#
+            Case 9 : Return #9/1/2009#
+            Case 10 : Return #10/1/2009#
+            Case 11 : Return #11/1/2009#
+            Case 12 : Return #12/1/2009#
             ' Months outside 1-12 get the first day of month 1.
-            Case Else : Return CDate("01/01/2009")
+            Case Else : Return #1/1/2009#
         End Select
     End Function
 
@@ -1839,25 +1839,25 @@ Public Class cGen
         '   ai_Month: Integer representing the month
         '
         Select Case ai_month
-            Case 1 : Return CDate("01/31/2009")
+            Case 1 : Return #1/31/2009#
             Case 2
                 If (CInt("09") Mod 4) = 0 Then
                     Return CDate("02/29/2009")
                 Else
-                    Return CDate("02/28/2009")
+                    Return #2/28/2009#
                 End If
-            Case 3 : Return CDate("03/31/2009")
-            Case 4 : Return CDate("04/30/2009")
-            Case 5 : Return CDate("05/31/2009")
-            Case 6 : Return CDate("06/30/2009")
-            Case 7 : Return CDate("07/31/2009")
-            Case 8 : Return CDate("08/31/2009")
-            Case 9 : Return CDate("09/30/2009")
-            Case 10 : Return CDate("10/31/2009")
-            Case 11 : Return CDate("11/30/2009")
-            Case 12 : Return CDate("12/31/2009")
+            Case 3 : Return #3/31/2009#
+            Case 4 : Return #4/30/2009#
+            Case 5 : Return #5/31/2009#
+            Case 6 : Return #6/30/2009#
+            Case 7 : Return #7/31/2009#
+            Case 8 : Return #8/31/2009#
+            Case 9 : Return #9/30/2009#
+            Case 10 : Return #10/31/2009#
+            Case 11 : Return #11/30/2009#
+            Case 12 : Return #12/31/2009#
             ' Months outside 1-12 get the last day of month 12.
-            Case Else : Return CDate("12/31/2009")
+            Case Else : Return #12/31/2009#
         End Select
 
     End Function
@@ -1880,24 +1880,24 @@ Public Class cGen
         ls_year = CStr(ad_Date.Year)
 
         Select Case ad_Date.Month
-            Case 1 : Return CDate("01/31/" & ls_year)
+            Case 1 : Return New Date(CInt(ls_year), 1, 31)
             Case 2
                 If (CInt(ls_year.Substring(2, 2)) Mod 4) = 0 Then
-                    Return CDate("02/29/" & ls_year)
+                    Return New Date(CInt(ls_year), 2, 29)
                 Else
-                    Return CDate("02/28/" & ls_year)
+                    Return New Date(CInt(ls_year), 2, 28)
                 End If
-            Case 3 : Return CDate("03/31/" & ls_year)
-            Case 4 : Return CDate("04/30/" & ls_year)
-            Case 5 : Return CDate("05/31/" & ls_year)
-            Case 6 : Return CDate("06/30/" & ls_year)
-            Case 7 : Return CDate("07/31/" & ls_year)
-            Case 8 : Return CDate("08/31/" & ls_year)
-            Case 9 : Return CDate("09/30/" & ls_year)
-            Case 10 : Return CDate("10/31/" & ls_year)
-            Case 11 : Return CDate("11/30/" & ls_year)
-            Case 12 : Return CDate("12/31/" & ls_year)
-            Case Else : Return CDate("12/31/" & ls_year)
+            Case 3 : Return New Date(CInt(ls_year), 3, 31)
+            Case 4 : Return New Date(CInt(ls_year), 4, 30)
+            Case 5 : Return New Date(CInt(ls_year), 5, 31)
+            Case 6 : Return New Date(CInt(ls_year), 6, 30)
+            Case 7 : Return New Date(CInt(ls_year), 7, 31)
+            Case 8 : Return New Date(CInt(ls_year), 8, 31)
+            Case 9 : Return New Date(CInt(ls_year), 9, 30)
+            Case 10 : Return New Date(CInt(ls_year), 10, 31)
+            Case 11 : Return New Date(CInt(ls_year), 11, 30)
+            Case 12 : Return New Date(CInt(ls_year), 12, 31)
+            Case Else : Return New Date(CInt(ls_year), 12, 31)
         End Select
 
     End Function
@@ -1913,12 +1913,12 @@ Public Class cGen
         '   ai_Quarter: Integer representing the quarter
         '
         Select Case ai_Quarter
-            Case 0 : Return CDate("01/01/2009")
-            Case 1 : Return CDate("04/01/2009")
-            Case 2 : Return CDate("07/01/2009")
-            Case 3 : Return CDate("10/01/2009")
+            Case 0 : Return #1/1/2009#
+            Case 1 : Return #4/1/2009#
+            Case 2 : Return #7/1/2009#
+            Case 3 : Return #10/1/2009#
             ' Quarters outside 0-3 get the first quarter's start date.
-            Case Else : Return CDate("01/01/2009")
+            Case Else : Return #1/1/2009#
         End Select
 
     End Function
@@ -1951,12 +1951,12 @@ Public Class cGen
         '   ai_Quarter: Integer representing the quarter
         '
         Select Case ai_Quarter
-            Case 0 : Return CDate("03/31/2009")
-            Case 1 : Return CDate("06/30/2009")
-            Case 2 : Return CDate("09/30/2009")
-            Case 3 : Return CDate("12/31/2009")
+            Case 0 : Return #3/31/2009#
+            Case 1 : Return #6/30/2009#
+            Case 2 : Return #9/30/2009#
+            Case 3 : Return #12/31/2009#
             ' Quarters outside 0-3 get the fourth quarter's end date.
-            Case Else : Return CDate("12/31/2009")
+            Case Else : Return #12/31/2009#
         End Select
 
     End Function
@@ -1972,13 +1972,13 @@ Public Class cGen
         '   ai_Quarter: Integer representing the quarter
         '
         Select Case ai_Quarter
-            Case 0 : Return CDate("04/30/2009")
-            Case 1 : Return CDate("07/31/2009")
-            Case 2 : Return CDate("10/31/2009")
+            Case 0 : Return #4/30/2009#
+            Case 1 : Return #7/31/2009#
+            Case 2 : Return #10/31/2009#
             ' The fourth quarter's due date falls in January of the following year.
-            Case 3 : Return CDate("01/31/" & CStr((CInt("2009") + 1)))
+            Case 3 : Return New Date(CInt("2009") + 1, 1, 31)
             ' Quarters outside 0-3 get the first quarter's due date.
-            Case Else : Return CDate("04/30/2009")
+            Case Else : Return #4/30/2009#
         End Select
 
     End Function
