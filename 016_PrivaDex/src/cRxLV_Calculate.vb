@@ -98,7 +98,7 @@ Friend Class cRxLV_Calculate
          mc_UseOrLose = -1
       Else
          ' Get use or lose amount
-         Dim ld_YearEnd As Date = CDate("12/31/" & go_Program.Year)
+         Dim ld_YearEnd As Date = New Date(CInt(go_Program.Year), 12, 31)
          Select Case le_EarnCalc
             Case cEnum.LvEarnCalculation.ByPeriod
                Dim lj_PeriodsRemaining As Integer = 0
