@@ -251,7 +251,7 @@ Public Class frmPmtLiability
 
             Case 3
                 dtpFrom.Value = CDate("1/1/2009")
-                dtpTo.Value = CDate("12/31/2009")
+                dtpTo.Value = #12/31/2009#
 
         End Select
     End Sub
