@@ -59,4 +59,16 @@ Public Class SupportTests
         Assert.Equal(-0.5D, CDec(cGen.HoursFromHoursAndMinutes("-0:30")))
     End Sub
 
+    <Fact>
+    Public Sub UnderADayFirstCultureTheQuartersStillEndOnTheThirtyFirstOfMarchAndBeginOnTheFirstOfApril()
+        Dim lo_Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Assert.Equal(#3/31/2009#, cGen.LastDateOfQuarter(0))
+            Assert.Equal(#4/1/2009#, cGen.FirstDateOfQuarter(1))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = lo_Culture
+        End Try
+    End Sub
+
 End Class
