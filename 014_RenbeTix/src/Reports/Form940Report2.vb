@@ -306,7 +306,7 @@ Friend Class Form940Report2
                 .CommandText = "SELECT SUM(Pot) AS Total " & _
                                "FROM aPy INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy " & _
                                "WHERE aPyDed.IdCoDed = " & wstrctStateArray.IdCoDed & " AND aPy.Status = " & CInt(ObjectStatus.Inactive) & _
-                                 " AND PayDate BETWEEN #" & wstrctStateArray.DateFrom & "# AND #" & wstrctStateArray.DateTo & "#"
+                                 " AND PayDate BETWEEN #" & cGen.SqlDate(wstrctStateArray.DateFrom) & "# AND #" & cGen.SqlDate(wstrctStateArray.DateTo) & "#"
                 ' SUM returns NULL when no rows match, which is taken as 0. Otherwise the command
                 ' runs a second time to read the value.
                 If IsDBNull(AppState.Session.Co.Cmd.ExecuteScalar) Then
@@ -333,7 +333,7 @@ Friend Class Form940Report2
                                "WHERE aPmt.Status = " & CInt(ObjectStatus.Inactive) & " AND aCoDed.Anchor = " & 93 & " AND aCoDed.TaxState = '" & Replace(wstrctStateArray.State, "'", "''") & "'" & _
                                  " AND aPmtLine.ApplyToLiability <> 0" & _
                                  " AND (aPmt.QuarterApply BETWEEN " & Quarter(wstrctStateArray.DateFrom) & " AND " & Quarter(wstrctStateArray.DateTo) & ")" & _
-                                 " AND aPmt.DateOfPayment <= #" & wdtmDate & "#"
+                                 " AND aPmt.DateOfPayment <= #" & cGen.SqlDate(wdtmDate) & "#"
                 If IsDBNull(AppState.Session.Co.Cmd.ExecuteScalar) Then
                     wstrctStateArray.DepositOnTime = 0
                 Else
@@ -347,7 +347,7 @@ Friend Class Form940Report2
                                "WHERE aPmt.Status = " & CInt(ObjectStatus.Inactive) & " AND aCoDed.Anchor = " & 93 & " AND aCoDed.TaxState = '" & Replace(wstrctStateArray.State, "'", "''") & "'" & _
                                  " AND aPmtLine.ApplyToLiability <> 0" & _
                                  " AND (aPmt.QuarterApply BETWEEN " & Quarter(wstrctStateArray.DateFrom) & " AND " & Quarter(wstrctStateArray.DateTo) & ")" & _
-                                 " AND aPmt.DateOfPayment > #" & wdtmDate & "#"
+                                 " AND aPmt.DateOfPayment > #" & cGen.SqlDate(wdtmDate) & "#"
                 If IsDBNull(AppState.Session.Co.Cmd.ExecuteScalar) Then
                     wstrctStateArray.DepositLate = 0
                 Else
