@@ -953,8 +953,8 @@ Namespace Reports
             i_Cmd = AppState.Session.Co.Cmd
             i_Cmd.CommandText = _
                 "SELECT DISTINCT IdEm FROM aPy WHERE Status = 1" & _
-                      " AND aPy.PayDate BETWEEN #" & cGen.FirstDateOfQuarter(MaxRows) & "# AND #" & _
-            cGen.LastDateOfQuarter(MaxRows) & "#"
+                      " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(cGen.FirstDateOfQuarter(MaxRows)) & "# AND #" & _
+            cGen.SqlDate(cGen.LastDateOfQuarter(MaxRows)) & "#"
 
             Dim i_Adp As New OleDbDataAdapter
             Dim i_Dtb As DataTable
