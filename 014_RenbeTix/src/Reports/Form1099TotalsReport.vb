@@ -150,7 +150,7 @@ Namespace Reports
                     & CStr(cEnum.cPay.Pcs) & ", aPaCmp.Hours, 0)) AS TotalPieces, SUM(IIf(aPaCmp.Calculation = " _
                     & CStr(cEnum.cPay.Day) & ", aPaCmp.Hours, 0)) AS TotalSales FROM aPa INNER JOIN (aCoCmp INNER JOIN aPaCmp " _
                     & "ON aCoCmp.Id = aPaCmp.IdCoCmp) ON aPa.Id = aPaCmp.IdPa WHERE aPa.Status = " & CStr(cEnum.PaStatus.Posted) & " AND aPa.PayDate BETWEEN #" _
-                    & DateStart2 & "# AND #" & DateEnd2 & "# GROUP BY aCoCmp.Id, Title, aCoCmp.ListPosition ORDER " _
+                    & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "# GROUP BY aCoCmp.Id, Title, aCoCmp.ListPosition ORDER " _
                     & "BY aCoCmp.ListPosition;"
                 rs = AppState.Session.Co.Cmd.ExecuteReader
                 ' If there are no compensation rows, no page is opened and firstPage stays True.
@@ -282,7 +282,7 @@ Namespace Reports
                     & "FROM aPa INNER JOIN (aCoTax INNER JOIN aPaTax ON aCoTax.Id = aPaTax.IdCoTax) " _
                     & "ON aPa.Id = aPaTax.IdPa WHERE aPa.Status = " & CStr(cEnum.PaStatus.Posted) & " AND " _
                     & "aCoTax.TaxDed = " & CStr(cEnum.TaxDed.Tax) & " AND aPa.PayDate BETWEEN #" _
-                    & DateStart2 & "# AND #" & DateEnd2 & "# GROUP BY aCoTax.Id, Title, aCoTax.ListPosition ORDER " _
+                    & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "# GROUP BY aCoTax.Id, Title, aCoTax.ListPosition ORDER " _
                     & "BY aCoTax.ListPosition;"
                 ' Taxes and deductions read the same tables and differ only by TaxDed.
                 rs = AppState.Session.Co.Cmd.ExecuteReader
@@ -382,7 +382,7 @@ Namespace Reports
                     "SELECT aCoTax.Id, aCoTax.Title, aCoTax.ListPosition, SUM(aPaTax.Amount)AS TotalAmount " _
                     & "FROM aPa INNER JOIN (aCoTax INNER JOIN aPaTax ON aCoTax.Id = aPaTax.IdCoTax) ON " _
                     & "aPa.Id = aPaTax.IdPa WHERE aPa.Status = " & CStr(cEnum.PaStatus.Posted) & " AND aCoTax.TaxDed = " & CStr(cEnum.TaxDed.Ded) _
-                    & " AND aPa.PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "# GROUP BY aCoTax.Id, Title, " _
+                    & " AND aPa.PayDate BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "# GROUP BY aCoTax.Id, Title, " _
                     & "aCoTax.ListPosition ORDER BY aCoTax.ListPosition;"
                 rs = AppState.Session.Co.Cmd.ExecuteReader
                 If rs.HasRows Then
@@ -479,15 +479,15 @@ Namespace Reports
                 ' Other Form 1099 totals
                 AppState.Session.Co.Cmd.CommandText = _
                     "SELECT COUNT(*) FROM (SELECT DISTINCT IdRc FROM aPa WHERE aPa.Status = " & CStr(cEnum.PaStatus.Posted) _
-                    & " AND aPa.PayDate BETWEEN #" & DateStart2 & "# AND #" & DateEnd2 & "#)"
+                    & " AND aPa.PayDate BETWEEN #" & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "#)"
                 numRecipients = CInt(AppState.Session.Co.Cmd.ExecuteScalar)
                 AppState.Session.Co.Cmd.CommandText = _
                     "SELECT COUNT(*) FROM aPa WHERE aPa.Status = " & CStr(cEnum.PaStatus.Posted) & " AND aPa.PayDate BETWEEN #" _
-                    & DateStart2 & "# AND #" & DateEnd2 & "#"
+                    & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "#"
                 numPaychecks = CInt(AppState.Session.Co.Cmd.ExecuteScalar)
                 AppState.Session.Co.Cmd.CommandText = _
                     "SELECT SUM(NetPay) AS TotalNet FROM aPa WHERE aPa.Status = " & CStr(cEnum.PaStatus.Posted) & " AND aPa.PayDate BETWEEN #" _
-                    & DateStart2 & "# AND #" & DateEnd2 & "#"
+                    & cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "#"
                 ' SUM over no posted paychecks returns DBNull, which is reported as 0.00.
                 ' Otherwise the query runs a second time to read the value.
                 If IsDBNull(AppState.Session.Co.Cmd.ExecuteScalar) Then
