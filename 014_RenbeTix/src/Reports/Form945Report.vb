@@ -132,7 +132,7 @@ Friend Class Form945Report
         q945.BackupTaxWithheld = 0
 
         'Get totals for the company year
-        Dim p As AddupCalculator.PaAddupType = AddupCalculator.BuildPayTotals(CDate("1/1/" & AppState.Program.Year), CDate("12/31/" & AppState.Program.Year), True)
+        Dim p As AddupCalculator.PaAddupType = AddupCalculator.BuildPayTotals(CDate("1/1/" & AppState.Program.Year), New Date(CInt(AppState.Program.Year), 12, 31), True)
 
         'Federal Income Tax Withheld
         For m As Integer = 0 To p.TaxData.GetUpperBound(0)
