@@ -425,7 +425,7 @@ Friend Class MaineForm941C1Report
 
             ' Determine ending date
             If cnt = nl.Count - 1 Then
-                depositEnd = CDate("12/31/3000")
+                depositEnd = #12/31/3000#
             Else
                 depositEnd = CDate(nl.Item(cnt + 1).SelectSingleNode("Date").InnerText).AddDays(-1)
             End If
