@@ -39,6 +39,7 @@ Friend Class MichiganUiReport : Inherits MagneticMediaReport
         ' Process Each Company
         InitializeReport(oXML)
 
+        Try
         If OpenOutputFile() = True Then
             For lLast = 0 To CompanyIds.GetUpperBound(0)
                 If CompanyIds(lLast) = hTransID Then
@@ -81,7 +82,9 @@ Friend Class MichiganUiReport : Inherits MagneticMediaReport
             Next
         End If
 
+        Finally
         CloseFile(hTransID, False)
+        End Try
     End Sub
 
     ''' <summary>
