@@ -35,6 +35,7 @@ Friend Class MinnesotaW2Report : Inherits MagneticMediaReport
         ' Process Each Company
         InitializeReport(oXML)
 
+        Try
         If OpenOutputFile() = True Then
             For lLast = 0 To CompanyIds.GetUpperBound(0)
                 If CompanyIds(lLast) = hTransID Then
@@ -71,7 +72,9 @@ Friend Class MinnesotaW2Report : Inherits MagneticMediaReport
             Next
         End If
 
+        Finally
         CloseFile(hTransID, False)
+        End Try
     End Sub
 
     Private Function Print_RE_Header(ByVal oXML As Xml.XmlDocument) As System.Text.StringBuilder
