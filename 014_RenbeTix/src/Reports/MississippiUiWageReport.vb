@@ -33,6 +33,7 @@ Friend Class MississippiUiWageReport : Inherits MagneticMediaReport
         ' Process Each Company
         InitializeReport(oXML)
 
+        Try
         If OpenOutputFile() = True Then
             Dim oXML_e As Xml.XmlDocument = Nothing, eFound As RenbeTix.Support.cEnum.OpenCoResults
             For lLast = 0 To CompanyIds.GetUpperBound(0)
@@ -66,7 +67,9 @@ Friend Class MississippiUiWageReport : Inherits MagneticMediaReport
             Next
         End If
 
+        Finally
         CloseFile(hTransID, False)
+        End Try
     End Sub
 
     ' Base - Employee formatting routine
