@@ -40,6 +40,7 @@ Friend Class MissouriUiWageReport : Inherits MagneticMediaReport
         ' Process Each Company
         Dim sAmount As String = ""
         InitializeReport(oXML)
+        Try
         If OpenOutputFile() = True Then
             ' Output Transmitter
             WriteRecord(Print_UISE_1(oXML))
@@ -91,7 +92,9 @@ Friend Class MissouriUiWageReport : Inherits MagneticMediaReport
         sAmount = sAmount.Replace(".", "")
         ControlTotal = CLng(sAmount)
 
+        Finally
         CloseFile(hTransID, True)
+        End Try
     End Sub
 
     Private Function Print_UISE_1(ByVal oXML As Xml.XmlDocument) As System.Text.StringBuilder
