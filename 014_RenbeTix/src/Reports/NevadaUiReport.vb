@@ -32,6 +32,7 @@ Friend Class NevadaUiReport : Inherits MagneticMediaReport
         r1 = Nothing
         Me.InitializeReport(xml)
 
+        Try
         If Me.OpenOutputFile() = True Then
             'If this is the test, write a header record
             If CBool(AppState.RegistrySettings.GetSetting("Mag Media Submitter", "NV Test", "0")) Then
@@ -85,7 +86,9 @@ Friend Class NevadaUiReport : Inherits MagneticMediaReport
             Me.WriteRecord(Me.BuildRecordF(r1))
         End If
 
+        Finally
         Me.CloseFile(intIndex, False)
+        End Try
     End Sub
     ''' <summary>
     ''' Keeps the submitter record's first 11 characters and its tail, but blanks offsets 11 to 215
