@@ -44,6 +44,7 @@ Friend Class NewHampshireUiReport : Inherits MagneticMediaReport
         xmlEe = Nothing
         Me.InitializeReport(xml)
 
+        Try
         If Me.OpenOutputFile() = True Then
             ' Each company's UI account, FEIN and name control are collected here. They are
             ' attached to the caller's document only after every company is written.
@@ -113,7 +114,9 @@ Friend Class NewHampshireUiReport : Inherits MagneticMediaReport
             xml.DocumentElement.AppendChild(xmlEe)
 
         End If
+        Finally
         Me.CloseFile(intIndex, False)
+        End Try
     End Sub
     ''' <summary>
     ''' Starts from the SSA employee record and swaps the 20 characters at offset 247 for the UI
