@@ -36,6 +36,7 @@ Friend Class NewJerseyUiReport : Inherits MagneticMediaReport
         r1 = Nothing
         Me.InitializeReport(xml)
 
+        Try
         If Me.OpenOutputFile() = True Then
             For idxCos = 0 To CompanyIds.GetUpperBound(0)
                 If CompanyIds(idxCos) = intIndex Then
@@ -76,7 +77,9 @@ Friend Class NewJerseyUiReport : Inherits MagneticMediaReport
             Next
         End If
 
+        Finally
         Me.CloseFile(intIndex, False)
+        End Try
     End Sub
     Private Function BuildEmployerRecord(ByVal xml As XmlDocument) As StringBuilder
         ' Reset on every call because BuildEmployeeWageRecord leaves RecordLength at 60 after each
