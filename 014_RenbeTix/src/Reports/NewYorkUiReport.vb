@@ -37,6 +37,7 @@ Friend Class NewYorkUiReport : Inherits MagneticMediaReport
         r1 = Nothing
         Me.InitializeReport(xml)
 
+        Try
         If Me.OpenOutputFile() = True Then
             '//Writes the Transmitter Record
             Me.WriteRecord(Me.BuildTransmitterRecord())
@@ -87,7 +88,9 @@ Friend Class NewYorkUiReport : Inherits MagneticMediaReport
             Me.WriteRecord(Me.BuildFinalStateRecord(r1))
 
         End If
+        Finally
         Me.CloseFile(intIndex, False)
+        End Try
     End Sub
     ''' <summary>
     ''' Starts from the shared submitter record and puts the transmitter FEIN at offset 2. It then
