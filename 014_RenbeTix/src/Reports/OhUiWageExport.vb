@@ -46,6 +46,7 @@ Inherits MagneticMediaReport
         InitializeReport(RptDoc)
         Dim Xn As System.Xml.XmlNode
         Dim cReport As OhioWageReport
+        Try
         If OpenOutputFile() Then
             WriteRecord(BuildTransmitterRecord())
             ' The company whose id matches lnFileID reuses the passed RptDoc. Every other company
@@ -92,8 +93,10 @@ Inherits MagneticMediaReport
             ' the running totals.
             WriteRecord(BuildFileTotalRecord(XmlDoc))
         End If
+        Finally
         ' Runs even when OpenOutputFile returned False.
         CloseFile(lnFileID, False)
+        End Try
 
     End Sub
 
