@@ -39,6 +39,7 @@ Inherits MagneticMediaReport
         InitializeReport(RptDoc)
         Dim Xn As System.Xml.XmlNode
         Dim cReport As OklahomaOesReport
+        Try
         If OpenOutputFile() Then
             For i = 0 To CompanyIds.GetUpperBound(0)
                 If CompanyIds(i) = lnFileID Then
@@ -71,7 +72,9 @@ Inherits MagneticMediaReport
             Next
 
         End If
+        Finally
         CloseFile(lnFileID, False)
+        End Try
 
     End Sub
 
