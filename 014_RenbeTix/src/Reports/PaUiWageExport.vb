@@ -40,6 +40,7 @@ Inherits MagneticMediaReport
         InitializeReport(RptDoc)
         Dim Xn As System.Xml.XmlNode
         Dim cReport As PaUc2FacsimileWageReport
+        Try
         If OpenOutputFile() Then
             WriteRecord(BuildPaTransmitterRecord())
             For i = 0 To CompanyIds.GetUpperBound(0)
@@ -73,7 +74,9 @@ Inherits MagneticMediaReport
                 ReportLogger.WriteLine("Total S Records (Employees): " & CStr(ReservedCounter))
             Next
         End If
+        Finally
         CloseFile(lnFileID, False)
+        End Try
 
     End Sub
 
