@@ -41,6 +41,7 @@ Inherits MagneticMediaReport
         InitializeReport(RptDoc)
         Dim Xn As System.Xml.XmlNode
         Dim cReport As OregonCombinedPayrollTaxReport
+        Try
         If OpenOutputFile() Then
             For i = 0 To CompanyIds.GetUpperBound(0)
                 If CompanyIds(i) = lnFileID Then
@@ -70,7 +71,9 @@ Inherits MagneticMediaReport
             Next
 
         End If
+        Finally
         CloseFile(lnFileID, False)
+        End Try
 
     End Sub
 
