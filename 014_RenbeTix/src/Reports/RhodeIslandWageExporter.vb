@@ -46,6 +46,7 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
         Dim li_ptr As Integer
 
         InitializeReport(oXML)
+        Try
         If OpenOutputFile() Then
 
             For li_baseLoop = 0 To CompanyIds.GetUpperBound(0)
@@ -91,7 +92,9 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
 
         End If
 
+        Finally
         CloseFile(iCoID, False)
+        End Try
 
     End Sub
 
