@@ -44,6 +44,7 @@ Friend Class ScWageExporter : Inherits MagneticMediaReport
         Dim li_ptr As Integer
 
         InitializeReport(oXML)
+        Try
         If OpenOutputFile() Then
             ' The transmitter record must go out once, before any company record.
             WriteRecord(fs_TransmitterST())
@@ -93,7 +94,9 @@ Friend Class ScWageExporter : Inherits MagneticMediaReport
 
         End If
 
+        Finally
         CloseFile(iCoID, False)
+        End Try
 
     End Sub
     Private Function fs_TransmitterST() As System.Text.StringBuilder
