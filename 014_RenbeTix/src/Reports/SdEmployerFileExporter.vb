@@ -43,6 +43,7 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
         Dim li_ptr As Integer
 
         InitializeReport(oXML)
+        Try
         If OpenOutputFile() Then
 
             For li_baseLoop = 0 To CompanyIds.GetUpperBound(0)
@@ -86,7 +87,9 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
 
         End If
 
+        Finally
         CloseFile(iCoID, False)
+        End Try
 
     End Sub
 
