@@ -42,6 +42,7 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
         Dim li_ptr As Integer
 
         InitializeReport(oXML)
+        Try
         If OpenOutputFile() Then
             ' The transmitter record must be written once, before any company.
             WriteRecord(fs_TransmitterMB())
@@ -88,7 +89,9 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
 
         End If
 
+        Finally
         CloseFile(iCoID, True)
+        End Try
 
     End Sub
     Private Function fs_TransmitterMB() As System.Text.StringBuilder
