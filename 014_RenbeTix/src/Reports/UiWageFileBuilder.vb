@@ -52,6 +52,7 @@ Friend Class UiWageFileBuilder     'GAUCT
 
 		'Check State File Exists
 		'S & L Records
+		Try
 		If OpenOutputFile() = True Then
 
 			' Collects each company's name, account and FEIN. The list is attached to doc only
@@ -114,8 +115,10 @@ Friend Class UiWageFileBuilder     'GAUCT
 
 		End If
 
+		Finally
 		'T Record
 		CloseFile(companyId, False)
+		End Try
 
 	End Sub
 
