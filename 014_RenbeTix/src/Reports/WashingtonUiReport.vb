@@ -52,6 +52,7 @@ Friend Class WashingtonUiReport
         Dim uiRepXML As WaWageDetailReport
 
         InitializeReport(d)
+        Try
         If OpenOutputFile() Then
             ' These two file-level records are written once, before any company data.
             WriteRecord(BuildFileDefRecord(d))
@@ -99,8 +100,10 @@ Friend Class WashingtonUiReport
             '   MAKE the final Total record for UI
             WriteRecord(BuildFinalTotalEmployerRecord(r))
         End If
+        Finally
         ' Runs even when OpenOutputFile fails.
         CloseFile(CmId, False)
+        End Try
     End Sub
 
     Private Function BuildFileDefRecord(ByVal d As XmlDocument) As StringBuilder
