@@ -38,6 +38,7 @@ Friend Class WestVirginiaUiReport
         Dim uiRepXML As WestVirginiaUcReport
 
         InitializeReport(d)
+        Try
         If OpenOutputFile() Then
             WriteRecord(BuildFileDefRecord())
             WriteRecord(BuildUIStartRecord())
@@ -77,7 +78,9 @@ Friend Class WestVirginiaUiReport
             ' Write UI Total Record
             WriteRecord(UITTotal(r))
         End If
+        Finally
         CloseFile(CmId, False)
+        End Try
     End Sub
 
 
