@@ -48,6 +48,7 @@ Friend Class WisconsinUiReport
         Dim uiRepXML As WisconsinUcReport
 
         InitializeReport(d)
+        Try
         If OpenOutputFile() Then
             ' The same per-company flow as the Washington file, but no record is written after the
             ' employees.
@@ -83,7 +84,9 @@ Friend Class WisconsinUiReport
 
             Next
         End If
+        Finally
         CloseFile(CmId, False)
+        End Try
 
     End Sub
 
