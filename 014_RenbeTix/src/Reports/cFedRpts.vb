@@ -70,6 +70,7 @@ Namespace Reports
             Dim i As Integer
             Dim xmlDoc As Xml.XmlDocument = Nothing
             Me.InitializeReport(reportXml)
+            Try
             If Me.OpenOutputFile() Then
                 Me.WriteRecord(Me.BuildTransmitterRecord())
                 Me.WriteRecord(Me.BuildIlFileHeader())
@@ -116,8 +117,10 @@ Namespace Reports
                 ' company is written. The document passed is the last company's.
                 Me.WriteRecord(Me.BuildIlControlRecord(xmlDoc))
             End If
+            Finally
             ' This runs whether or not the output file opened.
             Me.CloseFile(companyId, False)
+            End Try
         End Sub
 
 #End Region
@@ -360,6 +363,7 @@ Namespace Reports
             Dim i As Integer
             Dim xmlDoc As Xml.XmlDocument = Nothing
             Me.InitializeReport(reportXml)
+            Try
             If Me.OpenOutputFile() Then
                 Me.WriteRecord(Me.BuildTransmitterRecord())
                 Me.WriteRecord(Me.BuildFileHeaderRecordB())
@@ -394,7 +398,9 @@ Namespace Reports
                 Next
                 Me.WriteRecord(Me.BuildInControlRecord(xmlDoc))
             End If
+            Finally
             Me.CloseFile(companyId, False)
+            End Try
         End Sub
 
 		'Company Record... 
@@ -529,6 +535,7 @@ Namespace Reports
             Dim i As Integer
             Dim xmlDoc As Xml.XmlDocument = Nothing
             Me.InitializeReport(reportXml)
+            Try
             If Me.OpenOutputFile() Then
                 Me.WriteRecord(Me.BuildKsTransmitterRecord())
                 Me.WriteRecord(Me.BuildKsHeaderRecord(xmlDoc))
@@ -561,7 +568,9 @@ Namespace Reports
                     ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                 Next
             End If
+            Finally
             Me.CloseFile(companyId, False)
+            End Try
         End Sub
 
 		Private Function BuildKsTransmitterRecord() As System.Text.StringBuilder
@@ -732,6 +741,7 @@ Namespace Reports
             Dim i As Integer
             Dim xmlDoc As Xml.XmlDocument = Nothing
             Me.InitializeReport(reportXml)
+            Try
             If Me.OpenOutputFile() Then
                 ' The transmitter takes its period end date from reportXml. No file header record
                 ' is written.
@@ -766,7 +776,9 @@ Namespace Reports
                     ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                 Next
             End If
+            Finally
             Me.CloseFile(companyId, False)
+            End Try
         End Sub
 
 		Private Function BuildKyTransmitterRecord(ByVal xml As System.Xml.XmlDocument) As System.Text.StringBuilder
