@@ -34,6 +34,7 @@ Friend Class AlabamaWageReport
 		Dim rpObj As AlabamaQuarterlyReport
 
 		Dim sc As Integer
+		Try
 		If Me.OpenOutputFile() Then
 			WriteRecord(RecT21_2711CF_1(xCo))
 			WriteRecord(RecT21_2711DF_1(xCo))
@@ -87,8 +88,10 @@ Friend Class AlabamaWageReport
 			WriteRecord(RecT21_2711ZF_1(coXml))
 		End If
 
+		Finally
 		' Called whether or not the output file opened.
 		CloseFile(Cos, False)
+		End Try
 	End Sub
 	
 	Private Function RecT21_2711CF_1(ByVal xCo As System.Xml.XmlDocument) As System.Text.StringBuilder
@@ -288,6 +291,7 @@ Friend Class ArkansasWageReport
 		Dim coXml As System.Xml.XmlDocument = Nothing
 
 		InitializeReport(xCo)
+		Try
 		If Me.OpenOutputFile() Then
 
 			For coIx = 0 To CompanyIds.GetUpperBound(0)
@@ -331,7 +335,9 @@ Friend Class ArkansasWageReport
 			Next
 		End If
 
+		Finally
 		CloseFile(Cos, False)
+		End Try
 	End Sub
 	
 	Private Function RecE1(ByVal xCo As System.Xml.XmlDocument) As System.Text.StringBuilder
@@ -617,6 +623,7 @@ Friend Class ArizonaWageReport
 		Dim coXml As System.Xml.XmlDocument = Nothing
 
 		InitializeReport(xCo)
+		Try
 		If Me.OpenOutputFile() Then
 
 			For coIx = 0 To CompanyIds.GetUpperBound(0)
@@ -659,7 +666,9 @@ Friend Class ArizonaWageReport
 			WriteRecord(BuildRecordF(coXml))
 		End If
 
+		Finally
 		CloseFile(Cos, False)
+		End Try
 	End Sub
 	
 	Private Function RSDI_180001(ByVal xCo As System.Xml.XmlDocument, ByVal xEe As System.Xml.XmlNode) As System.Text.StringBuilder
