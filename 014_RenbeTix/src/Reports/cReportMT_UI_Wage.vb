@@ -48,6 +48,7 @@ Namespace Reports
 
             Dim myReport As MtUi5Report
 
+            Try
             If OpenOutputFile() Then
 
                 WriteRecord(BuildStateTransmitterRecord())
@@ -118,7 +119,9 @@ Namespace Reports
 
             ControlTotal = CLng(s)
 
+            Finally
             CloseFile(currentCompanyId, True)
+            End Try
 
         End Sub
 
@@ -364,6 +367,7 @@ Namespace Reports
 
             Dim myReport As NcUi101Report
 
+            Try
             If OpenOutputFile() Then
 
                 Dim i As Integer
@@ -414,7 +418,9 @@ Namespace Reports
 
             End If
 
+            Finally
             CloseFile(currentCompanyId, False)
+            End Try
 
         End Sub
         Private Function BuildStateSummaryRecord(ByVal myXML As Xml.XmlDocument) As System.Text.StringBuilder
@@ -597,6 +603,7 @@ Namespace Reports
 
             Dim myReport As NorthDakotaWageReport
 
+            Try
             If OpenOutputFile() Then
 
                 WriteRecord(BuildStateTransmitterRecord())
@@ -656,7 +663,9 @@ Namespace Reports
 
             End If
 
+            Finally
             CloseFile(currentCompanyId, False)
+            End Try
 
         End Sub
 
@@ -817,6 +826,7 @@ Namespace Reports
 
             Dim myReport As NebraskaUiReport
 
+            Try
             If OpenOutputFile() Then
 
                 Dim i As Integer
@@ -868,7 +878,9 @@ Namespace Reports
 
             End If
 
+            Finally
             CloseFile(currentCompanyId, False)
+            End Try
 
         End Sub
 
