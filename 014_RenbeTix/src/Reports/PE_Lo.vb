@@ -42,6 +42,7 @@ Friend Class LouisianaW2Report
         Dim q As LaEs4WageTaxReport
         Dim nPNo As Integer
         ' When the file cannot be opened nothing is written, but CloseFile still runs.
+        Try
         If Me.OpenOutputFile Then
             Call Me.WriteRecord(BuildSubmitterRecord())
             ' The calling company uses the document passed in. Every other id is opened and its
@@ -87,7 +88,9 @@ Friend Class LouisianaW2Report
             Call Me.WriteRecord(Me.BuildLaFinalRecord(utX))
         End If
 
+        Finally
         CloseFile(CallingId, False)
+        End Try
     End Sub
 
     Private Function BuildLaEmployerRecord(ByVal XML As System.Xml.XmlDocument) As System.Text.StringBuilder
@@ -250,6 +253,7 @@ Friend Class MassachusettsQuarterlyWages
         Dim P As System.Xml.XmlNode
         Dim q As MaWageReport
         Dim nPNo As Integer
+        Try
         If Me.OpenOutputFile Then
             Call Me.WriteRecord(BuildMaTransmitterRecord())
             For I = 0 To CompanyIds.GetUpperBound(0)
@@ -287,7 +291,9 @@ Friend Class MassachusettsQuarterlyWages
             Call Me.WriteRecord(Me.BuildMaFinalRecord(utX))
         End If
 
+        Finally
         CloseFile(CallingId, False)
+        End Try
     End Sub
 
     Private Function BuildMaTransmitterRecord() As System.Text.StringBuilder
@@ -463,6 +469,7 @@ Friend Class MarylandUiWages
 
         Dim q As MarylandOuiReport
         Dim nPNo As Integer
+        Try
         If Me.OpenOutputFile Then
 
             'Write XML Transmittal Companies Section
@@ -512,7 +519,9 @@ Friend Class MarylandUiWages
             ' the output file opened.
             RpXML.DocumentElement.AppendChild(nXTCoEl)
         End If
+        Finally
         CloseFile(CallingId, False)
+        End Try
     End Sub
 
     Private Function BuildMdEmployeeRecord(ByVal Xml As System.Xml.XmlDocument, ByVal Node As System.Xml.XmlNode) As System.Text.StringBuilder
@@ -569,6 +578,7 @@ Friend Class MaineUiWages
         Dim P As System.Xml.XmlNode
         Dim q As MaineForm941C1Report
         Dim nPNo As Integer
+        Try
         If Me.OpenOutputFile Then
             Call Me.WriteRecord(BuildTransmitterRecord())
             Call Me.WriteRecord(BuildFileHeaderRecordB())
@@ -615,7 +625,9 @@ Friend Class MaineUiWages
 
             Call Me.WriteRecord(Me.BuildMeFinalRecord(utX))
         End If
+        Finally
         CloseFile(CallingId, False)
+        End Try
     End Sub
 
     Private Function BuildMeEmployerRecord(ByVal XML As System.Xml.XmlDocument) As System.Text.StringBuilder
