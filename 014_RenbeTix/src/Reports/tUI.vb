@@ -49,6 +49,7 @@ Namespace Reports
             Dim objXmlDoc As System.Xml.XmlDocument = Nothing
 
             Me.InitializeReport(objCompanyXml)
+            Try
             If Me.OpenOutputFile() Then
                 ' The company passed in uses the XML it was given. Every other company in
                 ' CompanyIds is opened and its XML is built here.
@@ -84,7 +85,9 @@ Namespace Reports
                 Next
             End If
 
+            Finally
             Call CloseFile(intCompanyId, False)
+            End Try
         End Sub
 
         Private Sub WriteEmployeeRecords(ByVal xmlDoc As System.Xml.XmlDocument)
@@ -206,6 +209,7 @@ Namespace Reports
             Dim objXmlDoc As System.Xml.XmlDocument = Nothing
 
             Me.InitializeReport(objCompanyXml)
+            Try
             If Me.OpenOutputFile() Then
                 ' Iowa order is one transmitter and one file header, then for each company a
                 ' company record, its employee records and a total record, and a single final
@@ -250,7 +254,9 @@ Namespace Reports
                 ' come from the running totals, not from that document.
                 Me.WriteRecord(Me.BuildIaFinalRecord(objXmlDoc))
             End If
+            Finally
             Call CloseFile(intCompanyId, False)
+            End Try
         End Sub
 
         Private Function BuildIaTransmitterRecord() As System.Text.StringBuilder
@@ -475,6 +481,7 @@ Namespace Reports
             Dim objXmlDoc As System.Xml.XmlDocument = Nothing
 
             Me.InitializeReport(objCompanyXml)
+            Try
             If Me.OpenOutputFile() Then
                 For x = 0 To CompanyIds.GetUpperBound(0)
                     If CompanyIds(x) = intCompanyId Then
@@ -505,7 +512,9 @@ Namespace Reports
                     ReportLogger.pvo("Total Employees: " & ReservedCounter)
                 Next
             End If
+            Finally
             Call CloseFile(intCompanyId, False)
+            End Try
         End Sub
 
         Private Function BuildIdEmployeeRecord(ByVal xmlDoc As System.Xml.XmlDocument, ByVal node As System.Xml.XmlNode) As System.Text.StringBuilder
