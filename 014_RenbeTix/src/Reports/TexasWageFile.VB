@@ -28,6 +28,7 @@ Friend Class TexasWageFile
     Friend Sub WriteReport(ByVal companyId As Integer, ByVal reportXml As System.Xml.XmlDocument)
         Dim companyXml As System.Xml.XmlDocument = Nothing
         Me.InitializeReport(reportXml)
+        Try
         If Me.OpenOutputFile() Then
             Me.WriteRecord(Me.GetTransmitterRecord())
             Me.WriteRecord(BuildFileHeaderRecordB())
@@ -65,7 +66,9 @@ Friend Class TexasWageFile
             Next
             Me.WriteRecord(Me.GetFinalRecord(companyXml))
         End If
+        Finally
         Me.CloseFile(companyId, False)
+        End Try
     End Sub
 
     Private Function GetTransmitterRecord() As System.Text.StringBuilder
