@@ -33,6 +33,7 @@ Friend Class UtahWageFile
     Friend Sub WriteReport(ByVal companyId As Integer, ByVal reportXml As System.Xml.XmlDocument)
         Dim companyXml As System.Xml.XmlDocument = Nothing
         Me.InitializeReport(reportXml)
+        Try
         If Me.OpenOutputFile() Then
             For i = 0 To CompanyIds.GetUpperBound(0)
                 If CompanyIds(i) = companyId Then
@@ -67,7 +68,9 @@ Friend Class UtahWageFile
 
             Me.WriteRecord(Me.GetFinalRecord(companyXml))
         End If
+        Finally
         Me.CloseFile(companyId, False)
+        End Try
     End Sub
 
     Private Function GetEmployerRecord(ByVal reportXml As System.Xml.XmlDocument) As System.Text.StringBuilder
