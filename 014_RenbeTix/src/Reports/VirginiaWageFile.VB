@@ -28,6 +28,7 @@ Friend Class VirginiaWageFile
     Friend Sub WriteReport(ByVal companyId As Integer, ByVal reportXml As System.Xml.XmlDocument)
         Dim companyXml As System.Xml.XmlDocument = Nothing
         Me.InitializeReport(reportXml)
+        Try
         If Me.OpenOutputFile() Then
             Me.WriteRecord(Me.GetSubmitterRecord())
             For i = 0 To CompanyIds.GetUpperBound(0)
@@ -61,7 +62,9 @@ Friend Class VirginiaWageFile
             Next
             Me.WriteRecord(Me.GetFinalRecord(companyXml))
         End If
+        Finally
         Me.CloseFile(companyId, False)
+        End Try
     End Sub
 
     Private Function GetSubmitterRecord() As System.Text.StringBuilder
