@@ -28,6 +28,7 @@ Friend Class VermontWageFile
     Friend Sub WriteReport(ByVal companyId As Integer, ByVal reportXml As System.Xml.XmlDocument)
         Dim companyXml As System.Xml.XmlDocument = Nothing
         Me.InitializeReport(reportXml)
+        Try
         If Me.OpenOutputFile() Then
             For i = 0 To CompanyIds.GetUpperBound(0)
                 If CompanyIds(i) = companyId Then
@@ -58,7 +59,9 @@ Friend Class VermontWageFile
                 ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
             Next
         End If
+        Finally
         Me.CloseFile(companyId, False)
+        End Try
     End Sub
 
 
