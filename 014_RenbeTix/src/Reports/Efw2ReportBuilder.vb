@@ -24,9 +24,9 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
         Me.ShowDisplayWindow(True)
     End Sub
     ''' <summary>
-    ''' Reads line by line until Peek reports the end. Any exception ends the loop, including one
-    ''' from an empty line or from a line too short for its layout. Pages already appended remain,
-    ''' and LastPage2 is still set.
+    ''' Reads line by line until Peek reports the end. An empty line matches no record type and is
+    ''' passed over. Any exception ends the loop, including one from a line too short for its
+    ''' layout. Pages already appended remain, and LastPage2 is still set.
     ''' </summary>
     Friend Sub ProcessFile(ByVal fileName As String)
         Dim height As Integer
@@ -42,29 +42,29 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 line = reader.ReadLine()
                 record = Nothing
 
-                If line.Substring(0, 1) = "A" Then 'transmitter section
+                If line.StartsWith("A", StringComparison.Ordinal) Then 'transmitter section
                     record = BuildTransmitterRecord(line)
                     height = 6 'height of individual record section
                     ' Position moves down by the record's height in body lines; with a body height
                     ' of 12, a six-line record adds 72.
                     position += Layout.BodyHeight * height
-                ElseIf line.Substring(0, 1) = "B" Then
+                ElseIf line.StartsWith("B", StringComparison.Ordinal) Then
                     record = BuildBatchRecord(line)
                     height = 3 'height of individual record section
                     position += Layout.BodyHeight * height
-                ElseIf line.Substring(0, 1) = "E" Then 'employer section
+                ElseIf line.StartsWith("E", StringComparison.Ordinal) Then 'employer section
                     record = BuildEmployerRecord(line)
                     height = 6 'height of individual record section
                     position += Layout.BodyHeight * height
-                ElseIf line.Substring(0, 1) = "S" Then 'employee section
+                ElseIf line.StartsWith("S", StringComparison.Ordinal) Then 'employee section
                     record = BuildEmployeeRecord(line)
                     height = 6 'height of individual record section
                     position += Layout.BodyHeight * height
-                ElseIf line.Substring(0, 1) = "T" Then 'total section
+                ElseIf line.StartsWith("T", StringComparison.Ordinal) Then 'total section
                     record = BuildTotalRecord13(line)
                     height = 11 'height of individual record section
                     position += Layout.BodyHeight * height
-                ElseIf line.Substring(0, 1) = "F" Then 'final section
+                ElseIf line.StartsWith("F", StringComparison.Ordinal) Then 'final section
                     record = BuildFinalRecord(line)
                     height = 6 'height of individual record section
                     position += Layout.BodyHeight * height
