@@ -61,8 +61,7 @@ Namespace Reports
                 ' Peek returns -1 at end of file, which ends the loop.
                 Do While srReader.Peek >= 0
 
-                    ' An empty line makes the Substring(0, 1) tests below throw, which ends the
-                    ' read through the Catch.
+                    ' An empty line matches none of the tests below and is passed over.
                     statusln = srReader.ReadLine()
 
                     ' If record begins with B, process as organization data, mapping it to the XML Schema
@@ -70,21 +69,21 @@ Namespace Reports
                     ' (else) if record begins with S, process as SSN detail data.
                     ' (else) if record begins with T, process as totals data.
 
-                    If statusln.Substring(0, 1) = "B" Then
+                    If statusln.StartsWith("B", StringComparison.Ordinal) Then
                         elRecord = CreateOrganizationRecord(statusln)
                         iRowCount = 5
                         ' The height added is the number of rows the record prints: five for B,
                         ' six for E, five for S and three for T.
                         x += Layout.BodyHeight * iRowCount
-                    ElseIf statusln.Substring(0, 1) = "E" Then
+                    ElseIf statusln.StartsWith("E", StringComparison.Ordinal) Then
                         elRecord = EmployerDetail(statusln)
                         iRowCount = 6
                         x += Layout.BodyHeight * iRowCount
-                    ElseIf statusln.Substring(0, 1) = "S" Then
+                    ElseIf statusln.StartsWith("S", StringComparison.Ordinal) Then
                         elRecord = SSNDetail(statusln)
                         iRowCount = 5
                         x += Layout.BodyHeight * iRowCount
-                    ElseIf statusln.Substring(0, 1) = "T" Then
+                    ElseIf statusln.StartsWith("T", StringComparison.Ordinal) Then
                         elRecord = CreateTotalRecord(statusln)
                         iRowCount = 3
                         x += Layout.BodyHeight * iRowCount
