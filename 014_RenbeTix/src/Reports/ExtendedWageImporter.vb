@@ -50,32 +50,32 @@ Namespace Reports
                     line = reader.ReadLine()                'Read line
 
                     'Parse types
-                    If line.Substring(0, 1) = "A" Then
+                    If line.StartsWith("A", StringComparison.Ordinal) Then
                         record = BuildSubmitterRecord(line)
                         lineCount = 7
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "B" Then
+                    ElseIf line.StartsWith("B", StringComparison.Ordinal) Then
                         record = BuildOrganizationRecord(line)
                         lineCount = 6
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "E" Then
+                    ElseIf line.StartsWith("E", StringComparison.Ordinal) Then
                         record = BuildCompanyRecord(line)
                         lineCount = 6
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "S" Then
+                    ElseIf line.StartsWith("S", StringComparison.Ordinal) Then
                         record = BuildEmployeeRecord(line)
                         lineCount = 4
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "T" Then
+                    ElseIf line.StartsWith("T", StringComparison.Ordinal) Then
                         record = BuildTotalRecord(line)
                         lineCount = 3
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "F" Then
+                    ElseIf line.StartsWith("F", StringComparison.Ordinal) Then
                         record = BuildFinalRecord(line)
                         lineCount = 4
                         position += Layout.BodyHeight * lineCount
