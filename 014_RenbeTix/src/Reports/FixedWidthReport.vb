@@ -42,15 +42,14 @@ Friend Class FixedWidthReport
             StreamObj = New StreamReader(fileName)
             While StreamObj.Peek() >= 0
                 DataLine = StreamObj.ReadLine()
-                ' An empty line makes Substring throw. The Catch below then ends reading, and the
-                ' pages built up to that point are kept.
-                If DataLine.Substring(0, 1) = "N" Then
+                ' An empty line matches neither record type and is passed over.
+                If DataLine.StartsWith("N", StringComparison.Ordinal) Then
                     FunctionReturn = Me.CreateEmployerRecord(DataLine)
                     RecordType = 8
                     ' An employer record advances the position by 8 body lines and an employee
                     ' record by 4.
                     iCount = iCount + (MyBase.Layout.BodyHeight * (RecordType))
-                ElseIf DataLine.Substring(0, 1) = "Y" Then
+                ElseIf DataLine.StartsWith("Y", StringComparison.Ordinal) Then
                     FunctionReturn = Me.CreateEmployeeRecord(DataLine)
                     RecordType = 4
                     iCount = iCount + (MyBase.Layout.BodyHeight * (RecordType))
