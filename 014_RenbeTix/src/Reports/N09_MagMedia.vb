@@ -106,10 +106,11 @@ Friend Class NewHampshireMagMedia : Inherits ReportBase
             msr = New System.IO.StreamReader(magFile)
             Do Until msr.Peek < 0
                 mLine = msr.ReadLine()
-                ' Every line must have at least 2 characters, and an RE line at least 218 for the
-                ' Country field. A shorter line throws, and the general Catch below ends reading
-                ' with a message. Only employers already stored are kept; the one in progress is lost.
-                If mLine.Substring(0, 2) = "RE" Then
+                ' A line that starts with no record type, such as an empty one, is passed over. An
+                ' RE line needs at least 218 characters for the Country field. A shorter one throws,
+                ' and the general Catch below ends reading with a message. Only employers already
+                ' stored are kept; the one in progress is lost.
+                If mLine.StartsWith("RE", StringComparison.Ordinal) Then
                     ' A structure is a value type, so ArrayList.Add boxes a copy of the finished
                     ' employer. Reassigning mEmp afterwards does not change entries already in the
                     ' list. The previous employer is stored only when the next RE line starts.
@@ -139,7 +140,7 @@ Friend Class NewHampshireMagMedia : Inherits ReportBase
                         End If
                     Next
 
-                ElseIf mLine.Substring(0, 2) = "RS" Then
+                ElseIf mLine.StartsWith("RS", StringComparison.Ordinal) Then
                     ' Wages are 11 digits at offset 202 with two implied decimals, so
                     ' "00000123456" adds 1234.56. An RS line before any RE adds to a default
                     ' employer that is never stored, because mInEmployer is still False.
@@ -366,13 +367,13 @@ Friend Class NevadaMagMedia : Inherits ReportBase
             msr = New System.IO.StreamReader(magFile)
             Do Until msr.Peek < 0
                 mLine = msr.ReadLine()
-                If mLine.Substring(0, 2) = "RE" Then
+                If mLine.StartsWith("RE", StringComparison.Ordinal) Then
                     If mInEmployer Then maEmpr.Add(mEmp)
                     mEmployerCount += 1
                     mEmp = New EmployerType
                     mEmp.Name = mLine.Substring(39, 57).Trim
                     mInEmployer = True
-                ElseIf mLine.Substring(0, 8) = "RS32WAGE" Then
+                ElseIf mLine.StartsWith("RS32WAGE", StringComparison.Ordinal) Then
                     mEmployeeCount += 1
                     ' File totals grow for every RS32WAGE line, including lines before any RE.
                     ' Those lines count in the totals but belong to no listed employer.
@@ -629,7 +630,7 @@ Friend Class NewYorkMagMedia : Inherits ReportBase
             Do Until msr.Peek < 0
                 mLine = msr.ReadLine()
                 'RE is one employer
-                If mLine.Substring(0, 2) = "RE" Then
+                If mLine.StartsWith("RE", StringComparison.Ordinal) Then
                     mCompanyCount += 1
                     mSection = Document.CreateElement("Company")
                     mItem = Document.CreateElement("EmployerName")
@@ -646,12 +647,12 @@ Friend Class NewYorkMagMedia : Inherits ReportBase
                     ReportDataElement.AppendChild(PageElement)
                 End If
 
-                If mLine.Substring(0, 2) = "RS" Then
+                If mLine.StartsWith("RS", StringComparison.Ordinal) Then
                     mEmployeeCount += 1
                 End If
 
                 'Handle the RUs
-                If mLine.Substring(0, 2) = "RU" Then
+                If mLine.StartsWith("RU", StringComparison.Ordinal) Then
                     ' mCompanyCount is a running total that is never reset, so both limits compare
                     ' against all companies read so far. Page 2 starts at the first RU after the
                     ' 5th company. From the 50th company on, every RU starts a new page.
