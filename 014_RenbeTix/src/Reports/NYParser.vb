@@ -41,12 +41,11 @@ Namespace Reports
                 While objReader.Peek >= 0
                     sLine = objReader.ReadLine()
 
-                    ' An empty line makes Substring throw, and the Catch then ends reading
-                    ' with the records imported so far kept. A line whose first letter matches
-                    ' none of these keeps the previous objxmlRecord, which ImportRcd appends
+                    ' A line whose first letter matches none of these, such as an empty one,
+                    ' keeps the previous objxmlRecord, which ImportRcd appends
                     ' again. AppendChild moves a node already in the document, so the record is
                     ' not duplicated.
-                    If sLine.Substring(0, 1) = "A" Then
+                    If sLine.StartsWith("A", StringComparison.Ordinal) Then
                         'file header record
                         objxmlRecord = BuildTransmitterRecord(sLine)
                         ' Each type reserves a fixed number of BodyHeight rows: A 7, B 8, E 7, S
@@ -54,23 +53,23 @@ Namespace Reports
                         ' BodyHeights.
                         recordCount = 7
                         dtPrint += (Layout.BodyHeight * (recordCount)) 'increase print pointer!
-                    ElseIf sLine.Substring(0, 1) = "B" Then
+                    ElseIf sLine.StartsWith("B", StringComparison.Ordinal) Then
                         objxmlRecord = BuildSubmitterRecord3(sLine)
                         recordCount = 8
                         dtPrint += (Layout.BodyHeight * (recordCount)) 'increase print pointer!
-                    ElseIf sLine.Substring(0, 1) = "E" Then
+                    ElseIf sLine.StartsWith("E", StringComparison.Ordinal) Then
                         objxmlRecord = BuildEmployerRecord(sLine)
                         recordCount = 7
                         dtPrint += (Layout.BodyHeight * (recordCount)) 'increase print pointer!
-                    ElseIf sLine.Substring(0, 1) = "S" Then
+                    ElseIf sLine.StartsWith("S", StringComparison.Ordinal) Then
                         objxmlRecord = BuildEmployeeRecord(sLine)
                         recordCount = 5
                         dtPrint += (Layout.BodyHeight * (recordCount)) 'increase print pointer!
-                    ElseIf sLine.Substring(0, 1) = "T" Then
+                    ElseIf sLine.StartsWith("T", StringComparison.Ordinal) Then
                         objxmlRecord = BuildTotalsRecord(sLine)
                         recordCount = 4
                         dtPrint += (Layout.BodyHeight * (recordCount)) 'increase print pointer!
-                    ElseIf sLine.Substring(0, 1) = "F" Then
+                    ElseIf sLine.StartsWith("F", StringComparison.Ordinal) Then
                         objxmlRecord = BuildFinalRecord(sLine)
                         recordCount = 5
                         dtPrint += (Layout.BodyHeight * (recordCount)) 'increase print pointer!
