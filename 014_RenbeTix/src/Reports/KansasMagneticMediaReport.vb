@@ -151,9 +151,9 @@ Friend Class KansasMagneticMediaReport
             lstrm_General = New System.IO.StreamReader(pvalFilePath)
             While lstrm_General.Peek >= 0
                 lstr_Line = lstrm_General.ReadLine()
-                ' An empty line throws on Substring here. Errors other than IOException end
+                ' An empty line matches no record type. Errors other than IOException end
                 ' reading with a warning and drop the employer in progress.
-                If lstr_Line.Substring(0, 1) = "E" Then
+                If lstr_Line.StartsWith("E", StringComparison.Ordinal) Then
                     If lbln_HaveAnyCompaniesBeenRead = True Then
                         larr_Processed_Companies.Add(lstru_Employer)
                     End If
