@@ -315,10 +315,10 @@ Namespace Reports
                 SR = New System.IO.StreamReader(MMediaFile)
                 Do While SR.Peek() >= 0
                     S = SR.ReadLine()
-                    ' An empty line makes Substring(0, 1) throw ArgumentOutOfRangeException, as
-                    ' does a short E line below. The general handler then ends reading with no
-                    ' message.
-                    If S.Substring(0, 1) = "E" Then
+                    ' An empty line matches no record type. A short E line below makes Substring
+                    ' throw ArgumentOutOfRangeException, and the general handler then ends reading
+                    ' with no message.
+                    If S.StartsWith("E", StringComparison.Ordinal) Then
                         ' Each record is added only when the next E line starts, and the last one
                         ' after the loop. first stays False until an E line is seen, so the empty
                         ' starting record is never listed.
