@@ -46,9 +46,8 @@ Friend Class NorthCarolinaLabelWriter
             While reader.Peek() >= 0
 
                 fileLine = reader.ReadLine()
-                ' Only lines starting with "S" count as records. An empty line throws here and
-                ' ends the count.
-                If fileLine.Substring(0, 1) = "S" Then
+                ' Only lines starting with "S" count as records.
+                If fileLine.StartsWith("S", StringComparison.Ordinal) Then
                     recordCount = recordCount + 1
                 End If
             End While
