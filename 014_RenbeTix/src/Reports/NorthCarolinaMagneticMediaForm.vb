@@ -206,7 +206,7 @@ Friend Class NorthCarolinaMagneticMediaForm
 
                 ' Process accounts -- Account Loop Record.  Assume that number of grids
                 ' will not cause another page to be required.
-                If S.Substring(0, 1) = "N" Then
+                If S.StartsWith("N", StringComparison.Ordinal) Then
 
                     ' Single Employer Record
                     XOptionNode = Document.CreateElement("Account")
