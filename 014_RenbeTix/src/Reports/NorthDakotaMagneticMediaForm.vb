@@ -208,9 +208,8 @@ Friend Class NorthDakotaMagneticMediaForm
             SR = New System.IO.StreamReader(MMediaFile)
             Do While SR.Peek() >= 0
                 S = SR.ReadLine()
-                ' An empty line makes Substring(0, 1) throw ArgumentOutOfRangeException. The
-                ' general handler catches it and ends the read with no message.
-                If S.Substring(0, 1) = "E" Then
+                ' An empty line matches no record type and is passed over.
+                If S.StartsWith("E", StringComparison.Ordinal) Then
                     ' A record is added only when the next E line starts, and the last one after
                     ' the loop. EmployerType is a structure, so the list stores a boxed copy and
                     ' assigning a new ERecord does not change it.
