@@ -214,9 +214,8 @@ Friend Class AlabamaMagneticMediaReport
       swRead = New System.IO.StreamReader(prmFileName)        'h stream onto the file name passed
       While swRead.Peek() >= 0
         sBuffer = swRead.ReadLine()              'Read the next line
-        ' A blank line makes Substring throw, and the general Catch then ends reading without a
-        ' message.
-        If sBuffer.Substring(0, 1) = "E" Then    'if it is an employer record then
+        ' A blank line matches no record type and is passed over.
+        If sBuffer.StartsWith("E", StringComparison.Ordinal) Then    'if it is an employer record then
           If blCreatingFirst Then
             ' EmployerType is a Structure, so Add stores a boxed copy, and starting the next
             ' employer does not change the stored one. An employer is stored only when the next E
@@ -229,7 +228,7 @@ Friend Class AlabamaMagneticMediaReport
           ' Substring throw.
           eEmployer.Name = sBuffer.Substring(23, 50).Trim()   'get the name from the text
           blCreatingFirst = True
-        ElseIf sBuffer.Substring(0, 1) = "S" Then    'if it is a wage record then
+        ElseIf sBuffer.StartsWith("S", StringComparison.Ordinal) Then    'if it is a wage record then
           iEeCount = iEeCount + 1
           ' Wages are nine digits in cents at index 131, so "000123456" becomes 1234.56. The
           ' account field at index 140 requires each S line to be at least 150 characters.
@@ -517,9 +516,8 @@ Friend Class CaliforniaMagneticMediaReport
           ' Record type is in the leading characters: "RE" starts an employer, "RST" carries its
           ' totals and "RS" is one employee detail line. "RST" is tested before "RS" because it
           ' also begins with "RS"; swapping the two tests would count totals lines as employees. A
-          ' line shorter than three characters that is not "RE" makes Substring throw, which ends
-          ' the read.
-          If sLine.Substring(0, 2) = "RE" Then    'if it is an employer record then
+          ' line that starts with none of them, such as a blank one, is passed over.
+          If sLine.StartsWith("RE", StringComparison.Ordinal) Then    'if it is an employer record then
             If blCreatingFirst Then
               saStorage.Add(eEmployer)
             End If
@@ -530,7 +528,7 @@ Friend Class CaliforniaMagneticMediaReport
             eEmployer.Name = sLine.Substring(29, 57).Trim()
             eEmployer.FEIN = sLine.Substring(7, 9).Trim
             blCreatingFirst = True
-          ElseIf sLine.Substring(0, 3) = "RST" Then    'if it is a wage record then
+          ElseIf sLine.StartsWith("RST", StringComparison.Ordinal) Then    'if it is a wage record then
             ' Each amount is 14 digits in cents, so "00000001234567" becomes 12345.67. Withholding
             ' starts at index 44, one position after the PIT wages field ends. These values are
             ' assigned, not added, so a second RST line for the same employer replaces the first.
@@ -540,7 +538,7 @@ Friend Class CaliforniaMagneticMediaReport
             eEmployer.PITWages = (CDec(sBuffer) / 100D)
             sBuffer = sLine.Substring(44, 14)
             eEmployer.PITWithheld = (CDec(sBuffer) / 100D)
-          ElseIf sLine.Substring(0, 2) = "RS" Then    'if it is a detail wage record then
+          ElseIf sLine.StartsWith("RS", StringComparison.Ordinal) Then    'if it is a detail wage record then
             ' UI account and branch come from the employer's last detail line. Each detail line
             ' must be at least 258 characters.
             eEmployer.UIAccount = sLine.Substring(247, 8).Trim()
@@ -788,14 +786,14 @@ Friend Class ConnecticutMagneticMediaReport
 
         ' Each E line replaces eEmployer without storing the previous one, so only the employer
         ' from the last E line reaches the form, while iEmCount still counts every E line.
-        If sLine.Substring(0, 1) = "E" Then    'if it is an employer record then
+        If sLine.StartsWith("E", StringComparison.Ordinal) Then    'if it is an employer record then
          iEmCount = iEmCount + 1
          eEmployer = New EmployerType()
          eEmployer.Name = sLine.Substring(23, 50).Trim()   'get the name from the text
          eEmployer.Account = sLine.Substring(175, 7).Trim()
          eEmployer.FEIN = sLine.Substring(5, 9).Trim
          blCreatingFirst = True
-        ElseIf sLine.Substring(0, 1) = "F" Then
+        ElseIf sLine.StartsWith("F", StringComparison.Ordinal) Then
          ' F lines carry amounts in cents: the remittance is 11 characters from index 60 and the
          ' gross is 16 characters from index 43. An F line before any E line fills the initial
          ' empty employer.
