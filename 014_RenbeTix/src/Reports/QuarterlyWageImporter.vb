@@ -49,19 +49,19 @@ Namespace Reports
                     line = reader.ReadLine()                'Read line
 
                     'Parse 
-                    If line.Substring(0, 1) = "A" Then
+                    If line.StartsWith("A", StringComparison.Ordinal) Then
                         record = BuildSubmitterRecord(line)
                         ' Each lineCount equals the entries its builder adds: A 7, E 3, S 4, T 3.
                         ' Change both together.
                         lineCount = 7
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "E" Then
+                    ElseIf line.StartsWith("E", StringComparison.Ordinal) Then
                         record = BuildEmployerRecord(line)
                         lineCount = 3
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "S" Then
+                    ElseIf line.StartsWith("S", StringComparison.Ordinal) Then
                         record = BuildEmployeeRecord(line)
                         ' Counted here rather than read from the file, so the T entry shows only
                         ' the S lines read before it.
@@ -69,7 +69,7 @@ Namespace Reports
                         lineCount = 4
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "T" Then
+                    ElseIf line.StartsWith("T", StringComparison.Ordinal) Then
                         record = BuildTotalRecord(line)
                         lineCount = 3
                         position += Layout.BodyHeight * lineCount
