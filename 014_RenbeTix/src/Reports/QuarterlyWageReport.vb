@@ -63,7 +63,7 @@ Namespace Reports
 
                     ' If record begins with T, process as an employer summary record
                     ' (else) if record begins with W, process as an SSN detail record.
-                    If statusln.Substring(0, 1) = "T" Then
+                    If statusln.StartsWith("T", StringComparison.Ordinal) Then
                         ' build the record element
                         elRecord = EmployerSummary(statusln)
                         ' A T record takes six rows and a W record eight. The page check below
@@ -74,7 +74,7 @@ Namespace Reports
                         ' Track the number of rows remaining on the page
                         x += Layout.BodyHeight * iRowCount
 
-                    ElseIf statusln.Substring(0, 1) = "W" Then
+                    ElseIf statusln.StartsWith("W", StringComparison.Ordinal) Then
                         ' build the record element
                         elRecord = SSNDetail(statusln)
                         iRowCount = 8
