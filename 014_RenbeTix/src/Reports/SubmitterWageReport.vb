@@ -66,7 +66,7 @@ Namespace Reports
                     ' else if record begins with S, process as an SSNRecord record.  
                     ' Else if record begins with T or F, process as a trailer record.
 
-                    If statusln.Substring(0, 1) = "A" Then
+                    If statusln.StartsWith("A", StringComparison.Ordinal) Then
                         ' build the record element
                         elRecord = ReportSubmitter(statusln)
                         ' Rows per record are: A 4, E 3, S 5, T and F 1. After each record's
@@ -77,7 +77,7 @@ Namespace Reports
                         ' Track the number of rows remaining on the page
                         x += Layout.BodyHeight * iRowCount
 
-                    ElseIf statusln.Substring(0, 1) = "E" Then
+                    ElseIf statusln.StartsWith("E", StringComparison.Ordinal) Then
                         ' build the record element
                         elRecord = EmployerRecord(statusln)
                         iRowCount = 3
@@ -85,7 +85,7 @@ Namespace Reports
                         ' Track the number of rows remaining on the page
                         x += Layout.BodyHeight * iRowCount
 
-                    ElseIf statusln.Substring(0, 1) = "S" Then
+                    ElseIf statusln.StartsWith("S", StringComparison.Ordinal) Then
                         ' build the record element
                         elRecord = SSNRecord(statusln)
                         iRowCount = 5
@@ -93,7 +93,7 @@ Namespace Reports
                         ' Track the number of rows remaining on the page
                         x += Layout.BodyHeight * iRowCount
 
-                    ElseIf statusln.Substring(0, 1) = "T" Then
+                    ElseIf statusln.StartsWith("T", StringComparison.Ordinal) Then
                         ' its a "trailer" record
                         elRecord = EmployerTotals(statusln)
                         iRowCount = 1
@@ -101,7 +101,7 @@ Namespace Reports
                         ' Track the number of rows remaining on the page
                         x += Layout.BodyHeight * iRowCount
 
-                    ElseIf statusln.Substring(0, 1) = "F" Then
+                    ElseIf statusln.StartsWith("F", StringComparison.Ordinal) Then
                         ' its a "trailer" record
                         elRecord = TransmittalTotals(statusln)
                         iRowCount = 1
