@@ -52,31 +52,31 @@ Friend Class WageTapeAConverter
             Do While reader.Peek >= 0
 
                 line = reader.ReadLine()
-                ' The first character picks the builder. An empty line throws here, because
-                ' Substring(0, 1) needs at least one character.
-                If line.Substring(0, 1) = "A" Then
+                ' The first character picks the builder. An empty line matches none and is passed
+                ' over.
+                If line.StartsWith("A", StringComparison.Ordinal) Then
                     element = BuildReportHeader(line)
                     lineCount = 6
                     ' Each record moves the position down by its line count times the body height;
                     ' with a body height of 12, an A record moves it 72 and an S record 84.
                     position = position + (Layout.BodyHeight * lineCount)
-                ElseIf line.Substring(0, 1) = "B" Then
+                ElseIf line.StartsWith("B", StringComparison.Ordinal) Then
                     element = BuildComputerRecord(line)
                     lineCount = 5
                     position = position + (Layout.BodyHeight * lineCount)
-                ElseIf line.Substring(0, 1) = "E" Then
+                ElseIf line.StartsWith("E", StringComparison.Ordinal) Then
                     element = BuildEmployerRecord(line)
                     lineCount = 6
                     position = position + (Layout.BodyHeight * lineCount)
-                ElseIf line.Substring(0, 1) = "S" Then
+                ElseIf line.StartsWith("S", StringComparison.Ordinal) Then
                     element = BuildEmployeeRecord(line)
                     lineCount = 7
                     position = position + (Layout.BodyHeight * lineCount)
-                ElseIf line.Substring(0, 1) = "T" Then
+                ElseIf line.StartsWith("T", StringComparison.Ordinal) Then
                     element = BuildTotalRecord8(line)
                     lineCount = 3
                     position = position + (Layout.BodyHeight * lineCount)
-                ElseIf line.Substring(0, 1) = "F" Then
+                ElseIf line.StartsWith("F", StringComparison.Ordinal) Then
                     element = BuildFooterRecord(line)
                     lineCount = 2
                     position = position + (Layout.BodyHeight * lineCount)
@@ -380,20 +380,20 @@ Friend Class WageTapeBConverter
             Do While reader.Peek >= 0
 
                 line = reader.ReadLine()
-                ' Lines shorter than two characters throw here and end the conversion.
-                If line.Substring(0, 2) = "1E" Then
+                ' Lines shorter than two characters match none and are passed over.
+                If line.StartsWith("1E", StringComparison.Ordinal) Then
                     element = BuildEmployerRecord1(line)
                     lineCount = 4
                     position = position + (Layout.BodyHeight * lineCount)
-                ElseIf line.Substring(0, 2) = "2E" Then
+                ElseIf line.StartsWith("2E", StringComparison.Ordinal) Then
                     element = BuildEmployerRecord2(line)
                     lineCount = 3
                     position = position + (Layout.BodyHeight * lineCount)
-                ElseIf line.Substring(0, 2) = "1S" Then
+                ElseIf line.StartsWith("1S", StringComparison.Ordinal) Then
                     element = BuildEmployeeRecord1(line)
                     lineCount = 3
                     position = position + (Layout.BodyHeight * lineCount)
-                ElseIf line.Substring(0, 2) = "2S" Then
+                ElseIf line.StartsWith("2S", StringComparison.Ordinal) Then
                     element = BuildEmployeeRecord2(line)
                     lineCount = 5
                     position = position + (Layout.BodyHeight * lineCount)
@@ -626,11 +626,11 @@ Friend Class RecordSetConverter
             Do While reader.Peek >= 0
 
                 line = reader.ReadLine()
-                If line.Substring(0, 2) = "RS" Then
+                If line.StartsWith("RS", StringComparison.Ordinal) Then
                     element = BuildRSRecord(line)
                     lineCount = 4
                     position = position + (Layout.BodyHeight * lineCount)
-                ElseIf line.Substring(0, 2) = "RF" Then
+                ElseIf line.StartsWith("RF", StringComparison.Ordinal) Then
                     element = BuildRFRecord(line)
                     lineCount = 2
                     position = position + (Layout.BodyHeight * lineCount)
