@@ -218,31 +218,30 @@ Friend Class MixedRecordExporter
                 ' read a row 
                 lineText = reader.ReadLine()
 
-                ' Every line must have at least one character, or Substring throws and reading
-                ' stops.
-                If lineText.Substring(0, 1) = "A" Then
+                ' An empty line matches no record type and is passed over.
+                If lineText.StartsWith("A", StringComparison.Ordinal) Then
                     rowElement = BuildSubmitterRecord(lineText)
                     ' Heights in body lines: A 7, B 4, E 6, S 6, T 13, F 6. These set when page
                     ' breaks fall.
                     linesUsed = 7
                     lastY += (Layout.BodyHeight * linesUsed)
-                ElseIf lineText.Substring(0, 1) = "B" Then
+                ElseIf lineText.StartsWith("B", StringComparison.Ordinal) Then
                     rowElement = BuildTransmitterRecord(lineText)
                     linesUsed = 4
                     lastY += (Layout.BodyHeight * linesUsed)
-                ElseIf lineText.Substring(0, 1) = "E" Then
+                ElseIf lineText.StartsWith("E", StringComparison.Ordinal) Then
                     rowElement = BuildEmployerRecord(lineText)
                     linesUsed = 6
                     lastY += (Layout.BodyHeight * linesUsed)
-                ElseIf lineText.Substring(0, 1) = "S" Then
+                ElseIf lineText.StartsWith("S", StringComparison.Ordinal) Then
                     rowElement = BuildEmployeeRecord(lineText)
                     linesUsed = 6
                     lastY += (Layout.BodyHeight * linesUsed)
-                ElseIf lineText.Substring(0, 1) = "T" Then
+                ElseIf lineText.StartsWith("T", StringComparison.Ordinal) Then
                     rowElement = BuildTotalRecord(lineText)
                     linesUsed = 13
                     lastY += (Layout.BodyHeight * linesUsed)
-                ElseIf lineText.Substring(0, 1) = "F" Then
+                ElseIf lineText.StartsWith("F", StringComparison.Ordinal) Then
                     rowElement = BuildFinalRecord(lineText)
                     linesUsed = 6
                     lastY += (Layout.BodyHeight * linesUsed)
@@ -897,13 +896,12 @@ Friend Class SummaryRecordExporter
                 ' read a row 
                 lineText = reader.ReadLine()
 
-                ' Every line must have at least one character, or Substring throws and reading
-                ' stops.
-                If lineText.Substring(0, 1) = "E" Then
+                ' An empty line matches no record type and is passed over.
+                If lineText.StartsWith("E", StringComparison.Ordinal) Then
                     rowElement = BuildEmployerRecord(lineText)
                     linesUsed = 1
                     lastY += (Layout.BodyHeight * linesUsed)
-                ElseIf lineText.Substring(0, 1) = "S" Then
+                ElseIf lineText.StartsWith("S", StringComparison.Ordinal) Then
                     rowElement = BuildEmployeeRecord(lineText)
                     linesUsed = 4
                     lastY += (Layout.BodyHeight * linesUsed)
