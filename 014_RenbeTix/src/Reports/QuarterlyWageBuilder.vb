@@ -60,7 +60,7 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
             Do While objReader.Peek() >= 0
                 strLine = objReader.ReadLine()
 
-                Select Case strLine.Substring(0, 1)
+                Select Case strLine.PadRight(1).Substring(0, 1)
                     Case "N"
                         xmlNode = CreateNode_N(strLine)
                         ' Each multiplier equals the element count of its builder: 8 for N, 5 for
