@@ -47,7 +47,7 @@ Friend Class TransmitterReportWriter
                 ' takes. The E, S, T and F counts equal the labelled fields their builders add, so
                 ' change them together or the page breaks shift. For example, a T record moves
                 ' curJobY down by 10 body heights.
-                Select Case strRecord.Substring(0, 1)
+                Select Case strRecord.PadRight(1).Substring(0, 1)
                     Case "A"
                         objRec = BuildSubmitterRecord(strRecord)
                         RecCtr = 6
