@@ -60,10 +60,10 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
             Do While objReader.Peek() >= 0
                 strLine = objReader.ReadLine()
 
-                ' An empty line makes Substring(0, 1) throw, as does a line shorter than a field
-                ' offset in a builder. The empty Catch then ends reading and keeps the records
-                ' already appended. Lines starting with any other character add no height.
-                Select Case strLine.Substring(0, 1)
+                ' A line shorter than a field offset in a builder makes Substring throw. The empty
+                ' Catch then ends reading and keeps the records already appended. Lines starting
+                ' with any other character, and empty lines, add no height.
+                Select Case strLine.PadRight(1).Substring(0, 1)
                     Case "A"
                         xmlNode = BuildTransmitterRecord(strLine)
                         ' Each multiplier equals the number of elements the matching builder
