@@ -81,9 +81,8 @@ Namespace Reports
          While oSR.Peek() >= 0
             sLine = oSR.ReadLine()
 
-            ' An empty line makes Substring throw. The Catch below ends the parse there, and the
-            ' pages built so far are kept.
-            Select Case sLine.Substring(0, 1)
+            ' An empty line matches no record type and is passed over.
+            Select Case sLine.PadRight(1).Substring(0, 1)
                Case "A"
                   oNode = BuildTransmitterRecord(sLine)
                   nLines = 5
