@@ -81,9 +81,9 @@ Friend Class W2JournalBuilder
                 Else
                     TextLine = StreamRead.ReadLine()
                 End If
-                ' Every record, blank lines included, must hold at least two characters. A shorter
-                ' line throws and ends the import through the Catch.
-                recordType = TextLine.Substring(0, 2)
+                ' A line shorter than two characters, such as a blank one, matches no record type
+                ' and is passed over.
+                recordType = TextLine.PadRight(2).Substring(0, 2)
                 needNewPage = False
                 Select Case recordType
                     Case "RA"
