@@ -23,21 +23,20 @@ Friend Class StateWageReportBuilder : Inherits MagneticMediaJournalReport
         Dim position As Single = Layout.StartPosition
         Try
             reader = New IO.StreamReader(filePath)
-            ' A line under two characters makes Substring throw, and the empty Catch then ends
-            ' reading with the records read so far kept.
+            ' A line under two characters matches no record type and is passed over.
             While reader.Peek >= 0
                 line = reader.ReadLine
-                If line.Substring(0, 2) = "RA" Then
+                If line.StartsWith("RA", StringComparison.Ordinal) Then
                     record = BuildAgentRecord(line) : rowCount = 12 : position += Layout.BodyHeight * rowCount
-                ElseIf line.Substring(0, 2) = "RE" Then
+                ElseIf line.StartsWith("RE", StringComparison.Ordinal) Then
                     record = BuildRecipientRecord(line) : rowCount = 6 : position += Layout.BodyHeight * rowCount
-                ElseIf line.Substring(0, 2) = "RS" Then
+                ElseIf line.StartsWith("RS", StringComparison.Ordinal) Then
                     ' The RS test comes after RA and RE, and all the prefixes are two characters,
                     ' so their order does not decide which builder runs.
                     record = BuildStateWageRecord(line) : rowCount = 6 : position += Layout.BodyHeight * rowCount
-                ElseIf line.Substring(0, 2) = "RU" Then
+                ElseIf line.StartsWith("RU", StringComparison.Ordinal) Then
                     record = BuildTotalRecord(line) : rowCount = 2 : position += Layout.BodyHeight * rowCount
-                ElseIf line.Substring(0, 2) = "RF" Then
+                ElseIf line.StartsWith("RF", StringComparison.Ordinal) Then
                     record = BuildFinalRecord(line) : rowCount = 2 : position += Layout.BodyHeight * rowCount
                 End If
                 ' Breaks when six more body rows would not fit. For example, with a BodyHeight of
