@@ -105,7 +105,7 @@ Friend Class WisconsinLabels
             ' Peek returns -1 at end of file, which ends the loop.
             Do While sr.Peek >= 0
                 sLine = sr.ReadLine
-                If sLine.Substring(0, 1) = "S" Then
+                If sLine.StartsWith("S", StringComparison.Ordinal) Then
                     lngNumRows += 1
                 End If
             Loop
