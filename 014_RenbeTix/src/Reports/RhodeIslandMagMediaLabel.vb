@@ -52,8 +52,8 @@ Friend Class RhodeIslandMagMediaLabel : Inherits LabelPrinter
             v_Reader = New IO.StreamReader(p_Optional)
             While v_Reader.Peek >= 0
                 v_Line = v_Reader.ReadLine
-                If v_Line.Substring(0, 1) = "T" Then v_T += 1
-                If v_Line.Substring(0, 1) = "W" Then v_W += 1
+                If v_Line.StartsWith("T", StringComparison.Ordinal) Then v_T += 1
+                If v_Line.StartsWith("W", StringComparison.Ordinal) Then v_W += 1
             End While
             v_Reader.Close()
         Catch ex As Exception
