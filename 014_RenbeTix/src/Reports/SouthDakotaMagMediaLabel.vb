@@ -55,7 +55,7 @@ Friend Class SouthDakotaMagMediaLabel : Inherits LabelPrinter
             v_Reader = New IO.StreamReader(p_Optional)
             While v_Reader.Peek >= 0
                 v_Line = v_Reader.ReadLine
-                If v_Line.Substring(0, 1) = "E" Then
+                If v_Line.StartsWith("E", StringComparison.Ordinal) Then
                     v_Count += 1
                 End If
             End While
