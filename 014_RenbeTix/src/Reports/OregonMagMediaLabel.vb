@@ -53,16 +53,16 @@ Friend Class OregonMagMediaLabel : Inherits LabelPrinter
         '  Read the first RE and RS lines for use on every label.
         Me.LoadOptions(cEnum.RpIdentifier.lab_Oregon_MagMedia_3yr)
         ' The scan stops at the first RS line, so the RE text kept is the last RE line before it.
-        ' An RE line needs at least 96 characters and an RS line at least 254. A shorter one, or
-        ' any line under two characters, throws and ends the scan with whatever was taken so far.
+        ' An RE line needs at least 96 characters and an RS line at least 254. A shorter one throws and
+        ' ends the scan with whatever was taken so far. A line under two characters is passed over.
         Try
             v_Reader = New IO.StreamReader(p_Optional)
             While v_Reader.Peek >= 0
                 v_Line = v_Reader.ReadLine
-                If v_Line.Substring(0, 2) = "RE" Then
+                If v_Line.StartsWith("RE", StringComparison.Ordinal) Then
                     v_RELine = v_Line.Substring(39, 57).Trim
                 End If
-                If v_Line.Substring(0, 2) = "RS" Then
+                If v_Line.StartsWith("RS", StringComparison.Ordinal) Then
                     v_RSLine = v_Line.Substring(247, 7).Trim
                     Exit While
                 End If
