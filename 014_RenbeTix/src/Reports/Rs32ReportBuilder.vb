@@ -31,20 +31,20 @@ Friend Class Rs32ReportBuilder : Inherits MagneticMediaJournalReport
             reader = New IO.StreamReader(filePath)
             While reader.Peek >= 0
                 line = reader.ReadLine
-                If line.Substring(0, 8) = "RS32TEST" Then
+                If line.StartsWith("RS32TEST", StringComparison.Ordinal) Then
                     ' Each record type advances the position by its row count times BodyHeight.
                     ' For example, with a BodyHeight of 15 an agent record moves it by 12 × 15 =
                     ' 180.
                     record = BuildTestRecord(line) : rowCount = 1 : position += Layout.BodyHeight * rowCount
-                ElseIf line.Substring(0, 2) = "RA" Then
+                ElseIf line.StartsWith("RA", StringComparison.Ordinal) Then
                     record = BuildAgentRecord(line) : rowCount = 12 : position += Layout.BodyHeight * rowCount
-                ElseIf line.Substring(0, 2) = "RE" Then
+                ElseIf line.StartsWith("RE", StringComparison.Ordinal) Then
                     record = BuildRecipientRecord(line) : rowCount = 6 : position += Layout.BodyHeight * rowCount
-                ElseIf line.Substring(0, 8) = "RS32WAGE" Then
+                ElseIf line.StartsWith("RS32WAGE", StringComparison.Ordinal) Then
                     record = BuildWageRecord(line) : rowCount = 4 : position += Layout.BodyHeight * rowCount
-                ElseIf line.Substring(0, 8) = "RS32SUMM" Then
+                ElseIf line.StartsWith("RS32SUMM", StringComparison.Ordinal) Then
                     record = BuildSummaryRecord(line) : rowCount = 3 : position += Layout.BodyHeight * rowCount
-                ElseIf line.Substring(0, 2) = "RF" Then
+                ElseIf line.StartsWith("RF", StringComparison.Ordinal) Then
                     record = BuildRFRecord(line) : rowCount = 2 : position += Layout.BodyHeight * rowCount
                 End If
                 ' The record whose rows pushed the position past 50 units above BreakPosition is
