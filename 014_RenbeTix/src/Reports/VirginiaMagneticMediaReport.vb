@@ -203,8 +203,8 @@ Friend Class VirginiaMagneticMediaReport
 			objReader = New IO.StreamReader(fileDataFile)
 			While objReader.Peek >= 0
 				strRecord = objReader.ReadLine
-				' A line shorter than two characters throws. The catch below then ends reading.
-				Select Case strRecord.Substring(0, 2)
+				' A line shorter than two characters matches no case and is passed over.
+				Select Case strRecord.PadRight(2).Substring(0, 2)
 					Case "RE"
 						'Employer Records
 						intRecord += 1
