@@ -169,10 +169,10 @@ Friend Class OregonReport
 
         Data = AllRows.ReadLine
 
-        ' Every line needs at least two characters, an RE line at least 96 and an RS line at least
-        ' 254. A shorter line throws inside Substring, and the general Catch then ends the read
-        ' with no message, leaving the current page unattached and LastPage2 unset.
-        If Data.Substring(0, 2) = "RE" Then
+        ' An RE line needs at least 96 characters and an RS line at least 254. A shorter one throws
+        ' inside Substring, and the general Catch then ends the read with no message, leaving the
+        ' current page unattached and LastPage2 unset. A line under two characters is passed over.
+        If Data.StartsWith("RE", StringComparison.Ordinal) Then
           kount += 1
           ' fill out 1st page?
           If Counter > 1 And Counter < 3 Then
@@ -199,7 +199,7 @@ Friend Class OregonReport
           PageBreak = False
         End If
         ' An RS line before any RE adds its EIN to XmitFormData, since Company still points there.
-        If Data.Substring(0, 2) = "RS" Then
+        If Data.StartsWith("RS", StringComparison.Ordinal) Then
           ' Only the first RS record after an RE adds an EIN and advances Counter. Further RS
           ' lines for the same employer are ignored until the next RE.
           If Not PageBreak Then
@@ -295,9 +295,9 @@ Friend Class SouthCarolinaReport
 
         Data = AllRows.ReadLine
 
-        ' An empty line, or an E line shorter than 178 characters, throws inside Substring. The
-        ' Catch then ends the read with no message and no TotalPages element.
-        If Data.Substring(0, 1) = "E" Then
+        ' An E line shorter than 178 characters throws inside Substring. The Catch then ends the
+        ' read with no message and no TotalPages element. An empty line is passed over.
+        If Data.StartsWith("E", StringComparison.Ordinal) Then
 
           kount += 1
           Employees = 0
@@ -332,7 +332,7 @@ Friend Class SouthCarolinaReport
           ReportData.AppendChild(CurrentPage3)
 
         End If
-        If Data.Substring(0, 1) = "S" Then
+        If Data.StartsWith("S", StringComparison.Ordinal) Then
           Employees += 1
           ' Only the current page is searched. Every company on it whose account matches the last
           ' E record is updated. An employer with no S records keeps the single-space placeholder.
@@ -498,7 +498,7 @@ Friend Class TennesseeReport
       AllRows = New StreamReader(file)
       While AllRows.Peek >= 0
         R = AllRows.ReadLine
-        If R.Substring(0, 1) = "E" Then
+        If R.StartsWith("E", StringComparison.Ordinal) Then
           If ActiveEmployer = True Then
             ' An employer is stored only when the next E arrives; the last one is added after the
             ' loop.
@@ -516,7 +516,7 @@ Friend Class TennesseeReport
           Quarter.PostalCode = R.Substring(153, 5).Trim
           Quarter.UIAccount = R.Substring(172, 8).Trim
           ActiveEmployer = True
-        ElseIf R.Substring(0, 1) = "T" Then
+        ElseIf R.StartsWith("T", StringComparison.Ordinal) Then
           ' The 14-digit field holds cents: 00000000123456 becomes 1234.56. A later T record for
           ' the same employer replaces the earlier one. A T line before any E is lost when the
           ' first E resets Quarter.
@@ -720,13 +720,13 @@ Friend Class TexasReport
       AllRows = New StreamReader(fileName)
 
       Do While AllRows.Peek >= 0
-        ' An empty line, an E line shorter than 181 characters or a T line shorter than 68 throws
-        ' inside Substring. The Catch then ends the read with no message and no TotalPages
-        ' element.
+        ' An E line shorter than 181 characters or a T line shorter than 68 throws inside
+        ' Substring. The Catch then ends the read with no message and no TotalPages element. An
+        ' empty line is passed over.
         Data = AllRows.ReadLine
 
         ' Put record type 103 data in XML.
-        If Data.Substring(0, 1) = "E" Then
+        If Data.StartsWith("E", StringComparison.Ordinal) Then
           ' Reset.
           kount += 1
           Employees = 0
@@ -744,11 +744,11 @@ Friend Class TexasReport
 
         ' Employees counts the S lines since the last E and is written out when that employer's T
         ' record arrives.
-        If Data.Substring(0, 1) = "S" Then
+        If Data.StartsWith("S", StringComparison.Ordinal) Then
           Employees += 1
         End If
 
-        If Data.Substring(0, 1) = "T" Then
+        If Data.StartsWith("T", StringComparison.Ordinal) Then
           NewElement = Document.CreateElement("TotalWages")
           ' Both wage fields are 14-digit cent amounts: 00000000250000 becomes 2500.00.
           AmAmount = CDec(Data.Substring(27, 14).Trim)
