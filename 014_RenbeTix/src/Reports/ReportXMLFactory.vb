@@ -61,10 +61,10 @@ Namespace Reports
                     Dim nextline As String = objReader.ReadLine
 
                     ' The first character of each line selects its record type. An empty line
-                    ' throws here, and so does a line shorter than any field offset a builder
-                    ' reads. The Catch below then ends reading at that line, and the pages built
-                    ' so far remain.
-                    Select Case nextline.Substring(0, 1)
+                    ' matches none and is passed over. A line shorter than any field offset a
+                    ' builder reads throws. The Catch below then ends reading at that line, and the
+                    ' pages built so far remain.
+                    Select Case nextline.PadRight(1).Substring(0, 1)
                         Case "A"
                             xnRecord = CreateProviderRecord(nextline)
                             ' These are the rows this record takes on the page. The number equals
@@ -376,7 +376,7 @@ Namespace Reports
                 While objReader.Peek() >= 0
                     Dim nextline As String = objReader.ReadLine
 
-                    Select Case nextline.Substring(0, 1)
+                    Select Case nextline.PadRight(1).Substring(0, 1)
                         Case "E"
                             xnRecord = CreateEmployerRecord(nextline)
                             ' Row counts match the children each builder appends: 5 for E, 4 for S
@@ -607,7 +607,7 @@ Namespace Reports
 
                     ' This format uses two-character record type codes, so two characters are
                     ' compared here.
-                    Select Case nextline.Substring(0, 2)
+                    Select Case nextline.PadRight(2).Substring(0, 2)
                         Case "RA"
                             xnRecord = BuildAgentRecord(nextline)
                             iPageItemsCount = 12
@@ -783,7 +783,7 @@ Namespace Reports
                 While objReader.Peek() >= 0
                     Dim nextline As String = objReader.ReadLine
 
-                    Select Case nextline.Substring(0, 1)
+                    Select Case nextline.PadRight(1).Substring(0, 1)
                         Case "M"
                             xnRecord = CreateEmployerRecord(nextline)
                             ' Seven rows, matching the seven elements CreateEmployerRecord
