@@ -76,6 +76,7 @@ Namespace Reports
 			If Me.PromptDates("") = DialogResult.OK Then
 				Dim uiSetup As New RenbeTix.frmRxTX_XX_Setup(MyBase.Identifier2, MyBase.MaxRows, MyBase.Period, "")
 				uiSetup.ShowDialog()
+				uiSetup.Dispose()
 			End If
 
 		End Sub
@@ -94,6 +95,7 @@ Namespace Reports
 				UpdateTotals()
 				Me.ShowDisplayWindow(False)
 			End If
+			uiSetup.Dispose()
 
 		End Sub
 
