@@ -78,6 +78,7 @@ Namespace Reports
 			If Me.PromptDates("") = DialogResult.OK Then
 				Dim uiSetup As New RenbeTix.frmRxTX_XX_Setup(MyBase.Identifier2, MyBase.MaxRows, MyBase.Period, "")
 				uiSetup.ShowDialog()
+				uiSetup.Dispose()
 			End If
 
 		End Sub
@@ -92,6 +93,7 @@ Namespace Reports
 				UpdateTotals()
 				Me.ShowDisplayWindow(False)
 			End If
+			uiSetup.Dispose()
 
 		End Sub
 
