@@ -78,6 +78,7 @@ Namespace Reports
             If (PromptDates("") <> Windows.Forms.DialogResult.OK) Then Exit Sub
             Dim frmSetup As New RenbeTix.frmRxTX_XX_Setup(MyBase.Identifier2, MyBase.MaxRows, MyBase.Period, "")
             frmSetup.ShowDialog()
+            frmSetup.Dispose()
         End Sub
 
         ''' <summary>
@@ -92,6 +93,7 @@ Namespace Reports
                 UpdateUc2Totals()
                 ShowDisplayWindow(False)
             End If
+            frmSetup.Dispose()
         End Sub
 
         Public Sub Run()
