@@ -117,6 +117,7 @@ Namespace Reports
             If (PromptDates("") <> Windows.Forms.DialogResult.OK) Then Exit Sub
             Dim frmSetup As New RenbeTix.frmRxTX_XX_Setup(MyBase.Identifier2, MyBase.MaxRows, MyBase.Period, "")
             frmSetup.ShowDialog()
+            frmSetup.Dispose()
         End Sub
 
         ''' <summary>
@@ -132,6 +133,7 @@ Namespace Reports
                 UpdateTaxSummary()
                 ShowDisplayWindow(False)
             End If
+            frmSetup.Dispose()
         End Sub
 
 
