@@ -75,6 +75,7 @@ Friend Class DcUc30Report
             '> Report - specific setup options
             Dim ofr As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             Call ofr.ShowDialog()
+            Call ofr.Dispose()
         End If
     End Sub
 
@@ -88,6 +89,7 @@ Friend Class DcUc30Report
             UpdateTotals()
             ShowDisplayWindow(False)
         End If
+        ofr.Dispose()
     End Sub
 
     ''' <summary>
