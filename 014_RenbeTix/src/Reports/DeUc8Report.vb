@@ -77,6 +77,7 @@ Friend Class DeUc8Report
             '> Report - specific setup options
             Dim ofr As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             Call ofr.ShowDialog()
+            Call ofr.Dispose()
         End If
     End Sub
 
@@ -91,6 +92,7 @@ Friend Class DeUc8Report
             UpdateTotals()
             ShowDisplayWindow(False)
         End If
+        ofr.Dispose()
     End Sub
 
     ''' <summary>
