@@ -80,6 +80,7 @@ Friend Class FlUct6Report
             '> Report - specific setup options
             Dim ofr As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             Call ofr.ShowDialog()
+            Call ofr.Dispose()
         End If
     End Sub
 
@@ -94,6 +95,7 @@ Friend Class FlUct6Report
             UpdateTotals()
             ShowDisplayWindow(False)
         End If
+        ofr.Dispose()
     End Sub
 
     ''' <summary>
