@@ -143,6 +143,7 @@ Friend Class Form940Report2
         Dim wfrm As New frmRxTX_US_940_Setup
 
         wfrm.ShowDialog()
+        wfrm.Dispose()
     End Sub
 
     ''' <summary>
@@ -156,6 +157,7 @@ Friend Class Form940Report2
             BuildXmlReport()
             Me.ShowDisplayWindow(False)
         End If
+        wfrm.Dispose()
     End Sub
 
     ''' <summary>
