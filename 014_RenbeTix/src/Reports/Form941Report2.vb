@@ -73,6 +73,7 @@ Namespace Reports
             If PromptDates("") = DialogResult.OK Then
                 Dim i_Setup As New RenbeTix.frmRxTX_US_941_Setup(MaxRows)
                 i_Setup.ShowDialog()
+                i_Setup.Dispose()
             End If
         End Sub
 
@@ -84,6 +85,7 @@ Namespace Reports
                 BuildXmlDocument()
                 ShowDisplayWindow(False)
             End If
+            i_Setup.Dispose()
         End Sub
 
         Friend Sub ProcessReport()
