@@ -126,6 +126,7 @@ Class Form943Report
       Dim Setup As New frmRxTX_US_943_Setup
 
       Setup.ShowDialog()
+      Setup.Dispose()
 
    End Sub
 
@@ -148,6 +149,7 @@ Class Form943Report
          ShowDisplayWindow(False)
 
       End If
+      Setup.Dispose()
 
    End Sub
 
