@@ -81,6 +81,7 @@ Friend Class Form944Report : Inherits ReturnXmlBuilder
 	Public Sub ShowSetup()
 		Dim setupForm As New frmRxTX_US_944_Setup
 		setupForm.ShowDialog()
+		setupForm.Dispose()
 	End Sub
 
 	''' <summary>
@@ -94,6 +95,7 @@ Friend Class Form944Report : Inherits ReturnXmlBuilder
 
 			ShowDisplayWindow(False)
 		End If
+		setupForm.Dispose()
 	End Sub
 
 	Friend Sub RunReport()
