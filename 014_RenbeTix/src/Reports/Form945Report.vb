@@ -54,6 +54,7 @@ Friend Class Form945Report
     Public Sub ShowSetup()
         Dim f945 As New RenbeTix.frmRxTX_US_945_Setup
         f945.ShowDialog()
+        f945.Dispose()
     End Sub
 
     'Run setup when user clicks within the display window
@@ -64,6 +65,7 @@ Friend Class Form945Report
             BuildXmlReport()
             ShowDisplayWindow(False)
         End If
+        f945.Dispose()
     End Sub
 
     'Generate the report
