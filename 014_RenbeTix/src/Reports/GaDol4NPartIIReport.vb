@@ -68,6 +68,7 @@ Friend Class GaDol4NPartIIReport
         If PromptDates("") = DialogResult.OK Then
             frmS = New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             frmS.ShowDialog()
+            frmS.Dispose()
         End If
     End Sub
 
@@ -79,6 +80,7 @@ Friend Class GaDol4NPartIIReport
             UpdateTotals()
             ShowDisplayWindow(False)
         End If
+        frmS.Dispose()
     End Sub
 
 #Region "*** Process Report Methods ***"
