@@ -66,6 +66,7 @@ Friend Class IndianaUc1Report
 		If Me.PromptDates("") = DialogResult.OK Then
 			f = New frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
 			f.ShowDialog()
+			f.Dispose()
 		End If
 	End Sub
 
@@ -77,6 +78,7 @@ Friend Class IndianaUc1Report
 			Me.UpdateAmountOwed()
 			Me.ShowDisplayWindow(False)
 		End If
+		f.Dispose()
 	End Sub
 
 	Public Sub RunReport()
