@@ -63,6 +63,7 @@ Friend Class KansasCns100Report
 		If Me.PromptDates("") = DialogResult.OK Then
 			f = New frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
 			f.ShowDialog()
+			f.Dispose()
 		End If
 	End Sub
 	Private Sub Launch_SetupFromDisplay() Handles bf_Display.ClickSetup
