@@ -55,6 +55,7 @@ Friend Class LaEs4WageTaxReport
         If PromptDates("") = System.Windows.Forms.DialogResult.OK Then
             Dim SetupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             SetupForm.ShowDialog()
+            SetupForm.Dispose()
         End If
     End Sub
     Private Sub bf_Display_ClickSetup() Handles bf_Display.ClickSetup
@@ -63,6 +64,7 @@ Friend Class LaEs4WageTaxReport
             CalculateTotals()
             ShowDisplayWindow(False)
         End If
+        SetupForm.Dispose()
     End Sub
     Public Sub ExecuteReport()
         If Not CanChangeLayout Then
