@@ -114,6 +114,7 @@ Friend Class LocalWithholdingReport
     Dim frm As IncomeTaxReportSetupForm
     frm = New IncomeTaxReportSetupForm(Identifier2, "**", IdRef)
     frm.ShowDialog()
+    frm.Dispose()
   End Sub
 
 #Region "   Dialog Screen Events "
@@ -130,6 +131,7 @@ Friend Class LocalWithholdingReport
       BuildXmlDocument()
       ShowDisplayWindow(False)
     End If
+    fr.Dispose()
 
   End Sub
 
