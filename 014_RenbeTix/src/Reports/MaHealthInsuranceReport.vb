@@ -42,6 +42,7 @@ Friend Class MaHealthInsuranceReport
         If PromptDates("") = System.Windows.Forms.DialogResult.OK Then
             Dim SetupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             SetupForm.ShowDialog()
+            SetupForm.Dispose()
         End If
     End Sub
     Private Sub bf_Display_ClickSetup() Handles bf_Display.ClickSetup
@@ -50,6 +51,7 @@ Friend Class MaHealthInsuranceReport
             CalculateTotals()
             ShowDisplayWindow(False)
         End If
+        SetupForm.Dispose()
     End Sub
     Public Sub ExecuteReport()
         If Not CanChangeLayout Then
