@@ -91,6 +91,7 @@ Friend Class MaineForm941C1Report
         If PromptDates("") = DialogResult.OK Then
             Dim setupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             setupForm.ShowDialog()
+            setupForm.Dispose()
         End If
     End Sub
 
