@@ -75,8 +75,9 @@ Friend Class MarylandOuiReport
     Public Sub ConfirmAndShowSetup()
         ' The setup dialog opens only after the dates are confirmed; its result is not used here.
         If PromptDates("") = DialogResult.OK Then
-            Dim setupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
+            Using setupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             setupForm.ShowDialog()
+            End Using
         End If
     End Sub
 
