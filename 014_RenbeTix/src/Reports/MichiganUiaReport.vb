@@ -64,6 +64,7 @@ Friend Class MichiganUiaReport
     If Me.PromptDates("") = DialogResult.OK Then
       Dim MySetup As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")  ' it will allow the user to change some parameter values.
       MySetup.ShowDialog()
+      MySetup.Dispose()
     End If
 
   End Sub
@@ -79,6 +80,7 @@ Friend Class MichiganUiaReport
       UpdateMiBalances()
       Me.ShowDisplayWindow(False)
     End If
+    MySetup.Dispose()
   End Sub
 
   Public Sub RunMiReport()
