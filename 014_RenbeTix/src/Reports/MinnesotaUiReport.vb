@@ -62,6 +62,7 @@ Friend Class MinnesotaUiReport
     If Me.PromptDates("") = DialogResult.OK Then
       Dim MySetup As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")  ' it will allow the user to change some parameter values.
       MySetup.ShowDialog()
+      MySetup.Dispose()
     End If
 
   End Sub
@@ -73,6 +74,7 @@ Friend Class MinnesotaUiReport
       UpdateMnTotals()
       Me.ShowDisplayWindow(False)
     End If
+    MySetup.Dispose()
   End Sub
 
   Public Sub RunMnReport()
