@@ -58,8 +58,9 @@ Friend Class MissouriModesReport
 
   Public Sub ShowMoSetup()
     If Me.PromptDates("") = DialogResult.OK Then
-      Dim MySetup As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")  ' it will allow the user to change some parameter values.
+      Using MySetup As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")  ' it will allow the user to change some parameter values.
       MySetup.ShowDialog()
+      End Using
     End If
 
   End Sub
