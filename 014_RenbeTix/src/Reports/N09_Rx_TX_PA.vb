@@ -55,6 +55,7 @@ Friend Class PaUc2EmployerReport   '  PA UC-2 Employer's Report of Unemployment 
         If Me.PromptDates("") = DialogResult.OK Then
             Dim jl_Setup As New frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
             jl_Setup.ShowDialog()
+            jl_Setup.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -67,6 +68,7 @@ Friend Class PaUc2EmployerReport   '  PA UC-2 Employer's Report of Unemployment 
             UpdateTotals()
             Me.ShowDisplayWindow(False)
         End If
+        jl_Setup.Dispose()
     End Sub
 
     'Called from reportlist
@@ -307,6 +309,7 @@ Friend Class PaUc2FacsimileWageReport    'PA UC-2A Employer's Quarterly Report o
         If Me.PromptDates("") = DialogResult.OK Then
             Dim jl_Setup As New frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
             jl_Setup.ShowDialog()
+            jl_Setup.Dispose()
         End If
     End Sub
     Private Sub bf_Click_Setup() Handles bf_Display.ClickSetup
@@ -317,6 +320,7 @@ Friend Class PaUc2FacsimileWageReport    'PA UC-2A Employer's Quarterly Report o
             OnCompleted()
             Me.ShowDisplayWindow(False)
         End If
+        jl_Setup.Dispose()
     End Sub
 
     'Called from reportlist
@@ -469,6 +473,7 @@ Friend Class PaUc2PrintOnFormWageReport    'PA UC-2A Employer's Quarterly Report
         If Me.PromptDates("") = DialogResult.OK Then
             Dim jl_Setup As New frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
             jl_Setup.ShowDialog()
+            jl_Setup.Dispose()
         End If
     End Sub
     Private Sub bf_Click_Setup() Handles bf_Display.ClickSetup
@@ -477,6 +482,7 @@ Friend Class PaUc2PrintOnFormWageReport    'PA UC-2A Employer's Quarterly Report
             OnCompleted()
             Me.ShowDisplayWindow(False)
         End If
+        jl_Setup.Dispose()
     End Sub
 
     'Called from reportlist
@@ -647,6 +653,7 @@ Friend Class RiTx17QuarterlyReport   'RI TX-17 Quarterly Tax and Wage Report
         If Me.PromptDates("") = DialogResult.OK Then
             Dim jl_Setup As New frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
             jl_Setup.ShowDialog()
+            jl_Setup.Dispose()
         End If
     End Sub
     Private Sub bf_Click_Setup() Handles bf_Display.ClickSetup
@@ -655,6 +662,7 @@ Friend Class RiTx17QuarterlyReport   'RI TX-17 Quarterly Tax and Wage Report
             UpdateAdditionalData()
             Me.ShowDisplayWindow(False)
         End If
+        jl_Setup.Dispose()
     End Sub
 
     'Called from reportlist
