@@ -88,6 +88,7 @@ Friend Class NebraskaUiReport
         If Me.PromptDates("") = Windows.Forms.DialogResult.OK Then
             Dim setupForm As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
             Call setupForm.ShowDialog()
+            Call setupForm.Dispose()
         End If
 
     End Sub
@@ -102,6 +103,7 @@ Friend Class NebraskaUiReport
             Me.ApplyUiTotals()
             Me.ShowDisplayWindow(False)
         End If
+        Call setupForm.Dispose()
 
 
     End Sub
