@@ -93,6 +93,7 @@ Friend Class NewYorkCombinedReturn
         If Me.PromptDates("") = Windows.Forms.DialogResult.OK Then
             Dim ofrmSetup As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
             ofrmSetup.ShowDialog()
+            ofrmSetup.Dispose()
         End If
     End Sub
 
@@ -106,6 +107,7 @@ Friend Class NewYorkCombinedReturn
             UpdateAdditionalData()
             Me.ShowDisplayWindow(False)
         End If
+        ofrmSetup.Dispose()
     End Sub
 
     Public Sub RunReport()
