@@ -115,6 +115,7 @@ Friend Class NjWageReport
 
 			'Launch report setup window
 			frmRxTX_XX_SetupInst.ShowDialog()
+			frmRxTX_XX_SetupInst.Dispose()
 
 		End If
 
@@ -138,6 +139,7 @@ Friend Class NjWageReport
 			ShowDisplayWindow(False)
 
 		End If
+		frmRxTX_XX_SetupInst.Dispose()
 
 	End Sub
 
