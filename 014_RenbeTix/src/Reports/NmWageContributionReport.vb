@@ -112,6 +112,7 @@ Friend Class NmWageContributionReport
 
 			'Launch report setup window
 			frmRxTX_XX_SetupInst.ShowDialog()
+			frmRxTX_XX_SetupInst.Dispose()
 
 		End If
 
@@ -135,6 +136,7 @@ Friend Class NmWageContributionReport
 			ShowDisplayWindow(False)
 
 		End If
+		frmRxTX_XX_SetupInst.Dispose()
 
 	End Sub
 
