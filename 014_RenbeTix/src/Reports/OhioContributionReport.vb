@@ -56,6 +56,7 @@ Friend Class OhioContributionReport
 		If PromptDates("") = DialogResult.OK Then
 			Dim WRS As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
 			WRS.ShowDialog()
+			WRS.Dispose()
 		End If
 
 	End Sub
@@ -70,6 +71,7 @@ Friend Class OhioContributionReport
 			UpdateTotals()
 			ShowDisplayWindow(False)
 		End If
+		WRS.Dispose()
 	End Sub
 
 	Public Sub Generate()
