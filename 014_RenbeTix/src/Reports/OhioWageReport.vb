@@ -71,6 +71,7 @@ Friend Class OhioWageReport
 		If PromptDates("") = DialogResult.OK Then
 			Dim WRS As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
 			WRS.ShowDialog()
+			WRS.Dispose()
 		End If
 
 	End Sub
@@ -85,6 +86,7 @@ Friend Class OhioWageReport
 			UpdateTotals()
 			ShowDisplayWindow(False)
 		End If
+		WRS.Dispose()
 	End Sub
 
 	Public Sub Generate()
