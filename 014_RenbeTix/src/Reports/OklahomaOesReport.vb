@@ -63,6 +63,7 @@ Friend Class OklahomaOesReport
 		If PromptDates("") = DialogResult.OK Then
 			Dim WRS As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
 			WRS.ShowDialog()
+			WRS.Dispose()
 		End If
 
 	End Sub
@@ -76,6 +77,7 @@ Friend Class OklahomaOesReport
 			UpdateTotals()
 			ShowDisplayWindow(False)
 		End If
+		WRS.Dispose()
 	End Sub
 
 	Public Sub Generate()
