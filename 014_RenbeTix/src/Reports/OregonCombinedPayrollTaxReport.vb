@@ -112,6 +112,7 @@ Class OregonCombinedPayrollTaxReport
 
             frm = New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -131,6 +132,7 @@ Class OregonCombinedPayrollTaxReport
             Me.ShowDisplayWindow(False)
 
         End If
+        frm.Dispose()
     End Sub
 
     Public Sub StartReport()
