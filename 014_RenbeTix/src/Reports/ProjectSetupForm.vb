@@ -189,6 +189,7 @@ Partial Friend Class ProjectSetupForm
         ' The deduction dialog gets the same mct instance that this form edits and saves.
         Dim frm As New DeductionSetupForm(mct)
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     '----------------------------------------------------------------------------------------------------
     Private Sub cmdHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnHelp.Click
