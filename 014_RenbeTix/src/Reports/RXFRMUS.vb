@@ -79,6 +79,7 @@ Namespace Reports
          If DialogResult.OK = Me.PromptDates("") Then
             Dim lFormSetup As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             Call lFormSetup.ShowDialog()
+            Call lFormSetup.Dispose()
          End If
 
       End Sub
@@ -93,6 +94,7 @@ Namespace Reports
          ' Refresh the display
             Call Me.ShowDisplayWindow(False)
          End If
+         Call lFormSetup.Dispose()
 
       End Sub
 
@@ -365,6 +367,7 @@ Namespace Reports
          If DialogResult.OK = Me.PromptDates("") Then
             Dim lFormSetup As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             Call lFormSetup.ShowDialog()
+            Call lFormSetup.Dispose()
          End If
 
       End Sub
@@ -377,6 +380,7 @@ Namespace Reports
          ' Refresh the display
             Call Me.ShowDisplayWindow(False)
          End If
+         Call lFormSetup.Dispose()
 
       End Sub
 
@@ -672,6 +676,7 @@ Namespace Reports
          If DialogResult.OK = Me.PromptDates("") Then
             Dim lFormSetup As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             Call lFormSetup.ShowDialog()
+            Call lFormSetup.Dispose()
          End If
 
       End Sub
@@ -684,6 +689,7 @@ Namespace Reports
          ' Refresh the display
             Call Me.ShowDisplayWindow(False)
          End If
+         Call lFormSetup.Dispose()
 
       End Sub
 
