@@ -60,6 +60,7 @@ Class ArizonaUiReport
         If Me.PromptDates("") = DialogResult.OK Then
             Dim ciCustom_Setup As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
             ciCustom_Setup.ShowDialog()
+            ciCustom_Setup.Dispose()
         End If
     End Sub
     Private Sub Display_ClickSetup() Handles bf_Display.ClickSetup
@@ -68,6 +69,7 @@ Class ArizonaUiReport
             Me.UpdateTotals()
             Me.ShowDisplayWindow(False)
         End If
+        ciCustom_Setup.Dispose()
     End Sub
     ''' <summary>
     ''' A user with layout permission picks dates and the report is rebuilt. Without that permission
@@ -284,6 +286,7 @@ Class CaliforniaDe6Report
         If Me.PromptDates("") = DialogResult.OK Then
             Dim ciCustom_Setup As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
             ciCustom_Setup.ShowDialog()
+            ciCustom_Setup.Dispose()
         End If
     End Sub
     Private Sub Display_ClickSetup() Handles bf_Display.ClickSetup
@@ -292,6 +295,7 @@ Class CaliforniaDe6Report
             Me.UpdateOptions()
             Me.ShowDisplayWindow(False)
         End If
+        ciCustom_Setup.Dispose()
     End Sub
     Public Sub Execute()
         If Me.CanChangeLayout = True Then
@@ -420,6 +424,7 @@ Class CaliforniaDe7Report
     Public Sub ShowSetup()
         Dim ciCustom_Setup As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, 5, Me.Period, "")
         ciCustom_Setup.ShowDialog()
+        ciCustom_Setup.Dispose()
     End Sub
     Private Sub Display_ClickSetup() Handles bf_Display.ClickSetup
         Dim ciCustom_Setup As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, 5, Me.Period, "")
@@ -427,6 +432,7 @@ Class CaliforniaDe7Report
             Me.UpdateOptions()
             Me.ShowDisplayWindow(False)
         End If
+        ciCustom_Setup.Dispose()
     End Sub
     Public Sub Execute()
         If Me.CanChangeLayout = True Then
