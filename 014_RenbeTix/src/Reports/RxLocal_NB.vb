@@ -72,6 +72,7 @@ Namespace Reports
 				' Show setup form
 				Dim setupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
 				setupForm.ShowDialog()
+				setupForm.Dispose()
 			End If
 		End Sub
 
@@ -88,6 +89,7 @@ Namespace Reports
 				UpdateTotals()
 				Me.ShowDisplayWindow(False)
 			End If
+			setupForm.Dispose()
 		End Sub
 
 		''' <summary>
@@ -476,6 +478,7 @@ Namespace Reports
 				' show setup form
 				Dim setupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
 				setupForm.ShowDialog()
+				setupForm.Dispose()
 			End If
 		End Sub
 
@@ -488,6 +491,7 @@ Namespace Reports
 				UpdateTotals()
 				Me.ShowDisplayWindow(False)
 			End If
+			setupForm.Dispose()
 		End Sub
 
 		Public Sub RunReport()
