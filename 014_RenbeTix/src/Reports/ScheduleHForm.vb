@@ -95,6 +95,7 @@ Friend Class ScheduleHForm
                 Me.BuildXmlReport()
                 Me.ShowDisplayWindow(False)
             End If
+            .Dispose()
         End With
     End Sub
 #End Region
@@ -112,6 +113,7 @@ Friend Class ScheduleHForm
     Public Sub ShowSettings()
         With New ScheduleHSetupForm
             .ShowDialog()
+            .Dispose()
         End With
     End Sub
     ''' <summary>
