@@ -55,6 +55,7 @@ Friend Class StateUnemploymentReport
 
           Dim outform As New frmRxTX_XX_Setup(CType(1201, Support.cEnum.RpIdentifier), MaxRows, Period, State2)
           outform.ShowDialog()
+          outform.Dispose()
       End If
 
   End Sub
