@@ -46,6 +46,7 @@ Friend Class StateWageListReport
   Public Sub ShowWageListForm()
     Dim outform As New WageListSetupForm(State2)
     outform.ShowDialog()
+    outform.Dispose()
   End Sub
 
 
