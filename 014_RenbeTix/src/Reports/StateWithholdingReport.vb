@@ -45,6 +45,7 @@ Friend Class StateWithholdingReport
   Friend Sub ShowWithholdingForm()
     Dim b As New IncomeTaxReportSetupForm(CType(1203, Support.cEnum.RpIdentifier), Me.State2, 0)
     b.ShowDialog()
+    b.Dispose()
   End Sub
 
   Friend Sub RunReport()
