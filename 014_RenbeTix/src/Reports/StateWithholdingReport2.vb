@@ -62,11 +62,13 @@ Friend Class StateWithholdingReport2
     Public Sub ShowSetup()
         Dim frmSetup As New IncomeTaxReportSetupForm(Identifier2, State2, 0)
         frmSetup.ShowDialog()
+        frmSetup.Dispose()
     End Sub
     ' Setup requested from the display form
     Private Sub bf_Display_ClickSetup() Handles bf_Display.ClickSetup
         Dim frmSetup As New IncomeTaxReportSetupForm(Identifier2, State2, 0)
         Dim pr As DialogResult = frmSetup.ShowDialog
+        frmSetup.Dispose()
         ' Only OK rebuilds the document, and it rebuilds from the totals already held; they are
         ' not reloaded.
         If pr = System.Windows.Forms.DialogResult.OK Then
