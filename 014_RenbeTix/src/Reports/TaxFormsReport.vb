@@ -167,6 +167,7 @@ Friend Class TaxFormsReport
             pPrintForm(prItems)
             Me.ShowDisplayWindow(False)
         End If
+        prForm.Dispose()
     End Sub
 
     ''' <summary>
