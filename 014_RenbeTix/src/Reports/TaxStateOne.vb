@@ -98,6 +98,7 @@ Friend Class TaxStateOne
         If PromptDates(State2) = DialogResult.OK Then
             Dim setup As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, State2)
             setup.ShowDialog()
+            setup.Dispose()
         End If
     End Sub
 
