@@ -80,6 +80,7 @@ Namespace Reports
                 Dim hForm As New frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
 
                 hForm.ShowDialog()
+                hForm.Dispose()
             End If
 
         End Sub
@@ -100,6 +101,7 @@ Namespace Reports
 
                 Call Me.ShowDisplayWindow(False)
             End If
+            Call hForm.Dispose()
         End Sub
 
         Public Sub Generate()
