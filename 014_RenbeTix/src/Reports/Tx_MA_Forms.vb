@@ -64,6 +64,7 @@ Namespace Reports
 			If Me.PromptDates("") = DialogResult.OK Then
 				Dim q As New frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
 				q.ShowDialog()
+				q.Dispose()
 			End If
 		End Sub
 
@@ -73,6 +74,7 @@ Namespace Reports
 				Me.ApplyTaxTotals()
 				Me.ShowDisplayWindow(False)
 			End If
+			q.Dispose()
 		End Sub
 #End Region
 
@@ -463,6 +465,7 @@ Namespace Reports
 		Public Sub ShowSetupDialog()
 			Dim q As New frmRxTX_XX_Setup(Me.Identifier2, 5, Me.Period, "")
 			q.ShowDialog()
+			q.Dispose()
 		End Sub
 
 		Private Sub bf_DisplayClickSetup() Handles bf_Display.ClickSetup
@@ -471,6 +474,7 @@ Namespace Reports
 				Me.ComputeBalance()
 				Me.ShowDisplayWindow(False)
 			End If
+			q.Dispose()
 		End Sub
 
 		Public Sub Generate()
