@@ -104,6 +104,7 @@ Namespace Reports
             ' applies new settings to an open display.
             Dim bfSetup As New WageListSetupForm(State2)
             bfSetup.ShowDialog()
+            bfSetup.Dispose()
         End Sub
 
         Private Sub DoSetup() Handles bf_Display.ClickSetup
@@ -116,6 +117,7 @@ Namespace Reports
 
                 ShowDisplayWindow(False)
             End If
+            bfSetup.Dispose()
         End Sub
 
         ' ******************************************************************************************************************************
