@@ -70,6 +70,7 @@ Friend Class UtUi3Report
         If rsSetup = Windows.Forms.DialogResult.OK Then
             Dim fsSetup As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             fsSetup.ShowDialog()
+            fsSetup.Dispose()
         End If
     End Sub
 
@@ -81,6 +82,7 @@ Friend Class UtUi3Report
 
             ShowDisplayWindow(False)
         End If
+        fsSetup.Dispose()
     End Sub
 
     Public Sub Run()
