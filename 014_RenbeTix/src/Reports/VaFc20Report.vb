@@ -69,6 +69,7 @@ Friend Class VaFc20Report
         If rsSetup = Windows.Forms.DialogResult.OK Then
             Dim fsSetup As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
             fsSetup.ShowDialog()
+            fsSetup.Dispose()
         End If
     End Sub
 
@@ -80,6 +81,7 @@ Friend Class VaFc20Report
 
             ShowDisplayWindow(False)
         End If
+        fsSetup.Dispose()
     End Sub
 
     Public Sub Run()
