@@ -74,6 +74,7 @@ Class VtQuarterlyWageReport
         'RUN STATE SPECIFIC SETUP FORM
         Dim setupForm As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
         setupForm.ShowDialog()
+        setupForm.Dispose()
 
     End Sub
     ''' <summary>
@@ -82,8 +83,9 @@ Class VtQuarterlyWageReport
     ''' </summary>
     Private Sub OnSetupClick() Handles bf_Display.ClickSetup
 
-        Dim setupForm As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
+        Using setupForm As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
         If setupForm.ShowDialog() <> DialogResult.OK Then Exit Sub
+        End Using
         FillVtScanLine()
         ShowDisplayWindow(False)
 
