@@ -176,6 +176,7 @@ Class W2FormController
             BuildW2Xml(currentList)
             Me.ShowDisplayWindow(False)
         End If
+        setupForm.Dispose()
     End Sub
 
 
