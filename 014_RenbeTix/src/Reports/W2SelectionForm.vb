@@ -131,6 +131,7 @@ Partial Friend Class W2SelectionForm
             Dim l_W2 As W2FormController.W2Type = W2FormController.BuildW2Record(l_W2ListType)
             Dim l_fW2Setup As New frmRxTX_US_W2_Setup(l_W2.IdEm, l_W2.IsHard0, l_W2.IsHard1, l_W2.IsHard2, l_W2.IsHard3)
             l_fW2Setup.ShowDialog()
+            l_fW2Setup.Dispose()
         Else
             Dim ls_Msg As String = "Sorry, but you do not have permission to view this employee's setup. Check with your system administrator."
             MessageBox.Show(ls_Msg, "No permission", MessageBoxButtons.OK, MessageBoxIcon.Information)
