@@ -102,6 +102,7 @@ Friend Class W3Report
             Me.ApplyReportIdentifiers()
             Me.ShowDisplayWindow(False)
         End If
+        frmSetup.Dispose()
 
     End Sub
 
