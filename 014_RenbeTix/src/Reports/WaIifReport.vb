@@ -89,6 +89,7 @@ Friend Class WaIifReport
     If Me.PromptDates("") = DialogResult.OK Then
       Dim setuprp As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
       setuprp.ShowDialog()
+      setuprp.Dispose()
     End If
   End Sub
 
@@ -99,6 +100,7 @@ Friend Class WaIifReport
       UpdateTotals()
       Me.ShowDisplayWindow(False)
     End If
+    setuprp.Dispose()
   End Sub
 
 #End Region
