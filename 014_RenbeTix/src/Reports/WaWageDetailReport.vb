@@ -79,6 +79,7 @@ Class WaWageDetailReport
         'RUN STATE SPECIFIC SETUP FORM
         Dim setupForm As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
         setupForm.ShowDialog()
+        setupForm.Dispose()
 
     End Sub
     ''' <summary>
@@ -87,8 +88,9 @@ Class WaWageDetailReport
     ''' </summary>
     Private Sub OnSetupClick() Handles bf_Display.ClickSetup
 
-        Dim setupForm As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
+        Using setupForm As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
         If setupForm.ShowDialog() <> DialogResult.OK Then Exit Sub
+        End Using
         FillWaSummary()
         ShowDisplayWindow(False)
 
