@@ -74,6 +74,7 @@ Namespace Reports
             If Me.PromptDates("") = Windows.Forms.DialogResult.OK Then
                 oForm = New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
                 oForm.ShowDialog()
+                oForm.Dispose()
             End If
         End Sub
 
@@ -89,6 +90,7 @@ Namespace Reports
                 UpdateTotals()
                 Me.ShowDisplayWindow(False)
             End If
+            oForm.Dispose()
 
         End Sub
 
