@@ -75,6 +75,7 @@ Namespace Reports
             If Me.PromptDates("") = Windows.Forms.DialogResult.OK Then
                 oForm = New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
                 oForm.ShowDialog()
+                oForm.Dispose()
             End If
         End Sub
 
@@ -90,6 +91,7 @@ Namespace Reports
                 UpdateTotals()
                 Me.ShowDisplayWindow(False)
             End If
+            oForm.Dispose()
 
         End Sub
 
