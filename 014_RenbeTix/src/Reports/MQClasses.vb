@@ -58,36 +58,35 @@ Namespace Reports
                     ' Read a line from the input file
                     sLine = sIn.ReadLine
 
-                    ' The record type is the first character. An empty line makes Substring throw,
-                    ' and the Catch below ends the whole read at that point. Each record advances
-                    ' the position by its line count times BodyHeight; a transmitter record, for
-                    ' example, moves down 7 × BodyHeight.
-                    If sLine.Substring(0, 1) = "A" Then
+                    ' The record type is the first character. An empty line matches none and is
+                    ' passed over. Each record advances the position by its line count times
+                    ' BodyHeight; a transmitter record, for example, moves down 7 × BodyHeight.
+                    If sLine.StartsWith("A", StringComparison.Ordinal) Then
                         oItem = BuildTransmitterRecord(sLine)
                         iSubLines = 7
                         sglPosition += Layout.BodyHeight * iSubLines
 
-                    ElseIf sLine.Substring(0, 1) = "B" Then
+                    ElseIf sLine.StartsWith("B", StringComparison.Ordinal) Then
                         oItem = BuildComputerRecord(sLine)
                         iSubLines = 2
                         sglPosition += Layout.BodyHeight * iSubLines
 
-                    ElseIf sLine.Substring(0, 1) = "E" Then
+                    ElseIf sLine.StartsWith("E", StringComparison.Ordinal) Then
                         oItem = BuildEmployerRecord(sLine)
                         iSubLines = 6
                         sglPosition += Layout.BodyHeight * iSubLines
 
-                    ElseIf sLine.Substring(0, 1) = "S" Then
+                    ElseIf sLine.StartsWith("S", StringComparison.Ordinal) Then
                         oItem = BuildEmployeeRecord(sLine)
                         iSubLines = 5
                         sglPosition += Layout.BodyHeight * iSubLines
 
-                    ElseIf sLine.Substring(0, 1) = "T" Then
+                    ElseIf sLine.StartsWith("T", StringComparison.Ordinal) Then
                         oItem = BuildTotalRecord16(sLine)
                         iSubLines = 5
                         sglPosition += Layout.BodyHeight * iSubLines
 
-                    ElseIf sLine.Substring(0, 1) = "F" Then
+                    ElseIf sLine.StartsWith("F", StringComparison.Ordinal) Then
                         oItem = BuildFinalRecord(sLine)
                         iSubLines = 5
                         sglPosition += Layout.BodyHeight * iSubLines
@@ -562,20 +561,20 @@ Namespace Reports
                     ' Read a line from the input file
                     sLine = sIn.ReadLine
 
-                    If sLine.Substring(0, 1) = "E" Then
+                    If sLine.StartsWith("E", StringComparison.Ordinal) Then
                         oItem = BuildCompanyRecord(sLine)
                         iSubLines = 6
                         sglPosition += Layout.BodyHeight * iSubLines
 
-                    ElseIf sLine.Substring(0, 1) = "S" Then
+                    ElseIf sLine.StartsWith("S", StringComparison.Ordinal) Then
                         oItem = BuildEmployeeRecord(sLine)
                         iSubLines = 4
                         sglPosition += Layout.BodyHeight * iSubLines
-                    ElseIf sLine.Substring(0, 1) = "T" Then
+                    ElseIf sLine.StartsWith("T", StringComparison.Ordinal) Then
                         oItem = BuildTotalRecord(sLine)
                         iSubLines = 3
                         sglPosition += Layout.BodyHeight * iSubLines
-                    ElseIf sLine.Substring(0, 1) = "F" Then
+                    ElseIf sLine.StartsWith("F", StringComparison.Ordinal) Then
                         oItem = BuildFooterRecord(sLine)
                         iSubLines = 2
                         sglPosition += Layout.BodyHeight * iSubLines
@@ -777,27 +776,27 @@ Namespace Reports
                     ' Read a line from the input file
                     sLine = sIn.ReadLine
 
-                    ' These records are typed by a two-character prefix, so any line shorter than
-                    ' two characters throws and ends the read.
-                    If sLine.Substring(0, 2) = "RA" Then
+                    ' These records are typed by a two-character prefix. A line shorter than two
+                    ' characters matches none and is passed over.
+                    If sLine.StartsWith("RA", StringComparison.Ordinal) Then
                         oItem = BuildAgentRecord(sLine)
                         iSubLines = 12
                         sglPosition += Layout.BodyHeight * iSubLines
 
-                    ElseIf sLine.Substring(0, 2) = "RE" Then
+                    ElseIf sLine.StartsWith("RE", StringComparison.Ordinal) Then
                         oItem = BuildRecipientRecord(sLine)
                         iSubLines = 6
                         sglPosition += Layout.BodyHeight * iSubLines
 
-                    ElseIf sLine.Substring(0, 2) = "RS" Then
+                    ElseIf sLine.StartsWith("RS", StringComparison.Ordinal) Then
                         oItem = BuildEmployeeRecord(sLine)
                         iSubLines = 4
                         sglPosition += Layout.BodyHeight * iSubLines
-                    ElseIf sLine.Substring(0, 2) = "RT" Then
+                    ElseIf sLine.StartsWith("RT", StringComparison.Ordinal) Then
                         oItem = BuildTotalRecord(sLine)
                         iSubLines = 2
                         sglPosition += Layout.BodyHeight * iSubLines
-                    ElseIf sLine.Substring(0, 2) = "RF" Then
+                    ElseIf sLine.StartsWith("RF", StringComparison.Ordinal) Then
                         oItem = BuildFinalRecord(sLine)
                         iSubLines = 2
                         sglPosition += Layout.BodyHeight * iSubLines
