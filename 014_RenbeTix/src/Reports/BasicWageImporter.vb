@@ -48,22 +48,22 @@ Namespace Reports
                     line = reader.ReadLine                              'Read line
 
                     'Parse types
-                    If line.Substring(0, 1) = "A" Then
+                    If line.StartsWith("A", StringComparison.Ordinal) Then
                         record = ParseSubmitterRecord(line)
                         lineCount = 7
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "B" Then
+                    ElseIf line.StartsWith("B", StringComparison.Ordinal) Then
                         record = ParseOrganizationRecord(line)
                         lineCount = 4
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "E" Then
+                    ElseIf line.StartsWith("E", StringComparison.Ordinal) Then
                         record = ParseEmployerRecord(line)
                         lineCount = 6
                         position += Layout.BodyHeight * lineCount
 
-                    ElseIf line.Substring(0, 1) = "S" Then
+                    ElseIf line.StartsWith("S", StringComparison.Ordinal) Then
                         record = ParseEmployeeRecord(line)
                         lineCount = 8
                         position += Layout.BodyHeight * lineCount
