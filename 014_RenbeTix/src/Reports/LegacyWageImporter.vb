@@ -50,9 +50,9 @@ Friend Class LegacyWageImporter
             Do While infileText.Peek >= 0
                 inrecordtext = infileText.ReadLine()
 
-                ' The first character picks the record type. An empty line makes Substring throw,
-                ' and the Catch below ends the read at that point.
-                strLine_Type = inrecordtext.Substring(0, 1)
+                ' The first character picks the record type. An empty line matches neither type
+                ' and is passed over.
+                strLine_Type = inrecordtext.PadRight(1).Substring(0, 1)
 
                 ' E and S records each take six body lines, so the position advances by six line
                 ' heights before the page check.
