@@ -31,22 +31,22 @@ Namespace Reports
                 Do While reader.Peek >= 0
                     line = reader.ReadLine
                     ' The record type is the first two characters of each line.
-                    If line.Substring(0, 2) = "RA" Then
+                    If line.StartsWith("RA", StringComparison.Ordinal) Then
                         record = BuildRaRecord(line)
                         lineCount = 7
                         position += Layout.BodyHeight * lineCount
-                    ElseIf line.Substring(0, 2) = "RE" Then
+                    ElseIf line.StartsWith("RE", StringComparison.Ordinal) Then
                         record = BuildReRecord(line)
                         lineCount = 7
                         position += Layout.BodyHeight * lineCount
-                    ElseIf line.Substring(0, 2) = "RS" Then
+                    ElseIf line.StartsWith("RS", StringComparison.Ordinal) Then
                         record = BuildRsRecord(line)
                         lineCount = 5
                         ' BuildRsRecord has just set _rsLineCount to 5 on the line above, so RS
                         ' records advance five body lines. Keep the build call ahead of this
                         ' advance.
                         position += Layout.BodyHeight * _rsLineCount
-                    ElseIf line.Substring(0, 2) = "RF" Then
+                    ElseIf line.StartsWith("RF", StringComparison.Ordinal) Then
                         record = BuildRfRecord(line)
                         lineCount = 1
                         position += Layout.BodyHeight * lineCount
@@ -282,27 +282,27 @@ Namespace Reports
                     line = reader.ReadLine
                     ' Only the first character selects the record type, so these tests must stay
                     ' mutually exclusive single-letter prefixes.
-                    If line.Substring(0, 1) = "A" Then
+                    If line.StartsWith("A", StringComparison.Ordinal) Then
                         record = BuildSubmitterRecord(line)
                         lineCount = 7
                         position += Layout.BodyHeight * lineCount
-                    ElseIf line.Substring(0, 1) = "B" Then
+                    ElseIf line.StartsWith("B", StringComparison.Ordinal) Then
                         record = BuildOrganizationRecord(line)
                         lineCount = 6
                         position += Layout.BodyHeight * lineCount
-                    ElseIf line.Substring(0, 1) = "E" Then
+                    ElseIf line.StartsWith("E", StringComparison.Ordinal) Then
                         record = BuildCompanyRecord(line)
                         lineCount = 6
                         position += Layout.BodyHeight * lineCount
-                    ElseIf line.Substring(0, 1) = "S" Then
+                    ElseIf line.StartsWith("S", StringComparison.Ordinal) Then
                         record = BuildSRecord(line)
                         lineCount = 4
                         position += Layout.BodyHeight * lineCount
-                    ElseIf line.Substring(0, 1) = "T" Then
+                    ElseIf line.StartsWith("T", StringComparison.Ordinal) Then
                         record = BuildTRecord(line)
                         lineCount = 3
                         position += Layout.BodyHeight * lineCount
-                    ElseIf line.Substring(0, 1) = "F" Then
+                    ElseIf line.StartsWith("F", StringComparison.Ordinal) Then
                         record = BuildFRecord(line)
                         lineCount = 4
                         position += Layout.BodyHeight * lineCount
@@ -498,7 +498,7 @@ Namespace Reports
                 reader = New System.IO.StreamReader(fileName)
                 Do While reader.Peek >= 0
                     line = reader.ReadLine
-                    If line.Substring(0, 1) = "S" Then
+                    If line.StartsWith("S", StringComparison.Ordinal) Then
                         record = BuildSRecord(line)
                         lineCount = 4
                         position += Layout.BodyHeight * lineCount
