@@ -116,10 +116,10 @@ Class Form1099JournalReport
         ' follow it.
         Do While iR <= mFileLines.Count - 1
             sRec = mFileLines(iR)
-            ' Every line needs at least one character, because Substring(0, 1) on an empty line
-            ' raises an exception. A line whose first character matches no case keeps the previous
-            ' record's fLineSize and still advances the position. Nothing is written for it.
-            Select Case sRec.Substring(0, 1)
+            ' An empty line matches no case, as does a line whose first character matches none. It
+            ' keeps the previous record's fLineSize and still advances the position. Nothing is
+            ' written for it.
+            Select Case sRec.PadRight(1).Substring(0, 1)
                 Case "T"
                     fLineSize = 11
                 Case "A"
@@ -180,7 +180,7 @@ Class Form1099JournalReport
 
             ' This runs after the page check, so when a break happened the record goes onto the
             ' new page.
-            Select Case sRec.Substring(0, 1)
+            Select Case sRec.PadRight(1).Substring(0, 1)
                 Case "T"
                     RecordTWrite(sRec)
                 Case "A"
