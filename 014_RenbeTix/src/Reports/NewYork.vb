@@ -49,8 +49,8 @@ Namespace Reports
 			Dim lngPosition As Single = Layout.StartPosition
 
 			' Any exception ends the read at that line. This includes Substring on a line shorter
-			' than a field it reads, or on an empty line. Pages built so far stay in the document,
-			' and LastPage2 is still set to the page count reached.
+			' than a field it reads. An empty line matches no record type and is passed over. Pages
+			' built so far stay in the document, and LastPage2 is still set to the page count reached.
 			Try
 				'Open file
 				objSR = New System.IO.StreamReader(strLine)
@@ -58,25 +58,25 @@ Namespace Reports
 				While objSR.Peek >= 0
 					tmpLine = objSR.ReadLine
 					'record type
-					If tmpLine.Substring(0, 1) = "A" Then
+					If tmpLine.StartsWith("A", StringComparison.Ordinal) Then
 						xmlEle = BuildTransmitterRecord(tmpLine)
 						intRowCount = 7
 						' Each record type advances the position by one body row per child element
 						' it creates: A 7, E 6, S 7, T 9, F 6.
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
-					ElseIf tmpLine.Substring(0, 1) = "E" Then
+					ElseIf tmpLine.StartsWith("E", StringComparison.Ordinal) Then
 						xmlEle = createEmployerElements(tmpLine)
 						intRowCount = 6
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
-					ElseIf tmpLine.Substring(0, 1) = "S" Then
+					ElseIf tmpLine.StartsWith("S", StringComparison.Ordinal) Then
 						xmlEle = CreateEmployeeElements(tmpLine)
 						intRowCount = 7
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
-					ElseIf tmpLine.Substring(0, 1) = "T" Then
+					ElseIf tmpLine.StartsWith("T", StringComparison.Ordinal) Then
 						xmlEle = BuildTotalRecord14(tmpLine)
 						intRowCount = 9
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
-					ElseIf tmpLine.Substring(0, 1) = "F" Then
+					ElseIf tmpLine.StartsWith("F", StringComparison.Ordinal) Then
 						xmlEle = BuildFinalRecord(tmpLine)
 						intRowCount = 6
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
@@ -648,12 +648,12 @@ Namespace Reports
 				'Get a line from the file.
 				While objSR.Peek >= 0
 					tmpLine = objSR.ReadLine
-					If tmpLine.Substring(0, 1) = "E" Then
+					If tmpLine.StartsWith("E", StringComparison.Ordinal) Then
 						' rectype = employer
 						xmlEle = createEmployerElements(tmpLine)
 						intRowCount = 4
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
-					ElseIf tmpLine.Substring(0, 1) = "S" Then
+					ElseIf tmpLine.StartsWith("S", StringComparison.Ordinal) Then
 						xmlEle = createEmployeeElements(tmpLine)
 						' mdblTCounter is a field that ParseFile does not reset, so it counts S
 						' records across every call on the same instance.
@@ -869,13 +869,13 @@ Namespace Reports
 				While objSR.Peek >= 0
 					tmpLine = objSR.ReadLine
 					' Record types here are two characters, RE and RS. A line shorter than two
-					' characters throws and ends the read.
-					If tmpLine.Substring(0, 2) = "RE" Then
+					' characters matches neither and is passed over.
+					If tmpLine.StartsWith("RE", StringComparison.Ordinal) Then
 						' rectype = employer
 						xmlEle = BuildRecipientRecord(tmpLine)
 						intRowCount = 6
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
-					ElseIf tmpLine.Substring(0, 2) = "RS" Then
+					ElseIf tmpLine.StartsWith("RS", StringComparison.Ordinal) Then
 						xmlEle = CreateEmployeeElements(tmpLine)
 						intRowCount = 5
 						lngPosition = lngPosition + (Layout.BodyHeight * intRowCount)
