@@ -533,13 +533,14 @@ Friend Class KentuckyLabelReport
         DollarValue = 0
 
         LoadOptions(CType(1295, cEnum.RpIdentifier))
-        ' If the file can't be opened, or a line is too short for these columns, the scan stops.
+        ' If the file can't be opened, or a T line is too short for these columns, the scan stops.
+        ' An empty line is passed over.
         ' The total then keeps whatever was summed before the failure, or stays 0.
         Try
             sr = New IO.StreamReader(FileName)
             Do While sr.Peek >= 0
                 TempString = sr.ReadLine
-                If TempString.Substring(0, 1) = "T" Then
+                If TempString.StartsWith("T", StringComparison.Ordinal) Then
                     ' Only lines starting with "T" add to the total. Columns 12-23 hold whole
                     ' dollars and columns 24-25 hold cents. So "000000123456" and "78" become
                     ' "000000123456.78", which adds 123456.78.
