@@ -162,10 +162,10 @@ Friend Class NevadaMagMediaLabels : Inherits LabelPrinter
 			While reader.Peek >= 0
 				record = reader.ReadLine
 				' Each record starting with "E" counts as one employer.
-				If record.Substring(0, 1) = "E" Then
+				If record.StartsWith("E", StringComparison.Ordinal) Then
 					employerCount = employerCount + 1
 				End If
-				If record.Substring(0, 1) = "F" Then
+				If record.StartsWith("F", StringComparison.Ordinal) Then
 					' Columns 60 to 68 hold whole dollars and columns 69 and 70 hold cents, so
 					' "000012345" with "67" adds 12345.67.
 					remitTotal += CType(record.Substring(60, 9) + "." + record.Substring(69, 2), Decimal)
