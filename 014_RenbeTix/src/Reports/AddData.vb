@@ -33,9 +33,9 @@ Namespace Reports
             Dim el As XmlElement = Nothing
             '/ variables used for formatting data
             Dim chk As Single = Layout.StartPosition
-            ' Substring throws on any line shorter than the furthest field read, including an
-            ' empty line at Substring(0, 1). The exception then ends the loop and is passed on to
-            ' the caller, and the remaining lines are not read.
+            ' Substring throws on a record line shorter than the furthest field read. The exception
+            ' then ends the loop and is passed on to the caller, and the remaining lines are not
+            ' read. An empty line matches no record type and is passed over.
             Try
                 '/ loop through text file for each record
                 R = New IO.StreamReader(FName)
@@ -44,13 +44,13 @@ Namespace Reports
                     ' Only one of these tests can match a line, since each compares the same first
                     ' character. The bodytot value is the record's height in body lines,
                     ' multiplied by Layout.BodyHeight.
-                    If Sline.Substring(0, 1) = "A" Then el = BuildSubmitterRecord(Sline) : bodytot = 7 : chk = chk + (Layout.BodyHeight * bodytot)
-                    If Sline.Substring(0, 1) = "B" Then el = BuildOrganizationRecord(Sline) : bodytot = 6 : chk = chk + (Layout.BodyHeight * bodytot)
-                    If Sline.Substring(0, 1) = "E" Then el = ProcessRecordE(Sline) : bodytot = 8 : chk = chk + (Layout.BodyHeight * bodytot)
-                    If Sline.Substring(0, 1) = "S" Then el = ProcessRecordS(Sline) : bodytot = 5 : chk = chk + (Layout.BodyHeight * bodytot)
-                    If Sline.Substring(0, 1) = "R" Then el = ProcessRecordR(Sline) : bodytot = 4 : chk = chk + (Layout.BodyHeight * bodytot)
-                    If Sline.Substring(0, 1) = "T" Then el = ProcessRecordT(Sline) : bodytot = 4 : chk = chk + (Layout.BodyHeight * bodytot)
-                    If Sline.Substring(0, 1) = "F" Then el = ProcessRecordF(Sline) : bodytot = 4 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("A", StringComparison.Ordinal) Then el = BuildSubmitterRecord(Sline) : bodytot = 7 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("B", StringComparison.Ordinal) Then el = BuildOrganizationRecord(Sline) : bodytot = 6 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("E", StringComparison.Ordinal) Then el = ProcessRecordE(Sline) : bodytot = 8 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("S", StringComparison.Ordinal) Then el = ProcessRecordS(Sline) : bodytot = 5 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("R", StringComparison.Ordinal) Then el = ProcessRecordR(Sline) : bodytot = 4 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("T", StringComparison.Ordinal) Then el = ProcessRecordT(Sline) : bodytot = 4 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("F", StringComparison.Ordinal) Then el = ProcessRecordF(Sline) : bodytot = 4 : chk = chk + (Layout.BodyHeight * bodytot)
                     '/ reset body total to zero and check for page breaks
                     ' The break runs before AddAttachment, so the record that pushed chk past
                     ' BreakPosition is attached after StartPage3 and lands on the new page. chk is
@@ -346,8 +346,8 @@ Namespace Reports
                 R = New IO.StreamReader(FName)
                 While R.Peek >= 0
                     Sline = R.ReadLine
-                    If Sline.Substring(0, 1) = "E" Then el = ProcessRecordE(Sline) : bodytot = 5 : chk = chk + (Layout.BodyHeight * bodytot)
-                    If Sline.Substring(0, 1) = "S" Then el = ProcessRecordS(Sline) : bodytot = 7 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("E", StringComparison.Ordinal) Then el = ProcessRecordE(Sline) : bodytot = 5 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("S", StringComparison.Ordinal) Then el = ProcessRecordS(Sline) : bodytot = 7 : chk = chk + (Layout.BodyHeight * bodytot)
                     '/ reset body total to zero and check for page breaks
                     ' The check runs after the record's height is added and before it is attached,
                     ' so a record that runs past BreakPosition starts the new page, and chk then
@@ -516,8 +516,8 @@ Namespace Reports
                 R = New IO.StreamReader(FName)
                 While R.Peek >= 0
                     Sline = R.ReadLine
-                    If Sline.Substring(0, 2) = "RE" Then el = ProcessRecordRE(Sline) : bodytot = 6 : chk = chk + (Layout.BodyHeight * bodytot)
-                    If Sline.Substring(0, 2) = "RS" Then el = ProcessRecordRS(Sline) : bodytot = 5 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("RE", StringComparison.Ordinal) Then el = ProcessRecordRE(Sline) : bodytot = 6 : chk = chk + (Layout.BodyHeight * bodytot)
+                    If Sline.StartsWith("RS", StringComparison.Ordinal) Then el = ProcessRecordRS(Sline) : bodytot = 5 : chk = chk + (Layout.BodyHeight * bodytot)
                     '/ reset body total to zero and check for page breaks
                     If chk > Layout.BreakPosition Then nPage = nPage + 1 : chk = Layout.StartPosition + (Layout.BodyHeight * bodytot) : StartPage3(nPage)
                     bodytot = 0
