@@ -50,18 +50,18 @@ Namespace Reports
                     strLine = reader.ReadLine
                     ' RST must be tested before RS because an RST line also starts with RS. In the
                     ' other order, total lines would be parsed by fi201RS as employee records.
-                    If strLine.Substring(0, 2) = "RE" Then
+                    If strLine.StartsWith("RE", StringComparison.Ordinal) Then
                         elNew = fi201RE(strLine)
                         ' RecLength equals the number of child elements the builder creates: six
                         ' for RE, six for RS, five for RST. A field added to a builder needs its
                         ' count raised here, or the page breaks fall late.
                         RecLength = 6
                         xLocation += (Layout.BodyHeight * RecLength)
-                    ElseIf strLine.Substring(0, 3) = "RST" Then
+                    ElseIf strLine.StartsWith("RST", StringComparison.Ordinal) Then
                         elNew = fi201RST(strLine)
                         RecLength = 5
                         xLocation += (Layout.BodyHeight * RecLength)
-                    ElseIf strLine.Substring(0, 2) = "RS" Then
+                    ElseIf strLine.StartsWith("RS", StringComparison.Ordinal) Then
                         elNew = fi201RS(strLine)
                         RecLength = 6
                         xLocation += (Layout.BodyHeight * RecLength)
@@ -380,7 +380,7 @@ Namespace Reports
                     strLine = reader.ReadLine
                     ' Heights are six, four and two lines, matching the elements created by
                     ' fi202A, fi202S and fi202F.
-                    Select Case strLine.Substring(0, 1)
+                    Select Case strLine.PadRight(1).Substring(0, 1)
                         Case "A"
                             elNew = fi202A(strLine)
                             RecLength = 6
@@ -613,7 +613,7 @@ Namespace Reports
                 reader = New IO.StreamReader(srcFN)
                 Do While reader.Peek() >= 0
                     strLine = reader.ReadLine
-                    Select Case strLine.Substring(0, 1)
+                    Select Case strLine.PadRight(1).Substring(0, 1)
                         Case "E"
                             elNew = fi203E(strLine)
                             ' Seven, five and nine lines, the element counts of fi203E, fi203S and
