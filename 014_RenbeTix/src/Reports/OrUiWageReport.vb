@@ -53,6 +53,8 @@ Inherits MagneticMediaReport
                         cReport.SetDates(PeriodStart, PeriodEnd)
                         cReport.BuildReportXml23()
                         XmlDoc = cReport.RpXML
+                    Else
+                        Continue For
                     End If
 
                 End If
