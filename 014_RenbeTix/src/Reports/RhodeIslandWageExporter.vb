@@ -66,6 +66,8 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
                         oW2XML.SetDates(PeriodStart, PeriodEnd)
                         oW2XML.BuildOutputXml()
                         oOurXML = oW2XML.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
 
