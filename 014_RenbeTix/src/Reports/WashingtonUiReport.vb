@@ -69,6 +69,8 @@ Friend Class WashingtonUiReport
                         uiRepXML.SetDates(PeriodStart, PeriodEnd)
                         uiRepXML.BuildWaReport()
                         r = uiRepXML.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.Write("")
