@@ -53,6 +53,8 @@ Friend Class WestVirginiaUiReport
                         uiRepXML.SetDates(PeriodStart, PeriodEnd)
                         uiRepXML.BuildReportData()
                         r = uiRepXML.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.Write("")
