@@ -89,6 +89,8 @@ Namespace Reports
                             oMP.BuildIllinoisUi340Document()
                             xmlDoc = oMP.RpXML
 
+                        Else
+                            Continue For
                         End If
                     End If
                     ReportLogger.pvo("")
@@ -377,6 +379,8 @@ Namespace Reports
                             oMP.SetDates(PeriodStart, PeriodEnd)
                             oMP.BuildIndianaUc5Document()
                             xmlDoc = oMP.RpXML
+                        Else
+                            Continue For
                         End If
                     End If
                     ReportLogger.pvo("")
@@ -549,6 +553,8 @@ Namespace Reports
                             oMP.SetDates(PeriodStart, PeriodEnd)
                             oMP.BuildKansasCns100Document()
                             xmlDoc = oMP.RpXML
+                        Else
+                            Continue For
                         End If
                     End If
                     ReportLogger.pvo("")
@@ -756,6 +762,8 @@ Namespace Reports
                             oMP.SetDates(PeriodStart, PeriodEnd)
                             oMP.BuildReport()
                             xmlDoc = oMP.RpXML
+                        Else
+                            Continue For
                         End If
                     End If
                     ReportLogger.pvo("")
