@@ -63,6 +63,8 @@ Namespace Reports
                             objCoData.SetDates(PeriodStart, PeriodEnd)
                             Call objCoData.BuildHiXml()
                             objXmlDoc = objCoData.RpXML
+                        Else
+                            Continue For
                         End If
                     End If
 
@@ -227,6 +229,8 @@ Namespace Reports
                             objCoData.SetDates(PeriodStart, PeriodEnd)
                             Call objCoData.BuildReportXml17()
                             objXmlDoc = objCoData.RpXML
+                        Else
+                            Continue For
                         End If
                     End If
 
@@ -493,6 +497,8 @@ Namespace Reports
                             objCoData.SetDates(PeriodStart, PeriodEnd)
                             Call objCoData.BuildReportXml18()
                             objXmlDoc = objCoData.RpXML
+                        Else
+                            Continue For
                         End If
                     End If
 
