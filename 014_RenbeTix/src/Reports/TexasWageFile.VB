@@ -42,6 +42,8 @@ Friend Class TexasWageFile
                         cRw.SetDates(PeriodStart, PeriodEnd)
                         cRw.BuildXmlOutput()
                         companyXml = cRw.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.WriteLine("")
