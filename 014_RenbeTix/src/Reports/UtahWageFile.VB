@@ -45,6 +45,8 @@ Friend Class UtahWageFile
                         cRw.SetDates(PeriodStart, PeriodEnd)
                         cRw.BuildXmlOutput()
                         companyXml = cRw.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.WriteLine("")
