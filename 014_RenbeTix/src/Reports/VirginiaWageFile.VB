@@ -41,6 +41,8 @@ Friend Class VirginiaWageFile
                         cRw.SetDates(PeriodStart, PeriodEnd)
                         cRw.BuildXmlOutput()
                         companyXml = cRw.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.WriteLine("")
