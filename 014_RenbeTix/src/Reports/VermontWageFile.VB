@@ -40,6 +40,8 @@ Friend Class VermontWageFile
                         cRw.SetDates(PeriodStart, PeriodEnd)
                         cRw.BuildVtReport()
                         companyXml = cRw.RpXML
+                    Else
+                        Continue For
                     End If
                 End If
                 ReportLogger.WriteLine("")
