@@ -54,62 +54,62 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
         '   apply as a PXP user to participant in this program."
         '
         Try
-        If OpenOutputFile() Then 'OK
-            ' 
-            For companyIndex = 0 To CompanyIds.GetUpperBound(0)
-                ' The calling company's report XML is already built, so it is used as passed.
-                ' Every other company is opened and its DE 6 data is rebuilt.
-                If CompanyIds(companyIndex) = companyId Then
-                    companyXml = currentXml
-                    If companyIndex > 0 Then result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, companyId, "")
-                Else
-                    result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(companyIndex), "")
-                    If result = RenbeTix.Support.cEnum.OpenCoResults.caOK Or result = RenbeTix.Support.cEnum.OpenCoResults.caExists Then
-                        caReport = New CaliforniaDe6Report
-                        ' The dates must be set before BuildReport so each company is reported for
-                        ' the same period as the file.
-                        caReport.SetDates(PeriodStart, PeriodEnd)
-                        caReport.BuildReport()
-                        companyXml = caReport.RpXML
-                    Else
-                        Continue For
-                    End If
-                End If
+            If OpenOutputFile() Then 'OK
                 ' 
-                ReportLogger.pvo("")
-                ReportLogger.pvo(companyXml.SelectSingleNode("//Company/Name").InnerText)
-                '
-                ' Company 
-                WriteRecord(BuildCompanyHeader(companyXml))
-                '
-                ' Company Records
-                TotalCompanies += 1
-                '
-                ReservedCounter = 0
-                ' Pages run from 1 to LastPage, so employees are written in page order. A LastPage
-                ' of 0 writes no employee lines, only the header and totals. CInt throws if
-                ' LastPage is not numeric.
-                For pageNumber = 1 To CInt(companyXml.SelectSingleNode("//WageList/LastPage").InnerText)
-                    ' The page number is concatenated into the XPath, so only employees under the
-                    ' matching Page element are selected.
-                    For Each employeeNode In companyXml.SelectNodes("//Page[@Number=" & pageNumber & "]/Employee")
-                        WriteRecord(BuildEmployeeLine(companyXml, employeeNode))
-                        ' ReservedCounter is reset for each company and is the count logged below.
-                        ' TotalEmployees keeps growing across all companies in the file.
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                For companyIndex = 0 To CompanyIds.GetUpperBound(0)
+                    ' The calling company's report XML is already built, so it is used as passed.
+                    ' Every other company is opened and its DE 6 data is rebuilt.
+                    If CompanyIds(companyIndex) = companyId Then
+                        companyXml = currentXml
+                        If companyIndex > 0 Then result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, companyId, "")
+                    Else
+                        result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(companyIndex), "")
+                        If result = RenbeTix.Support.cEnum.OpenCoResults.caOK Or result = RenbeTix.Support.cEnum.OpenCoResults.caExists Then
+                            caReport = New CaliforniaDe6Report
+                            ' The dates must be set before BuildReport so each company is reported for
+                            ' the same period as the file.
+                            caReport.SetDates(PeriodStart, PeriodEnd)
+                            caReport.BuildReport()
+                            companyXml = caReport.RpXML
+                        Else
+                            Continue For
+                        End If
+                    End If
+                    ' 
+                    ReportLogger.pvo("")
+                    ReportLogger.pvo(companyXml.SelectSingleNode("//Company/Name").InnerText)
+                    '
+                    ' Company 
+                    WriteRecord(BuildCompanyHeader(companyXml))
+                    '
+                    ' Company Records
+                    TotalCompanies += 1
+                    '
+                    ReservedCounter = 0
+                    ' Pages run from 1 to LastPage, so employees are written in page order. A LastPage
+                    ' of 0 writes no employee lines, only the header and totals. CInt throws if
+                    ' LastPage is not numeric.
+                    For pageNumber = 1 To CInt(companyXml.SelectSingleNode("//WageList/LastPage").InnerText)
+                        ' The page number is concatenated into the XPath, so only employees under the
+                        ' matching Page element are selected.
+                        For Each employeeNode In companyXml.SelectNodes("//Page[@Number=" & pageNumber & "]/Employee")
+                            WriteRecord(BuildEmployeeLine(companyXml, employeeNode))
+                            ' ReservedCounter is reset for each company and is the count logged below.
+                            ' TotalEmployees keeps growing across all companies in the file.
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    ReportLogger.pvo("Total RS Records (Employees): " & ReservedCounter)
+                    '
+                    ' Report total 
+                    WriteRecord(BuildTotalRecord(companyXml))
+                    '
                 Next
-                ReportLogger.pvo("Total RS Records (Employees): " & ReservedCounter)
-                '
-                ' Report total 
-                WriteRecord(BuildTotalRecord(companyXml))
-                '
-            Next
-        End If
+            End If
         Finally
-        '
-        CloseFile(companyId, False)
+            '
+            CloseFile(companyId, False)
         End Try
         '
     End Sub

@@ -66,51 +66,51 @@ Friend Class CoWageReport : Inherits MagneticMediaReport
         InitializeReport(currentXml)
         '
         Try
-        If OpenOutputFile() Then
-            ' 
-            WriteRecord(BuildTransmitterHeader())
-            '
-            For companyIndex = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(companyIndex) = companyId Then
-                    companyXml = currentXml
-                Else
-                    result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(companyIndex), "")
-                    If result = RenbeTix.Support.cEnum.OpenCoResults.caOK Or result = RenbeTix.Support.cEnum.OpenCoResults.caExists Then
-                        '
-                        uitrReport = New ColoradoUitr1Report
-                        uitrReport.SetDates(PeriodStart, PeriodEnd)
-                        uitrReport.BuildUitrData()
-                        '
-                        companyXml = uitrReport.RpXML
-                    Else
-                        Continue For
-                    End If
-                End If
+            If OpenOutputFile() Then
                 ' 
-                ReportLogger.pvo("")
-                ReportLogger.pvo(companyXml.SelectSingleNode("//Company/Name").InnerText)
+                WriteRecord(BuildTransmitterHeader())
                 '
-                TotalCompanies += 1
-                '
-                ReservedCounter = 0
-                For pageNumber = 1 To CInt(companyXml.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each employeeNode In companyXml.SelectNodes("//Page[@Number=" & pageNumber & "]/Employee")
-                        WriteRecord(BuildEmployeeLine(companyXml, employeeNode))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                For companyIndex = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(companyIndex) = companyId Then
+                        companyXml = currentXml
+                    Else
+                        result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(companyIndex), "")
+                        If result = RenbeTix.Support.cEnum.OpenCoResults.caOK Or result = RenbeTix.Support.cEnum.OpenCoResults.caExists Then
+                            '
+                            uitrReport = New ColoradoUitr1Report
+                            uitrReport.SetDates(PeriodStart, PeriodEnd)
+                            uitrReport.BuildUitrData()
+                            '
+                            companyXml = uitrReport.RpXML
+                        Else
+                            Continue For
+                        End If
+                    End If
+                    ' 
+                    ReportLogger.pvo("")
+                    ReportLogger.pvo(companyXml.SelectSingleNode("//Company/Name").InnerText)
+                    '
+                    TotalCompanies += 1
+                    '
+                    ReservedCounter = 0
+                    For pageNumber = 1 To CInt(companyXml.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each employeeNode In companyXml.SelectNodes("//Page[@Number=" & pageNumber & "]/Employee")
+                            WriteRecord(BuildEmployeeLine(companyXml, employeeNode))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                    '
                 Next
-                ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                 '
-            Next
-            '
-            ' Write company totals record 
-            If companyXml IsNot Nothing Then WriteRecord(BuildTotalRecord(companyXml))
-            '
-        End If
+                ' Write company totals record 
+                If companyXml IsNot Nothing Then WriteRecord(BuildTotalRecord(companyXml))
+                '
+            End If
         Finally
-        '
-        CloseFile(companyId, False)
+            '
+            CloseFile(companyId, False)
         End Try
         '
     End Sub

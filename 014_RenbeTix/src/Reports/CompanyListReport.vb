@@ -108,49 +108,49 @@ Friend Class CompanyListReport
         Dim xmlPage As XmlElement = Nothing
         Dim Y As Single
         Try
-        Do While objRdr.Read
-            ' A True value means the next row must start a new page. Because it starts True, the
-            ' first row opens page 1.
-            If ItemOnPage Then
-                PageNumber += 1
-                xmlPage = Document.CreateElement("Page")
-                xmlPage.SetAttribute("Number", CStr(PageNumber))
-                ItemOnPage = False
-                Y = Layout.StartPosition
-            End If
+            Do While objRdr.Read
+                ' A True value means the next row must start a new page. Because it starts True, the
+                ' first row opens page 1.
+                If ItemOnPage Then
+                    PageNumber += 1
+                    xmlPage = Document.CreateElement("Page")
+                    xmlPage.SetAttribute("Number", CStr(PageNumber))
+                    ItemOnPage = False
+                    Y = Layout.StartPosition
+                End If
 
-            Dim xmlItem As XmlElement = Document.CreateElement("Item")
-            If IncludeIdentifyerSW Then
-                xmlIncludeFile = Document.CreateElement("Id")
-                xmlIncludeFile.InnerText = CStr(objRdr("Id"))
+                Dim xmlItem As XmlElement = Document.CreateElement("Item")
+                If IncludeIdentifyerSW Then
+                    xmlIncludeFile = Document.CreateElement("Id")
+                    xmlIncludeFile.InnerText = CStr(objRdr("Id"))
+                    xmlItem.AppendChild(xmlIncludeFile)
+                End If
+                xmlIncludeFile = Document.CreateElement("Name")
+                xmlIncludeFile.InnerText = CStr(objRdr("Name"))
                 xmlItem.AppendChild(xmlIncludeFile)
-            End If
-            xmlIncludeFile = Document.CreateElement("Name")
-            xmlIncludeFile.InnerText = CStr(objRdr("Name"))
-            xmlItem.AppendChild(xmlIncludeFile)
-            If IncludeStatusSW Then
-                xmlIncludeFile = Document.CreateElement("Status")
-                xmlIncludeFile.InnerText = cGen.StatusAsString(CType(objRdr("Status"), Status))
-                xmlItem.AppendChild(xmlIncludeFile)
-            End If
-            If IncludeFileSW Then
-                xmlIncludeFile = Document.CreateElement("File")
-                xmlIncludeFile.InnerText = CStr(objRdr("FileSpec"))
-                xmlItem.AppendChild(xmlIncludeFile)
-            End If
-            xmlPage.AppendChild(xmlItem)
+                If IncludeStatusSW Then
+                    xmlIncludeFile = Document.CreateElement("Status")
+                    xmlIncludeFile.InnerText = cGen.StatusAsString(CType(objRdr("Status"), Status))
+                    xmlItem.AppendChild(xmlIncludeFile)
+                End If
+                If IncludeFileSW Then
+                    xmlIncludeFile = Document.CreateElement("File")
+                    xmlIncludeFile.InnerText = CStr(objRdr("FileSpec"))
+                    xmlItem.AppendChild(xmlIncludeFile)
+                End If
+                xmlPage.AppendChild(xmlItem)
 
-            Y = Y + Layout.BodyHeight
-            ' An item takes one body line, or three when any optional column is shown. With a
-            ' BodyHeight of 15, that is 45 per item.
-            If IncludeFileSW Or IncludeStatusSW Or IncludeIdentifyerSW Then Y = Y + (Layout.BodyHeight * 2)
+                Y = Y + Layout.BodyHeight
+                ' An item takes one body line, or three when any optional column is shown. With a
+                ' BodyHeight of 15, that is 45 per item.
+                If IncludeFileSW Or IncludeStatusSW Or IncludeIdentifyerSW Then Y = Y + (Layout.BodyHeight * 2)
 
-            ' The row that crosses the limit stays on the current page, which is then closed.
-            If Y > Layout.UsableHeight - 70 Then
-                xmlReportData.AppendChild(xmlPage)
-                ItemOnPage = True
-            End If
-        Loop
+                ' The row that crosses the limit stays on the current page, which is then closed.
+                If Y > Layout.UsableHeight - 70 Then
+                    xmlReportData.AppendChild(xmlPage)
+                    ItemOnPage = True
+                End If
+            Loop
         Finally
             objRdr.Close()
             If AppState.Session.Pg.Connection.State = ConnectionState.Open Then AppState.Session.Pg.Connection.Close()

@@ -43,49 +43,49 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
         InitializeReport(currentXml)
         '
         Try
-        If OpenOutputFile() Then
-            ' 
-            For companyIndex = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(companyIndex) = companyId Then
-                    companyXml = currentXml
-                Else
-                    result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(companyIndex), "")
-                    If result = RenbeTix.Support.cEnum.OpenCoResults.caOK Or result = RenbeTix.Support.cEnum.OpenCoResults.caExists Then
-                        '
-                        uc2Report = New CtUc2Report
-                        uc2Report.SetDates(PeriodStart, PeriodEnd)
-                        uc2Report.BuildUc2Data()
-                        '
-                        companyXml = uc2Report.RpXML
+            If OpenOutputFile() Then
+                ' 
+                For companyIndex = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(companyIndex) = companyId Then
+                        companyXml = currentXml
                     Else
-                        Continue For
+                        result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(companyIndex), "")
+                        If result = RenbeTix.Support.cEnum.OpenCoResults.caOK Or result = RenbeTix.Support.cEnum.OpenCoResults.caExists Then
+                            '
+                            uc2Report = New CtUc2Report
+                            uc2Report.SetDates(PeriodStart, PeriodEnd)
+                            uc2Report.BuildUc2Data()
+                            '
+                            companyXml = uc2Report.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ' 
-                ReportLogger.pvo("")
-                ReportLogger.pvo(companyXml.SelectSingleNode("//Company/Name").InnerText)
-                ' 
-                ' Company header 
-                WriteRecord(BuildCompanyHeader(companyXml))
-                '
-                TotalCompanies += 1
-                '
-                ReservedCounter = 0
-                For pageNumber = 1 To CInt(companyXml.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each employeeNode In companyXml.SelectNodes("//Page[@Number=" & pageNumber & "]/Employee")
-                        WriteRecord(BuildEmployeeLine(companyXml, employeeNode))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    ' 
+                    ReportLogger.pvo("")
+                    ReportLogger.pvo(companyXml.SelectSingleNode("//Company/Name").InnerText)
+                    ' 
+                    ' Company header 
+                    WriteRecord(BuildCompanyHeader(companyXml))
+                    '
+                    TotalCompanies += 1
+                    '
+                    ReservedCounter = 0
+                    For pageNumber = 1 To CInt(companyXml.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each employeeNode In companyXml.SelectNodes("//Page[@Number=" & pageNumber & "]/Employee")
+                            WriteRecord(BuildEmployeeLine(companyXml, employeeNode))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    '
+                    WriteRecord(BuildTotalRecord(companyXml))
+                    '
                 Next
-                '
-                WriteRecord(BuildTotalRecord(companyXml))
-                '
-            Next
-        End If
+            End If
         Finally
-        '
-        CloseFile(companyId, False)
+            '
+            CloseFile(companyId, False)
         End Try
         '
     End Sub

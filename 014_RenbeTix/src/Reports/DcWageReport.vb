@@ -40,55 +40,55 @@ Friend Class DcWageReport
         Dim EEE As DcUc30Report
         Dim iPage As Integer
         Try
-        If Me.OpenOutputFile() Then
+            If Me.OpenOutputFile() Then
 
-            Me.WriteRecord(BuildTransmitterRecord())
+                Me.WriteRecord(BuildTransmitterRecord())
 
-            Me.WriteRecord(UIeDC_Top_Arizona())
-            For iCo = 0 To CompanyIds.GetUpperBound(0)
-                'do co stuff here.
-                If CompanyIds(iCo) = intX Then
-                    oXML = XML
-                Else
-                    res = RenbeTix.clsCMain.OpenCompany(cEnum.OpenCoCaller.eTaxFiling, _
-                            CompanyIds(iCo), "")
-                    If res = cEnum.OpenCoResults.eSuccess Or res = cEnum.OpenCoResults.eSuccessClosedByUser Then
-                        EEE = New DcUc30Report
-                        EEE.SetDates(PeriodStart, PeriodEnd)
-                        EEE.BuildReportXml14()
-                        oXML = EEE.RpXML
+                Me.WriteRecord(UIeDC_Top_Arizona())
+                For iCo = 0 To CompanyIds.GetUpperBound(0)
+                    'do co stuff here.
+                    If CompanyIds(iCo) = intX Then
+                        oXML = XML
                     Else
-                        Continue For
+                        res = RenbeTix.clsCMain.OpenCompany(cEnum.OpenCoCaller.eTaxFiling, _
+                                CompanyIds(iCo), "")
+                        If res = cEnum.OpenCoResults.eSuccess Or res = cEnum.OpenCoResults.eSuccessClosedByUser Then
+                            EEE = New DcUc30Report
+                            EEE.SetDates(PeriodStart, PeriodEnd)
+                            EEE.BuildReportXml14()
+                            oXML = EEE.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.WriteToFilingHistoryLog("")
-                ReportLogger.WriteToFilingHistoryLog(oXML.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.WriteToFilingHistoryLog("")
+                    ReportLogger.WriteToFilingHistoryLog(oXML.SelectSingleNode("//Company/Name").InnerText)
 
-                Me.WriteRecord(Me.eDC_Data(oXML))
-                TotalCompanies += 1
-                ' Counts only this company's employee records for the log line below.
-                ' TotalEmployees keeps running across the whole file.
-                ReservedCounter = 0
-                ' Pages are numbered from 1. If LastPage is 0, no employee records are written for
-                ' this company.
-                For iPage = 1 To CInt(oXML.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each nodeEmployee In oXML.SelectNodes("//Page[@Number=" & iPage & "]/Employee")
-                        Me.WriteRecord(eDC_W_Data(oXML, nodeEmployee))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    Me.WriteRecord(Me.eDC_Data(oXML))
+                    TotalCompanies += 1
+                    ' Counts only this company's employee records for the log line below.
+                    ' TotalEmployees keeps running across the whole file.
+                    ReservedCounter = 0
+                    ' Pages are numbered from 1. If LastPage is 0, no employee records are written for
+                    ' this company.
+                    For iPage = 1 To CInt(oXML.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each nodeEmployee In oXML.SelectNodes("//Page[@Number=" & iPage & "]/Employee")
+                            Me.WriteRecord(eDC_W_Data(oXML, nodeEmployee))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+
+                    Me.WriteRecord(Me.eDC_MTotal(oXML))
+                    ReportLogger.WriteToFilingHistoryLog("Total S Records (Employees): " & ReservedCounter)
                 Next
+                ' Must follow the loop, because it reads totals that eDC_MTotal adds up once per
+                ' company.
+                Me.WriteRecord(Me.eDC_FTotal(oXML))
 
-                Me.WriteRecord(Me.eDC_MTotal(oXML))
-                ReportLogger.WriteToFilingHistoryLog("Total S Records (Employees): " & ReservedCounter)
-            Next
-            ' Must follow the loop, because it reads totals that eDC_MTotal adds up once per
-            ' company.
-            Me.WriteRecord(Me.eDC_FTotal(oXML))
-
-        End If
+            End If
         Finally
-        CloseFile(intX, False)
+            CloseFile(intX, False)
         End Try
 
     End Sub

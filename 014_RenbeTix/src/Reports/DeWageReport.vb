@@ -38,42 +38,42 @@ Friend Class DeWageReport
         Dim EEE As DeUc8Report
         Dim iPage As Integer
         Try
-        If Me.OpenOutputFile() Then
+            If Me.OpenOutputFile() Then
 
-            For iCo = 0 To CompanyIds.GetUpperBound(0)
-                'do co stuff here.
-                If CompanyIds(iCo) = intX Then
-                    oXML = XML
-                Else
-                    res = RenbeTix.clsCMain.OpenCompany(cEnum.OpenCoCaller.eTaxFiling, _
-                            CompanyIds(iCo), "")
-                    If res = cEnum.OpenCoResults.eSuccess Or res = cEnum.OpenCoResults.eSuccessClosedByUser Then
-                        EEE = New DeUc8Report
-                        EEE.SetDates(PeriodStart, PeriodEnd)
-                        EEE.BuildReportXml15()
-                        oXML = EEE.RpXML
+                For iCo = 0 To CompanyIds.GetUpperBound(0)
+                    'do co stuff here.
+                    If CompanyIds(iCo) = intX Then
+                        oXML = XML
                     Else
-                        Continue For
+                        res = RenbeTix.clsCMain.OpenCompany(cEnum.OpenCoCaller.eTaxFiling, _
+                                CompanyIds(iCo), "")
+                        If res = cEnum.OpenCoResults.eSuccess Or res = cEnum.OpenCoResults.eSuccessClosedByUser Then
+                            EEE = New DeUc8Report
+                            EEE.SetDates(PeriodStart, PeriodEnd)
+                            EEE.BuildReportXml15()
+                            oXML = EEE.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.WriteToFilingHistoryLog("")
-                ReportLogger.WriteToFilingHistoryLog(oXML.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.WriteToFilingHistoryLog("")
+                    ReportLogger.WriteToFilingHistoryLog(oXML.SelectSingleNode("//Company/Name").InnerText)
 
-                Me.WriteRecord(Me.eUIDE_Data(oXML))
-                TotalCompanies += 1
-                ReservedCounter = 0
-                For iPage = 1 To CInt(oXML.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each nodeEmployee In oXML.SelectNodes("//Page[@Number=" & iPage & "]/Employee")
-                        Me.WriteRecord(eUIDE_Employee(oXML, nodeEmployee))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    Me.WriteRecord(Me.eUIDE_Data(oXML))
+                    TotalCompanies += 1
+                    ReservedCounter = 0
+                    For iPage = 1 To CInt(oXML.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each nodeEmployee In oXML.SelectNodes("//Page[@Number=" & iPage & "]/Employee")
+                            Me.WriteRecord(eUIDE_Employee(oXML, nodeEmployee))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
                 Next
-            Next
 
-        End If
+            End If
         Finally
-        CloseFile(intX, False)
+            CloseFile(intX, False)
         End Try
 
     End Sub

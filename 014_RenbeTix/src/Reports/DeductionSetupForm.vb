@@ -64,19 +64,19 @@ Friend Class DeductionSetupForm
                 & " ORDER BY ListPosition"
         dr = AppState.Session2.CompanyFormats.Cmd.ExecuteReader
         Try
-        Do While dr.Read
-            rpItem = New clsRpItem
-            rpItem.Title = dr.Item("Title")
-            rpItem.Abbreviation = dr.Item("Abbreviation")
-            rpItem.Family = RpItemFamily.Other
-            ' CType to Short throws an overflow if a deduction Id is outside the Short range.
-            rpItem.IdItem = CType(dr.Item("Id"), Short)
-            DeductionList.Items.Add(rpItem)
-        Loop
+            Do While dr.Read
+                rpItem = New clsRpItem
+                rpItem.Title = dr.Item("Title")
+                rpItem.Abbreviation = dr.Item("Abbreviation")
+                rpItem.Family = RpItemFamily.Other
+                ' CType to Short throws an overflow if a deduction Id is outside the Short range.
+                rpItem.IdItem = CType(dr.Item("Id"), Short)
+                DeductionList.Items.Add(rpItem)
+            Loop
         Finally
-        ' The reader is closed before the form moves on, because the command it came from is
-        ' shared through AppState.
-        dr.Close()
+            ' The reader is closed before the form moves on, because the command it came from is
+            ' shared through AppState.
+            dr.Close()
         End Try
 
         'Blank

@@ -85,40 +85,40 @@ Friend Class EftpsBatchJournal
 		Try
 			Using lc_sr As New System.IO.StreamReader(Me.ms_batchFile)
 
-			While lc_sr.Peek >= 0
-				' Get a line & increment the recordNumber
-				Dim ls_line As String
-				ls_line = lc_sr.ReadLine
-				ml_recordNumber += 1
+				While lc_sr.Peek >= 0
+					' Get a line & increment the recordNumber
+					Dim ls_line As String
+					ls_line = lc_sr.ReadLine
+					ml_recordNumber += 1
 
-				' Determine the best way to insert the header (determine number of lines)
-				If ls_line.Length > 77 Then
-					' A base record ends at index 76 with the payment cents, so 77 characters is
-					' the plain case. Anything longer carries subcategory blocks and takes one
-					' extra printed line.
-					lb_longRecord = True
-					ll_lineCount = 9
-				Else
-					lb_longRecord = False
-					ll_lineCount = 8
-				End If
+					' Determine the best way to insert the header (determine number of lines)
+					If ls_line.Length > 77 Then
+						' A base record ends at index 76 with the payment cents, so 77 characters is
+						' the plain case. Anything longer carries subcategory blocks and takes one
+						' extra printed line.
+						lb_longRecord = True
+						ll_lineCount = 9
+					Else
+						lb_longRecord = False
+						ll_lineCount = 8
+					End If
 
-				lo_record = pp_getBatchLineElement(ls_line, lb_longRecord)
+					lo_record = pp_getBatchLineElement(ls_line, lb_longRecord)
 
-				' Check for PageBreak
-				lf_currentPosition += Layout.BodyHeight * ll_lineCount
-				' Space is reserved before inserting, so a record that would cross BreakPosition
-				' starts the new page. The new page is seeded with 9 lines, the larger record
-				' height, whatever this record needed.
-				If lf_currentPosition > Layout.BreakPosition Then
-					ll_pageNumber += 1
-					lf_currentPosition = Layout.StartPosition + Layout.BodyHeight * 9
-					Me.mp_changePageElement(ll_pageNumber)
-				End If
+					' Check for PageBreak
+					lf_currentPosition += Layout.BodyHeight * ll_lineCount
+					' Space is reserved before inserting, so a record that would cross BreakPosition
+					' starts the new page. The new page is seeded with 9 lines, the larger record
+					' height, whatever this record needed.
+					If lf_currentPosition > Layout.BreakPosition Then
+						ll_pageNumber += 1
+						lf_currentPosition = Layout.StartPosition + Layout.BodyHeight * 9
+						Me.mp_changePageElement(ll_pageNumber)
+					End If
 
-				' Insert the record
-				Me.mp_addRecordElementToReportData(lo_record)
-			End While
+					' Insert the record
+					Me.mp_addRecordElementToReportData(lo_record)
+				End While
 			End Using
 		Catch lo_err As System.Exception
 

@@ -69,21 +69,21 @@ Namespace Reports
             dr = cmd.ExecuteReader
 
             Try
-            dr.Read()
-            Me.mi_Id = ai_Id
-            Me.mi_SId = dr.Item("SId")
-            Me.me_JobType = ae_JobType
-            Me.me_Status = dr.Item("Status")
-            Me.me_RecordType = dr.Item("RecordType")
-            Me.ms_Title = dr.Item("Title")
-            Me.ms_Abbreviation = dr.Item("Abbreviation")
-            Me.mi_ListPosition = dr.Item("ListPosition")
+                dr.Read()
+                Me.mi_Id = ai_Id
+                Me.mi_SId = dr.Item("SId")
+                Me.me_JobType = ae_JobType
+                Me.me_Status = dr.Item("Status")
+                Me.me_RecordType = dr.Item("RecordType")
+                Me.ms_Title = dr.Item("Title")
+                Me.ms_Abbreviation = dr.Item("Abbreviation")
+                Me.mi_ListPosition = dr.Item("ListPosition")
 
-            ' The DpGUID column is read only for DP. Other job types leave the field as Nothing
-            ' when loaded this way.
-            If ae_JobType = cEnum.JobType.DP Then
-                Me.ms_DpGUID = dr.Item("DpGUID")
-            End If
+                ' The DpGUID column is read only for DP. Other job types leave the field as Nothing
+                ' when loaded this way.
+                If ae_JobType = cEnum.JobType.DP Then
+                    Me.ms_DpGUID = dr.Item("DpGUID")
+                End If
 
             Finally
                 ' Closed here so the shared company connection is free for the next command.

@@ -76,7 +76,7 @@ Friend Class MarylandOuiReport
         ' The setup dialog opens only after the dates are confirmed; its result is not used here.
         If PromptDates("") = DialogResult.OK Then
             Using setupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
-            setupForm.ShowDialog()
+                setupForm.ShowDialog()
             End Using
         End If
     End Sub
@@ -86,11 +86,11 @@ Friend Class MarylandOuiReport
     ''' </summary>
     Private Sub Display_ClickSetup() Handles bf_Display.ClickSetup
         Using setupForm As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
-        ' Only the totals are recomputed after setup; the employee and wage data are not rebuilt.
-        If setupForm.ShowDialog = DialogResult.OK Then
-            ComputeTotals()
-            ShowDisplayWindow(False)
-        End If
+            ' Only the totals are recomputed after setup; the employee and wage data are not rebuilt.
+            If setupForm.ShowDialog = DialogResult.OK Then
+                ComputeTotals()
+                ShowDisplayWindow(False)
+            End If
         End Using
     End Sub
 

@@ -40,50 +40,50 @@ Friend Class MichiganUiReport : Inherits MagneticMediaReport
         InitializeReport(oXML)
 
         Try
-        If OpenOutputFile() = True Then
-            For lLast = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(lLast) = hTransID Then
-                    oXML_e = oXML
-                Else
-                    Dim eFound As RenbeTix.Support.cEnum.OpenCoResults
-                    eFound = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(lLast), "")
-                    If eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoMissing Or eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoOK Then
-                        Dim oWork As New MichiganUiaReport
-                        oWork.SetDates(PeriodStart, PeriodEnd)
-                        oWork.BuildMiReport()
-                        oXML_e = oWork.RpXML
+            If OpenOutputFile() = True Then
+                For lLast = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(lLast) = hTransID Then
+                        oXML_e = oXML
                     Else
-                        ReportLogger.WriteLine("  Error: Company " & CompanyIds(lLast) & " could not be opened.")
-                        Continue For
+                        Dim eFound As RenbeTix.Support.cEnum.OpenCoResults
+                        eFound = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(lLast), "")
+                        If eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoMissing Or eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoOK Then
+                            Dim oWork As New MichiganUiaReport
+                            oWork.SetDates(PeriodStart, PeriodEnd)
+                            oWork.BuildMiReport()
+                            oXML_e = oWork.RpXML
+                        Else
+                            ReportLogger.WriteLine("  Error: Company " & CompanyIds(lLast) & " could not be opened.")
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(oXML_e.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(oXML_e.SelectSingleNode("//Company/Name").InnerText)
 
-                ' File Name: UIA1017.TXT
-                '
-                WriteRecord(Print_U_Header(oXML_e))
+                    ' File Name: UIA1017.TXT
+                    '
+                    WriteRecord(Print_U_Header(oXML_e))
 
-                ' ReservedCounter counts one company's employees and is logged per company.
-                ' TotalCompanies and TotalEmployees run across the whole file.
-                TotalCompanies += 1
-                ReservedCounter = 0
-                Dim liLast As Integer
-                ' Pages are read from 1 through LastPage in order. A LastPage of 0 writes no
-                ' employee records for that company.
-                For liLast = 1 To CInt(oXML_e.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each oXMLemployee In oXML_e.SelectNodes("//Page[@Number=" & liLast & "]/Employee")
-                        WriteRecord(Print_U_Employee(oXML_e, oXMLemployee))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    ' ReservedCounter counts one company's employees and is logged per company.
+                    ' TotalCompanies and TotalEmployees run across the whole file.
+                    TotalCompanies += 1
+                    ReservedCounter = 0
+                    Dim liLast As Integer
+                    ' Pages are read from 1 through LastPage in order. A LastPage of 0 writes no
+                    ' employee records for that company.
+                    For liLast = 1 To CInt(oXML_e.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each oXMLemployee In oXML_e.SelectNodes("//Page[@Number=" & liLast & "]/Employee")
+                            WriteRecord(Print_U_Employee(oXML_e, oXMLemployee))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
                 Next
-                ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
-            Next
-        End If
+            End If
 
         Finally
-        CloseFile(hTransID, False)
+            CloseFile(hTransID, False)
         End Try
     End Sub
 

@@ -36,44 +36,44 @@ Friend Class MinnesotaW2Report : Inherits MagneticMediaReport
         InitializeReport(oXML)
 
         Try
-        If OpenOutputFile() = True Then
-            For lLast = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(lLast) = hTransID Then
-                    oXML_e = oXML
-                Else
-                    Dim eFound As RenbeTix.Support.cEnum.OpenCoResults
-                    eFound = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(lLast), "")
-                    If eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoMissing Or eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoOK Then
-                        Dim oWork As New MinnesotaUiReport
-                        oWork.SetDates(PeriodStart, PeriodEnd)
-                        oWork.BuildMnReport()
-                        oXML_e = oWork.RpXML
+            If OpenOutputFile() = True Then
+                For lLast = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(lLast) = hTransID Then
+                        oXML_e = oXML
                     Else
-                        Continue For
+                        Dim eFound As RenbeTix.Support.cEnum.OpenCoResults
+                        eFound = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(lLast), "")
+                        If eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoMissing Or eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoOK Then
+                            Dim oWork As New MinnesotaUiReport
+                            oWork.SetDates(PeriodStart, PeriodEnd)
+                            oWork.BuildMnReport()
+                            oXML_e = oWork.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(oXML_e.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(oXML_e.SelectSingleNode("//Company/Name").InnerText)
 
-                ' Employer Record
-                WriteRecord(Print_RE_Header(oXML_e))
+                    ' Employer Record
+                    WriteRecord(Print_RE_Header(oXML_e))
 
-                TotalCompanies += 1
-                ReservedCounter = 0
-                Dim liLast As Integer
-                For liLast = 1 To CInt(oXML_e.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each oXMLemployee In oXML_e.SelectNodes("//Page[@Number=" & liLast & "]/Employee")
-                        WriteRecord(Print_RS_Employee(oXML_e, oXMLemployee))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    TotalCompanies += 1
+                    ReservedCounter = 0
+                    Dim liLast As Integer
+                    For liLast = 1 To CInt(oXML_e.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each oXMLemployee In oXML_e.SelectNodes("//Page[@Number=" & liLast & "]/Employee")
+                            WriteRecord(Print_RS_Employee(oXML_e, oXMLemployee))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    ReportLogger.WriteLine("Total RS Records (Employees): " & ReservedCounter)
                 Next
-                ReportLogger.WriteLine("Total RS Records (Employees): " & ReservedCounter)
-            Next
-        End If
+            End If
 
         Finally
-        CloseFile(hTransID, False)
+            CloseFile(hTransID, False)
         End Try
     End Sub
 

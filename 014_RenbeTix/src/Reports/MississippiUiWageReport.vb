@@ -34,41 +34,41 @@ Friend Class MississippiUiWageReport : Inherits MagneticMediaReport
         InitializeReport(oXML)
 
         Try
-        If OpenOutputFile() = True Then
-            Dim oXML_e As Xml.XmlDocument = Nothing, eFound As RenbeTix.Support.cEnum.OpenCoResults
-            For lLast = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(lLast) = hTransID Then
-                    oXML_e = oXML
-                Else
-                    eFound = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(lLast), "")
-                    If eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoMissing Or eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoOK Then
-                        Dim oWork As New MsUi2Report
-                        oWork.SetDates(PeriodStart, PeriodEnd)
-                        oWork.BuildMsUi2Xml()
-                        oXML_e = oWork.RpXML
+            If OpenOutputFile() = True Then
+                Dim oXML_e As Xml.XmlDocument = Nothing, eFound As RenbeTix.Support.cEnum.OpenCoResults
+                For lLast = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(lLast) = hTransID Then
+                        oXML_e = oXML
                     Else
-                        Continue For
+                        eFound = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(lLast), "")
+                        If eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoMissing Or eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoOK Then
+                            Dim oWork As New MsUi2Report
+                            oWork.SetDates(PeriodStart, PeriodEnd)
+                            oWork.BuildMsUi2Xml()
+                            oXML_e = oWork.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(oXML_e.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(oXML_e.SelectSingleNode("//Company/Name").InnerText)
 
-                TotalCompanies += 1
-                ReservedCounter = 0
-                Dim liLast As Integer
-                For liLast = 1 To CInt(oXML_e.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each oXMLempl In oXML_e.SelectNodes("//Page[@Number=" & liLast & "]/Employee")
-                        WriteRecord(Print_UIW_Base(oXML_e, oXMLempl))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    TotalCompanies += 1
+                    ReservedCounter = 0
+                    Dim liLast As Integer
+                    For liLast = 1 To CInt(oXML_e.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each oXMLempl In oXML_e.SelectNodes("//Page[@Number=" & liLast & "]/Employee")
+                            WriteRecord(Print_UIW_Base(oXML_e, oXMLempl))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    ReportLogger.WriteLine("Total Employees: " & ReservedCounter)
                 Next
-                ReportLogger.WriteLine("Total Employees: " & ReservedCounter)
-            Next
-        End If
+            End If
 
         Finally
-        CloseFile(hTransID, False)
+            CloseFile(hTransID, False)
         End Try
     End Sub
 

@@ -41,59 +41,59 @@ Friend Class MissouriUiWageReport : Inherits MagneticMediaReport
         Dim sAmount As String = ""
         InitializeReport(oXML)
         Try
-        If OpenOutputFile() = True Then
-            ' Output Transmitter
-            WriteRecord(Print_UISE_1(oXML))
-            WriteRecord(BuildFileHeaderRecordB())
+            If OpenOutputFile() = True Then
+                ' Output Transmitter
+                WriteRecord(Print_UISE_1(oXML))
+                WriteRecord(BuildFileHeaderRecordB())
 
-            ' Output each contained company
-            Dim eFound As RenbeTix.Support.cEnum.OpenCoResults
-            For lLast = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(lLast) = hTransID Then
-                    oXML_e = oXML
-                Else
-                    eFound = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(lLast), "")
-                    If eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoMissing Or eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoOK Then
-                        Dim oWork As New MissouriModesReport
-                        oWork.SetDates(PeriodStart, PeriodEnd)
-                        oWork.BuildMoReport()
-                        oXML_e = oWork.RpXML
+                ' Output each contained company
+                Dim eFound As RenbeTix.Support.cEnum.OpenCoResults
+                For lLast = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(lLast) = hTransID Then
+                        oXML_e = oXML
                     Else
-                        Continue For
+                        eFound = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, CompanyIds(lLast), "")
+                        If eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoMissing Or eFound = RenbeTix.Support.cEnum.OpenCoResults.OpenCoOK Then
+                            Dim oWork As New MissouriModesReport
+                            oWork.SetDates(PeriodStart, PeriodEnd)
+                            oWork.BuildMoReport()
+                            oXML_e = oWork.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(oXML_e.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(oXML_e.SelectSingleNode("//Company/Name").InnerText)
 
-                ' Employer Record
-                WriteRecord(Print_UISE_2(oXML_e))
+                    ' Employer Record
+                    WriteRecord(Print_UISE_2(oXML_e))
 
-                TotalCompanies += 1
-                ReservedCounter = 0
-                Dim liLast As Integer
-                For liLast = 1 To CInt(oXML_e.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each oXMLempl In oXML_e.SelectNodes("//Page[@Number=" & liLast & "]/Employee")
-                        WriteRecord(Print_UISE_S(oXML_e, oXMLempl))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    TotalCompanies += 1
+                    ReservedCounter = 0
+                    Dim liLast As Integer
+                    For liLast = 1 To CInt(oXML_e.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each oXMLempl In oXML_e.SelectNodes("//Page[@Number=" & liLast & "]/Employee")
+                            WriteRecord(Print_UISE_S(oXML_e, oXMLempl))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    ' Output end of Employer
+                    WriteRecord(Print_UISE_R(oXML_e))
+                    ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
                 Next
-                ' Output end of Employer
-                WriteRecord(Print_UISE_R(oXML_e))
-                ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
-            Next
 
-            ' Output end of Transmitter
-            WriteRecord(Print_UISE_Last(oXML_e))
-        End If
+                ' Output end of Transmitter
+                WriteRecord(Print_UISE_Last(oXML_e))
+            End If
 
-        ' Turns the decimal total into cents: 1234.5 formats to "1234.50" and becomes 123450.
-        sAmount = Format(PeriodTotal, "0.00")
-        sAmount = sAmount.Replace(".", "")
-        ControlTotal = CLng(sAmount)
+            ' Turns the decimal total into cents: 1234.5 formats to "1234.50" and becomes 123450.
+            sAmount = Format(PeriodTotal, "0.00")
+            sAmount = sAmount.Replace(".", "")
+            ControlTotal = CLng(sAmount)
 
         Finally
-        CloseFile(hTransID, True)
+            CloseFile(hTransID, True)
         End Try
     End Sub
 

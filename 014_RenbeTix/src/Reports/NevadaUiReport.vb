@@ -33,61 +33,61 @@ Friend Class NevadaUiReport : Inherits MagneticMediaReport
         Me.InitializeReport(xml)
 
         Try
-        If Me.OpenOutputFile() = True Then
-            'If this is the test, write a header record
-            If CBool(AppState.RegistrySettings.GetSetting("Mag Media Submitter", "NV Test", "0")) Then
-                Me.WriteRecord(Me.BuildTestRecord())
-            End If
-            '//State Data Record
-            Me.WriteRecord(Me.BuildStateDataRecord())
-            For idxCos = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(idxCos) = intIndex Then
-                    r1 = xml
-                Else
-                    rCo = clsCMain.OpenCompany(cEnum.OpenCoCaller.N09Reports, CompanyIds(idxCos), "")
-
-                    If rCo = cEnum.OpenCoResults.Open Or rCo = cEnum.OpenCoResults.Success Then
-                        xmlRE = New NevadaWageDetailReport
-                        xmlRE.SetDates(PeriodStart, PeriodEnd)
-
-                        xmlRE.BuildReportXml21()
-                        r1 = xmlRE.RpXML
-                    Else
-                        Continue For
-                    End If
+            If Me.OpenOutputFile() = True Then
+                'If this is the test, write a header record
+                If CBool(AppState.RegistrySettings.GetSetting("Mag Media Submitter", "NV Test", "0")) Then
+                    Me.WriteRecord(Me.BuildTestRecord())
                 End If
+                '//State Data Record
+                Me.WriteRecord(Me.BuildStateDataRecord())
+                For idxCos = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(idxCos) = intIndex Then
+                        r1 = xml
+                    Else
+                        rCo = clsCMain.OpenCompany(cEnum.OpenCoCaller.N09Reports, CompanyIds(idxCos), "")
 
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(r1.SelectSingleNode("//Company/Name").InnerText)
+                        If rCo = cEnum.OpenCoResults.Open Or rCo = cEnum.OpenCoResults.Success Then
+                            xmlRE = New NevadaWageDetailReport
+                            xmlRE.SetDates(PeriodStart, PeriodEnd)
 
-                Me.WriteRecord(Me.BuildStateCompanyRecord(r1))
+                            xmlRE.BuildReportXml21()
+                            r1 = xmlRE.RpXML
+                        Else
+                            Continue For
+                        End If
+                    End If
 
-                Me.TotalCompanies = Me.TotalCompanies + 1
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(r1.SelectSingleNode("//Company/Name").InnerText)
 
-                Me.ReservedCounter = 0
+                    Me.WriteRecord(Me.BuildStateCompanyRecord(r1))
 
-                For i = 1 To CInt(r1.SelectSingleNode("//WageList/LastPage").InnerText)
-                    eEmployees = r1.SelectNodes("//Page[@Number=" & i & "]/Employee")
-                    For Each xmlEmployee In eEmployees
-                        Me.WriteRecord(Me.BuildWageDetailRecord(r1, xmlEmployee))
-                        Me.ReservedCounter = Me.ReservedCounter + 1
-                        Me.TotalEmployees = Me.TotalEmployees + 1
+                    Me.TotalCompanies = Me.TotalCompanies + 1
+
+                    Me.ReservedCounter = 0
+
+                    For i = 1 To CInt(r1.SelectSingleNode("//WageList/LastPage").InnerText)
+                        eEmployees = r1.SelectNodes("//Page[@Number=" & i & "]/Employee")
+                        For Each xmlEmployee In eEmployees
+                            Me.WriteRecord(Me.BuildWageDetailRecord(r1, xmlEmployee))
+                            Me.ReservedCounter = Me.ReservedCounter + 1
+                            Me.TotalEmployees = Me.TotalEmployees + 1
+                        Next
                     Next
+                    ReportLogger.WriteLine("Total RS Records (Employees): " & Me.ReservedCounter)
+
+                    ' Must follow the employee loop, since BuildSummaryRecord reads ReservedCounter
+                    ' before the next company resets it.
+                    Me.WriteRecord(Me.BuildSummaryRecord(r1))
+
                 Next
-                ReportLogger.WriteLine("Total RS Records (Employees): " & Me.ReservedCounter)
 
-                ' Must follow the employee loop, since BuildSummaryRecord reads ReservedCounter
-                ' before the next company resets it.
-                Me.WriteRecord(Me.BuildSummaryRecord(r1))
-
-            Next
-
-            ' The closing record is built from r1, the last company processed.
-            Me.WriteRecord(Me.BuildRecordF(r1))
-        End If
+                ' The closing record is built from r1, the last company processed.
+                Me.WriteRecord(Me.BuildRecordF(r1))
+            End If
 
         Finally
-        Me.CloseFile(intIndex, False)
+            Me.CloseFile(intIndex, False)
         End Try
     End Sub
     ''' <summary>

@@ -45,77 +45,77 @@ Friend Class NewHampshireUiReport : Inherits MagneticMediaReport
         Me.InitializeReport(xml)
 
         Try
-        If Me.OpenOutputFile() = True Then
-            ' Each company's UI account, FEIN and name control are collected here. They are
-            ' attached to the caller's document only after every company is written.
-            xmlEe = xml.CreateElement("TransmittalCompanies")
-            Me.WriteRecord(Me.BuildSubmitterRecord())
+            If Me.OpenOutputFile() = True Then
+                ' Each company's UI account, FEIN and name control are collected here. They are
+                ' attached to the caller's document only after every company is written.
+                xmlEe = xml.CreateElement("TransmittalCompanies")
+                Me.WriteRecord(Me.BuildSubmitterRecord())
 
-            For idxCos = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(idxCos) = intIndex Then
-                    r1 = xml
-                Else
-                    rCo = clsCMain.OpenCompany(cEnum.OpenCoCaller.N09Reports, CompanyIds(idxCos), "")
-
-                    If rCo = cEnum.OpenCoResults.Open Or rCo = cEnum.OpenCoResults.Success Then
-                        xmlRE2 = New NewHampshireWageReport
-                        xmlRE2.SetDates(PeriodStart, PeriodEnd)
-
-                        xmlRE2.BuildWorksheetOutput()
-                        r1 = xmlRE2.RpXML
+                For idxCos = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(idxCos) = intIndex Then
+                        r1 = xml
                     Else
-                        Continue For
+                        rCo = clsCMain.OpenCompany(cEnum.OpenCoCaller.N09Reports, CompanyIds(idxCos), "")
+
+                        If rCo = cEnum.OpenCoResults.Open Or rCo = cEnum.OpenCoResults.Success Then
+                            xmlRE2 = New NewHampshireWageReport
+                            xmlRE2.SetDates(PeriodStart, PeriodEnd)
+
+                            xmlRE2.BuildWorksheetOutput()
+                            r1 = xmlRE2.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
 
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(r1.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(r1.SelectSingleNode("//Company/Name").InnerText)
 
-                Me.WriteRecord(Me.BuildCompanyRecordRE(r1))
+                    Me.WriteRecord(Me.BuildCompanyRecordRE(r1))
 
-                Me.TotalCompanies = Me.TotalCompanies + 1
+                    Me.TotalCompanies = Me.TotalCompanies + 1
 
-                xmlRSen = xml.CreateElement("Company")
+                    xmlRSen = xml.CreateElement("Company")
 
-                xmlUIA = xml.CreateElement("UIAccount")
-                xmlUIA.InnerText = r1.SelectSingleNode("//Company/StateAccountUI").InnerText
-                xmlRSen.AppendChild(xmlUIA)
+                    xmlUIA = xml.CreateElement("UIAccount")
+                    xmlUIA.InnerText = r1.SelectSingleNode("//Company/StateAccountUI").InnerText
+                    xmlRSen.AppendChild(xmlUIA)
 
-                xmlFEIN = xml.CreateElement("FEIN")
-                ' "12-3456789" becomes "123456789"; shorter values are padded with spaces to 9.
-                xmlFEIN.InnerText = r1.SelectSingleNode("//Company/FEIN").InnerText.Replace("-", "").PadRight(9, " "c)
-                xmlRSen.AppendChild(xmlFEIN)
+                    xmlFEIN = xml.CreateElement("FEIN")
+                    ' "12-3456789" becomes "123456789"; shorter values are padded with spaces to 9.
+                    xmlFEIN.InnerText = r1.SelectSingleNode("//Company/FEIN").InnerText.Replace("-", "").PadRight(9, " "c)
+                    xmlRSen.AppendChild(xmlFEIN)
 
-                xmlNameControl = xml.CreateElement("NameControl")
-                xmlNameControl.InnerText = r1.SelectSingleNode("//Company/NameControl").InnerText
-                xmlRSen.AppendChild(xmlNameControl)
+                    xmlNameControl = xml.CreateElement("NameControl")
+                    xmlNameControl.InnerText = r1.SelectSingleNode("//Company/NameControl").InnerText
+                    xmlRSen.AppendChild(xmlNameControl)
 
-                xmlEe.AppendChild(xmlRSen)
+                    xmlEe.AppendChild(xmlRSen)
 
-                ' Counts this company's employee records for the log line below.
-                Me.ReservedCounter = 0
+                    ' Counts this company's employee records for the log line below.
+                    Me.ReservedCounter = 0
 
-                ' Employees are written page by page in page-number order; a LastPage of 0 writes
-                ' none.
-                For i = 1 To CInt(r1.SelectSingleNode("//WageList/LastPage").InnerText)
-                    eEmployees = r1.SelectNodes("//Page[@Number=" & i & "]/Employee")
-                    For Each xmlEmployee In eEmployees
-                        Me.WriteRecord(Me.BuildStateEmployeeRecord(r1, xmlEmployee))
-                        Me.ReservedCounter = Me.ReservedCounter + 1
-                        Me.TotalEmployees = Me.TotalEmployees + 1
+                    ' Employees are written page by page in page-number order; a LastPage of 0 writes
+                    ' none.
+                    For i = 1 To CInt(r1.SelectSingleNode("//WageList/LastPage").InnerText)
+                        eEmployees = r1.SelectNodes("//Page[@Number=" & i & "]/Employee")
+                        For Each xmlEmployee In eEmployees
+                            Me.WriteRecord(Me.BuildStateEmployeeRecord(r1, xmlEmployee))
+                            Me.ReservedCounter = Me.ReservedCounter + 1
+                            Me.TotalEmployees = Me.TotalEmployees + 1
+                        Next
                     Next
+                    ReportLogger.WriteLine("Total S Records (Employees): " & Me.ReservedCounter)
                 Next
-                ReportLogger.WriteLine("Total S Records (Employees): " & Me.ReservedCounter)
-            Next
 
-            ' The closing record is built from r1, which by then holds the last company processed.
-            Me.WriteRecord(Me.BuildRecordF(r1))
+                ' The closing record is built from r1, which by then holds the last company processed.
+                Me.WriteRecord(Me.BuildRecordF(r1))
 
-            xml.DocumentElement.AppendChild(xmlEe)
+                xml.DocumentElement.AppendChild(xmlEe)
 
-        End If
+            End If
         Finally
-        Me.CloseFile(intIndex, False)
+            Me.CloseFile(intIndex, False)
         End Try
     End Sub
     ''' <summary>

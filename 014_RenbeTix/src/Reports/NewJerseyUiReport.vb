@@ -37,48 +37,48 @@ Friend Class NewJerseyUiReport : Inherits MagneticMediaReport
         Me.InitializeReport(xml)
 
         Try
-        If Me.OpenOutputFile() = True Then
-            For idxCos = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(idxCos) = intIndex Then
-                    r1 = xml
-                Else
-                    rCo = clsCMain.OpenCompany(cEnum.OpenCoCaller.N09Reports, CompanyIds(idxCos), "")
-
-                    If rCo = cEnum.OpenCoResults.Open Or rCo = cEnum.OpenCoResults.Success Then
-                        xmlRE = New NjWageReport
-                        xmlRE.SetDates(PeriodStart, PeriodEnd)
-
-                        xmlRE.BuildWrReport()
-                        r1 = xmlRE.RpXML
+            If Me.OpenOutputFile() = True Then
+                For idxCos = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(idxCos) = intIndex Then
+                        r1 = xml
                     Else
-                        Continue For
+                        rCo = clsCMain.OpenCompany(cEnum.OpenCoCaller.N09Reports, CompanyIds(idxCos), "")
+
+                        If rCo = cEnum.OpenCoResults.Open Or rCo = cEnum.OpenCoResults.Success Then
+                            xmlRE = New NjWageReport
+                            xmlRE.SetDates(PeriodStart, PeriodEnd)
+
+                            xmlRE.BuildWrReport()
+                            r1 = xmlRE.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
 
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(r1.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(r1.SelectSingleNode("//Company/Name").InnerText)
 
-                Me.WriteRecord(Me.BuildEmployerRecord(r1))
+                    Me.WriteRecord(Me.BuildEmployerRecord(r1))
 
-                Me.TotalCompanies = Me.TotalCompanies + 1
+                    Me.TotalCompanies = Me.TotalCompanies + 1
 
-                Me.ReservedCounter = 0
+                    Me.ReservedCounter = 0
 
-                For i = 1 To CInt(r1.SelectSingleNode("//WageList/LastPage").InnerText)
-                    eEmployees = r1.SelectNodes("//Page[@Number=" & i & "]/Employee")
-                    For Each xmlEmployee In eEmployees
-                        Me.WriteRecord(Me.BuildEmployeeWageRecord(r1, xmlEmployee))
-                        Me.TotalEmployees = Me.TotalEmployees + 1
-                        Me.ReservedCounter = Me.ReservedCounter + 1
+                    For i = 1 To CInt(r1.SelectSingleNode("//WageList/LastPage").InnerText)
+                        eEmployees = r1.SelectNodes("//Page[@Number=" & i & "]/Employee")
+                        For Each xmlEmployee In eEmployees
+                            Me.WriteRecord(Me.BuildEmployeeWageRecord(r1, xmlEmployee))
+                            Me.TotalEmployees = Me.TotalEmployees + 1
+                            Me.ReservedCounter = Me.ReservedCounter + 1
+                        Next
                     Next
-                Next
-                ReportLogger.WriteLine("Total RS Records (Employees): " & Me.ReservedCounter)
+                    ReportLogger.WriteLine("Total RS Records (Employees): " & Me.ReservedCounter)
 
-            Next
-        End If
+                Next
+            End If
 
         Finally
-        Me.CloseFile(intIndex, False)
+            Me.CloseFile(intIndex, False)
         End Try
     End Sub
     Private Function BuildEmployerRecord(ByVal xml As XmlDocument) As StringBuilder

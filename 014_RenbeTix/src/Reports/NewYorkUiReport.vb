@@ -38,58 +38,58 @@ Friend Class NewYorkUiReport : Inherits MagneticMediaReport
         Me.InitializeReport(xml)
 
         Try
-        If Me.OpenOutputFile() = True Then
-            '//Writes the Transmitter Record
-            Me.WriteRecord(Me.BuildTransmitterRecord())
-            For idxCos = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(idxCos) = intIndex Then
-                    r1 = xml
-                Else
-                    rCo = clsCMain.OpenCompany(cEnum.OpenCoCaller.N09Reports, CompanyIds(idxCos), "")
-
-                    If rCo = cEnum.OpenCoResults.Open Or rCo = cEnum.OpenCoResults.Success Then
-                        xmlRE = New NewYorkCombinedReturn
-                        xmlRE.SetDates(PeriodStart, PeriodEnd)
-
-                        xmlRE.BuildReportXml22()
-                        r1 = xmlRE.RpXML
+            If Me.OpenOutputFile() = True Then
+                '//Writes the Transmitter Record
+                Me.WriteRecord(Me.BuildTransmitterRecord())
+                For idxCos = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(idxCos) = intIndex Then
+                        r1 = xml
                     Else
-                        ReportLogger.WriteLine("  Error: Company could not be opened.")
-                        Continue For
+                        rCo = clsCMain.OpenCompany(cEnum.OpenCoCaller.N09Reports, CompanyIds(idxCos), "")
+
+                        If rCo = cEnum.OpenCoResults.Open Or rCo = cEnum.OpenCoResults.Success Then
+                            xmlRE = New NewYorkCombinedReturn
+                            xmlRE.SetDates(PeriodStart, PeriodEnd)
+
+                            xmlRE.BuildReportXml22()
+                            r1 = xmlRE.RpXML
+                        Else
+                            ReportLogger.WriteLine("  Error: Company could not be opened.")
+                            Continue For
+                        End If
                     End If
-                End If
 
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(r1.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(r1.SelectSingleNode("//Company/Name").InnerText)
 
-                Me.WriteRecord(Me.BuildCompanyRecord10(r1))
+                    Me.WriteRecord(Me.BuildCompanyRecord10(r1))
 
-                Me.TotalCompanies = Me.TotalCompanies + 1
+                    Me.TotalCompanies = Me.TotalCompanies + 1
 
-                Me.ReservedCounter = 0
+                    Me.ReservedCounter = 0
 
-                For i = 1 To CInt(r1.SelectSingleNode("//WageList/LastPage").InnerText)
-                    eEmployees = r1.SelectNodes("//Page[@Number=" & i & "]/Employee")
-                    For Each xmlEmployee In eEmployees
-                        Me.WriteRecord(Me.BuildEmployeeWageRecord(r1, xmlEmployee))
-                        Me.ReservedCounter = Me.ReservedCounter + 1
-                        Me.TotalEmployees = Me.TotalEmployees + 1
+                    For i = 1 To CInt(r1.SelectSingleNode("//WageList/LastPage").InnerText)
+                        eEmployees = r1.SelectNodes("//Page[@Number=" & i & "]/Employee")
+                        For Each xmlEmployee In eEmployees
+                            Me.WriteRecord(Me.BuildEmployeeWageRecord(r1, xmlEmployee))
+                            Me.ReservedCounter = Me.ReservedCounter + 1
+                            Me.TotalEmployees = Me.TotalEmployees + 1
+                        Next
                     Next
+
+                    ' Written after the employee loop and before the next company resets
+                    ' ReservedCounter, so it carries this company's count.
+                    Me.WriteRecord(Me.BuildTotalRecord())
+
+                    ReportLogger.WriteLine("Total RS Records (Employees): " & Me.ReservedCounter)
+
                 Next
 
-                ' Written after the employee loop and before the next company resets
-                ' ReservedCounter, so it carries this company's count.
-                Me.WriteRecord(Me.BuildTotalRecord())
+                Me.WriteRecord(Me.BuildFinalStateRecord(r1))
 
-                ReportLogger.WriteLine("Total RS Records (Employees): " & Me.ReservedCounter)
-
-            Next
-
-            Me.WriteRecord(Me.BuildFinalStateRecord(r1))
-
-        End If
+            End If
         Finally
-        Me.CloseFile(intIndex, False)
+            Me.CloseFile(intIndex, False)
         End Try
     End Sub
     ''' <summary>

@@ -111,8 +111,8 @@ Friend Class NjQuarterlyReport
 
 			Using frmRxTX_XX_SetupInst As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
 
-			'Launch report setup window
-			frmRxTX_XX_SetupInst.ShowDialog()
+				'Launch report setup window
+				frmRxTX_XX_SetupInst.ShowDialog()
 			End Using
 
 		End If
@@ -128,16 +128,16 @@ Friend Class NjQuarterlyReport
 
 		Using frmRxTX_XX_SetupInst As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
 
-		' Stored settings are reapplied and the display refreshed only when the setup dialog
-		' returns OK. A cancel leaves the document as built.
-		If frmRxTX_XX_SetupInst.ShowDialog() = DialogResult.OK Then
+			' Stored settings are reapplied and the display refreshed only when the setup dialog
+			' returns OK. A cancel leaves the document as built.
+			If frmRxTX_XX_SetupInst.ShowDialog() = DialogResult.OK Then
 
-			'Update the form interface based on the stored settings
-			ApplyNjAdjustments()
+				'Update the form interface based on the stored settings
+				ApplyNjAdjustments()
 
-			ShowDisplayWindow(False)
+				ShowDisplayWindow(False)
 
-		End If
+			End If
 		End Using
 
 	End Sub

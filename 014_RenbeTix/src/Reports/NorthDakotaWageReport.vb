@@ -107,10 +107,10 @@ Friend Class NorthDakotaWageReport
     ''' </summary>
     Private Sub New_DisplayIni() Handles bf_Display.ClickSetup
         Using setupForm As New RenbeTix.frmRxTX_XX_Setup(Me.Identifier2, Me.MaxRows, Me.Period, "")
-        If setupForm.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Me.ApplyNdTotals()
-            Me.ShowDisplayWindow(False)
-        End If
+            If setupForm.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Me.ApplyNdTotals()
+                Me.ShowDisplayWindow(False)
+            End If
         End Using
 
 

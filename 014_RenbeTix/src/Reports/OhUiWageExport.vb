@@ -47,55 +47,55 @@ Inherits MagneticMediaReport
         Dim Xn As System.Xml.XmlNode
         Dim cReport As OhioWageReport
         Try
-        If OpenOutputFile() Then
-            WriteRecord(BuildTransmitterRecord())
-            ' The company whose id matches lnFileID reuses the passed RptDoc. Every other company
-            ' is opened and its wage report is rebuilt for the same period.
-            For i = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(i) = lnFileID Then
-                    XmlDoc = RptDoc    ' --- XmlDoc is set to RptDoc
-                Else
-                    IndivFileID = RenbeTix.clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(i), "")
-                    If IndivFileID = cEnum.OpenCoResults.Opened Or IndivFileID = cEnum.OpenCoResults.AlreadyOpen Then
-                        cReport = New OhioWageReport()
-                        cReport.SetDates(PeriodStart, PeriodEnd)
-                        cReport.BuildReport()
-                        XmlDoc = cReport.RpXML
+            If OpenOutputFile() Then
+                WriteRecord(BuildTransmitterRecord())
+                ' The company whose id matches lnFileID reuses the passed RptDoc. Every other company
+                ' is opened and its wage report is rebuilt for the same period.
+                For i = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(i) = lnFileID Then
+                        XmlDoc = RptDoc    ' --- XmlDoc is set to RptDoc
                     Else
-                        Continue For
+                        IndivFileID = RenbeTix.clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(i), "")
+                        If IndivFileID = cEnum.OpenCoResults.Opened Or IndivFileID = cEnum.OpenCoResults.AlreadyOpen Then
+                            cReport = New OhioWageReport()
+                            cReport.SetDates(PeriodStart, PeriodEnd)
+                            cReport.BuildReport()
+                            XmlDoc = cReport.RpXML
+                        Else
+                            Continue For
+                        End If
+
                     End If
-
-                End If
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(XmlDoc.SelectSingleNode("//Company/Name").InnerText)
-                WriteRecord(BuildEmployerRecord(XmlDoc))
-                TotalCompanies += 1
-                ' ReservedCounter counts employee records for the current company only and feeds
-                ' the log line. TotalEmployees keeps running for the file total.
-                ReservedCounter = 0
-                ' Pages run from 1 to LastPage. A LastPage of 0 writes no employee records, and
-                ' non-numeric text throws.
-                For j As Integer = 1 To CType(XmlDoc.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
-                    For Each xn In XmlDoc.SelectNodes("//Page[@Number=" & j & "]/Employee")
-                        WriteRecord(BuildEmployeeWageRecord(XmlDoc, xn)) '--- S record
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(XmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                    WriteRecord(BuildEmployerRecord(XmlDoc))
+                    TotalCompanies += 1
+                    ' ReservedCounter counts employee records for the current company only and feeds
+                    ' the log line. TotalEmployees keeps running for the file total.
+                    ReservedCounter = 0
+                    ' Pages run from 1 to LastPage. A LastPage of 0 writes no employee records, and
+                    ' non-numeric text throws.
+                    For j As Integer = 1 To CType(XmlDoc.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
+                        For Each xn In XmlDoc.SelectNodes("//Page[@Number=" & j & "]/Employee")
+                            WriteRecord(BuildEmployeeWageRecord(XmlDoc, xn)) '--- S record
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    ' Must run after the company's employee records and before BuildFileTotalRecord,
+                    ' because it adds to the wage totals and monthly counts that the file total
+                    ' prints.
+                    WriteRecord(BuildEmployerTotalRecord(XmlDoc))
+                    ReportLogger.WriteLine("Total S Records (Employees): " & CStr(ReservedCounter))
                 Next
-                ' Must run after the company's employee records and before BuildFileTotalRecord,
-                ' because it adds to the wage totals and monthly counts that the file total
-                ' prints.
-                WriteRecord(BuildEmployerTotalRecord(XmlDoc))
-                ReportLogger.WriteLine("Total S Records (Employees): " & CStr(ReservedCounter))
-            Next
 
-            ' The last company's document serves only as the base record; every amount comes from
-            ' the running totals.
-            WriteRecord(BuildFileTotalRecord(XmlDoc))
-        End If
+                ' The last company's document serves only as the base record; every amount comes from
+                ' the running totals.
+                WriteRecord(BuildFileTotalRecord(XmlDoc))
+            End If
         Finally
-        ' Runs even when OpenOutputFile returned False.
-        CloseFile(lnFileID, False)
+            ' Runs even when OpenOutputFile returned False.
+            CloseFile(lnFileID, False)
         End Try
 
     End Sub

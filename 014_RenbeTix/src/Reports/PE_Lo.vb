@@ -43,53 +43,53 @@ Friend Class LouisianaW2Report
         Dim nPNo As Integer
         ' When the file cannot be opened nothing is written, but CloseFile still runs.
         Try
-        If Me.OpenOutputFile Then
-            Call Me.WriteRecord(BuildSubmitterRecord())
-            ' The calling company uses the document passed in. Every other id is opened and its
-            ' report rebuilt for the same period.
-            For I = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(I) = CallingId Then
-                    utX = RpXML
-                    If I > 0 Then State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CallingId, "")
-                Else
-                    State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(I), "")
-                    If State = cEnum.OpenCoResults.AlreadyOpen Or State = cEnum.OpenCoResults.Opened Then
-                        q = New LaEs4WageTaxReport()
-                        q.SetDates(PeriodStart, PeriodEnd)
-                        q.BuildReport()
-                        utX = q.RpXML
+            If Me.OpenOutputFile Then
+                Call Me.WriteRecord(BuildSubmitterRecord())
+                ' The calling company uses the document passed in. Every other id is opened and its
+                ' report rebuilt for the same period.
+                For I = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(I) = CallingId Then
+                        utX = RpXML
+                        If I > 0 Then State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CallingId, "")
                     Else
-                        Continue For
+                        State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(I), "")
+                        If State = cEnum.OpenCoResults.AlreadyOpen Or State = cEnum.OpenCoResults.Opened Then
+                            q = New LaEs4WageTaxReport()
+                            q.SetDates(PeriodStart, PeriodEnd)
+                            q.BuildReport()
+                            utX = q.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                'This Section Builds the SA (Company) String
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(utX.SelectSingleNode("//Company/Name").InnerText)
-                Call Me.WriteRecord(Me.BuildLaEmployerRecord(utX))
-                TotalCompanies += 1
+                    'This Section Builds the SA (Company) String
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(utX.SelectSingleNode("//Company/Name").InnerText)
+                    Call Me.WriteRecord(Me.BuildLaEmployerRecord(utX))
+                    TotalCompanies += 1
 
-                ' ReservedCounter counts employees for one company's log line. TotalEmployees
-                ' keeps the running count across all companies.
-                ReservedCounter = 0
-                ' Pages are numbered from 1, and employees are written page by page, so the file
-                ' order follows the page order.
-                For nPNo = 1 To CType(utX.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
-                    For Each P In utX.SelectNodes("//Page[@Number=" & nPNo & "]/Employee")
-                        'This Section Builds the SE (Employee) String
-                        Call Me.WriteRecord(Me.BuildLaEmployeeRecord(utX, P))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    ' ReservedCounter counts employees for one company's log line. TotalEmployees
+                    ' keeps the running count across all companies.
+                    ReservedCounter = 0
+                    ' Pages are numbered from 1, and employees are written page by page, so the file
+                    ' order follows the page order.
+                    For nPNo = 1 To CType(utX.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
+                        For Each P In utX.SelectNodes("//Page[@Number=" & nPNo & "]/Employee")
+                            'This Section Builds the SE (Employee) String
+                            Call Me.WriteRecord(Me.BuildLaEmployeeRecord(utX, P))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    ReportLogger.WriteLine("Total RS Records (Employees): " & ReservedCounter)
                 Next
-                ReportLogger.WriteLine("Total RS Records (Employees): " & ReservedCounter)
-            Next
-            ' utX still holds the document from the last loop pass. The final record is therefore
-            ' built from the last company's data, and at least one company id is required.
-            Call Me.WriteRecord(Me.BuildLaFinalRecord(utX))
-        End If
+                ' utX still holds the document from the last loop pass. The final record is therefore
+                ' built from the last company's data, and at least one company id is required.
+                Call Me.WriteRecord(Me.BuildLaFinalRecord(utX))
+            End If
 
         Finally
-        CloseFile(CallingId, False)
+            CloseFile(CallingId, False)
         End Try
     End Sub
 
@@ -254,45 +254,45 @@ Friend Class MassachusettsQuarterlyWages
         Dim q As MaWageReport
         Dim nPNo As Integer
         Try
-        If Me.OpenOutputFile Then
-            Call Me.WriteRecord(BuildMaTransmitterRecord())
-            For I = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(I) = CallingId Then
-                    utX = RpXML
-                Else
-                    State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(I), "")
-                    If State = cEnum.OpenCoResults.AlreadyOpen Or State = cEnum.OpenCoResults.Opened Then
-                        q = New MaWageReport()
-                        q.SetDates(PeriodStart, PeriodEnd)
-                        q.BuildWageXml()
-                        utX = q.RpXML
+            If Me.OpenOutputFile Then
+                Call Me.WriteRecord(BuildMaTransmitterRecord())
+                For I = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(I) = CallingId Then
+                        utX = RpXML
                     Else
-                        Continue For
+                        State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(I), "")
+                        If State = cEnum.OpenCoResults.AlreadyOpen Or State = cEnum.OpenCoResults.Opened Then
+                            q = New MaWageReport()
+                            q.SetDates(PeriodStart, PeriodEnd)
+                            q.BuildWageXml()
+                            utX = q.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                'This Section Builds the SA (Company) String
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(utX.SelectSingleNode("//Company/Name").InnerText)
-                Call Me.WriteRecord(Me.BuildMaEmployerRecord(utX))
-                TotalCompanies += 1
+                    'This Section Builds the SA (Company) String
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(utX.SelectSingleNode("//Company/Name").InnerText)
+                    Call Me.WriteRecord(Me.BuildMaEmployerRecord(utX))
+                    TotalCompanies += 1
 
-                ReservedCounter = 0
-                For nPNo = 1 To CType(utX.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
-                    For Each P In utX.SelectNodes("//Page[@Number=" & nPNo & "]/Employee")
-                        'This Section Builds the SE (Employee) String
-                        Call Me.WriteRecord(Me.BuildMaEmployeeRecord(utX, P))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    ReservedCounter = 0
+                    For nPNo = 1 To CType(utX.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
+                        For Each P In utX.SelectNodes("//Page[@Number=" & nPNo & "]/Employee")
+                            'This Section Builds the SE (Employee) String
+                            Call Me.WriteRecord(Me.BuildMaEmployeeRecord(utX, P))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    Call Me.WriteRecord(Me.BuildMaEmployerTotalRecord(utX))
+                    ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
                 Next
-                Call Me.WriteRecord(Me.BuildMaEmployerTotalRecord(utX))
-                ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
-            Next
-            Call Me.WriteRecord(Me.BuildMaFinalRecord(utX))
-        End If
+                Call Me.WriteRecord(Me.BuildMaFinalRecord(utX))
+            End If
 
         Finally
-        CloseFile(CallingId, False)
+            CloseFile(CallingId, False)
         End Try
     End Sub
 
@@ -470,57 +470,57 @@ Friend Class MarylandUiWages
         Dim q As MarylandOuiReport
         Dim nPNo As Integer
         Try
-        If Me.OpenOutputFile Then
+            If Me.OpenOutputFile Then
 
-            'Write XML Transmittal Companies Section
-            nXTCoEl = RpXML.CreateElement("TransmittalCompanies")
+                'Write XML Transmittal Companies Section
+                nXTCoEl = RpXML.CreateElement("TransmittalCompanies")
 
-            For I = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(I) = CallingId Then  'Add Current Client to string stream
-                    utX = RpXML
-                Else
-                    State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(I), "")
-                    If State = cEnum.OpenCoResults.AlreadyOpen Or State = cEnum.OpenCoResults.Opened Then
-                        q = New MarylandOuiReport()
-                        q.SetDates(PeriodStart, PeriodEnd)
-                        q.BuildReportData()
-                        utX = q.RpXML
+                For I = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(I) = CallingId Then  'Add Current Client to string stream
+                        utX = RpXML
                     Else
-                        Continue For
+                        State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(I), "")
+                        If State = cEnum.OpenCoResults.AlreadyOpen Or State = cEnum.OpenCoResults.Opened Then
+                            q = New MarylandOuiReport()
+                            q.SetDates(PeriodStart, PeriodEnd)
+                            q.BuildReportData()
+                            utX = q.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                'Write Transmittal Company Entry to XML
-                nCoEl = RpXML.CreateElement("Company")
+                    'Write Transmittal Company Entry to XML
+                    nCoEl = RpXML.CreateElement("Company")
 
-                nSubEl = RpXML.CreateElement("Name")
-                nSubEl.InnerText = utX.SelectSingleNode("//Company/Name").InnerText
-                nCoEl.AppendChild(nSubEl)
+                    nSubEl = RpXML.CreateElement("Name")
+                    nSubEl.InnerText = utX.SelectSingleNode("//Company/Name").InnerText
+                    nCoEl.AppendChild(nSubEl)
 
-                nSubEl = RpXML.CreateElement("Account")
-                nSubEl.InnerText = utX.SelectSingleNode("//Company/StateAccountUI").InnerText
-                nCoEl.AppendChild(nSubEl)
+                    nSubEl = RpXML.CreateElement("Account")
+                    nSubEl.InnerText = utX.SelectSingleNode("//Company/StateAccountUI").InnerText
+                    nCoEl.AppendChild(nSubEl)
 
-                nXTCoEl.AppendChild(nCoEl)
+                    nXTCoEl.AppendChild(nCoEl)
 
-                ' The counter restarts for each company, so the log shows one count per company.
-                ReservedCounter = 0
-                For nPNo = 1 To CType(utX.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
-                    For Each nCoNd In utX.SelectNodes("//Page[@Number=" & nPNo & "]/Employee")
-                        'This Section Builds the SD (Employee) String
+                    ' The counter restarts for each company, so the log shows one count per company.
+                    ReservedCounter = 0
+                    For nPNo = 1 To CType(utX.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
+                        For Each nCoNd In utX.SelectNodes("//Page[@Number=" & nPNo & "]/Employee")
+                            'This Section Builds the SD (Employee) String
 
-                        Call Me.WriteRecord(Me.BuildMdEmployeeRecord(utX, nCoNd))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                            Call Me.WriteRecord(Me.BuildMdEmployeeRecord(utX, nCoNd))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
                 Next
-                ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
-            Next
-            ' The company list is attached only after every company is processed, and only when
-            ' the output file opened.
-            RpXML.DocumentElement.AppendChild(nXTCoEl)
-        End If
+                ' The company list is attached only after every company is processed, and only when
+                ' the output file opened.
+                RpXML.DocumentElement.AppendChild(nXTCoEl)
+            End If
         Finally
-        CloseFile(CallingId, False)
+            CloseFile(CallingId, False)
         End Try
     End Sub
 
@@ -579,54 +579,54 @@ Friend Class MaineUiWages
         Dim q As MaineForm941C1Report
         Dim nPNo As Integer
         Try
-        If Me.OpenOutputFile Then
-            Call Me.WriteRecord(BuildTransmitterRecord())
-            Call Me.WriteRecord(BuildFileHeaderRecordB())
+            If Me.OpenOutputFile Then
+                Call Me.WriteRecord(BuildTransmitterRecord())
+                Call Me.WriteRecord(BuildFileHeaderRecordB())
 
-            For I = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(I) = CallingId Then  'Add Current Client to string stream
-                    utX = RpXML
-                Else
-                    State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(I), "")
-                    If State = cEnum.OpenCoResults.AlreadyOpen Or State = cEnum.OpenCoResults.Opened Then
-                        q = New MaineForm941C1Report()
-                        q.SetDates(PeriodStart, PeriodEnd)
-                        q.BuildReportData()
-                        utX = q.RpXML
+                For I = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(I) = CallingId Then  'Add Current Client to string stream
+                        utX = RpXML
                     Else
-                        Continue For
+                        State = clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(I), "")
+                        If State = cEnum.OpenCoResults.AlreadyOpen Or State = cEnum.OpenCoResults.Opened Then
+                            q = New MaineForm941C1Report()
+                            q.SetDates(PeriodStart, PeriodEnd)
+                            q.BuildReportData()
+                            utX = q.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                'This Section Builds the SA (Company) String
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(utX.SelectSingleNode("//Company/Name").InnerText)
-                Call Me.WriteRecord(Me.BuildMeEmployerRecord(utX))
-                TotalCompanies += 1
+                    'This Section Builds the SA (Company) String
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(utX.SelectSingleNode("//Company/Name").InnerText)
+                    Call Me.WriteRecord(Me.BuildMeEmployerRecord(utX))
+                    TotalCompanies += 1
 
-                ReservedCounter = 0
-                ' The loop starts at page 3, so employees on pages 1 and 2 produce no records.
-                For nPNo = 3 To CType(utX.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
-                    For Each P In utX.SelectNodes("//Page[@Number=" & nPNo & "]/Employee")
-                        'This Section Builds the SE (Employee) String
-                        Call Me.WriteRecord(Me.BuildMeEmployeeRecord(utX, P))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    ReservedCounter = 0
+                    ' The loop starts at page 3, so employees on pages 1 and 2 produce no records.
+                    For nPNo = 3 To CType(utX.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
+                        For Each P In utX.SelectNodes("//Page[@Number=" & nPNo & "]/Employee")
+                            'This Section Builds the SE (Employee) String
+                            Call Me.WriteRecord(Me.BuildMeEmployeeRecord(utX, P))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    Call Me.WriteRecord(Me.BuildMeEmployerTotalRecord(utX))
+                    ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
+
+                    ' Schedule 1 records follow the company's total record only when IncludeSchedule1
+                    ' converts to True.
+                    If CBool(utX.SelectSingleNode("//IncludeSchedule1").InnerText) Then
+                        Call Me.WriteSchedule1Records(utX)
+                    End If
                 Next
-                Call Me.WriteRecord(Me.BuildMeEmployerTotalRecord(utX))
-                ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
 
-                ' Schedule 1 records follow the company's total record only when IncludeSchedule1
-                ' converts to True.
-                If CBool(utX.SelectSingleNode("//IncludeSchedule1").InnerText) Then
-                    Call Me.WriteSchedule1Records(utX)
-                End If
-            Next
-
-            Call Me.WriteRecord(Me.BuildMeFinalRecord(utX))
-        End If
+                Call Me.WriteRecord(Me.BuildMeFinalRecord(utX))
+            End If
         Finally
-        CloseFile(CallingId, False)
+            CloseFile(CallingId, False)
         End Try
     End Sub
 

@@ -41,41 +41,41 @@ Inherits MagneticMediaReport
         Dim Xn As System.Xml.XmlNode
         Dim cReport As PaUc2FacsimileWageReport
         Try
-        If OpenOutputFile() Then
-            WriteRecord(BuildPaTransmitterRecord())
-            For i = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(i) = lnFileID Then
-                    XmlDoc = RptDoc    ' --- XmlDoc is set to RptDoc
-                Else
-                    IndivFileID = RenbeTix.clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(i), "")
-                    If IndivFileID = cEnum.OpenCoResults.Opened Or IndivFileID = cEnum.OpenCoResults.AlreadyOpen Then
-                        cReport = New PaUc2FacsimileWageReport()
-                        cReport.SetDates(PeriodStart, PeriodEnd)
-                        cReport.BuildOutputXml()
-                        XmlDoc = cReport.RpXML
+            If OpenOutputFile() Then
+                WriteRecord(BuildPaTransmitterRecord())
+                For i = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(i) = lnFileID Then
+                        XmlDoc = RptDoc    ' --- XmlDoc is set to RptDoc
                     Else
-                        Continue For
-                    End If
+                        IndivFileID = RenbeTix.clsCMain.OpenCompany(cEnum.OpenCoCaller.MagneticMedia, CompanyIds(i), "")
+                        If IndivFileID = cEnum.OpenCoResults.Opened Or IndivFileID = cEnum.OpenCoResults.AlreadyOpen Then
+                            cReport = New PaUc2FacsimileWageReport()
+                            cReport.SetDates(PeriodStart, PeriodEnd)
+                            cReport.BuildOutputXml()
+                            XmlDoc = cReport.RpXML
+                        Else
+                            Continue For
+                        End If
 
-                End If
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(XmlDoc.SelectSingleNode("//Company/Name").InnerText)
-                WriteRecord(BuildEmployerRecord(XmlDoc))
-                TotalCompanies += 1
-                ReservedCounter = 0
-                For j As Integer = 1 To CType(XmlDoc.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
-                    For Each xn In XmlDoc.SelectNodes("//Page[@Number=" & j & "]/Employee")
-                        WriteRecord(BuildEmployeeWageRecord(XmlDoc, xn)) '--- S record
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    End If
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(XmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                    WriteRecord(BuildEmployerRecord(XmlDoc))
+                    TotalCompanies += 1
+                    ReservedCounter = 0
+                    For j As Integer = 1 To CType(XmlDoc.SelectSingleNode("//WageList/LastPage").InnerText, Integer)
+                        For Each xn In XmlDoc.SelectNodes("//Page[@Number=" & j & "]/Employee")
+                            WriteRecord(BuildEmployeeWageRecord(XmlDoc, xn)) '--- S record
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
+                    WriteRecord(BuildEmployerTotalRecord(XmlDoc))
+                    ReportLogger.WriteLine("Total S Records (Employees): " & CStr(ReservedCounter))
                 Next
-                WriteRecord(BuildEmployerTotalRecord(XmlDoc))
-                ReportLogger.WriteLine("Total S Records (Employees): " & CStr(ReservedCounter))
-            Next
-        End If
+            End If
         Finally
-        CloseFile(lnFileID, False)
+            CloseFile(lnFileID, False)
         End Try
 
     End Sub

@@ -47,55 +47,55 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
 
         InitializeReport(oXML)
         Try
-        If OpenOutputFile() Then
+            If OpenOutputFile() Then
 
-            For li_baseLoop = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(li_baseLoop) = iCoID Then
-                    '------------------------------------------------
-                    'Build the W2 PR Info in xml format
-                    'If this is a parent company process the data from the file
-                    'Otherwise get the data and do it from scratch
-                    '-----------------------------------------------
-                    oOurXML = oXML
-                Else
-                    liCoID = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.DataExchange, CompanyIds(li_baseLoop), "")
-                    ' The XML is rebuilt only when OpenCompany reports Success or AlreadyOpen.
-                    If liCoID = RenbeTix.Support.cEnum.OpenCoResults.Success Or _
-                       liCoID = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Then
-                        oW2XML = New RiTx17QuarterlyReport
-                        oW2XML.SetDates(PeriodStart, PeriodEnd)
-                        oW2XML.BuildOutputXml()
-                        oOurXML = oW2XML.RpXML
+                For li_baseLoop = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(li_baseLoop) = iCoID Then
+                        '------------------------------------------------
+                        'Build the W2 PR Info in xml format
+                        'If this is a parent company process the data from the file
+                        'Otherwise get the data and do it from scratch
+                        '-----------------------------------------------
+                        oOurXML = oXML
                     Else
-                        Continue For
+                        liCoID = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.DataExchange, CompanyIds(li_baseLoop), "")
+                        ' The XML is rebuilt only when OpenCompany reports Success or AlreadyOpen.
+                        If liCoID = RenbeTix.Support.cEnum.OpenCoResults.Success Or _
+                           liCoID = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Then
+                            oW2XML = New RiTx17QuarterlyReport
+                            oW2XML.SetDates(PeriodStart, PeriodEnd)
+                            oW2XML.BuildOutputXml()
+                            oOurXML = oW2XML.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
 
-                ReportLogger.pvo("")
-                ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
-                WriteRecord(BuildCompanyRecord11(oOurXML))
-                TotalCompanies += 1
-                ' ReservedCounter counts the W records of the current company only. TotalEmployees
-                ' and TotalCompanies run across the whole file.
-                ReservedCounter = 0
+                    ReportLogger.pvo("")
+                    ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
+                    WriteRecord(BuildCompanyRecord11(oOurXML))
+                    TotalCompanies += 1
+                    ' ReservedCounter counts the W records of the current company only. TotalEmployees
+                    ' and TotalCompanies run across the whole file.
+                    ReservedCounter = 0
 
-                ' Employees go out page by page from 1 to LastPage, in document order within a
-                ' page. A LastPage of 0 writes no W records, and a non-numeric LastPage makes CInt
-                ' throw.
-                For li_ptr = 1 To CInt(oOurXML.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each oEmpNode In oOurXML.SelectNodes("//Page[@Number=" & li_ptr & "]/Employee")
-                        WriteRecord(fs_Individuals(oOurXML, oEmpNode))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
-                    Next oEmpNode
+                    ' Employees go out page by page from 1 to LastPage, in document order within a
+                    ' page. A LastPage of 0 writes no W records, and a non-numeric LastPage makes CInt
+                    ' throw.
+                    For li_ptr = 1 To CInt(oOurXML.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each oEmpNode In oOurXML.SelectNodes("//Page[@Number=" & li_ptr & "]/Employee")
+                            WriteRecord(fs_Individuals(oOurXML, oEmpNode))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next oEmpNode
+                    Next
+
                 Next
 
-            Next
-
-        End If
+            End If
 
         Finally
-        CloseFile(iCoID, False)
+            CloseFile(iCoID, False)
         End Try
 
     End Sub

@@ -45,57 +45,57 @@ Friend Class ScWageExporter : Inherits MagneticMediaReport
 
         InitializeReport(oXML)
         Try
-        If OpenOutputFile() Then
-            ' The transmitter record must go out once, before any company record.
-            WriteRecord(fs_TransmitterST())
+            If OpenOutputFile() Then
+                ' The transmitter record must go out once, before any company record.
+                WriteRecord(fs_TransmitterST())
 
-            For li_baseLoop = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(li_baseLoop) = iCoID Then
-                    '------------------------------------------------
-                    'Build the W2 PR Info in xml format
-                    'If this is a parent company process the data from the file
-                    'Otherwise get the data and do it from scratch
-                    '-----------------------------------------------
-                    oOurXML = oXML
-                Else
-                    liCoID = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.DataExchange, CompanyIds(li_baseLoop), "")
-                    If liCoID = RenbeTix.Support.cEnum.OpenCoResults.Success Or _
-                       liCoID = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Then
-                        oW2XML = New ScUce120Report
-                        oW2XML.SetDates(PeriodStart, PeriodEnd)
-                        oW2XML.BuildXml()
-                        oOurXML = oW2XML.RpXML
+                For li_baseLoop = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(li_baseLoop) = iCoID Then
+                        '------------------------------------------------
+                        'Build the W2 PR Info in xml format
+                        'If this is a parent company process the data from the file
+                        'Otherwise get the data and do it from scratch
+                        '-----------------------------------------------
+                        oOurXML = oXML
                     Else
-                        Continue For
+                        liCoID = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.DataExchange, CompanyIds(li_baseLoop), "")
+                        If liCoID = RenbeTix.Support.cEnum.OpenCoResults.Success Or _
+                           liCoID = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Then
+                            oW2XML = New ScUce120Report
+                            oW2XML.SetDates(PeriodStart, PeriodEnd)
+                            oW2XML.BuildXml()
+                            oOurXML = oW2XML.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
 
-                ReportLogger.pvo("")
-                ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
-                WriteRecord(fs_StateUI(oOurXML))
-                TotalCompanies += 1
-                ReservedCounter = 0
+                    ReportLogger.pvo("")
+                    ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
+                    WriteRecord(fs_StateUI(oOurXML))
+                    TotalCompanies += 1
+                    ReservedCounter = 0
 
-                ' Pages run from 1 to LastPage, so a LastPage of 0 writes only the company and
-                ' total records.
-                For li_ptr = 1 To CInt(oOurXML.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each oEmpNode In oOurXML.SelectNodes("//Page[@Number=" & li_ptr & "]/Employee")
-                        WriteRecord(fs_Individuals(oOurXML, oEmpNode))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
-                    Next oEmpNode
+                    ' Pages run from 1 to LastPage, so a LastPage of 0 writes only the company and
+                    ' total records.
+                    For li_ptr = 1 To CInt(oOurXML.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each oEmpNode In oOurXML.SelectNodes("//Page[@Number=" & li_ptr & "]/Employee")
+                            WriteRecord(fs_Individuals(oOurXML, oEmpNode))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next oEmpNode
+                    Next
+                    WriteRecord(fs_Totals(oOurXML))
+                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                 Next
-                WriteRecord(fs_Totals(oOurXML))
-                ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-            Next
-            ' Uses oOurXML as it stands after the loop, that is, the XML of the last company
-            ' processed.
-            WriteRecord(fs_Transmitter(oOurXML))
+                ' Uses oOurXML as it stands after the loop, that is, the XML of the last company
+                ' processed.
+                WriteRecord(fs_Transmitter(oOurXML))
 
-        End If
+            End If
 
         Finally
-        CloseFile(iCoID, False)
+            CloseFile(iCoID, False)
         End Try
 
     End Sub

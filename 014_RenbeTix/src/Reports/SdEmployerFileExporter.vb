@@ -44,51 +44,51 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
 
         InitializeReport(oXML)
         Try
-        If OpenOutputFile() Then
+            If OpenOutputFile() Then
 
-            For li_baseLoop = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(li_baseLoop) = iCoID Then
-                    '------------------------------------------------
-                    'Build the W2 PR Info in xml format
-                    'If this is a parent company process the data from the file
-                    'Otherwise get the data and do it from scratch
-                    '-----------------------------------------------
-                    oOurXML = oXML
-                Else
-                    liCoID = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.DataExchange, CompanyIds(li_baseLoop), "")
-                    If liCoID = RenbeTix.Support.cEnum.OpenCoResults.Success Or _
-                       liCoID = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Then
-                        oW2XML = New SdUid21Report
-                        oW2XML.SetDates(PeriodStart, PeriodEnd)
-                        oW2XML.BuildXml()
-                        oOurXML = oW2XML.RpXML
+                For li_baseLoop = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(li_baseLoop) = iCoID Then
+                        '------------------------------------------------
+                        'Build the W2 PR Info in xml format
+                        'If this is a parent company process the data from the file
+                        'Otherwise get the data and do it from scratch
+                        '-----------------------------------------------
+                        oOurXML = oXML
                     Else
-                        Continue For
+                        liCoID = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.DataExchange, CompanyIds(li_baseLoop), "")
+                        If liCoID = RenbeTix.Support.cEnum.OpenCoResults.Success Or _
+                           liCoID = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Then
+                            oW2XML = New SdUid21Report
+                            oW2XML.SetDates(PeriodStart, PeriodEnd)
+                            oW2XML.BuildXml()
+                            oOurXML = oW2XML.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
 
-                ReportLogger.pvo("")
-                ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
-                WriteRecord(BuildCompanyRecord13(oOurXML))
-                TotalCompanies += 1
-                ReservedCounter = 0
+                    ReportLogger.pvo("")
+                    ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
+                    WriteRecord(BuildCompanyRecord13(oOurXML))
+                    TotalCompanies += 1
+                    ReservedCounter = 0
 
-                For li_ptr = 1 To CInt(oOurXML.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each oEmpNode In oOurXML.SelectNodes("//Page[@Number=" & li_ptr & "]/Employee")
-                        WriteRecord(fs_Individuals(oOurXML, oEmpNode))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
-                    Next oEmpNode
+                    For li_ptr = 1 To CInt(oOurXML.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each oEmpNode In oOurXML.SelectNodes("//Page[@Number=" & li_ptr & "]/Employee")
+                            WriteRecord(fs_Individuals(oOurXML, oEmpNode))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next oEmpNode
+                    Next
+                    ' Logs the S record count for this company only, because ReservedCounter is reset
+                    ' per company.
+                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                 Next
-                ' Logs the S record count for this company only, because ReservedCounter is reset
-                ' per company.
-                ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-            Next
 
-        End If
+            End If
 
         Finally
-        CloseFile(iCoID, False)
+            CloseFile(iCoID, False)
         End Try
 
     End Sub

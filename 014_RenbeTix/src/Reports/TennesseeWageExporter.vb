@@ -43,54 +43,54 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
 
         InitializeReport(oXML)
         Try
-        If OpenOutputFile() Then
-            ' The transmitter record must be written once, before any company.
-            WriteRecord(fs_TransmitterMB())
+            If OpenOutputFile() Then
+                ' The transmitter record must be written once, before any company.
+                WriteRecord(fs_TransmitterMB())
 
-            For li_baseLoop = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(li_baseLoop) = iCoID Then
-                    '------------------------------------------------
-                    'Build the W2 PR Info in xml format
-                    'If this is a parent company process the data from the file
-                    'Otherwise get the data and do it from scratch
-                    '-----------------------------------------------
-                    oOurXML = oXML
-                Else
-                    liCoID = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.DataExchange, CompanyIds(li_baseLoop), "")
-                    If liCoID = RenbeTix.Support.cEnum.OpenCoResults.Success Or _
-                       liCoID = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Then
-                        oW2XML = New TnLb0456Report
-                        oW2XML.SetDates(PeriodStart, PeriodEnd)
-                        oW2XML.BuildXml()
-                        oOurXML = oW2XML.RpXML
+                For li_baseLoop = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(li_baseLoop) = iCoID Then
+                        '------------------------------------------------
+                        'Build the W2 PR Info in xml format
+                        'If this is a parent company process the data from the file
+                        'Otherwise get the data and do it from scratch
+                        '-----------------------------------------------
+                        oOurXML = oXML
                     Else
-                        Continue For
+                        liCoID = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.DataExchange, CompanyIds(li_baseLoop), "")
+                        If liCoID = RenbeTix.Support.cEnum.OpenCoResults.Success Or _
+                           liCoID = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Then
+                            oW2XML = New TnLb0456Report
+                            oW2XML.SetDates(PeriodStart, PeriodEnd)
+                            oW2XML.BuildXml()
+                            oOurXML = oW2XML.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
 
-                ReportLogger.pvo("")
-                ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
-                WriteRecord(fs_StateUI(oOurXML))
-                TotalCompanies += 1
-                ReservedCounter = 0
+                    ReportLogger.pvo("")
+                    ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
+                    WriteRecord(fs_StateUI(oOurXML))
+                    TotalCompanies += 1
+                    ReservedCounter = 0
 
-                For li_ptr = 1 To CInt(oOurXML.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each oEmpNode In oOurXML.SelectNodes("//Page[@Number=" & li_ptr & "]/Employee")
-                        WriteRecord(fs_Individuals(oOurXML, oEmpNode))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
-                    Next oEmpNode
+                    For li_ptr = 1 To CInt(oOurXML.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each oEmpNode In oOurXML.SelectNodes("//Page[@Number=" & li_ptr & "]/Employee")
+                            WriteRecord(fs_Individuals(oOurXML, oEmpNode))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next oEmpNode
+                    Next
+                    WriteRecord(fs_Totals(oOurXML))
+                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                 Next
-                WriteRecord(fs_Totals(oOurXML))
-                ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-            Next
-            ' Built from the XML of the last company processed.
-            WriteRecord(fs_Transmitter(oOurXML))
+                ' Built from the XML of the last company processed.
+                WriteRecord(fs_Transmitter(oOurXML))
 
-        End If
+            End If
 
         Finally
-        CloseFile(iCoID, True)
+            CloseFile(iCoID, True)
         End Try
 
     End Sub

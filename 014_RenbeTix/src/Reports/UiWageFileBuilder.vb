@@ -53,71 +53,71 @@ Friend Class UiWageFileBuilder     'GAUCT
 		'Check State File Exists
 		'S & L Records
 		Try
-		If OpenOutputFile() = True Then
+			If OpenOutputFile() = True Then
 
-			' Collects each company's name, account and FEIN. The list is attached to doc only
-			' when the output file opened.
-			companiesEl = doc.CreateElement("TransmittalCompanies")
+				' Collects each company's name, account and FEIN. The list is attached to doc only
+				' when the output file opened.
+				companiesEl = doc.CreateElement("TransmittalCompanies")
 
-			For cnt = 0 To CompanyIds.GetUpperBound(0)
+				For cnt = 0 To CompanyIds.GetUpperBound(0)
 
-				If CompanyIds(cnt) = companyId Then
-					d0 = doc
-				Else
-					rlt = RenbeTix.clsCMain.OpenCompany( _
-						cEnum.OpenCoCaller.cMagneticMedia, _
-						CompanyIds(cnt), "")
-					If rlt = cEnum.OpenCoResults.UpdatingData Or _
-						rlt = cEnum.OpenCoResults.NewData Then
-
-						Dim report As New GaDol4NPartIReport
-						report.SetDates(PeriodStart, PeriodEnd)
-						report.BuildPartIXml()
-						d0 = report.RpXML
+					If CompanyIds(cnt) = companyId Then
+						d0 = doc
 					Else
-						Continue For
+						rlt = RenbeTix.clsCMain.OpenCompany( _
+							cEnum.OpenCoCaller.cMagneticMedia, _
+							CompanyIds(cnt), "")
+						If rlt = cEnum.OpenCoResults.UpdatingData Or _
+							rlt = cEnum.OpenCoResults.NewData Then
+
+							Dim report As New GaDol4NPartIReport
+							report.SetDates(PeriodStart, PeriodEnd)
+							report.BuildPartIXml()
+							d0 = report.RpXML
+						Else
+							Continue For
+						End If
 					End If
-				End If
 
-				ReportLogger.WriteLine("")
-				ReportLogger.WriteLine(d0.SelectSingleNode("//Company/Name").InnerText)
-				WriteRecord(BuildHeaderRecord(d0))
+					ReportLogger.WriteLine("")
+					ReportLogger.WriteLine(d0.SelectSingleNode("//Company/Name").InnerText)
+					WriteRecord(BuildHeaderRecord(d0))
 
-				TotalCompanies += 1
-				companyEl = doc.CreateElement("Company")
-				cn1 = doc.CreateElement("Name")
-				cn1.InnerText = d0.SelectSingleNode("//Company/Name").InnerText
-				companyEl.AppendChild(cn1)
-				cn1 = doc.CreateElement("Account")
-				cn1.InnerText = d0.SelectSingleNode("//Company/StateAccountUI").InnerText
-				companyEl.AppendChild(cn1)
-				cn1 = doc.CreateElement("FEIN")
-				cn1.InnerText = d0.SelectSingleNode("//Company/FEIN").InnerText
-				companyEl.AppendChild(cn1)
-				companiesEl.AppendChild(companyEl)
+					TotalCompanies += 1
+					companyEl = doc.CreateElement("Company")
+					cn1 = doc.CreateElement("Name")
+					cn1.InnerText = d0.SelectSingleNode("//Company/Name").InnerText
+					companyEl.AppendChild(cn1)
+					cn1 = doc.CreateElement("Account")
+					cn1.InnerText = d0.SelectSingleNode("//Company/StateAccountUI").InnerText
+					companyEl.AppendChild(cn1)
+					cn1 = doc.CreateElement("FEIN")
+					cn1.InnerText = d0.SelectSingleNode("//Company/FEIN").InnerText
+					companyEl.AppendChild(cn1)
+					companiesEl.AppendChild(companyEl)
 
-				' Reset for each company so that the logged count covers only this company.
-				' TotalEmployees keeps the running total.
-				ReservedCounter = 0
-				For ctr2 As Integer = 1 To CInt(d0.SelectSingleNode("//WageList/LastPage").InnerText)
-					For Each nxt In d0.SelectNodes("//Page[@Number=" & CStr(ctr2) & "]/Employee")
-						WriteRecord(BuildDetailRecord(d0, nxt))
-						ReservedCounter += 1
-						TotalEmployees += 1
+					' Reset for each company so that the logged count covers only this company.
+					' TotalEmployees keeps the running total.
+					ReservedCounter = 0
+					For ctr2 As Integer = 1 To CInt(d0.SelectSingleNode("//WageList/LastPage").InnerText)
+						For Each nxt In d0.SelectNodes("//Page[@Number=" & CStr(ctr2) & "]/Employee")
+							WriteRecord(BuildDetailRecord(d0, nxt))
+							ReservedCounter += 1
+							TotalEmployees += 1
+						Next
 					Next
+					ReportLogger.WriteLine("Total S Records (Employees): " & CStr(ReservedCounter))
+
 				Next
-				ReportLogger.WriteLine("Total S Records (Employees): " & CStr(ReservedCounter))
 
-			Next
+				' CloseFile below runs whether or not the output file opened.
+				doc.DocumentElement.AppendChild(companiesEl)
 
-			' CloseFile below runs whether or not the output file opened.
-			doc.DocumentElement.AppendChild(companiesEl)
-
-		End If
+			End If
 
 		Finally
-		'T Record
-		CloseFile(companyId, False)
+			'T Record
+			CloseFile(companyId, False)
 		End Try
 
 	End Sub

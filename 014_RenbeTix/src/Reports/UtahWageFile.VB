@@ -34,44 +34,44 @@ Friend Class UtahWageFile
         Dim companyXml As System.Xml.XmlDocument = Nothing
         Me.InitializeReport(reportXml)
         Try
-        If Me.OpenOutputFile() Then
-            For i = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(i) = companyId Then
-                    companyXml = reportXml
-                Else
-                    Dim result As OpenCoResults = RenbeTix.clsCMain.OpenCompany(OpenCoCaller.Compliance_UI, CompanyIds(i), "")
-                    If (result = OpenCoResults.Opened_NoExisting Or result = OpenCoResults.Opened_OpenExisting) Then
-                        Dim cRw As New UtUi3Report
-                        cRw.SetDates(PeriodStart, PeriodEnd)
-                        cRw.BuildXmlOutput()
-                        companyXml = cRw.RpXML
+            If Me.OpenOutputFile() Then
+                For i = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(i) = companyId Then
+                        companyXml = reportXml
                     Else
-                        Continue For
+                        Dim result As OpenCoResults = RenbeTix.clsCMain.OpenCompany(OpenCoCaller.Compliance_UI, CompanyIds(i), "")
+                        If (result = OpenCoResults.Opened_NoExisting Or result = OpenCoResults.Opened_OpenExisting) Then
+                            Dim cRw As New UtUi3Report
+                            cRw.SetDates(PeriodStart, PeriodEnd)
+                            cRw.BuildXmlOutput()
+                            companyXml = cRw.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(companyXml.SelectSingleNode("//Company/Name").InnerText)
-                Me.WriteRecord(Me.GetEmployerRecord(companyXml))
-                TotalCompanies += 1
-                ReservedCounter = 0
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(companyXml.SelectSingleNode("//Company/Name").InnerText)
+                    Me.WriteRecord(Me.GetEmployerRecord(companyXml))
+                    TotalCompanies += 1
+                    ReservedCounter = 0
 
-                Dim eltEmp As System.Xml.XmlNode
-                For intPage = 2 To CInt(companyXml.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each eltEmp In companyXml.SelectNodes("//Page[@Number=" & intPage & "]/Employee")
-                        Me.WriteRecord(Me.GetEmployeeRecord(companyXml, eltEmp))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    Dim eltEmp As System.Xml.XmlNode
+                    For intPage = 2 To CInt(companyXml.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each eltEmp In companyXml.SelectNodes("//Page[@Number=" & intPage & "]/Employee")
+                            Me.WriteRecord(Me.GetEmployeeRecord(companyXml, eltEmp))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
+
                     Next
-
+                    Me.WriteRecord(Me.GetEmployerTotalRecord(companyXml))
+                    ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
                 Next
-                Me.WriteRecord(Me.GetEmployerTotalRecord(companyXml))
-                ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
-            Next
 
-            Me.WriteRecord(Me.GetFinalRecord(companyXml))
-        End If
+                Me.WriteRecord(Me.GetFinalRecord(companyXml))
+            End If
         Finally
-        Me.CloseFile(companyId, False)
+            Me.CloseFile(companyId, False)
         End Try
     End Sub
 

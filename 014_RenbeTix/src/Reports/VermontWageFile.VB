@@ -29,40 +29,40 @@ Friend Class VermontWageFile
         Dim companyXml As System.Xml.XmlDocument = Nothing
         Me.InitializeReport(reportXml)
         Try
-        If Me.OpenOutputFile() Then
-            For i = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(i) = companyId Then
-                    companyXml = reportXml
-                Else
-                    Dim result As OpenCoResults = RenbeTix.clsCMain.OpenCompany(OpenCoCaller.Compliance_UI, CompanyIds(i), "")
-                    If (result = OpenCoResults.Opened_NoExisting Or result = OpenCoResults.Opened_OpenExisting) Then
-                        Dim cRw As New VtQuarterlyWageReport
-                        cRw.SetDates(PeriodStart, PeriodEnd)
-                        cRw.BuildVtReport()
-                        companyXml = cRw.RpXML
+            If Me.OpenOutputFile() Then
+                For i = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(i) = companyId Then
+                        companyXml = reportXml
                     Else
-                        Continue For
+                        Dim result As OpenCoResults = RenbeTix.clsCMain.OpenCompany(OpenCoCaller.Compliance_UI, CompanyIds(i), "")
+                        If (result = OpenCoResults.Opened_NoExisting Or result = OpenCoResults.Opened_OpenExisting) Then
+                            Dim cRw As New VtQuarterlyWageReport
+                            cRw.SetDates(PeriodStart, PeriodEnd)
+                            cRw.BuildVtReport()
+                            companyXml = cRw.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.WriteLine("")
-                ReportLogger.WriteLine(companyXml.SelectSingleNode("//Company/Name").InnerText)
-                TotalCompanies += 1
-                ReservedCounter = 0
-                Dim eltEmp As System.Xml.XmlNode
-                For intPage = 1 To CInt(companyXml.SelectSingleNode("//WageList/LastPage").InnerText)
-                    For Each eltEmp In companyXml.SelectNodes("//Page[@Number=" & intPage & "]/Employee")
-                        Me.WriteRecord(Me.GetEmployeeRecord(companyXml, eltEmp))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    ReportLogger.WriteLine("")
+                    ReportLogger.WriteLine(companyXml.SelectSingleNode("//Company/Name").InnerText)
+                    TotalCompanies += 1
+                    ReservedCounter = 0
+                    Dim eltEmp As System.Xml.XmlNode
+                    For intPage = 1 To CInt(companyXml.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For Each eltEmp In companyXml.SelectNodes("//Page[@Number=" & intPage & "]/Employee")
+                            Me.WriteRecord(Me.GetEmployeeRecord(companyXml, eltEmp))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
+
                     Next
 
+                    ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
                 Next
-
-                ReportLogger.WriteLine("Total S Records (Employees): " & ReservedCounter)
-            Next
-        End If
+            End If
         Finally
-        Me.CloseFile(companyId, False)
+            Me.CloseFile(companyId, False)
         End Try
     End Sub
 

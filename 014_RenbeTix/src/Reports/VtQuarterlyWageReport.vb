@@ -84,7 +84,7 @@ Class VtQuarterlyWageReport
     Private Sub OnSetupClick() Handles bf_Display.ClickSetup
 
         Using setupForm As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
-        If setupForm.ShowDialog() <> DialogResult.OK Then Exit Sub
+            If setupForm.ShowDialog() <> DialogResult.OK Then Exit Sub
         End Using
         FillVtScanLine()
         ShowDisplayWindow(False)

@@ -89,7 +89,7 @@ Class WaWageDetailReport
     Private Sub OnSetupClick() Handles bf_Display.ClickSetup
 
         Using setupForm As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
-        If setupForm.ShowDialog() <> DialogResult.OK Then Exit Sub
+            If setupForm.ShowDialog() <> DialogResult.OK Then Exit Sub
         End Using
         FillWaSummary()
         ShowDisplayWindow(False)

@@ -53,58 +53,58 @@ Friend Class WashingtonUiReport
 
         InitializeReport(d)
         Try
-        If OpenOutputFile() Then
-            ' These two file-level records are written once, before any company data.
-            WriteRecord(BuildFileDefRecord(d))
-            WriteRecord(BuildEmployerRecord())
+            If OpenOutputFile() Then
+                ' These two file-level records are written once, before any company data.
+                WriteRecord(BuildFileDefRecord(d))
+                WriteRecord(BuildEmployerRecord())
 
-            For i = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(i) = CmId Then
-                    r = d
-                Else
-                    ra = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.isRepWriteXML, CompanyIds(i), "")
-                    ' Only these two results produce a new document for this company.
-                    If ra = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Or ra = RenbeTix.Support.cEnum.OpenCoResults.OpenedOK Then
-                        uiRepXML = New WaWageDetailReport
-                        uiRepXML.SetDates(PeriodStart, PeriodEnd)
-                        uiRepXML.BuildWaReport()
-                        r = uiRepXML.RpXML
+                For i = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(i) = CmId Then
+                        r = d
                     Else
-                        Continue For
+                        ra = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.isRepWriteXML, CompanyIds(i), "")
+                        ' Only these two results produce a new document for this company.
+                        If ra = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Or ra = RenbeTix.Support.cEnum.OpenCoResults.OpenedOK Then
+                            uiRepXML = New WaWageDetailReport
+                            uiRepXML.SetDates(PeriodStart, PeriodEnd)
+                            uiRepXML.BuildWaReport()
+                            r = uiRepXML.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.Write("")
-                ' SelectSingleNode returns Nothing when the node is missing, so a document without
-                ' //Company/Name raises a null reference here.
-                ReportLogger.Write(r.SelectSingleNode("//Company/Name").InnerText)
-                ' WRITE OUT D2
-                WriteRecord(BuildStartEmployerRecord(r))
-                ' TotalCompanies, TotalEmployees and the Reserved totals keep running across all
-                ' companies. They are written only in the final record.
-                TotalCompanies += 1 '(COUNT FOR BOTTOM OF FILE RECORD)
-                ' Counts one company's employees, and is used only for the log line below.
-                ReservedCounter = 0
-                ' Employees are written page by page, from 1 to LastPage. A LastPage of 0 writes
-                ' no employee records.
-                For p As Integer = 1 To CInt(r.SelectSingleNode("//WageList/LastPage").InnerText) '//LastPage
-                    ' The leading // searches the whole document r.
-                    For Each nRs In r.SelectNodes("//Page[@Number=" & p & "]/Employee")
-                        WriteRecord(UIPerEmployeeRecord(r, nRs))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    ReportLogger.Write("")
+                    ' SelectSingleNode returns Nothing when the node is missing, so a document without
+                    ' //Company/Name raises a null reference here.
+                    ReportLogger.Write(r.SelectSingleNode("//Company/Name").InnerText)
+                    ' WRITE OUT D2
+                    WriteRecord(BuildStartEmployerRecord(r))
+                    ' TotalCompanies, TotalEmployees and the Reserved totals keep running across all
+                    ' companies. They are written only in the final record.
+                    TotalCompanies += 1 '(COUNT FOR BOTTOM OF FILE RECORD)
+                    ' Counts one company's employees, and is used only for the log line below.
+                    ReservedCounter = 0
+                    ' Employees are written page by page, from 1 to LastPage. A LastPage of 0 writes
+                    ' no employee records.
+                    For p As Integer = 1 To CInt(r.SelectSingleNode("//WageList/LastPage").InnerText) '//LastPage
+                        ' The leading // searches the whole document r.
+                        For Each nRs In r.SelectNodes("//Page[@Number=" & p & "]/Employee")
+                            WriteRecord(UIPerEmployeeRecord(r, nRs))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
-                Next
 
-                '   Write Quarter Total Record
-                WriteRecord(BuildEndEmployerRecord(r))
-                ReportLogger.Write("Total S Records (Employees): " & ReservedCounter)
-            Next
-            '   MAKE the final Total record for UI
-            WriteRecord(BuildFinalTotalEmployerRecord(r))
-        End If
+                    '   Write Quarter Total Record
+                    WriteRecord(BuildEndEmployerRecord(r))
+                    ReportLogger.Write("Total S Records (Employees): " & ReservedCounter)
+                Next
+                '   MAKE the final Total record for UI
+                WriteRecord(BuildFinalTotalEmployerRecord(r))
+            End If
         Finally
-        ' Runs even when OpenOutputFile fails.
-        CloseFile(CmId, False)
+            ' Runs even when OpenOutputFile fails.
+            CloseFile(CmId, False)
         End Try
     End Sub
 

@@ -39,49 +39,49 @@ Friend Class WestVirginiaUiReport
 
         InitializeReport(d)
         Try
-        If OpenOutputFile() Then
-            WriteRecord(BuildFileDefRecord())
-            WriteRecord(BuildUIStartRecord())
+            If OpenOutputFile() Then
+                WriteRecord(BuildFileDefRecord())
+                WriteRecord(BuildUIStartRecord())
 
-            For i = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(i) = CmId Then
-                    r = d
-                Else
-                    ra = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.isRepWriteXML, CompanyIds(i), "")
-                    If ra = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Or ra = RenbeTix.Support.cEnum.OpenCoResults.OpenedOK Then
-                        uiRepXML = New WestVirginiaUcReport
-                        uiRepXML.SetDates(PeriodStart, PeriodEnd)
-                        uiRepXML.BuildReportData()
-                        r = uiRepXML.RpXML
+                For i = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(i) = CmId Then
+                        r = d
                     Else
-                        Continue For
+                        ra = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.isRepWriteXML, CompanyIds(i), "")
+                        If ra = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Or ra = RenbeTix.Support.cEnum.OpenCoResults.OpenedOK Then
+                            uiRepXML = New WestVirginiaUcReport
+                            uiRepXML.SetDates(PeriodStart, PeriodEnd)
+                            uiRepXML.BuildReportData()
+                            r = uiRepXML.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.Write("")
-                ReportLogger.Write(r.SelectSingleNode("//Company/Name").InnerText)
-                ' WRITE OUT D2
-                WriteRecord(BuildStartEmployerRecord(r))
-                TotalCompanies += 1 '(COUNT FOR BOTTOM OF FILE RECORD)
-                ReservedCounter = 0
+                    ReportLogger.Write("")
+                    ReportLogger.Write(r.SelectSingleNode("//Company/Name").InnerText)
+                    ' WRITE OUT D2
+                    WriteRecord(BuildStartEmployerRecord(r))
+                    TotalCompanies += 1 '(COUNT FOR BOTTOM OF FILE RECORD)
+                    ReservedCounter = 0
 
 
-                For p As Integer = 1 To CInt(r.SelectSingleNode("//WageList/LastPage").InnerText) '//LastPage
-                    For Each nRs In r.SelectNodes("//Page[@Number=" & p & "]/Employee")
-                        WriteRecord(UIDetail(r, nRs))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    For p As Integer = 1 To CInt(r.SelectSingleNode("//WageList/LastPage").InnerText) '//LastPage
+                        For Each nRs In r.SelectNodes("//Page[@Number=" & p & "]/Employee")
+                            WriteRecord(UIDetail(r, nRs))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
-                Next
 
-                ' Write Employer Total Record
-                WriteRecord(UIETotal(r))
-                ReportLogger.Write("Total S Records (Employees): " & ReservedCounter)
-            Next
-            ' Write UI Total Record
-            WriteRecord(UITTotal(r))
-        End If
+                    ' Write Employer Total Record
+                    WriteRecord(UIETotal(r))
+                    ReportLogger.Write("Total S Records (Employees): " & ReservedCounter)
+                Next
+                ' Write UI Total Record
+                WriteRecord(UITTotal(r))
+            End If
         Finally
-        CloseFile(CmId, False)
+            CloseFile(CmId, False)
         End Try
     End Sub
 

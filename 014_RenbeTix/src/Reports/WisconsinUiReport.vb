@@ -49,43 +49,43 @@ Friend Class WisconsinUiReport
 
         InitializeReport(d)
         Try
-        If OpenOutputFile() Then
-            ' The same per-company flow as the Washington file, but no record is written after the
-            ' employees.
-            For i = 0 To CompanyIds.GetUpperBound(0)
-                If CompanyIds(i) = CmId Then
-                    r = d
-                Else
-                    ra = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.isRepWriteXML, CompanyIds(i), "")
-                    If ra = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Or ra = RenbeTix.Support.cEnum.OpenCoResults.OpenedOK Then
-                        uiRepXML = New WisconsinUcReport
-                        uiRepXML.SetDates(PeriodStart, PeriodEnd)
-                        uiRepXML.BuildReportData()
-                        r = uiRepXML.RpXML
+            If OpenOutputFile() Then
+                ' The same per-company flow as the Washington file, but no record is written after the
+                ' employees.
+                For i = 0 To CompanyIds.GetUpperBound(0)
+                    If CompanyIds(i) = CmId Then
+                        r = d
                     Else
-                        Continue For
+                        ra = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.isRepWriteXML, CompanyIds(i), "")
+                        If ra = RenbeTix.Support.cEnum.OpenCoResults.AlreadyOpen Or ra = RenbeTix.Support.cEnum.OpenCoResults.OpenedOK Then
+                            uiRepXML = New WisconsinUcReport
+                            uiRepXML.SetDates(PeriodStart, PeriodEnd)
+                            uiRepXML.BuildReportData()
+                            r = uiRepXML.RpXML
+                        Else
+                            Continue For
+                        End If
                     End If
-                End If
-                ReportLogger.Write("")
-                ReportLogger.Write(r.SelectSingleNode("//Company/Name").InnerText)
-                ' WRITE OUT D2
-                WriteRecord(BuildUIStartRecord(r))
-                TotalCompanies += 1 '(COUNT FOR BOTTOM OF FILE RECORD)
-                ReservedCounter = 0
+                    ReportLogger.Write("")
+                    ReportLogger.Write(r.SelectSingleNode("//Company/Name").InnerText)
+                    ' WRITE OUT D2
+                    WriteRecord(BuildUIStartRecord(r))
+                    TotalCompanies += 1 '(COUNT FOR BOTTOM OF FILE RECORD)
+                    ReservedCounter = 0
 
 
-                For p As Integer = 1 To CInt(r.SelectSingleNode("//WageList/LastPage").InnerText) '//LastPage
-                    For Each nRs In r.SelectNodes("//Page[@Number=" & p & "]/Employee")
-                        WriteRecord(UIDetail(r, nRs))
-                        ReservedCounter += 1
-                        TotalEmployees += 1
+                    For p As Integer = 1 To CInt(r.SelectSingleNode("//WageList/LastPage").InnerText) '//LastPage
+                        For Each nRs In r.SelectNodes("//Page[@Number=" & p & "]/Employee")
+                            WriteRecord(UIDetail(r, nRs))
+                            ReservedCounter += 1
+                            TotalEmployees += 1
+                        Next
                     Next
-                Next
 
-            Next
-        End If
+                Next
+            End If
         Finally
-        CloseFile(CmId, False)
+            CloseFile(CmId, False)
         End Try
 
     End Sub

@@ -71,57 +71,57 @@ Namespace Reports
             Dim xmlDoc As Xml.XmlDocument = Nothing
             Me.InitializeReport(reportXml)
             Try
-            If Me.OpenOutputFile() Then
-                Me.WriteRecord(Me.BuildTransmitterRecord())
-                Me.WriteRecord(Me.BuildIlFileHeader())
-                ' Each company adds one company record, its employee records in page order, then
-                ' its contribution record. The company whose id matches companyId uses reportXml
-                ' as given. Every other company is opened and its document rebuilt for the same
-                ' PeriodStart and PeriodEnd.
-                For i = 0 To CompanyIds.GetUpperBound(0)
-                    If CompanyIds(i) = companyId Then
-                        xmlDoc = reportXml
-                    Else
-                        oResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.Print_ProcessRpt, CompanyIds(i), "")
-                        If oResult = cEnum.OpenCoResults.AlreadyOpen Or oResult = cEnum.OpenCoResults.Opened Then
-                            Dim oMP As New IllinoisUi340Report
-                            oMP.SetDates(PeriodStart, PeriodEnd)
-                            oMP.BuildIllinoisUi340Document()
-                            xmlDoc = oMP.RpXML
-
+                If Me.OpenOutputFile() Then
+                    Me.WriteRecord(Me.BuildTransmitterRecord())
+                    Me.WriteRecord(Me.BuildIlFileHeader())
+                    ' Each company adds one company record, its employee records in page order, then
+                    ' its contribution record. The company whose id matches companyId uses reportXml
+                    ' as given. Every other company is opened and its document rebuilt for the same
+                    ' PeriodStart and PeriodEnd.
+                    For i = 0 To CompanyIds.GetUpperBound(0)
+                        If CompanyIds(i) = companyId Then
+                            xmlDoc = reportXml
                         Else
-                            Continue For
+                            oResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.Print_ProcessRpt, CompanyIds(i), "")
+                            If oResult = cEnum.OpenCoResults.AlreadyOpen Or oResult = cEnum.OpenCoResults.Opened Then
+                                Dim oMP As New IllinoisUi340Report
+                                oMP.SetDates(PeriodStart, PeriodEnd)
+                                oMP.BuildIllinoisUi340Document()
+                                xmlDoc = oMP.RpXML
+
+                            Else
+                                Continue For
+                            End If
                         End If
-                    End If
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
-                    Me.WriteRecord(Me.BuildIlCompanyRecord(xmlDoc))
-                    TotalCompanies += 1
-                    ' ReservedCounter counts one company's employees for the log line only. The
-                    ' file totals are kept in TotalEmployees.
-                    ReservedCounter = 0
-                    Dim pg As Integer
-                    Dim oNode As Xml.XmlNode
-                    ' Pages are numbered from 1. A LastPage of 0 writes no employee records, but
-                    ' the company and contribution records are still written.
-                    For pg = 1 To CInt(xmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
-                        For Each oNode In xmlDoc.SelectNodes("//Page[@Number=" & pg & "]/Employee")
-                            Me.WriteRecord(Me.BuildIlEmployeeRecord(xmlDoc, oNode))
-                            ReservedCounter += 1
-                            TotalEmployees += 1
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        Me.WriteRecord(Me.BuildIlCompanyRecord(xmlDoc))
+                        TotalCompanies += 1
+                        ' ReservedCounter counts one company's employees for the log line only. The
+                        ' file totals are kept in TotalEmployees.
+                        ReservedCounter = 0
+                        Dim pg As Integer
+                        Dim oNode As Xml.XmlNode
+                        ' Pages are numbered from 1. A LastPage of 0 writes no employee records, but
+                        ' the company and contribution records are still written.
+                        For pg = 1 To CInt(xmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
+                            For Each oNode In xmlDoc.SelectNodes("//Page[@Number=" & pg & "]/Employee")
+                                Me.WriteRecord(Me.BuildIlEmployeeRecord(xmlDoc, oNode))
+                                ReservedCounter += 1
+                                TotalEmployees += 1
+                            Next
                         Next
+                        Me.WriteRecord(Me.BuildIlContributionRecord(xmlDoc))
+                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                     Next
-                    Me.WriteRecord(Me.BuildIlContributionRecord(xmlDoc))
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-                Next
-                ' This is built after the company loop because it reads TotalEmployees,
-                ' TotalCompanies and ReservedTotalA to C, which are only complete once every
-                ' company is written. The document passed is the last company's.
-                Me.WriteRecord(Me.BuildIlControlRecord(xmlDoc))
-            End If
+                    ' This is built after the company loop because it reads TotalEmployees,
+                    ' TotalCompanies and ReservedTotalA to C, which are only complete once every
+                    ' company is written. The document passed is the last company's.
+                    Me.WriteRecord(Me.BuildIlControlRecord(xmlDoc))
+                End If
             Finally
-            ' This runs whether or not the output file opened.
-            Me.CloseFile(companyId, False)
+                ' This runs whether or not the output file opened.
+                Me.CloseFile(companyId, False)
             End Try
         End Sub
 
@@ -366,44 +366,44 @@ Namespace Reports
             Dim xmlDoc As Xml.XmlDocument = Nothing
             Me.InitializeReport(reportXml)
             Try
-            If Me.OpenOutputFile() Then
-                Me.WriteRecord(Me.BuildTransmitterRecord())
-                Me.WriteRecord(Me.BuildFileHeaderRecordB())
-                For i = 0 To CompanyIds.GetUpperBound(0)
-                    If CompanyIds(i) = companyId Then
-                        xmlDoc = reportXml
-                    Else
-                        oResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.Print_ProcessRpt, CompanyIds(i), "")
-                        If oResult = cEnum.OpenCoResults.AlreadyOpen Or oResult = cEnum.OpenCoResults.Opened Then
-                            Dim oMP As New IndianaUc5Report
-                            oMP.SetDates(PeriodStart, PeriodEnd)
-                            oMP.BuildIndianaUc5Document()
-                            xmlDoc = oMP.RpXML
+                If Me.OpenOutputFile() Then
+                    Me.WriteRecord(Me.BuildTransmitterRecord())
+                    Me.WriteRecord(Me.BuildFileHeaderRecordB())
+                    For i = 0 To CompanyIds.GetUpperBound(0)
+                        If CompanyIds(i) = companyId Then
+                            xmlDoc = reportXml
                         Else
-                            Continue For
+                            oResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.Print_ProcessRpt, CompanyIds(i), "")
+                            If oResult = cEnum.OpenCoResults.AlreadyOpen Or oResult = cEnum.OpenCoResults.Opened Then
+                                Dim oMP As New IndianaUc5Report
+                                oMP.SetDates(PeriodStart, PeriodEnd)
+                                oMP.BuildIndianaUc5Document()
+                                xmlDoc = oMP.RpXML
+                            Else
+                                Continue For
+                            End If
                         End If
-                    End If
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
-                    Me.WriteRecord(Me.BuildInCompanyRecord(xmlDoc))
-                    TotalCompanies += 1
-                    ReservedCounter = 0
-                    Dim pg As Integer
-                    Dim oNode As Xml.XmlNode
-                    For pg = 1 To CInt(xmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
-                        For Each oNode In xmlDoc.SelectNodes("//Page[@Number=" & pg & "]/Employee")
-                            Me.WriteRecord(Me.BuildInEmployeeRecord(xmlDoc, oNode))
-                            ReservedCounter += 1
-                            TotalEmployees += 1
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        Me.WriteRecord(Me.BuildInCompanyRecord(xmlDoc))
+                        TotalCompanies += 1
+                        ReservedCounter = 0
+                        Dim pg As Integer
+                        Dim oNode As Xml.XmlNode
+                        For pg = 1 To CInt(xmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
+                            For Each oNode In xmlDoc.SelectNodes("//Page[@Number=" & pg & "]/Employee")
+                                Me.WriteRecord(Me.BuildInEmployeeRecord(xmlDoc, oNode))
+                                ReservedCounter += 1
+                                TotalEmployees += 1
+                            Next
                         Next
+                        Me.WriteRecord(Me.BuildInTotalRecord(xmlDoc))
+                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                     Next
-                    Me.WriteRecord(Me.BuildInTotalRecord(xmlDoc))
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-                Next
-                Me.WriteRecord(Me.BuildInControlRecord(xmlDoc))
-            End If
+                    Me.WriteRecord(Me.BuildInControlRecord(xmlDoc))
+                End If
             Finally
-            Me.CloseFile(companyId, False)
+                Me.CloseFile(companyId, False)
             End Try
         End Sub
 
@@ -540,42 +540,42 @@ Namespace Reports
             Dim xmlDoc As Xml.XmlDocument = Nothing
             Me.InitializeReport(reportXml)
             Try
-            If Me.OpenOutputFile() Then
-                Me.WriteRecord(Me.BuildKsTransmitterRecord())
-                Me.WriteRecord(Me.BuildKsHeaderRecord(xmlDoc))
-                For i = 0 To CompanyIds.GetUpperBound(0)
-                    If CompanyIds(i) = companyId Then
-                        xmlDoc = reportXml
-                    Else
-                        oResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.Print_ProcessRpt, CompanyIds(i), "")
-                        If oResult = cEnum.OpenCoResults.AlreadyOpen Or oResult = cEnum.OpenCoResults.Opened Then
-                            Dim oMP As New KansasCns100Report
-                            oMP.SetDates(PeriodStart, PeriodEnd)
-                            oMP.BuildKansasCns100Document()
-                            xmlDoc = oMP.RpXML
+                If Me.OpenOutputFile() Then
+                    Me.WriteRecord(Me.BuildKsTransmitterRecord())
+                    Me.WriteRecord(Me.BuildKsHeaderRecord(xmlDoc))
+                    For i = 0 To CompanyIds.GetUpperBound(0)
+                        If CompanyIds(i) = companyId Then
+                            xmlDoc = reportXml
                         Else
-                            Continue For
+                            oResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.Print_ProcessRpt, CompanyIds(i), "")
+                            If oResult = cEnum.OpenCoResults.AlreadyOpen Or oResult = cEnum.OpenCoResults.Opened Then
+                                Dim oMP As New KansasCns100Report
+                                oMP.SetDates(PeriodStart, PeriodEnd)
+                                oMP.BuildKansasCns100Document()
+                                xmlDoc = oMP.RpXML
+                            Else
+                                Continue For
+                            End If
                         End If
-                    End If
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
-                    Me.WriteRecord(Me.BuildKsCompanyRecord(xmlDoc))
-                    TotalCompanies += 1
-                    ReservedCounter = 0
-                    Dim pg As Integer
-                    Dim oNode As Xml.XmlNode
-                    For pg = 1 To CInt(xmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
-                        For Each oNode In xmlDoc.SelectNodes("//Page[@Number=" & pg & "]/Employee")
-                            Me.WriteRecord(Me.BuildKsEmployeeRecord(xmlDoc, oNode))
-                            ReservedCounter += 1
-                            TotalEmployees += 1
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        Me.WriteRecord(Me.BuildKsCompanyRecord(xmlDoc))
+                        TotalCompanies += 1
+                        ReservedCounter = 0
+                        Dim pg As Integer
+                        Dim oNode As Xml.XmlNode
+                        For pg = 1 To CInt(xmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
+                            For Each oNode In xmlDoc.SelectNodes("//Page[@Number=" & pg & "]/Employee")
+                                Me.WriteRecord(Me.BuildKsEmployeeRecord(xmlDoc, oNode))
+                                ReservedCounter += 1
+                                TotalEmployees += 1
+                            Next
                         Next
+                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                     Next
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-                Next
-            End If
+                End If
             Finally
-            Me.CloseFile(companyId, False)
+                Me.CloseFile(companyId, False)
             End Try
         End Sub
 
@@ -748,44 +748,44 @@ Namespace Reports
             Dim xmlDoc As Xml.XmlDocument = Nothing
             Me.InitializeReport(reportXml)
             Try
-            If Me.OpenOutputFile() Then
-                ' The transmitter takes its period end date from reportXml. No file header record
-                ' is written.
-                Me.WriteRecord(Me.BuildKyTransmitterRecord(reportXml))
-                For i = 0 To CompanyIds.GetUpperBound(0)
-                    If CompanyIds(i) = companyId Then
-                        xmlDoc = reportXml
-                    Else
-                        oResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.Print_ProcessRpt, CompanyIds(i), "")
-                        If oResult = cEnum.OpenCoResults.AlreadyOpen Or oResult = cEnum.OpenCoResults.Opened Then
-                            Dim oMP As New KyUi3WageDetailReport
-                            oMP.SetDates(PeriodStart, PeriodEnd)
-                            oMP.BuildReport()
-                            xmlDoc = oMP.RpXML
+                If Me.OpenOutputFile() Then
+                    ' The transmitter takes its period end date from reportXml. No file header record
+                    ' is written.
+                    Me.WriteRecord(Me.BuildKyTransmitterRecord(reportXml))
+                    For i = 0 To CompanyIds.GetUpperBound(0)
+                        If CompanyIds(i) = companyId Then
+                            xmlDoc = reportXml
                         Else
-                            Continue For
+                            oResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.Print_ProcessRpt, CompanyIds(i), "")
+                            If oResult = cEnum.OpenCoResults.AlreadyOpen Or oResult = cEnum.OpenCoResults.Opened Then
+                                Dim oMP As New KyUi3WageDetailReport
+                                oMP.SetDates(PeriodStart, PeriodEnd)
+                                oMP.BuildReport()
+                                xmlDoc = oMP.RpXML
+                            Else
+                                Continue For
+                            End If
                         End If
-                    End If
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
-                    Me.WriteRecord(Me.BuildKyCompanyRecord(xmlDoc))
-                    TotalCompanies += 1
-                    ReservedCounter = 0
-                    Dim pg As Integer
-                    Dim oNode As Xml.XmlNode
-                    For pg = 1 To CInt(xmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
-                        For Each oNode In xmlDoc.SelectNodes("//Page[@Number=" & pg & "]/Employee")
-                            Me.WriteRecord(Me.BuildKyEmployeeRecord(xmlDoc, oNode))
-                            ReservedCounter += 1
-                            TotalEmployees += 1
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        Me.WriteRecord(Me.BuildKyCompanyRecord(xmlDoc))
+                        TotalCompanies += 1
+                        ReservedCounter = 0
+                        Dim pg As Integer
+                        Dim oNode As Xml.XmlNode
+                        For pg = 1 To CInt(xmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
+                            For Each oNode In xmlDoc.SelectNodes("//Page[@Number=" & pg & "]/Employee")
+                                Me.WriteRecord(Me.BuildKyEmployeeRecord(xmlDoc, oNode))
+                                ReservedCounter += 1
+                                TotalEmployees += 1
+                            Next
                         Next
+                        Me.WriteRecord(Me.BuildKyTotalRecord(xmlDoc))
+                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                     Next
-                    Me.WriteRecord(Me.BuildKyTotalRecord(xmlDoc))
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-                Next
-            End If
+                End If
             Finally
-            Me.CloseFile(companyId, False)
+                Me.CloseFile(companyId, False)
             End Try
         End Sub
 

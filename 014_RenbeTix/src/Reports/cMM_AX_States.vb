@@ -35,62 +35,62 @@ Friend Class AlabamaWageReport
 
 		Dim sc As Integer
 		Try
-		If Me.OpenOutputFile() Then
-			WriteRecord(RecT21_2711CF_1(xCo))
-			WriteRecord(RecT21_2711DF_1(xCo))
-			For coIx = 0 To CompanyIds.GetUpperBound(0)
-				' The company already open in the caller reuses the XML it was given instead of
-				' being reopened and rebuilt.
-				If CompanyIds(coIx) = Cos Then
-					coXml = xCo
-				Else
-					tempOpenCoResults = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MMX, CompanyIds(coIx), "")
-					' A fresh wage document is built only when the company opened as a new
-					' instance or returned OK.
-					If tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.A_New_Instance_Started Or tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.OK Then
-						rpObj = New AlabamaQuarterlyReport
-						rpObj.SetDates(PeriodStart, PeriodEnd)
-						rpObj.BuildXmlDocument()
-						coXml = rpObj.RpXML
+			If Me.OpenOutputFile() Then
+				WriteRecord(RecT21_2711CF_1(xCo))
+				WriteRecord(RecT21_2711DF_1(xCo))
+				For coIx = 0 To CompanyIds.GetUpperBound(0)
+					' The company already open in the caller reuses the XML it was given instead of
+					' being reopened and rebuilt.
+					If CompanyIds(coIx) = Cos Then
+						coXml = xCo
 					Else
-						Continue For
+						tempOpenCoResults = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MMX, CompanyIds(coIx), "")
+						' A fresh wage document is built only when the company opened as a new
+						' instance or returned OK.
+						If tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.A_New_Instance_Started Or tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.OK Then
+							rpObj = New AlabamaQuarterlyReport
+							rpObj.SetDates(PeriodStart, PeriodEnd)
+							rpObj.BuildXmlDocument()
+							coXml = rpObj.RpXML
+						Else
+							Continue For
+						End If
 					End If
-				End If
 
-				ReportLogger.pvo("")
-				ReportLogger.pvo(coXml.SelectSingleNode("//Company/Name").InnerText)
+					ReportLogger.pvo("")
+					ReportLogger.pvo(coXml.SelectSingleNode("//Company/Name").InnerText)
 
-				WriteRecord(RecT21_2711AF_1(coXml))
+					WriteRecord(RecT21_2711AF_1(coXml))
 
-				TotalCompanies += 1
+					TotalCompanies += 1
 
-				' The count restarts for each company and is logged after that company's employee
-				' records.
-				ReservedCounter = 0
+					' The count restarts for each company and is logged after that company's employee
+					' records.
+					ReservedCounter = 0
 
-				' Pages run from 1 to LastPage, and employees are written in page order.
-				For sc = 1 To CInt(coXml.SelectSingleNode("//WageList/LastPage").InnerText)
-					For Each xEe In coXml.SelectNodes("//Page[@Number=" & sc & "]/Employee")
-						WriteRecord(RecS21_2711SF_1(coXml, xEe))
+					' Pages run from 1 to LastPage, and employees are written in page order.
+					For sc = 1 To CInt(coXml.SelectSingleNode("//WageList/LastPage").InnerText)
+						For Each xEe In coXml.SelectNodes("//Page[@Number=" & sc & "]/Employee")
+							WriteRecord(RecS21_2711SF_1(coXml, xEe))
 
-						ReservedCounter += 1
-						TotalEmployees += 1
+							ReservedCounter += 1
+							TotalEmployees += 1
+						Next
 					Next
+
+					WriteRecord(RecT21_2711EF_1(coXml))
+
+					ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
 				Next
 
-				WriteRecord(RecT21_2711EF_1(coXml))
-
-				ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-			Next
-
-			' Written once, after every company. The employee count is the running total across
-			' companies, and the XML passed in is the last company's.
-			WriteRecord(RecT21_2711ZF_1(coXml))
-		End If
+				' Written once, after every company. The employee count is the running total across
+				' companies, and the XML passed in is the last company's.
+				WriteRecord(RecT21_2711ZF_1(coXml))
+			End If
 
 		Finally
-		' Called whether or not the output file opened.
-		CloseFile(Cos, False)
+			' Called whether or not the output file opened.
+			CloseFile(Cos, False)
 		End Try
 	End Sub
 	
@@ -292,51 +292,51 @@ Friend Class ArkansasWageReport
 
 		InitializeReport(xCo)
 		Try
-		If Me.OpenOutputFile() Then
+			If Me.OpenOutputFile() Then
 
-			For coIx = 0 To CompanyIds.GetUpperBound(0)
-				If CompanyIds(coIx) = Cos Then
-					coXml = xCo
-				Else
-					tempOpenCoResults = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MMX, CompanyIds(coIx), "")
-					If tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.A_New_Instance_Started Or tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.OK Then
-						Dim rpObj As ArkansasQuarterlyReport = New ArkansasQuarterlyReport
-						rpObj.SetDates(PeriodStart, PeriodEnd)
-						rpObj.BuildXmlDocument()
-						coXml = rpObj.RpXML
+				For coIx = 0 To CompanyIds.GetUpperBound(0)
+					If CompanyIds(coIx) = Cos Then
+						coXml = xCo
 					Else
-						Continue For
+						tempOpenCoResults = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MMX, CompanyIds(coIx), "")
+						If tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.A_New_Instance_Started Or tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.OK Then
+							Dim rpObj As ArkansasQuarterlyReport = New ArkansasQuarterlyReport
+							rpObj.SetDates(PeriodStart, PeriodEnd)
+							rpObj.BuildXmlDocument()
+							coXml = rpObj.RpXML
+						Else
+							Continue For
+						End If
 					End If
-				End If
 
-				ReportLogger.pvo("")
-				ReportLogger.pvo(coXml.SelectSingleNode("//Company/Name").InnerText)
+					ReportLogger.pvo("")
+					ReportLogger.pvo(coXml.SelectSingleNode("//Company/Name").InnerText)
 
-				WriteRecord(RecE1(coXml))
-				WriteRecord(RecE2(coXml))
+					WriteRecord(RecE1(coXml))
+					WriteRecord(RecE2(coXml))
 
-				TotalCompanies += 1
+					TotalCompanies += 1
 
-				ReservedCounter = 0
+					ReservedCounter = 0
 
-				Dim sc As Integer
-				For sc = 1 To CInt(coXml.SelectSingleNode("//WageList/LastPage").InnerText)
-					Dim xEe As System.Xml.XmlNode
-					For Each xEe In coXml.SelectNodes("//Page[@Number=" & sc & "]/Employee")
-						WriteRecord(RSrp(coXml, xEe))
-						WriteRecord(RSwh(coXml, xEe))
+					Dim sc As Integer
+					For sc = 1 To CInt(coXml.SelectSingleNode("//WageList/LastPage").InnerText)
+						Dim xEe As System.Xml.XmlNode
+						For Each xEe In coXml.SelectNodes("//Page[@Number=" & sc & "]/Employee")
+							WriteRecord(RSrp(coXml, xEe))
+							WriteRecord(RSwh(coXml, xEe))
 
-						ReservedCounter += 1
-						TotalEmployees += 1
+							ReservedCounter += 1
+							TotalEmployees += 1
+						Next
 					Next
-				Next
 
-				ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-			Next
-		End If
+					ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+				Next
+			End If
 
 		Finally
-		CloseFile(Cos, False)
+			CloseFile(Cos, False)
 		End Try
 	End Sub
 	
@@ -624,50 +624,50 @@ Friend Class ArizonaWageReport
 
 		InitializeReport(xCo)
 		Try
-		If Me.OpenOutputFile() Then
+			If Me.OpenOutputFile() Then
 
-			For coIx = 0 To CompanyIds.GetUpperBound(0)
-				If CompanyIds(coIx) = Cos Then
-					coXml = xCo
-				Else
-					tempOpenCoResults = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MMX, CompanyIds(coIx), "")
-					If tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.A_New_Instance_Started Or tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.OK Then
-						Dim rpObj As ArizonaUiReport = New ArizonaUiReport
-						rpObj.SetDates(PeriodStart, PeriodEnd)
-						rpObj.BuildReport()
-						coXml = rpObj.RpXML
+				For coIx = 0 To CompanyIds.GetUpperBound(0)
+					If CompanyIds(coIx) = Cos Then
+						coXml = xCo
 					Else
-						Continue For
+						tempOpenCoResults = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MMX, CompanyIds(coIx), "")
+						If tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.A_New_Instance_Started Or tempOpenCoResults = RenbeTix.Support.cEnum.OpenCoResults.OK Then
+							Dim rpObj As ArizonaUiReport = New ArizonaUiReport
+							rpObj.SetDates(PeriodStart, PeriodEnd)
+							rpObj.BuildReport()
+							coXml = rpObj.RpXML
+						Else
+							Continue For
+						End If
 					End If
-				End If
 
-				ReportLogger.pvo("")
-				ReportLogger.pvo(coXml.SelectSingleNode("//Company/Name").InnerText)
+					ReportLogger.pvo("")
+					ReportLogger.pvo(coXml.SelectSingleNode("//Company/Name").InnerText)
 
-				TotalCompanies += 1
+					TotalCompanies += 1
 
-				ReservedCounter = 0
+					ReservedCounter = 0
 
-				Dim sc As Integer
-				For sc = 1 To CInt(coXml.SelectSingleNode("//WageList/LastPage").InnerText)
-					Dim xEe As System.Xml.XmlNode
-					For Each xEe In coXml.SelectNodes("//Page[@Number=" & sc & "]/Employee")
-						WriteRecord(RSDI_180001(coXml, xEe))
+					Dim sc As Integer
+					For sc = 1 To CInt(coXml.SelectSingleNode("//WageList/LastPage").InnerText)
+						Dim xEe As System.Xml.XmlNode
+						For Each xEe In coXml.SelectNodes("//Page[@Number=" & sc & "]/Employee")
+							WriteRecord(RSDI_180001(coXml, xEe))
 
-						ReservedCounter += 1
-						TotalEmployees += 1
+							ReservedCounter += 1
+							TotalEmployees += 1
+						Next
 					Next
+
+					ReportLogger.pvo("Total RS Records (Employees): " & ReservedCounter)
 				Next
 
-				ReportLogger.pvo("Total RS Records (Employees): " & ReservedCounter)
-			Next
-
-			' One final record for the whole file, built from the last company processed.
-			WriteRecord(BuildRecordF(coXml))
-		End If
+				' One final record for the whole file, built from the last company processed.
+				WriteRecord(BuildRecordF(coXml))
+			End If
 
 		Finally
-		CloseFile(Cos, False)
+			CloseFile(Cos, False)
 		End Try
 	End Sub
 	

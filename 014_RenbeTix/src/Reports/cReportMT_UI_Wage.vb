@@ -49,78 +49,78 @@ Namespace Reports
             Dim myReport As MtUi5Report
 
             Try
-            If OpenOutputFile() Then
+                If OpenOutputFile() Then
 
-                WriteRecord(BuildStateTransmitterRecord())
-                WriteRecord(BuildFileHeaderRecordB())
+                    WriteRecord(BuildStateTransmitterRecord())
+                    WriteRecord(BuildFileHeaderRecordB())
 
-                Dim i As Integer
+                    Dim i As Integer
 
-                Dim myOpenCoResult As cEnum.OpenCoResults
+                    Dim myOpenCoResult As cEnum.OpenCoResults
 
-                For i = 0 To CompanyIds.GetUpperBound(0)
+                    For i = 0 To CompanyIds.GetUpperBound(0)
 
-                    If CompanyIds(i) = currentCompanyId Then
-                        myReportXML = myXML
-                    Else
-                        myOpenCoResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.aa_10_Payroll_Report_Wage, CompanyIds(i), "")
-
-                        If myOpenCoResult = cEnum.OpenCoResults.bk_openco_completed_ok Or _
-                            myOpenCoResult = cEnum.OpenCoResults.bn_opened_co Then
-
-                            myReport = New MtUi5Report
-                            myReport.SetDates(PeriodStart, PeriodEnd)
-                            myReport.BuildMtUi5Xml()
-                            myReportXML = myReport.RpXML
-
+                        If CompanyIds(i) = currentCompanyId Then
+                            myReportXML = myXML
                         Else
-                            Continue For
+                            myOpenCoResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.aa_10_Payroll_Report_Wage, CompanyIds(i), "")
+
+                            If myOpenCoResult = cEnum.OpenCoResults.bk_openco_completed_ok Or _
+                                myOpenCoResult = cEnum.OpenCoResults.bn_opened_co Then
+
+                                myReport = New MtUi5Report
+                                myReport.SetDates(PeriodStart, PeriodEnd)
+                                myReport.BuildMtUi5Xml()
+                                myReportXML = myReport.RpXML
+
+                            Else
+                                Continue For
+                            End If
+
                         End If
 
-                    End If
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
+                        WriteRecord(BuildStateCompanyRecord(myReportXML))
 
-                    WriteRecord(BuildStateCompanyRecord(myReportXML))
+                        TotalCompanies += 1
 
-                    TotalCompanies += 1
+                        ReservedCounter = 0
 
-                    ReservedCounter = 0
+                        Dim l As Integer
 
-                    Dim l As Integer
-
-                    For l = 1 To CInt(myReportXML.SelectSingleNode("//WageList/LastPage").InnerText)
+                        For l = 1 To CInt(myReportXML.SelectSingleNode("//WageList/LastPage").InnerText)
 
 
-                        For Each myEmployeeNodes In myReportXML.SelectNodes("//Page[@Number=" & l & "]/Employee")
+                            For Each myEmployeeNodes In myReportXML.SelectNodes("//Page[@Number=" & l & "]/Employee")
 
-                            WriteRecord(BuildStateEmployeeRecord(myReportXML, myEmployeeNodes))
-                            ReservedCounter += 1
-                            TotalEmployees += 1
-                        Next myEmployeeNodes
+                                WriteRecord(BuildStateEmployeeRecord(myReportXML, myEmployeeNodes))
+                                ReservedCounter += 1
+                                TotalEmployees += 1
+                            Next myEmployeeNodes
 
-                    Next l
+                        Next l
 
-                    WriteRecord(BuildStateTotalRecord(myReportXML))
+                        WriteRecord(BuildStateTotalRecord(myReportXML))
 
 
 
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
 
-                Next i
+                    Next i
 
-                WriteRecord(BuildStateFinalRecord(myReportXML))
+                    WriteRecord(BuildStateFinalRecord(myReportXML))
 
-            End If
+                End If
 
-            s = Format(Me.controlAmount, "0.00")
-            s = s.Replace(".", "")
+                s = Format(Me.controlAmount, "0.00")
+                s = s.Replace(".", "")
 
-            ControlTotal = CLng(s)
+                ControlTotal = CLng(s)
 
             Finally
-            CloseFile(currentCompanyId, True)
+                CloseFile(currentCompanyId, True)
             End Try
 
         End Sub
@@ -368,58 +368,58 @@ Namespace Reports
             Dim myReport As NcUi101Report
 
             Try
-            If OpenOutputFile() Then
+                If OpenOutputFile() Then
 
-                Dim i As Integer
+                    Dim i As Integer
 
-                Dim myOpenCoResult As cEnum.OpenCoResults
+                    Dim myOpenCoResult As cEnum.OpenCoResults
 
-                For i = 0 To CompanyIds.GetUpperBound(0)
+                    For i = 0 To CompanyIds.GetUpperBound(0)
 
-                    If CompanyIds(i) = currentCompanyId Then
-                        myReportXML = myXML
-                    Else
-                        myOpenCoResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.aa_10_Payroll_Report_Wage, CompanyIds(i), "")
-
-                        If myOpenCoResult = cEnum.OpenCoResults.bk_openco_completed_ok Or _
-                            myOpenCoResult = cEnum.OpenCoResults.bn_opened_co Then
-
-                            myReport = New NcUi101Report
-                            myReport.SetDates(PeriodStart, PeriodEnd)
-                            myReport.BuildNcUi101Xml()
-                            myReportXML = myReport.RpXML
-
+                        If CompanyIds(i) = currentCompanyId Then
+                            myReportXML = myXML
                         Else
-                            Continue For
+                            myOpenCoResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.aa_10_Payroll_Report_Wage, CompanyIds(i), "")
+
+                            If myOpenCoResult = cEnum.OpenCoResults.bk_openco_completed_ok Or _
+                                myOpenCoResult = cEnum.OpenCoResults.bn_opened_co Then
+
+                                myReport = New NcUi101Report
+                                myReport.SetDates(PeriodStart, PeriodEnd)
+                                myReport.BuildNcUi101Xml()
+                                myReportXML = myReport.RpXML
+
+                            Else
+                                Continue For
+                            End If
+
                         End If
 
-                    End If
+                        WriteRecord(BuildStateSummaryRecord(myReportXML))
 
-                    WriteRecord(BuildStateSummaryRecord(myReportXML))
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
+                        WriteRecord(BuildStateCompanyRecord(myReportXML))
 
-                    WriteRecord(BuildStateCompanyRecord(myReportXML))
+                        TotalCompanies += 1
 
-                    TotalCompanies += 1
+                        ReservedCounter = 0
+                        Dim l As Integer
+                        For l = 1 To CInt(myReportXML.SelectSingleNode("//WageList/LastPage").InnerText)
+                            For Each myEmployeeNodes In myReportXML.SelectNodes("//Page[@Number=" & l & "]/Employee")
+                                WriteRecord(BuildStateEmployeeRecord(myReportXML, myEmployeeNodes))
+                                ReservedCounter += 1
+                                TotalEmployees += 1
+                            Next myEmployeeNodes
+                        Next l
 
-                    ReservedCounter = 0
-                    Dim l As Integer
-                    For l = 1 To CInt(myReportXML.SelectSingleNode("//WageList/LastPage").InnerText)
-                        For Each myEmployeeNodes In myReportXML.SelectNodes("//Page[@Number=" & l & "]/Employee")
-                            WriteRecord(BuildStateEmployeeRecord(myReportXML, myEmployeeNodes))
-                            ReservedCounter += 1
-                            TotalEmployees += 1
-                        Next myEmployeeNodes
-                    Next l
+                    Next i
 
-                Next i
-
-            End If
+                End If
 
             Finally
-            CloseFile(currentCompanyId, False)
+                CloseFile(currentCompanyId, False)
             End Try
 
         End Sub
@@ -604,67 +604,67 @@ Namespace Reports
             Dim myReport As NorthDakotaWageReport
 
             Try
-            If OpenOutputFile() Then
+                If OpenOutputFile() Then
 
-                WriteRecord(BuildStateTransmitterRecord())
+                    WriteRecord(BuildStateTransmitterRecord())
 
-                Dim i As Integer
-                Dim myOpenCoResult As cEnum.OpenCoResults
+                    Dim i As Integer
+                    Dim myOpenCoResult As cEnum.OpenCoResults
 
-                For i = 0 To CompanyIds.GetUpperBound(0)
+                    For i = 0 To CompanyIds.GetUpperBound(0)
 
-                    If CompanyIds(i) = currentCompanyId Then
-                        myReportXML = myXML
-                    Else
-                        myOpenCoResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.aa_10_Payroll_Report_Wage, CompanyIds(i), "")
-
-                        If myOpenCoResult = cEnum.OpenCoResults.bk_openco_completed_ok Or _
-                            myOpenCoResult = cEnum.OpenCoResults.bn_opened_co Then
-
-                            myReport = New NorthDakotaWageReport
-                            myReport.SetDates(PeriodStart, PeriodEnd)
-                            myReport.BuildTaxOutput()
-                            myReportXML = myReport.RpXML
-
+                        If CompanyIds(i) = currentCompanyId Then
+                            myReportXML = myXML
                         Else
-                            Continue For
+                            myOpenCoResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.aa_10_Payroll_Report_Wage, CompanyIds(i), "")
+
+                            If myOpenCoResult = cEnum.OpenCoResults.bk_openco_completed_ok Or _
+                                myOpenCoResult = cEnum.OpenCoResults.bn_opened_co Then
+
+                                myReport = New NorthDakotaWageReport
+                                myReport.SetDates(PeriodStart, PeriodEnd)
+                                myReport.BuildTaxOutput()
+                                myReportXML = myReport.RpXML
+
+                            Else
+                                Continue For
+                            End If
+
                         End If
 
-                    End If
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
+                        WriteRecord(BuildStateCompanyRecord(myReportXML))
 
-                    WriteRecord(BuildStateCompanyRecord(myReportXML))
+                        TotalCompanies += 1
 
-                    TotalCompanies += 1
+                        ReservedCounter = 0
 
-                    ReservedCounter = 0
+                        Dim l As Integer
 
-                    Dim l As Integer
+                        For l = 1 To CInt(myReportXML.SelectSingleNode("//WageList/LastPage").InnerText)
 
-                    For l = 1 To CInt(myReportXML.SelectSingleNode("//WageList/LastPage").InnerText)
+                            For Each myEmployeeNodes In myReportXML.SelectNodes("//Page[@Number=" & l & "]/Employee")
 
-                        For Each myEmployeeNodes In myReportXML.SelectNodes("//Page[@Number=" & l & "]/Employee")
+                                WriteRecord(BuildStateEmployeeRecord(myReportXML, myEmployeeNodes))
+                                ReservedCounter += 1
+                                TotalEmployees += 1
 
-                            WriteRecord(BuildStateEmployeeRecord(myReportXML, myEmployeeNodes))
-                            ReservedCounter += 1
-                            TotalEmployees += 1
+                            Next myEmployeeNodes
 
-                        Next myEmployeeNodes
+                        Next l
 
-                    Next l
+                        WriteRecord(BuildStateTotalRecord(myReportXML))
 
-                    WriteRecord(BuildStateTotalRecord(myReportXML))
+                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
 
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                    Next i
 
-                Next i
-
-            End If
+                End If
 
             Finally
-            CloseFile(currentCompanyId, False)
+                CloseFile(currentCompanyId, False)
             End Try
 
         End Sub
@@ -827,59 +827,59 @@ Namespace Reports
             Dim myReport As NebraskaUiReport
 
             Try
-            If OpenOutputFile() Then
+                If OpenOutputFile() Then
 
-                Dim i As Integer
+                    Dim i As Integer
 
-                Dim myOpenCoResult As cEnum.OpenCoResults
+                    Dim myOpenCoResult As cEnum.OpenCoResults
 
-                For i = 0 To CompanyIds.GetUpperBound(0)
+                    For i = 0 To CompanyIds.GetUpperBound(0)
 
-                    If CompanyIds(i) = currentCompanyId Then
-                        myReportXML = myXML
-                    Else
-                        myOpenCoResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.aa_10_Payroll_Report_Wage, CompanyIds(i), "")
-
-                        If myOpenCoResult = cEnum.OpenCoResults.bk_openco_completed_ok Or _
-                            myOpenCoResult = cEnum.OpenCoResults.bn_opened_co Then
-
-                            myReport = New NebraskaUiReport
-                            myReport.SetDates(PeriodStart, PeriodEnd)
-                            myReport.BuildUiOutput()
-                            myReportXML = myReport.RpXML
-
+                        If CompanyIds(i) = currentCompanyId Then
+                            myReportXML = myXML
                         Else
-                            Continue For
+                            myOpenCoResult = clsCMain.OpenCompany(cEnum.OpenCoCaller.aa_10_Payroll_Report_Wage, CompanyIds(i), "")
+
+                            If myOpenCoResult = cEnum.OpenCoResults.bk_openco_completed_ok Or _
+                                myOpenCoResult = cEnum.OpenCoResults.bn_opened_co Then
+
+                                myReport = New NebraskaUiReport
+                                myReport.SetDates(PeriodStart, PeriodEnd)
+                                myReport.BuildUiOutput()
+                                myReportXML = myReport.RpXML
+
+                            Else
+                                Continue For
+                            End If
+
                         End If
 
-                    End If
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
+                        WriteRecord(BuildStateCompanyRecord(myReportXML))
 
-                    WriteRecord(BuildStateCompanyRecord(myReportXML))
+                        TotalCompanies += 1
 
-                    TotalCompanies += 1
+                        ReservedCounter = 0
+                        Dim l As Integer
+                        For l = 1 To CInt(myReportXML.SelectSingleNode("//WageList/LastPage").InnerText)
+                            For Each myEmployeeNodes In myReportXML.SelectNodes("//Page[@Number=" & l & "]/Employee")
+                                WriteRecord(BuildStateEmployeeRecord(myReportXML, myEmployeeNodes))
+                                ReservedCounter += 1
+                                TotalEmployees += 1
+                            Next myEmployeeNodes
+                        Next l
+                        WriteRecord(BuildStateTotalRecord(myReportXML))
 
-                    ReservedCounter = 0
-                    Dim l As Integer
-                    For l = 1 To CInt(myReportXML.SelectSingleNode("//WageList/LastPage").InnerText)
-                        For Each myEmployeeNodes In myReportXML.SelectNodes("//Page[@Number=" & l & "]/Employee")
-                            WriteRecord(BuildStateEmployeeRecord(myReportXML, myEmployeeNodes))
-                            ReservedCounter += 1
-                            TotalEmployees += 1
-                        Next myEmployeeNodes
-                    Next l
-                    WriteRecord(BuildStateTotalRecord(myReportXML))
+                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
 
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                    Next i
 
-                Next i
-
-            End If
+                End If
 
             Finally
-            CloseFile(currentCompanyId, False)
+                CloseFile(currentCompanyId, False)
             End Try
 
         End Sub

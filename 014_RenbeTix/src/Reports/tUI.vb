@@ -50,45 +50,45 @@ Namespace Reports
 
             Me.InitializeReport(objCompanyXml)
             Try
-            If Me.OpenOutputFile() Then
-                ' The company passed in uses the XML it was given. Every other company in
-                ' CompanyIds is opened and its XML is built here.
-                For x = 0 To CompanyIds.GetUpperBound(0)
-                    If CompanyIds(x) = intCompanyId Then
-                        objXmlDoc = objCompanyXml
-                    Else
-                        rsp = clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.SWT, CompanyIds(x), "")
-                        If rsp = Support.cEnum.OpenCoResults.Canceled Or rsp = Support.cEnum.OpenCoResults.UserAbort Then
-                            Dim objCoData As New HiUcB6Report
-                            objCoData.SetDates(PeriodStart, PeriodEnd)
-                            Call objCoData.BuildHiXml()
-                            objXmlDoc = objCoData.RpXML
+                If Me.OpenOutputFile() Then
+                    ' The company passed in uses the XML it was given. Every other company in
+                    ' CompanyIds is opened and its XML is built here.
+                    For x = 0 To CompanyIds.GetUpperBound(0)
+                        If CompanyIds(x) = intCompanyId Then
+                            objXmlDoc = objCompanyXml
                         Else
-                            Continue For
+                            rsp = clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.SWT, CompanyIds(x), "")
+                            If rsp = Support.cEnum.OpenCoResults.Canceled Or rsp = Support.cEnum.OpenCoResults.UserAbort Then
+                                Dim objCoData As New HiUcB6Report
+                                objCoData.SetDates(PeriodStart, PeriodEnd)
+                                Call objCoData.BuildHiXml()
+                                objXmlDoc = objCoData.RpXML
+                            Else
+                                Continue For
+                            End If
                         End If
-                    End If
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
-                    TotalCompanies += 1
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        TotalCompanies += 1
 
-                    Dim strData As String
-                    ' Check for valid Account Number.
-                    strData = objXmlDoc.SelectSingleNode("//Company/StateAccountUI").InnerText.Trim
-                    If strData = "" Then
-                        ReportLogger.pvo("  Error:  UI Account number is missing or invalid.")
-                    End If
+                        Dim strData As String
+                        ' Check for valid Account Number.
+                        strData = objXmlDoc.SelectSingleNode("//Company/StateAccountUI").InnerText.Trim
+                        If strData = "" Then
+                            ReportLogger.pvo("  Error:  UI Account number is missing or invalid.")
+                        End If
 
-                    ' ReservedCounter counts employees for this company only and goes to the log.
-                    ' TotalEmployees keeps running across all companies.
-                    ReservedCounter = 0
-                    WriteEmployeeRecords(objXmlDoc)
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-                Next
-            End If
+                        ' ReservedCounter counts employees for this company only and goes to the log.
+                        ' TotalEmployees keeps running across all companies.
+                        ReservedCounter = 0
+                        WriteEmployeeRecords(objXmlDoc)
+                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                    Next
+                End If
 
             Finally
-            Call CloseFile(intCompanyId, False)
+                Call CloseFile(intCompanyId, False)
             End Try
         End Sub
 
@@ -212,54 +212,54 @@ Namespace Reports
 
             Me.InitializeReport(objCompanyXml)
             Try
-            If Me.OpenOutputFile() Then
-                ' Iowa order is one transmitter and one file header, then for each company a
-                ' company record, its employee records and a total record, and a single final
-                ' record after all companies.
-                Me.WriteRecord(Me.BuildIaTransmitterRecord())
-                Me.WriteRecord(Me.BuildIaFileHeaderRecord())
+                If Me.OpenOutputFile() Then
+                    ' Iowa order is one transmitter and one file header, then for each company a
+                    ' company record, its employee records and a total record, and a single final
+                    ' record after all companies.
+                    Me.WriteRecord(Me.BuildIaTransmitterRecord())
+                    Me.WriteRecord(Me.BuildIaFileHeaderRecord())
 
-                For x = 0 To CompanyIds.GetUpperBound(0)
-                    If CompanyIds(x) = intCompanyId Then
-                        objXmlDoc = objCompanyXml
-                    Else
-                        rsp = clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.SWT, CompanyIds(x), "")
-                        If rsp = Support.cEnum.OpenCoResults.Canceled Or rsp = Support.cEnum.OpenCoResults.UserAbort Then
-                            Dim objCoData As New IaEmployerContributionReport
-                            objCoData.SetDates(PeriodStart, PeriodEnd)
-                            Call objCoData.BuildReportXml17()
-                            objXmlDoc = objCoData.RpXML
+                    For x = 0 To CompanyIds.GetUpperBound(0)
+                        If CompanyIds(x) = intCompanyId Then
+                            objXmlDoc = objCompanyXml
                         Else
-                            Continue For
+                            rsp = clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.SWT, CompanyIds(x), "")
+                            If rsp = Support.cEnum.OpenCoResults.Canceled Or rsp = Support.cEnum.OpenCoResults.UserAbort Then
+                                Dim objCoData As New IaEmployerContributionReport
+                                objCoData.SetDates(PeriodStart, PeriodEnd)
+                                Call objCoData.BuildReportXml17()
+                                objXmlDoc = objCoData.RpXML
+                            Else
+                                Continue For
+                            End If
                         End If
-                    End If
 
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
 
-                    Me.WriteRecord(Me.BuildIaCompanyRecord(objXmlDoc))
-                    TotalCompanies += 1
-                    ReservedCounter = 0
+                        Me.WriteRecord(Me.BuildIaCompanyRecord(objXmlDoc))
+                        TotalCompanies += 1
+                        ReservedCounter = 0
 
-                    Dim objNode As System.Xml.XmlNode
-                    For z As Integer = 1 To CInt(objXmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
-                        For Each objNode In objXmlDoc.SelectNodes("//Page[@Number=" & z & "]/Employee")
-                            Me.WriteRecord(Me.BuildIaEmployeeRecord(objXmlDoc, objNode))
-                            ReservedCounter += 1 : TotalEmployees += 1
+                        Dim objNode As System.Xml.XmlNode
+                        For z As Integer = 1 To CInt(objXmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
+                            For Each objNode In objXmlDoc.SelectNodes("//Page[@Number=" & z & "]/Employee")
+                                Me.WriteRecord(Me.BuildIaEmployeeRecord(objXmlDoc, objNode))
+                                ReservedCounter += 1 : TotalEmployees += 1
+                            Next
                         Next
+                        Me.WriteRecord(Me.BuildIaTotalRecord(objXmlDoc))
+
+                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
                     Next
-                    Me.WriteRecord(Me.BuildIaTotalRecord(objXmlDoc))
 
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
-                Next
-
-                ' The final record is built from the last company's XML. Its counts and amounts
-                ' come from the running totals, not from that document.
-                Me.WriteRecord(Me.BuildIaFinalRecord(objXmlDoc))
-            End If
+                    ' The final record is built from the last company's XML. Its counts and amounts
+                    ' come from the running totals, not from that document.
+                    Me.WriteRecord(Me.BuildIaFinalRecord(objXmlDoc))
+                End If
             Finally
-            Call CloseFile(intCompanyId, False)
+                Call CloseFile(intCompanyId, False)
             End Try
         End Sub
 
@@ -486,40 +486,40 @@ Namespace Reports
 
             Me.InitializeReport(objCompanyXml)
             Try
-            If Me.OpenOutputFile() Then
-                For x = 0 To CompanyIds.GetUpperBound(0)
-                    If CompanyIds(x) = intCompanyId Then
-                        objXmlDoc = objCompanyXml
-                    Else
-                        rsp = clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.SWT, CompanyIds(x), "")
-                        If rsp = Support.cEnum.OpenCoResults.Canceled Or rsp = Support.cEnum.OpenCoResults.UserAbort Then
-                            Dim objCoData As New IdUnemploymentTaxReport
-                            objCoData.SetDates(PeriodStart, PeriodEnd)
-                            Call objCoData.BuildReportXml18()
-                            objXmlDoc = objCoData.RpXML
+                If Me.OpenOutputFile() Then
+                    For x = 0 To CompanyIds.GetUpperBound(0)
+                        If CompanyIds(x) = intCompanyId Then
+                            objXmlDoc = objCompanyXml
                         Else
-                            Continue For
+                            rsp = clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.SWT, CompanyIds(x), "")
+                            If rsp = Support.cEnum.OpenCoResults.Canceled Or rsp = Support.cEnum.OpenCoResults.UserAbort Then
+                                Dim objCoData As New IdUnemploymentTaxReport
+                                objCoData.SetDates(PeriodStart, PeriodEnd)
+                                Call objCoData.BuildReportXml18()
+                                objXmlDoc = objCoData.RpXML
+                            Else
+                                Continue For
+                            End If
                         End If
-                    End If
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.pvo("")
+                        ReportLogger.pvo(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
 
-                    TotalCompanies += 1
-                    ReservedCounter = 0
+                        TotalCompanies += 1
+                        ReservedCounter = 0
 
-                    Dim objNode As System.Xml.XmlNode
-                    For z As Integer = 1 To CInt(objXmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
-                        For Each objNode In objXmlDoc.SelectNodes("//Page[@Number=" & z & "]/Employee")
-                            Me.WriteRecord(Me.BuildIdEmployeeRecord(objXmlDoc, objNode))
-                            ReservedCounter += 1 : TotalEmployees += 1
+                        Dim objNode As System.Xml.XmlNode
+                        For z As Integer = 1 To CInt(objXmlDoc.SelectSingleNode("//WageList/LastPage").InnerText)
+                            For Each objNode In objXmlDoc.SelectNodes("//Page[@Number=" & z & "]/Employee")
+                                Me.WriteRecord(Me.BuildIdEmployeeRecord(objXmlDoc, objNode))
+                                ReservedCounter += 1 : TotalEmployees += 1
+                            Next
                         Next
+                        ReportLogger.pvo("Total Employees: " & ReservedCounter)
                     Next
-                    ReportLogger.pvo("Total Employees: " & ReservedCounter)
-                Next
-            End If
+                End If
             Finally
-            Call CloseFile(intCompanyId, False)
+                Call CloseFile(intCompanyId, False)
             End Try
         End Sub
 
