@@ -367,9 +367,6 @@ Friend Class AbbreviationReport
 
                 'Append the Block to the page and add the page to the Report Data.
                 lcXmlPage.AppendChild(lcXmlSection)
-                ' Leave types close a page once the height passes UsableHeight - 70, as every
-                ' other section does. A page that ends inside this section therefore takes rows
-                ' no further down than elsewhere.
                 lcReportData.AppendChild(lcXmlPage)
 
                 ' Reset flags.
