@@ -73,13 +73,13 @@ Namespace Reports
       '  Use the wage and tax file to get the total number of records
       Try
          Using oTaxText As StreamReader = New StreamReader(sFileNi)
-             Dim sline As String
-             While oTaxText.Peek() >= 0
-                sline = oTaxText.ReadLine()
-                If sline.StartsWith("RS", StringComparison.Ordinal) Then
-                   nLineCount += 1
-                End If
-             End While
+            Dim sline As String
+            While oTaxText.Peek() >= 0
+               sline = oTaxText.ReadLine()
+               If sline.StartsWith("RS", StringComparison.Ordinal) Then
+                  nLineCount += 1
+               End If
+            End While
          End Using
       Catch exErr As Exception
       End Try
