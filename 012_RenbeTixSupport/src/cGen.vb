@@ -1880,24 +1880,24 @@ Public Class cGen
         ls_year = CStr(ad_Date.Year)
 
         Select Case ad_Date.Month
-            Case 1 : Return New Date(CInt(ls_year), 1, 31)
+            Case 1 : Return New Date(ad_Date.Year, 1, 31)
             Case 2
                 If (CInt(ls_year.Substring(2, 2)) Mod 4) = 0 Then
-                    Return New Date(CInt(ls_year), 2, 29)
+                    Return New Date(ad_Date.Year, 2, 29)
                 Else
-                    Return New Date(CInt(ls_year), 2, 28)
+                    Return New Date(ad_Date.Year, 2, 28)
                 End If
-            Case 3 : Return New Date(CInt(ls_year), 3, 31)
-            Case 4 : Return New Date(CInt(ls_year), 4, 30)
-            Case 5 : Return New Date(CInt(ls_year), 5, 31)
-            Case 6 : Return New Date(CInt(ls_year), 6, 30)
-            Case 7 : Return New Date(CInt(ls_year), 7, 31)
-            Case 8 : Return New Date(CInt(ls_year), 8, 31)
-            Case 9 : Return New Date(CInt(ls_year), 9, 30)
-            Case 10 : Return New Date(CInt(ls_year), 10, 31)
-            Case 11 : Return New Date(CInt(ls_year), 11, 30)
-            Case 12 : Return New Date(CInt(ls_year), 12, 31)
-            Case Else : Return New Date(CInt(ls_year), 12, 31)
+            Case 3 : Return New Date(ad_Date.Year, 3, 31)
+            Case 4 : Return New Date(ad_Date.Year, 4, 30)
+            Case 5 : Return New Date(ad_Date.Year, 5, 31)
+            Case 6 : Return New Date(ad_Date.Year, 6, 30)
+            Case 7 : Return New Date(ad_Date.Year, 7, 31)
+            Case 8 : Return New Date(ad_Date.Year, 8, 31)
+            Case 9 : Return New Date(ad_Date.Year, 9, 30)
+            Case 10 : Return New Date(ad_Date.Year, 10, 31)
+            Case 11 : Return New Date(ad_Date.Year, 11, 30)
+            Case 12 : Return New Date(ad_Date.Year, 12, 31)
+            Case Else : Return New Date(ad_Date.Year, 12, 31)
         End Select
 
     End Function
