@@ -85,76 +85,76 @@ Friend Class Deduction2
     Dim l_IdEm As Integer
     Dim x_IsLocalTax As Boolean
     Try
-        ' The result of Read is not checked. With no matching row, the Item reads below throw.
-        x_DataReader.Read()
+      ' The result of Read is not checked. With no matching row, the Item reads below throw.
+      x_DataReader.Read()
 
-        ' IdEm is kept for the switches lookup, which runs after the reader is closed.
-        l_IdEm = x_DataReader.Item("IdEm")
+      ' IdEm is kept for the switches lookup, which runs after the reader is closed.
+      l_IdEm = x_DataReader.Item("IdEm")
 
-        mo_Id = 0
-        mo_IdPy = 0
-        mo_IdCoDed = x_DataReader.Item("IdCoDed")
-        mo_Calculation = x_DataReader.Item("Calculation")
-        ' Basis and Formula copy the basis into Amount. Points, Seasonal and Level take the company
-        ' rate for the quarter. The taxable kinds take the employee's own rate. In every other case
-        ' Rate stays 0.
-        Select Case mo_Calculation
-          Case cEnum.DedCalculation.Basis, cEnum.DedCalculation.Formula
-            mo_Amount = x_DataReader.Item("Basis")
-          Case cEnum.DedCalculation.Points, cEnum.DedCalculation.Seasonal,
-               cEnum.DedCalculation.Level
-            ' For example, ai_Quarter = 2 reads Rate2. A value outside 0 to 3 leaves Rate at 0.
-            Select Case ai_Quarter
-              Case 0 : mo_Rate = x_DataReader.Item("Rate0")
-              Case 1 : mo_Rate = x_DataReader.Item("Rate1")
-              Case 2 : mo_Rate = x_DataReader.Item("Rate2")
-              Case 3 : mo_Rate = x_DataReader.Item("Rate3")
-            End Select
-            mo_Amount = 0
+      mo_Id = 0
+      mo_IdPy = 0
+      mo_IdCoDed = x_DataReader.Item("IdCoDed")
+      mo_Calculation = x_DataReader.Item("Calculation")
+      ' Basis and Formula copy the basis into Amount. Points, Seasonal and Level take the company
+      ' rate for the quarter. The taxable kinds take the employee's own rate. In every other case
+      ' Rate stays 0.
+      Select Case mo_Calculation
+        Case cEnum.DedCalculation.Basis, cEnum.DedCalculation.Formula
+          mo_Amount = x_DataReader.Item("Basis")
+        Case cEnum.DedCalculation.Points, cEnum.DedCalculation.Seasonal,
+             cEnum.DedCalculation.Level
+          ' For example, ai_Quarter = 2 reads Rate2. A value outside 0 to 3 leaves Rate at 0.
+          Select Case ai_Quarter
+            Case 0 : mo_Rate = x_DataReader.Item("Rate0")
+            Case 1 : mo_Rate = x_DataReader.Item("Rate1")
+            Case 2 : mo_Rate = x_DataReader.Item("Rate2")
+            Case 3 : mo_Rate = x_DataReader.Item("Rate3")
+          End Select
+          mo_Amount = 0
 
-          Case cEnum.DedCalculation.Taxable,
-               cEnum.DedCalculation.TaxableC,
-               cEnum.DedCalculation.TaxableN,
-               cEnum.DedCalculation.NYMCTMT,
-               cEnum.DedCalculation.WCIFWB,
-               cEnum.DedCalculation.Misc
-            mo_Rate = x_DataReader.Item("Rate")
-            mo_Amount = 0
-          Case Else
-            mo_Amount = 0
-        End Select
-        mo_Pot = 0
-        mo_Basis = x_DataReader.Item("Basis")
+        Case cEnum.DedCalculation.Taxable,
+             cEnum.DedCalculation.TaxableC,
+             cEnum.DedCalculation.TaxableN,
+             cEnum.DedCalculation.NYMCTMT,
+             cEnum.DedCalculation.WCIFWB,
+             cEnum.DedCalculation.Misc
+          mo_Rate = x_DataReader.Item("Rate")
+          mo_Amount = 0
+        Case Else
+          mo_Amount = 0
+      End Select
+      mo_Pot = 0
+      mo_Basis = x_DataReader.Item("Basis")
 
-        mo_MaritalStatus = x_DataReader.Item("MaritalStatus")
-        mo_ExemptionsA = x_DataReader.Item("ExemptionsA")
-        mo_ExemptionsB = x_DataReader.Item("ExemptionsB")
-        ' Bits 1 and 2 of this string are set below from the rounding and withholding decisions.
-        mo_Switches = "0"
-        mo_Flags = x_DataReader.Item("Flags")
+      mo_MaritalStatus = x_DataReader.Item("MaritalStatus")
+      mo_ExemptionsA = x_DataReader.Item("ExemptionsA")
+      mo_ExemptionsB = x_DataReader.Item("ExemptionsB")
+      ' Bits 1 and 2 of this string are set below from the rounding and withholding decisions.
+      mo_Switches = "0"
+      mo_Flags = x_DataReader.Item("Flags")
 
-        mo_Title = x_DataReader.Item("Title")
-        mo_Abbreviation = x_DataReader.Item("Abbreviation")
-        mo_Anchor = x_DataReader.Item("Anchor")
-        mo_ListPosition = x_DataReader.Item("ListPosition")
-        mo_IdHook = x_DataReader.Item("IdHook")
-        mo_IsPaired = x_DataReader.Item("IsPaired")
-        mo_Payer = x_DataReader.Item("Payer")
-        mo_TaxDed = x_DataReader.Item("TaxDed")
-        mo_TaxState = x_DataReader.Item("TaxState")
-        mo_ReportCode = x_DataReader.Item("ReportCode")
+      mo_Title = x_DataReader.Item("Title")
+      mo_Abbreviation = x_DataReader.Item("Abbreviation")
+      mo_Anchor = x_DataReader.Item("Anchor")
+      mo_ListPosition = x_DataReader.Item("ListPosition")
+      mo_IdHook = x_DataReader.Item("IdHook")
+      mo_IsPaired = x_DataReader.Item("IsPaired")
+      mo_Payer = x_DataReader.Item("Payer")
+      mo_TaxDed = x_DataReader.Item("TaxDed")
+      mo_TaxState = x_DataReader.Item("TaxState")
+      mo_ReportCode = x_DataReader.Item("ReportCode")
 
-        x_IsLocalTax = x_DataReader.Item("IsLocalTax")
+      x_IsLocalTax = x_DataReader.Item("IsLocalTax")
 
-        ' When UseCutoff is on, the employee's cutoff replaces the company wagebase.
-        Dim x_Cutoff As Boolean = x_DataReader.Item("UseCutoff")
-        If x_Cutoff Then
-          mo_Wagebase = x_DataReader.Item("Cutoff")
-        Else
-          mo_Wagebase = x_DataReader.Item("Wagebase")
-        End If
+      ' When UseCutoff is on, the employee's cutoff replaces the company wagebase.
+      Dim x_Cutoff As Boolean = x_DataReader.Item("UseCutoff")
+      If x_Cutoff Then
+        mo_Wagebase = x_DataReader.Item("Cutoff")
+      Else
+        mo_Wagebase = x_DataReader.Item("Wagebase")
+      End If
 
-        ' Closed here because the same command and connection run the scalar queries below.
+      ' Closed here because the same command and connection run the scalar queries below.
     Finally
       x_DataReader.Close()
     End Try
@@ -243,34 +243,34 @@ Friend Class Deduction2
     x_Cmd.CommandText = "SELECT Title, Abbreviation, Anchor, ListPosition, IdHook, IsPaired, Payer, TaxDed, ReportCode, TaxState, aPyDed.Id, aPyDed.IdPy, aPyDed.IdCoDed, aPyDed.Calculation, aPyDed.Pot, aPyDed.Rate, aPyDed.Amount, aPyDed.Basis, aPyDed.Wagebase, aPyDed.MaritalStatus, aPyDed.ExemptionsA, aPyDed.ExemptionsB, aPyDed.Switches, aPyDed.Flags FROM aCoDed LEFT JOIN aPyDed ON aCoDed.Id = aPyDed.IdCoDed WHERE aPyDed.Id = " & ai_Id & " ORDER BY ListPosition"
     Dim x_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
     Try
-        x_DataReader.Read()
+      x_DataReader.Read()
 
-        mo_Id = x_DataReader.Item("Id")
-        mo_IdPy = x_DataReader.Item("IdPy")
-        mo_IdCoDed = x_DataReader.Item("IdCoDed")
-        mo_Calculation = x_DataReader.Item("Calculation")
-        mo_Pot = x_DataReader.Item("Pot")
-        mo_Rate = x_DataReader.Item("Rate")
-        mo_Basis = x_DataReader.Item("Basis")
-        mo_Amount = x_DataReader.Item("Amount")
+      mo_Id = x_DataReader.Item("Id")
+      mo_IdPy = x_DataReader.Item("IdPy")
+      mo_IdCoDed = x_DataReader.Item("IdCoDed")
+      mo_Calculation = x_DataReader.Item("Calculation")
+      mo_Pot = x_DataReader.Item("Pot")
+      mo_Rate = x_DataReader.Item("Rate")
+      mo_Basis = x_DataReader.Item("Basis")
+      mo_Amount = x_DataReader.Item("Amount")
 
-        mo_MaritalStatus = x_DataReader.Item("MaritalStatus")
-        mo_ExemptionsA = x_DataReader.Item("ExemptionsA")
-        mo_ExemptionsB = x_DataReader.Item("ExemptionsB")
-        mo_Switches = x_DataReader.Item("Switches")
-        mo_Flags = x_DataReader.Item("Flags")
+      mo_MaritalStatus = x_DataReader.Item("MaritalStatus")
+      mo_ExemptionsA = x_DataReader.Item("ExemptionsA")
+      mo_ExemptionsB = x_DataReader.Item("ExemptionsB")
+      mo_Switches = x_DataReader.Item("Switches")
+      mo_Flags = x_DataReader.Item("Flags")
 
-        mo_Payer = x_DataReader.Item("Payer")
-        mo_TaxDed = x_DataReader.Item("TaxDed")
-        mo_TaxState = x_DataReader.Item("TaxState")
-        mo_ReportCode = x_DataReader.Item("ReportCode")
-        mo_Title = x_DataReader.Item("Title")
-        mo_Abbreviation = x_DataReader.Item("Abbreviation")
-        mo_Anchor = x_DataReader.Item("Anchor")
-        mo_ListPosition = x_DataReader.Item("ListPosition")
-        mo_IdHook = x_DataReader.Item("IdHook")
-        mo_IsPaired = x_DataReader.Item("IsPaired")
-        mo_Wagebase = x_DataReader.Item("Wagebase")
+      mo_Payer = x_DataReader.Item("Payer")
+      mo_TaxDed = x_DataReader.Item("TaxDed")
+      mo_TaxState = x_DataReader.Item("TaxState")
+      mo_ReportCode = x_DataReader.Item("ReportCode")
+      mo_Title = x_DataReader.Item("Title")
+      mo_Abbreviation = x_DataReader.Item("Abbreviation")
+      mo_Anchor = x_DataReader.Item("Anchor")
+      mo_ListPosition = x_DataReader.Item("ListPosition")
+      mo_IdHook = x_DataReader.Item("IdHook")
+      mo_IsPaired = x_DataReader.Item("IsPaired")
+      mo_Wagebase = x_DataReader.Item("Wagebase")
 
     Finally
       x_DataReader.Close()
@@ -291,57 +291,57 @@ Friend Class Deduction2
     x_Cmd.CommandText = "SELECT * FROM aCoDed WHERE Id = " & ai_IdCoDed
     Dim x_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
     Try
-        x_DataReader.Read()
+      x_DataReader.Read()
 
-        mo_Id = 0
-        mo_IdPy = ai_IdPy
-        mo_IdCoDed = x_DataReader.Item("Id")
-        mo_Calculation = x_DataReader.Item("Calculation")
-        mo_Pot = 0
-        Select Case mo_Calculation
-          Case cEnum.DedCalculation.Basis, cEnum.DedCalculation.Formula
-            mo_Amount = x_DataReader.Item("Basis")
+      mo_Id = 0
+      mo_IdPy = ai_IdPy
+      mo_IdCoDed = x_DataReader.Item("Id")
+      mo_Calculation = x_DataReader.Item("Calculation")
+      mo_Pot = 0
+      Select Case mo_Calculation
+        Case cEnum.DedCalculation.Basis, cEnum.DedCalculation.Formula
+          mo_Amount = x_DataReader.Item("Basis")
 
-          Case cEnum.DedCalculation.Points, cEnum.DedCalculation.Seasonal, cEnum.DedCalculation.Level
-            Select Case ai_Quarter
-              Case 0 : mo_Rate = x_DataReader.Item("Rate0")
-              Case 1 : mo_Rate = x_DataReader.Item("Rate1")
-              Case 2 : mo_Rate = x_DataReader.Item("Rate2")
-              Case 3 : mo_Rate = x_DataReader.Item("Rate3")
-            End Select
-            mo_Amount = 0
+        Case cEnum.DedCalculation.Points, cEnum.DedCalculation.Seasonal, cEnum.DedCalculation.Level
+          Select Case ai_Quarter
+            Case 0 : mo_Rate = x_DataReader.Item("Rate0")
+            Case 1 : mo_Rate = x_DataReader.Item("Rate1")
+            Case 2 : mo_Rate = x_DataReader.Item("Rate2")
+            Case 3 : mo_Rate = x_DataReader.Item("Rate3")
+          End Select
+          mo_Amount = 0
 
-          Case cEnum.DedCalculation.TaxableC, cEnum.DedCalculation.Taxable,
-               cEnum.DedCalculation.TaxableN
-            ' The taxable kinds always use Rate1 here, whatever the quarter.
-            mo_Rate = x_DataReader.Item("Rate1")
-            mo_Amount = 0
+        Case cEnum.DedCalculation.TaxableC, cEnum.DedCalculation.Taxable,
+             cEnum.DedCalculation.TaxableN
+          ' The taxable kinds always use Rate1 here, whatever the quarter.
+          mo_Rate = x_DataReader.Item("Rate1")
+          mo_Amount = 0
 
-          Case Else
-            mo_Amount = 0
-        End Select
+        Case Else
+          mo_Amount = 0
+      End Select
 
-        mo_MaritalStatus = 0
-        mo_ExemptionsA = 1
-        mo_ExemptionsB = 0
-        ' Round and Withhold are read from these default switches below, not from federal, state or
-        ' employee settings. Basis is never set here, so it stays 0.
-        mo_Switches = "4"
+      mo_MaritalStatus = 0
+      mo_ExemptionsA = 1
+      mo_ExemptionsB = 0
+      ' Round and Withhold are read from these default switches below, not from federal, state or
+      ' employee settings. Basis is never set here, so it stays 0.
+      mo_Switches = "4"
 
-        'get flags
-        mo_Flags = x_DataReader.Item("Flags")
+      'get flags
+      mo_Flags = x_DataReader.Item("Flags")
 
-        mo_Payer = x_DataReader.Item("Payer")
-        mo_TaxDed = x_DataReader.Item("TaxDed")
-        mo_TaxState = x_DataReader.Item("TaxState")
-        mo_ReportCode = x_DataReader.Item("ReportCode")
-        mo_Title = x_DataReader.Item("Title")
-        mo_Abbreviation = x_DataReader.Item("Abbreviation")
-        mo_Anchor = x_DataReader.Item("Anchor")
-        mo_ListPosition = x_DataReader.Item("ListPosition")
-        mo_IdHook = x_DataReader.Item("IdHook")
-        mo_IsPaired = x_DataReader.Item("IsPaired")
-        mo_Wagebase = x_DataReader.Item("Wagebase")
+      mo_Payer = x_DataReader.Item("Payer")
+      mo_TaxDed = x_DataReader.Item("TaxDed")
+      mo_TaxState = x_DataReader.Item("TaxState")
+      mo_ReportCode = x_DataReader.Item("ReportCode")
+      mo_Title = x_DataReader.Item("Title")
+      mo_Abbreviation = x_DataReader.Item("Abbreviation")
+      mo_Anchor = x_DataReader.Item("Anchor")
+      mo_ListPosition = x_DataReader.Item("ListPosition")
+      mo_IdHook = x_DataReader.Item("IdHook")
+      mo_IsPaired = x_DataReader.Item("IsPaired")
+      mo_Wagebase = x_DataReader.Item("Wagebase")
 
     Finally
       x_DataReader.Close()
