@@ -154,8 +154,8 @@ Friend Class Deduction2
         mo_Wagebase = x_DataReader.Item("Wagebase")
       End If
 
-      ' Closed here because the same command and connection run the scalar queries below.
     Finally
+      ' Closed here because the same command and connection run the scalar queries below.
       x_DataReader.Close()
     End Try
 
