@@ -340,7 +340,7 @@ Friend Class CheckSelectionForm
         End If
 
         Dim l As New List(Of CheckXmlBuilder.CkType)
-        ' Posting builds the check from mCkNumber as it currently stands.
+        ' Posting builds the check from mCkNumber, which OkTOPrint has just read from the box.
         Dim t As CheckXmlBuilder.CkType
 
         t = New CheckXmlBuilder.CkType
