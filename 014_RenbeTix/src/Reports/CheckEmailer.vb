@@ -1407,10 +1407,10 @@ Friend Class CheckEmailer
         If AppState.Session2.CompanyFormats.GetSetting("Summary Options", "Payment Include Message", "0") Then
             ' Get setting option
             Select Case dpo.MsgOption
-                ' This section is switched on by the "Payment Include Message" setting, like the
-                ' payment memo. Option 1 picks the deposit or payment message by the
-                ' payee's tax or deduction kind. Option 2 always loads the file under the Payment
-                ' family.
+                ' This section is switched on by the "Payment Include Message" setting, as the memo
+                ' above is by "Payment Include Memo". Option 1 picks the deposit or payment message
+                ' by the payee's tax or deduction kind. Option 2 always loads the file under the
+                ' Payment family.
                 Case 0 : text = ""
                 Case 1 : If dpo.TaxDed = Support.cEnum.TaxDeductionKind.Tax Then
                         text = CheckXmlBuilder.LookupCheckMessage(Support.cEnum.CkFamily.Deposit, dpo.Id)
