@@ -57,8 +57,10 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
             If OpenOutputFile() Then 'OK
                 ' 
                 For companyIndex = 0 To CompanyIds.GetUpperBound(0)
-                    ' The calling company's report XML is already built, so it is used as passed.
-                    ' Every other company is opened and its DE 6 data is rebuilt.
+                    ' The calling company's report XML is already built, so it is used as passed;
+                    ' it is reopened only when another company was opened before it, so the wage
+                    ' plan and branch codes on its employee lines are its own. Every other company is
+                    ' opened and its DE 6 data is rebuilt.
                     If CompanyIds(companyIndex) = companyId Then
                         companyXml = currentXml
                         If companyIndex > 0 Then result = RenbeTix.clsCMain.OpenCompany(RenbeTix.Support.cEnum.OpenCoCaller.MagneticMedia, companyId, "")
