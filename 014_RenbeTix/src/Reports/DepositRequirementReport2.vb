@@ -268,50 +268,50 @@ Friend Class DepositRequirementReport2
     ' This StreamWriter constructor overwrites any existing file at FileSpec.
     Dim sw As New System.IO.StreamWriter(oRpFile.FileSpec)
     Try
-        If oRpFile.OptionHeading Then
-          'write the field headers
+      If oRpFile.OptionHeading Then
+        'write the field headers
 
-          sw.Write(strQuote)
-          sw.Write("Item")
-          sw.Write(strQuote)
-          sw.Write(strDelimiter)
-          sw.Write(strQuote)
-          sw.Write("Amount")
-          sw.Write(strQuote)
-          sw.Write(strDelimiter)
-          sw.Write(strQuote)
-          sw.Write("Subtotal")
-          sw.Write(strQuote)
-          ' Every row, header included, ends with a delimiter, so the header and data rows have the
-          ' same field count.
-          sw.Write(strDelimiter)
-          sw.WriteLine("")
-        End If
-        Dim NodeItem As Xml.XmlNode
-        ' "//Page" returns the pages in document order, so the file keeps the report's line order.
-        For Each NodePage As Xml.XmlNode In RpXML.SelectNodes("//Page")
-          For Each NodeItem In NodePage.SelectNodes("Item")
+        sw.Write(strQuote)
+        sw.Write("Item")
+        sw.Write(strQuote)
+        sw.Write(strDelimiter)
+        sw.Write(strQuote)
+        sw.Write("Amount")
+        sw.Write(strQuote)
+        sw.Write(strDelimiter)
+        sw.Write(strQuote)
+        sw.Write("Subtotal")
+        sw.Write(strQuote)
+        ' Every row, header included, ends with a delimiter, so the header and data rows have the
+        ' same field count.
+        sw.Write(strDelimiter)
+        sw.WriteLine("")
+      End If
+      Dim NodeItem As Xml.XmlNode
+      ' "//Page" returns the pages in document order, so the file keeps the report's line order.
+      For Each NodePage As Xml.XmlNode In RpXML.SelectNodes("//Page")
+        For Each NodeItem In NodePage.SelectNodes("Item")
 
 
-            ' Subtotal lines are always exported. The GrandTotal line is exported only when the totals
-            ' option is set.
-            If (NodeItem.Attributes("Type").Value <> "GrandTotal" Or oRpFile.OptionTotals = True) Then
-              sw.Write(strQuote)
-              sw.Write(NodeItem.SelectSingleNode("Name").InnerText)
-              sw.Write(strQuote)
-              sw.Write(strDelimiter)
-              sw.Write(strQuote)
-              sw.Write(NodeItem.SelectSingleNode("Amount").InnerText)
-              sw.Write(strQuote)
-              sw.Write(strDelimiter)
-              sw.Write(strQuote)
-              sw.Write(NodeItem.SelectSingleNode("Subtotal").InnerText)
-              sw.Write(strQuote)
-              sw.Write(strDelimiter)
-              sw.WriteLine("")
-            End If
-          Next
+          ' Subtotal lines are always exported. The GrandTotal line is exported only when the totals
+          ' option is set.
+          If (NodeItem.Attributes("Type").Value <> "GrandTotal" Or oRpFile.OptionTotals = True) Then
+            sw.Write(strQuote)
+            sw.Write(NodeItem.SelectSingleNode("Name").InnerText)
+            sw.Write(strQuote)
+            sw.Write(strDelimiter)
+            sw.Write(strQuote)
+            sw.Write(NodeItem.SelectSingleNode("Amount").InnerText)
+            sw.Write(strQuote)
+            sw.Write(strDelimiter)
+            sw.Write(strQuote)
+            sw.Write(NodeItem.SelectSingleNode("Subtotal").InnerText)
+            sw.Write(strQuote)
+            sw.Write(strDelimiter)
+            sw.WriteLine("")
+          End If
         Next
+      Next
 
     Finally
       sw.Close()
