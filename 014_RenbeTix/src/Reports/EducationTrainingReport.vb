@@ -399,8 +399,6 @@ Friend Class EducationTrainingReport
 		End Select
 
 		'------------------------------------------------------------------------------------------
-
-		'------------------------------------------------------------------------------------------
 		Try
 			intColumnsPerPage = Document.SelectSingleNode("//ColumnsPerPage").InnerText
 			intLinesPerRow = Document.SelectSingleNode("//LinesPerRow").InnerText
