@@ -194,8 +194,8 @@ Friend Class Form945Report
             ' The 1/1/1753 default means no date was set, so the adjustment falls on the first day
             ' of the company year.
             If d = #1/1/1753# Then d = "1/1/" & AppState.Program.Year
-            ' Only the change since the last build is added for an increase, because the edited
-            ' arrays keep earlier adjustments when the report is rebuilt without ComputeTotals.
+            ' Only the change since the last build is applied, because the edited arrays keep
+            ' earlier adjustments when the report is rebuilt without ComputeTotals.
             ' For example, a prior adjustment of 100 and a new one of 150 adds 50 on the
             ' adjustment date.
             Dim nAdjAdd As Decimal = q945.AdjustmentsToTaxes - mnyPriorAdj
