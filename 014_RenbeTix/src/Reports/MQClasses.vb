@@ -37,7 +37,8 @@ Namespace Reports
         ''' <summary>
         ''' Reads the work file line by line until Peek returns -1 at the end of the stream. It
         ''' builds one element per line, tracks the vertical position to count pages, and starts
-        ''' each new page through StartPage3. Any exception ends the read and is passed to the caller.
+        ''' each new page through StartPage3. Any exception ends the read and is passed to the
+        ''' caller.
         ''' </summary>
         Friend Sub ProcessFile(ByVal sFilename As String)
 
@@ -127,8 +128,8 @@ Namespace Reports
                     sIn.Close()
                 End If
             End Try
-            ' This runs only after a full read. LastPage2
-            ' therefore holds the page count for the whole file, and is at least 1.
+            ' This runs only after a full read, so LastPage2 holds the page count for the whole
+            ' file and is at least 1.
             LastPage2 = iPageNum
 
         End Sub
