@@ -21,8 +21,7 @@ Friend Class LogOnSummaryReport
         ReportTitle = TitleText
 
         ' With usual Permissions
-        PermissionGranted = AppState.Session2.Permissions.Checked(RenbeTix.Support.cEnum.UserPermission.TimeOnLine)
-        Me.CanChangeLayout = PermissionGranted
+        Me.CanChangeLayout = HasPermission()
 
         IsPageNumbered = False
 
