@@ -2371,7 +2371,6 @@ InsertNewDisk:
         note = Document.CreateElement("EmailAddress")
         note.InnerText = "you@somewhere.com"
         contact.AppendChild(note)
-        n2 = Document.CreateElement("EmailAddress")
         pay.AppendChild(contact)
 
     End Sub
