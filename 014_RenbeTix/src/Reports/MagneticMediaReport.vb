@@ -1098,8 +1098,9 @@ InsertNewDisk:
         strbldr.Insert(213, "0")
 
         ' Employee Termination Quarter
-        nm = CDate(xDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, ZeroPad)
-        strbldr.Insert(214, nm & CDate(xDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Year.ToString)
+        Dim quarterEnd As Date = CDate(xDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
+        nm = quarterEnd.Month.ToString.PadLeft(2, ZeroPad)
+        strbldr.Insert(214, nm & quarterEnd.Year.ToString)
 
         ' Claimant/employee's federal military Wage Credit
         strbldr.Insert(220, New String(" "c, 6))
