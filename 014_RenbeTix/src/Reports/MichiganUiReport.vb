@@ -128,7 +128,7 @@ Friend Class MichiganUiReport : Inherits MagneticMediaReport
         UIA1017.Insert(8, sSub)
 
         ' 3.    Quarter End Year N 4
-        UIA1017.Insert(11, CDate(PeriodEnd).Year.ToString)
+        UIA1017.Insert(11, PeriodEnd.Year.ToString)
 
         '   Quarter End Month N 2
         sSub = oXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
@@ -208,7 +208,7 @@ Friend Class MichiganUiReport : Inherits MagneticMediaReport
         UIA1017.Insert(8, sSub)
 
         ' 3.    Quarter End Year N 4
-        UIA1017.Insert(11, CDate(PeriodEnd).Year.ToString)
+        UIA1017.Insert(11, PeriodEnd.Year.ToString)
 
         '   Quarter End Month N 2
         sSub = oXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
