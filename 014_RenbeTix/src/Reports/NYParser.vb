@@ -42,9 +42,8 @@ Namespace Reports
                     sLine = objReader.ReadLine()
 
                     ' A line whose first letter matches none of these, such as an empty one,
-                    ' keeps the previous objxmlRecord, which ImportRcd appends
-                    ' again. AppendChild moves a node already in the document, so the record is
-                    ' not duplicated.
+                    ' keeps the previous objxmlRecord, which ImportRcd appends again. AppendChild
+                    ' moves a node already in the document, so the record is not duplicated.
                     If sLine.StartsWith("A", StringComparison.Ordinal) Then
                         'file header record
                         objxmlRecord = BuildTransmitterRecord(sLine)
@@ -657,7 +656,8 @@ Namespace Reports
             Dim objxmlRecord As System.Xml.XmlElement = Nothing
 
             Dim dtPrint As Single = Layout.StartPosition
-            ' Any failure, including opening sFile, is caught below, shown to the user, and ends loading.
+            ' Any failure, including opening sFile, is caught below, shown to the user, and ends
+            ' loading.
             Try
                 objReader = New System.IO.StreamReader(sFile)
                 ' Records are read as back-to-back 276-character blocks, not lines. Any line break
