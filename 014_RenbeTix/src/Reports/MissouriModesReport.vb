@@ -59,7 +59,7 @@ Friend Class MissouriModesReport
   Public Sub ShowMoSetup()
     If Me.PromptDates("") = DialogResult.OK Then
       Using MySetup As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")  ' it will allow the user to change some parameter values.
-          MySetup.ShowDialog()
+        MySetup.ShowDialog()
       End Using
     End If
 
@@ -68,10 +68,10 @@ Friend Class MissouriModesReport
   Private Sub ClickSetup() Handles bf_Display.ClickSetup
     Using MySetup As New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")  ' it will allow the user to change some parameter values.
 
-        If MySetup.ShowDialog() = DialogResult.OK Then
-          UpdateMoTotals()
-          Me.ShowDisplayWindow(False)
-        End If
+      If MySetup.ShowDialog() = DialogResult.OK Then
+        UpdateMoTotals()
+        Me.ShowDisplayWindow(False)
+      End If
     End Using
   End Sub
 
