@@ -223,8 +223,8 @@ Friend Class NevadaUiReport : Inherits MagneticMediaReport
         s.Insert(118, " ")
         s.Insert(119, xml.SelectSingleNode("//EmployeeCount/Month3").InnerText)
         s.Insert(126, " ")
-        ' ReservedCounter counts only this company's employee records. Y is
-        ' therefore set when this company has no employee records.
+        ' ReservedCounter counts only this company's employee records. Y is therefore set when
+        ' this company has none.
         If Me.ReservedCounter = 0 Then
             s.Insert(127, "Y")
         Else
