@@ -50,9 +50,9 @@ Namespace Reports
 
       '   Employees
       employeeCount = 0
-      ' Employees are counted as input lines that begin with "RS32WAGE". Any exception is
-      ' swallowed, including a blank or missing path, and the count reached so far is kept. Lines
-      ' shorter than eight characters are skipped. It stays zero if the file never opens.
+      ' Employees are counted as input lines that begin with "RS32WAGE"; shorter lines are
+      ' skipped. Any exception is swallowed, including a blank or missing path, and the count
+      ' reached so far is kept. It stays zero if the file never opens.
       Try
         reader = New IO.StreamReader(inputPath)
         Do While reader.Peek >= 0
