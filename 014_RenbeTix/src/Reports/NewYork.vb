@@ -49,8 +49,8 @@ Namespace Reports
 			Dim lngPosition As Single = Layout.StartPosition
 
 			' Any exception ends the read at that line. This includes Substring on a line shorter
-			' than a field it reads. An empty line matches no record type and is passed over. Pages
-			' built so far stay in the document, and LastPage2 is still set to the page count reached.
+			' than a field it reads. An empty line is passed over. Pages built so far stay in the
+			' document, and LastPage2 is still set to the page count reached.
 			Try
 				'Open file
 				objSR = New System.IO.StreamReader(strLine)
