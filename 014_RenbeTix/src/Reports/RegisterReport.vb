@@ -370,8 +370,8 @@ Friend Class RegisterReport
       End If
       '------------------------------------------------------>Checks
       If AppState.Session2.CompanyFormats.GetSetting("Reports:PD_Register", "Payroll:Act", "1") Then
-        ' Dates go in as #...# literals, the Access SQL date syntax, built from the string form of
-        ' DateStart2 and DateEnd2. BETWEEN includes both end dates.
+        ' Dates go in as #...# literals, the Access SQL date syntax, written month first by
+        ' cGen.SqlDate. BETWEEN includes both end dates.
         sSql = "SELECT aPy.Id, Cleared, PayDate, CheckNumber, NetPay, DDAmount, Prefix, FirstName, MiddleName, LastName, Suffix FROM " & _
          "aEm INNER JOIN aPy " & _
          "ON aEm.Id = aPy.IdEm WHERE aPy.Status = " & Support.cEnum.Status.Active & _
