@@ -38,8 +38,8 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
 
     ''' <summary>
     ''' A line must reach the furthest column its type reads: 61 characters for N, 203 for E and 77
-    ''' for S. A shorter or empty line throws, and the empty Catch ends reading with the records
-    ''' appended so far.
+    ''' for S. A shorter line throws, and the empty Catch ends reading with the records appended
+    ''' so far. An empty line is passed over.
     ''' </summary>
     Friend Sub ReadRecords(ByVal strFileSpec As String)
 
