@@ -15,8 +15,9 @@ Friend Class Rs32ReportBuilder : Inherits MagneticMediaJournalReport
     End Sub
 
     ''' <summary>
-    ''' A line shorter than the prefix being tested makes Substring throw. That ends reading in the
-    ''' empty Catch, keeps the records read so far, and still sets LastPage2.
+    ''' A line too short for the fields its builder reads makes Substring throw. That ends reading
+    ''' in the empty Catch, keeps the records read so far, and still sets LastPage2. An empty line
+    ''' is passed over.
     ''' </summary>
     Friend Sub ReadRecordsFromFile(ByVal filePath As String)
         ' Rs32 Master Summary
