@@ -24,8 +24,8 @@ Friend Class TransmitterReportWriter
 
     ''' <summary>
     ''' Reads line by line until Peek returns -1 at the end of the stream. Any exception ends the
-    ''' read, including one from a blank line or a line too short for its Substring offsets. Records
-    ''' added before it stay in the report, and LastPage2 still gets the page count reached.
+    ''' read, such as one from a line too short for its Substring offsets. Records added before it
+    ''' stay in the report, and LastPage2 still gets the page count reached.
     ''' </summary>
     Friend Sub ReadTransmitterRecordFile(ByVal sFile As String)
         Dim RecCtr As Integer
