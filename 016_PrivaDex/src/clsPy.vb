@@ -315,6 +315,7 @@ Partial Friend Class clsPy
         Dim lo_IncYTD As clsPyIncYTD = Nothing
         Dim lo_LvYTD As clsPyLvYTD
         Dim lo_DedYTD As clsPyDedYTD
+        Dim ls_PayDate As String = md_PayDate.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)  'month first, as Jet reads date literals
 
         lo_Cmd = New OleDbCommand
         lo_Cmd.Connection = go_Company.Connection
@@ -324,7 +325,7 @@ Partial Friend Class clsPy
          & "aPyInc.Calculation, aPyInc.Amount, aPyInc.Hours FROM aPy INNER JOIN " _
          & "(aCoInc INNER JOIN aPyInc ON aCoInc.Id = aPyInc.IdCoInc) " _
          & "ON aPy.Id = aPyInc.IdPy WHERE aPy.IdEm = " & mi_IdEm _
-         & " AND aPy.PayDate <= #" & md_PayDate.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPy.Status = " & 1 _
+         & " AND aPy.PayDate <= #" & ls_PayDate & "# AND aPy.Status = " & 1 _
          & " ORDER BY ListPosition, IdCoInc "
         lo_Dr = lo_Cmd.ExecuteReader
         li_CoInc = 0
@@ -373,7 +374,7 @@ Partial Friend Class clsPy
          & "SUM(AnnualUpdate) as TotalUpdate FROM aPy INNER JOIN " _
          & "(aCoLv INNER JOIN aPyLv ON aCoLv.Id = aPyLv.IdCoLv) " _
          & "ON aPy.Id = aPyLv.IdPy WHERE aPy.IdEm = " & mi_IdEm _
-         & " AND aPy.PayDate <= #" & md_PayDate.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPy.Status = " & 1 _
+         & " AND aPy.PayDate <= #" & ls_PayDate & "# AND aPy.Status = " & 1 _
          & " GROUP BY Title, ShortTitle, Abbreviation, ListPosition, " _
          & "IdCoLv, UseEarn ORDER BY ListPosition "
         lo_Dr = lo_Cmd.ExecuteReader
@@ -397,7 +398,7 @@ Partial Friend Class clsPy
          & "TaxDed, SUM(Pot) AS TotalPot, SUM(Amount) AS TotalAmount " _
          & "FROM aCoDed INNER JOIN (aPy INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy) " _
          & "ON aCoDed.Id = aPyDed.IdCoDed WHERE aPy.IdEm = " & mi_IdEm _
-         & " AND aPy.PayDate <= #" & md_PayDate.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture) & "# AND aPy.Status = " & 1 _
+         & " AND aPy.PayDate <= #" & ls_PayDate & "# AND aPy.Status = " & 1 _
          & " GROUP BY Title, ListPosition, IdCoDed, Anchor, Payer, TaxDed " _
          & "ORDER BY ListPosition"
         lo_Dr = lo_Cmd.ExecuteReader()
