@@ -51,15 +51,15 @@ Namespace Reports
                         lineCount = 1
                         position += Layout.BodyHeight * lineCount
                     End If
-                    lineCount = 0
                     ' Reserves room for seven body lines, the tallest record here, before
                     ' deciding. The break is taken before AppendRecord, so this record is appended
-                    ' after StartPage3 runs.
+                    ' after StartPage3 runs, and the new page's position counts its lines.
                     If position + Layout.BodyHeight * 7 > Layout.BreakPosition Then
                         pageNumber = pageNumber + 1
-                        position = Layout.StartPosition
+                        position = Layout.StartPosition + Layout.BodyHeight * lineCount
                         StartPage3(pageNumber)
                     End If
+                    lineCount = 0
                     AppendRecord(record)
                 Loop
             Catch ex As Exception
@@ -503,12 +503,12 @@ Namespace Reports
                         lineCount = 4
                         position += Layout.BodyHeight * lineCount
                     End If
-                    lineCount = 0
                     If position > Layout.BreakPosition Then
                         pageNumber = pageNumber + 1
-                        position = Layout.StartPosition
+                        position = Layout.StartPosition + Layout.BodyHeight * lineCount
                         StartPage3(pageNumber)
                     End If
+                    lineCount = 0
                     If record IsNot Nothing Then AppendRecord(record)
                 Loop
             Catch ex As Exception
