@@ -69,17 +69,17 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                     height = 6 'height of individual record section
                     position += Layout.BodyHeight * height
                 End If
-                height = 0
                 ' The break test runs after the current record's height is added and reserves
                 ' eleven more lines, the height of the total record, the tallest layout. So a page
                 ' is closed whenever the next record might not fit, whatever its type.
                 If position + (Layout.BodyHeight * 11) > Layout.BreakPosition Then
                     pageNumber += 1
-                    position = Layout.StartPosition
+                    position = Layout.StartPosition + Layout.BodyHeight * height
                     ' The new page is started before the record is appended, so the record goes
-                    ' into whichever page is current after the break.
+                    ' into whichever page is current after the break, and its height counts there.
                     Me.StartPage3(pageNumber)
                 End If
+                height = 0
                 If record IsNot Nothing Then AppendRecord(record)
             End While
             reader.Close()
