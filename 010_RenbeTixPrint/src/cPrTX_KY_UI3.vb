@@ -106,7 +106,7 @@ Public Class cPrTX_KY_UI3
                 lr_PrintY = Me.ct_PrintCheck("", "", "None")
                 lr_PrintX = Me.bp_LeftBack
                 Me.ct_PrintCheck(lr_PrintX, lr_PrintY)
-                fb_Release(lo_PenThin, lo_PenDots, lo_PenUnderline, lo_Brush, lr_Font)
+                DisposeAll(lo_PenThin, lo_PenDots, lo_PenUnderline, lo_Brush, lr_Font)
                 Exit Sub
             End If
 #End Region
@@ -118,11 +118,11 @@ Public Class cPrTX_KY_UI3
             ' match a preprinted form.
             If bl_PrArgs.IsDisplayed Or Me.fw_Front Then
                 'Title
-                lr_Font = fa_SwapFont(lr_Font, New Font("Arial", 12, FontStyle.Bold))
+                lr_Font = SwitchFont(lr_Font, New Font("Arial", 12, FontStyle.Bold))
                 lr_PrintX = Me.bn_LeftFront + 50
                 lr_PrintY = Me.bo_TopFront + 50
                 .DrawString("Kentucky Form UI-3 (Front)", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Arial", 10, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Arial", 10, FontStyle.Regular))
                 lr_PrintX = Me.bn_LeftFront + 100
                 lr_PrintY = Me.bo_TopFront + 100
                 .DrawString("This is a multi-page report. Page two must be", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
@@ -147,7 +147,7 @@ Public Class cPrTX_KY_UI3
                 lr_PrintX = Me.bn_LeftFront + 400
                 lr_PrintY = Me.bo_TopFront + 400
                 Me.cu_DrawScissors(lr_PrintX, lr_PrintY, 12, 0)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Arial", 10, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Arial", 10, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 390)
                 lr_PrintY = (Me.bo_TopFront + 719)
                 .DrawString("Cut Here", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
@@ -157,15 +157,15 @@ Public Class cPrTX_KY_UI3
                 ' The dotted line at 736 spans 850 across. Everything from 751 down belongs to the
                 ' tear-off form.
                 .DrawLine(lo_PenDots, lr_PrintX, lr_PrintY, lr_PrintX + 850, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 11, FontStyle.Bold))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 11, FontStyle.Bold))
                 lr_PrintX = (Me.bn_LeftFront + 131)
                 lr_PrintY = (Me.bo_TopFront + 751)
                 .DrawString("Employer's Quarterly Unemployment Wage and Tax Report", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Arial", 16, FontStyle.Bold))
+                lr_Font = SwitchFont(lr_Font, New Font("Arial", 16, FontStyle.Bold))
                 lr_PrintX = (Me.bn_LeftFront + 75)
                 lr_PrintY = (Me.bo_TopFront + 760)
                 .DrawString("UI-3", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 77)
                 lr_PrintY = (Me.bo_TopFront + 808)
                 .DrawString("KEIN", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
@@ -178,53 +178,53 @@ Public Class cPrTX_KY_UI3
                 lr_PrintX = (Me.bn_LeftFront + 77)
                 lr_PrintY = (Me.bo_TopFront + 858)
                 .DrawString("Due Date", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 270)
                 lr_PrintY = (Me.bo_TopFront + 805)
                 .DrawString("Rate", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 260)
                 lr_PrintY = (Me.bo_TopFront + 792)
                 .DrawString("Number of Employees", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 324)
                 lr_PrintY = (Me.bo_TopFront + 814)
                 .DrawString("1", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 332)
                 lr_PrintY = (Me.bo_TopFront + 812)
                 .DrawString("st", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 342)
                 lr_PrintY = (Me.bo_TopFront + 814)
                 .DrawString("Mo.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 324)
                 lr_PrintY = (Me.bo_TopFront + 846)
                 .DrawString("2", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 332)
                 lr_PrintY = (Me.bo_TopFront + 844)
                 .DrawString("nd", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 342)
                 lr_PrintY = (Me.bo_TopFront + 846)
                 .DrawString("Mo.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 324)
                 lr_PrintY = (Me.bo_TopFront + 879)
                 .DrawString("3", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 332)
                 lr_PrintY = (Me.bo_TopFront + 877)
                 .DrawString("rd", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 342)
                 lr_PrintY = (Me.bo_TopFront + 879)
                 .DrawString("Mo.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
                 'Bar code
-                lr_Font = fa_SwapFont(lr_Font, New Font("OCRA", 10, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("OCRA", 10, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 96)
                 lr_PrintY = (Me.bo_TopFront + 995)
                 .DrawString("UI39912", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
@@ -238,7 +238,7 @@ Public Class cPrTX_KY_UI3
                 lr_PrintY = (Me.bo_TopFront + 1032)
                 .DrawLine(lo_PenUnderline, lr_PrintX, lr_PrintY, lr_PrintX, lr_PrintY + 50)
                 'Address
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 8.5F, FontStyle.Bold))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8.5F, FontStyle.Bold))
                 lr_PrintX = (Me.bn_LeftFront + 250)
                 lr_PrintY = (Me.bo_TopFront + 997)
                 .DrawString("Division of Unemployment Insurance", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
@@ -248,12 +248,12 @@ Public Class cPrTX_KY_UI3
                 lr_PrintX = (Me.bn_LeftFront + 250)
                 lr_PrintY = (Me.bo_TopFront + 1031)
                 .DrawString("Frankfort, KY 40602-2003", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 365)
                 lr_PrintY = (Me.bo_TopFront + 1070)
                 .DrawString("UI-3 (R. 5/99)", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 650)
                 lr_PrintY = (Me.bo_TopFront + 765)
                 .DrawString("Dollars", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
@@ -261,7 +261,7 @@ Public Class cPrTX_KY_UI3
                 lr_PrintY = (Me.bo_TopFront + 765)
                 .DrawString("Cents", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 477)
                 lr_PrintY = (Me.bo_TopFront + 793)
                 .DrawString("1.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
@@ -341,11 +341,11 @@ Public Class cPrTX_KY_UI3
                 lr_PrintX = (Me.bn_LeftFront + 488)
                 lr_PrintY = (Me.bo_TopFront + 1022)
                 .DrawString("Due", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Bold Or FontStyle.Italic))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Bold Or FontStyle.Italic))
                 lr_PrintX = (Me.bn_LeftFront + 505)
                 lr_PrintY = (Me.bo_TopFront + 1022)
                 .DrawString("or", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_Font = fa_SwapFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Regular))
+                lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Regular))
                 lr_PrintX = (Me.bn_LeftFront + 488)
                 lr_PrintY = (Me.bo_TopFront + 1032)
                 .DrawString("Overpayment", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
@@ -484,7 +484,7 @@ Public Class cPrTX_KY_UI3
 #End Region
 
         End With
-        fb_Release(lo_PenThin, lo_PenDots, lo_PenUnderline, lo_Brush, lr_Font)
+        DisposeAll(lo_PenThin, lo_PenDots, lo_PenUnderline, lo_Brush, lr_Font)
     End Sub
 #End Region
 
@@ -522,7 +522,7 @@ Public Class cPrTX_KY_UI3
 #Region " Fixed "
             If bl_PrArgs.IsDisplayed Or Me.fw_Front Then
                 'Title
-                lr_BlackFont = fa_SwapFont(lr_BlackFont, New Font("Arial", 12, FontStyle.Bold))
+                lr_BlackFont = SwitchFont(lr_BlackFont, New Font("Arial", 12, FontStyle.Bold))
                 lr_PrintX = lr_LeftFront + 50
                 lr_PrintY = lr_TopFront + 50
                 .DrawString("Kentucky Form UI-3 (Back)", lr_BlackFont, lo_Brush, _
@@ -534,7 +534,7 @@ Public Class cPrTX_KY_UI3
                 lr_PrintX = lr_LeftFront + 400
                 lr_PrintY = lr_TopFront + 400
                 Me.cu_DrawScissors(lr_PrintX, lr_PrintY, 12, 0)
-                lr_BlackFont = fa_SwapFont(lr_BlackFont, New Font("Arial", 10, FontStyle.Regular))
+                lr_BlackFont = SwitchFont(lr_BlackFont, New Font("Arial", 10, FontStyle.Regular))
                 lr_PrintX = (lr_LeftFront + 390)
                 lr_PrintY = (lr_TopFront + 719)
                 .DrawString("Cut Here", lr_BlackFont, lo_Brush, lr_PrintX, lr_PrintY)
@@ -542,7 +542,7 @@ Public Class cPrTX_KY_UI3
                 lr_PrintX = (lr_LeftFront + 0)
                 lr_PrintY = (lr_TopFront + 736)
                 .DrawLine(lo_PenDots, lr_PrintX, lr_PrintY, lr_PrintX + 850, lr_PrintY)
-                lr_BlackFont = fa_SwapFont(lr_BlackFont, New Font("Times New Roman", 9, FontStyle.Regular))
+                lr_BlackFont = SwitchFont(lr_BlackFont, New Font("Times New Roman", 9, FontStyle.Regular))
                 lr_PrintX = (lr_LeftFront + 70)
                 lr_PrintY = (lr_TopFront + 755)
                 .DrawString("KY EMP ID #", lr_BlackFont, lo_Brush, lr_PrintX, lr_PrintY)
@@ -568,7 +568,7 @@ Public Class cPrTX_KY_UI3
                 .DrawLine(lo_PenUnderline, lr_PrintX, lr_PrintY, lr_PrintX, lr_PrintY + 50)
 
                 'Signature Line
-                lr_BlackFont = fa_SwapFont(lr_BlackFont, New Font("Times New Roman", 7, FontStyle.Regular))
+                lr_BlackFont = SwitchFont(lr_BlackFont, New Font("Times New Roman", 7, FontStyle.Regular))
                 lr_PrintX = (lr_LeftFront + 182)
                 lr_PrintY = (lr_TopFront + 1032)
                 .DrawLine(lo_PenThin, lr_PrintX, lr_PrintY, lr_PrintX + 316, lr_PrintY)
@@ -683,7 +683,7 @@ Public Class cPrTX_KY_UI3
             .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
         End With
-        fb_Release(lo_PenThin, lo_PenDots, lo_PenUnderline, lo_Brush, lr_BlackFont, lr_BlueFont)
+        DisposeAll(lo_PenThin, lo_PenDots, lo_PenUnderline, lo_Brush, lr_BlackFont, lr_BlueFont)
     End Sub
 #End Region
 
@@ -714,7 +714,7 @@ Public Class cPrTX_KY_UI3
         'Get drawing object, fonts and brushes
         With bl_PrArgs.Graphics
 
-            lr_BlackFont = fa_SwapFont(lr_BlackFont, New Font("Times New Roman", 12, FontStyle.Bold))
+            lr_BlackFont = SwitchFont(lr_BlackFont, New Font("Times New Roman", 12, FontStyle.Bold))
             lr_PrintX = lr_LeftFront + 175
             lr_PrintY = lr_TopFront + 50
             .DrawString("KY UI-3 Employer's Quarterly Unemployment Wage and Tax Report", _
@@ -723,7 +723,7 @@ Public Class cPrTX_KY_UI3
             lr_PrintY = lr_TopFront + 67
             .DrawString("Continued", lr_BlackFont, lo_Brush, lr_PrintX, lr_PrintY)
 
-            lr_BlackFont = fa_SwapFont(lr_BlackFont, New Font("Times New Roman", 9, FontStyle.Regular))
+            lr_BlackFont = SwitchFont(lr_BlackFont, New Font("Times New Roman", 9, FontStyle.Regular))
             lr_PrintX = (lr_LeftFront + 70)
             lr_PrintY = (lr_TopFront + 100)
             .DrawString("KY EMP ID#", lr_BlackFont, lo_Brush, lr_PrintX, lr_PrintY)
@@ -737,7 +737,7 @@ Public Class cPrTX_KY_UI3
             lr_PrintY = (lr_TopFront + 114)
             .DrawLine(lo_PenThin, lr_PrintX, lr_PrintY, lr_PrintX + 50, lr_PrintY)
 
-            lr_BlackFont = fa_SwapFont(lr_BlackFont, New Font("Times New Roman", 8, FontStyle.Bold))
+            lr_BlackFont = SwitchFont(lr_BlackFont, New Font("Times New Roman", 8, FontStyle.Bold))
             lr_PrintX = (lr_LeftFront + 140)
             lr_PrintY = (lr_TopFront + 130)
             .DrawString("Social Security Number", lr_BlackFont, lo_Brush, lr_PrintX, lr_PrintY)
@@ -819,26 +819,7 @@ Public Class cPrTX_KY_UI3
             .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
         End With
-        fb_Release(lo_PenThin, lo_PenThick, lo_Brush, lr_BlackFont, lr_BlueFont)
-    End Sub
-#End Region
-
-#Region " Private Helpers "
-    ''' <summary>
-    ''' Disposes au_Old, if any, and returns au_New in its place.
-    ''' </summary>
-    Private Shared Function fa_SwapFont(ByVal au_Old As Font, ByVal au_New As Font) As Font
-        If au_Old IsNot Nothing Then au_Old.Dispose()
-        Return au_New
-    End Function
-
-    ''' <summary>
-    ''' Disposes every item given that is not Nothing.
-    ''' </summary>
-    Private Shared Sub fb_Release(ByVal ParamArray au_Items() As IDisposable)
-        For Each lo_Item As IDisposable In au_Items
-            If lo_Item IsNot Nothing Then lo_Item.Dispose()
-        Next
+        DisposeAll(lo_PenThin, lo_PenThick, lo_Brush, lr_BlackFont, lr_BlueFont)
     End Sub
 #End Region
 End Class
