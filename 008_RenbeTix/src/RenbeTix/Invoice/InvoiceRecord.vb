@@ -360,7 +360,7 @@ Namespace RenbeTix.Invoice
                             "SELECT DISTINCT COUNT(Id) AS Total" & _
                             " FROM aPy" & _
                             " WHERE Status =" & CStr(CInt(Status.Current)) & _
-                            " AND aPy.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
+                            " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(id_BeginningDate) & "# AND #" & cGen.SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                     Case InCalculation.Checks
                         ' Same as payments, restricted to rows with a CheckNumber of 0 or more.
@@ -369,7 +369,7 @@ Namespace RenbeTix.Invoice
                             " FROM aPy" & _
                             " WHERE CheckNumber > -1" & _
                             " AND Status =" & CStr(CInt(Status.Current)) & _
-                            " AND aPy.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
+                            " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(id_BeginningDate) & "# AND #" & cGen.SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                     Case InCalculation.Splits
                         ' Counts split rows, not payments: one payment with three splits counts 3.
@@ -377,7 +377,7 @@ Namespace RenbeTix.Invoice
                             "SELECT DISTINCT COUNT(aPyDD.Id) AS Total" & _
                             " FROM aPy INNER JOIN aPyDD ON aPy.Id = aPyDD.IdPy" & _
                             " WHERE aPy.Status = " & CStr(CInt(Status.Current)) & _
-                            " AND aPy.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
+                            " AND aPy.PayDate BETWEEN #" & cGen.SqlDate(id_BeginningDate) & "# AND #" & cGen.SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                     Case InCalculation.Deposits
                         ' Same rules as payments, read from aPa.
@@ -385,7 +385,7 @@ Namespace RenbeTix.Invoice
                         "SELECT DISTINCT COUNT(Id) AS Total" & _
                         " FROM aPa" & _
                         " WHERE Status = " & CStr(CInt(Status.Current)) & _
-                        " AND aPa.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
+                        " AND aPa.PayDate BETWEEN #" & cGen.SqlDate(id_BeginningDate) & "# AND #" & cGen.SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                     Case InCalculation.CheckDeposits
                         ' Same as deposits, restricted to rows with a CheckNumber of 0 or more.
@@ -394,7 +394,7 @@ Namespace RenbeTix.Invoice
                         " FROM aPa" & _
                         " WHERE CheckNumber > -1" & _
                         " AND Status =" & CStr(CInt(Status.Current)) & _
-                        " AND aPa.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
+                        " AND aPa.PayDate BETWEEN #" & cGen.SqlDate(id_BeginningDate) & "# AND #" & cGen.SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                     Case InCalculation.DepositSplits
                         ' Counts aPaDD rows, so one deposit with two splits counts 2.
@@ -402,7 +402,7 @@ Namespace RenbeTix.Invoice
                         "SELECT DISTINCT COUNT(aPaDD.Id) AS Total" & _
                         " FROM aPa INNER JOIN aPaDD ON aPa.Id = aPaDD.IdPa" & _
                         " WHERE aPa.Status = " & CStr(CInt(Status.Current)) & _
-                        " AND aPa.PayDate BETWEEN #" & SqlDate(id_BeginningDate) & "# AND #" & SqlDate(id_EndingDate) & "#"
+                        " AND aPa.PayDate BETWEEN #" & cGen.SqlDate(id_BeginningDate) & "# AND #" & cGen.SqlDate(id_EndingDate) & "#"
                         Item.Quantity = CInt(fu_Core.Co.Cmd.ExecuteScalar)
                 End Select
             Next
@@ -939,13 +939,6 @@ Namespace RenbeTix.Invoice
             as_Old = as_Old.Replace(">", "&gt;")
             as_Old = as_Old.Replace("""", "&quot;")
             Return as_Old
-        End Function
-
-        ''' <summary>
-        ''' Writes a date month-first for the database, whatever the current culture.
-        ''' </summary>
-        Private Function SqlDate(ByVal ad_Date As DateTime) As String
-            Return ad_Date.ToString("MM/dd/yyyy HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
         End Function
 
         ''' <summary>
