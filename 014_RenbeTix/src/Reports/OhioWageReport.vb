@@ -69,9 +69,9 @@ Friend Class OhioWageReport
 	Public Sub ShowSetupDialog()
 
 		If PromptDates("") = DialogResult.OK Then
-			Dim WRS As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
-			WRS.ShowDialog()
-			WRS.Dispose()
+			Using WRS As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
+				WRS.ShowDialog()
+			End Using
 		End If
 
 	End Sub
@@ -79,14 +79,14 @@ Friend Class OhioWageReport
 	Private Sub sf_ClickSetup() Handles bf_Display.ClickSetup
 		' Setup Button clicked in Dialog:
 
-		Dim WRS As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
-		' Only a confirmed setup refreshes the totals. Cancelling leaves the displayed amounts
-		' unchanged.
-		If WRS.ShowDialog = DialogResult.OK Then
-			UpdateTotals()
-			ShowDisplayWindow(False)
-		End If
-		WRS.Dispose()
+		Using WRS As New RenbeTix.frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
+			' Only a confirmed setup refreshes the totals. Cancelling leaves the displayed amounts
+			' unchanged.
+			If WRS.ShowDialog = DialogResult.OK Then
+				UpdateTotals()
+				ShowDisplayWindow(False)
+			End If
+		End Using
 	End Sub
 
 	Public Sub Generate()
