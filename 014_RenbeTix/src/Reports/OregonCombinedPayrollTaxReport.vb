@@ -505,13 +505,14 @@ Class OregonCombinedPayrollTaxReport
 
         For iMonth = 1 To 3
             ' The month number is built from MaxRows as a zero-based quarter, so MaxRows 2 gives
-            ' months 7, 8 and 9. The query below matches on this month number alone through
-            ' DatePart, not on DateStart2 and DateEnd2.
+            ' months 7, 8 and 9. The query below matches on this month number through DatePart,
+            ' within DateStart2 and DateEnd2.
             lngTmp = MaxRows * 3 + iMonth
 
             AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT SUM(Amount) AS Total FROM aPy " & _
               "LEFT JOIN aPyDed ON aPy.Id = aPyDed.IdPy " & _
-              "WHERE DatePart('m',PayDate) = " & lngTmp & " AND aPy.Status = " & _
+              "WHERE DatePart('m',PayDate) = " & lngTmp & " AND (aPy.PayDate BETWEEN #" & _
+              cGen.SqlDate(DateStart2) & "# AND #" & cGen.SqlDate(DateEnd2) & "#) AND aPy.Status = " & _
               cEnum.PyStatus.Complete & " AND (aPyDed.IdCoDed = " & iOR_150_303_414 & " OR aPyDed.IdCoDed = " & iOR_150_303_414Trvstn & _
               " OR aPyDed.IdCoDed = " & iOR_150_303_414LaneCounty & ")"
 
