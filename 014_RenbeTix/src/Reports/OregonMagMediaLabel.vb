@@ -41,7 +41,7 @@ Friend Class OregonMagMediaLabel : Inherits LabelPrinter
         Dim v_MultipleVolumes As Boolean
         Dim v_Identifier As cEnum.RpIdentifier
         Dim v_LoopCounter As Integer
-        Dim v_Reader As System.IO.StreamReader
+        Dim v_Reader As System.IO.StreamReader = Nothing
         Dim v_Line As String '  A line read in.
         Dim v_Seq As String = ""
         Dim v_RSLine As String = "" '  The RS= line.
@@ -67,9 +67,10 @@ Friend Class OregonMagMediaLabel : Inherits LabelPrinter
                     Exit While
                 End If
             End While
-            v_Reader.Close()
         Catch ex As Exception
 
+        Finally
+            If v_Reader IsNot Nothing Then v_Reader.Close()
         End Try
 
         ' The Identifier text must convert to a cEnum.RpIdentifier value, and it picks which saved
