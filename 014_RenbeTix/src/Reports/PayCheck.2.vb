@@ -448,7 +448,7 @@ Partial Friend Class PayCheck
                         ' The rate is granted when there are no leave totals, or when no matching
                         ' Use total exists, or when a matching total has AnnualUpdate 0. If every
                         ' matching total has AnnualUpdate set, nothing is granted.
-                        If _payDate >= Bv.BeginDate And Bv.BeginDate.Year = CInt("2009") Then
+                        If _payDate >= Bv.BeginDate And Bv.BeginDate.Year = _payDate.Year Then
                             If _leaveTotals.Count = 0 Then
                                 Bv.Amount = Bv.Rate
                                 Bv.AnnualUpdate = 1
