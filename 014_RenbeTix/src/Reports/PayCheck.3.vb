@@ -124,27 +124,29 @@ Partial Friend Class PayCheck
                 ' Run DEFINED CONTRIBUTION
                 ' -------
             Case 200
-                Dim belAdapter As New OleDb.OleDbCommand
-                belAdapter.Connection = AppState.Company.Connection
-                belAdapter.CommandText = "SELECT Rate FROM aDpRate WHERE IdCoDed = ? AND IdDp = ?"
-                belAdapter.Parameters.AddWithValue("@IdCoDed", deduction.IdCoDed)
-                belAdapter.Parameters.AddWithValue("@IdDp", _departmentId)
-                ' The looked-up rate is used as a multiplier here, while code 210 treats the same
-                ' column as a percent.
-                D = deduction.Pot * CType(belAdapter.ExecuteScalar, Decimal)
-                deduction.Amount = cGen.Round(D, Round.Tenths)
-                ' Rate is overwritten after use, so the looked-up rate is not kept on the
-                ' deduction.
-                deduction.Rate = -9999
+                Using belAdapter As New OleDb.OleDbCommand
+                    belAdapter.Connection = AppState.Company.Connection
+                    belAdapter.CommandText = "SELECT Rate FROM aDpRate WHERE IdCoDed = ? AND IdDp = ?"
+                    belAdapter.Parameters.AddWithValue("@IdCoDed", deduction.IdCoDed)
+                    belAdapter.Parameters.AddWithValue("@IdDp", _departmentId)
+                    ' The looked-up rate is used as a multiplier here, while code 210 treats the same
+                    ' column as a percent.
+                    D = deduction.Pot * CType(belAdapter.ExecuteScalar, Decimal)
+                    deduction.Amount = cGen.Round(D, Round.Tenths)
+                    ' Rate is overwritten after use, so the looked-up rate is not kept on the
+                    ' deduction.
+                    deduction.Rate = -9999
+                End Using
             Case 210
-                Dim belAdapter As New OleDb.OleDbCommand
-                belAdapter.Connection = AppState.Company.Connection
-                belAdapter.CommandText = "SELECT Rate FROM aDpRate WHERE IdCoDed = ? AND IdDp = ?"
-                belAdapter.Parameters.AddWithValue("@IdCoDed", deduction.IdCoDed)
-                belAdapter.Parameters.AddWithValue("@IdDp", _departmentId)
-                D = deduction.Pot * CType(belAdapter.ExecuteScalar, Decimal) / 100
-                deduction.Amount = cGen.Round(D, Round.Tenths)
-                deduction.Rate = -9999
+                Using belAdapter As New OleDb.OleDbCommand
+                    belAdapter.Connection = AppState.Company.Connection
+                    belAdapter.CommandText = "SELECT Rate FROM aDpRate WHERE IdCoDed = ? AND IdDp = ?"
+                    belAdapter.Parameters.AddWithValue("@IdCoDed", deduction.IdCoDed)
+                    belAdapter.Parameters.AddWithValue("@IdDp", _departmentId)
+                    D = deduction.Pot * CType(belAdapter.ExecuteScalar, Decimal) / 100
+                    deduction.Amount = cGen.Round(D, Round.Tenths)
+                    deduction.Rate = -9999
+                End Using
 
         End Select
 
