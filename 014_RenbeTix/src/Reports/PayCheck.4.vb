@@ -516,7 +516,7 @@ Partial Friend Class PayCheck
                         Select Case post_income
                             Case Is <= 13000
                                 Temp9 = 1
-                            Case 13000.01D To 16000
+                            Case 13000.01D To 16300
                                 Temp9 = 0.75
                             Case 16300.01D To 16800
                                 Temp9 = 0.7
@@ -1851,6 +1851,7 @@ Partial Friend Class PayCheck
                 End Select
 
                 post_income = deduction.Pot * payFrequency
+                post_income = post_income - Temp1
                 post_income = ComputeBracketTotal(post_income, 6, limits, rates)
                 post_income = post_income - (deduction.ExemptionsA * 22)
 
