@@ -133,8 +133,6 @@ Partial Friend Class PayCheck
         Rw.Item("GrossPay") = _grossPay
         Rw.Item("DDAmount") = _directDepositAmount
         Rw.Item("NetPay") = _netPay
-        ' _payDate is Shared, so every PayCheck saves the same pay date. Setting it for one check
-        ' changes it for all of them.
         Rw.Item("PayDate") = _payDate
         Rw.Item("BeginDate") = _beginDate
         Rw.Item("EndDate") = _endDate

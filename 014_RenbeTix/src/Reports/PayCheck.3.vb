@@ -17,6 +17,7 @@ Partial Friend Class PayCheck
             Exit Sub
         End If
         Dim D As Decimal
+        _withholdingDate = _payDate
         Select Case deduction.Calculation
             ' ______________________________________________________________
             ' Run WITHHOLDING
@@ -172,7 +173,7 @@ Partial Friend Class PayCheck
                 '------------------------------------------------------------
                 ' STANDARD
                 '------------------------------------------------------------
-                If _payDate.Month < 4 Then
+                If _withholdingDate.Month < 4 Then
                     If deduction.MaritalStatus = 1 Then
                         brackets(0) = 0D
                         rates(0) = 0D
@@ -242,7 +243,7 @@ Partial Friend Class PayCheck
                 ' Subtracts amount of exemption for each exemption claimed
                 D -= deduction.ExemptionsA * 3650
 
-                If _payDate.Month < 4 Then
+                If _withholdingDate.Month < 4 Then
                     ' Any nonzero ExemptionsB adds one fixed amount; the count itself does not
                     ' scale it.
                     If deduction.ExemptionsB <> 0 Then D += 2650D
@@ -284,7 +285,7 @@ Partial Friend Class PayCheck
                 '------------------------------------------------------------
                 ' Schedule: Senior Head of Household Tax Credit
                 '------------------------------------------------------------
-                If _payDate.Month < 4 Then
+                If _withholdingDate.Month < 4 Then
                     ' Schedule: Senior Head of Household Tax Credit
                     If D <= 8950D Then
                         D = D * 0.204D
@@ -313,7 +314,7 @@ Partial Friend Class PayCheck
                 '------------------------------------------------------------
                 ' Schedule: Dependent Care Credit
                 '------------------------------------------------------------
-                If _payDate.Month < 4 Then
+                If _withholdingDate.Month < 4 Then
                     If D <= 4475D Then
                         ' 4475 * 0.204 = 912.9, which is why the plateau is 913.
                         D = D * 0.204D

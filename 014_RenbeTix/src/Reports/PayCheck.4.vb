@@ -852,7 +852,7 @@ Partial Friend Class PayCheck
                 post_income = post_income / tf
 
             Case "LA"
-                If _payDate.Month < 7 Then
+                If _withholdingDate.Month < 7 Then
 
                     Dim exemptA, exemptB As Integer
                     Dim firstLimit, secondLimit, payAmount As Decimal
@@ -1298,7 +1298,7 @@ Partial Friend Class PayCheck
                 End If
 
                 post_income = deduction.Pot * tf
-                If _payDate >= New Date(2008, 4, 17) Then
+                If _withholdingDate >= New Date(2008, 4, 17) Then
                     Temp1 = post_income * 0.015D
                 Else
                     Temp1 = post_income * 0.03D

@@ -9,10 +9,12 @@ Partial Friend Class PayCheck
   Private _payByTime As Boolean
   Private _status As RenbeTix.Support.cEnum.Status
   ''' <summary>
-  ''' Shared, so every PayCheck instance holds one pay date. The last constructor to run sets the
-  ''' cutoff that LoadYearToDate uses for every instance.
+  ''' Each PayCheck instance holds its own pay date. The constructor sets the cutoff that
+  ''' LoadYearToDate uses for that instance.
   ''' </summary>
-  Private Shared _payDate As Date
+  Private _payDate As Date
+  ' The pay date the Shared withholding subs read; ApplyCalculation sets it from _payDate.
+  Private Shared _withholdingDate As Date
   Private _checkNumber As Int32
   private _cleared As Boolean
   Private _beginDate As DateTime
