@@ -86,62 +86,65 @@ Friend Class PayDateReport
 			' date into one entry.
 			AppState.Session.Co.Cmd.CommandText = "SELECT DISTINCT PayDate FROM aPa WHERE Status = " & 1 & " ORDER BY PayDate"
 			myDbc = AppState.Session.Co.Cmd.ExecuteReader
-			Dim D As XmlElement
-			If Not myDbc.HasRows Then
-				pageNumber = 1
-				pageElement = Document.CreateElement("Page")
-				pageElement.SetAttribute("Number", CStr(pageNumber))
-				columnElement = Document.CreateElement("Column")
-				D = Document.CreateElement("Date")
-				D.InnerText = "No Pay Dates"
-				columnElement.AppendChild(D)
-				pageElement.AppendChild(columnElement)
-				dataElement.AppendChild(pageElement)
-			Else
-				newPage = True
-				newColumn = True
-				pageNumber = 0
-				Do While myDbc.Read
-					If newPage Then
-						pageNumber = pageNumber + 1
-						columnCount = 0
-						pageElement = Document.CreateElement("Page")
-						pageElement.SetAttribute("Number", CStr(pageNumber))
-						rowTop = 110
-						columnOffset = 0
-						newPage = False
-						newColumn = True
-					End If
-					If newColumn Then
-						columnCount = columnCount + 1
-						columnElement = Document.CreateElement("Column")
-						rowTop = 110
-						newColumn = False
-					End If
+			Try
+				Dim D As XmlElement
+				If Not myDbc.HasRows Then
+					pageNumber = 1
+					pageElement = Document.CreateElement("Page")
+					pageElement.SetAttribute("Number", CStr(pageNumber))
+					columnElement = Document.CreateElement("Column")
 					D = Document.CreateElement("Date")
-					D.InnerText = Format(CDate(myDbc("PayDate")), AppState.Session.Co.DateFormat)
+					D.InnerText = "No Pay Dates"
 					columnElement.AppendChild(D)
-					rowTop = rowTop + Layout.BodyHeight
-					' Rows start 110 below the top. A column closes once a row passes 50 short of
-					' the usable height, and the next column starts 7 body heights further right.
-					If (rowTop > Layout.UsableHeight - 50) Then
-						pageElement.AppendChild(columnElement)
-						newColumn = True
-						columnOffset = columnOffset + (Layout.BodyHeight * 7)
-					End If
-					' columnOffset only grows when a column closes, so a page always closes on the
-					' same row as its last column.
-					If columnOffset > Layout.UsableWidth - (Layout.BodyHeight * 7) Then
-						dataElement.AppendChild(pageElement)
-						newPage = True
-					End If
-				Loop 
-				' Only the column and page still open after the last date are appended, so none is
-				' added twice.
-				If Not newColumn Then pageElement.AppendChild(columnElement)
-				If Not newPage Then dataElement.AppendChild(pageElement)
-			End If
-			myDbc.Close()
+					pageElement.AppendChild(columnElement)
+					dataElement.AppendChild(pageElement)
+				Else
+					newPage = True
+					newColumn = True
+					pageNumber = 0
+					Do While myDbc.Read
+						If newPage Then
+							pageNumber = pageNumber + 1
+							columnCount = 0
+							pageElement = Document.CreateElement("Page")
+							pageElement.SetAttribute("Number", CStr(pageNumber))
+							rowTop = 110
+							columnOffset = 0
+							newPage = False
+							newColumn = True
+						End If
+						If newColumn Then
+							columnCount = columnCount + 1
+							columnElement = Document.CreateElement("Column")
+							rowTop = 110
+							newColumn = False
+						End If
+						D = Document.CreateElement("Date")
+						D.InnerText = Format(CDate(myDbc("PayDate")), AppState.Session.Co.DateFormat)
+						columnElement.AppendChild(D)
+						rowTop = rowTop + Layout.BodyHeight
+						' Rows start 110 below the top. A column closes once a row passes 50 short of
+						' the usable height, and the next column starts 7 body heights further right.
+						If (rowTop > Layout.UsableHeight - 50) Then
+							pageElement.AppendChild(columnElement)
+							newColumn = True
+							columnOffset = columnOffset + (Layout.BodyHeight * 7)
+						End If
+						' columnOffset only grows when a column closes, so a page always closes on the
+						' same row as its last column.
+						If columnOffset > Layout.UsableWidth - (Layout.BodyHeight * 7) Then
+							dataElement.AppendChild(pageElement)
+							newPage = True
+						End If
+					Loop 
+					' Only the column and page still open after the last date are appended, so none is
+					' added twice.
+					If Not newColumn Then pageElement.AppendChild(columnElement)
+					If Not newPage Then dataElement.AppendChild(pageElement)
+				End If
+			Finally
+				myDbc.Close()
+			End Try
 		End If
 		
 		Document.DocumentElement.AppendChild(dataElement)
