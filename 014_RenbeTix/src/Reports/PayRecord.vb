@@ -289,6 +289,7 @@ Namespace Reports
                 If m_Status = RenbeTix.Support.cEnum.Status.CheckAndDD Then
                     m_Status = RenbeTix.Support.cEnum.Status.CheckOnly
                     m_CheckNumber = m_VoidCheckNumber
+                    drw_Row("CheckNumber") = m_CheckNumber
                     If RenbeTix.Support.cGen.BitCheck(m_VoidSwitches, 2) Then
                         s_Switches = RenbeTix.Support.cGen.BitReset(m_VoidSwitches, 2)
                     Else
@@ -514,7 +515,7 @@ Namespace Reports
             ' Recomputes gross, tax, net and deposit amounts from the component lines. With
             ' ab_CalcAmounts False the existing component amounts are kept but still rounded.
             ' d_Hours is a running total over the hourly components visited so far, and
-            ' Hours-based tax pots add that running value.
+            ' Hours-based tax pots add each hourly component's own hours.
             Dim d_Hours As Decimal
 
             ' initialize
@@ -525,6 +526,8 @@ Namespace Reports
             m_Hours = 0
             m_GrossPay = 0
             m_NetPay = 0
+            m_TaxPot = 0
+            m_TaxAmount = 0
 
             ' sum cmps and cmp pots
             For Each cmp As Reports.PayrollItem In m_Components
@@ -552,7 +555,7 @@ Namespace Reports
                     If RenbeTix.Support.cGen.BitCheck(cmp.Flags, tax.IdCoTax) Then
                         Select Case tax.Calculation
                             Case RenbeTix.Support.cEnum.TaxCalculation.Hours
-                                tax.Pot += d_Hours
+                                If cmp.Calculation = RenbeTix.Support.cEnum.CmpCalculation.Hourly Then tax.Pot += cmp.Hours
                             Case Else
                                 tax.Pot += cmp.Amount
                         End Select
@@ -697,12 +700,12 @@ Namespace Reports
                 For Each tax_PYTD As Reports.TaxYtd In Me.m_TaxYtd
                     If tax_PYTD.IdCoTax = tax_Pa.IdCoTax Then
                         YTDamount = tax_PYTD.Amount
-                        If YTDamount + tax_Pa.Amount > tax_Pa.Cutoff Then
-                            tax_Pa.Amount = tax_Pa.Cutoff - YTDamount
-                            If tax_Pa.Amount < 0 Then tax_Pa.Amount = 0
-                        End If
                     End If
                 Next
+                If YTDamount + tax_Pa.Amount > tax_Pa.Cutoff Then
+                    tax_Pa.Amount = tax_Pa.Cutoff - YTDamount
+                    If tax_Pa.Amount < 0 Then tax_Pa.Amount = 0
+                End If
 
             End If
 
