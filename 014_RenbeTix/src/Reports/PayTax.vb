@@ -45,58 +45,61 @@ Namespace Reports
                                "WHERE " & _
                                    "(aRcTax.Id = " & ai_IdRcTax & ")"
          Dim loRd As OleDb.OleDbDataReader = loCmd.ExecuteReader
+         Try
 
-         loRd.Read()
-         Dim liIdRc As Integer = CType(loRd.Item("IdRc"), Integer)
-         ' Id 0 is what tells Save to insert rather than update.
-         mk_Id = 0
-         mk_IdPa = 0
-         mk_IdCoTax = CType(loRd.Item("IdCoTax"), Integer)
+            loRd.Read()
+            Dim liIdRc As Integer = CType(loRd.Item("IdRc"), Integer)
+            ' Id 0 is what tells Save to insert rather than update.
+            mk_Id = 0
+            mk_IdPa = 0
+            mk_IdCoTax = CType(loRd.Item("IdCoTax"), Integer)
 
-         mk_Calculation = CType(loRd.Item("Calculation"), Integer)
-         mk_Pot = 0
-         ' The starting Amount depends on the calculation code: 4 and 5 start from Basis, 3 and 6
-         ' take the Rate with Amount 0, and any other code starts at 0. Rate is only loaded for 3
-         ' and 6 and stays 0 for the rest.
-         Select Case mk_Calculation
-            Case 4, 5
-               mk_Amount = CType(loRd.Item("Basis"), Decimal)
-            Case 3, 6
-               mk_Rate = CType(loRd.Item("Rate"), Decimal)
-               mk_Amount = 0
-            Case Else
-               mk_Amount = 0
-         End Select
-         mk_Basis = CType(loRd.Item("Basis"), Decimal)
-         mk_MaritalStatus = CType(loRd.Item("MaritalStatus"), Integer)
-         mk_ExemptionsA = CType(loRd.Item("ExemptionsA"), Integer)
-         mk_ExemptionsB = CType(loRd.Item("ExemptionsB"), Integer)
-         ' Switches is a bit string whose bit 1 holds the rounding flag; it is set or reset once
-         ' Round is known below.
-         mk_Switches = "0"
+            mk_Calculation = CType(loRd.Item("Calculation"), Integer)
+            mk_Pot = 0
+            ' The starting Amount depends on the calculation code: 4 and 5 start from Basis, 3 and 6
+            ' take the Rate with Amount 0, and any other code starts at 0. Rate is only loaded for 3
+            ' and 6 and stays 0 for the rest.
+            Select Case mk_Calculation
+               Case 4, 5
+                  mk_Amount = CType(loRd.Item("Basis"), Decimal)
+               Case 3, 6
+                  mk_Rate = CType(loRd.Item("Rate"), Decimal)
+                  mk_Amount = 0
+               Case Else
+                  mk_Amount = 0
+            End Select
+            mk_Basis = CType(loRd.Item("Basis"), Decimal)
+            mk_MaritalStatus = CType(loRd.Item("MaritalStatus"), Integer)
+            mk_ExemptionsA = CType(loRd.Item("ExemptionsA"), Integer)
+            mk_ExemptionsB = CType(loRd.Item("ExemptionsB"), Integer)
+            ' Switches is a bit string whose bit 1 holds the rounding flag; it is set or reset once
+            ' Round is known below.
+            mk_Switches = "0"
 
-         mk_Title = loRd.Item("Title")
-         mk_Abbreviation = loRd.Item("Abbreviation")
-         mk_Anchor = CType(loRd.Item("Anchor"), TaxAnchor)
-         mk_ListPosition = loRd.Item("ListPosition")
-         mk_IdHook = loRd.Item("IdHook")
-         mk_TaxDed = CType(loRd.Item("TaxDed"), TaxDeductionKind)
-         mk_TaxState = loRd.Item("TaxState")
-         mk_ReportCode = CType(loRd.Item("ReportCode"), ReportCode)
-         mk_Box = CType(loRd.Item("Box"), Form1099Box)
+            mk_Title = loRd.Item("Title")
+            mk_Abbreviation = loRd.Item("Abbreviation")
+            mk_Anchor = CType(loRd.Item("Anchor"), TaxAnchor)
+            mk_ListPosition = loRd.Item("ListPosition")
+            mk_IdHook = loRd.Item("IdHook")
+            mk_TaxDed = CType(loRd.Item("TaxDed"), TaxDeductionKind)
+            mk_TaxState = TryCast(loRd.Item("TaxState"), String)
+            mk_ReportCode = CType(loRd.Item("ReportCode"), ReportCode)
+            mk_Box = CType(loRd.Item("Box"), Form1099Box)
 
-         ' UseCutoff picks the row's own cutoff; otherwise the company cutoff applies. For
-         ' example, UseCutoff false with CoCutoff 7000 gives Cutoff 7000 whatever aRcTax.Cutoff
-         ' holds.
-         If loRd.Item("UseCutoff") Then
-            mk_Cutoff = CType(loRd.Item("Cutoff"), Decimal)
-         Else
-            mk_Cutoff = CType(loRd.Item("CoCutoff"), Decimal)
-         End If
+            ' UseCutoff picks the row's own cutoff; otherwise the company cutoff applies. For
+            ' example, UseCutoff false with CoCutoff 7000 gives Cutoff 7000 whatever aRcTax.Cutoff
+            ' holds.
+            If loRd.Item("UseCutoff") Then
+               mk_Cutoff = CType(loRd.Item("Cutoff"), Decimal)
+            Else
+               mk_Cutoff = CType(loRd.Item("CoCutoff"), Decimal)
+            End If
 
-         ' The reader is closed before the state lookup in Case 2, because that query runs on the
-         ' same connection and an OleDb connection holds only one open reader at a time.
-         loRd.Close()
+            ' The reader is closed before the state lookup in Case 2, because that query runs on the
+            ' same connection and an OleDb connection holds only one open reader at a time.
+         Finally
+            loRd.Close()
+         End Try
 
          Select Case mk_Calculation
 
@@ -167,33 +170,36 @@ Namespace Reports
                                "WHERE aPaTax.Id = " & ai_Id & " " & _
                                "ORDER BY ListPosition"
          Dim loRd As OleDb.OleDbDataReader = loCmd.ExecuteReader
-         loRd.Read()
+         Try
+            loRd.Read()
 
-         mk_Id = CType(loRd.Item("Id"), Integer)
-         mk_IdPa = CType(loRd.Item("IdPa"), Integer)
-         mk_IdCoTax = CType(loRd.Item("IdCoTax"), Integer)
-         mk_Calculation = CType(loRd.Item("Calculation"), Integer)
-         mk_Pot = CType(loRd.Item("Pot"), Decimal)
-         mk_Rate = CType(loRd.Item("Rate"), Decimal)
-         mk_Basis = CType(loRd.Item("Basis"), Decimal)
-         mk_Amount = CType(loRd.Item("Amount"), Decimal)
-         mk_MaritalStatus = CType(loRd.Item("MaritalStatus"), Integer)
-         mk_ExemptionsA = CType(loRd.Item("ExemptionsA"), Integer)
-         mk_ExemptionsB = CType(loRd.Item("ExemptionsB"), Integer)
-         mk_Switches = CType(loRd.Item("Switches"), String)
-         mk_TaxDed = CType(loRd.Item("TaxDed"), TaxDeductionKind)
-         mk_TaxState = CType(loRd.Item("TaxState"), String)
-         mk_ReportCode = CType(loRd.Item("ReportCode"), ReportCode)
-         mk_Box = CType(loRd.Item("Box"), Form1099Box)
+            mk_Id = CType(loRd.Item("Id"), Integer)
+            mk_IdPa = CType(loRd.Item("IdPa"), Integer)
+            mk_IdCoTax = CType(loRd.Item("IdCoTax"), Integer)
+            mk_Calculation = CType(loRd.Item("Calculation"), Integer)
+            mk_Pot = CType(loRd.Item("Pot"), Decimal)
+            mk_Rate = CType(loRd.Item("Rate"), Decimal)
+            mk_Basis = CType(loRd.Item("Basis"), Decimal)
+            mk_Amount = CType(loRd.Item("Amount"), Decimal)
+            mk_MaritalStatus = CType(loRd.Item("MaritalStatus"), Integer)
+            mk_ExemptionsA = CType(loRd.Item("ExemptionsA"), Integer)
+            mk_ExemptionsB = CType(loRd.Item("ExemptionsB"), Integer)
+            mk_Switches = CType(loRd.Item("Switches"), String)
+            mk_TaxDed = CType(loRd.Item("TaxDed"), TaxDeductionKind)
+            mk_TaxState = TryCast(loRd.Item("TaxState"), String)
+            mk_ReportCode = CType(loRd.Item("ReportCode"), ReportCode)
+            mk_Box = CType(loRd.Item("Box"), Form1099Box)
 
-         mk_Cutoff = CType(loRd.Item("Cutoff"), Decimal)
-         mk_Title = loRd.Item("Title")
-         mk_Abbreviation = loRd.Item("Abbreviation")
-         mk_Anchor = CType(loRd.Item("Anchor"), TaxAnchor)
-         mk_ListPosition = loRd.Item("ListPosition")
-         mk_IdHook = loRd.Item("IdHook")
+            mk_Cutoff = CType(loRd.Item("Cutoff"), Decimal)
+            mk_Title = loRd.Item("Title")
+            mk_Abbreviation = loRd.Item("Abbreviation")
+            mk_Anchor = CType(loRd.Item("Anchor"), TaxAnchor)
+            mk_ListPosition = loRd.Item("ListPosition")
+            mk_IdHook = loRd.Item("IdHook")
 
-         loRd.Close()
+         Finally
+            loRd.Close()
+         End Try
 
          ' Round is rebuilt from bit 1 of the stored Switches, the same bit the template
          ' constructor sets.
@@ -255,7 +261,7 @@ Namespace Reports
             End If
 
          Catch ex As Exception
-
+            Throw
          End Try
       End Sub
 #Region " Private Variables "
