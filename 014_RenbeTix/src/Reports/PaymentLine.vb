@@ -123,11 +123,14 @@ Friend Class PaymentLine
     aco_Cmd.CommandText = "SELECT ApplyToLiability, IsRefund FROM aCoDpoLine " & _
                         "WHERE Id = " & ai_IdCoDpoLine
     rd_Data = aco_Cmd.ExecuteReader()
-    ' An unknown company line id leaves Read False, and the field reads below then throw.
-    rd_Data.Read()
-    iz_ApplyToLiability = rd_Data("ApplyToLiability")
-    iz_IsRefund = rd_Data("IsRefund")
-    rd_Data.Close()
+    Try
+      ' An unknown company line id leaves Read False, and the field reads below then throw.
+      rd_Data.Read()
+      iz_ApplyToLiability = rd_Data("ApplyToLiability")
+      iz_IsRefund = rd_Data("IsRefund")
+    Finally
+      rd_Data.Close()
+    End Try
 
     iz_Id = 0
     iz_IdPmt = 0
@@ -155,14 +158,17 @@ Friend Class PaymentLine
     aco_Cmd.CommandText = "SELECT * FROM aPmtLine " & _
                           "WHERE Id = " & ai_Id
     rd_Data = aco_Cmd.ExecuteReader()
-    rd_Data.Read()
-    iz_Id = rd_Data("Id")
-    iz_IdPmt = rd_Data("IdPmt")
-    iz_IdCoDpoLine = rd_Data("IdCoDpoLine")
-    iz_ApplyToLiability = rd_Data("ApplyToLiability")
-    iz_IsRefund = rd_Data("IsRefund")
-    iz_Amount = rd_Data("Amount")
-    rd_Data.Close()
+    Try
+      rd_Data.Read()
+      iz_Id = rd_Data("Id")
+      iz_IdPmt = rd_Data("IdPmt")
+      iz_IdCoDpoLine = rd_Data("IdCoDpoLine")
+      iz_ApplyToLiability = rd_Data("ApplyToLiability")
+      iz_IsRefund = rd_Data("IsRefund")
+      iz_Amount = rd_Data("Amount")
+    Finally
+      rd_Data.Close()
+    End Try
 
     ' Index is not stored in aPmtLine, so a loaded line starts at 0.
     iz_Idx = 0
