@@ -121,7 +121,7 @@ Namespace Reports
         ''' </summary>
         Private Shared mrw_RowDataAL As New ArrayList()
         ''' <summary>
-        ''' Eleven slots, indices 0 to 10, one per report item in layout order. They are filled in
+        ''' One slot per report item in layout order, sized at the start of each build. They are filled in
         ''' the overview functions and read when the grand total line is written.
         ''' </summary>
         Private Shared mrw_Col_Total As Decimal() = New Decimal(10) {}
@@ -363,6 +363,7 @@ Namespace Reports
             ' mrw_Include_Subtotal holds the Include Grand Total setting and controls the grand
             ' total line and the per-column grand totals.
             mrw_Include_Subtotal = CBool(ReadDefaultSetting("Include Grand Total", "0"))
+            ReDim mrw_Col_Total(_rpItems.Count - 1)
 
             ' The four supplemental reports always use one line per row and ignore the Lines Per
             ' Row setting.
