@@ -334,193 +334,196 @@ Namespace Reports
 
 			AppState.Session.Co.Cmd.CommandText = sSql
 			rdr = AppState.Session.Co.Cmd.ExecuteReader
-			alReturned.Clear()
+			Try
+				alReturned.Clear()
 
-			hasStatic = False
-			While rdr.Read()
+				hasStatic = False
+				While rdr.Read()
 
-				rowData = New RowDataType
-				rowData.IdRec = CInt(rdr("Id"))
-				rowData.IsTotal = False
-				rowData.SmItemAL = New ArrayList
+					rowData = New RowDataType
+					rowData.IdRec = CInt(rdr("Id"))
+					rowData.IsTotal = False
+					rowData.SmItemAL = New ArrayList
 
-				For Each rpItmX In _rpItems
+					For Each rpItmX In _rpItems
 
-					smItem = New SmItemType
-					smItem.IsInUse = False
-					smItem.Family = CInt(rpItmX.Family)
-					smItem.IdItem = rpItmX.IdItem
-					smItem.LinNumber = rpItmX.LinNumber
-					smItem.ColNumber = rpItmX.ColNumber
-					smItem.Amount = 0
+						smItem = New SmItemType
+						smItem.IsInUse = False
+						smItem.Family = CInt(rpItmX.Family)
+						smItem.IdItem = rpItmX.IdItem
+						smItem.LinNumber = rpItmX.LinNumber
+						smItem.ColNumber = rpItmX.ColNumber
+						smItem.Amount = 0
 
-					If smItem.Family = 12 Then
+						If smItem.Family = 12 Then
 
-						Select Case smItem.IdItem
-							Case 2
-								smItem.Text = cGen.FormatName( _
-								 AppState.Company.NameFormat, _
-								 CStr(rdr("FirstName")), _
-								 CStr(rdr("MiddleName")), _
-								 CStr(rdr("LastName")), _
-								 CStr(rdr("Prefix")), _
-								 CStr(rdr("Suffix")))
+							Select Case smItem.IdItem
+								Case 2
+									smItem.Text = cGen.FormatName( _
+									 AppState.Company.NameFormat, _
+									 CStr(rdr("FirstName")), _
+									 CStr(rdr("MiddleName")), _
+									 CStr(rdr("LastName")), _
+									 CStr(rdr("Prefix")), _
+									 CStr(rdr("Suffix")))
 
-							Case 24
-								smItem.Text = CStr(rdr("Prefix"))
+								Case 24
+									smItem.Text = CStr(rdr("Prefix"))
 
-							Case 26
-								smItem.Text = CStr(rdr("FirstName"))
+								Case 26
+									smItem.Text = CStr(rdr("FirstName"))
 
-							Case 27
-								smItem.Text = CStr(rdr("MiddleName"))
+								Case 27
+									smItem.Text = CStr(rdr("MiddleName"))
 
-							Case 28
-								smItem.Text = CStr(rdr("LastName"))
+								Case 28
+									smItem.Text = CStr(rdr("LastName"))
 
-							Case 25
-								smItem.Text = CStr(rdr("Suffix"))
+								Case 25
+									smItem.Text = CStr(rdr("Suffix"))
 
-							Case 3
-								smItem.Text = CStr(rdr("SSAN"))
+								Case 3
+									smItem.Text = CStr(rdr("SSAN"))
 
-							Case 8
-								str3 = CStr(rdr("SSAN"))
-								' An 11-character value in the form ddd-dd-dddd keeps characters 7
-								' to 10, the last four digits; a value of any other length is
-								' shown unmasked.
-								If str3.Length = 11 Then
-									smItem.Text = "xxx-xx-" & str3.Substring(7, 4)
-								Else
-									smItem.Text = str3
-								End If
+								Case 8
+									str3 = CStr(rdr("SSAN"))
+									' An 11-character value in the form ddd-dd-dddd keeps characters 7
+									' to 10, the last four digits; a value of any other length is
+									' shown unmasked.
+									If str3.Length = 11 Then
+										smItem.Text = "xxx-xx-" & str3.Substring(7, 4)
+									Else
+										smItem.Text = str3
+									End If
 
-							Case 4
-								smItem.Text = CStr(rdr("EmNumber"))
+								Case 4
+									smItem.Text = CStr(rdr("EmNumber"))
 
-							Case 5
-								smItem.Text = cGen.StatusAsString(CType(CInt(rdr("Status")), Status))
+								Case 5
+									smItem.Text = cGen.StatusAsString(CType(CInt(rdr("Status")), Status))
 
-							Case 20
-								dateX = CDate(rdr("DateOfBirth"))
-								' A stored date of 1/1/1753 is shown as blank; the same rule
-								' applies to every date item below.
-								If dateX = #1/1/1753# Then
-									smItem.Text = ""
-								Else
-									smItem.Text = Format(dateX, AppState.Company.DateFormat)
-								End If
+								Case 20
+									dateX = CDate(rdr("DateOfBirth"))
+									' A stored date of 1/1/1753 is shown as blank; the same rule
+									' applies to every date item below.
+									If dateX = #1/1/1753# Then
+										smItem.Text = ""
+									Else
+										smItem.Text = Format(dateX, AppState.Company.DateFormat)
+									End If
 
-							Case 30
-								smItem.Text = CStr(rdr("HomePhone"))
+								Case 30
+									smItem.Text = CStr(rdr("HomePhone"))
 
-							Case 31 'EMERGENCY PHONE
-								smItem.Text = CStr(rdr("EmergencyPhone"))
+								Case 31 'EMERGENCY PHONE
+									smItem.Text = CStr(rdr("EmergencyPhone"))
 
-							Case 32 'SPOUSE NAME
-								smItem.Text = CStr(rdr("SpouseName"))
+								Case 32 'SPOUSE NAME
+									smItem.Text = CStr(rdr("SpouseName"))
 
-							Case 33 'CONTACT NAME
-								smItem.Text = CStr(rdr("ContactName"))
+								Case 33 'CONTACT NAME
+									smItem.Text = CStr(rdr("ContactName"))
 
-							Case 34 'MOBILE PHONE
-								smItem.Text = CStr(rdr("MobilePhone"))
+								Case 34 'MOBILE PHONE
+									smItem.Text = CStr(rdr("MobilePhone"))
 
-							Case 36 'RACE
-								smItem.Text = CStr(rdr("Race"))
+								Case 36 'RACE
+									smItem.Text = CStr(rdr("Race"))
 
-							Case 37 'SEX
-								smItem.Text = cGen.SexAsString(CStr(rdr("Sex")))
+								Case 37 'SEX
+									smItem.Text = cGen.SexAsString(CStr(rdr("Sex")))
 
-							Case 41 'BADGE
-								smItem.Text = CStr(rdr("Badge"))
+								Case 41 'BADGE
+									smItem.Text = CStr(rdr("Badge"))
 
-							Case 42 'DATE HIRED
-								dateX = CDate(rdr("DateHired"))
-								If dateX = #1/1/1753# Then
-									smItem.Text = ""
-								Else
-									smItem.Text = Format(dateX, AppState.Company.DateFormat)
-								End If
+								Case 42 'DATE HIRED
+									dateX = CDate(rdr("DateHired"))
+									If dateX = #1/1/1753# Then
+										smItem.Text = ""
+									Else
+										smItem.Text = Format(dateX, AppState.Company.DateFormat)
+									End If
 
-							Case 43 'DATE REHIRED
-								dateX = CDate(rdr("DateRehired"))
-								If dateX = #1/1/1753# Then
-									smItem.Text = ""
-								Else
-									smItem.Text = Format(dateX, AppState.Company.DateFormat)
-								End If
+								Case 43 'DATE REHIRED
+									dateX = CDate(rdr("DateRehired"))
+									If dateX = #1/1/1753# Then
+										smItem.Text = ""
+									Else
+										smItem.Text = Format(dateX, AppState.Company.DateFormat)
+									End If
 
-							Case 44 'DATE RAISE
-								dateX = CDate(rdr("DateRaise"))
-								If dateX = #1/1/1753# Then
-									smItem.Text = ""
-								Else
-									smItem.Text = Format(dateX, AppState.Company.DateFormat)
-								End If
+								Case 44 'DATE RAISE
+									dateX = CDate(rdr("DateRaise"))
+									If dateX = #1/1/1753# Then
+										smItem.Text = ""
+									Else
+										smItem.Text = Format(dateX, AppState.Company.DateFormat)
+									End If
 
-							Case 45 'DATE EVALUATION
-								dateX = CDate(rdr("DateEval"))
-								If dateX = #1/1/1753# Then
-									smItem.Text = ""
-								Else
-									smItem.Text = Format(dateX, AppState.Company.DateFormat)
-								End If
+								Case 45 'DATE EVALUATION
+									dateX = CDate(rdr("DateEval"))
+									If dateX = #1/1/1753# Then
+										smItem.Text = ""
+									Else
+										smItem.Text = Format(dateX, AppState.Company.DateFormat)
+									End If
 
-							Case 46 'DATE TERMINATED
-								dateX = CDate(rdr("DateTerminated"))
-								If dateX = #1/1/1753# Then
-									smItem.Text = ""
-								Else
-									smItem.Text = Format(dateX, AppState.Company.DateFormat)
-								End If
+								Case 46 'DATE TERMINATED
+									dateX = CDate(rdr("DateTerminated"))
+									If dateX = #1/1/1753# Then
+										smItem.Text = ""
+									Else
+										smItem.Text = Format(dateX, AppState.Company.DateFormat)
+									End If
 
-							Case 60 'GROUP FREQUENCY
-								smItem.Text = cGen.FrequencyAsString(CType(CInt(rdr("Frequency")), Frequency))
+								Case 60 'GROUP FREQUENCY
+									smItem.Text = cGen.FrequencyAsString(CType(CInt(rdr("Frequency")), Frequency))
 
-							Case 70 'RETIRE ACCOUNT
-								smItem.Text = CStr(rdr("RetireAccount"))
+								Case 70 'RETIRE ACCOUNT
+									smItem.Text = CStr(rdr("RetireAccount"))
 
-							Case 71 'RETIRE DATE ELIGIBLE
-								dateX = CDate(rdr("RetireDateEligible"))
-								If dateX = #1/1/1753# Then
-									smItem.Text = ""
-								Else
-									smItem.Text = Format(dateX, AppState.Company.DateFormat)
-								End If
+								Case 71 'RETIRE DATE ELIGIBLE
+									dateX = CDate(rdr("RetireDateEligible"))
+									If dateX = #1/1/1753# Then
+										smItem.Text = ""
+									Else
+										smItem.Text = Format(dateX, AppState.Company.DateFormat)
+									End If
 
-							Case 72 'RETIRE DATE ENROLLMENT
-								dateX = CDate(rdr("RetireDateEnrollment"))
-								If dateX = #1/1/1753# Then
-									smItem.Text = ""
-								Else
-									smItem.Text = Format(dateX, AppState.Company.DateFormat)
-								End If
+								Case 72 'RETIRE DATE ENROLLMENT
+									dateX = CDate(rdr("RetireDateEnrollment"))
+									If dateX = #1/1/1753# Then
+										smItem.Text = ""
+									Else
+										smItem.Text = Format(dateX, AppState.Company.DateFormat)
+									End If
 
-						End Select
+							End Select
 
-					ElseIf smItem.Family = 2 Then
-						' Family 2 text is filled later from aEmCustom, and that query runs only
-						' when at least one such item exists.
-						hasStatic = True
+						ElseIf smItem.Family = 2 Then
+							' Family 2 text is filled later from aEmCustom, and that query runs only
+							' when at least one such item exists.
+							hasStatic = True
 
-					Else
+						Else
 
-						' Items of other families start with empty text; the check number logic
-						' below relies on this.
-						smItem.Text = ""
+							' Items of other families start with empty text; the check number logic
+							' below relies on this.
+							smItem.Text = ""
 
-					End If
+						End If
 
-					rowData.SmItemAL.Add(smItem)
+						rowData.SmItemAL.Add(smItem)
 
-				Next rpItmX
+					Next rpItmX
 
-				alReturned.Add(rowData)
+					alReturned.Add(rowData)
 
-			End While
+				End While
 
-			rdr.Close()
+			Finally
+				rdr.Close()
+			End Try
 			AppState.Session.Co.Cmd.Parameters.Clear()
 
 			'----------------------------------------------------------
@@ -645,6 +648,7 @@ Namespace Reports
 				' indexX holds the employee id only until the row is fetched; the loop below
 				' reuses it as the item index, so the lookup must come first.
 				indexX = CInt(rdr("IdEm"))
+				If indexX > ar.GetUpperBound(0) OrElse CType(alReturned.Item(ar(indexX)), RowDataType).IdRec <> indexX Then Continue While
 				' The ar table maps an employee id to that employee's position in alReturned, so
 				' each pay row lands on the right employee. In include modes 0 and 1 the employee
 				' list comes from the same status and period filter as this query, so each IdEm
@@ -767,6 +771,7 @@ Namespace Reports
 			rdr = AppState.Session.Co.Cmd.ExecuteReader
 			While rdr.Read
 				indexX = CInt(rdr("IdEm"))
+				If indexX > ar.GetUpperBound(0) OrElse CType(alReturned.Item(ar(indexX)), RowDataType).IdRec <> indexX Then Continue While
 				rowData = CType(alReturned.Item(ar(indexX)), RowDataType)
 
 				'----------------
@@ -855,6 +860,7 @@ Namespace Reports
 			rdr = AppState.Session.Co.Cmd.ExecuteReader
 			While rdr.Read
 				indexX = CInt(rdr("IdEm"))
+				If indexX > ar.GetUpperBound(0) OrElse CType(alReturned.Item(ar(indexX)), RowDataType).IdRec <> indexX Then Continue While
 				rowData = CType(alReturned.Item(ar(indexX)), RowDataType)
 
 				'----------------
@@ -919,6 +925,7 @@ Namespace Reports
 			While rdr.Read
 
 				indexX = CInt(rdr("IdEm"))
+				If indexX > ar.GetUpperBound(0) OrElse CType(alReturned.Item(ar(indexX)), RowDataType).IdRec <> indexX Then Continue While
 				rowData = CType(alReturned.Item(ar(indexX)), RowDataType)
 
 				'===============================================================
