@@ -47,10 +47,10 @@ Friend Class PennsylvaniaMagMediaLabel : Inherits LabelPrinter
         ' The company name in p_Data is used only when no transmitter name is set, and the
         ' //Company/Name node must then exist.
         If v_Sender.Length = 0 Then v_Sender = p_Data.SelectSingleNode("//Company/Name").InnerText
-        ' DateEnd must parse as a date. The month is padded to two digits and "09" follows, so a
-        ' period ending in month 3 prints as 0309.
+        ' DateEnd must parse as a date. The month is padded to two digits and the two-digit year
+        ' follows, so a period ending in March 2009 prints as 0309.
         v_QuarterEnding = CDate(p_Data.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, "0"c)
-        v_QuarterEnding &= "09"
+        v_QuarterEnding &= (CDate(p_Data.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Year Mod 100).ToString.PadLeft(2, "0"c)
 
         '  Create and populate the XML document.
         v_Identifier = p_Data.SelectSingleNode("//Identifier").InnerText
