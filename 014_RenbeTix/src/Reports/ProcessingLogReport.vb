@@ -101,7 +101,7 @@ Namespace Reports
 
                     heightUsed += Layout.BodyHeight
                     ' An overflow past UsableHeight less 50 moves the current line to a fresh
-                    ' page, whose height count restarts at 110.
+                    ' page, whose height count restarts at 110 plus that line.
                     If heightUsed > Layout.UsableHeight - 50 Then
                         elDoc.AppendChild(elPage)
                         PageNumber += 1
@@ -109,7 +109,7 @@ Namespace Reports
                         elPage = Document.CreateElement("Page")
                         elPage.SetAttribute("Number", PageNumber)
                         elPage.AppendChild(el)
-                        heightUsed = 110
+                        heightUsed = 110 + Layout.BodyHeight
                     Else
                         elPage.AppendChild(el)
                     End If
