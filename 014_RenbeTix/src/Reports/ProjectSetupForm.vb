@@ -187,9 +187,9 @@ Partial Friend Class ProjectSetupForm
     '----------------------------------------------------------------------------------------------------
     Private Sub btnDedSetup_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnDedSetup.Click
         ' The deduction dialog gets the same mct instance that this form edits and saves.
-        Dim frm As New DeductionSetupForm(mct)
-        frm.ShowDialog()
-        frm.Dispose()
+        Using frm As New DeductionSetupForm(mct)
+            frm.ShowDialog()
+        End Using
     End Sub
     '----------------------------------------------------------------------------------------------------
     Private Sub cmdHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnHelp.Click
