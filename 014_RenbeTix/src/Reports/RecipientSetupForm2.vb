@@ -113,16 +113,18 @@ Friend Class RecipientSetupForm2
         lo.INT_RTN = Me.txtINT_RTN.Text
 
         'R
-        lo.R_CheckNotDetermined = Me.chkR_TaxableNotDetermined.Checked
-        lo.R_CheckTotalDistribution = Me.chkR_TotalDistribution.Checked
-        ' Empty or non-numeric text is saved as zero rather than stopping the save.
-        If IsNumeric(Me.txtR_CapitalGain.Text) Then lo.R_CapitalGain = CDec(Me.txtR_CapitalGain.Text) Else lo.R_CapitalGain = 0D
-        If IsNumeric(Me.txtR_Contributions.Text) Then lo.R_Contributions = CDec(Me.txtR_Contributions.Text) Else lo.R_Contributions = 0D
-        If IsNumeric(Me.txtR_Appreciation.Text) Then lo.R_Appreciation = CDec(Me.txtR_Appreciation.Text) Else lo.R_Appreciation = 0D
-        If IsNumeric(Me.txtR_Other.Text) Then lo.R_Other = CDec(Me.txtR_Other.Text) Else lo.R_Other = 0D
-        If IsNumeric(Me.txtR_OtherPercent.Text) Then lo.R_OtherPercent = CDec(Me.txtR_OtherPercent.Text) Else lo.R_OtherPercent = 0D
-        If IsNumeric(Me.txtR_PercentOfTotal.Text) Then lo.R_PercentOfTotal = CDec(Me.txtR_PercentOfTotal.Text) Else lo.R_PercentOfTotal = 0D
-        If IsNumeric(Me.txtR_TotalContribution.Text) Then lo.R_TotalContribution = CDec(Me.txtR_TotalContribution.Text) Else lo.R_TotalContribution = 0D
+        If mFormType = Support.cEnum.Form1099Type.F1099_R Then
+            lo.R_CheckNotDetermined = Me.chkR_TaxableNotDetermined.Checked
+            lo.R_CheckTotalDistribution = Me.chkR_TotalDistribution.Checked
+            ' Empty or non-numeric text is saved as zero rather than stopping the save.
+            If IsNumeric(Me.txtR_CapitalGain.Text) Then lo.R_CapitalGain = CDec(Me.txtR_CapitalGain.Text) Else lo.R_CapitalGain = 0D
+            If IsNumeric(Me.txtR_Contributions.Text) Then lo.R_Contributions = CDec(Me.txtR_Contributions.Text) Else lo.R_Contributions = 0D
+            If IsNumeric(Me.txtR_Appreciation.Text) Then lo.R_Appreciation = CDec(Me.txtR_Appreciation.Text) Else lo.R_Appreciation = 0D
+            If IsNumeric(Me.txtR_Other.Text) Then lo.R_Other = CDec(Me.txtR_Other.Text) Else lo.R_Other = 0D
+            If IsNumeric(Me.txtR_OtherPercent.Text) Then lo.R_OtherPercent = CDec(Me.txtR_OtherPercent.Text) Else lo.R_OtherPercent = 0D
+            If IsNumeric(Me.txtR_PercentOfTotal.Text) Then lo.R_PercentOfTotal = CDec(Me.txtR_PercentOfTotal.Text) Else lo.R_PercentOfTotal = 0D
+            If IsNumeric(Me.txtR_TotalContribution.Text) Then lo.R_TotalContribution = CDec(Me.txtR_TotalContribution.Text) Else lo.R_TotalContribution = 0D
+        End If
 
         lo.Save()
     End Sub
