@@ -1482,7 +1482,7 @@ Friend Class RegisterReport
          "AND aPmt.IdCkAct = " & alsAct(iAct).Id & " "
         If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Deposit:Void:Num", "1")) Then
           sSql2 = sSql + "AND CheckNumber >= 0 "
-          If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Deposit:Act:Num:Plus", "1")) Then
+          If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Deposit:Void:Num:Plus", "1")) Then
             AppState.Session2.CompanyFormats.Cmd.CommandText = sSql2 + "AND PaymentAmount - EFTPSAmount > 0 "
             dr = AppState.Session2.CompanyFormats.Cmd.ExecuteReader()
             Do While dr.Read
@@ -1674,7 +1674,6 @@ Friend Class RegisterReport
             datTransaction.Amount = CDec(dr.Item("EFTPSAmount"))
             datTransaction.Type = "Deposit EFTPS"
             rcfReport.Add(datTransaction)
-            oTotal += datTransaction.Amount
           Loop
           dr.Close()
         End If
@@ -1934,7 +1933,7 @@ Friend Class RegisterReport
          "AND aPmt.IdCkAct = " & alsAct(iAct).Id & " "
         If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Payment:Void:Num", "1")) Then
           sSql2 = sSql + "AND CheckNumber >= 0 "
-          If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Payment:Act:Num:Plus", "1")) Then
+          If CBool(ReadDefaultSetting(Support.cEnum.RpIdentifier.CheckRegister, "Payment:Void:Num:Plus", "1")) Then
             AppState.Session2.CompanyFormats.Cmd.CommandText = sSql2 + "AND PaymentAmount - DDAmount > 0 "
             dr = AppState.Session2.CompanyFormats.Cmd.ExecuteReader()
             Do While dr.Read
@@ -2197,9 +2196,9 @@ Friend Class RegisterReport
         boNewPage = True
       End If
     Next
-    ' With no rows at all this writes a single empty page 1. It also runs when the last row closed
-    ' its page, which adds an empty page after it.
-    If boNewPage Or IsNothing(nodPage) Then
+    ' With no rows at all this writes a single empty page 1. When the last row closed its page,
+    ' that page is already in ReportData and appending it again leaves it last.
+    If IsNothing(nodPage) Then
       iPage += 1
       nodPage = Document.CreateElement("Page")
       nodPage.SetAttribute("Number", CStr(iPage))
@@ -2332,7 +2331,6 @@ Friend Class RegisterReport
             .Write(strQuotes)
             .Write(nodRow.Attributes("Type").Value)
             .Write(strQuotes)
-            .Write(strDelimiter)
             .WriteLine("")
           End If
         Next
