@@ -373,11 +373,12 @@ Friend Class RemoteBillingReport : Inherits ReportPrinterBase
 
 	''' <summary>
 	''' A credit prints no line of its own; its amount joins the primary total and relabels the
-	''' subtotal. It does not set _hasPrimaryItems, so a company with only credit rows gets no
-	''' subtotal and its amount never reaches the grand total.
+	''' subtotal. It sets _hasPrimaryItems, so a company with only credit rows still gets a
+	''' subtotal and its amount reaches the grand total.
 	''' </summary>
 	Private Sub AddCredit(ByVal row As DataRow)
 		Me._hasMinimumCharge = True
+		Me._hasPrimaryItems = True
 		Me._primaryTotal += CType(row.Item("Amount"), Decimal)
 	End Sub
 
@@ -419,7 +420,7 @@ Friend Class RemoteBillingReport : Inherits ReportPrinterBase
 			Me._page.SetAttribute("Number", Me._pageNumber)
 			Me._page.AppendChild(line)
 
-			Me._position = MyBase.Layout.StartPosition
+			Me._position = MyBase.Layout.StartPosition + MyBase.Layout.BodyHeight
 		Else
 			Me._page.AppendChild(line)
 			Me._position += MyBase.Layout.BodyHeight
