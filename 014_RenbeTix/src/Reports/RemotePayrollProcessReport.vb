@@ -133,9 +133,9 @@ Friend Class RemotePayrollProcessReport : Inherits ReportPrinterBase
 				If position + (MyBase.Layout.BodyHeight * lineCount) > MyBase.Layout.UsableHeight - 50 Then
 					reportData.AppendChild(page)
 					pageNumber += 1
-					lineCount = 0
 					page = MyBase.Document.CreateElement("Page" & pageNumber)
-					position = MyBase.Layout.StartPosition
+					position = MyBase.Layout.StartPosition + (MyBase.Layout.BodyHeight * lineCount)
+					lineCount = 0
 					page.AppendChild(employee)
 				Else
 					page.AppendChild(employee)
