@@ -186,7 +186,7 @@ Inherits ReportPrinterBase
         mf_Form.nudShade.Value = CDec(ReadSetting("Shading", "100"))
 
         'Capture values.
-        If mf_Form.ShowDialog = Windows.Forms.DialogResult.OK Then
+        If mf_Form.ShowDialog = Windows.Forms.DialogResult.OK AndAlso mf_Form.cboOutput.SelectedItem IsNot Nothing Then
             StartPage = CType(mf_Form.cboOutput.SelectedItem, cListItem).Id
             Dim tiFpp As Integer = CType(mf_Form.cboOutput.SelectedItem, cListItem).IdAux
             ' A FormsPerPage of zero or less is treated as 1, so the division above never divides
@@ -213,6 +213,7 @@ Inherits ReportPrinterBase
 
             PrintReport()
         End If
+        mf_Form.Dispose()
     End Sub
 
     'Print data functions
