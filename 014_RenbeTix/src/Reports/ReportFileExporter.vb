@@ -38,6 +38,11 @@ Friend MustInherit Class ReportFileExporter : Inherits ReportItemBase
 		LookUpTitle = ReportPrinterBase.ReadDefaultSetting(ud_Ident, "Title", "")
 	End Function
 
+	Private Shared Function EscapeField(ByVal text As String, ByVal quote As String) As String
+		If quote = "" Then Return text
+		Return text.Replace(quote, quote & quote)
+	End Function
+
 	Friend Overridable Sub WriteDelimitedFile() Handles bf_File.ClickCreateFile
 
 		Dim hasItem As Boolean
@@ -99,7 +104,7 @@ Friend MustInherit Class ReportFileExporter : Inherits ReportItemBase
 							End If
 
 							writer.Write(quote)
-							writer.Write(item.InnerText)
+							writer.Write(EscapeField(item.InnerText, quote))
 							writer.Write(quote)
 						End If
 					Next
@@ -128,7 +133,7 @@ Friend MustInherit Class ReportFileExporter : Inherits ReportItemBase
 								End If
 
 								writer.Write(quote)
-								writer.Write(item.InnerText)
+								writer.Write(EscapeField(item.InnerText, quote))
 								writer.Write(quote)
 							End If
 						Next
@@ -146,6 +151,8 @@ Friend MustInherit Class ReportFileExporter : Inherits ReportItemBase
 			System.Windows.Forms.MessageBox.Show("Access to the file was denied", "Access Error", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
 		Catch ex As Exception
 			System.Windows.Forms.MessageBox.Show(ex.ToString)
+		Finally
+			If writer IsNot Nothing Then writer.Close()
 		End Try
 	End Sub
 
