@@ -325,7 +325,7 @@ Friend Class ReportForm2 : Inherits ReportFileExporter
       ' Joining to aPa gives one row per pay record. DISTINCT collapses these to one row per
       ' contractor, so each contractor appears once, ordered by ListPosition.
       pSQL = "SELECT DISTINCT aRc.Id, aRc.Status, Prefix, FirstName, MiddleName, LastName, Suffix, SSAN, FederalEIN, " & _
-      "aRc.FormType, DateOfBirth, HomePhone, EmergencyPhone, SpouseName, ContactName, MobilePhone, Sex, Race, ListPosition "
+      "aRc.FormType, DateOfBirth, HomePhone, EmergencyPhone, SpouseName, ContactName, MobilePhone, Sex, Race, aRc.DateTerminated, aRc.Frequency, ListPosition "
       Select Case pNumberOfIds
 
          Case 0, 1 '0=New, 1=Edit
@@ -349,102 +349,105 @@ Friend Class ReportForm2 : Inherits ReportFileExporter
       ' The per-contractor custom query runs only if at least one column is of the Undefined
       ' family.
       pCustomsExist = False
-      While rd.Read
-         pRowObject = New RowDataType
-         With pRowObject
-            .IdRec = CType(rd("Id"), Integer)
-            .SmItemAL = New ArrayList
-            For Each pItem In _rpItems
-               pSmObject = New SmItemType
-               With pSmObject
-                  .IsInUse = False
-                  .Family = pItem.Family
-                  .IdItem = pItem.IdItem
-                  .LinNumber = pItem.LinNumber
-                  .ColNumber = pItem.ColNumber
-                  .Amount = 0
-                  ' Heading items are filled from the personal columns here. Undefined items wait
-                  ' for the custom-data pass. All other families start with blank text and a zero
-                  ' amount, and the pay and tax readers fill them later.
-                  If .Family = cEnum.sdCodeType.Heading Then
-                     Select Case .IdItem
-                        Case cEnum.PayrollDefinitions.aRc.Name
-                           .Text = cGen.FormatName(AppState.Company.NameFormat, CType(rd("FirstName"), String), CType(rd("MiddleName"), String), _
-                               CType(rd("LastName"), String), CType(rd("Prefix"), String), CType(rd("Suffix"), String))
-                        Case cEnum.PayrollDefinitions.aRc.Prefix
-                           .Text = CType(rd("Prefix"), String)
-                        Case cEnum.PayrollDefinitions.aRc.FirstName
-                           .Text = CType(rd("FirstName"), String)
-                        Case cEnum.PayrollDefinitions.aRc.MiddleName
-                           .Text = CType(rd("MiddleName"), String)
-                        Case cEnum.PayrollDefinitions.aRc.LastName
-                           .Text = CType(rd("LastName"), String)
-                        Case cEnum.PayrollDefinitions.aRc.Suffix
-                           .Text = CType(rd("Suffix"), String)
-                        Case cEnum.PayrollDefinitions.aRc.SSAN
-                           .Text = CType(rd("SSAN"), String)
-                        Case cEnum.PayrollDefinitions.aRc.Masked_SSAN
-                           pLocalFormat = CType(rd("SSAN"), String)
-                           ' An 11-character SSAN keeps only its last four characters. For
-                           ' example, "123-45-6789" becomes "xxx-xx-6789". Any other length is
-                           ' shown unmasked.
-                           If pLocalFormat.Length = 11 Then
-                              .Text = "xxx-xx-" & pLocalFormat.Substring(7, 4)
-                           Else
-                              .Text = pLocalFormat
-                           End If
-                        Case cEnum.PayrollDefinitions.aRc.FederalEIN
-                           .Text = CType(rd("FederalEIN"), String)
-                        Case cEnum.PayrollDefinitions.aRc.FormType
-                           .Text = cGen.Form1099TypeAsString(CType(rd("FormType"), cEnum.Form1099Type))
-                        Case cEnum.PayrollDefinitions.aRc.Status
-                           .Text = cGen.StatusAsString(CType(rd("Status"), cEnum.Status))
-                        Case cEnum.PayrollDefinitions.aRc.DateOfBirth
-                           pHireDate = CType(rd("DateOfBirth"), Date)
-                           ' This date value is shown as a blank cell instead of a formatted date.
-                           If pHireDate = #1/1/1753# Then
-                              .Text = ""
-                           Else
-                              .Text = Format(pHireDate, AppState.Company.DateFormat)
-                           End If
-                        Case cEnum.PayrollDefinitions.aRc.HomePhone
-                           .Text = CType(rd("HomePhone"), String)
-                        Case cEnum.PayrollDefinitions.aRc.EmergencyPhone
-                           .Text = CType(rd("EmergencyPhone"), String)
-                        Case cEnum.PayrollDefinitions.aRc.SpouseName
-                           .Text = CType(rd("SpouseName"), String)
-                        Case cEnum.PayrollDefinitions.aRc.ContactName
-                           .Text = CType(rd("ContactName"), String)
-                        Case cEnum.PayrollDefinitions.aRc.MobilePhone
-                           .Text = CType(rd("MobilePhone"), String)
-                        Case cEnum.PayrollDefinitions.aRc.Race
-                           .Text = CType(rd("Race"), String)
-                        Case cEnum.PayrollDefinitions.aRc.Sex
-                           .Text = cGen.SexAsString(CType(rd("Sex"), String))
-                        Case cEnum.PayrollDefinitions.aRc.DateTerminated
-                           pHireDate = CType(rd("DateTerminated"), Date)
-                           If pHireDate = #1/1/1753# Then
-                              .Text = ""
-                           Else
-                              .Text = Format(pHireDate, AppState.Company.DateFormat)
-                           End If
-                        Case cEnum.PayrollDefinitions.aRc.Frequency
-                           .Text = cGen.FrequencyAsString(CType(rd("Frequency"), cEnum.Frequency))
-                     End Select
-                  ElseIf .Family = cEnum.sdCodeType.Undefined Then
-                     pCustomsExist = True
-                  Else
-                     .Text = ""
-                  End If
-               End With
-               'hand SmItemType to RowDataType
-               .SmItemAL.Add(pSmObject)
-            Next
-         End With   'RowDataType
-         'hand RowDataType to the row list
-         pRowList.Add(pRowObject)
-      End While
-      rd.Close()
+      Try
+         While rd.Read
+            pRowObject = New RowDataType
+            With pRowObject
+               .IdRec = CType(rd("Id"), Integer)
+               .SmItemAL = New ArrayList
+               For Each pItem In _rpItems
+                  pSmObject = New SmItemType
+                  With pSmObject
+                     .IsInUse = False
+                     .Family = pItem.Family
+                     .IdItem = pItem.IdItem
+                     .LinNumber = pItem.LinNumber
+                     .ColNumber = pItem.ColNumber
+                     .Amount = 0
+                     ' Heading items are filled from the personal columns here. Undefined items wait
+                     ' for the custom-data pass. All other families start with blank text and a zero
+                     ' amount, and the pay and tax readers fill them later.
+                     If .Family = cEnum.sdCodeType.Heading Then
+                        Select Case .IdItem
+                           Case cEnum.PayrollDefinitions.aRc.Name
+                              .Text = cGen.FormatName(AppState.Company.NameFormat, CType(rd("FirstName"), String), CType(rd("MiddleName"), String), _
+                                  CType(rd("LastName"), String), CType(rd("Prefix"), String), CType(rd("Suffix"), String))
+                           Case cEnum.PayrollDefinitions.aRc.Prefix
+                              .Text = CType(rd("Prefix"), String)
+                           Case cEnum.PayrollDefinitions.aRc.FirstName
+                              .Text = CType(rd("FirstName"), String)
+                           Case cEnum.PayrollDefinitions.aRc.MiddleName
+                              .Text = CType(rd("MiddleName"), String)
+                           Case cEnum.PayrollDefinitions.aRc.LastName
+                              .Text = CType(rd("LastName"), String)
+                           Case cEnum.PayrollDefinitions.aRc.Suffix
+                              .Text = CType(rd("Suffix"), String)
+                           Case cEnum.PayrollDefinitions.aRc.SSAN
+                              .Text = CType(rd("SSAN"), String)
+                           Case cEnum.PayrollDefinitions.aRc.Masked_SSAN
+                              pLocalFormat = CType(rd("SSAN"), String)
+                              ' An 11-character SSAN keeps only its last four characters. For
+                              ' example, "123-45-6789" becomes "xxx-xx-6789". Any other length is
+                              ' shown unmasked.
+                              If pLocalFormat.Length = 11 Then
+                                 .Text = "xxx-xx-" & pLocalFormat.Substring(7, 4)
+                              Else
+                                 .Text = pLocalFormat
+                              End If
+                           Case cEnum.PayrollDefinitions.aRc.FederalEIN
+                              .Text = CType(rd("FederalEIN"), String)
+                           Case cEnum.PayrollDefinitions.aRc.FormType
+                              .Text = cGen.Form1099TypeAsString(CType(rd("FormType"), cEnum.Form1099Type))
+                           Case cEnum.PayrollDefinitions.aRc.Status
+                              .Text = cGen.StatusAsString(CType(rd("Status"), cEnum.Status))
+                           Case cEnum.PayrollDefinitions.aRc.DateOfBirth
+                              pHireDate = CType(rd("DateOfBirth"), Date)
+                              ' This date value is shown as a blank cell instead of a formatted date.
+                              If pHireDate = #1/1/1753# Then
+                                 .Text = ""
+                              Else
+                                 .Text = Format(pHireDate, AppState.Company.DateFormat)
+                              End If
+                           Case cEnum.PayrollDefinitions.aRc.HomePhone
+                              .Text = CType(rd("HomePhone"), String)
+                           Case cEnum.PayrollDefinitions.aRc.EmergencyPhone
+                              .Text = CType(rd("EmergencyPhone"), String)
+                           Case cEnum.PayrollDefinitions.aRc.SpouseName
+                              .Text = CType(rd("SpouseName"), String)
+                           Case cEnum.PayrollDefinitions.aRc.ContactName
+                              .Text = CType(rd("ContactName"), String)
+                           Case cEnum.PayrollDefinitions.aRc.MobilePhone
+                              .Text = CType(rd("MobilePhone"), String)
+                           Case cEnum.PayrollDefinitions.aRc.Race
+                              .Text = CType(rd("Race"), String)
+                           Case cEnum.PayrollDefinitions.aRc.Sex
+                              .Text = cGen.SexAsString(CType(rd("Sex"), String))
+                           Case cEnum.PayrollDefinitions.aRc.DateTerminated
+                              pHireDate = CType(rd("DateTerminated"), Date)
+                              If pHireDate = #1/1/1753# Then
+                                 .Text = ""
+                              Else
+                                 .Text = Format(pHireDate, AppState.Company.DateFormat)
+                              End If
+                           Case cEnum.PayrollDefinitions.aRc.Frequency
+                              .Text = cGen.FrequencyAsString(CType(rd("Frequency"), cEnum.Frequency))
+                        End Select
+                     ElseIf .Family = cEnum.sdCodeType.Undefined Then
+                        pCustomsExist = True
+                     Else
+                        .Text = ""
+                     End If
+                  End With
+                  'hand SmItemType to RowDataType
+                  .SmItemAL.Add(pSmObject)
+               Next
+            End With   'RowDataType
+            'hand RowDataType to the row list
+            pRowList.Add(pRowObject)
+         End While
+      Finally
+         rd.Close()
+      End Try
       ' The parameters are cleared after each reader closes, so the next command starts with an
       ' empty collection.
       AppState.Session.Co.Cmd.Parameters.Clear()
@@ -454,6 +457,7 @@ Friend Class ReportForm2 : Inherits ReportFileExporter
       With TotalObject
          'initialize static fields
          .IdRec = 0
+         .IsTotal = True
          .SmItemAL = New ArrayList
          For Each pItem In _rpItems
             TotalSmObject = New SmItemType
@@ -550,10 +554,12 @@ Friend Class ReportForm2 : Inherits ReportFileExporter
       rd = AppState.Session.Co.Cmd.ExecuteReader
       Do While rd.Read
          pIdRc = CType(rd("IdRc"), Integer)
-         ' Every IdRc returned here must be a row in the list, or the lookup lands out of bounds
-         ' or on the wrong row. For Include Data 0 and 1 this holds, because this query uses the
-         ' same Status and PayDate filter as the personal-data query.
+         ' An IdRc that is not a row in the list is skipped, since the lookup would land out of
+         ' bounds or on the wrong row. For Include Data 0 and 1 every IdRc is listed, because this
+         ' query uses the same Status and PayDate filter as the personal-data query.
+         If pIdRc > pRowColumnArray.GetUpperBound(0) Then Continue Do
          pRowObject = pRowList(pRowColumnArray(pIdRc))
+         If pRowObject.IdRec <> pIdRc Then Continue Do
          'accumulate component amounts and hours into the row and the total
          For i = 0 To pRowObject.SmItemAL.Count - 1
             pSmObject = CType(pRowObject.SmItemAL(i), SmItemType)
@@ -660,7 +666,9 @@ Friend Class ReportForm2 : Inherits ReportFileExporter
       rd = AppState.Session.Co.Cmd.ExecuteReader
       Do While rd.Read
          pIdRc = CType(rd("IdRc"), Integer)
+         If pIdRc > pRowColumnArray.GetUpperBound(0) Then Continue Do
          pRowObject = pRowList(pRowColumnArray(pIdRc))
+         If pRowObject.IdRec <> pIdRc Then Continue Do
 
          'accumulate tax amounts into the row and the total
          For i = 0 To pRowObject.SmItemAL.Count - 1
@@ -750,7 +758,9 @@ Friend Class ReportForm2 : Inherits ReportFileExporter
       rd = AppState.Session.Co.Cmd.ExecuteReader
       Do While rd.Read
          pIdRc = CType(rd("IdRc"), Integer)
+         If pIdRc > pRowColumnArray.GetUpperBound(0) Then Continue Do
          pRowObject = pRowList(pRowColumnArray(pIdRc))
+         If pRowObject.IdRec <> pIdRc Then Continue Do
          'accumulate defined array values
          For i = 0 To pRowObject.SmItemAL.Count - 1
             pSmObject = CType(pRowObject.SmItemAL(i), SmItemType)
