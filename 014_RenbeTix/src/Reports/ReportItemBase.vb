@@ -28,25 +28,28 @@ Friend MustInherit Class ReportItemBase
             loCom.Connection = AppState.Session2.SettingsStore.Connection
             ' Custom reports use the SettingsStore connection, opened here. OleDbConnection.Open
             ' throws InvalidOperationException if the connection is already open. It is closed
-            ' only after every item has been built.
+            ' once loading ends, whether or not it succeeds.
             loCom.Connection.Open()
-            loCom.CommandText = "SELECT Id FROM aRpItem WHERE RpIdentifier = " & pnIdentifier & " ORDER BY LinNumber, ColNumber"
+            Try
+                loCom.CommandText = "SELECT Id FROM aRpItem WHERE RpIdentifier = " & pnIdentifier & " ORDER BY LinNumber, ColNumber"
 
-            loAda = New OleDb.OleDbDataAdapter
-            loAda.SelectCommand = loCom
-            loDtt = New DataTable
-            loAda.Fill(loDtt)
-            loItems = New ArrayList
+                loAda = New OleDb.OleDbDataAdapter
+                loAda.SelectCommand = loCom
+                loDtt = New DataTable
+                loAda.Fill(loDtt)
+                loItems = New ArrayList
 
-            lnIndex = 0
-            For Each loDrw In loDtt.Rows
-                loRpItem = New clsRpItem(loCom.Connection, CType(loDrw("Id"), Integer), plIsQuarterly)
-                lnIndex += 1
-                loRpItem.Index = lnIndex
-                loItems.Add(loRpItem)
-            Next
+                lnIndex = 0
+                For Each loDrw In loDtt.Rows
+                    loRpItem = New clsRpItem(loCom.Connection, CType(loDrw("Id"), Integer), plIsQuarterly)
+                    lnIndex += 1
+                    loRpItem.Index = lnIndex
+                    loItems.Add(loRpItem)
+                Next
 
-            loCom.Connection.Close()
+            Finally
+                loCom.Connection.Close()
+            End Try
             Return loItems
         Else
             ' Other reports reuse the shared CompanyFormats.Cmd. Its CommandText is replaced here,
