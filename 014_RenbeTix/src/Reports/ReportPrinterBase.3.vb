@@ -377,7 +377,7 @@ Namespace Reports
                     Return ReportForm2.HasPermission(cEnum.RpIdentifier.RpReportForm363)
 
                 Case cEnum.RpIdentifier.RpReportController370
-                    Return ReportController.IsPermitted(cEnum.RpIdentifier.RpPayrollReportForm320)
+                    Return ReportController.IsPermitted(cEnum.RpIdentifier.RpReportController370)
 
                 Case cEnum.RpIdentifier.RpReportController371
                     Return ReportController.IsPermitted(cEnum.RpIdentifier.RpReportController371)
