@@ -331,9 +331,12 @@ Partial Friend MustInherit Class ReportPrinterBase
         Dim bfTfrXml As XmlTextWriter
 
         bfTfrXml = New XmlTextWriter(psFileName, Nothing)
-        bfTfrXml.WriteStartDocument()
-        Document.SelectSingleNode("//ReportData").WriteTo(bfTfrXml)
-        bfTfrXml.Close()
+        Try
+            bfTfrXml.WriteStartDocument()
+            Document.SelectSingleNode("//ReportData").WriteTo(bfTfrXml)
+        Finally
+            bfTfrXml.Close()
+        End Try
 
     End Sub
 
@@ -680,7 +683,7 @@ Partial Friend MustInherit Class ReportPrinterBase
 
         ' // Create a Dates and add to the Document XmlDoc
         tmpRP = Document.CreateElement("Year")
-        tmpRP.InnerText = "2009"
+        tmpRP.InnerText = CInt(AppState.Session2.SettingsStore.Year).ToString
         tmpRPs.AppendChild(tmpRP)
 
         tmpRP = Document.CreateElement("Quarter")
