@@ -149,7 +149,7 @@ Partial Friend MustInherit Class ReportPrinterBase
             loHeader.AppendChild(loSub)
 
             loSub = Document.CreateElement("HeaderText")
-            loSub.InnerText = AppState.Session2.SettingsStore.GetSetting("Utilities", "Header Text", "Arial")
+            loSub.InnerText = AppState.Session2.SettingsStore.GetSetting("Utilities", "Header Text", "")
             loHeader.AppendChild(loSub)
 
             loSub = Document.CreateElement("HeaderFontName")
@@ -204,17 +204,21 @@ Partial Friend MustInherit Class ReportPrinterBase
             llRc = False
 
             loSearcher = New System.Management.ManagementObjectSearcher("Select * from Win32_Printer")
-            loPrinters = loSearcher.Get
+            Using loSearcher
+                loPrinters = loSearcher.Get
+                Using loPrinters
 
-            For Each loPrinter In loPrinters
-                If loPrinter("name").ToString = lcPrinter Then
-                    Dim args() As Object
-                    args = Nothing
-                    loPrinter.InvokeMethod("SetDefaultPrinter", args)
-                    llRc = True
-                    Exit For
-                End If
-            Next
+                    For Each loPrinter In loPrinters
+                        If loPrinter("name").ToString = lcPrinter Then
+                            Dim args() As Object
+                            args = Nothing
+                            loPrinter.InvokeMethod("SetDefaultPrinter", args)
+                            llRc = True
+                            Exit For
+                        End If
+                    Next
+                End Using
+            End Using
 
             Return llRc
         Catch ex As Exception
