@@ -77,6 +77,8 @@ Partial Friend MustInherit Class ReportPrinterBase
       ' Set explicitly because the Exit Sub below bypasses the page-count logic that would
       ' otherwise decide this.
       c.HasMorePages = False
+      pa.FontFamily_OCRA.Dispose()
+      pa.FontFamily_MICR.Dispose()
       Exit Sub
     End If
 
@@ -982,6 +984,8 @@ Partial Friend MustInherit Class ReportPrinterBase
         Dim rp As New Print.cPlTL_LogOnSummary(pa)
         rp.Print()
     End Select
+    pa.FontFamily_OCRA.Dispose()
+    pa.FontFamily_MICR.Dispose()
 
     ' Advanced only after the layout has drawn. From here on, CurrentPage holds the number of the
     ' page that would come next, and both tests below compare against that number, not the page
