@@ -34,6 +34,7 @@ Friend Class ReportRunDialog
 			lo_PrintDialog.AllowSomePages = False
 			lo_PrintDialog.AllowSelection = False
 			lo_PrintDialog.PrintToFile = False
+			lo_PrintDialog.AllowPrintToFile = False
 			If lo_PrintDialog.ShowDialog() = DialogResult.OK Then
 				mo_PrinterSettings.PrinterName = lo_PrintDialog.PrinterSettings.PrinterName
 			Else
