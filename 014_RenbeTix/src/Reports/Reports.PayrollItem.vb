@@ -57,48 +57,51 @@ Friend Class PayrollItem
             "WHERE aRcCmp.Id = " & ai_IdRcCmp
 
         mol_Reader = mol_Cmd.ExecuteReader
-        mol_Reader.Read()
+        Try
+            mol_Reader.Read()
 
-        mi_Id = 0
-        mi_IdPa = 0
+            mi_Id = 0
+            mi_IdPa = 0
 
-        mi_IdCoCmp = CType(mol_Reader("IdCoCmp"), Integer)
-        mi_Calculation = CType(mol_Reader("Calculation"), cEnum.CmpCalculation)
-        md_Hours = 0D
-        md_Rate = CType(mol_Reader("Rate"), Decimal)
-        md_Basis = CType(mol_Reader("Basis"), Decimal)
+            mi_IdCoCmp = CType(mol_Reader("IdCoCmp"), Integer)
+            mi_Calculation = CType(mol_Reader("Calculation"), cEnum.CmpCalculation)
+            md_Hours = 0D
+            md_Rate = CType(mol_Reader("Rate"), Decimal)
+            md_Basis = CType(mol_Reader("Basis"), Decimal)
 
-        ' For percentage calculations the amount starts out equal to the basis. Every other
-        ' calculation starts at 0.
-        Select Case mi_Calculation
+            ' For percentage calculations the amount starts out equal to the basis. Every other
+            ' calculation starts at 0.
+            Select Case mi_Calculation
 
-            Case cEnum.CmpCalculation.BasisPercentage, cEnum.CmpCalculation.FixedPercentage
+                Case cEnum.CmpCalculation.BasisPercentage, cEnum.CmpCalculation.FixedPercentage
 
-                md_Amount = md_Basis
+                    md_Amount = md_Basis
 
-            Case Else
+                Case Else
 
-                md_Amount = 0D
+                    md_Amount = 0D
 
-        End Select
+            End Select
 
-        ms_Flags = CType(mol_Reader("Flags"), String)
+            ms_Flags = CType(mol_Reader("Flags"), String)
 
-        ms_Title = CType(mol_Reader("Title"), String)
-        ms_Abbreviation = CType(mol_Reader("Abbreviation"), String)
-        mi_Anchor = CType(mol_Reader("Anchor"), cEnum.CmpAnchor)
-        mi_ListPosition = CType(mol_Reader("ListPosition"), Integer)
-        mi_ReportCode = CType(mol_Reader("ReportCode"), cEnum.ReportCode)
-        mi_Box = CType(mol_Reader("Box"), cEnum.Form1099Box)
+            ms_Title = CType(mol_Reader("Title"), String)
+            ms_Abbreviation = CType(mol_Reader("Abbreviation"), String)
+            mi_Anchor = CType(mol_Reader("Anchor"), cEnum.CmpAnchor)
+            mi_ListPosition = CType(mol_Reader("ListPosition"), Integer)
+            mi_ReportCode = CType(mol_Reader("ReportCode"), cEnum.ReportCode)
+            mi_Box = CType(mol_Reader("Box"), cEnum.Form1099Box)
 
-        ' Here NonMonetary comes from a bit in ReportCode. The loading constructor reads it from
-        ' the stored aPaCmp column instead, so the two can differ if the company component
-        ' changes.
-        mb_NonMonetary = (mi_ReportCode And cEnum.ReportCode.NonMonetary) <> 0
+            ' Here NonMonetary comes from a bit in ReportCode. The loading constructor reads it from
+            ' the stored aPaCmp column instead, so the two can differ if the company component
+            ' changes.
+            mb_NonMonetary = (mi_ReportCode And cEnum.ReportCode.NonMonetary) <> 0
 
-        mi_Index = 0
+            mi_Index = 0
 
-        mol_Reader.Close()
+        Finally
+            mol_Reader.Close()
+        End Try
 
     End Sub
 
@@ -125,27 +128,30 @@ Friend Class PayrollItem
             "ORDER BY ListPosition"
 
         mol_Reader = mol_Cmd.ExecuteReader
-        mol_Reader.Read()
+        Try
+            mol_Reader.Read()
 
-        mi_Id = CType(mol_Reader("Id"), Integer)
-        mi_IdPa = CType(mol_Reader("IdPa"), Integer)
-        mi_IdCoCmp = CType(mol_Reader("IdCoCmp"), Integer)
-        mi_Calculation = CType(mol_Reader("Calculation"), cEnum.CmpCalculation)
-        mb_NonMonetary = CType(mol_Reader("NonMonetary"), Boolean)
-        md_Hours = CType(mol_Reader("Hours"), Decimal)
-        md_Rate = CType(mol_Reader("Rate"), Decimal)
-        md_Basis = CType(mol_Reader("Basis"), Decimal)
-        md_Amount = CType(mol_Reader("Amount"), Decimal)
-        ms_Flags = CType(mol_Reader("Flags"), String)
+            mi_Id = CType(mol_Reader("Id"), Integer)
+            mi_IdPa = CType(mol_Reader("IdPa"), Integer)
+            mi_IdCoCmp = CType(mol_Reader("IdCoCmp"), Integer)
+            mi_Calculation = CType(mol_Reader("Calculation"), cEnum.CmpCalculation)
+            mb_NonMonetary = CType(mol_Reader("NonMonetary"), Boolean)
+            md_Hours = CType(mol_Reader("Hours"), Decimal)
+            md_Rate = CType(mol_Reader("Rate"), Decimal)
+            md_Basis = CType(mol_Reader("Basis"), Decimal)
+            md_Amount = CType(mol_Reader("Amount"), Decimal)
+            ms_Flags = CType(mol_Reader("Flags"), String)
 
-        ms_Title = CType(mol_Reader("Title"), String)
-        ms_Abbreviation = CType(mol_Reader("Abbreviation"), String)
-        mi_Anchor = CType(mol_Reader("Anchor"), cEnum.CmpAnchor)
-        mi_ListPosition = CType(mol_Reader("ListPosition"), Integer)
-        mi_ReportCode = CType(mol_Reader("ReportCode"), cEnum.ReportCode)
-        mi_Box = CType(mol_Reader("Box"), cEnum.Form1099Box)
+            ms_Title = CType(mol_Reader("Title"), String)
+            ms_Abbreviation = CType(mol_Reader("Abbreviation"), String)
+            mi_Anchor = CType(mol_Reader("Anchor"), cEnum.CmpAnchor)
+            mi_ListPosition = CType(mol_Reader("ListPosition"), Integer)
+            mi_ReportCode = CType(mol_Reader("ReportCode"), cEnum.ReportCode)
+            mi_Box = CType(mol_Reader("Box"), cEnum.Form1099Box)
 
-        mol_Reader.Close()
+        Finally
+            mol_Reader.Close()
+        End Try
 
     End Sub
 
