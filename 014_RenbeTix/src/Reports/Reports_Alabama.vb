@@ -128,7 +128,7 @@ Friend Class AlabamaMagneticMediaReport
      Dim iCount          As Integer   = 0
 
      Dim saStorage  As New ArrayList
-     Dim swRead     As System.IO.StreamReader
+     Dim swRead     As System.IO.StreamReader = Nothing
 
      Dim sBuffer         As String = Nothing  'Will hold a line from the input file, to start
      Dim eEmployer As EmployerType = New EmployerType()  'Will hold the current employer we are processing
@@ -248,6 +248,10 @@ Friend Class AlabamaMagneticMediaReport
      Catch ioo As System.IO.IOException
       MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
      Catch eee As Exception   ' shouldn't happen
+     Finally
+      If swRead IsNot Nothing Then
+        swRead.Close()
+      End If
      End Try
 
       iPage = 1
@@ -433,7 +437,7 @@ Friend Class CaliforniaMagneticMediaReport
      Dim iEmCount        As Integer   = 0
 
      Dim saStorage  As New ArrayList
-     Dim swRead     As System.IO.StreamReader
+     Dim swRead     As System.IO.StreamReader = Nothing
 
      Dim sLine           As String            'Will hold a line from the input file
      Dim sBuffer         As String = ""
@@ -556,7 +560,11 @@ Friend Class CaliforniaMagneticMediaReport
      Catch ioo As System.IO.IOException
       MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
      Catch eee As Exception   ' shouldn't happen
-
+      MessageBox.Show("The magnetic media file could not be read.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+     Finally
+      If swRead IsNot Nothing Then
+        swRead.Close()
+      End If
      End Try
 
       iPage = 1
@@ -720,7 +728,7 @@ Friend Class ConnecticutMagneticMediaReport
      Dim iEmCount    As Integer
 
      Dim saStorage  As New ArrayList
-     Dim swRead     As System.IO.StreamReader
+     Dim swRead     As System.IO.StreamReader = Nothing
      Dim sLine      As String                   'Will hold a line from the input file
      Dim eEmployer  As EmployerType = New EmployerType()
      Dim xFileDetail     As XmlElement          'Will be the FileDetail type been appended to report segment
@@ -810,6 +818,11 @@ Friend Class ConnecticutMagneticMediaReport
      Catch ioo As System.IO.IOException
       MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
      Catch eee As Exception   ' shouldn't happen
+      MessageBox.Show("The magnetic media file could not be read.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+     Finally
+      If swRead IsNot Nothing Then
+        swRead.Close()
+      End If
      End Try
 
         ' Built from eEmployer directly. If the file has no E line, the block still appears with
