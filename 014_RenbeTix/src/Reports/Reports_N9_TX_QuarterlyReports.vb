@@ -445,7 +445,7 @@ Class CaliforniaDe7Report
     End Sub
     Public Sub Print(ByVal ioSettings As System.Drawing.Printing.PrinterSettings, ByVal blnExportDirect As Boolean)
         If Me.CanChangeLayout = True Then
-            Me.SetDatesAndPrinter(Me.DateStart2, Me.DateEnd2, "2009", ioSettings)
+            Me.SetDatesAndPrinter(Me.DateStart2, Me.DateEnd2, Me.DateStart2.Year.ToString, ioSettings)
             Me.BuildReport()
         Else
             Me.ResetReport()
