@@ -86,7 +86,7 @@ Friend Class RetirementReport
 
     Public Shared Function HasPermission() As Boolean
 
-        Return AppState.Session.Permissions.Checked(_permission)
+        Return AppState.Session.Permissions.Checked(UserPermission.RpDN_Retirement)
 
     End Function
 
@@ -412,145 +412,148 @@ Friend Class RetirementReport
         ' Execute the query
         dr = AppState.Session.Co.Cmd.ExecuteReader
 
-        ' Initialize array
-        _rowList.Clear()
+        Try
+            ' Initialize array
+            _rowList.Clear()
 
-        ' Initialize flag indicating an optional custom record exists for the employee
-        mFoundTotals = False
+            ' Initialize flag indicating an optional custom record exists for the employee
+            mFoundTotals = False
 
-        ' Process the query
-        Do While dr.Read
+            ' Process the query
+            Do While dr.Read
 
-            ' Clear row data
-            mRowData = New RowDataType
-            mRowData.IdRec = dr.Item("Id")
+                ' Clear row data
+                mRowData = New RowDataType
+                mRowData.IdRec = dr.Item("Id")
 
-            ' Define the employee name in the specific format
-            mRowData.Name = RenbeTix.Support.cGen.FormatName( _
-                mFormat, _
-                dr.Item("FirstName"), _
-                dr.Item("MiddleName"), _
-                dr.Item("LastName"), _
-                dr.Item("Prefix"), _
-                dr.Item("Suffix"))
+                ' Define the employee name in the specific format
+                mRowData.Name = RenbeTix.Support.cGen.FormatName( _
+                    mFormat, _
+                    dr.Item("FirstName"), _
+                    dr.Item("MiddleName"), _
+                    dr.Item("LastName"), _
+                    dr.Item("Prefix"), _
+                    dr.Item("Suffix"))
 
-            ' An address object is created for every row, so the layout and export always have one
-            ' to read; its fields are filled only when the option is 1.
-            mRowData.Address = New cAddress
-            If mIncludeEmAddress = 1 Then
-                mRowData.Address.Street1 = dr.Item("Street1")
-                mRowData.Address.Street2 = dr.Item("Street2")
-                mRowData.Address.City = dr.Item("City")
-                mRowData.Address.State = dr.Item("State")
-                mRowData.Address.PostalCode = dr.Item("PostalCode")
-                mRowData.Address.IncludeCountry = dr.Item("IncludeCountry")
-                mRowData.Address.Country = dr.Item("Country")
-            End If
-
-            ' Initialize the row with blank values for each item selected
-            mRowData.SmItemAL = New ArrayList
-            For Each mReportLine In Me._rpItems
-
-                ' Clear item data
-                mSmItem = New SmItemType
-                mSmItem.IsInUse = False
-                mSmItem.Family = mReportLine.Family
-                mSmItem.IdItem = mReportLine.IdItem
-                mSmItem.LinNumber = mReportLine.LinNumber
-                mSmItem.ColNumber = mReportLine.ColNumber
-                mSmItem.Amount = 0
-
-                ' Store individual item values in the array for the row
-                If mSmItem.Family = RpItemFamily.AuItem Then
-                    Select Case mSmItem.IdItem
-                        Case AuItem.ItemSSAN
-                            mSmItem.Text = dr.Item("SSAN")
-
-                        Case AuItem.ItemEmNumber
-                            mSmItem.Text = dr.Item("EmNumber")
-
-                        Case AuItem.ItemStatus
-                            mSmItem.Text = RenbeTix.Support.cGen.StatusAsString(dr.Item("Status"))
-
-                        Case AuItem.ItemDateOfBirth
-                            mTestDate = CDate(dr.Item("DateOfBirth"))
-                            ' A date equal to 1 Jan 1753 is treated as not set and printed blank;
-                            ' the same test is used for every date item below.
-                            If mTestDate = #1/1/1753# Then
-                                mSmItem.Text = ""
-                            Else
-                                mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
-                            End If
-
-                        Case AuItem.ItemHomePhone
-                            mSmItem.Text = dr.Item("HomePhone")
-
-                        Case AuItem.ItemDateHired
-                            mTestDate = CDate(dr.Item("DateHired"))
-                            If mTestDate = #1/1/1753# Then
-                                mSmItem.Text = ""
-                            Else
-                                mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
-                            End If
-
-                        Case AuItem.ItemDateRehired
-                            mTestDate = CDate(dr.Item("DateRehired"))
-                            If mTestDate = #1/1/1753# Then
-                                mSmItem.Text = ""
-                            Else
-                                mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
-                            End If
-
-                        Case AuItem.ItemDateTerminated
-                            mTestDate = CDate(dr.Item("DateTerminated"))
-                            If mTestDate = #1/1/1753# Then
-                                mSmItem.Text = ""
-                            Else
-                                mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
-                            End If
-
-                        Case AuItem.ItemRetirementAccount
-                            mSmItem.Text = dr.Item("RetireAccount")
-
-                        Case AuItem.ItemDateEligible
-                            mTestDate = CDate(dr.Item("RetireDateEligible"))
-                            If mTestDate = #1/1/1753# Then
-                                mSmItem.Text = ""
-                            Else
-                                mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
-                            End If
-
-
-                        Case AuItem.ItemDateEnrollment
-                            mTestDate = CDate(dr.Item("RetireDateEnrollment"))
-                            If mTestDate = #1/1/1753# Then
-                                mSmItem.Text = ""
-                            Else
-                                mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
-                            End If
-
-                    End Select
-
-                ElseIf mSmItem.Family = RpItemFamily.CuItem Then
-                    ' Flag indicating additionally records are required from aEmCustom
-                    mFoundTotals = True
-
-                Else
-
-                    mSmItem.Text = ""
-
+                ' An address object is created for every row, so the layout and export always have one
+                ' to read; its fields are filled only when the option is 1.
+                mRowData.Address = New cAddress
+                If mIncludeEmAddress = 1 Then
+                    mRowData.Address.Street1 = dr.Item("Street1")
+                    mRowData.Address.Street2 = dr.Item("Street2")
+                    mRowData.Address.City = dr.Item("City")
+                    mRowData.Address.State = dr.Item("State")
+                    mRowData.Address.PostalCode = dr.Item("PostalCode")
+                    mRowData.Address.IncludeCountry = dr.Item("IncludeCountry")
+                    mRowData.Address.Country = dr.Item("Country")
                 End If
 
-                mRowData.SmItemAL.Add(mSmItem)
+                ' Initialize the row with blank values for each item selected
+                mRowData.SmItemAL = New ArrayList
+                For Each mReportLine In Me._rpItems
 
-            Next
+                    ' Clear item data
+                    mSmItem = New SmItemType
+                    mSmItem.IsInUse = False
+                    mSmItem.Family = mReportLine.Family
+                    mSmItem.IdItem = mReportLine.IdItem
+                    mSmItem.LinNumber = mReportLine.LinNumber
+                    mSmItem.ColNumber = mReportLine.ColNumber
+                    mSmItem.Amount = 0
 
-            ' Save the row
-            _rowList.Add(mRowData)
-        Loop
+                    ' Store individual item values in the array for the row
+                    If mSmItem.Family = RpItemFamily.AuItem Then
+                        Select Case mSmItem.IdItem
+                            Case AuItem.ItemSSAN
+                                mSmItem.Text = dr.Item("SSAN")
 
-        ' Clean up query
-        dr.Close()
+                            Case AuItem.ItemEmNumber
+                                mSmItem.Text = dr.Item("EmNumber")
+
+                            Case AuItem.ItemStatus
+                                mSmItem.Text = RenbeTix.Support.cGen.StatusAsString(dr.Item("Status"))
+
+                            Case AuItem.ItemDateOfBirth
+                                mTestDate = CDate(dr.Item("DateOfBirth"))
+                                ' A date equal to 1 Jan 1753 is treated as not set and printed blank;
+                                ' the same test is used for every date item below.
+                                If mTestDate = #1/1/1753# Then
+                                    mSmItem.Text = ""
+                                Else
+                                    mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
+                                End If
+
+                            Case AuItem.ItemHomePhone
+                                mSmItem.Text = dr.Item("HomePhone")
+
+                            Case AuItem.ItemDateHired
+                                mTestDate = CDate(dr.Item("DateHired"))
+                                If mTestDate = #1/1/1753# Then
+                                    mSmItem.Text = ""
+                                Else
+                                    mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
+                                End If
+
+                            Case AuItem.ItemDateRehired
+                                mTestDate = CDate(dr.Item("DateRehired"))
+                                If mTestDate = #1/1/1753# Then
+                                    mSmItem.Text = ""
+                                Else
+                                    mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
+                                End If
+
+                            Case AuItem.ItemDateTerminated
+                                mTestDate = CDate(dr.Item("DateTerminated"))
+                                If mTestDate = #1/1/1753# Then
+                                    mSmItem.Text = ""
+                                Else
+                                    mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
+                                End If
+
+                            Case AuItem.ItemRetirementAccount
+                                mSmItem.Text = dr.Item("RetireAccount")
+
+                            Case AuItem.ItemDateEligible
+                                mTestDate = CDate(dr.Item("RetireDateEligible"))
+                                If mTestDate = #1/1/1753# Then
+                                    mSmItem.Text = ""
+                                Else
+                                    mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
+                                End If
+
+
+                            Case AuItem.ItemDateEnrollment
+                                mTestDate = CDate(dr.Item("RetireDateEnrollment"))
+                                If mTestDate = #1/1/1753# Then
+                                    mSmItem.Text = ""
+                                Else
+                                    mSmItem.Text = Format(mTestDate, AppState.Company.DateFormat)
+                                End If
+
+                        End Select
+
+                    ElseIf mSmItem.Family = RpItemFamily.CuItem Then
+                        ' Flag indicating additionally records are required from aEmCustom
+                        mFoundTotals = True
+
+                    Else
+
+                        mSmItem.Text = ""
+
+                    End If
+
+                    mRowData.SmItemAL.Add(mSmItem)
+
+                Next
+
+                ' Save the row
+                _rowList.Add(mRowData)
+            Loop
+
+        Finally
+            ' Clean up query
+            dr.Close()
+        End Try
 
         ' Build a totals row
         mRowTotal = New RowDataType
@@ -1095,7 +1098,7 @@ Friend Class RetirementReport
                 ' Header cells are written column by column and, within a column, line by line,
                 ' the same order used for data cells below. NoItem entries are skipped in both
                 ' places.
-                For x = 0 To 4
+                For x = 0 To 5
                     For y = 0 To 2
                         For Each mReportLine In Me._rpItems
                             If mReportLine.LinNumber = y And mReportLine.ColNumber = x Then
