@@ -227,13 +227,13 @@ Friend Class ReturnXmlBuilder
         If llPaidPreparerCommon Then
             If AppState.Session2.SettingsStore.GetSetting("Paid Preparer", "Telephone", "").Trim.Length > 0 Then
                 loSub = Document.CreateElement("Phone")
-                loSub.InnerText = AppState.Session2.SettingsStore.GetSetting("Paid Preparer", "Telephone", "")
+                loSub.InnerText = RenbeTix.Support.cGen.FilterString(AppState.Session2.SettingsStore.GetSetting("Paid Preparer", "Telephone", ""), "()- ")
                 loRoot.AppendChild(loSub)
             End If
         Else
             If AppState.Session2.CompanyFormats.GetSetting("Paid Preparer", "Telephone", "").Trim.Length > 0 Then
                 loSub = Document.CreateElement("Phone")
-                loSub.InnerText = AppState.Session2.CompanyFormats.GetSetting("Paid Preparer", "Telephone", "")
+                loSub.InnerText = RenbeTix.Support.cGen.FilterString(AppState.Session2.CompanyFormats.GetSetting("Paid Preparer", "Telephone", ""), "()- ")
                 loRoot.AppendChild(loSub)
             End If
         End If
@@ -342,10 +342,11 @@ Friend Class ReturnXmlBuilder
         loRoot.AppendChild(loAddress)
 
         ' An empty stored value is treated as "0" before the implicit Boolean conversion.
-        ' USAddress is always written, and ForeignAddress is added as well when the flag is true.
+        ' When the flag is true, USAddress is removed and ForeignAddress is written instead.
         lcValue = AppState.Session2.CompanyFormats.GetSetting("Address", "Not in U.S.", "0")
         If lcValue = "" Then lcValue = "0"
         If lcValue Then
+            loRoot.RemoveChild(loAddress)
             loAddress = Document.CreateElement("ForeignAddress")
 
             lcValue = AppState.Session2.CompanyFormats.Address.Street1.Trim
