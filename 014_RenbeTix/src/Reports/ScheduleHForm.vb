@@ -207,10 +207,10 @@ Friend Class ScheduleHForm
         & " GROUP BY aPy.IdEm"
         Dim SS As OleDb.OleDbDataReader = AppState.Session.Co.Cmd.ExecuteReader
         Do While SS.Read
-            ' The test is strictly greater than 1700, and the whole total then counts, not just
-            ' the part above it. An employee at 1700.00 adds nothing; one at 1700.01 adds 1700.01.
+            ' The test is 1700 or more, and the whole total then counts, not just
+            ' the part above it. An employee at 1699.99 adds nothing; one at 1700.00 adds 1700.00.
             ' This is the same 1700 written as YearlyLimit in BuildXmlReport.
-            If CDec(SS("Total")) > 1700 Then
+            If CDec(SS("Total")) >= 1700 Then
                 Me.pRpDataType.SocialSecurityWages += CDec(SS("Total"))
             End If
         Loop
@@ -226,7 +226,7 @@ Friend Class ScheduleHForm
         & " GROUP BY aPy.IdEm"
         Dim Medicare As OleDb.OleDbDataReader = AppState.Session.Co.Cmd.ExecuteReader
         Do While Medicare.Read
-            If CDec(Medicare("Total")) > 1700 Then
+            If CDec(Medicare("Total")) >= 1700 Then
                 Me.pRpDataType.MedicareWages += CDec(Medicare("Total"))
             End If
         Loop
