@@ -300,7 +300,7 @@ Namespace Reports
         End Sub
         Friend Sub WriteReportFile() Handles bf_File.ClickCreateFile
             Dim cRpFI As cRpFile
-            Dim fs As System.IO.StreamWriter
+            Dim fs As System.IO.StreamWriter = Nothing
             Dim Quote As String
             Dim Delimiter As String
             Dim DirNotFoundExc As System.IO.DirectoryNotFoundException
@@ -364,6 +364,8 @@ Namespace Reports
                 MessageBox.Show("Access to the file was denied", "Access Error", MessageBoxButtons.OK, MessageBoxIcon.Hand)
             Catch GeneralExc
                 MessageBox.Show(GeneralExc.ToString)
+            Finally
+                If Not fs Is Nothing Then fs.Close()
             End Try
         End Sub
 
