@@ -565,15 +565,15 @@ Friend Class StackPrintJob
                         report.RunForPeriod(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EmployeeRoster
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeRoster)
-                        ' These roster and list variants get a fixed label in place of periodText.
-                        ' Only EmployeeRosterPeriod passes the chosen period label.
-                        report.GenerateReport(dateStart, dateEnd, "2009", settings, preview)
+                        ' These roster and list variants pass the chosen period label, as
+                        ' EmployeeRosterPeriod does.
+                        report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EmployeeRosterAddress
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeRosterAddress)
-                        report.GenerateReport(dateStart, dateEnd, "2009", settings, preview)
+                        report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EmployeeRosterPhone
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeRosterPhone)
-                        report.GenerateReport(dateStart, dateEnd, "2009", settings, preview)
+                        report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EmployeeRosterPeriod
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeRosterPeriod)
                         report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
@@ -582,25 +582,25 @@ Friend Class StackPrintJob
                         report.PrintReport(settings)
                     Case cEnum.RpIdentifier.EmployeeRosterBirthday
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeRosterBirthday)
-                        report.GenerateReport(dateStart, dateEnd, "2009", settings, preview)
+                        report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EmployeeList
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeList)
-                        report.GenerateReport(dateStart, dateEnd, "2009", settings, preview)
+                        report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EmployeeListByDepartment
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeListByDepartment)
-                        report.GenerateReport(dateStart, dateEnd, "2009", settings, preview)
+                        report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EmployeeListDeductions
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeListDeductions)
-                        report.GenerateReport(dateStart, dateEnd, "2009", settings, preview)
+                        report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EmployeeListEarnings
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeListEarnings)
-                        report.GenerateReport(dateStart, dateEnd, "2009", settings, preview)
+                        report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EmployeeListLeave
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeListLeave)
-                        report.GenerateReport(dateStart, dateEnd, "2009", settings, preview)
+                        report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EmployeeListLabels
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeListLabels)
-                        report.GenerateReport(dateStart, dateEnd, "2009", settings, preview)
+                        report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.Form1099Recipients
                         Dim report As New Form1099Report(cEnum.RpIdentifier.Form1099Recipients)
                         report.Print(settings, preview)
