@@ -131,6 +131,8 @@ Friend Class StateUnemploymentReport
                       s.CoTax += outclient.UIData.CoTax
                       s.EmTax += outclient.UIData.EmTax
 
+                  Case Else
+                      System.Windows.Forms.MessageBox.Show("Company " & aobjCoIds(l_lastsuppressid).ToString() & " could not be opened. Its figures are not included in the consolidated totals.", ReportTitle, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
               End Select
           Next l_lastsuppressid
       End If
