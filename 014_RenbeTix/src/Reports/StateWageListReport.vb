@@ -44,9 +44,9 @@ Friend Class StateWageListReport
 
 
   Public Sub ShowWageListForm()
-    Dim outform As New WageListSetupForm(State2)
-    outform.ShowDialog()
-    outform.Dispose()
+    Using outform As New WageListSetupForm(State2)
+      outform.ShowDialog()
+    End Using
   End Sub
 
 
