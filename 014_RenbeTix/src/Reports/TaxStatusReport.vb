@@ -493,120 +493,123 @@ Friend Class TaxStatusReport
         '   Open the file
         '
         fswExport = New System.IO.StreamWriter(ExportFile.FileSpec)
-        '
-        '   Write Heading first
-        '
-        If ExportFile.OptionHeading Then
-            ' The heading row has seven columns: heading text, four quarters, Total and Balance.
-            ' Every data line below also has seven.
-            fswExport.Write(Quote)
-            fswExport.Write(Document.SelectSingleNode("//ReportData/Heading").InnerText)
-            fswExport.Write(Quote)
-            fswExport.Write(Delimit)
-            fswExport.Write(Quote)
-            fswExport.Write("1st Qtr")
-            fswExport.Write(Quote)
-            fswExport.Write(Delimit)
-            fswExport.Write(Quote)
-            fswExport.Write("2nd Qtr")
-            fswExport.Write(Quote)
-            fswExport.Write(Delimit)
-            fswExport.Write(Quote)
-            fswExport.Write("3rd Qtr")
-            fswExport.Write(Quote)
-            fswExport.Write(Delimit)
-            fswExport.Write(Quote)
-            fswExport.Write("4th Qtr")
-            fswExport.Write(Quote)
-            fswExport.Write(Delimit)
-            fswExport.Write(Quote)
-            fswExport.Write("Total")
-            fswExport.Write(Quote)
-            fswExport.Write(Delimit)
-            fswExport.Write(Quote)
-            fswExport.Write("Balance")
-            fswExport.Write(Quote)
-            fswExport.WriteLine("")
-        End If
-        Dim Page As System.Xml.XmlNode
-        Dim Quarter As Integer
-        Dim Deposit As Integer
-        ' Each Item produces two lines, a liability line and a deposit line.
-        For Each Page In Document.SelectNodes("//Page/Item")
+        Try
             '
-            '   If the first entry is a Null face then
-            '   it means that no data has been found
+            '   Write Heading first
             '
-            If Page.Attributes("Type").Value = "Null" Then
-                Exit For
+            If ExportFile.OptionHeading Then
+                ' The heading row has seven columns: heading text, four quarters, Total and Balance.
+                ' Every data line below also has seven.
+                fswExport.Write(Quote)
+                fswExport.Write(Document.SelectSingleNode("//ReportData/Heading").InnerText)
+                fswExport.Write(Quote)
+                fswExport.Write(Delimit)
+                fswExport.Write(Quote)
+                fswExport.Write("1st Qtr")
+                fswExport.Write(Quote)
+                fswExport.Write(Delimit)
+                fswExport.Write(Quote)
+                fswExport.Write("2nd Qtr")
+                fswExport.Write(Quote)
+                fswExport.Write(Delimit)
+                fswExport.Write(Quote)
+                fswExport.Write("3rd Qtr")
+                fswExport.Write(Quote)
+                fswExport.Write(Delimit)
+                fswExport.Write(Quote)
+                fswExport.Write("4th Qtr")
+                fswExport.Write(Quote)
+                fswExport.Write(Delimit)
+                fswExport.Write(Quote)
+                fswExport.Write("Total")
+                fswExport.Write(Quote)
+                fswExport.Write(Delimit)
+                fswExport.Write(Quote)
+                fswExport.Write("Balance")
+                fswExport.Write(Quote)
+                fswExport.WriteLine("")
             End If
-            '
-            '   Write the Title
-            '
-            fswExport.Write(Quote)
-            fswExport.Write(Page.SelectSingleNode("Title").InnerText.Trim)
-            fswExport.Write(Quote)
-            fswExport.Write(Delimit)
-            '
-            '   Write the Liability
-            '
-            For Quarter = 1 To 4
+            Dim Page As System.Xml.XmlNode
+            Dim Quarter As Integer
+            Dim Deposit As Integer
+            ' Each Item produces two lines, a liability line and a deposit line.
+            For Each Page In Document.SelectNodes("//Page/Item")
+                '
+                '   If the first entry is a Null face then
+                '   it means that no data has been found
+                '
+                If Page.Attributes("Type").Value = "Null" Then
+                    Exit For
+                End If
+                '
+                '   Write the Title
+                '
                 fswExport.Write(Quote)
-                ' Quarter attributes were written 1 to 4, so the XPath uses 1-based quarters here.
-                fswExport.Write(Page.SelectSingleNode("Liability[@Quarter=" & Quarter & "]").InnerText.Trim)
-                fswExport.Write(Quote)
-                fswExport.Write(Delimit)
-            Next
-            '
-            '   Write the Liability total
-            '
-            fswExport.Write(Quote)
-            fswExport.Write(Page.SelectSingleNode("LiabilityTotal").InnerText.Trim)
-            fswExport.Write(Quote)
-            fswExport.Write(Delimit)
-            '
-            '   Write the Balance
-            '
-            fswExport.Write(Quote)
-            fswExport.Write(Page.SelectSingleNode("Balance").InnerText.Trim)
-            fswExport.Write(Quote)
-            fswExport.WriteLine("")
-            '
-            '   Write the Deposit Title
-            '
-            fswExport.Write(Quote)
-            fswExport.Write("Deposit")
-            fswExport.Write(Quote)
-            fswExport.Write(Delimit)
-            '
-            '   Write the Deposit
-            '
-            For Deposit = 1 To 4
-                fswExport.Write(Quote)
-                fswExport.Write(Page.SelectSingleNode("Deposit[@Quarter=" & Deposit & "]").InnerText.Trim)
+                fswExport.Write(Page.SelectSingleNode("Title").InnerText.Trim)
                 fswExport.Write(Quote)
                 fswExport.Write(Delimit)
+                '
+                '   Write the Liability
+                '
+                For Quarter = 1 To 4
+                    fswExport.Write(Quote)
+                    ' Quarter attributes were written 1 to 4, so the XPath uses 1-based quarters here.
+                    fswExport.Write(Page.SelectSingleNode("Liability[@Quarter=" & Quarter & "]").InnerText.Trim)
+                    fswExport.Write(Quote)
+                    fswExport.Write(Delimit)
+                Next
+                '
+                '   Write the Liability total
+                '
+                fswExport.Write(Quote)
+                fswExport.Write(Page.SelectSingleNode("LiabilityTotal").InnerText.Trim)
+                fswExport.Write(Quote)
+                fswExport.Write(Delimit)
+                '
+                '   Write the Balance
+                '
+                fswExport.Write(Quote)
+                fswExport.Write(Page.SelectSingleNode("Balance").InnerText.Trim)
+                fswExport.Write(Quote)
+                fswExport.WriteLine("")
+                '
+                '   Write the Deposit Title
+                '
+                fswExport.Write(Quote)
+                fswExport.Write("Deposit")
+                fswExport.Write(Quote)
+                fswExport.Write(Delimit)
+                '
+                '   Write the Deposit
+                '
+                For Deposit = 1 To 4
+                    fswExport.Write(Quote)
+                    fswExport.Write(Page.SelectSingleNode("Deposit[@Quarter=" & Deposit & "]").InnerText.Trim)
+                    fswExport.Write(Quote)
+                    fswExport.Write(Delimit)
+                Next
+                '
+                '   Write the Deposit Total
+                '
+                fswExport.Write(Quote)
+                fswExport.Write(Page.SelectSingleNode("DepositTotal").InnerText.Trim)
+                fswExport.Write(Quote)
+                fswExport.Write(Delimit)
+                '
+                '   No Calculation for the Balance Column in the Deposit row
+                '   Just make a blank entry
+                '
+                fswExport.Write(Quote)
+                fswExport.Write("")
+                fswExport.Write(Quote)
+                fswExport.WriteLine("")
             Next
             '
-            '   Write the Deposit Total
+            '   Close the file
             '
-            fswExport.Write(Quote)
-            fswExport.Write(Page.SelectSingleNode("DepositTotal").InnerText.Trim)
-            fswExport.Write(Quote)
-            fswExport.Write(Delimit)
-            '
-            '   No Calculation for the Balance Column in the Deposit row
-            '   Just make a blank entry
-            '
-            fswExport.Write(Quote)
-            fswExport.Write("")
-            fswExport.Write(Quote)
-            fswExport.WriteLine("")
-        Next
-        '
-        '   Close the file
-        '
-        fswExport.Close()
+        Finally
+            fswExport.Close()
+        End Try
         '
         MessageBox.Show("The file has been created successfully", "Report File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
     End Sub
