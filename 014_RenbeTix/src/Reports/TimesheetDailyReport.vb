@@ -496,7 +496,7 @@ Friend Class TimesheetDailyReport
   Friend Sub ExportFile() Handles bf_File.ClickCreateFile
     '--- Create the file
     Dim xRpFile As New cRpFile(Identifier2)
-    Dim xStreamWriter As System.IO.StreamWriter
+    Dim xStreamWriter As System.IO.StreamWriter = Nothing
     Dim xQuote, xDelimiter, xRow As String
     ' When OptionQuotes is set, every field is wrapped in double quotes. Otherwise fields are
     ' written bare.
@@ -748,6 +748,8 @@ Friend Class TimesheetDailyReport
        MessageBoxIcon.Error)
     Catch ex As Exception
       MessageBox.Show(ex.ToString)
+    Finally
+      If xStreamWriter IsNot Nothing Then xStreamWriter.Close()
     End Try
   End Sub
 
