@@ -185,6 +185,8 @@ Friend Class TimesheetDateListReport
 
                 If blnNewPage = False Then
                     xnlPages.AppendChild(xnlPage)
+                Else
+                    intPage = intPage - 1
                 End If
 
             End If
