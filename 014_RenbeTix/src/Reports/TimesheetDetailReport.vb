@@ -244,44 +244,47 @@ Friend Class TimesheetDetailReport
         AppState.Session2.CompanyFormats.Cmd.Parameters.Add("@PunchEnd", OleDb.OleDbType.Date).Value = cPd2
         AppState.Session2.CompanyFormats.Cmd.Parameters.Add("@IdEm", OleDb.OleDbType.Integer).Value = EmployeeId
         Reader = AppState.Session2.CompanyFormats.Cmd.ExecuteReader
-        Do While Reader.Read = True
+        Try
+            Do While Reader.Read = True
 
-            nd = New RpDataType
-            ' The Name field holds the punch-in date formatted with the application date format,
-            ' not a person's name. It becomes the Item text and the Date column of the export.
-            nd.EntryMode = Reader.Item("EntryMode")
-            nd.Status = Reader.Item("Status")
-            nd.Name = Format(CDate(Reader.Item("PunchIn")), AppState.AppSettings2.DateFormat)
-            If IsDBNull(Reader.Item("aDp.Abbreviation")) Then nd.Department = "" Else nd.Department = Reader.Item("aDp.Abbreviation")
-            If IsDBNull(Reader.Item("aJ1.Abbreviation")) Then nd.JobCode = "" Else nd.JobCode = Reader.Item("aJ1.Abbreviation")
-            If IsDBNull(Reader.Item("aJ2.Abbreviation")) Then nd.JobClass = "" Else nd.JobClass = Reader.Item("aJ2.Abbreviation")
-            If IsDBNull(Reader.Item("aJ3.Abbreviation")) Then nd.JobCategory = "" Else nd.JobCategory = Reader.Item("aJ3.Abbreviation")
-            If IsDBNull(Reader.Item("aCoInc.Abbreviation")) Then nd.Income = "" Else nd.Income = Reader.Item("aCoInc.Abbreviation")
-            nd.PunchIn = Reader.Item("PunchIn")
-            nd.PunchOut = Reader.Item("PunchOut")
+                nd = New RpDataType
+                ' The Name field holds the punch-in date formatted with the application date format,
+                ' not a person's name. It becomes the Item text and the Date column of the export.
+                nd.EntryMode = Reader.Item("EntryMode")
+                nd.Status = Reader.Item("Status")
+                nd.Name = Format(CDate(Reader.Item("PunchIn")), AppState.AppSettings2.DateFormat)
+                If IsDBNull(Reader.Item("aDp.Abbreviation")) Then nd.Department = "" Else nd.Department = Reader.Item("aDp.Abbreviation")
+                If IsDBNull(Reader.Item("aJ1.Abbreviation")) Then nd.JobCode = "" Else nd.JobCode = Reader.Item("aJ1.Abbreviation")
+                If IsDBNull(Reader.Item("aJ2.Abbreviation")) Then nd.JobClass = "" Else nd.JobClass = Reader.Item("aJ2.Abbreviation")
+                If IsDBNull(Reader.Item("aJ3.Abbreviation")) Then nd.JobCategory = "" Else nd.JobCategory = Reader.Item("aJ3.Abbreviation")
+                If IsDBNull(Reader.Item("aCoInc.Abbreviation")) Then nd.Income = "" Else nd.Income = Reader.Item("aCoInc.Abbreviation")
+                nd.PunchIn = Reader.Item("PunchIn")
+                nd.PunchOut = Reader.Item("PunchOut")
 
-            ' Get the data
-            Select Case nd.EntryMode
-                Case ppTmMode.DPiece_Mode, ppTmMode.GPiece_Mode, ppTmMode.JPiece_Mode, ppTmMode.KPiece_Mode
-                    nd.Pieces = Reader.Item("Hours")
-                    cPd += nd.Pieces
-                Case ppTmMode.DSales_Mode, ppTmMode.GSales_Mode, ppTmMode.JSales_Mode, ppTmMode.KSales_Mode
-                    nd.Sales = Reader.Item("Hours")
-                    cSd += nd.Sales
-                Case ppTmMode.DOther_Mode, ppTmMode.GOther_Mode, ppTmMode.JOther_Mode, ppTmMode.KOther_Mode
-                    nd.Amount = Reader.Item("Hours")
-                    cAd += nd.Amount
-                Case Else
-                    nd.Hours = Reader.Item("Hours")
-                    cHd += nd.Hours
-            End Select
-            ' A missing rate is treated as 0.
-            If IsDBNull(Reader.Item("Rate")) Then nd.Rate = 0 Else nd.Rate = Reader.Item("Rate")
+                ' Get the data
+                Select Case nd.EntryMode
+                    Case ppTmMode.DPiece_Mode, ppTmMode.GPiece_Mode, ppTmMode.JPiece_Mode, ppTmMode.KPiece_Mode
+                        nd.Pieces = Reader.Item("Hours")
+                        cPd += nd.Pieces
+                    Case ppTmMode.DSales_Mode, ppTmMode.GSales_Mode, ppTmMode.JSales_Mode, ppTmMode.KSales_Mode
+                        nd.Sales = Reader.Item("Hours")
+                        cSd += nd.Sales
+                    Case ppTmMode.DOther_Mode, ppTmMode.GOther_Mode, ppTmMode.JOther_Mode, ppTmMode.KOther_Mode
+                        nd.Amount = Reader.Item("Hours")
+                        cAd += nd.Amount
+                    Case Else
+                        nd.Hours = Reader.Item("Hours")
+                        cHd += nd.Hours
+                End Select
+                ' A missing rate is treated as 0.
+                If IsDBNull(Reader.Item("Rate")) Then nd.Rate = 0 Else nd.Rate = Reader.Item("Rate")
 
-            ' Add to report data
-            ReportRows.Add(nd)
-        Loop
-        Reader.Close()
+                ' Add to report data
+                ReportRows.Add(nd)
+            Loop
+        Finally
+            Reader.Close()
+        End Try
         ' Parameters are cleared again so the shared command does not carry this query's values
         ' into the next one.
         AppState.Session2.CompanyFormats.Cmd.Parameters.Clear()
