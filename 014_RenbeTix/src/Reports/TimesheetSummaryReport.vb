@@ -106,8 +106,8 @@ Namespace Reports
             Dim ThisData As New TmDataType
             Dim SqlStatement As String
             ' Each query groups by EntryMode, so one employee can return several rows. The loop
-            ' below relies on those rows arriving together, and the ordering here is by
-            ' ListPosition only.
+            ' below relies on those rows arriving together, so the ordering here is by
+            ' ListPosition and then by employee Id.
             Select Case IncludeEmployees
                 Case 0
                     ' (Active Employees)
@@ -116,14 +116,14 @@ Namespace Reports
                     & " FROM aEm LEFT JOIN aTm ON aEm.Id = aTm.IdEm" _
                     & " WHERE PunchIn BETWEEN ? AND ?" _
                     & " AND aEm.Status = " & cEnum.AemStatus.Active _
-                    & " GROUP BY aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix, EntryMode, ListPosition ORDER BY ListPosition"
+                    & " GROUP BY aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix, EntryMode, ListPosition ORDER BY ListPosition, aEm.Id"
                 Case 1
                     ' (All Employees)
                     SqlStatement = "SELECT aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix," _
                     & " EntryMode, SUM(Hours) as TotalHours" _
                     & " FROM aTm INNER JOIN aEm ON aTm.IdEm = aEm.Id" _
                     & " WHERE PunchIn BETWEEN ? AND ?" _
-                    & " GROUP BY aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix, EntryMode, ListPosition ORDER BY ListPosition"
+                    & " GROUP BY aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix, EntryMode, ListPosition ORDER BY ListPosition, aEm.Id"
                 Case 2
                     ' (Employees with unprocessed data)
                     SqlStatement = "SELECT aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix," _
@@ -131,7 +131,7 @@ Namespace Reports
                     & " FROM aTm INNER JOIN aEm ON aTm.IdEm = aEm.Id" _
                     & " WHERE PunchIn BETWEEN ? AND ?" _
                     & " AND aTm.Status = " & cEnum.AtmStatus.HourAssisted _
-                    & " GROUP BY aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix, EntryMode, ListPosition ORDER BY ListPosition"
+                    & " GROUP BY aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix, EntryMode, ListPosition ORDER BY ListPosition, aEm.Id"
                 Case Else
                     ' (Employees with processed data)
                     SqlStatement = "SELECT aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix," _
@@ -139,7 +139,7 @@ Namespace Reports
                     & " FROM aTm INNER JOIN aEm ON aTm.IdEm = aEm.Id" _
                     & " WHERE PunchIn BETWEEN ? AND ?" _
                     & " AND aTm.Status = " & cEnum.AtmStatus.Processed _
-                    & " GROUP BY aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix, EntryMode, ListPosition ORDER BY ListPosition"
+                    & " GROUP BY aEm.Id, Prefix, FirstName, MiddleName, LastName, Suffix, EntryMode, ListPosition ORDER BY ListPosition, aEm.Id"
             End Select
 
             ' OleDb binds "?" placeholders by position, so these must be added in the same order
@@ -150,71 +150,75 @@ Namespace Reports
             dr = cmd.ExecuteReader
             ' Zero means no employee has been read yet.
             Dim IdPrevious As Integer
-            While dr.Read
-                ' A null sum counts as zero.
-                If IsDBNull(dr("TotalHours")) Then
-                    Hours = 0
-                Else
-                    Hours = dr("TotalHours")
-                End If
-                ' A change of Id closes the previous employee's row and starts a new one.
-                If CInt(dr("Id")) <> IdPrevious Then
-                    If IdPrevious <> 0 Then
-                        ' Store the previous Employee
-                        ReportData.Add(ThisData)
+            Try
+                While dr.Read
+                    ' A null sum counts as zero.
+                    If IsDBNull(dr("TotalHours")) Then
+                        Hours = 0
+                    Else
+                        Hours = dr("TotalHours")
                     End If
-                    IdPrevious = dr("Id")
-                    ThisData = New TmDataType
-                    ThisData.Name = cGen.FormatName(AppState.Company.NameFormat, dr("FirstName"), dr("MiddleName"), dr("LastName"), dr("Prefix"), dr("Suffix"))
-                    ' A null EntryMode on the first row leaves all four values at zero.
-                    If Not IsDBNull(dr("EntryMode")) Then
-                        ' Calculate the hours for this row.
-                        ' This is all for Hour Assisted employees.
+                    ' A change of Id closes the previous employee's row and starts a new one.
+                    If CInt(dr("Id")) <> IdPrevious Then
+                        If IdPrevious <> 0 Then
+                            ' Store the previous Employee
+                            ReportData.Add(ThisData)
+                        End If
+                        IdPrevious = dr("Id")
+                        ThisData = New TmDataType
+                        ThisData.Name = cGen.FormatName(AppState.Company.NameFormat, dr("FirstName"), dr("MiddleName"), dr("LastName"), dr("Prefix"), dr("Suffix"))
+                        ' A null EntryMode on the first row leaves all four values at zero.
+                        If Not IsDBNull(dr("EntryMode")) Then
+                            ' Calculate the hours for this row.
+                            ' This is all for Hour Assisted employees.
+                            Select Case CInt(dr("EntryMode"))
+                                ' These EntryMode codes route the summed quantity to Pieces, Sales or
+                                ' Amount. Every other mode counts as hours. Each value is added to
+                                ' Total as well, so Total equals the sum of all rows.
+                                Case 41, 71, 101, 111
+                                    'Pieces
+                                    ThisData.Pieces = Hours
+                                    Total.Pieces += Hours
+                                Case 42, 72, 102, 112
+                                    'Sales
+                                    ThisData.Sales = Hours
+                                    Total.Sales += Hours
+                                Case 43, 73, 103, 113
+                                    'Amount
+                                    ThisData.Amount = Hours
+                                    Total.Amount += Hours
+                                Case Else
+                                    'Hours
+                                    ThisData.Hours = Hours
+                                    Total.Hours += Hours
+                            End Select
+                        End If
+                    ElseIf Not IsDBNull(dr("EntryMode")) Then
+                        ' Accumulate to the current Employee
                         Select Case CInt(dr("EntryMode"))
-                            ' These EntryMode codes route the summed quantity to Pieces, Sales or
-                            ' Amount. Every other mode counts as hours. Each value is added to
-                            ' Total as well, so Total equals the sum of all rows.
                             Case 41, 71, 101, 111
                                 'Pieces
-                                ThisData.Pieces = Hours
+                                ThisData.Pieces += Hours
                                 Total.Pieces += Hours
                             Case 42, 72, 102, 112
                                 'Sales
-                                ThisData.Sales = Hours
+                                ThisData.Sales += Hours
                                 Total.Sales += Hours
                             Case 43, 73, 103, 113
                                 'Amount
-                                ThisData.Amount = Hours
+                                ThisData.Amount += Hours
                                 Total.Amount += Hours
                             Case Else
                                 'Hours
-                                ThisData.Hours = Hours
+                                ThisData.Hours += Hours
                                 Total.Hours += Hours
                         End Select
                     End If
-                Else
-                    ' Accumulate to the current Employee
-                    Select Case CInt(dr("EntryMode"))
-                        Case 41, 71, 101, 111
-                            'Pieces
-                            ThisData.Pieces += Hours
-                            Total.Pieces += Hours
-                        Case 42, 72, 102, 112
-                            'Sales
-                            ThisData.Sales += Hours
-                            Total.Sales += Hours
-                        Case 43, 73, 103, 113
-                            'Amount
-                            ThisData.Amount += Hours
-                            Total.Amount += Hours
-                        Case Else
-                            'Hours
-                            ThisData.Hours += Hours
-                            Total.Hours += Hours
-                    End Select
-                End If
-            End While
-            dr.Close()
+                End While
+            Finally
+                dr.Close()
+                cmd.Dispose()
+            End Try
             ' The last employee is never followed by an Id change, so it is stored here. If no
             ' rows were read, only the Total row remains, with all values at zero.
             If IdPrevious <> 0 Then
