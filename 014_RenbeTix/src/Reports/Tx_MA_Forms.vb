@@ -582,11 +582,14 @@ Namespace Reports
 			CoDpoID = CInt(AppState.Session2.CompanyFormats.Cmd.ExecuteScalar())
 			AppState.Session2.CompanyFormats.Cmd.Parameters.Clear()
 
-			' Deposits are summed over every month with Status 1 for this deposit account. Unlike
-			' the withholding and payroll sums, they are not limited to DateStart2..DateEnd2.
+			' Deposits are summed over the months (MonthApply 1 to 12) of DateStart2..DateEnd2 with
+			' Status 1 for this deposit account, like the withholding and payroll sums.
 			AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT MonthApply, SUM(ApplyAmount) as TotalDeposit " & _
 							   "FROM aPmt " & _
-							   "WHERE IdCoDpo = " & CStr(CoDpoID) & " AND Status = " & CStr(1) & " GROUP BY MonthApply ORDER BY MonthApply"
+							   "WHERE IdCoDpo = " & CStr(CoDpoID) & " AND Status = " & CStr(1) & _
+							   " AND MonthApply BETWEEN ? AND ? GROUP BY MonthApply ORDER BY MonthApply"
+			AppState.Session2.CompanyFormats.Cmd.Parameters.Add("@MonthStart", OleDbType.Integer).Value = Month(DateStart2)
+			AppState.Session2.CompanyFormats.Cmd.Parameters.Add("@MonthEnd", OleDbType.Integer).Value = Month(DateEnd2)
 
 			ReadMonthApply = AppState.Session2.CompanyFormats.Cmd.ExecuteReader()
 			While ReadMonthApply.Read()
@@ -594,6 +597,7 @@ Namespace Reports
 			End While
 			' Each reader is closed before the shared command runs its next query.
 			ReadMonthApply.Close()
+			AppState.Session2.CompanyFormats.Cmd.Parameters.Clear()
 
 			Dim a1Root As Xml.XmlElement
 			' This starts as the deposit total. ComputeBalance replaces it with the "Reported
@@ -717,14 +721,14 @@ Namespace Reports
 				Document.SelectSingleNode("//Data/Overpayment").InnerText = "0.00"
 			End If
 			If Result < TotalDeposit Then
-				' When the setting is true the overpayment goes to AppliedCredit, otherwise to
-				' Refund. Only one of the two is non-zero.
+				' When the setting is true the overpayment goes to Refund, otherwise to
+				' AppliedCredit. Only one of the two is non-zero.
 				If CBool(Me.ReadSetting("Overpayment Refund", "0")) Then
-					Document.SelectSingleNode("//Data/AppliedCredit").InnerText = Format(TotalDeposit - Result, "0.00")
-					Document.SelectSingleNode("//Data/Refund").InnerText = "0.00"
-				Else
 					Document.SelectSingleNode("//Data/Refund").InnerText = Format(TotalDeposit - Result, "0.00")
 					Document.SelectSingleNode("//Data/AppliedCredit").InnerText = "0.00"
+				Else
+					Document.SelectSingleNode("//Data/AppliedCredit").InnerText = Format(TotalDeposit - Result, "0.00")
+					Document.SelectSingleNode("//Data/Refund").InnerText = "0.00"
 				End If
 			Else
 				Document.SelectSingleNode("//Data/AppliedCredit").InnerText = "0.00"
