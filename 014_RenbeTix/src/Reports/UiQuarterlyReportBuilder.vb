@@ -65,7 +65,6 @@ Friend Class UiQuarterlyReportBuilder : Inherits MagneticMediaJournalReport
 
                 AppendRecord(record)
             End While
-            reader.Close()
         Catch ex As Exception
         Finally
             If reader IsNot Nothing Then reader.Close()
