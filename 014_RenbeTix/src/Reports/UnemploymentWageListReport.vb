@@ -652,7 +652,7 @@ Namespace Reports
                     If bfIncludeExcessSubject Then
                         bfStreamWriter.Write(bfText)
                         bfStreamWriter.Write(bfColumn)
-                        bfStreamWriter.Write("Excess")
+                        bfStreamWriter.Write("ExcessSubject")
                         bfStreamWriter.Write(bfColumn)
                     End If
                     If bfIncludeTaxable Then
