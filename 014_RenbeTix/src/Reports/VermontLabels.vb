@@ -48,7 +48,7 @@ Friend Class VermontLabels
         If sCompanyName.Length = 0 Then
             ' An empty transmitter name falls back to the company name in the document. A missing
             ' node there throws on InnerText.
-            sCompanyName = arrW2s.SelectSingleNode("//Company/name").InnerText
+            sCompanyName = arrW2s.SelectSingleNode("//Company/Name").InnerText
         End If
 
         'load report period variables
