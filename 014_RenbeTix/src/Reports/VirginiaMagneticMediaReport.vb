@@ -121,7 +121,7 @@ Friend Class VirginiaMagneticMediaReport
 
 		'****************************************************************************************************
 
-		Dim objReader As IO.StreamReader
+		Dim objReader As IO.StreamReader = Nothing
 		Dim strRecord As String
 		Dim elemData As XmlElement
 		Dim strValue As String
@@ -218,12 +218,15 @@ Friend Class VirginiaMagneticMediaReport
 								intPageCount += 1
 								elemSection = Document.CreateElement("Page" & intPageCount)
 								CurrentPage6 = elemSection
+								blnOnFirstPage = False
+								intRecord = 1
 							End If
 						Else
 							If intRecord > 25 Then
 								intPageCount += 1
 								elemSection = Document.CreateElement("Page" & intPageCount)
 								CurrentPage6 = elemSection
+								intRecord = 1
 							End If
 						End If
 
@@ -254,6 +257,8 @@ Friend Class VirginiaMagneticMediaReport
 			objReader.Close()
 		Catch objException As Exception
 			'Leave output file short so error will be noticed
+		Finally
+			If objReader IsNot Nothing Then objReader.Close()
 		End Try
 
 		' The number of pages started, counting Page1.
