@@ -33,7 +33,7 @@ Friend Class W2JournalBuilder
         'This function reads the journal file and creates the xml file used for reporting
         Dim startNewPage, needNewPage As Boolean
         Dim i As Integer = 1
-        Dim StreamRead As System.IO.StreamReader
+        Dim StreamRead As System.IO.StreamReader = Nothing
         Dim RightMargin As Single
         Dim TextLine, recordType As String
         Dim rootNode As Xml.XmlElement = Nothing
@@ -196,6 +196,8 @@ Friend Class W2JournalBuilder
                 ReportDataNode.AppendChild(rootNode)
             End If
         Catch ex As Exception
+        Finally
+            If StreamRead IsNot Nothing Then StreamRead.Close()
         End Try
 
         Document.DocumentElement.AppendChild(ReportDataNode)
