@@ -32,7 +32,7 @@ Class WaWageDetailReport
         'AT RUN TIME, SET ALLOWABLE DATE RANGE (0=None, 1=Year, 2=Month, 3=Quarter, 4=User)
         'At load time, set default dates 0=Empty, 1=Current, 2=PrevMonth, 3=PrevQtr
         AllowableDates2 = Support.cEnum.RpAllowableDates.Quarter
-        DefaultDates2 = Support.cEnum.RpDefaultDates.PrevMonth
+        DefaultDates2 = Support.cEnum.RpDefaultDates.PrevQuarter
 
         'SET OPTIONAL VARIABLES
         IsFiltered = True
