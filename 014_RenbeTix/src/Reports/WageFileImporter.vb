@@ -88,6 +88,9 @@ Friend Class WageFileImporter
                     intPosition = 2
                     lngXPosition = lngXPosition + (Layout.BodyHeight * intPosition)
 
+                Else
+                    'Skips a line of any other type
+                    Continue Do
                 End If
 
                 'Checks for the End of the Page according to the Physical Page Size 
