@@ -398,6 +398,8 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
             Else
                 njPeriodWages += njLineWages
                 paPeriodWages += paLineWages
+                njLineWages = 0
+                paLineWages = 0
             End If
         Loop
         reader.Close()
