@@ -33,7 +33,7 @@ Friend Class WisconsinLabels
         Dim i As Integer
         Dim lngNumLabels As Integer
         Dim lngNumRows As Integer
-        Dim sr As StreamReader
+        Dim sr As StreamReader = Nothing
         Dim sLine As String
 
         Dim sFEIN As String
@@ -63,7 +63,7 @@ Friend Class WisconsinLabels
 
         sCompanyName = cMM_XX_Transmitter.GetTransmitterName()
         If sCompanyName.Length = 0 Then
-            sCompanyName = arrW2s.SelectSingleNode("//Company/name").InnerText
+            sCompanyName = arrW2s.SelectSingleNode("//Company/Name").InnerText
         End If
 
         sPhone = cMM_XX_Transmitter.GetTransmitterContactTelephone()
@@ -112,6 +112,8 @@ Friend Class WisconsinLabels
             sr.Close()
         Catch ex As Exception
 
+        Finally
+            If sr IsNot Nothing Then sr.Close()
         End Try
 
         cNO = CInt(arrW2s.SelectSingleNode("//Identifier").InnerText)
