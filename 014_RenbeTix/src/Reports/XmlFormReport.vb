@@ -113,10 +113,10 @@ Friend Class XmlFormReport
             xeValue.SetAttribute("Label", "City/State/Zip:")
             Merged_PostalCode = xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(2).InnerText
             Merged_PostalCode += (" " & xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(3).InnerText)
-            ' The postal field must hold at least 9 characters or Substring throws. For example,
-            ' "123456789" is shown as "12345-6789".
+            ' The postal field must hold at least 5 characters or Substring throws. The extension is
+            ' shown only when it holds 9 or more. For example, "123456789" is shown as "12345-6789".
             Merged_PostalCode += (" " & xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(4).InnerText.Substring(0, 5))
-            Merged_PostalCode += ("-" & xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(4).InnerText.Substring(5, 4))
+            If xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(4).InnerText.Length >= 9 Then Merged_PostalCode += ("-" & xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(4).InnerText.Substring(5, 4))
 
             xeValue.InnerText = Merged_PostalCode
             xeChild.AppendChild(xeValue)
