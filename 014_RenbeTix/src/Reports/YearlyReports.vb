@@ -273,6 +273,7 @@ Friend Class PayDateOverviewReport
         ' RowDataType is a structure, so assigning Nothing gives empty fields and the item list
         ' has to be created before use.
         ltiTotalsItem.SmItemAL = New ArrayList
+        ltiTotalsItem.IsTotal = True
         For Each cltTmp In MyBase._rpItems
             'Write the current item to the current row
             smiTotals = Nothing
@@ -313,6 +314,7 @@ Friend Class PayDateOverviewReport
                 '-----------------------------------
                 ltiMasterList = Nothing
                 ltiMasterList.SmItemAL = New ArrayList
+                ltiMasterList.IsTotal = True
                 For Each cltTmp In MyBase._rpItems
                     'Write the current item to the current row
                     smiCrrPd = Nothing
@@ -622,7 +624,7 @@ Friend Class PayDateOverviewReport
                 'Add the PayDate Row
                 alMasterList.Add(ltiTempPayDateItem)
             End If
-            If intDateOrd > 1 Then
+            If intPdPos = ltdPayDate.Count Then
                 alMasterList.Add(ltiMasterList)
             End If
         Next
