@@ -371,6 +371,7 @@ Namespace Reports
                   xePage.SetAttribute("Number", PageNbr)
                   TestFirstPage = False
                   Position = Layout.StartPosition
+                  If lwm > 0 Then xePage.AppendChild(xeDeposit)
 
                End If
 
