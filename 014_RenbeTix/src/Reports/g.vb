@@ -263,6 +263,7 @@ Namespace Reports
                     lo_PyJbInc.Save()
                 Next lo_PyJbInc
             Catch lf_Ex
+                Throw
             End Try
         End Sub
 
