@@ -872,8 +872,8 @@ Namespace Reports
             Dim da As New OleDb.OleDbDataAdapter
             Dim cb As New OleDb.OleDbCommandBuilder
 
-            ' Errors are caught here, so PayJob.Save goes on to the next component. A failed
-            ' insert leaves Id at 0.
+            ' Errors are passed on to the caller, so PayJob.Save stops at the failing component. A
+            ' failed insert leaves Id at 0.
             Try
                 Dim dt As DataTable
                 Dim dr As DataRow
@@ -909,7 +909,7 @@ Namespace Reports
                 End If
 
             Catch ex As Exception
-                ' Do nothing for now.
+                Throw
             End Try
 
         End Sub
