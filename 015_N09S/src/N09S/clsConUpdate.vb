@@ -5,8 +5,8 @@ Public Class clsConUpdate
     ''' <summary>
     ''' Rewrites rates and wage bases for each company deduction whose anchor is listed below. Rows
     ''' with any other anchor are read but neither changed nor saved. Any exception ends the whole
-    ''' pass silently, so deductions saved before it keep their new values and the rest stay as they
-    ''' were.
+    ''' pass and is passed on to the caller; deductions saved before it keep their new values and
+    ''' the rest stay as they were.
     ''' </summary>
     Shared Sub UpdateDeductions()
         'Updates Company Deduction Table as if it was built during installation.
@@ -465,6 +465,7 @@ Public Class clsConUpdate
                 End Select
             Next
         Catch
+            Throw
         End Try
     End Sub
 

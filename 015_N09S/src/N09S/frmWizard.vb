@@ -1047,8 +1047,13 @@ Partial Public Class frmWizard
             Update_Conversion_Status("Company Notes Processed.")
             Application.DoEvents()
 
-            clsConUpdate.UpdateDeductions()                     'Update company deductions
-            Update_Conversion_Status("Company Data Updated")
+            Try
+                clsConUpdate.UpdateDeductions()                 'Update company deductions
+                Update_Conversion_Status("Company Data Updated")
+            Catch oEx As Exception
+                Update_Conversion_Status("Company Data NOT Updated!")
+                bCompanyTransferred = True
+            End Try
             Application.DoEvents()
 
             ProcessEmployeeSetups()                             'Process Employee Setups
