@@ -45,8 +45,8 @@ Public Class clsExAccount
         m_DpoTitle = l_title2
         m_Title = l_title
         m_IdItem = l_IdItem
-        ' This lookup does not filter on IdDp or IdJ1 to IdJ3 and does not load them. Save writes
-        ' these 1s back, even onto a matched row.
+        ' This lookup does not filter on IdDp or IdJ1 to IdJ3. A matched row loads them below;
+        ' otherwise they stay 1.
         m_IdDp = 1
         m_IdJ1 = 1
         m_IdJ2 = 1
@@ -65,14 +65,24 @@ Public Class clsExAccount
 
         ' If several rows match, the last one read wins. If none match, Id stays 0 and Account
         ' stays "", so Save will insert.
-        While l_dtrRder.Read
-            m_Id = CInt(l_dtrRder.Item("Id"))
-            ' A NULL Account makes CStr throw here.
-            m_Account = CStr(l_dtrRder.Item("Account"))
-        End While
-
-        ' The reader must be closed before another command runs on the shared connection.
-        l_dtrRder.Close()
+        Try
+            While l_dtrRder.Read
+                m_Id = CInt(l_dtrRder.Item("Id"))
+                ' A NULL Account gives "".
+                If IsDBNull(l_dtrRder.Item("Account")) Then
+                    m_Account = ""
+                Else
+                    m_Account = CStr(l_dtrRder.Item("Account"))
+                End If
+                m_IdDp = CInt(l_dtrRder.Item("IdDp"))
+                m_IdJ1 = CInt(l_dtrRder.Item("IdJ1"))
+                m_IdJ2 = CInt(l_dtrRder.Item("IdJ2"))
+                m_IdJ3 = CInt(l_dtrRder.Item("IdJ3"))
+            End While
+        Finally
+            ' The reader must be closed before another command runs on the shared connection.
+            l_dtrRder.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -210,7 +220,7 @@ Public Class clsExAccount
         l_oleCmd.Connection = Payroll.AppSession.up.Connection
 
         l_oleCmd.CommandText = "DELETE FROM aExAccount WHERE Id=" & m_Id.ToString
-        l_oleCmd.ExecuteNonQuery()
+        Return l_oleCmd.ExecuteNonQuery() > 0
     End Function
 
     ''' <summary>
