@@ -57,6 +57,7 @@ Partial Public Class frmWizard
     Dim mo_Converter As clsConverter
     Dim moCoList As CompanyEntry
     Dim moCnOldCmnData As OleDbConnection
+    Dim mbSetupsFailed As Boolean
 
     '********** Properties ********************
     Private WithEvents mo_Doc As PrintDocument
@@ -514,6 +515,7 @@ Partial Public Class frmWizard
             End If
         End If
 
+        If oKey IsNot Nothing Then oKey.Close()
         sVerbiage = sUse
 
         lblOldCommonDatabase_Verbiage.Text = sVerbiage
@@ -645,6 +647,7 @@ Partial Public Class frmWizard
             Catch oEx As Exception
                 ' Any failure in the copy or initialization leaves Next disabled, so the user can
                 ' only go back.
+                lblJETCopyDatabase_Verbiage.Text = "The common database could not be transferred." & vbCrLf & oEx.Message
                 btnNext.Enabled = False
             End Try
         End If
@@ -660,7 +663,7 @@ Partial Public Class frmWizard
     Private Sub Load_CoList()
         'creates an ArrayList of company files
         Dim oCmd As OleDbCommand
-        Dim oDR As OleDbDataReader
+        Dim oDR As OleDbDataReader = Nothing
         Dim oCoList As CompanyEntry
         Dim oAL As ArrayList
         Dim iFreeFileHandle As Integer
@@ -703,6 +706,9 @@ Partial Public Class frmWizard
 
         Catch oEx As Exception
             'ignore the error
+        Finally
+            If oDR IsNot Nothing AndAlso Not oDR.IsClosed Then oDR.Close()
+            If AppSession.mo_Application.Connection.State <> ConnectionState.Closed Then AppSession.mo_Application.Connection.Close()
         End Try
 
         ' This is reached even when the query failed. The list is then empty, Next is disabled
@@ -1056,11 +1062,13 @@ Partial Public Class frmWizard
             End Try
             Application.DoEvents()
 
+            mbSetupsFailed = False
             ProcessEmployeeSetups()                             'Process Employee Setups
             Application.DoEvents()
 
             Cursor.Current = Cursors.WaitCursor
             ProcessRecipientSetups()                            'Process Recipient Setups
+            If mbSetupsFailed Then bCompanyTransferred = True
             Application.DoEvents()
 
             Cursor.Current = Cursors.WaitCursor
@@ -1163,6 +1171,7 @@ Partial Public Class frmWizard
             oDT = New DataTable
             oDA.Fill(oDT)
         Catch
+            mbSetupsFailed = True
         End Try
 
         ' Each row is handled on its own. An exception skips that employee, and the count is not
@@ -1241,6 +1250,10 @@ Partial Public Class frmWizard
                                 'Don't Copy
                                 bCopyIt = False
                                 oConversionStatus = PS.OutOfBusiness
+                            Case SEnums.ppInactive.CopyInactive
+                                'Copy as Inactive
+                                bCopyIt = True
+                                oConversionStatus = PS.Inactive
                             Case SEnums.ppInactive.StopAndAsk
                                 'Ask
                                 oEmDef = New frmWizardEmInactive(PS.Archive, sEmpName, PG.Employee)
@@ -1272,6 +1285,10 @@ Partial Public Class frmWizard
                         bCopyIt = True
                         oConversionStatus = PS.Current
                 End Select
+                If oEmDef IsNot Nothing Then
+                    oEmDef.Dispose()
+                    oEmDef = Nothing
+                End If
 
                 iEmCount += 1
                 ' Accrual rollover, deduction cutoffs and notes handling apply only to employees
@@ -1303,6 +1320,7 @@ Partial Public Class frmWizard
                 Cursor.Current = Cursors.WaitCursor
             Catch oEx As Exception
                 'go on to the next one
+                mbSetupsFailed = True
             End Try
         Next
 
@@ -1335,6 +1353,7 @@ Partial Public Class frmWizard
             oDT = New DataTable
             oDA.Fill(oDT)
         Catch
+            mbSetupsFailed = True
         End Try
 
         For Each oDR In oDT.Rows
@@ -1410,6 +1429,10 @@ Partial Public Class frmWizard
                                 'Don't Copy
                                 bCopyIt = False
                                 oConversionStatus = PS.OutOfBusiness
+                            Case SEnums.ppInactive.CopyInactive
+                                'Copy as Inactive
+                                bCopyIt = True
+                                oConversionStatus = PS.Inactive
                             Case SEnums.ppInactive.StopAndAsk
                                 'Ask
                                 oRcDef = New frmWizardEmInactive(PS.Archive, sEmpName, PG.Recipent)
