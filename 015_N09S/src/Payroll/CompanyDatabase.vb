@@ -176,6 +176,10 @@ Friend Class CompanyData
         Catch ex As Exception
             mIsOpen = False
             Return False
+        Finally
+            If mCommonConnection.State = ConnectionState.Open Then
+                mCommonConnection.Close()
+            End If
         End Try
 
     End Function
@@ -602,7 +606,7 @@ Friend Class CompanyData
     ' Get company name
     Public Shared Function ReadCompanyName(ByVal fileSpec As String) As String
         Dim cmd As OleDbCommand
-        Dim cnn As OleDbConnection
+        Dim cnn As OleDbConnection = Nothing
 
         Try
             cnn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & fileSpec)
@@ -617,6 +621,8 @@ Friend Class CompanyData
             Return companyName
         Catch ex As Exception
             Return ""
+        Finally
+            If cnn IsNot Nothing Then cnn.Dispose()
         End Try
 
     End Function
@@ -638,6 +644,8 @@ Friend Class CompanyData
             Return companyName
         Catch ex As Exception
             Return ""
+        Finally
+            If cnn.State = ConnectionState.Open Then cnn.Close()
         End Try
 
     End Function
@@ -667,6 +675,8 @@ Friend Class CompanyData
         Catch ex As Exception
             ' Any failure, including a missing file, returns "".
             Return ""
+        Finally
+            If cmd.Connection IsNot Nothing Then cmd.Connection.Dispose()
         End Try
     End Function
 
@@ -688,6 +698,8 @@ Friend Class CompanyData
         Catch ex As Exception
             ' Any failure returns "". A missing row returns Nothing.
             Return ""
+        Finally
+            If cmd.Connection IsNot Nothing Then cmd.Connection.Dispose()
         End Try
     End Function
 
@@ -726,54 +738,58 @@ Friend Class CompanyData
         ' Open the company database
         cnn.Open()
 
-        ' Create new command
-        Dim cmd As New OleDbCommand
-        ' Assign connection
-        cmd.Connection = cnn
+        Try
 
-        ' Convert single quote (x'x) to double quote (x''x)
-        Dim safeName As String = companyName.Replace("'", "''")
-        Dim safeFileSpec As String = fileSpec.Replace("'", "''")
+            ' Create new command
+            Dim cmd As New OleDbCommand
+            ' Assign connection
+            cmd.Connection = cnn
 
-        ' Create command
-        cmd.CommandText = "SELECT Id FROM aCompany WHERE Name = '" & safeName & "' AND FileSpec = '" & safeFileSpec & "'"
-        ' Get result
-        Dim companyId As Integer = CType(cmd.ExecuteScalar, Integer)
+            ' Convert single quote (x'x) to double quote (x''x)
+            Dim safeName As String = companyName.Replace("'", "''")
+            Dim safeFileSpec As String = fileSpec.Replace("'", "''")
 
-        ' If company doesn't exist
-        If companyId = 0 Then
             ' Create command
-            cmd.CommandText = "SELECT Id FROM aCompany WHERE FileSpec = '" & safeFileSpec & "'"
+            cmd.CommandText = "SELECT Id FROM aCompany WHERE Name = '" & safeName & "' AND FileSpec = '" & safeFileSpec & "'"
             ' Get result
-            companyId = CType(cmd.ExecuteScalar, Integer)
+            Dim companyId As Integer = CType(cmd.ExecuteScalar, Integer)
 
-            ' If company no longer exists, insert company
+            ' If company doesn't exist
             If companyId = 0 Then
-                ' Create insertion
-                cmd.CommandText = "INSERT INTO aCompany (ListPosition, Status, Name, UseEmGroups, UseRcGroups, " _
-                & "IdDDOriginator, DDInclude, MMInclude, FileSpec, OldFileSpec, AddedThisYear, EFTPSIdRegistration, EFTPSInclude, CoGUID) VALUES (" & listPosition.ToString & ", " _
-                & CType(Status.Active, String) & ", '" & safeName & "', 0, 0, 0, 1, 1, '" & safeFileSpec _
-                & "','',1,0,1,?);"
-                ' CoGUID is the only placeholder in the INSERT text; every other value is
-                ' concatenated. The fixed values map in column order: groups 0, 0; IdDDOriginator
-                ' 0; DDInclude 1; MMInclude 1; OldFileSpec empty; AddedThisYear 1;
-                ' EFTPSIdRegistration 0; EFTPSInclude 1.
-                cmd.Parameters.AddWithValue("?", If(coGuid, ""))
-
-                ' Execute command
-                cmd.ExecuteNonQuery()
-
-            Else
                 ' Create command
-                cmd.CommandText = "UPDATE aCompany SET Name = '" & safeName & "' WHERE FileSpec = '" & safeFileSpec & "'"
-                ' Renames every list row whose FileSpec matches.
-                cmd.ExecuteNonQuery()
+                cmd.CommandText = "SELECT Id FROM aCompany WHERE FileSpec = '" & safeFileSpec & "'"
+                ' Get result
+                companyId = CType(cmd.ExecuteScalar, Integer)
+
+                ' If company no longer exists, insert company
+                If companyId = 0 Then
+                    ' Create insertion
+                    cmd.CommandText = "INSERT INTO aCompany (ListPosition, Status, Name, UseEmGroups, UseRcGroups, " _
+                    & "IdDDOriginator, DDInclude, MMInclude, FileSpec, OldFileSpec, AddedThisYear, EFTPSIdRegistration, EFTPSInclude, CoGUID) VALUES (" & listPosition.ToString & ", " _
+                    & CType(Status.Active, String) & ", '" & safeName & "', 0, 0, 0, 1, 1, '" & safeFileSpec _
+                    & "','',1,0,1,?);"
+                    ' CoGUID is the only placeholder in the INSERT text; every other value is
+                    ' concatenated. The fixed values map in column order: groups 0, 0; IdDDOriginator
+                    ' 0; DDInclude 1; MMInclude 1; OldFileSpec empty; AddedThisYear 1;
+                    ' EFTPSIdRegistration 0; EFTPSInclude 1.
+                    cmd.Parameters.AddWithValue("?", If(coGuid, ""))
+
+                    ' Execute command
+                    cmd.ExecuteNonQuery()
+
+                Else
+                    ' Create command
+                    cmd.CommandText = "UPDATE aCompany SET Name = '" & safeName & "' WHERE FileSpec = '" & safeFileSpec & "'"
+                    ' Renames every list row whose FileSpec matches.
+                    cmd.ExecuteNonQuery()
+                End If
+
             End If
 
-        End If
-
-        ' Close the database
-        cnn.Close()
+        Finally
+            ' Close the database
+            If cnn.State = ConnectionState.Open Then cnn.Close()
+        End Try
 
     End Sub
 
