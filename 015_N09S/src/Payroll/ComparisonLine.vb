@@ -44,16 +44,19 @@ Namespace Reports
             SqlCmd.CommandText = "SELECT * FROM aCoCmp WHERE Id = " & mi_IdCoCmp
 
             SqlRead = SqlCmd.ExecuteReader()
-            SqlRead.Read()
-            ms_Title = SqlRead("Title")
-            ms_Abbreviation = SqlRead("Abbreviation")
-            mi_Anchor = SqlRead("Anchor")
-            mi_ListPosition = SqlRead("ListPosition")
-            ms_Flags = SqlRead("Flags")
-            mi_Calculation = SqlRead("Calculation")
-            mc_Rate = SqlRead("Rate")
-            mc_Basis = SqlRead("Basis")
-            SqlRead.Close()
+            Try
+                SqlRead.Read()
+                ms_Title = SqlRead("Title")
+                ms_Abbreviation = SqlRead("Abbreviation")
+                mi_Anchor = SqlRead("Anchor")
+                mi_ListPosition = SqlRead("ListPosition")
+                ms_Flags = SqlRead("Flags")
+                mi_Calculation = SqlRead("Calculation")
+                mc_Rate = SqlRead("Rate")
+                mc_Basis = SqlRead("Basis")
+            Finally
+                SqlRead.Close()
+            End Try
 
         End Sub
 
