@@ -60,21 +60,24 @@ Namespace Reports
             SqlCmd.CommandText = "SELECT * FROM aRcDD WHERE Id = " & ai_Id
 
             SqlRead = SqlCmd.ExecuteReader
-            SqlRead.Read()
+            Try
+                SqlRead.Read()
 
-            mi_Id = ai_Id
-            mi_IdRc = SqlRead("IdRc")
-            ' Save acts on Add (equal to Active) or Del, so a loaded Active row is written back.
-            mi_Status = SqlRead("Status")
-            mi_ListPosition = SqlRead("ListPosition")
-            ms_BankACH = SqlRead("BankACH")
-            ms_Account = SqlRead("Account")
-            mi_Calculation = SqlRead("Calculation")
-            mc_Rate = SqlRead("Rate")
-            mb_IsActive = SqlRead("IsActive")
-            mi_TransactionCode = SqlRead("TransactionCode")
+                mi_Id = ai_Id
+                mi_IdRc = SqlRead("IdRc")
+                ' Save acts on Add (equal to Active) or Del, so a loaded Active row is written back.
+                mi_Status = SqlRead("Status")
+                mi_ListPosition = SqlRead("ListPosition")
+                ms_BankACH = SqlRead("BankACH")
+                ms_Account = SqlRead("Account")
+                mi_Calculation = SqlRead("Calculation")
+                mc_Rate = SqlRead("Rate")
+                mb_IsActive = SqlRead("IsActive")
+                mi_TransactionCode = SqlRead("TransactionCode")
 
-            SqlRead.Close()
+            Finally
+                SqlRead.Close()
+            End Try
 
         End Sub
 
