@@ -106,22 +106,24 @@ Namespace Reports
       oCmd.CommandText = "SELECT * FROM aCoLv WHERE SAnchor = ?"
       oCmd.Parameters.AddWithValue("@SAnchor", If(as_SAnchor, ""))
       Dim oDr As OleDb.OleDbDataReader = oCmd.ExecuteReader
+      Try
+        oDr.Read()
+        mIdCoLv = oDr("Id")
+        mTitle = oDr("Title")
+        mAbbreviation = oDr("Abbreviation")
+        mListPosition = oDr("ListPosition")
+        mAnchor = CType(oDr("Anchor"), Support.cEnum.LvAnchor)
+        mCalculation = CType(oDr("EarnCalculation"), Support.cEnum.LvEarnCalculation)
 
-      oDr.Read()
-      mIdCoLv = oDr("Id")
-      mTitle = oDr("Title")
-      mAbbreviation = oDr("Abbreviation")
-      mListPosition = oDr("ListPosition")
-      mAnchor = CType(oDr("Anchor"), Support.cEnum.LvAnchor)
-      mCalculation = CType(oDr("EarnCalculation"), Support.cEnum.LvEarnCalculation)
+        mBeginningBalance = 0D
+        mRate = 0D
+        mMaxBalance = -1
+        mMaxCarryOver = -1
+        mAccrueDate = #1/1/1753# 'default date
 
-      mBeginningBalance = 0D
-      mRate = 0D
-      mMaxBalance = -1
-      mMaxCarryOver = -1
-      mAccrueDate = #1/1/1753# 'default date
-
-      oDr.Close()
+      Finally
+        oDr.Close()
+      End Try
     End Sub
 
     ''' <summary>
