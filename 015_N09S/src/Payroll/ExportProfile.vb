@@ -1053,7 +1053,8 @@ Friend Class ExportProfile
         ' Adds one entry per combination of category, family and item Id to alMissingAccount;
         ' further calls for the same combination are ignored. Titles are read by Id from the
         ' item's own table, which needs AppSession.up.Connection to be open. Fixed items (Net Pay,
-        ' Adjustment, placeholders, Deposit Amount) are created with item Id 1 and a fixed title.
+        ' Adjustment, placeholders) are created with item Id 1 and a fixed title; Deposit Amount
+        ' keeps the deposit Id passed in.
         ' Nothing in this class clears the list, so entries build up for the life of the profile.
         Dim cOleDbCmd As OleDb.OleDbCommand
         Dim bNew As Boolean
@@ -1067,6 +1068,7 @@ Friend Class ExportProfile
             End If
         Next
         If bNew Then
+            cExMissingAccount = Nothing
             cOleDbCmd = New OleDb.OleDbCommand
             cOleDbCmd.Connection = AppSession.up.Connection
             ' The side label is the debit label for earnings, company-paid deductions, headers,
@@ -1132,7 +1134,7 @@ Friend Class ExportProfile
                                                                         CStr(cOleDbCmd.ExecuteScalar), _
                                                                         _debit)
                         Case ExFamily.DepositAmount
-                            cExMissingAccount = New clsExMissingAccount(iCategory, iFamily, 1, "Deposit Amount", _credit)
+                            cExMissingAccount = New clsExMissingAccount(iCategory, iFamily, iIdItem, "Deposit Amount", _credit)
                         Case ExFamily.DpoRefund
                             cOleDbCmd.CommandText = "SELECT Title FROM aCoDpoLine WHERE Id = " & iIdItem
                             cExMissingAccount = New clsExMissingAccount(iCategory, iFamily, iIdItem, _
@@ -1160,6 +1162,11 @@ Friend Class ExportProfile
                             cExMissingAccount = New clsExMissingAccount(iCategory, iFamily, iIdItem, _
                                                                           CStr(cOleDbCmd.ExecuteScalar), _
                                                                           _credit)
+                        Case ExFamily.SubTotal
+                            cOleDbCmd.CommandText = "SELECT Title FROM aCoCmp WHERE Id = " & iIdItem
+                            cExMissingAccount = New clsExMissingAccount(iCategory, iFamily, iIdItem, _
+                                                                        CStr(cOleDbCmd.ExecuteScalar), _
+                                                                        _credit)
                         Case ExFamily.NoDepartment
                             cExMissingAccount = New clsExMissingAccount(iCategory, iFamily, 1, "No Department", _debit)
                         Case ExFamily.NoJobCode
@@ -1170,7 +1177,9 @@ Friend Class ExportProfile
                             cExMissingAccount = New clsExMissingAccount(iCategory, iFamily, 1, "No Job Category", _debit)
                     End Select
             End Select
-            alMissingAccount.Add(cExMissingAccount)
+            If cExMissingAccount IsNot Nothing Then
+                alMissingAccount.Add(cExMissingAccount)
+            End If
         End If
     End Sub
 #End Region
