@@ -55,42 +55,45 @@ Namespace Reports
             SqlCmd.CommandText = "SELECT * FROM aCoTax WHERE Id =" & mi_IdCoTax
 
             SqlRead = SqlCmd.ExecuteReader
-            SqlRead.Read()
+            Try
+                SqlRead.Read()
 
-            ms_Title = SqlRead("Title")
-            ms_Abbreviation = SqlRead("Abbreviation")
-            mi_Anchor = SqlRead("Anchor")
-            ms_TaxState = SqlRead("TaxState")
-            mi_TaxDed = SqlRead("TaxDed")
-            mi_ReportCode = SqlRead("ReportCode")
-            mi_ListPosition = SqlRead("ListPosition")
-            ' For NEC forms the calculation is forced: Amount for a federal anchor and Rate for a
-            ' state anchor. Other anchors, and every other form type, take the company
-            ' calculation. Rate and Basis come from the company row in all cases.
-            If ai_Form1099Type = Support.cEnum.Form1099Type.NEC Then
-                If mi_Anchor = Support.cEnum.TaxAnchor.FederalTax Then
-                    mi_Calculation = Support.cEnum.TaxCalculation.Amount
-                ElseIf mi_Anchor = Support.cEnum.TaxAnchor.StateTax Then
-                    mi_Calculation = Support.cEnum.TaxCalculation.Rate
+                ms_Title = SqlRead("Title")
+                ms_Abbreviation = SqlRead("Abbreviation")
+                mi_Anchor = SqlRead("Anchor")
+                ms_TaxState = SqlRead("TaxState")
+                mi_TaxDed = SqlRead("TaxDed")
+                mi_ReportCode = SqlRead("ReportCode")
+                mi_ListPosition = SqlRead("ListPosition")
+                ' For NEC forms the calculation is forced: Amount for a federal anchor and Rate for a
+                ' state anchor. Other anchors, and every other form type, take the company
+                ' calculation. Rate and Basis come from the company row in all cases.
+                If ai_Form1099Type = Support.cEnum.Form1099Type.NEC Then
+                    If mi_Anchor = Support.cEnum.TaxAnchor.FederalTax Then
+                        mi_Calculation = Support.cEnum.TaxCalculation.Amount
+                    ElseIf mi_Anchor = Support.cEnum.TaxAnchor.StateTax Then
+                        mi_Calculation = Support.cEnum.TaxCalculation.Rate
+                    Else
+                        mi_Calculation = SqlRead("Calculation")
+                    End If
                 Else
                     mi_Calculation = SqlRead("Calculation")
                 End If
-            Else
-                mi_Calculation = SqlRead("Calculation")
-            End If
 
-            mc_Rate = SqlRead("Rate")
-            mc_Basis = SqlRead("Basis")
+                mc_Rate = SqlRead("Rate")
+                mc_Basis = SqlRead("Basis")
 
-            ' The per-employee fields start at zero or False rather than being read from the
-            ' company row.
-            mi_MaritalStatus = 0
-            mi_ExemptionsA = 0
-            mi_ExemptionsB = 0
-            mb_UseCutoff = False
-            mb_CarryForward = False
-            mc_Cutoff = 0
-            SqlRead.Close()
+                ' The per-employee fields start at zero or False rather than being read from the
+                ' company row.
+                mi_MaritalStatus = 0
+                mi_ExemptionsA = 0
+                mi_ExemptionsB = 0
+                mb_UseCutoff = False
+                mb_CarryForward = False
+                mc_Cutoff = 0
+            Finally
+                SqlRead.Close()
+            End Try
 
         End Sub
 
