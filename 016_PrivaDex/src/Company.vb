@@ -68,13 +68,25 @@ Public Class Company
 
         Dim ls_Version As String
         ls_Version = go_Company.GetSetting("Identification", "Version", "")
-        If ls_Version < "3.09.2.04" Then
+        If IsBelowVersion(ls_Version, "3.09.2.04") Then
             ' Closed before the throw because the constructor then fails. The caller never
             ' receives an instance on which it could call Close.
             Close()
             Throw New CompanyVersionException
         End If
     End Sub
+
+    ''' <summary>
+    ''' Compares dotted versions part by part as numbers. A value that does not parse is compared
+    ''' as text.
+    ''' </summary>
+    Private Shared Function IsBelowVersion(ByVal as_Version As String, ByVal as_Minimum As String) As Boolean
+        Try
+            Return New Version(as_Version) < New Version(as_Minimum)
+        Catch ex As Exception
+            Return as_Version < as_Minimum
+        End Try
+    End Function
 
     ''' <summary>
     ''' Shared, and rerun by every constructor and both GetCompanies overloads. Each run builds a
@@ -84,8 +96,8 @@ Public Class Company
         'get program object
         Dim lo_RegKey As Microsoft.Win32.RegistryKey
         Dim ls_Key As String = "SOFTWARE\\RenbeTix\\2009\\"
-        ' The key is opened with write access requested.
-        lo_RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ls_Key, True)
+        ' The key is opened read-only.
+        lo_RegKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(ls_Key)
         ' When the key is missing, go_Program is left as it was. Any later use of
         ' go_Program.Connection then depends on an earlier successful run.
         If lo_RegKey Is Nothing Then
@@ -94,6 +106,7 @@ Public Class Company
             'get the JET file location
             go_Program = New clsProgram
             go_Program.Persisted.JETCommonFolder = CStr(lo_RegKey.GetValue("JET Folder", ""))
+            lo_RegKey.Close()
             go_Program.SetCmnConnection()
         End If
 
@@ -131,8 +144,11 @@ Public Class Company
         Dim lo_Adapter As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter
         lo_Adapter.SelectCommand = lo_Command
         Dim lo_DataSet As DataSet = New DataSet()
-        lo_Adapter.Fill(lo_DataSet, "Company")
-        lo_Command.Connection.Close()
+        Try
+            lo_Adapter.Fill(lo_DataSet, "Company")
+        Finally
+            lo_Command.Connection.Close()
+        End Try
         Return lo_DataSet
     End Function
 
@@ -153,8 +169,11 @@ Public Class Company
         Dim lo_Adapter As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter
         lo_Adapter.SelectCommand = lo_Command
         Dim lo_DataSet As DataSet = New DataSet()
-        lo_Adapter.Fill(lo_DataSet, "Company")
-        lo_Command.Connection.Close()
+        Try
+            lo_Adapter.Fill(lo_DataSet, "Company")
+        Finally
+            lo_Command.Connection.Close()
+        End Try
         Return lo_DataSet
     End Function
 
