@@ -590,7 +590,8 @@ Public Class Employee
 
 
         ' Entries flagged IsNew are added to IncAL as they are. The other entries are matched to
-        ' IncAL by record Id and have Rate and Basis copied across.
+        ' IncAL by record Id (and by company income Id for unsaved records) and have Rate and
+        ' Basis copied across.
         For Each loIncome In mo_EmIncomeList
             If loIncome.IsNew Then
                 'add to the EmInc list
@@ -599,7 +600,7 @@ Public Class Employee
             Else
                 For Each loEmInc In mo_Em.IncAL
                     'update the existing rates
-                    If loEmInc.Id = loIncome.EmIncId Then
+                    If loEmInc.Id = loIncome.EmIncId AndAlso (loEmInc.Id <> 0 OrElse loEmInc.IdCoInc = loIncome.EmInc.IdCoInc) Then
                         loEmInc.Rate = loIncome.EmInc.Rate
                         loEmInc.Basis = loIncome.EmInc.Basis
                         ' Deletion only marks the Status. The record stays in IncAL.
@@ -615,7 +616,7 @@ Public Class Employee
 
     ''' <summary>
     ''' Rate and Basis are copied onto DedAL entries whose record Id matches. Entries flagged IsNew
-    ''' are not added to DedAL here.
+    ''' are added to DedAL once, unless they are deleted.
     ''' </summary>
     Public Sub UpdateDedList()
 
@@ -624,12 +625,20 @@ Public Class Employee
 
         For Each loDeduction In mo_EmDeductionList
             If loDeduction.IsNew Then
+                If loDeduction.IsDeleted Then
+                    loDeduction.EmDed.Status = cEnum.Status.Deleted
+                ElseIf Not mo_Em.DedAL.Contains(loDeduction.EmDed) Then
+                    mo_Em.DedAL.Add(loDeduction.EmDed)
+                End If
             Else
                 For Each loEmDed In mo_Em.DedAL
                     'update the existing rates
                     If loEmDed.Id = loDeduction.EmDedId Then
                         loEmDed.Rate = loDeduction.EmDed.Rate
                         loEmDed.Basis = loDeduction.EmDed.Basis
+                        If loDeduction.IsDeleted Then
+                            loEmDed.Status = cEnum.Status.Deleted
+                        End If
                     End If
                 Next
             End If
