@@ -138,7 +138,7 @@ Public Class Payroll
         End If
 
         ' A problem inside one record is reported in its row, and the loop moves on. Only
-        ' exceptions from calls inside the loop, such as CDate on leave dates or Save, end it.
+        ' exceptions from calls inside the loop, such as Save, end it.
         For Each xnlPayRecord In xnlPayRecordAL
 
             ' blnSkipIncProblem stops the whole record. Once any check sets it, it is never
@@ -890,18 +890,28 @@ Public Class Payroll
                                 ' An absent start date stores #1/1/1753#; a missing end date below
                                 ' gets the same value.
                                 dtePayLvUseBegin = #1/1/1753#
+                            ElseIf Not IsDate(xnlLvUsed.SelectSingleNode("Leave_Used_DateStarted").InnerText) Then
+                                If blnProblem = False Then
+                                    strProblem = "ERROR: Invalid leave start date - " & strAbbreviation
+                                    blnProblem = True
+                                End If
+                                blnSkipIncProblem = True
                             Else
-                                ' Unlike the period dates, this text is not checked with IsDate.
-                                ' Text that is not a date makes CDate throw, which ends the whole
-                                ' call. No Result table is returned, and records already saved
-                                ' stay saved. The dates are read even when the record already has
-                                ' an error.
+                                ' Text that is not a date is reported as an ERROR in this
+                                ' record's row, and the record is not saved. The dates are read
+                                ' even when the record already has an error.
                                 dtePayLvUseBegin = CDate(xnlLvUsed.SelectSingleNode("Leave_Used_DateStarted").InnerText)
                             End If
 
                             ' Get the ending date
                             If IsNothing(xnlLvUsed.SelectSingleNode("Leave_Used_DateEnded")) Then
                                 dtePayLvUseEnd = #1/1/1753#
+                            ElseIf Not IsDate(xnlLvUsed.SelectSingleNode("Leave_Used_DateEnded").InnerText) Then
+                                If blnProblem = False Then
+                                    strProblem = "ERROR: Invalid leave end date - " & strAbbreviation
+                                    blnProblem = True
+                                End If
+                                blnSkipIncProblem = True
                             Else
                                 dtePayLvUseEnd = CDate(xnlLvUsed.SelectSingleNode("Leave_Used_DateEnded").InnerText)
                             End If
