@@ -246,17 +246,22 @@ Public Class Recipient
 
     ''' <summary>
     ''' Pushes edits made through RcCompensationList back into mo_Rc.CmpAL. Entries flagged
-    ''' IsNew are appended on every call. All other entries are matched to CmpAL by Id and get
-    ''' their Rate and Basis copied. Deleted entries stay in CmpAL with Status Deleted rather
-    ''' than being removed.
+    ''' IsNew are appended once, unless they are deleted. All other entries are matched to CmpAL
+    ''' by Id (and by company compensation Id when the Id is 0) and get their Rate and Basis
+    ''' copied. Deleted entries stay in CmpAL with Status Deleted rather than being removed.
     ''' </summary>
     Public Sub UpdateCmpList()
         For Each lo_RcCmp As RcCompensation In Me.mo_RcCompensationList
             If lo_RcCmp.IsNew Then
-                Me.mo_Rc.CmpAL.Add(lo_RcCmp.RcCmp)
+                If lo_RcCmp.IsDeleted Then
+                    lo_RcCmp.RcCmp.Status = cEnum.Status.Deleted
+                ElseIf Not Me.mo_Rc.CmpAL.Contains(lo_RcCmp.RcCmp) Then
+                    Me.mo_Rc.CmpAL.Add(lo_RcCmp.RcCmp)
+                End If
             Else
                 For Each lo_RcCmpExist As clsRcCmp In Me.mo_Rc.CmpAL
-                    If lo_RcCmpExist.Id = lo_RcCmp.RcCmpId Then
+                    If lo_RcCmpExist.Id = lo_RcCmp.RcCmpId AndAlso _
+                        (lo_RcCmpExist.Id <> 0 OrElse lo_RcCmpExist.IdCoCmp = lo_RcCmp.RcCmp.IdCoCmp) Then
                         ' Both Rate and Basis are copied, so whichever one the calculation
                         ' type uses carries over.
                         lo_RcCmpExist.Rate = lo_RcCmp.RcCmp.Rate
