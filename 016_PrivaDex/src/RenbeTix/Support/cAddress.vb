@@ -81,7 +81,10 @@ Friend Class cAddress
       End If
 
       If ms_Street2.Trim.Length > 0 Then
-        as_Lines(0) &= ", " & ms_Street2.Trim
+        If as_Lines(0).Length > 0 Then
+          as_Lines(0) &= ", "
+        End If
+        as_Lines(0) &= ms_Street2.Trim
       End If
 
       If ms_City.Trim.Length > 0 Or ms_State.Trim.Length > 0 Or ms_PostalCode.Trim.Length > 0 Then
@@ -97,7 +100,10 @@ Friend Class cAddress
       End If
 
       If mb_IncludeCountry AndAlso ms_Country.Trim.Length > 0 Then
-        as_Lines(1) &= " " & ms_Country.Trim
+        If as_Lines(1).Length > 0 Then
+          as_Lines(1) &= " "
+        End If
+        as_Lines(1) &= ms_Country.Trim
       End If
 
       Return as_Lines
