@@ -394,7 +394,7 @@ Namespace RenbeTix.Support
                         ls_Home = "P0123456789"
                         For li_Count = 0 To as_Data.Length - 1
                             ls_OneLetter = as_Data.Substring(li_Count, 1)
-                            If ls_Home.IndexOf(ls_OneLetter) < 0 Then
+                            If ls_Home.IndexOf(ls_OneLetter) < 0 Or (li_Count > 0 And ls_OneLetter = "P") Then
                                 Return False
                             End If
                         Next
@@ -962,19 +962,22 @@ Namespace RenbeTix.Support
             lo_Cmd = New OleDbCommand("SELECT Id,PatternType FROM aCoDed;", ao_CNN)
             lo_Rdr = lo_Cmd.ExecuteReader
 
-            Do While lo_Rdr.Read
-                ' And on two Integers gives an Integer, and any nonzero result counts as True. For
-                ' example, a PatternType of 6 with pattern 2 sets the bit.
-                If CInt(lo_Rdr("PatternType")) And ai_Pattern Then
-                    ' The flag string must already be long enough for the largest Id. For example,
-                    ' Id 13 needs at least four hex characters, or BitSet throws.
-                    ls_Flags = BitSet(ls_Flags, CInt(lo_Rdr("Id")))
-                Else
-                    ls_Flags = BitReset(ls_Flags, CInt(lo_Rdr("Id")))
-                End If
-            Loop
-            ' The reader must be closed before the connection can run another command.
-            lo_Rdr.Close()
+            Try
+                Do While lo_Rdr.Read
+                    ' And on two Integers gives an Integer, and any nonzero result counts as True. For
+                    ' example, a PatternType of 6 with pattern 2 sets the bit.
+                    If CInt(lo_Rdr("PatternType")) And ai_Pattern Then
+                        ' The flag string must already be long enough for the largest Id. For example,
+                        ' Id 13 needs at least four hex characters, or BitSet throws.
+                        ls_Flags = BitSet(ls_Flags, CInt(lo_Rdr("Id")))
+                    Else
+                        ls_Flags = BitReset(ls_Flags, CInt(lo_Rdr("Id")))
+                    End If
+                Loop
+            Finally
+                ' The reader must be closed before the connection can run another command.
+                lo_Rdr.Close()
+            End Try
 
             Return ls_Flags
         End Function
