@@ -1525,10 +1525,10 @@ Public Class Report
                         dr_Row.Item("Abbreviation") = ident.Abbreviation
 
                         'Debit
-                        dr_Row.Item("Debit") = p_Income.Amount
+                        dr_Row.Item("Debit") = 0
 
                         'Credit
-                        dr_Row.Item("Credit") = 0
+                        dr_Row.Item("Credit") = p_Income.Amount
                         ' A nonmonetary income appears twice for the check: once under Type Income
                         ' from the first loop, and again here under Type NonMonetary_Payroll.
                         dt_Data.Rows.Add(dr_Row)
