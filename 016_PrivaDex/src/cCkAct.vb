@@ -135,83 +135,86 @@ Friend Class cCkAct
         lo_Cmd = New OleDbCommand(ls_Sql, mo_CoConnection)
         lo_DtpReader = lo_Cmd.ExecuteReader
 
-        ' ai_Id must match an existing row. The result of Read is not checked, so the Item calls
-        ' below fail when no row is found.
-        lo_DtpReader.Read()
-        mi_Id = lo_DtpReader.Item("Id")
-        me_Status = lo_DtpReader.Item("Status")
-        mi_SId = lo_DtpReader.Item("SId")
-        me_RecordType = lo_DtpReader.Item("RecordType")
-        ms_Title = lo_DtpReader.Item("Title")
-        mi_ListPosition = lo_DtpReader.Item("ListPosition")
-        mi_LastCheckNumber = lo_DtpReader.Item("LastCheckNumber")
-        ms_Options = lo_DtpReader.Item("Options")
-        ms_BankACH = lo_DtpReader.Item("BankACH")
-        ms_Account = lo_DtpReader.Item("Account")
-        mi_IdCkStyle = lo_DtpReader.Item("IdCkStyle")
-        me_TransactionCode = lo_DtpReader.Item("TransactionCode")
-        mb_InRegister = lo_DtpReader.Item("InRegister")
-        mc_Balance = lo_DtpReader.Item("Balance")
-        mo_PrintSetup.PrinterName = lo_DtpReader.Item("PrinterName")
-        mo_PrintSetup.FontName = lo_DtpReader.Item("FontName")
-        mo_PrintSetup.FontSize = lo_DtpReader.Item("FontSize")
-        mo_PrintSetup.FontStyle = lo_DtpReader.Item("FontStyle")
-        mo_PrintSetup.UpDown = lo_DtpReader.Item("UpDown")
-        mo_PrintSetup.LeftRight = lo_DtpReader.Item("LeftRight")
-        ' Signature, PaperSourceKind and PaperSourceName are the only columns read with a null
-        ' check. Every other column must hold a value or its assignment fails.
-        If Not IsDBNull(lo_DtpReader.Item("Signature")) Then
-            mo_Signature = lo_DtpReader.Item("Signature")
-        End If
-
-        ' If any of the three reads fails, X and Y are reset to 0 and the zoom to the 100 a new
-        ' account gets.
         Try
-            mi_SignatureX = lo_DtpReader.Item("SignatureX")
-            mi_SignatureY = lo_DtpReader.Item("SignatureY")
-            mi_SignatureZoom = lo_DtpReader.Item("SignatureZoom")
-        Catch
-            mi_SignatureX = 0
-            mi_SignatureY = 0
-            mi_SignatureZoom = 100
+            ' ai_Id must match an existing row. The result of Read is not checked, so the Item calls
+            ' below fail when no row is found.
+            lo_DtpReader.Read()
+            mi_Id = lo_DtpReader.Item("Id")
+            me_Status = lo_DtpReader.Item("Status")
+            mi_SId = lo_DtpReader.Item("SId")
+            me_RecordType = lo_DtpReader.Item("RecordType")
+            ms_Title = lo_DtpReader.Item("Title")
+            mi_ListPosition = lo_DtpReader.Item("ListPosition")
+            mi_LastCheckNumber = lo_DtpReader.Item("LastCheckNumber")
+            ms_Options = lo_DtpReader.Item("Options")
+            ms_BankACH = lo_DtpReader.Item("BankACH")
+            ms_Account = lo_DtpReader.Item("Account")
+            mi_IdCkStyle = lo_DtpReader.Item("IdCkStyle")
+            me_TransactionCode = lo_DtpReader.Item("TransactionCode")
+            mb_InRegister = lo_DtpReader.Item("InRegister")
+            mc_Balance = lo_DtpReader.Item("Balance")
+            mo_PrintSetup.PrinterName = lo_DtpReader.Item("PrinterName")
+            mo_PrintSetup.FontName = lo_DtpReader.Item("FontName")
+            mo_PrintSetup.FontSize = lo_DtpReader.Item("FontSize")
+            mo_PrintSetup.FontStyle = lo_DtpReader.Item("FontStyle")
+            mo_PrintSetup.UpDown = lo_DtpReader.Item("UpDown")
+            mo_PrintSetup.LeftRight = lo_DtpReader.Item("LeftRight")
+            ' Signature, PaperSourceKind and PaperSourceName are the only columns read with a null
+            ' check. Every other column must hold a value or its assignment fails.
+            If Not IsDBNull(lo_DtpReader.Item("Signature")) Then
+                mo_Signature = lo_DtpReader.Item("Signature")
+            End If
 
+            ' If any of the three reads fails, X and Y are reset to 0 and the zoom to the 100 a new
+            ' account gets.
+            Try
+                mi_SignatureX = lo_DtpReader.Item("SignatureX")
+                mi_SignatureY = lo_DtpReader.Item("SignatureY")
+                mi_SignatureZoom = lo_DtpReader.Item("SignatureZoom")
+            Catch
+                mi_SignatureX = 0
+                mi_SignatureY = 0
+                mi_SignatureZoom = 100
+
+            End Try
+
+            ms_MICRBankName = lo_DtpReader.Item("MICRBankName")
+            mo_MICRBankAddress.Street1 = lo_DtpReader.Item("MICRBankStreet1")
+            mo_MICRBankAddress.Street2 = lo_DtpReader.Item("MICRBankStreet2")
+            mo_MICRBankAddress.City = lo_DtpReader.Item("MICRBankCity")
+            mo_MICRBankAddress.State = lo_DtpReader.Item("MICRBankState")
+            mo_MICRBankAddress.PostalCode = lo_DtpReader.Item("MICRBankPostalCode")
+            mo_MICRBankAddress.IncludeCountry = lo_DtpReader.Item("MICRBankIncludeCountry")
+            mo_MICRBankAddress.Country = lo_DtpReader.Item("MICRBankCountry")
+            ms_MICRABAFraction = lo_DtpReader.Item("MICRABAFraction")
+            mi_MICRSignatureLines = lo_DtpReader.Item("MICRSignatureLines")
+            mb_MICROnUsCheckNo = lo_DtpReader.Item("MICROnUsCheckNo")
+            mi_MICROnUsCheckNoOption = lo_DtpReader.Item("MICROnUsCheckNoOption")
+            mi_MICROnUsPosition = lo_DtpReader.Item("MICROnUsPosition")
+            ' Fonts are rebuilt from the name, size and style columns that Save writes from Name, Size
+            ' and Style.
+            mo_CoNmFont = New Font(CStr(lo_DtpReader.Item("CoNmFontName")), CSng(lo_DtpReader.Item("CoNmFontSize")), CType(lo_DtpReader.Item("CoNmFontStyle"), FontStyle))
+            mo_CoAdFont = New Font(CStr(lo_DtpReader.Item("CoAdFontName")), CSng(lo_DtpReader.Item("CoAdFontSize")), CType(lo_DtpReader.Item("CoAdFontStyle"), FontStyle))
+            mo_BkAdFont = New Font(CStr(lo_DtpReader.Item("BkAdFontName")), CSng(lo_DtpReader.Item("BkAdFontSize")), CType(lo_DtpReader.Item("BkAdFontStyle"), FontStyle))
+            mo_LblsFont = New Font(CStr(lo_DtpReader.Item("LblsFontName")), CSng(lo_DtpReader.Item("LblsFontSize")), CType(lo_DtpReader.Item("LblsFontStyle"), FontStyle))
+
+            If IsDBNull(lo_DtpReader.Item("PaperSourceKind")) Then
+                ' Keep this default equal to the one set for new accounts, so old rows without a paper
+                ' source behave like new ones.
+                mi_PaperSourceKind = 15
+            Else
+                mi_PaperSourceKind = lo_DtpReader.Item("PaperSourceKind")
+            End If
+            If IsDBNull(lo_DtpReader.Item("PaperSourceName")) Then
+                ms_PaperSourceName = ""
+            Else
+                ms_PaperSourceName = lo_DtpReader.Item("PaperSourceName")
+            End If
+
+
+        Finally
+            lo_DtpReader.Close()
         End Try
-
-        ms_MICRBankName = lo_DtpReader.Item("MICRBankName")
-        mo_MICRBankAddress.Street1 = lo_DtpReader.Item("MICRBankStreet1")
-        mo_MICRBankAddress.Street2 = lo_DtpReader.Item("MICRBankStreet2")
-        mo_MICRBankAddress.City = lo_DtpReader.Item("MICRBankCity")
-        mo_MICRBankAddress.State = lo_DtpReader.Item("MICRBankState")
-        mo_MICRBankAddress.PostalCode = lo_DtpReader.Item("MICRBankPostalCode")
-        mo_MICRBankAddress.IncludeCountry = lo_DtpReader.Item("MICRBankIncludeCountry")
-        mo_MICRBankAddress.Country = lo_DtpReader.Item("MICRBankCountry")
-        ms_MICRABAFraction = lo_DtpReader.Item("MICRABAFraction")
-        mi_MICRSignatureLines = lo_DtpReader.Item("MICRSignatureLines")
-        mb_MICROnUsCheckNo = lo_DtpReader.Item("MICROnUsCheckNo")
-        mi_MICROnUsCheckNoOption = lo_DtpReader.Item("MICROnUsCheckNoOption")
-        mi_MICROnUsPosition = lo_DtpReader.Item("MICROnUsPosition")
-        ' Fonts are rebuilt from the name, size and style columns that Save writes from Name, Size
-        ' and Style.
-        mo_CoNmFont = New Font(CStr(lo_DtpReader.Item("CoNmFontName")), CSng(lo_DtpReader.Item("CoNmFontSize")), CType(lo_DtpReader.Item("CoNmFontStyle"), FontStyle))
-        mo_CoAdFont = New Font(CStr(lo_DtpReader.Item("CoAdFontName")), CSng(lo_DtpReader.Item("CoAdFontSize")), CType(lo_DtpReader.Item("CoAdFontStyle"), FontStyle))
-        mo_BkAdFont = New Font(CStr(lo_DtpReader.Item("BkAdFontName")), CSng(lo_DtpReader.Item("BkAdFontSize")), CType(lo_DtpReader.Item("BkAdFontStyle"), FontStyle))
-        mo_LblsFont = New Font(CStr(lo_DtpReader.Item("LblsFontName")), CSng(lo_DtpReader.Item("LblsFontSize")), CType(lo_DtpReader.Item("LblsFontStyle"), FontStyle))
-
-        If IsDBNull(lo_DtpReader.Item("PaperSourceKind")) Then
-            ' Keep this default equal to the one set for new accounts, so old rows without a paper
-            ' source behave like new ones.
-            mi_PaperSourceKind = 15
-        Else
-            mi_PaperSourceKind = lo_DtpReader.Item("PaperSourceKind")
-        End If
-        If IsDBNull(lo_DtpReader.Item("PaperSourceName")) Then
-            ms_PaperSourceName = ""
-        Else
-            ms_PaperSourceName = lo_DtpReader.Item("PaperSourceName")
-        End If
-
-
-        lo_DtpReader.Close()
 
     End Sub
 
@@ -439,6 +442,7 @@ Friend Class cCkAct
                 lo_Cmd.CommandText = "DELETE FROM aCkAct WHERE Id = " & mi_Id
                 lo_Cmd.ExecuteNonQuery()
             Catch ex As Exception
+                Throw
             End Try
         ElseIf lb_DontHaveActiveRecords Then
             Try
@@ -446,6 +450,7 @@ Friend Class cCkAct
                 lo_Cmd.CommandText = "UPDATE aCkAct SET Status = " & Status.Void & " WHERE Id = " & mi_Id
                 lo_Cmd.ExecuteNonQuery()
             Catch ex As Exception
+                Throw
             End Try
         Else
             ls_Msg = ms_Title & " cannot be deleted because:" & vbCrLf & vbCrLf
