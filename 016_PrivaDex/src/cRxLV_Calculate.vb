@@ -28,20 +28,23 @@ Friend Class cRxLV_Calculate
          "WHERE IdCoLv = " & ai_IdCoLv & " AND IdEm = " & ai_IdEm
       Dim lo_Rs As OleDb.OleDbDataReader = lo_Cmd.ExecuteReader
       Dim lj_UseOrLoseAdjustment As Integer
-      If lo_Rs.HasRows Then
-         lo_Rs.Read()
-         mc_BeginningBalance = lo_Rs("BeginningBalance")
-         mc_MaxCarryOver = lo_Rs("MaxCarryOver")
-         md_AccrueDate = lo_Rs("AccrueDate")
-         lj_UseOrLoseAdjustment = lo_Rs("UseOrLoseAdjustment")
-      Else
-         mc_BeginningBalance = 0
-         ' -1 means no carry-over limit, which later makes UseOrLose -1 too.
-         mc_MaxCarryOver = -1
-         md_AccrueDate = #1/1/1753#
-         lj_UseOrLoseAdjustment = 0
-      End If
-      lo_Rs.Close()
+      Try
+         If lo_Rs.HasRows Then
+            lo_Rs.Read()
+            mc_BeginningBalance = lo_Rs("BeginningBalance")
+            mc_MaxCarryOver = lo_Rs("MaxCarryOver")
+            md_AccrueDate = lo_Rs("AccrueDate")
+            lj_UseOrLoseAdjustment = lo_Rs("UseOrLoseAdjustment")
+         Else
+            mc_BeginningBalance = 0
+            ' -1 means no carry-over limit, which later makes UseOrLose -1 too.
+            mc_MaxCarryOver = -1
+            md_AccrueDate = #1/1/1753#
+            lj_UseOrLoseAdjustment = 0
+         End If
+      Finally
+         lo_Rs.Close()
+      End Try
 
       lo_Cmd.CommandText = _
          "SELECT SUM(Amount) AS TotalEarned " & _
