@@ -82,6 +82,13 @@ Friend Class clsCo
 
             Throw New CompanyCouldNotBeOpenedException("Company number " & ai_Id.ToString & " could not be opened")
 
+        Finally
+
+            ' Closes the common connection when an exception left it open.
+            If mo_CmnCNN IsNot Nothing AndAlso mo_CmnCNN.State = ConnectionState.Open Then
+                mo_CmnCNN.Close()
+            End If
+
         End Try
 
     End Sub
@@ -202,6 +209,13 @@ Friend Class clsCo
         Catch
 
             Throw New CompanyCouldNotBeOpenedException("Company named: " + as_Name + " could not be opened")
+
+        Finally
+
+            ' Closes the common connection when an exception left it open.
+            If mo_CmnCNN IsNot Nothing AndAlso mo_CmnCNN.State = ConnectionState.Open Then
+                mo_CmnCNN.Close()
+            End If
 
         End Try
 
