@@ -178,6 +178,7 @@ Class PayrollRecordsReport
 						Atr.InnerText = CStr(CDec(cmdSum.ExecuteScalar))
 					Catch
 					End Try
+					cmdSum.Dispose()
 					If Atr.InnerText = "" Then Atr.InnerText = "0.00"
 					Rec.AppendChild(Atr)
 					Atr = Document.CreateElement("Taxes")
@@ -188,6 +189,7 @@ Class PayrollRecordsReport
 						Atr.InnerText = CStr(CDec(cmdSum.ExecuteScalar))
 					Catch
 					End Try
+					cmdSum.Dispose()
 					If Atr.InnerText = "" Then Atr.InnerText = "0.00"
 					Rec.AppendChild(Atr)
 					Atr = Document.CreateElement("Deductions")
@@ -201,6 +203,7 @@ Class PayrollRecordsReport
 					Else
 						Atr.InnerText = CStr(CDec(cmdSum.ExecuteScalar))
 					End If
+					cmdSum.Dispose()
 					Rec.AppendChild(Atr)
 					Atr = Document.CreateElement("NetPay")
 					Atr.InnerText = CStr(DRc("NetPay"))
