@@ -53,6 +53,7 @@ Partial Friend Class PayCheck
                 ' bit 2 of _note, and the flip here cancels it, so the row gets _note as it was
                 ' before Void ran.
                 _checkNumber = _previousCheckNumber
+                Rw.Item("CheckNumber") = _checkNumber
                 If cGen.BitCheck(_note, 2) Then
                     NewSwitches = cGen.BitReset(_note, 2)
                 Else
