@@ -441,4 +441,15 @@ Public Class ReportsTests
         lo_Report.BuildXmlDocument()
         Assert.Equal("-14.50", ReportDocument(lo_Report).SelectSingleNode("//SickPayAdjustment").InnerText)
     End Sub
+
+    <Fact>
+    Public Sub AChecksYearToDateStopsAtItsOwnPayDate()
+        Dim li_IdEm As Integer = AddHourlyEmployee()
+        Dim lo_Early As PayCheck = NewCheck(li_IdEm, New Date(2009, 3, 6), 40D)
+        lo_Early.Save()
+        ' A later check is made after it; its pay date must not become the early check's cutoff.
+        NewCheck(li_IdEm, New Date(2009, 3, 13), 30D).Save()
+        lo_Early.LoadYearToDate()
+        Assert.Equal(800D, CType(lo_Early.IncYTDAL(0), PayItem).Amount)
+    End Sub
 End Class
