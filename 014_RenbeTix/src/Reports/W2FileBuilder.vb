@@ -62,7 +62,7 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
 
                 ' A line shorter than a field offset in a builder makes Substring throw. The empty
                 ' Catch then ends reading and keeps the records already appended. Lines starting
-                ' with any other character, and empty lines, add no height.
+                ' with any other character, and empty lines, add no height and no record.
                 Select Case strLine.PadRight(1).Substring(0, 1)
                     Case "A"
                         xmlNode = BuildTransmitterRecord(strLine)
@@ -94,6 +94,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                         ' F is counted as one line although its builder creates two elements.
                         intRecordCode = 1
                         intStartYpos = intStartYpos + (Layout.BodyHeight * intRecordCode)
+                    Case Else
+                        xmlNode = Nothing
                 End Select
 
                 ' The break is tested before the append, so the record that pushed the position
@@ -105,7 +107,7 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 End If
                 intRecordCode = 0
 
-                AppendNodeToParent(xmlNode)
+                If xmlNode IsNot Nothing Then AppendNodeToParent(xmlNode)
 
             Loop
             objReader.Close()
