@@ -131,7 +131,7 @@ Namespace Reports
 			'Create a copy of the header...
 			Dim sb As System.Text.StringBuilder = MyBase.BuildFileHeaderRecordB()
 
-			sb.Remove(263 - 1, 2)
+			sb.Remove(263 - 1, 8)
 			sb.Insert(263 - 1, New String(CChar(" "), 8))
 			sb.Remove(263 - 1, 2)
 			Dim sRef As String
@@ -628,7 +628,7 @@ Namespace Reports
 			sb.Insert(159 - 1, New String(CChar(" "), 14))
 			sb.Remove(173 - 1, 15)
 			wages = xml.SelectSingleNode("//Company/StateAccountUI").InnerText
-			If wages.Trim.Length > 0 Then
+			If wages.Trim.Length > 0 AndAlso wages.Length > 6 Then
 				wages = wages.Substring(0, 6)
 			End If
 			wages = wages.PadRight(15, " ")
