@@ -107,10 +107,10 @@ Friend Class RecipientSetupForm2
         End Select
 
         'MISC
-        lo.MISC_DirectSales = Me.chkMISC_DirectSales.Checked
+        If mFormType = Support.cEnum.Form1099Type.F1099_MISC Then lo.MISC_DirectSales = Me.chkMISC_DirectSales.Checked
 
         'INT
-        lo.INT_RTN = Me.txtINT_RTN.Text
+        If mFormType = Support.cEnum.Form1099Type.F1099_INT Then lo.INT_RTN = Me.txtINT_RTN.Text
 
         'R
         If mFormType = Support.cEnum.Form1099Type.F1099_R Then
