@@ -403,4 +403,20 @@ Public Class TaxFormsTests
         Assert.Equal(New String() {"1", "2"}, lo_Types.ToArray())
     End Sub
 
+    <Fact>
+    Public Sub ScheduleHCountsTheSocialSecurityWagesOfAnEmployeePaidExactlyTheThreshold()
+        ' One household employee paid 1,700.00 of social security wages in the year: $1,700 or more counts.
+        Dim lo_Em As New Employee()
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        Exec("INSERT INTO aPy (IdEm, Status, PayDate, BeginDate, EndDate, GrossPay, NetPay, Switches, Frequency) VALUES (?, ?, ?, ?, ?, 1700, 1700, '00', ?)", _
+             LastId("aEm"), CInt(cEnum.PayStatus.Past), New Date(2009, 3, 13), New Date(2009, 3, 7), New Date(2009, 3, 13), CInt(cEnum.Frequency.Weekly))
+        Exec("INSERT INTO aPyDed (IdPy, IdCoDed, Calculation, Pot, Wagebase, Rate, Basis, Amount, Switches) VALUES (?, ?, 0, 1700, 0, 0, 0, 0, '0')", _
+             LastId("aPy"), Scalar("SELECT MIN(Id) FROM aCoDed WHERE Anchor = ?", CInt(cEnum.DedAnchor.FedSsEr)))
+        Dim lo_Report As New ScheduleHForm()
+        lo_Report.CalculateTotals()
+        lo_Report.BuildXmlReport()
+        Assert.Equal("1700.00", ReportDocument(lo_Report).SelectSingleNode("//SocialSecurityWages").InnerText)
+    End Sub
+
 End Class
