@@ -419,4 +419,21 @@ Public Class TaxFormsTests
         Assert.Equal("1700.00", ReportDocument(lo_Report).SelectSingleNode("//SocialSecurityWages").InnerText)
     End Sub
 
+    <Fact>
+    Public Sub OkInTheForm1099MiscSetupKeepsTheRecipientsStored1099RAndIntValues()
+        Dim lo_Rc As New Recipient(cEnum.Form1099Type.Misc)
+        lo_Rc.Name.Last = "Cole"
+        lo_Rc.Save()
+        Dim lo_Record As New Rc1099Record(lo_Rc.Id)
+        lo_Record.R_CapitalGain = 250D
+        lo_Record.INT_RTN = "123456789"
+        lo_Record.Save()
+        Using lo_Form As New RecipientSetupForm2(cEnum.Form1099Type.F1099_MISC, lo_Rc.Id)
+            Invoke(lo_Form, "SaveSettings")
+        End Using
+        lo_Record = New Rc1099Record(lo_Rc.Id)
+        Assert.Equal(250D, lo_Record.R_CapitalGain)
+        Assert.Equal("123456789", lo_Record.INT_RTN)
+    End Sub
+
 End Class
