@@ -36,7 +36,7 @@ Friend Class RhodeIslandMagMediaLabel : Inherits LabelPrinter
         Dim v_MultipleVolumes As Boolean
         Dim v_Identifier As cEnum.RpIdentifier
         Dim v_LoopCounter As Integer
-        Dim v_Reader As System.IO.StreamReader
+        Dim v_Reader As System.IO.StreamReader = Nothing
         Dim v_Line As String '  A line read in.
         Dim v_Seq As String = ""
         Dim v_T As Integer = 0 '  Count of T lines =  employer count.
@@ -55,8 +55,9 @@ Friend Class RhodeIslandMagMediaLabel : Inherits LabelPrinter
                 If v_Line.StartsWith("T", StringComparison.Ordinal) Then v_T += 1
                 If v_Line.StartsWith("W", StringComparison.Ordinal) Then v_W += 1
             End While
-            v_Reader.Close()
         Catch ex As Exception
+        Finally
+            If v_Reader IsNot Nothing Then v_Reader.Close()
         End Try
 
         v_Identifier = p_Data.SelectSingleNode("//Identifier").InnerText
