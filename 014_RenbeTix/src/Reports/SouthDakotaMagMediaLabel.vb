@@ -35,7 +35,7 @@ Friend Class SouthDakotaMagMediaLabel : Inherits LabelPrinter
         Dim v_MultipleVolumes As Boolean
         Dim v_Identifier As cEnum.RpIdentifier
         Dim v_LoopCounter As Integer
-        Dim v_Reader As System.IO.StreamReader
+        Dim v_Reader As System.IO.StreamReader = Nothing
         Dim v_Line As String '  A line read in.
         Dim v_Count As Integer = 0 '  Count of employers.
         Dim v_Subm1 As String
@@ -59,8 +59,9 @@ Friend Class SouthDakotaMagMediaLabel : Inherits LabelPrinter
                     v_Count += 1
                 End If
             End While
-            v_Reader.Close()
         Catch ex As Exception
+        Finally
+            If v_Reader IsNot Nothing Then v_Reader.Close()
         End Try
 
         v_Subm1 = cMM_XX_Transmitter.GetTransmitterName()
