@@ -192,11 +192,11 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
         If sTmpValue.Length > 9 Then sTmpValue = sTmpValue.Substring(0, 9)
         'pad to the right
         sTmpValue = sTmpValue.PadRight(9, " "c)
-        ' The first initial below uses Substring(0, 1), which throws when FirstName is empty.
+        ' The first initial below is written as a blank when FirstName is empty.
         fs_Individuals.Insert(53, sTmpValue) '6 - Last Name
 
         '1 character
-        sTmpValue = oEmployee.SelectSingleNode("FirstName").InnerText.Substring(0, 1)
+        sTmpValue = oEmployee.SelectSingleNode("FirstName").InnerText.PadRight(1, " "c).Substring(0, 1)
         fs_Individuals.Insert(62, sTmpValue) '7 - First Initial
 
         'UI Wages
