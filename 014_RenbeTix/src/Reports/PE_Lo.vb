@@ -721,7 +721,7 @@ Friend Class MaineUiWages
             Case "M"
                 N2 = "0"
             Case Else
-                N2 = ""
+                N2 = " "
         End Select
         nSB.Insert(225, N2)
 
