@@ -247,13 +247,15 @@ Friend Class StateWithholdingReport2
         drP = AppState.Session2.CompanyFormats.Cmd.ExecuteReader
         Do While drP.Read
             ' MonthApply is used directly as an index, so a value outside 0 to 12 raises
-            ' IndexOutOfRangeException. Deposits are grouped by MonthApply only, not by the report
-            ' dates.
+            ' IndexOutOfRangeException. Deposits are grouped by MonthApply only; the total takes
+            ' only the quarters of the report dates.
             monthX = CInt(drP("MonthApply"))
             quarterX = cGen.Quarter(monthX)
             monthTotals(monthX).Deposit += CDec(drP("TotalDeposit"))
             quarterTotals(quarterX).Deposit += CDec(drP("TotalDeposit"))
-            quarterTotals(4).Deposit += CDec(drP("TotalDeposit")) ' Total
+            If quarterX >= cGen.Quarter(DateStart2) And quarterX <= cGen.Quarter(DateEnd2) Then
+                quarterTotals(4).Deposit += CDec(drP("TotalDeposit")) ' Total
+            End If
         Loop
         drP.Close()
     End Sub
@@ -482,8 +484,8 @@ Friend Class StateWithholdingReport2
         ' be missing from both display and export.
         If bTopOfPage = False Then
             Document.DocumentElement.AppendChild(nodeTemp)
-            LastPage2 = page
         End If
+        LastPage2 = page
 
     End Sub
 
@@ -520,8 +522,9 @@ Friend Class StateWithholdingReport2
             sTextQualifier = ""
         End If
 
+        Dim fileWriter As IO.StreamWriter = Nothing
         Try
-            Dim fileWriter As New IO.StreamWriter(file.FileSpec)
+            fileWriter = New IO.StreamWriter(file.FileSpec)
 
             ' Headings
             If file.OptionHeading Then
@@ -585,6 +588,10 @@ Friend Class StateWithholdingReport2
             MessageBox.Show("Access to the file was denied", "Access Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Catch eG As Exception
             MessageBox.Show(eG.ToString)
+        Finally
+            If fileWriter IsNot Nothing Then
+                fileWriter.Close()
+            End If
         End Try
     End Sub
 
