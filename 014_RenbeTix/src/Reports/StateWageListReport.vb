@@ -113,6 +113,8 @@ Friend Class StateWageListReport
                         consolidated.RpDataList.Add(dataRow)
                       Next dataRow
 
+                  Case Else
+                      System.Windows.Forms.MessageBox.Show("Company " & aobjCoIds(l_lastsuppressid).ToString() & " could not be opened. Its employees are not included in the consolidated list.", ReportTitle, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
               End Select
           Next l_lastsuppressid
       End If
