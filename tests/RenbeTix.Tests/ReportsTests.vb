@@ -452,4 +452,24 @@ Public Class ReportsTests
         lo_Early.LoadYearToDate()
         Assert.Equal(800D, CType(lo_Early.IncYTDAL(0), PayItem).Amount)
     End Sub
+    <Fact>
+    Public Sub TheOregonOqMonthlyWithholdingTakesOnlyThePaysOfTheReportsYear()
+        Dim li_IdOr As Integer = AddCoDed("OR Withholding", cEnum.DedAnchor.OR_ORFF_PFMLMSRate_GA_150_303, cEnum.TaxDed.Tax, cEnum.DedCalculation.Percent, 0D, "OR")
+        Dim lo_Em As New Employee()
+        lo_Em.Name.First = "Ann"
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        ' A January pay in the report's year and one a year before.
+        For Each ld_PayDate As Date In New Date() {New Date(2009, 1, 9), New Date(2008, 1, 11)}
+            Exec("INSERT INTO aPy (IdEm, Status, PayDate, BeginDate, EndDate, GrossPay, NetPay, Switches, Frequency) VALUES (?, ?, ?, ?, ?, 1000, 1000, '00', ?)", _
+                 LastId("aEm"), CInt(cEnum.PyStatus.Complete), ld_PayDate, ld_PayDate.AddDays(-6), ld_PayDate, CInt(cEnum.Frequency.Weekly))
+            Exec("INSERT INTO aPyDed (IdPy, IdCoDed, Calculation, Pot, Wagebase, Rate, Basis, Amount, Switches, Flags) VALUES (?, ?, 0, 1000, 0, 0, 0, 25, '0', ?)", _
+                 LastId("aPy"), li_IdOr, New String("0"c, 70))
+        Next
+
+        Dim lo_Report As New OregonCombinedPayrollTaxReport()
+        SetDates(lo_Report, New Date(2009, 1, 1), New Date(2009, 3, 31), "1st Quarter 2009")
+        lo_Report.BuildReportXml23()
+        Assert.Equal("25.00", ReportDocument(lo_Report).SelectSingleNode("//UI_WithholdingSummary/Month1").InnerText)
+    End Sub
 End Class
