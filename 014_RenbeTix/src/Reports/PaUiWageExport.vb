@@ -119,10 +119,10 @@ Inherits MagneticMediaReport
         Dim sBuilder As System.Text.StringBuilder = BuildCompanyRecord(xmlDoc)
         sBuilder.Remove(1, 4) '*** Report Month 
         ' Month of the period end date, padded to two characters with PadChar, followed by the
-        ' literal "09" to fill four positions. CDate parses with the current culture. A June end
-        ' date with "0" padding gives "0609".
+        ' two-digit year to fill four positions. CDate parses with the current culture. A June 2009
+        ' end date with "0" padding gives "0609".
         Dim wsValue As String = CDate(xmlDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, PadChar)
-        sBuilder.Insert(1, wsValue & "09")
+        sBuilder.Insert(1, wsValue & (CDate(xmlDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Year Mod 100).ToString.PadLeft(2, "0"c))
         sBuilder.Remove(138, 10)
         wsValue = xmlDoc.SelectSingleNode("//Company/State").InnerText
         ' The state is uppercased and padded to 10. A longer value is not cut.
@@ -193,7 +193,7 @@ Inherits MagneticMediaReport
         sBuilder.Remove(127, 4)
         ' Same four-character month code as the employer record.
         wsName = CDate(xmlDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, PadChar)
-        sBuilder.Insert(127, wsName & "09")
+        sBuilder.Insert(127, wsName & (CDate(xmlDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Year Mod 100).ToString.PadLeft(2, "0"c))
         sBuilder.Remove(131, 9) '*** UI wages
         wsName = xNode.SelectSingleNode("UIWages").InnerText
         ' Nine positions in cents when two decimals are present. A longer amount is not cut.
