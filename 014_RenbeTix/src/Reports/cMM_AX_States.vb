@@ -219,9 +219,8 @@ Friend Class AlabamaWageReport
 		
 		sb.Remove(140, 10)
 		sValue = xCo.SelectSingleNode("//Company/StateAccountUI").InnerText
-		' The account is inserted as is, after 10 characters were removed; any other length shifts
-		' the fields that follow.
-		sb.Insert(140, sValue) 'S6
+		' The account is padded or cut to the 10 characters removed above.
+		sb.Insert(140, sValue.PadRight(10, " "c).Substring(0, 10)) 'S6
 		
 		sb.Remove(150, 125)
 		sb.Insert(150, New String(" "c, 125))
@@ -543,7 +542,7 @@ Friend Class ArkansasWageReport
 		sb.Insert(2, sValue)
 
 		sValue = CDate(xCo.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, has)
-		sb.Insert(14, sValue & "09")
+		sb.Insert(14, sValue & Format(PeriodEnd, "yy"))
 
 		sValue = xEe.SelectSingleNode("UIWages").InnerText
 		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(9, has)
