@@ -170,7 +170,7 @@ Namespace Reports
 
             myStrBuff.Remove(45, 4)
             s = CDate(myReportXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, has)
-            myStrBuff.Insert(45, s & "09")
+            myStrBuff.Insert(45, s & Format(PeriodEnd, "yy"))
 
             myStrBuff.Remove(49, 14)
             s = myEmployeeNode.SelectSingleNode("UIWages").InnerText
@@ -966,7 +966,7 @@ Namespace Reports
             myStrBuff.Remove(127, 4)
             periodEndDate = CDate(myReportXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
 
-            s = Format(periodEndDate, "MM") & "09"
+            s = Format(periodEndDate, "MMyy")
             myStrBuff.Insert(127, s)
 
             'Reported Wage for current local
