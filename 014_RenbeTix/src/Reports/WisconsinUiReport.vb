@@ -150,11 +150,11 @@ Friend Class WisconsinUiReport
         '   D4: 125-    2  A     Tax State Code for UI
         tSb = tSb.Remove(125, 2)
         tSb = tSb.Insert(125, "01")
-        '   D4: 127-    4  N     Quarter (2 digit month & "09")
+        '   D4: 127-    4  N     Quarter (2 digit month & 2 digit year)
         tSb = tSb.Remove(127, 4)
         ' The leading // reads the document's ReportPeriod, not the employee node. A period ending
-        ' in March gives "0309".
-        s = Format(CDate(nn.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MM") & "09"
+        ' in March 2009 gives "0309".
+        s = Format(CDate(nn.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MMyy")
         tSb = tSb.Insert(127, s)
         '   D4: 131-    9  N     Wages, padded left with zeros
         tSb = tSb.Remove(131, 9)
