@@ -287,11 +287,11 @@ Namespace Reports
             Dim strData As String = xmlDoc.SelectSingleNode("//Company/StateAccountUI").InnerText
             strData = strData.Replace(" ", "")
             strData = strData.Replace("-", "")
-            ' Spaces and hyphens are stripped first, then only the first 6 characters are kept.
+            ' Spaces and hyphens are stripped first, then the account is cut or padded to 6 characters.
             If strData.Trim.Length > 6 Then
                 strData = strData.Substring(0, 6)
             End If
-            sbFile.Insert(172, strData)
+            sbFile.Insert(172, strData.PadRight(6))
 
             ' Remove Ocupacional Risk
             sbFile.Remove(178, 9)
@@ -569,6 +569,7 @@ Namespace Reports
             If strData.Length = 0 Or strData.Length < 10 Or strData.Length > 10 Then
                 ReportLogger.pvo("  Error: Account Number is missing or invalid.")
             End If
+            If strData.Length > 10 Then strData = strData.Substring(0, 10)
             strData = strData.PadRight(10, " "c)
             sb.Insert(30, strData)
 
