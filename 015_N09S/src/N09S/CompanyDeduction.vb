@@ -702,10 +702,10 @@ Public Class clsCoState
         End If
         da1.Update(dt1)
 
-        ' The new row's Id is taken as the largest Id in the table once the insert has been
-        ' written.
+        ' The new row's Id is taken as the identity this connection generated once the insert has
+        ' been written.
         If mi_Id = 0 Then
-            cmd1.CommandText = "SELECT MAX(Id) AS IdNew FROM aCoState"
+            cmd1.CommandText = "SELECT @@IDENTITY"
             mi_Id = cmd1.ExecuteScalar
         End If
     End Sub
