@@ -1464,6 +1464,10 @@ Partial Public Class frmWizard
                         bCopyIt = True
                         oConversionStatus = PS.Current
                 End Select
+                If oRcDef IsNot Nothing Then
+                    oRcDef.Dispose()
+                    oRcDef = Nothing
+                End If
 
                 iRcCount += 1
                 If bCopyIt Then
@@ -1490,6 +1494,7 @@ Partial Public Class frmWizard
                 Cursor.Current = Cursors.WaitCursor
             Catch oEx As Exception
                 'go on to the next one
+                mbSetupsFailed = True
             End Try
         Next
 
