@@ -125,12 +125,19 @@ Public Class clsExAccount
                                 " AND IdJ3 = " & l_IdJ3
         l_dtrRder = l_oleCmd.ExecuteReader
 
-        While l_dtrRder.Read
-            m_Id = CInt(l_dtrRder.Item("Id"))
-            m_Account = CStr(l_dtrRder.Item("Account"))
-        End While
-
-        l_dtrRder.Close()
+        Try
+            While l_dtrRder.Read
+                m_Id = CInt(l_dtrRder.Item("Id"))
+                ' A NULL Account gives "".
+                If IsDBNull(l_dtrRder.Item("Account")) Then
+                    m_Account = ""
+                Else
+                    m_Account = CStr(l_dtrRder.Item("Account"))
+                End If
+            End While
+        Finally
+            l_dtrRder.Close()
+        End Try
     End Sub
 
     ''' <summary>
