@@ -225,13 +225,15 @@ Friend Class CompanyData
         ' must come from an earlier OpenFile or OpenById.
         cnn.Open()
 
-        Dim cmd As New OleDbCommand
-        cmd.Connection = cnn
-        cmd.CommandText = "UPDATE aCompany SET [Name] = '" & companyName & "', Status = " & CType(companyStatus, String) & " WHERE Id =" & mId
+        Try
+            Dim cmd As New OleDbCommand
+            cmd.Connection = cnn
+            cmd.CommandText = "UPDATE aCompany SET [Name] = '" & companyName & "', Status = " & CType(companyStatus, String) & " WHERE Id =" & mId
 
-        cmd.ExecuteNonQuery()
-
-        If cnn.State = ConnectionState.Open Then cnn.Close()
+            cmd.ExecuteNonQuery()
+        Finally
+            If cnn.State = ConnectionState.Open Then cnn.Close()
+        End Try
 
     End Sub
 
@@ -240,21 +242,23 @@ Friend Class CompanyData
 
         cnn.Open()
 
-        Dim cmd As New OleDbCommand
-        cmd.Connection = cnn
+        Try
+            Dim cmd As New OleDbCommand
+            cmd.Connection = cnn
 
-        Select Case mode
-            ' CType(True, Int32) in VB gives -1, not 1, so UseEmGroups is stored as -1 or 0. Any
-            ' mode other than Em or Rc leaves CommandText empty, and ExecuteNonQuery then throws.
-            Case ProgramMode.Em : cmd.CommandText = "UPDATE aCompany SET UseEmGroups = " & CType(useGroups, Int32) & " WHERE Id = " & mId
+            Select Case mode
+                ' CType(True, Int32) in VB gives -1, not 1, so UseEmGroups is stored as -1 or 0. Any
+                ' mode other than Em or Rc leaves CommandText empty, and ExecuteNonQuery then throws.
+                Case ProgramMode.Em : cmd.CommandText = "UPDATE aCompany SET UseEmGroups = " & CType(useGroups, Int32) & " WHERE Id = " & mId
 
-            Case ProgramMode.Rc : cmd.CommandText = "UPDATE aCompany SET UseRcGroups = " & CType(useGroups, Int32) & " WHERE Id = " & mId
+                Case ProgramMode.Rc : cmd.CommandText = "UPDATE aCompany SET UseRcGroups = " & CType(useGroups, Int32) & " WHERE Id = " & mId
 
-        End Select
+            End Select
 
-        cmd.ExecuteNonQuery()
-
-        If cnn.State = ConnectionState.Open Then cnn.Close()
+            cmd.ExecuteNonQuery()
+        Finally
+            If cnn.State = ConnectionState.Open Then cnn.Close()
+        End Try
 
     End Sub
 
