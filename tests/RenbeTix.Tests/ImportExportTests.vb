@@ -463,4 +463,15 @@ Public Class ImportExportTests
 
         Assert.Equal("Job Class", ReportDocument(lo_Report).SelectSingleNode("//ReportData/Breakout/Break").InnerText)
     End Sub
+
+    <Fact>
+    Public Sub AnAccountFoundWithoutItsDepartmentKeepsItWhenSaved()
+        Dim lo_Account As New clsExAccount(cEnum.ExIdentifier.Expand, cEnum.ExCategory.Company, cEnum.ExFamily.Income, 7, "", 2, 3, 4, 5)
+        lo_Account.Save()
+        lo_Account = New clsExAccount(cEnum.ExIdentifier.Expand, cEnum.ExCategory.Company, cEnum.ExFamily.Income, 7, "")
+        lo_Account.Account = "B"
+        lo_Account.Save()
+
+        Assert.Equal(2, CInt(Scalar("SELECT IdDp FROM aExAccount WHERE Account = 'B'")))
+    End Sub
 End Class
