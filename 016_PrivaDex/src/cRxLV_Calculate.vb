@@ -90,11 +90,14 @@ Friend Class cRxLV_Calculate
       lo_Rs = lo_Cmd.ExecuteReader
       ' If several rows match, the last one wins. With no rows, rate and calculation keep their
       ' defaults.
-      While lo_Rs.Read
-         lc_EarnRate = lo_Rs("Rate")
-         le_EarnCalc = lo_Rs("EarnCalculation")
-      End While
-      lo_Rs.Close()
+      Try
+         While lo_Rs.Read
+            lc_EarnRate = lo_Rs("Rate")
+            le_EarnCalc = lo_Rs("EarnCalculation")
+         End While
+      Finally
+         lo_Rs.Close()
+      End Try
 
       If mc_MaxCarryOver = -1 Then
          ' No limit for max carry over
