@@ -275,6 +275,13 @@ Friend Class clsCo
             ' message.
             Throw New CompanyCouldNotBeOpenedException("Company with GUID " & as_CoGUID & " could not be opened. " & eC.ToString)
 
+        Finally
+
+            ' Closes the common connection when an exception left it open.
+            If mo_CmnCNN IsNot Nothing AndAlso mo_CmnCNN.State = ConnectionState.Open Then
+                mo_CmnCNN.Close()
+            End If
+
         End Try
 
     End Sub
