@@ -589,14 +589,18 @@ Public Class Employee
         Dim loEmInc As clsEmInc
 
 
-        ' Entries flagged IsNew are added to IncAL as they are. The other entries are matched to
-        ' IncAL by record Id (and by company income Id for unsaved records) and have Rate and
-        ' Basis copied across.
+        ' Entries flagged IsNew are added to IncAL once, unless deleted. The other entries are
+        ' matched to IncAL by record Id (and by company income Id for unsaved records) and have
+        ' Rate and Basis copied across.
         For Each loIncome In mo_EmIncomeList
             If loIncome.IsNew Then
                 'add to the EmInc list
                 'could also do this by comparing the id field to zero
-                mo_Em.IncAL.Add(loIncome.EmInc)
+                If loIncome.IsDeleted Then
+                    loIncome.EmInc.Status = cEnum.Status.Deleted
+                ElseIf Not mo_Em.IncAL.Contains(loIncome.EmInc) Then
+                    mo_Em.IncAL.Add(loIncome.EmInc)
+                End If
             Else
                 For Each loEmInc In mo_Em.IncAL
                     'update the existing rates
@@ -615,8 +619,9 @@ Public Class Employee
     End Sub
 
     ''' <summary>
-    ''' Rate and Basis are copied onto DedAL entries whose record Id matches. Entries flagged IsNew
-    ''' are added to DedAL once, unless they are deleted.
+    ''' Rate and Basis are copied onto DedAL entries whose record Id (and company deduction Id for
+    ''' unsaved records) matches. Entries flagged IsNew are added to DedAL once, unless they are
+    ''' deleted.
     ''' </summary>
     Public Sub UpdateDedList()
 
@@ -633,7 +638,7 @@ Public Class Employee
             Else
                 For Each loEmDed In mo_Em.DedAL
                     'update the existing rates
-                    If loEmDed.Id = loDeduction.EmDedId Then
+                    If loEmDed.Id = loDeduction.EmDedId AndAlso (loEmDed.Id <> 0 OrElse loEmDed.IdCoDed = loDeduction.EmDed.IdCoDed) Then
                         loEmDed.Rate = loDeduction.EmDed.Rate
                         loEmDed.Basis = loDeduction.EmDed.Basis
                         If loDeduction.IsDeleted Then
