@@ -95,4 +95,18 @@ Public Class PrivaDexTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ARateEditedOnACopiedEmployeeGoesToThatIncomeOnly()
+        NewCompany("Copy Co")
+        Dim lo_Co As New PrivaDex.Company("Copy Co", True)
+        Dim lo_Em As New PrivaDex.Employee(0, 0)
+        lo_Em.EmIncomeList(0).Rate = 8
+        lo_Em.UpdateIncList()
+        ' The unsaved incomes all have Id 0; the overtime income, not in the edit list, keeps its rate.
+        Dim lo_Rows As DataRowCollection = lo_Em.Incomes.Tables("Income").Rows
+        Assert.True(lo_Rows.Count > 1)
+        Assert.Equal(1, lo_Rows.Cast(Of DataRow)().Count(Function(r) CDec(r("Rate")) = 8))
+        lo_Co.Close()
+    End Sub
+
 End Class
