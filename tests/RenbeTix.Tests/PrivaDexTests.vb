@@ -109,4 +109,21 @@ Public Class PrivaDexTests
         lo_Co.Close()
     End Sub
 
+    <Fact>
+    Public Sub PayEmployeesReportsALeaveDateThatIsNoDateInTheRecordsRow()
+        NewCompany("Leave Co")
+        Dim lo_Co As New PrivaDex.Company("Leave Co", True)
+        Dim lo_Em As New PrivaDex.Employee()
+        lo_Em.LastName = "Doe"
+        lo_Em.SSAN = "123456789"
+        lo_Em.Save()
+        Dim lo_Doc As New System.Xml.XmlDocument
+        lo_Doc.LoadXml("<Payroll><MetaData><Version>1.0</Version></MetaData><Payroll_Record><Employee_SSAN>123456789</Employee_SSAN><Leave_Used>" & _
+            "<Leave_Used_Abbreviation>VAC</Leave_Used_Abbreviation><Leave_Used_Amount>8</Leave_Used_Amount><Leave_Used_DateStarted>soon</Leave_Used_DateStarted></Leave_Used></Payroll_Record></Payroll>")
+        Dim lo_Row As DataRow = PrivaDex.Payroll.PayEmployees(lo_Doc, #1/15/2009#, #1/1/2009#, #1/15/2009#, PrivaDex.ppxEnum.ExistingRecordOption.Skip).Tables("Result").Rows(0)
+        Assert.False(CBool(lo_Row("Paid")))
+        Assert.Equal("ERROR: Invalid leave start date - VAC", CStr(lo_Row("Problem")))
+        lo_Co.Close()
+    End Sub
+
 End Class
