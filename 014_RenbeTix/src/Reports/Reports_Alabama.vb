@@ -209,7 +209,7 @@ Friend Class AlabamaMagneticMediaReport
 
      ' Any failure ends the read. Employers stored before it are still laid out and the header
      ' counts cover only the lines read so far. The employer being built when the failure hits is
-     ' not stored. Only IOException shows a message; any other exception is dropped.
+     ' not stored. A file that can't be opened or read shows a message.
      Try
       swRead = New System.IO.StreamReader(prmFileName)        'h stream onto the file name passed
       While swRead.Peek() >= 0
@@ -248,6 +248,7 @@ Friend Class AlabamaMagneticMediaReport
      Catch ioo As System.IO.IOException
       MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
      Catch eee As Exception   ' shouldn't happen
+      MessageBox.Show("The magnetic media file could not be read.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
      Finally
       If swRead IsNot Nothing Then
         swRead.Close()
