@@ -107,7 +107,7 @@ Namespace Reports
                 srReader.Close()
 
             Catch exp As Exception
-
+                Throw
             Finally
                 If Not srReader Is Nothing Then
                     srReader.Close()
