@@ -132,7 +132,7 @@ Namespace Reports
                 srReader.Close()
 
             Catch exp As Exception
-
+                MessageBox.Show(exp.Message, "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
                 If Not srReader Is Nothing Then
                     srReader.Close()
