@@ -451,7 +451,7 @@ Friend Class TransmitterReportWriter
 
         Dim objRec As System.Xml.XmlElement = Document.CreateElement("Record")
         Dim objData As System.Xml.XmlElement
-        objData = Document.CreateElement("Record")
+        objData = Document.CreateElement("RecordType")
         objData.InnerText = "F"
         objRec.AppendChild(objData)
 
