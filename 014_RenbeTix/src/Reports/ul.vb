@@ -723,7 +723,7 @@ Friend Class MixedRecordExporter
             Document.CreateElement("Record")
 
         Dim fieldElement As System.Xml.XmlElement = _
-            Document.CreateElement("Record")
+            Document.CreateElement("RecordType")
         fieldElement.InnerText = "F"
         rowElement.AppendChild(fieldElement)
 
@@ -916,7 +916,7 @@ Friend Class SummaryRecordExporter
                 End If
                 linesUsed = 0
                 ' Put the record on the buffer.
-                AddRecord(rowElement)
+                If rowElement IsNot Nothing Then AddRecord(rowElement)
 
             Loop
 
