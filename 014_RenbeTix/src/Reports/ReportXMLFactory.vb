@@ -415,7 +415,7 @@ Namespace Reports
                 objReader.Close()
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
                 If objReader IsNot Nothing Then objReader.Close()
             End Try
@@ -649,7 +649,7 @@ Namespace Reports
 
                 objReader.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
                 If objReader IsNot Nothing Then objReader.Close()
             End Try
@@ -814,7 +814,7 @@ Namespace Reports
                 objReader.Close()
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
                 If objReader IsNot Nothing Then objReader.Close()
             End Try
