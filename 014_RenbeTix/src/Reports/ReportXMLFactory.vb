@@ -62,8 +62,8 @@ Namespace Reports
 
                     ' The first character of each line selects its record type. An empty line
                     ' matches none and is passed over. A line shorter than any field offset a
-                    ' builder reads throws. The Catch below then ends reading at that line, and the
-                    ' pages built so far remain.
+                    ' builder reads throws. The Catch below then ends reading at that line, shows the
+                    ' error, and the pages built so far remain.
                     Select Case nextline.PadRight(1).Substring(0, 1)
                         Case "A"
                             xnRecord = CreateProviderRecord(nextline)
@@ -110,7 +110,7 @@ Namespace Reports
 
                 objReader.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
                 If objReader IsNot Nothing Then objReader.Close()
             End Try
