@@ -29,7 +29,7 @@ Friend Class WageTapeAConverter
     End Sub
     ''' <summary>
     ''' Any exception inside the loop, including a missing file or a line too short for a Substring
-    ''' call, ends the conversion without an error; records already appended stay in the journal.
+    ''' call, ends the conversion and is passed on to the caller once the file is closed.
     ''' </summary>
     Friend Sub ConvertFile(ByVal fileName As String)
         Dim lineCount As Integer
@@ -101,10 +101,11 @@ Friend Class WageTapeAConverter
             reader.Close()
 
         Catch readError
+            Throw
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
-        ' Set after the Try block, so the page count is recorded even when reading stopped early.
+        ' Set after the Try block, once reading has finished without an error.
         LastPage2 = pageNumber
     End Sub
 
@@ -276,10 +277,10 @@ Friend Class WageTapeAConverter
                 Exit For
             End If
         Next
-        ' With all digits zero, the first non-zero character is the point itself, which leaves
-        ' ".00"; this case gets a leading zero so it prints as "0.00".
-        If text = ".00" Then
-            text = "0.00"
+        ' With all whole digits zero, the first non-zero character is the point itself, which
+        ' leaves e.g. ".00" or ".50"; this case gets a leading zero so it prints as "0.00" or "0.50".
+        If text.StartsWith(".") Then
+            text = "0" & text
         End If
         field.InnerText = text
         record.AppendChild(field)
@@ -314,6 +315,9 @@ Friend Class WageTapeAConverter
                 Exit For
             End If
         Next
+        If text = "0000000" Then
+            text = "0"
+        End If
 
         field.InnerText = text
         record.AppendChild(field)
@@ -415,6 +419,7 @@ Friend Class WageTapeBConverter
             reader.Close()
 
         Catch readError
+            Throw
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
@@ -650,6 +655,7 @@ Friend Class RecordSetConverter
             reader.Close()
 
         Catch readError
+            Throw
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
