@@ -472,4 +472,19 @@ Public Class ReportsTests
         lo_Report.BuildReportXml23()
         Assert.Equal("25.00", ReportDocument(lo_Report).SelectSingleNode("//UI_WithholdingSummary/Month1").InnerText)
     End Sub
+
+    <Fact>
+    Public Sub TheWageFileJournalPassesOverALeadingBlankLine()
+        ' A blank first line, then an F record: the journal still lists the F record.
+        Dim ls_File As String = Path.GetTempFileName()
+        File.WriteAllText(ls_File, vbCrLf & "F".PadRight(40) & vbCrLf)
+        Dim lo_Source As New XmlDocument()
+        lo_Source.LoadXml("<R><Title>W-2</Title><ReportPeriod><Display>2009</Display></ReportPeriod></R>")
+        Dim lo_Report As New WageFileImporter()
+        lo_Report.LoadDocument(lo_Source, ls_File)
+        lo_Report.ImportFile(ls_File)
+        File.Delete(ls_File)
+        Dim lo_Data As XmlElement = CType(GetType(MagneticMediaJournalReport).GetField("_reportDataElement", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(lo_Report), XmlElement)
+        Assert.Equal(1, lo_Data.SelectNodes("*/Record").Count)
+    End Sub
 End Class
