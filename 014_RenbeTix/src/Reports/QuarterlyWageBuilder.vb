@@ -176,8 +176,8 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -191,8 +191,8 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -206,8 +206,8 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -300,8 +300,8 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
