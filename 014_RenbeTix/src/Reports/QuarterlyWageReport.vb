@@ -149,8 +149,8 @@ Namespace Reports
                     Exit For
                 End If
             Next ip_tmp
-            If is_tmp = ".00" Then
-                is_tmp = "0.00"
+            If is_tmp.StartsWith(".") Then
+                is_tmp = "0" & is_tmp
             End If
             elTemp.InnerText = is_tmp
             elRecord.AppendChild(elTemp)
@@ -166,8 +166,8 @@ Namespace Reports
                     Exit For
                 End If
             Next ip_tmp
-            If is_tmp = ".00" Then
-                is_tmp = "0.00"
+            If is_tmp.StartsWith(".") Then
+                is_tmp = "0" & is_tmp
             End If
             elTemp.InnerText = is_tmp
             elRecord.AppendChild(elTemp)
@@ -259,8 +259,8 @@ Namespace Reports
                     Exit For
                 End If
             Next ip_tmp
-            If is_tmp = ".00" Then
-                is_tmp = "0.00"
+            If is_tmp.StartsWith(".") Then
+                is_tmp = "0" & is_tmp
             End If
             elTemp.InnerText = is_tmp
             elRecord.AppendChild(elTemp)
