@@ -334,7 +334,7 @@ Namespace Reports
          End If
       Next
       ' With all digits zero, stripping stops at the point and leaves ".00".
-      If sWages = ".00" Then sWages = "0.00"
+      If sWages.StartsWith(".") Then sWages = "0" & sWages
       oElem.InnerText = sWages
 
       oNode.AppendChild(oElem)
@@ -376,7 +376,7 @@ Namespace Reports
             Exit For
          End If
       Next
-      If sWages = ".00" Then sWages = "0.00"
+      If sWages.StartsWith(".") Then sWages = "0" & sWages
       oElem.InnerText = sWages
       oNode.AppendChild(oElem)
 
@@ -443,7 +443,7 @@ Namespace Reports
             Exit For
          End If
       Next
-      If sTotWages = ".00" Then sTotWages = "0.00"
+      If sTotWages.StartsWith(".") Then sTotWages = "0" & sTotWages
       oElem.InnerText = sTotWages
       oNode.AppendChild(oElem)
 
