@@ -243,7 +243,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If strGrossWages = ".00" Then strGrossWages = "0.00"
+            If strGrossWages.StartsWith(".") Then strGrossWages = "0" & strGrossWages
             xnItem.InnerText = strGrossWages
             xnRecordRoot.AppendChild(xnItem)
 
@@ -289,7 +289,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If strTmp = ".00" Then strTmp = "0.00"
+            If strTmp.StartsWith(".") Then strTmp = "0" & strTmp
             xnItem.InnerText = strTmp
             xnRecordRoot.AppendChild(xnItem)
 
@@ -302,7 +302,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If strTmp = ".00" Then strTmp = "0.00"
+            If strTmp.StartsWith(".") Then strTmp = "0" & strTmp
             xnItem.InnerText = strTmp
             xnRecordRoot.AppendChild(xnItem)
 
@@ -315,7 +315,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If strTmp = ".00" Then strTmp = "0.00"
+            If strTmp.StartsWith(".") Then strTmp = "0" & strTmp
             xnItem.InnerText = strTmp
             xnRecordRoot.AppendChild(xnItem)
 
@@ -502,7 +502,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If strGrossWages = ".00" Then strGrossWages = "0.00"
+            If strGrossWages.StartsWith(".") Then strGrossWages = "0" & strGrossWages
             xnItem.InnerText = strGrossWages
 
             xnRecordRoot.AppendChild(xnItem)
@@ -546,7 +546,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If strTmp = ".00" Then strTmp = "0.00"
+            If strTmp.StartsWith(".") Then strTmp = "0" & strTmp
             xnItem.InnerText = strTmp
             xnRecordRoot.AppendChild(xnItem)
 
@@ -708,7 +708,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If strGrossWages = ".00" Then strGrossWages = "0.00"
+            If strGrossWages.StartsWith(".") Then strGrossWages = "0" & strGrossWages
             xnItem.InnerText = strGrossWages
             xnRecordRoot.AppendChild(xnItem)
 
@@ -885,7 +885,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If strTmp = ".00" Then strTmp = "0.00"
+            If strTmp.StartsWith(".") Then strTmp = "0" & strTmp
             xnItem.InnerText = strTmp
             xnRecordRoot.AppendChild(xnItem)
 
@@ -929,7 +929,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If strTmp = ".00" Then strTmp = "0.00"
+            If strTmp.StartsWith(".") Then strTmp = "0" & strTmp
             xnItem.InnerText = strTmp
             xnRecordRoot.AppendChild(xnItem)
 
@@ -943,7 +943,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If strTmp = ".00" Then strTmp = "0.00"
+            If strTmp.StartsWith(".") Then strTmp = "0" & strTmp
             xnItem.InnerText = strTmp
 
             xnRecordRoot.AppendChild(xnItem)
