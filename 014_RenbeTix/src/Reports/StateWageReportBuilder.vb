@@ -89,7 +89,7 @@ Friend Class StateWageReportBuilder : Inherits MagneticMediaJournalReport
             If value.Substring(i, 1) <> "0" Then value = value.Remove(0, i) : Exit For
         Next
         ' All zeros strip down to ".00", because the point is the first non-zero character.
-        If value = ".00" Then value = "0.00"
+        If value.StartsWith(".") Then value = "0" & value
         field.InnerText = value : record.AppendChild(field)
         ' Create State Wages
         field = Document.CreateElement("StateWages") : field.SetAttribute("Label", "State Wages:")
@@ -97,7 +97,7 @@ Friend Class StateWageReportBuilder : Inherits MagneticMediaJournalReport
         For i As Integer = 0 To value.Length - 1
             If value.Substring(i, 1) <> "0" Then value = value.Remove(0, i) : Exit For
         Next
-        If value = ".00" Then value = "0.00"
+        If value.StartsWith(".") Then value = "0" & value
         field.InnerText = value : record.AppendChild(field)
         ' Create State Tax
         field = Document.CreateElement("StateTax") : field.SetAttribute("Label", "State Tax:")
@@ -106,7 +106,7 @@ Friend Class StateWageReportBuilder : Inherits MagneticMediaJournalReport
         For i As Integer = 0 To value.Length - 1
             If value.Substring(i, 1) <> "0" Then value = value.Remove(0, i) : Exit For
         Next
-        If value = ".00" Then value = "0.00"
+        If value.StartsWith(".") Then value = "0" & value
         field.InnerText = value : record.AppendChild(field)
         Dim rowCount As Integer = 6
 
