@@ -288,8 +288,8 @@ Namespace Reports
                     Exit For
                 End If
             Next lSp
-            If strData = ".00" Then
-                strData = "0.00"
+            If strData.StartsWith(".") Then
+                strData = "0" & strData
             End If
             elTemp.InnerText = strData
             elRecord.AppendChild(elTemp)
