@@ -261,7 +261,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -274,7 +274,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -287,7 +287,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -334,7 +334,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -347,7 +347,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -360,7 +360,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -379,7 +379,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -392,7 +392,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -405,7 +405,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -418,7 +418,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -431,7 +431,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -489,7 +489,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -502,7 +502,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -515,7 +515,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
-        If sTemp = ".00" Then sTemp = "0.00"
+        If sTemp.StartsWith(".") Then sTemp = "0" & sTemp
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
