@@ -123,7 +123,7 @@ Friend Class UiQuarterlyReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
