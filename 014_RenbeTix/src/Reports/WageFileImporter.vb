@@ -202,8 +202,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -308,8 +308,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -324,8 +324,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -340,8 +340,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -395,8 +395,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -411,8 +411,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -427,8 +427,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -443,8 +443,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -459,8 +459,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -477,8 +477,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -493,8 +493,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -509,8 +509,8 @@ Friend Class WageFileImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
