@@ -335,8 +335,8 @@ Friend Class WageTapeAConverter
             End If
         Next
 
-        If text = ".00" Then
-            text = "0.00"
+        If text.StartsWith(".") Then
+            text = "0" & text
         End If
         field.InnerText = text
 
@@ -538,8 +538,8 @@ Friend Class WageTapeBConverter
                 Exit For
             End If
         Next
-        If text = ".00" Then
-            text = "0.00"
+        If text.StartsWith(".") Then
+            text = "0" & text
         End If
         field.InnerText = text
         record.AppendChild(field)
@@ -553,8 +553,8 @@ Friend Class WageTapeBConverter
                 Exit For
             End If
         Next
-        If text = ".00" Then
-            text = "0.00"
+        If text.StartsWith(".") Then
+            text = "0" & text
         End If
         field.InnerText = text
         record.AppendChild(field)
@@ -568,8 +568,8 @@ Friend Class WageTapeBConverter
                 Exit For
             End If
         Next
-        If text = ".00" Then
-            text = "0.00"
+        If text.StartsWith(".") Then
+            text = "0" & text
         End If
         field.InnerText = text
         record.AppendChild(field)
@@ -584,8 +584,8 @@ Friend Class WageTapeBConverter
                 Exit For
             End If
         Next
-        If text = ".00" Then
-            text = "0.00"
+        If text.StartsWith(".") Then
+            text = "0" & text
         End If
         field.InnerText = text
         record.AppendChild(field)
@@ -709,8 +709,8 @@ Friend Class RecordSetConverter
                 Exit For
             End If
         Next
-        If text = ".00" Then
-            text = "0.00"
+        If text.StartsWith(".") Then
+            text = "0" & text
         End If
         field.InnerText = text
         record.AppendChild(field)
