@@ -152,8 +152,8 @@ Friend Class EmployeeRecordExporter2
         Next
 
         ' An all-zero amount strips down to ".00", so a leading zero is put back.
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -425,8 +425,8 @@ Friend Class MixedRecordExporter
             End If
         Next
         ' An all-zero amount strips to ".00", so a leading zero is put back.
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -444,8 +444,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -464,8 +464,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -522,8 +522,8 @@ Friend Class MixedRecordExporter
             End If
         Next
 
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -540,8 +540,8 @@ Friend Class MixedRecordExporter
             End If
         Next
 
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -558,8 +558,8 @@ Friend Class MixedRecordExporter
             End If
         Next
 
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -576,8 +576,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -595,8 +595,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -612,8 +612,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -629,8 +629,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -646,8 +646,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -663,8 +663,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -680,8 +680,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -697,8 +697,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -768,8 +768,8 @@ Friend Class MixedRecordExporter
             End If
         Next
 
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -786,8 +786,8 @@ Friend Class MixedRecordExporter
             End If
         Next
 
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -803,8 +803,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -820,8 +820,8 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
@@ -1002,8 +1002,8 @@ Friend Class SummaryRecordExporter
                 Exit For
             End If
         Next
-        If fieldValue = ".00" Then
-            fieldValue = "0.00"
+        If fieldValue.StartsWith(".") Then
+            fieldValue = "0" & fieldValue
         End If
 
         fieldElement.InnerText = fieldValue
