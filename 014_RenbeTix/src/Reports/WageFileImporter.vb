@@ -374,14 +374,14 @@ Friend Class WageFileImporter
         dataElement = Document.CreateElement("TotNumEmployees")
         dataElement.SetAttribute("Label", "Total S Records:")
         strData = setupline.Substring(1, 7).Trim()
-        ' The count has no ".00" patch, so "0000042" gives "42", but an all-zero count stays
-        ' "0000000".
+        ' Leading zeros are cut, so "0000042" gives "42"; an all-zero count gives "0".
         For intPosition = 0 To strData.Length - 1
             If strData.Substring(intPosition, 1) <> "0" Then
                 strData = strData.Remove(0, intPosition)
                 Exit For
             End If
         Next intPosition
+        If strData = "0000000" Then strData = "0"
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
 
