@@ -314,7 +314,7 @@ Friend Class TransmitterReportWriter
         objData = Document.CreateElement("TotEmployees")
         objData.SetAttribute("Label", "Total S Records:")
         ' A count has no decimal point, so an all-zero count never meets a non-zero character and
-        ' is left as 0000000. A count of 0000042 becomes 42.
+        ' is set to 0 after the loop. A count of 0000042 becomes 42.
         sTemp = lrec.Substring(1, 7)
         For PaddedLeft = 0 To sTemp.Length - 1
             If sTemp.Substring(PaddedLeft, 1) <> "0" Then
@@ -322,6 +322,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
+        If sTemp = "0000000" Then sTemp = "0"
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
@@ -457,7 +458,7 @@ Friend Class TransmitterReportWriter
 
         objData = Document.CreateElement("TotEmployees")
         objData.SetAttribute("Label", "Total S Records:")
-        ' As with the T count, a count of all zeros is left unshortened.
+        ' As with the T count, a count of all zeros becomes 0.
         sTemp = lrec.Substring(1, 10)
         For PaddedLeft = 0 To sTemp.Length - 1
             If sTemp.Substring(PaddedLeft, 1) <> "0" Then
@@ -465,6 +466,7 @@ Friend Class TransmitterReportWriter
                 Exit For
             End If
         Next
+        If sTemp = "0000000000" Then sTemp = "0"
         objData.InnerText = sTemp
         objRec.AppendChild(objData)
 
