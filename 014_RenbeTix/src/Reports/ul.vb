@@ -497,8 +497,8 @@ Friend Class MixedRecordExporter
         ' TotEmployees
         fieldElement = Document.CreateElement("TotEmployees")
         fieldElement.SetAttribute("Label", "Total S Records:")
-        ' Counts have no decimal part and no "0.00" step. For example, "0000045" becomes "45", but
-        ' "0000000" is left as all zeros.
+        ' Counts have no decimal part and no "0.00" step. For example, "0000045" becomes "45", and
+        ' "0000000" becomes "0".
         fieldValue = lineText.Substring(1, 7)
         For yy As Integer = 0 To fieldValue.Length - 1
             If fieldValue.Substring(yy, 1) <> "0" Then
@@ -506,6 +506,7 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
+        If fieldValue = "0000000" Then fieldValue = "0"
         fieldElement.InnerText = fieldValue
         rowElement.AppendChild(fieldElement)
 
