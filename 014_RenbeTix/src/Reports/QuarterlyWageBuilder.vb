@@ -87,7 +87,7 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
                 End If
                 intRecordCode = 0
 
-                AppendNodeToParent(xmlNode)
+                If xmlNode IsNot Nothing Then AppendNodeToParent(xmlNode)
 
             Loop
             objReader.Close()
