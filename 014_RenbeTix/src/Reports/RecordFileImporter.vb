@@ -58,7 +58,7 @@ Namespace Reports
    ''' <summary>
    ''' Reads one record per line. The first character picks the builder and how many body lines the
    ''' record takes: A and B take 5, S and F take 4, E and T take 2. A line with any other first
-   ''' character builds no new node, and the previous node is appended again.
+   ''' character builds no new node; the previous node, if any, is appended again and stays in place.
    ''' </summary>
    Friend Sub ParseRecordFile(ByVal sFileNi As String)
 
@@ -119,7 +119,7 @@ Namespace Reports
 
             nLines = 0
 
-            AddNodeToRecord(oNode)
+            If oNode IsNot Nothing Then AddNodeToRecord(oNode)
 
          End While
          oSR.Close()
