@@ -104,7 +104,7 @@ Namespace Reports
                     End If
                     iPageItemsCount = 0
 
-                    FillReportXML(xnRecord)
+                    If xnRecord IsNot Nothing Then FillReportXML(xnRecord)
 
                 End While
 
@@ -408,7 +408,7 @@ Namespace Reports
                     End If
                     iPageItemsCount = 0
 
-                    FillReportXML(xnRecord)
+                    If xnRecord IsNot Nothing Then FillReportXML(xnRecord)
 
                 End While
 
@@ -643,7 +643,7 @@ Namespace Reports
                     End If
                     iPageItemsCount = 0
 
-                    FillReportXML(xnRecord)
+                    If xnRecord IsNot Nothing Then FillReportXML(xnRecord)
 
                 End While
 
@@ -808,7 +808,7 @@ Namespace Reports
                     End If
                     iPageItemsCount = 0
 
-                    FillReportXML(xnRecord)
+                    If xnRecord IsNot Nothing Then FillReportXML(xnRecord)
                 End While
 
                 objReader.Close()
