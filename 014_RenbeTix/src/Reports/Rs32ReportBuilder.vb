@@ -52,7 +52,7 @@ Friend Class Rs32ReportBuilder : Inherits MagneticMediaJournalReport
                 ' placed at the top of the new page.
                 If position > Layout.BreakPosition - 50 Then pageNumber += 1 : position = Layout.StartPosition + Layout.BodyHeight * rowCount : Me.StartPage3(pageNumber) ' Make a new page if the next determined row
                 rowCount = 0 ' Always reset the row count
-                AppendRecord(record)
+                If record IsNot Nothing Then AppendRecord(record)
             End While
             reader.Close()
         Catch readError As Exception
