@@ -44,7 +44,7 @@ Friend Class StateWageReportBuilder : Inherits MagneticMediaJournalReport
                 ' opens the new page.
                 If position + (Layout.BodyHeight * 6) > Layout.BreakPosition Then pageNumber += 1 : position = Layout.StartPosition + Layout.BodyHeight * rowCount : Me.StartPage3(pageNumber) ' Make a new page if the next determined row
                 rowCount = 0 ' Always reset the row count
-                AppendRecord(record)
+                If record IsNot Nothing Then AppendRecord(record)
             End While
             reader.Close()
         Catch readError As Exception
