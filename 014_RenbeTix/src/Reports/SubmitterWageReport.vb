@@ -125,7 +125,7 @@ Namespace Reports
                     iRowCount = 0
 
                     ' add record to element
-                    AddRecord(elRecord)
+                    If elRecord IsNot Nothing Then AddRecord(elRecord)
 
                 Loop
 
