@@ -83,7 +83,7 @@ Friend Class TransmitterReportWriter
                 End If
                 RecCtr = 0
 
-                AddW2Record(objRec)
+                If objRec IsNot Nothing Then AddW2Record(objRec)
             Loop
 
             objFile.Close()
