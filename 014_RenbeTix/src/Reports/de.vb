@@ -94,7 +94,7 @@ Friend Class WageTapeAConverter
 
                 ' The record that triggered the break is appended after StartPage3, so it lands on
                 ' the new page.
-                AppendRecord(element)
+                If element IsNot Nothing Then AppendRecord(element)
 
             Loop
 
@@ -412,7 +412,7 @@ Friend Class WageTapeBConverter
                 End If
                 lineCount = 0
 
-                AppendRecord(element)
+                If element IsNot Nothing Then AppendRecord(element)
 
             Loop
 
@@ -649,7 +649,7 @@ Friend Class RecordSetConverter
                 End If
                 lineCount = 0
 
-                AppendRecord(element)
+                If element IsNot Nothing Then AppendRecord(element)
 
             Loop
             reader.Close()
