@@ -255,7 +255,7 @@ Friend Class MixedRecordExporter
                     StartPage3(pageNumber)
                 End If
                 linesUsed = 0
-                AddRecord(rowElement)
+                If rowElement IsNot Nothing Then AddRecord(rowElement)
             Loop
 
             reader.Close()
