@@ -316,8 +316,8 @@ Namespace Reports
             elem.SetAttribute("Label", "Total Wages:")
             ' The wage field has an implied decimal point before its last two digits. Leading
             ' zeros are stripped up to the first other character, so 000000123456 with cents 78
-            ' gives "123456.78". An all-zero field leaves ".00", which is shown as "0.00". An
-            ' amount under one dollar is shown without a leading zero, e.g. ".05". A leading space
+            ' gives "123456.78". An all-zero field leaves ".00", which is shown as "0.00", and an
+            ' amount under one dollar gets its leading zero too, e.g. "0.05". A leading space
             ' stops the strip at once and nothing is removed.
             sValue = sIn.Substring(63, 12) & "." & sIn.Substring(75, 2)
             For i As Integer = 0 To sValue.Length - 1
@@ -326,8 +326,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If sValue = ".00" Then
-                sValue = "0.00"
+            If sValue.StartsWith(".") Then
+                sValue = "0" & sValue
             End If
             elem.InnerText = sValue
             record.AppendChild(elem)
@@ -342,8 +342,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If sValue = ".00" Then
-                sValue = "0.00"
+            If sValue.StartsWith(".") Then
+                sValue = "0" & sValue
             End If
             elem.InnerText = sValue
             record.AppendChild(elem)
@@ -390,8 +390,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If sValue = ".00" Then
-                sValue = "0.00"
+            If sValue.StartsWith(".") Then
+                sValue = "0" & sValue
             End If
             oItem.InnerText = sValue
             record.AppendChild(oItem)
@@ -405,8 +405,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If sValue = ".00" Then
-                sValue = "0.00"
+            If sValue.StartsWith(".") Then
+                sValue = "0" & sValue
             End If
             oItem.InnerText = sValue
             record.AppendChild(oItem)
@@ -422,8 +422,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If sValue = ".00" Then
-                sValue = "0.00"
+            If sValue.StartsWith(".") Then
+                sValue = "0" & sValue
             End If
             oItem.InnerText = sValue
             record.AppendChild(oItem)
@@ -483,8 +483,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If sValue = ".00" Then
-                sValue = "0.00"
+            If sValue.StartsWith(".") Then
+                sValue = "0" & sValue
             End If
             oItem.InnerText = sValue
             record.AppendChild(oItem)
@@ -498,8 +498,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If sValue = ".00" Then
-                sValue = "0.00"
+            If sValue.StartsWith(".") Then
+                sValue = "0" & sValue
             End If
             oItem.InnerText = sValue
             record.AppendChild(oItem)
@@ -667,8 +667,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If sValue = ".00" Then
-                sValue = "0.00"
+            If sValue.StartsWith(".") Then
+                sValue = "0" & sValue
             End If
             oItem.InnerText = sValue
             record.AppendChild(oItem)
@@ -715,8 +715,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If sValue = ".00" Then
-                sValue = "0.00"
+            If sValue.StartsWith(".") Then
+                sValue = "0" & sValue
             End If
             oItem.InnerText = sValue
             record.AppendChild(oItem)
@@ -898,8 +898,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If sValue = ".00" Then
-                sValue = "0.00"
+            If sValue.StartsWith(".") Then
+                sValue = "0" & sValue
             End If
             oItem.InnerText = sValue
             record.AppendChild(oItem)
