@@ -217,7 +217,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If text = ".00" Then text = "0.00"
+            If text.StartsWith(".") Then text = "0" & text
             field.InnerText = text
             record.AppendChild(field)
 
@@ -234,7 +234,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If text = ".00" Then text = "0.00"
+            If text.StartsWith(".") Then text = "0" & text
             field.InnerText = text
             record.AppendChild(field)
             _rsLineCount = 5
@@ -355,7 +355,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If text = ".00" Then text = "0.00"
+            If text.StartsWith(".") Then text = "0" & text
             field.InnerText = text
             record.AppendChild(field)
             lineCount = 4
@@ -413,7 +413,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If text = ".00" Then text = "0.00"
+            If text.StartsWith(".") Then text = "0" & text
             field.InnerText = text
             record.AppendChild(field)
 
@@ -456,7 +456,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If text = ".00" Then text = "0.00"
+            If text.StartsWith(".") Then text = "0" & text
             field.InnerText = text
             record.AppendChild(field)
             lineCount = 3
@@ -551,7 +551,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If text = ".00" Then text = "0.00"
+            If text.StartsWith(".") Then text = "0" & text
             field.InnerText = text
             record.AppendChild(field)
             lineCount = 4
