@@ -268,14 +268,14 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
         text = line.Substring(63, 12) & "." & line.Substring(75, 2)
         ' The loop stops at the first character that is not "0", which may be the inserted point.
         ' An amount under one dollar such as "...0045" gives ".45", and an all-zero amount gives
-        ' ".00", which the next line turns into "0.00".
+        ' ".00", which the next line turns into "0.45" and "0.00".
         For i As Integer = 0 To text.Length - 1
             If text.Substring(i, 1) <> "0" Then
                 text = text.Remove(0, i)
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -288,7 +288,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -301,7 +301,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -354,7 +354,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -367,7 +367,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -380,7 +380,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -394,7 +394,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -409,7 +409,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -422,7 +422,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -435,7 +435,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -448,7 +448,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -461,7 +461,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -474,7 +474,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -487,7 +487,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -542,7 +542,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -555,7 +555,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
@@ -568,7 +568,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If text = ".00" Then text = "0.00"
+        If text.StartsWith(".") Then text = "0" & text
         field.InnerText = text
         record.AppendChild(field)
         '-----------------------------------------------
