@@ -328,7 +328,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If value = ".00" Then value = "0.00"
+            If value.StartsWith(".") Then value = "0" & value
             element.InnerText = value
             record.AppendChild(element)
 
@@ -344,7 +344,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If value = ".00" Then value = "0.00"
+            If value.StartsWith(".") Then value = "0" & value
             element.InnerText = value
             record.AppendChild(element)
 
