@@ -171,7 +171,7 @@ Friend Class EmployerListReport
                             Exit For
                         End If
                     Next
-                    If TempString = ".00" Then TempString = "0.00"
+                    If TempString.StartsWith(".") Then TempString = "0" & TempString
                     xeChild.InnerText = TempString
                     xeRecord.AppendChild(xeChild)
                     RecordType = 4
