@@ -298,7 +298,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 			'Get Excess Wages
@@ -312,7 +312,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 			'Get Taxable Wages
@@ -326,7 +326,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 			'Get Weeks Worked
@@ -391,7 +391,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 
@@ -406,7 +406,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 
@@ -421,7 +421,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 
@@ -438,7 +438,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 
@@ -453,7 +453,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 
@@ -468,7 +468,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 
@@ -483,7 +483,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 			'Returns 9 so printer will know how many rows to add.
@@ -550,7 +550,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 
@@ -565,7 +565,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 
@@ -580,7 +580,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 			intChildCount = 6
@@ -777,7 +777,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 
@@ -792,7 +792,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 
@@ -967,7 +967,7 @@ Namespace Reports
 					Exit For
 				End If
 			Next
-			If tmpVal = ".00" Then tmpVal = "0.00"
+			If tmpVal.StartsWith(".") Then tmpVal = "0" & tmpVal
 			xmlDetail.InnerText = tmpVal
 			xmlRow.AppendChild(xmlDetail)
 			'Get Hours Worked
