@@ -158,8 +158,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            ' Only the exact ".00" is widened, giving "0.00" for an all-zero amount.
-            If value = ".00" Then value = "0.00"
+            ' A bare point gets its leading zero, giving "0.00" for an all-zero amount.
+            If value.StartsWith(".") Then value = "0" & value
             element.InnerText = value
             record.AppendChild(element)
 
@@ -231,7 +231,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If value = ".00" Then value = "0.00"
+            If value.StartsWith(".") Then value = "0" & value
             element.InnerText = value
             record.AppendChild(element)
 
@@ -285,7 +285,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If value = ".00" Then value = "0.00"
+            If value.StartsWith(".") Then value = "0" & value
             element.InnerText = value
             record.AppendChild(element)
 
