@@ -300,7 +300,7 @@ Namespace Reports
             ' Leading zeros are stripped up to the first other character, so "000000012345" & "."
             ' & "67" becomes "12345.67". An all-zero amount stops at the point and gives ".00",
             ' which the next line turns into "0.00". A space-padded field is left as it is, and
-            ' ".05" keeps no leading zero.
+            ' ".05" gets its leading zero too.
             For x As Integer = 0 To lsVal.Length - 1
                 If lsVal.Substring(x, 1) = "0" Then
                     'zero remove
@@ -309,7 +309,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If lsVal = ".00" Then lsVal = "0.00"
+            If lsVal.StartsWith(".") Then lsVal = "0" & lsVal
             laxFld.InnerText = lsVal
             laxRcd.AppendChild(laxFld)
 
@@ -324,7 +324,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If lsVal = ".00" Then lsVal = "0.00"
+            If lsVal.StartsWith(".") Then lsVal = "0" & lsVal
             laxFld.InnerText = lsVal
             laxRcd.AppendChild(laxFld)
             recordCount = 5
@@ -372,7 +372,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If lsVal = ".00" Then lsVal = "0.00"
+            If lsVal.StartsWith(".") Then lsVal = "0" & lsVal
             laxFld.InnerText = lsVal
             laxRcd.AppendChild(laxFld)
 
@@ -387,7 +387,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If lsVal = ".00" Then lsVal = "0.00"
+            If lsVal.StartsWith(".") Then lsVal = "0" & lsVal
             laxFld.InnerText = lsVal
             laxRcd.AppendChild(laxFld)
 
@@ -450,7 +450,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If lsVal = ".00" Then lsVal = "0.00"
+            If lsVal.StartsWith(".") Then lsVal = "0" & lsVal
             laxFld.InnerText = lsVal
             laxRcd.AppendChild(laxFld)
 
@@ -466,7 +466,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If lsVal = ".00" Then lsVal = "0.00"
+            If lsVal.StartsWith(".") Then lsVal = "0" & lsVal
             laxFld.InnerText = lsVal
             laxRcd.AppendChild(laxFld)
 
@@ -615,7 +615,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If lsVal = ".00" Then lsVal = "0.00"
+            If lsVal.StartsWith(".") Then lsVal = "0" & lsVal
             laxFld.InnerText = lsVal
             laxRcd.AppendChild(laxFld)
 
@@ -757,7 +757,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If lsVal = ".00" Then lsVal = "0.00"
+            If lsVal.StartsWith(".") Then lsVal = "0" & lsVal
             laxFld.InnerText = lsVal
             laxRcd.AppendChild(laxFld)
             recordCount = 4
@@ -803,7 +803,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If lsVal = ".00" Then lsVal = "0.00"
+            If lsVal.StartsWith(".") Then lsVal = "0" & lsVal
             laxFld.InnerText = lsVal
             laxRcd.AppendChild(laxFld)
 
@@ -850,7 +850,7 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If lsVal = ".00" Then lsVal = "0.00"
+            If lsVal.StartsWith(".") Then lsVal = "0" & lsVal
             laxFld.InnerText = lsVal
             laxRcd.AppendChild(laxFld)
 
