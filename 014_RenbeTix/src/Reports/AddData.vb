@@ -164,7 +164,7 @@ Namespace Reports
             Next i
             ' An all-zero amount strips down to ".00", because the "." is the first non-zero
             ' character, so a leading 0 is put back.
-            If txt = ".00" Then txt = "0.00"
+            If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
             ch = Document.CreateElement("TaxWithheld")
@@ -173,7 +173,7 @@ Namespace Reports
             For i As Integer = 0 To txt.Length - 1
                 If txt.Substring(i, 1) <> "0" Then txt = txt.Remove(0, i) : Exit For
             Next i
-            If txt = ".00" Then txt = "0.00"
+            If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
             '/ set component totals
@@ -207,7 +207,7 @@ Namespace Reports
             For i As Integer = 0 To txt.Length - 1
                 If txt.Substring(i, 1) <> "0" Then txt = txt.Remove(0, i) : Exit For
             Next i
-            If txt = ".00" Then txt = "0.00"
+            If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
             ch = Document.CreateElement("AmtDeposited")
@@ -216,7 +216,7 @@ Namespace Reports
             For i As Integer = 0 To txt.Length - 1
                 If txt.Substring(i, 1) <> "0" Then txt = txt.Remove(0, i) : Exit For
             Next i
-            If txt = ".00" Then txt = "0.00"
+            If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
             '/ set component totals
@@ -253,7 +253,7 @@ Namespace Reports
             For i As Integer = 0 To txt.Length - 1
                 If txt.Substring(i, 1) <> "0" Then txt = txt.Remove(0, i) : Exit For
             Next i
-            If txt = ".00" Then txt = "0.00"
+            If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
             ch = Document.CreateElement("AmtDue")
@@ -262,7 +262,7 @@ Namespace Reports
             For i As Integer = 0 To txt.Length - 1
                 If txt.Substring(i, 1) <> "0" Then txt = txt.Remove(0, i) : Exit For
             Next i
-            If txt = ".00" Then txt = "0.00"
+            If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
             '/ set component totals
@@ -306,7 +306,7 @@ Namespace Reports
             For i As Integer = 0 To txt.Length - 1
                 If txt.Substring(i, 1) <> "0" Then txt = txt.Remove(0, i) : Exit For
             Next i
-            If txt = ".00" Then txt = "0.00"
+            If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
             '/ set component totals
@@ -415,7 +415,7 @@ Namespace Reports
             For i As Integer = 0 To txt.Length - 1
                 If txt.Substring(i, 1) <> "0" Then txt = txt.Remove(0, i) : Exit For
             Next i
-            If txt = ".00" Then txt = "0.00"
+            If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
             '/ set component totals
@@ -468,7 +468,7 @@ Namespace Reports
             For i As Integer = 0 To txt.Length - 1
                 If txt.Substring(i, 1) <> "0" Then txt = txt.Remove(0, i) : Exit For
             Next i
-            If txt = ".00" Then txt = "0.00"
+            If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
             ch = Document.CreateElement("Family")
@@ -615,7 +615,7 @@ Namespace Reports
             For i As Integer = 0 To txt.Length - 1
                 If txt.Substring(i, 1) <> "0" Then txt = txt.Remove(0, i) : Exit For
             Next i
-            If txt = ".00" Then txt = "0.00"
+            If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
             ch = Document.CreateElement("Hours")
