@@ -203,7 +203,7 @@ Friend Class LegacyWageImporter
         dataElement.SetAttribute("Label", "Total Wages:")
         ' Seven dollar digits and two cent digits are joined, and leading zeros are dropped up to
         ' the first other character, so "0001234" and "56" give "1234.56". All zeros give ".00",
-        ' which is patched to "0.00", but "0000000" and "05" give ".05" unchanged.
+        ' which is patched to "0.00", and "0000000" and "05" give "0.05" the same way.
         strData = setupline.Substring(55, 7) + "." + setupline.Substring(62, 2)
         For intPosition = 0 To strData.Length - 1
             If strData.Substring(intPosition, 1) <> "0" Then
@@ -211,8 +211,8 @@ Friend Class LegacyWageImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
@@ -227,8 +227,8 @@ Friend Class LegacyWageImporter
                 Exit For
             End If
         Next intPosition
-        If strData = ".00" Then
-            strData = "0.00"
+        If strData.StartsWith(".") Then
+            strData = "0" & strData
         End If
         dataElement.InnerText = strData
         RecordElement.AppendChild(dataElement)
