@@ -200,7 +200,7 @@ Namespace Reports
             za_node.SetAttribute("Label", "Total Wages:")
             ' Amounts have an implied point: nine digits, then two decimals. Zeros are cut up to
             ' the first other character, so "000012345" and "67" give "12345.67". All zeros give
-            ' ".00", which becomes "0.00" below. A value under one keeps a bare point, e.g. ".50".
+            ' ".00", which becomes "0.00" below. A value under one gets its leading zero, e.g. "0.50".
             data = recTxt.Substring(202, 9) + "." + recTxt.Substring(211, 2)
             For ctr = 0 To data.Length - 1
                 ' A space is not "0", so a blank-padded amount keeps its leading spaces.
@@ -209,8 +209,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
 
             za_node.InnerText = data
@@ -225,8 +225,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -240,8 +240,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -294,8 +294,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -309,8 +309,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -324,8 +324,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -523,8 +523,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -748,8 +748,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -763,8 +763,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -814,8 +814,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -829,8 +829,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -844,8 +844,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
@@ -861,8 +861,8 @@ Namespace Reports
                     Exit For
                 End If
             Next
-            If data = ".00" Then
-                data = "0.00"
+            If data.StartsWith(".") Then
+                data = "0" & data
             End If
             za_node.InnerText = data
             Record.AppendChild(za_node)
