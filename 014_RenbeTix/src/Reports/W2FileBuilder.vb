@@ -317,8 +317,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
         xmlNode.SetAttribute("Label", "Gross Wages:")
         ' Amounts are whole digits followed by two implied cent digits. The loop strips leading
         ' zeros up to the first other character, so "000000012345" and "67" give "12345.67". An
-        ' all-zero amount stops at the decimal point as ".00" and is rewritten to "0.00", but
-        ' ".50" stays as is. A leading space stops the stripping at once.
+        ' all-zero amount stops at the decimal point as ".00" and is rewritten to "0.00", and
+        ' ".50" to "0.50". A leading space stops the stripping at once.
         strTemp = strLine.Substring(63, 12) & "." & strLine.Substring(75, 2)
         For nI = 0 To strTemp.Length - 1
             If strTemp.Substring(nI, 1) <> "0" Then
@@ -326,8 +326,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -341,8 +341,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -356,8 +356,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -406,8 +406,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -421,8 +421,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -436,8 +436,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -453,8 +453,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -468,8 +468,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -483,8 +483,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -498,8 +498,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -513,8 +513,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
@@ -529,8 +529,8 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 Exit For
             End If
         Next
-        If strTemp = ".00" Then
-            strTemp = "0.00"
+        If strTemp.StartsWith(".") Then
+            strTemp = "0" & strTemp
         End If
         xmlNode.InnerText = strTemp
         xmlParent.AppendChild(xmlNode)
