@@ -299,8 +299,8 @@ Namespace Reports
                 End If
             Next place
             ' Restores the units digit that the trim removed from a zero amount.
-            If strData = ".00" Then
-                strData = "0.00"
+            If strData.StartsWith(".") Then
+                strData = "0" & strData
             End If
             elTemp.InnerText = strData
             elRecord.AppendChild(elTemp)
@@ -316,8 +316,8 @@ Namespace Reports
                     Exit For
                 End If
             Next place
-            If strData = ".00" Then
-                strData = "0.00"
+            If strData.StartsWith(".") Then
+                strData = "0" & strData
             End If
             elTemp.InnerText = strData
             elRecord.AppendChild(elTemp)
@@ -373,8 +373,8 @@ Namespace Reports
                 End If
             Next place
 
-            If strData = ".00" Then
-                strData = "0.00"
+            If strData.StartsWith(".") Then
+                strData = "0" & strData
             End If
 
             elTemp.InnerText = strData
