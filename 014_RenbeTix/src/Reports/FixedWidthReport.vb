@@ -118,7 +118,7 @@ Friend Class FixedWidthReport
 
 
         ' All-zero money fields reduce to ".00", which is then shown as "0.00".
-        If TempString = ".00" Then TempString = "0.00"
+        If TempString.StartsWith(".") Then TempString = "0" & TempString
         xeChild.InnerText = TempString
 
         xeRecord.AppendChild(xeChild)
@@ -132,7 +132,7 @@ Friend Class FixedWidthReport
                 Exit For
             End If
         Next
-        If TempString = ".00" Then TempString = "0.00"
+        If TempString.StartsWith(".") Then TempString = "0" & TempString
         xeChild.InnerText = TempString
         xeRecord.AppendChild(xeChild)
 
@@ -145,7 +145,7 @@ Friend Class FixedWidthReport
                 Exit For
             End If
         Next
-        If TempString = ".00" Then TempString = "0.00"
+        If TempString.StartsWith(".") Then TempString = "0" & TempString
         xeChild.InnerText = TempString
         xeRecord.AppendChild(xeChild)
 
@@ -158,7 +158,7 @@ Friend Class FixedWidthReport
                 Exit For
             End If
         Next
-        If TempString = ".00" Then TempString = "0.00"
+        If TempString.StartsWith(".") Then TempString = "0" & TempString
         xeChild.InnerText = TempString
         xeRecord.AppendChild(xeChild)
 
@@ -171,7 +171,7 @@ Friend Class FixedWidthReport
                 Exit For
             End If
         Next
-        If TempString = ".00" Then TempString = "0.00"
+        If TempString.StartsWith(".") Then TempString = "0" & TempString
         xeChild.InnerText = TempString
         xeRecord.AppendChild(xeChild)
 
@@ -184,7 +184,7 @@ Friend Class FixedWidthReport
                 Exit For
             End If
         Next
-        If TempString = ".00" Then TempString = "0.00"
+        If TempString.StartsWith(".") Then TempString = "0" & TempString
         xeChild.InnerText = TempString
         xeRecord.AppendChild(xeChild)
 
@@ -197,7 +197,7 @@ Friend Class FixedWidthReport
                 Exit For
             End If
         Next
-        If TempString = ".00" Then TempString = "0.00"
+        If TempString.StartsWith(".") Then TempString = "0" & TempString
         xeChild.InnerText = TempString
         xeRecord.AppendChild(xeChild)
 
@@ -243,7 +243,7 @@ Friend Class FixedWidthReport
             End If
         Next
 
-        If TempString = ".00" Then TempString = "0.00"
+        If TempString.StartsWith(".") Then TempString = "0" & TempString
         xeChild.InnerText = TempString
         xeRecord.AppendChild(xeChild)
 
