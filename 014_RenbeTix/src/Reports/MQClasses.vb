@@ -112,7 +112,7 @@ Namespace Reports
                     iSubLines = 0
 
                     ' Add the item to the list on the document
-                    AddItemToList(oItem)
+                    If oItem IsNot Nothing Then AddItemToList(oItem)
 
                 End While
 
@@ -600,7 +600,7 @@ Namespace Reports
                     iSubLines = 0
 
                     ' Add the item to the list on the document
-                    AddItemToList(oItem)
+                    If oItem IsNot Nothing Then AddItemToList(oItem)
 
                 End While
 
@@ -821,7 +821,7 @@ Namespace Reports
                     iSubLines = 0
 
                     ' Add the item to the list on the document
-                    AddItemToList(oItem)
+                    If oItem IsNot Nothing Then AddItemToList(oItem)
 
                 End While
 
