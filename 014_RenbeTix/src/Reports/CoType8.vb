@@ -60,7 +60,7 @@ Namespace Reports
                         StartPage3(pageNumber)
                     End If
                     lineCount = 0
-                    AppendRecord(record)
+                    If record IsNot Nothing Then AppendRecord(record)
                 Loop
             Catch ex As Exception
             Finally
@@ -315,7 +315,7 @@ Namespace Reports
                         StartPage3(pageNumber)
                     End If
                     lineCount = 0
-                    AppendRecord(record)
+                    If record IsNot Nothing Then AppendRecord(record)
                 Loop
             Catch ex As Exception
             Finally
