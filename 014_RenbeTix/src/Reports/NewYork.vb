@@ -95,7 +95,7 @@ Namespace Reports
 					intRowCount = 0
 
 					'set the data to the xmlpage
-					Call SetData(xmlEle)
+					If xmlEle IsNot Nothing Then Call SetData(xmlEle)
 				End While
 				'close the file
 				objSR.Close()
@@ -674,7 +674,7 @@ Namespace Reports
 					intRowCount = 0
 
 					'set the data to the xmlpage
-					Call SetData(xmlEle)
+					If xmlEle IsNot Nothing Then Call SetData(xmlEle)
 				End While
 
 				'close the file
@@ -892,7 +892,7 @@ Namespace Reports
 					intRowCount = 0
 
 					'Add the records
-					Call SetData(xmlEle)
+					If xmlEle IsNot Nothing Then Call SetData(xmlEle)
 				End While
 				objSR.Close()
 			Catch e As Exception
