@@ -81,7 +81,7 @@ Namespace Reports
                         Call StartPage3(pageCount)
                     End If
                     recordCount = 0
-                    ImportRcd(objxmlRecord)
+                    If objxmlRecord IsNot Nothing Then ImportRcd(objxmlRecord)
                 End While
                 objReader.Close()
             Catch ex As Exception
@@ -703,7 +703,7 @@ Namespace Reports
                         Call StartPage3(pageCount)
                     End If
                     recordCount = 0
-                    ImportRcd(objxmlRecord)
+                    If objxmlRecord IsNot Nothing Then ImportRcd(objxmlRecord)
                 End While
                 objReader.Close()
             Catch ex As Exception
