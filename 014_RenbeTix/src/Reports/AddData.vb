@@ -58,7 +58,7 @@ Namespace Reports
                     If chk > Layout.BreakPosition Then nPage = nPage + 1 : chk = Layout.StartPosition + (Layout.BodyHeight * bodytot) : StartPage3(nPage)
                     bodytot = 0
                     '/ set document content
-                    AddAttachment(el)
+                    If el IsNot Nothing Then AddAttachment(el)
                 End While
                 R.Close()
             Catch ex As Exception
@@ -355,7 +355,7 @@ Namespace Reports
                     If chk > Layout.BreakPosition Then nPage = nPage + 1 : chk = Layout.StartPosition + (Layout.BodyHeight * bodytot) : StartPage3(nPage)
                     bodytot = 0
                     '/ set document content
-                    AddAttachment(el)
+                    If el IsNot Nothing Then AddAttachment(el)
                 End While
                 R.Close()
             Catch ex As Exception
@@ -522,7 +522,7 @@ Namespace Reports
                     If chk > Layout.BreakPosition Then nPage = nPage + 1 : chk = Layout.StartPosition + (Layout.BodyHeight * bodytot) : StartPage3(nPage)
                     bodytot = 0
                     '/ set document content
-                    AddAttachment(el)
+                    If el IsNot Nothing Then AddAttachment(el)
                 End While
                 R.Close()
             Catch ex As Exception
