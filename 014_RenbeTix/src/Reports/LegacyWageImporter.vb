@@ -86,7 +86,7 @@ Friend Class LegacyWageImporter
                 intPosition = 0
 
                 'Builds the XML
-                AppendRecord(valueElement)
+                If valueElement IsNot Nothing Then AppendRecord(valueElement)
 
             Loop
 
