@@ -77,7 +77,7 @@ Namespace Reports
                         Me.StartPage3(tmpPage)
                     End If
                     RecLength = 0
-                    CreateSection2(elNew)
+                    If elNew IsNot Nothing Then CreateSection2(elNew)
                 Loop
             Catch ex As Exception
             Finally
@@ -404,7 +404,7 @@ Namespace Reports
                         Me.StartPage3(tmpPage)
                     End If
                     RecLength = 0
-                    CreateSection2(elNew)
+                    If elNew IsNot Nothing Then CreateSection2(elNew)
 
                 Loop
             Catch ex As Exception
@@ -638,7 +638,7 @@ Namespace Reports
                         Me.StartPage3(tmpPage)
                     End If
                     RecLength = 0
-                    CreateSection2(elNew)
+                    If elNew IsNot Nothing Then CreateSection2(elNew)
 
                 Loop
             Catch ex As Exception
