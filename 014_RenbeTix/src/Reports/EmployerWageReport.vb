@@ -102,7 +102,7 @@ Namespace Reports
 
                     iRowCount = 0
 
-                    AddRecord(elRecord)
+                    If elRecord IsNot Nothing Then AddRecord(elRecord)
 
                 Loop
 
