@@ -80,7 +80,7 @@ Namespace Reports
 
                     lineCount = 0
 
-                    AppendRecord(record)
+                    If record IsNot Nothing Then AppendRecord(record)
 
                 Loop
 
