@@ -42,7 +42,7 @@ Namespace Reports
         ''' <summary>
         ''' Reads the file line by line, turns each record into a Record element, and starts a new
         ''' page when the running position passes the break limit. Any exception ends the read
-        ''' quietly, and the pages counted so far still become LastPage2.
+        ''' and is passed on to the caller once the file is closed.
         ''' </summary>
         Friend Sub ProcessFile(ByVal file As String)
             Dim iRecCount As Integer = 0
@@ -109,7 +109,7 @@ Namespace Reports
                 srReader.Close()
 
             Catch exp As Exception
-
+                Throw
             Finally
                 If Not srReader Is Nothing Then
                     srReader.Close()
