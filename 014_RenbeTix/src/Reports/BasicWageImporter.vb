@@ -87,11 +87,12 @@ Namespace Reports
                 reader.Close()
 
             Catch ex As System.Exception
+                Throw
             Finally
                 If reader IsNot Nothing Then reader.Close()
             End Try
 
-            ' Set after the Try, so it holds the pages started even if reading stops early.
+            ' Set after the Try, once reading has finished without an error.
             LastPage2 = pageNumber
 
         End Sub
