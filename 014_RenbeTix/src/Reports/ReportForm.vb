@@ -143,11 +143,33 @@ Namespace Reports
         End Function
 
         Public Shared Function IsPermitted(ByVal vIdRp As RpIdentifier) As Boolean
-            IsPermitted = AppState.Session2.Permissions.Checked(mPermission)
+            Select Case vIdRp
+                Case RpIdentifier.RpCM_PreDefined1, RpIdentifier.RpCM_PreDefined2, RpIdentifier.RpCM_PreDefined3, _
+                        RpIdentifier.rpCM_UserDefined1, RpIdentifier.rpCM_UserDefined2, RpIdentifier.rpCM_UserDefined3, _
+                        RpIdentifier.rpCM_UserDefined4, RpIdentifier.rpCM_UserDefined5, RpIdentifier.rpCM_UserDefined6
+                    IsPermitted = AppState.Session2.Permissions.Checked(UserPermission.HumanResources)
+                Case Else
+                    IsPermitted = AppState.Session2.Permissions.Checked(CType(UserPermission.HumanResources + UserPermission.PayrollProcessing + UserPermission.ReportsOnly, UserPermission))
+            End Select
         End Function
 
         Public Shared Function GetCategoryKey(ByVal vIdRp As RpIdentifier) As String
             GetCategoryKey = CmSpName(vIdRp)
+        End Function
+
+        ''' <summary>
+        ''' Returns the mRowData row for a record Id. An Id with no row gets an empty item list,
+        ''' so nothing is summed for it.
+        ''' </summary>
+        Private Shared Function RowForId(ByVal vIdRecAL() As Integer, ByVal vRecId As Integer) As RowDataType
+            Dim wRow As RowDataType
+            If vRecId >= 0 AndAlso vRecId <= vIdRecAL.GetUpperBound(0) Then
+                wRow = CType(mRowData.Item(vIdRecAL(vRecId)), RowDataType)
+                If wRow.IdRec = vRecId Then Return wRow
+            End If
+            wRow = Nothing
+            wRow.CMItemAL = New ArrayList
+            Return wRow
         End Function
 
         Public Sub RunReport()
@@ -770,7 +792,7 @@ Namespace Reports
 
                 ' wIdRecAL gives this employee's row. The row's CMItemAL is a reference, so
                 ' updates to its items persist in mRowData.
-                wRow = CType(mRowData.Item(wIdRecAL(wRecId)), RowDataType)
+                wRow = RowForId(wIdRecAL, wRecId)
 
                 For cnt = 0 To wRow.CMItemAL.Count - 1
 
@@ -1049,7 +1071,7 @@ Namespace Reports
 
                 wRecId = CInt(dr.Item("IdEm"))
 
-                wRow = CType(mRowData.Item(wIdRecAL(wRecId)), RowDataType)
+                wRow = RowForId(wIdRecAL, wRecId)
 
                 For cnt = 0 To wRow.CMItemAL.Count - 1
 
@@ -1236,7 +1258,7 @@ Namespace Reports
 
                 wRecId = CInt(dr.Item("IdEm"))
 
-                wRow = CType(mRowData.Item(wIdRecAL(wRecId)), RowDataType)
+                wRow = RowForId(wIdRecAL, wRecId)
 
                 For cnt = 0 To wRow.CMItemAL.Count - 1
 
@@ -1403,7 +1425,7 @@ Namespace Reports
 
                 wRecId = CInt(dr.Item("IdEm"))
 
-                wRow = CType(mRowData.Item(wIdRecAL(wRecId)), RowDataType)
+                wRow = RowForId(wIdRecAL, wRecId)
 
                 For cnt = 0 To wRow.CMItemAL.Count - 1
 
@@ -1799,7 +1821,7 @@ Namespace Reports
 
                 wRecId = CInt(dr.Item("IdRc"))
 
-                wRow = CType(mRowData.Item(wIdRecAL(wRecId)), RowDataType)
+                wRow = RowForId(wIdRecAL, wRecId)
 
                 For cnt = 0 To wRow.CMItemAL.Count - 1
 
@@ -1983,7 +2005,7 @@ Namespace Reports
 
                 wRecId = CInt(dr.Item("IdRc"))
 
-                wRow = CType(mRowData.Item(wIdRecAL(wRecId)), RowDataType)
+                wRow = RowForId(wIdRecAL, wRecId)
 
                 For cnt = 0 To wRow.CMItemAL.Count - 1
 
@@ -2168,7 +2190,7 @@ Namespace Reports
 
                 wRecId = CInt(dr.Item("IdRc"))
 
-                wRow = CType(mRowData.Item(wIdRecAL(wRecId)), RowDataType)
+                wRow = RowForId(wIdRecAL, wRecId)
 
                 For cnt = 0 To wRow.CMItemAL.Count - 1
 
