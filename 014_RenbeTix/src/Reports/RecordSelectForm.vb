@@ -114,27 +114,30 @@ Friend Class RecordSelectForm
             ' The reader holds the shared session command, so it must be closed before anything
             ' else reuses that command.
             dr = AppState.Session.Co.Cmd.ExecuteReader
+            Try
 
-            Me.lst.Items.Clear()
+                Me.lst.Items.Clear()
 
-            Me.lst.DisplayMember = "Display"
-            Do While dr.Read()
-                ' CType of a DBNull name column to String throws, so a null name part stops the
-                ' load.
-                strDisplay = cGen.FormatName(AppState.Session.Co.NameFormat, _
-                                              CType(dr("FirstName"), String), _
-                                              CType(dr("MiddleName"), String), _
-                                              CType(dr("LastName"), String), _
-                                              CType(dr("Prefix"), String), _
-                                              CType(dr("Suffix"), String))
+                Me.lst.DisplayMember = "Display"
+                Do While dr.Read()
+                    ' Convert.ToString turns a DBNull name column into an empty string, so a null
+                    ' name part does not stop the load.
+                    strDisplay = cGen.FormatName(AppState.Session.Co.NameFormat, _
+                                                  Convert.ToString(dr("FirstName")), _
+                                                  Convert.ToString(dr("MiddleName")), _
+                                                  Convert.ToString(dr("LastName")), _
+                                                  Convert.ToString(dr("Prefix")), _
+                                                  Convert.ToString(dr("Suffix")))
 
-                ' Each item carries both the employee id and the pay record id.
-                Me.lst.Items.Add(New cListItem( _
-                                 strDisplay, _
-                                 CType(dr("IdEm"), Integer), _
-                                 CType(dr("IdPy"), Integer)))
-            Loop
-            dr.Close()
+                    ' Each item carries both the employee id and the pay record id.
+                    Me.lst.Items.Add(New cListItem( _
+                                     strDisplay, _
+                                     CType(dr("IdEm"), Integer), _
+                                     CType(dr("IdPy"), Integer)))
+                Loop
+            Finally
+                dr.Close()
+            End Try
 
             ' Selecting the first row keeps OK enabled on open. The message label sits over the
             ' list, so BringToFront is needed for it to show when the list is empty.
