@@ -251,4 +251,29 @@ Public Class CheckDepositWageTests
         Assert.Equal("Failed: No Payee Address", lo_Result.Status)
         Assert.Equal(1000, CInt(Scalar("SELECT LastCheckNumber FROM aCkAct WHERE Id = ?", li_IdCkAct)))
     End Sub
+    <Fact>
+    Public Sub TheNjWageListCountsEachIncomeLineOfAPayOnceForItsWeeks()
+        Dim li_IdCoDed As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoDed"))
+        Dim li_IdCoInc As Integer = CInt(Scalar("SELECT MIN(Id) FROM aCoInc"))
+        Exec("INSERT INTO aEm (Status, LastName) VALUES (1, 'Lee')")
+        Dim li_IdEm As Integer = LastId("aEm")
+        ' One two-week pay of three 90.00 lines: 135.00 a week, under New Jersey's 143.00.
+        Exec("INSERT INTO aPy (IdEm, Status, PayDate, Weeks, Switches) VALUES (?, 1, ?, 2, '00')", li_IdEm, New Date(2009, 3, 13))
+        Dim li_IdPy As Integer = LastId("aPy")
+        Exec("INSERT INTO aPyDed (IdPy, IdCoDed, Pot, Amount, Flags) VALUES (?, ?, 0, 0, ?)", li_IdPy, li_IdCoDed, New String("0"c, 70))
+        For li_Line As Integer = 1 To 3
+            Exec("INSERT INTO aPyInc (IdPy, IdCoInc, Calculation, Hours, Rate, Amount, Flags) VALUES (?, ?, 0, 0, 0, 90, ?)", li_IdPy, li_IdCoInc, New String("0"c, 70))
+        Next
+
+        Dim lo_Report As New MinnesotaUiReport()
+        Dim lt_Base As Type = GetType(ReportPrinterBase)
+        Dim lf As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        lt_Base.GetField("State2", lf).SetValue(lo_Report, "NJ")
+        lt_Base.GetField("DateStart2", lf).SetValue(lo_Report, New Date(2009, 3, 1))
+        lt_Base.GetField("DateEnd2", lf).SetValue(lo_Report, New Date(2009, 3, 31))
+        Dim lo_Totals As WageListReportBase.WageListDataType = CType(GetType(WageListReportBase).GetMethod("ComputeWageTotals", lf).Invoke(lo_Report, _
+            New Object() {li_IdCoDed, li_IdEm, False, 0, 0, 0, 0}), WageListReportBase.WageListDataType)
+        Assert.Equal(270D, lo_Totals.TotalWages)
+        Assert.Equal(0D, lo_Totals.Weeks)
+    End Sub
 End Class
