@@ -487,4 +487,16 @@ Public Class ReportsTests
         Dim lo_Data As XmlElement = CType(GetType(MagneticMediaJournalReport).GetField("_reportDataElement", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(lo_Report), XmlElement)
         Assert.Equal(1, lo_Data.SelectNodes("*/Record").Count)
     End Sub
+    <Fact>
+    Public Sub APayeeSummaryWithATerminationDateColumnIsBuiltAndEndsInItsTotalRow()
+        Dim lo_Rc As New Recipient(cEnum.Form1099Type.Misc)
+        lo_Rc.Name.Last = "Cole"
+        lo_Rc.Save()
+        Exec("INSERT INTO aPa (IdRc, Status, PayDate, NetPay) VALUES (?, 1, ?, 100)", LastId("aRc"), New Date(2009, 3, 13))
+        Dim lo_Report As New ReportForm2(cEnum.RpIdentifier.SM1099_Overview)
+        lo_Report._rpItems = New ArrayList From {New clsRpItem(cEnum.RpIdentifier.SM1099_Overview, cEnum.RpItemFamily.Label, cEnum.PayrollDefinitions.aRc.DateTerminated)}
+        SetDates(lo_Report, New Date(2009, 1, 1), New Date(2009, 3, 31), "1st Quarter 2009")
+        lo_Report.WriteReportXml()
+        Assert.Equal("Total", ReportDocument(lo_Report).SelectSingleNode("//Page[last()]/Row[last()]/@Type").Value)
+    End Sub
 End Class
