@@ -62,11 +62,12 @@ Friend Class StackPrintJob
             ' The dialog works on the same settings object the batch will use, and only the
             ' printer name is carried forward from it. With AllowSomePages and AllowSelection off,
             ' no page range or selection can be chosen. PrintToFile False leaves the print-to-file
-            ' box unchecked.
+            ' box unchecked, and AllowPrintToFile False hides it, since a file would be ignored.
             dlg.PrinterSettings = mPrinterSettings
             dlg.AllowSomePages = False
             dlg.AllowSelection = False
             dlg.PrintToFile = False
+            dlg.AllowPrintToFile = False
             If dlg.ShowDialog = DialogResult.OK Then
                 mPrinterSettings.PrinterName = dlg.PrinterSettings.PrinterName
             Else
