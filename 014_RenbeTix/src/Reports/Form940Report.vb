@@ -86,8 +86,8 @@ Friend Class Form940Report
       AppState.MainForm.ProgressStart("Generating Form 940:", aobjCoIds.GetUpperBound(0))
       For l_lastsuppressid = 1 To aobjCoIds.GetUpperBound(0)
         AppState.MainForm.ProgressUpdate(l_lastsuppressid, "")
-        ' Any other open result skips that company without a message, and its figures are left out
-        ' of the totals.
+        ' Any other open result names that company in a warning, and its figures are left out of
+        ' the totals.
         Select Case RenbeTix.clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.CreateCoConsolidation, aobjCoIds(l_lastsuppressid), "")
           Case Support.cEnum.OpenCoResults.OpenSuccessfullyForRead, Support.cEnum.OpenCoResults.OpenSuccessfullyForWrite
 
@@ -195,6 +195,8 @@ Friend Class Form940Report
               End If
             Next i
 
+          Case Else
+            System.Windows.Forms.MessageBox.Show("Company " & aobjCoIds(l_lastsuppressid).ToString() & " could not be opened. Its figures are not included in the consolidated totals.", TitleText, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
         End Select
       Next l_lastsuppressid
     End If
