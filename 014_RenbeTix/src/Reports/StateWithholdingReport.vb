@@ -98,7 +98,7 @@ Friend Class StateWithholdingReport
       AppState.MainForm.ProgressStart("Generating Form 941:", aobjCoIds.GetUpperBound(0))
       For l_lastsuppressid = 1 To aobjCoIds.GetUpperBound(0)
         AppState.MainForm.ProgressUpdate(l_lastsuppressid, "")
-        ' A company that fails to open is skipped without a message.
+        ' A company that fails to open is named in a warning, and its figures are left out of the totals.
         Select Case RenbeTix.clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.CreateCoConsolidation, aobjCoIds(l_lastsuppressid), "")
           Case Support.cEnum.OpenCoResults.OpenSuccessfullyForRead, Support.cEnum.OpenCoResults.OpenSuccessfullyForWrite
             OutClient = New StateWithholdingReport2(State2)
@@ -143,6 +143,8 @@ Friend Class StateWithholdingReport
               consolidated.RpQuarter(Month).Deposit += OutClient.RpQuarter(Month).Deposit
             Next Month
 
+          Case Else
+            System.Windows.Forms.MessageBox.Show("Company " & aobjCoIds(l_lastsuppressid).ToString() & " could not be opened. Its figures are not included in the consolidated totals.", ReportTitle, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
         End Select
       Next l_lastsuppressid
     End If
