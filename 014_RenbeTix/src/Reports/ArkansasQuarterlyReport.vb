@@ -214,14 +214,15 @@ Friend Class ArkansasQuarterlyReport
         Dim sBar As String = ""
         Dim sBarDesc As String = ""
         Dim sRight As String = "9999"
+        Dim sYear As String = Format(CDate(Document.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "yy")
 
         'Compute bar code
         sBar = "WRS209B+" + Document.SelectSingleNode("//Company/StateAccountUI").InnerText
-        sBar = sBar & "09" & CStr(MaxRows + 1)
+        sBar = sBar & sYear & CStr(MaxRows + 1)
         sBar = sBar & sRight
         'set the description.
         sBarDesc = "WRS209B!SER:" + Document.SelectSingleNode("//Company/StateAccountUI").InnerText
-        sBarDesc = sBarDesc & "!YYQ:09" & CStr(MaxRows + 1)
+        sBarDesc = sBarDesc & "!YYQ:" & sYear & CStr(MaxRows + 1)
         sBarDesc = sBarDesc & "!UID:" & sRight
         ' The description ends with "!Page:" and no page number is added here.
         sBarDesc = sBarDesc & "!Page:"
