@@ -290,14 +290,17 @@ Friend Class LocalWithholdingReport
     ' IdCoDpo = 0.
     iDpoID = CType(AppState.Session.Co.Cmd.ExecuteScalar, Integer)
 
-    ' Deposits are grouped by MonthApply with no pay date filter. MonthApply must lie in 1 to 12
-    ' to index Months.
+    ' Deposits are grouped by MonthApply (1 to 12, to index Months) over the months of
+    ' DateStart2..DateEnd2, like the pay date sums.
     AppState.Session.Co.Cmd.CommandText = "SELECT MonthApply, SUM(ApplyAmount) as TotalDeposit" _
                               & " FROM aPmt" _
                               & " WHERE IdCoDpo = " & iDpoID _
                               & " AND Status = " & 1 _
+                              & " AND MonthApply BETWEEN ? AND ?" _
                               & " GROUP BY MonthApply" _
                               & " ORDER BY MonthApply"
+    AppState.Session.Co.Cmd.Parameters.Add("@MonthStart", OleDbType.Integer).Value = Month(DateStart2)
+    AppState.Session.Co.Cmd.Parameters.Add("@MonthEnd", OleDbType.Integer).Value = Month(DateEnd2)
     sqlDbReader = AppState.Session.Co.Cmd.ExecuteReader()
     While (sqlDbReader.Read())
       MonthApply = CType(sqlDbReader.Item("MonthApply"), Integer)
@@ -307,6 +310,7 @@ Friend Class LocalWithholdingReport
       Quarters(4).Deposit += CType(sqlDbReader.Item("TotalDeposit"), Decimal)
     End While
     sqlDbReader.Close()
+    AppState.Session.Co.Cmd.Parameters.Clear()
 
   End Sub
 
