@@ -227,8 +227,8 @@ Class VtQuarterlyWageReport
         'Append Quarter
         accntCheck += (MaxRows + 1).ToString & " "
 
-        'Room for 09 Year
-        accntCheck += "09  "
+        'Year YY, of the period's end
+        accntCheck += Format(CDate(Document.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "yy") & "  "
 
         'End Date MMDDYY
         Dim datesEnd As String = Format(CDate(Document.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MM dd yy")
