@@ -100,7 +100,8 @@ Public Class cAddress
       End If
 
       If mb_IncludeCountry AndAlso ms_Country.Trim.Length > 0 Then
-        as_Lines(1) &= " " & ms_Country.Trim
+        If as_Lines(1).Length > 0 Then as_Lines(1) &= " "
+        as_Lines(1) &= ms_Country.Trim
       End If
 
       Return as_Lines
