@@ -488,7 +488,7 @@ Public Class cGen
 
             Case cEnum.ValidateDataType.PTIN
                 ' This validation ensures that...
-                '   1. All characters are "P" or numeric from 0-9
+                '   1. All characters after the first are numeric from 0-9
                 '   2. The first character is "P"
                 '   3. Exactly 9 characters
                 '
@@ -503,7 +503,7 @@ Public Class cGen
                     ' The checks run in order: allowed characters, then a leading P, then the
                     ' length of nine. Any failure returns False at once, and P12345678 passes.
                     ls_Char = as_Data.Substring(li_Counter, 1)
-                    If "P0123456789".IndexOf(ls_Char) < 0 Then Return False
+                    If "P0123456789".IndexOf(ls_Char) < 0 Or (li_Counter > 0 And ls_Char = "P") Then Return False
                 Next
 
                 ' Make sure first character is "P"
@@ -1029,16 +1029,19 @@ Public Class cGen
 
         lo_Cmd = New OleDb.OleDbCommand("SELECT Id,PatternType FROM aCoDed;", ao_CNN)
         lo_Reader = lo_Cmd.ExecuteReader
-        While lo_Reader.Read()
-            ' A row is switched on when its PatternType shares any bit with ai_Pattern.
-            ' PatternType 6 is set against pattern 2 and cleared against pattern 1.
-            If (CInt(lo_Reader.Item("PatternType")) And ai_Pattern) <> 0 Then
-                ls_Flags = cGen.BitSet(ls_Flags, CInt(lo_Reader.Item("Id")))
-            Else
-                ls_Flags = cGen.BitReset(ls_Flags, CInt(lo_Reader.Item("Id")))
-            End If
-        End While
-        lo_Reader.Close()
+        Try
+            While lo_Reader.Read()
+                ' A row is switched on when its PatternType shares any bit with ai_Pattern.
+                ' PatternType 6 is set against pattern 2 and cleared against pattern 1.
+                If (CInt(lo_Reader.Item("PatternType")) And ai_Pattern) <> 0 Then
+                    ls_Flags = cGen.BitSet(ls_Flags, CInt(lo_Reader.Item("Id")))
+                Else
+                    ls_Flags = cGen.BitReset(ls_Flags, CInt(lo_Reader.Item("Id")))
+                End If
+            End While
+        Finally
+            lo_Reader.Close()
+        End Try
 
         Return (ls_Flags)
 
