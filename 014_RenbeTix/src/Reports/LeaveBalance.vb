@@ -44,35 +44,41 @@ Friend Class LeaveBalance
         ' is calculated.
         Dim useOrLoseAdjustment As Integer
 
-        '-- check for records.
-        If reader.HasRows = True Then
+        Try
 
-            '-- read first record.
-            reader.Read()
+            '-- check for records.
+            If reader.HasRows = True Then
 
-            '-- assign properties.
-            mBeginningBalance = reader("BeginningBalance")
-            ' A value of -1 here means unlimited carryover and makes UseOrLose -1 as well.
-            mMaxCarryOver = reader("MaxCarryOver")
-            mAccrueDate = reader("AccrueDate")
+                '-- read first record.
+                reader.Read()
 
-            useOrLoseAdjustment = reader("UseOrLoseAdjustment")
+                '-- assign properties.
+                mBeginningBalance = reader("BeginningBalance")
+                ' A value of -1 here means unlimited carryover and makes UseOrLose -1 as well.
+                mMaxCarryOver = reader("MaxCarryOver")
+                mAccrueDate = reader("AccrueDate")
 
-        Else
+                useOrLoseAdjustment = reader("UseOrLoseAdjustment")
 
-            '-- accrue leave default values.
-            mBeginningBalance = 0
-            ' With no employee leave row, carryover is unlimited and the beginning balance is
-            ' zero.
-            mMaxCarryOver = -1
-            ' The report treats this date as no anniversary and prints an empty field.
-            mAccrueDate = #1/1/1753#
-            useOrLoseAdjustment = 0
+            Else
 
-        End If
+                '-- accrue leave default values.
+                mBeginningBalance = 0
+                ' With no employee leave row, carryover is unlimited and the beginning balance is
+                ' zero.
+                mMaxCarryOver = -1
+                ' The report treats this date as no anniversary and prints an empty field.
+                mAccrueDate = #1/1/1753#
+                useOrLoseAdjustment = 0
 
-        '-- close the data reader.
-        reader.Close()
+            End If
+
+        Finally
+
+            '-- close the data reader.
+            reader.Close()
+
+        End Try
 
         '-- get the leave earned and used.
         command.CommandText = _
@@ -144,17 +150,23 @@ Friend Class LeaveBalance
         '-- open reader.
         reader = command.ExecuteReader
 
-        '-- read.
-        While reader.Read
+        Try
 
-            '-- assign properties.
-            rate = reader("Rate")
-            earnCalculation = reader("EarnCalculation")
+            '-- read.
+            While reader.Read
 
-        End While
+                '-- assign properties.
+                rate = reader("Rate")
+                earnCalculation = reader("EarnCalculation")
 
-        '-- close reader.
-        reader.Close()
+            End While
+
+        Finally
+
+            '-- close reader.
+            reader.Close()
+
+        End Try
 
         '-- check for unlimited carryover.
         If mMaxCarryOver = -1 Then
