@@ -208,7 +208,7 @@ Namespace RenbeTix
                 End If
 
                 st_Version = cdb_Tmp.GetCoSetting("Identification", "Version", "")
-                If st_Version > AppState.Program.Version Then
+                If IsBelowVersion(AppState.Program.Version, st_Version) Then
                     ast_Message = "The data for this company was created with RenbeTix Payroll version " & st_Version & ". "
                     ast_Message = ast_Message & "You are now using version " & AppState.Program.Version & ". You should update the program to the latest version "
                     ast_Message = ast_Message & "before accessing this company. If you continue the program may not function properly and "
@@ -223,7 +223,7 @@ Namespace RenbeTix
                     End If
                 End If
                 ' AndAlso means OpenCo_Update only runs for data older than 3.09.2.04.
-                If st_Version < "3.09.2.04" AndAlso Not OpenCo_Update(cdb_Tmp, st_Version) Then
+                If IsBelowVersion(st_Version, "3.09.2.04") AndAlso Not OpenCo_Update(cdb_Tmp, st_Version) Then
                     cdb_Tmp.Close()
                     If Not IsNothing(cVALSANEX.CurrentUser) Then
                         cVALSANEX.CurrentUser.IdCompany = 0
@@ -453,7 +453,7 @@ Namespace RenbeTix
 
             ' The version is read back from the company, so a stamp that was not stored is caught
             ' here. Answering Yes opens the company with data still below 3.09.2.04.
-            If ado_co.GetCoSetting("Identification", "Version", "") < "3.09.2.04" Then
+            If IsBelowVersion(ado_co.GetCoSetting("Identification", "Version", ""), "3.09.2.04") Then
                 st_Message = "The data for this company could not be updated.  Do you want to continue?"
                 If MessageBox.Show(st_Message, "Update Data Base", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
                     Return False
@@ -461,6 +461,18 @@ Namespace RenbeTix
             End If
             '=========================================================================================
             Return True
+        End Function
+
+        ''' <summary>
+        ''' Compares dotted versions part by part as numbers. A value that does not parse is compared
+        ''' as text.
+        ''' </summary>
+        Private Shared Function IsBelowVersion(ByVal as_Version As String, ByVal as_Minimum As String) As Boolean
+            Try
+                Return New Version(as_Version) < New Version(as_Minimum)
+            Catch ex As Exception
+                Return as_Version < as_Minimum
+            End Try
         End Function
     End Class
 End Namespace
