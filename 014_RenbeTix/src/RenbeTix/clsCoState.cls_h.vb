@@ -180,7 +180,7 @@ Public Class clsCoState
 		' The new Id is read back so that later Save calls update this row instead of inserting
 		' again.
 		If m_lId = 0 Then
-			Cmd.CommandText = "SELECT MAX(Id) AS IdNew FROM aCoState"
+			Cmd.CommandText = "SELECT @@IDENTITY"
 			m_lId = CInt(Cmd.ExecuteScalar())
 		End If
 
