@@ -110,9 +110,8 @@ Public Class clsCoState
         End If
         lo_Adapter.Update(lo_Table)
         If mi_Id = 0 Then
-            ' The new Id is taken as MAX(Id). This holds only if the inserted row got the highest
-            ' Id in the table.
-            lo_Command.CommandText = "SELECT MAX(Id) AS IdNew FROM aCoState"
+            ' The new Id is the identity this connection generated for the insert.
+            lo_Command.CommandText = "SELECT @@IDENTITY"
             mi_Id = CType(lo_Command.ExecuteScalar, Integer)
         End If
     End Sub
