@@ -1194,8 +1194,9 @@ Friend Class ExportProfile
 	''' <summary>
 	''' Adds one entry per distinct Category, Family and item id; a repeat call returns without
 	''' touching the database. Titles are read from the item's table at the time of the call.
-	''' Fixed-title families are stored with IdItem 1 whatever Id was passed. The debit or credit
-	''' label depends on the family and uses this profile's DebitText or CreditText.
+	''' Fixed-title families are stored with IdItem 1 whatever Id was passed, but the deposit amount,
+	''' which keeps its deposit's Id. The debit or credit label depends on the family and uses this
+	''' profile's DebitText or CreditText.
 	''' </summary>
 	Friend Sub RecordMissingAccount(ByVal Category As Support.cEnum.ExCategory, ByVal Family As Support.cEnum.ExFamily,
 	ByVal Id As Integer)
@@ -1274,7 +1275,7 @@ Friend Class ExportProfile
 							mMissingAccount = New clsExMissingAccount(Category, Family, Id, CStr(mCommand.ExecuteScalar), m_DebitText)
 						Case Support.cEnum.ExFamily.Co_DepositAmount
 							mMissingAccount = New clsExMissingAccount(Category, Family,
-							 1, "Deposit Amount", m_CreditText)
+							 Id, "Deposit Amount", m_CreditText)
 						Case Support.cEnum.ExFamily.Co_AccountLine
 							mCommand.CommandText = "SELECT Title FROM aCoDpoLine WHERE Id = " & CStr(Id)
 							mMissingAccount = New clsExMissingAccount(Category, Family, Id, CStr(mCommand.ExecuteScalar), m_CreditText)
