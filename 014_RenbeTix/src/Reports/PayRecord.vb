@@ -652,6 +652,7 @@ Namespace Reports
         ''' Amount is used. A Calculation matching no case keeps its Amount unchanged.
         ''' </summary>
         Private Sub CalculateTax(ByVal tax_Pa As Reports.TaxLine2)
+            Reports.PayCheck._withholdingDate = m_PayDate
             Select Case tax_Pa.Calculation
                 Case RenbeTix.Support.cEnum.TaxCalculation.PctOfAmount, RenbeTix.Support.cEnum.TaxCalculation.PctOfHours
                     Me.ApplyCutoff(tax_Pa)
