@@ -336,7 +336,7 @@ Friend Class EducationTrainingReport
 					elemSection = Document.CreateElement("Page")
 					elemSection.SetAttribute("Number", CStr(intCount))
 					elemSection.AppendChild(elemRow)
-					sngYPos = 110
+					sngYPos = 110 + Layout.BodyHeight
 
 				Else
 					elemSection.AppendChild(elemRow)
