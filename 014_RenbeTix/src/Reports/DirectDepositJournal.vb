@@ -84,7 +84,7 @@ Namespace Reports
                         PageNumber += 1
                         elPage = Document.CreateElement("Page")
                         elPage.SetAttribute("Number", PageNumber)
-                        ' Every page, new or continued, starts its height count at 110.
+                        ' A new page starts its height count at 110.
                         heightUsed = 110
                         PageFree = False
                     End If
@@ -126,7 +126,7 @@ Namespace Reports
                                     elPage = Document.CreateElement("Page")
                                     elPage.SetAttribute("Number", PageNumber)
                                     elPage.AppendChild(elLine)
-                                    heightUsed = 110
+                                    heightUsed = 110 + Layout.BodyHeight
                                 Else
                                     elPage.AppendChild(elLine)
                                 End If
@@ -156,7 +156,7 @@ Namespace Reports
                         elPage = Document.CreateElement("Page")
                         elPage.SetAttribute("Number", PageNumber)
                         elPage.AppendChild(elLine)
-                        heightUsed = 110
+                        heightUsed = 110 + Layout.BodyHeight
                     Else
                         elPage.AppendChild(elLine)
                     End If
