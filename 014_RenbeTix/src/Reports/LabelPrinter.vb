@@ -158,6 +158,7 @@ Namespace Reports
           AppState.Session2.SettingsStore.SaveSetting("Labels", "Start Position", CStr(LabelStartPosition))
         End If
       End If
+      mf_Form.Dispose()
 
     End Sub
   End Class
