@@ -486,6 +486,8 @@ Namespace Reports
             Catch ex As Exception
                 ' Any other failure shows the full exception text.
                 MessageBox.Show(ex.ToString)
+            Finally
+                If sw IsNot Nothing Then sw.Close()
             End Try
 
         End Sub
