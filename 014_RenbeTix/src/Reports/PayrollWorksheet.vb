@@ -375,11 +375,6 @@ Namespace Reports
             LastPage2 = PageNumber
         End Sub
 
-        Private Shared Function EscapeQuotes(ByVal text As String, ByVal quote As String) As String
-            If quote = "" Then Return text
-            Return text.Replace(quote, quote & quote)
-        End Function
-
         ''' <summary>
         ''' Reads the worksheet back from Document, so FillWorksheetPages must run first. File
         ''' options come from cRpFile for this report's Identifier2.
@@ -438,7 +433,7 @@ Namespace Reports
 
                         sw.Write(delim)
                         sw.Write(DoubleQuote)
-                        sw.Write(EscapeQuotes(n1, DoubleQuote))
+                        sw.Write(EscapeField(n1, DoubleQuote))
                         sw.Write(DoubleQuote)
                     Next
 
@@ -454,7 +449,7 @@ Namespace Reports
                     If n1.Length > 0 Then
 
                         sw.Write(DoubleQuote)
-                        sw.Write(EscapeQuotes(np.SelectSingleNode("Name").InnerText.Trim, DoubleQuote))
+                        sw.Write(EscapeField(np.SelectSingleNode("Name").InnerText.Trim, DoubleQuote))
                         sw.Write(DoubleQuote)
 
                         ' loop through columns, adding to file
@@ -462,7 +457,7 @@ Namespace Reports
                         For Each nc In np.SelectNodes("Col")
                             sw.Write(delim)
                             sw.Write(DoubleQuote)
-                            sw.Write(EscapeQuotes(nc.InnerText, DoubleQuote))
+                            sw.Write(EscapeField(nc.InnerText, DoubleQuote))
                             sw.Write(DoubleQuote)
                         Next
 

@@ -38,7 +38,7 @@ Friend MustInherit Class ReportFileExporter : Inherits ReportItemBase
 		LookUpTitle = ReportPrinterBase.ReadDefaultSetting(ud_Ident, "Title", "")
 	End Function
 
-	Private Shared Function EscapeField(ByVal text As String, ByVal quote As String) As String
+	Protected Shared Function EscapeField(ByVal text As String, ByVal quote As String) As String
 		If quote = "" Then Return text
 		Return text.Replace(quote, quote & quote)
 	End Function
