@@ -162,8 +162,8 @@ Namespace Reports
             For i As Integer = 0 To txt.Length - 1
                 If txt.Substring(i, 1) <> "0" Then txt = txt.Remove(0, i) : Exit For
             Next i
-            ' An all-zero amount strips down to ".00", because the "." is the first non-zero
-            ' character, so a leading 0 is put back.
+            ' An amount under a dollar strips down to "." and its cents (".00" when all zero),
+            ' because the "." is the first non-zero character, so a leading 0 is put back.
             If txt.StartsWith(".") Then txt = "0" & txt
             ch.InnerText = txt
             el.AppendChild(ch)
