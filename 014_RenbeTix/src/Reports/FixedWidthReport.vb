@@ -117,7 +117,8 @@ Friend Class FixedWidthReport
         Next
 
 
-        ' All-zero money fields reduce to ".00", which is then shown as "0.00".
+        ' Money fields under a dollar reduce to "." and the cents (".00" when all zero), which
+        ' then get a leading "0", as in "0.00".
         If TempString.StartsWith(".") Then TempString = "0" & TempString
         xeChild.InnerText = TempString
 
