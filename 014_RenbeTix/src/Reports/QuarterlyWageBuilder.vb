@@ -168,7 +168,8 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
         xmlNode = Document.CreateElement("TotWages")
         xmlNode.SetAttribute("Label", "Total Wages:")
         ' Whole dollars are columns 28-36 and cents 37-38, so "000123456" and "78" give
-        ' "123456.78". An all-zero amount strips to ".00" and becomes "0.00".
+        ' "123456.78". An amount under a dollar strips to "." and its cents and gets a leading
+        ' 0, so an all-zero amount becomes "0.00".
         strTemp = strLine.Substring(28, 9) & "." & strLine.Substring(37, 2)
         For nL = 0 To strTemp.Length - 1
             If strTemp.Substring(nL, 1) <> "0" Then
