@@ -114,8 +114,8 @@ Friend Class UiQuarterlyReportBuilder : Inherits MagneticMediaJournalReport
         '-----------------------------------------------
         field = Document.CreateElement("TotWages")
         field.SetAttribute("Label", "Quarterly Wages:")
-        ' Implied decimal with 12 whole digits and 2 cents; leading zeros are trimmed, and an
-        ' all-zero amount prints "0.00".
+        ' Implied decimal with 12 whole digits and 2 cents; leading zeros are trimmed, but an
+        ' amount under a dollar keeps one, so an all-zero amount prints "0.00".
         text = line.Substring(49, 12) & "." & line.Substring(61, 2)
         For i As Integer = 0 To text.Length - 1
             If text.Substring(i, 1) <> "0" Then
