@@ -209,8 +209,8 @@ Namespace Reports
 
             Dim wagesIndex As Integer
             ' Strips leading zeros from the implied-decimal amount. For example, "000012345" & "."
-            ' & "67" gives "12345.67". An all-zero amount stops at the dot and leaves ".00", which
-            ' the next line turns into "0.00".
+            ' & "67" gives "12345.67". An amount under a dollar stops at the dot and leaves, say,
+            ' ".00" or ".50", which the next line turns into "0.00" or "0.50".
             For wagesIndex = 0 To text.Length - 1
                 If text.Substring(wagesIndex, 1) <> "0" Then
                     text = text.Remove(0, wagesIndex)
