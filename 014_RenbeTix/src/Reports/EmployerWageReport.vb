@@ -298,7 +298,7 @@ Namespace Reports
                     Exit For
                 End If
             Next place
-            ' Restores the units digit that the trim removed from a zero amount.
+            ' Restores the units digit that the trim removed from an amount under a dollar.
             If strData.StartsWith(".") Then
                 strData = "0" & strData
             End If
