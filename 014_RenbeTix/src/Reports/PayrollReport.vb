@@ -121,8 +121,8 @@ Namespace Reports
         ''' </summary>
         Private Shared mrw_RowDataAL As New ArrayList()
         ''' <summary>
-        ''' One slot per report item in layout order, sized at the start of each build. They are filled in
-        ''' the overview functions and read when the grand total line is written.
+        ''' One slot per report item in layout order, sized at the start of each build. They are
+        ''' filled in the overview functions and read when the grand total line is written.
         ''' </summary>
         Private Shared mrw_Col_Total As Decimal() = New Decimal(10) {}
 
