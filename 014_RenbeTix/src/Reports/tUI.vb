@@ -287,7 +287,8 @@ Namespace Reports
             Dim strData As String = xmlDoc.SelectSingleNode("//Company/StateAccountUI").InnerText
             strData = strData.Replace(" ", "")
             strData = strData.Replace("-", "")
-            ' Spaces and hyphens are stripped first, then the account is cut or padded to 6 characters.
+            ' Spaces and hyphens are stripped first, then the account is cut or padded to 6
+            ' characters.
             If strData.Trim.Length > 6 Then
                 strData = strData.Substring(0, 6)
             End If
