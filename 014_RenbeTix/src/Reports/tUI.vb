@@ -566,7 +566,7 @@ Namespace Reports
             strData = xmlDoc.SelectSingleNode("//Company/StateAccountUI").InnerText
             strData = strData.Replace(" ", "")
             ' Any account that is not exactly 10 characters after spaces are removed is logged but
-            ' still written.
+            ' still written, cut or padded to its 10 columns.
             If strData.Length = 0 Or strData.Length < 10 Or strData.Length > 10 Then
                 ReportLogger.pvo("  Error: Account Number is missing or invalid.")
             End If
