@@ -268,7 +268,7 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
         text = line.Substring(63, 12) & "." & line.Substring(75, 2)
         ' The loop stops at the first character that is not "0", which may be the inserted point.
         ' An amount under one dollar such as "...0045" gives ".45", and an all-zero amount gives
-        ' ".00", which the next line turns into "0.45" and "0.00".
+        ' ".00"; the line after the loop puts back the leading zero ("0.45", "0.00").
         For i As Integer = 0 To text.Length - 1
             If text.Substring(i, 1) <> "0" Then
                 text = text.Remove(0, i)
