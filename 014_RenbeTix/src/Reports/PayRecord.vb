@@ -514,9 +514,7 @@ Namespace Reports
         Public Sub CalculateTotals(ByVal ab_CalcAmounts As Boolean)
             ' Recomputes gross, tax, net and deposit amounts from the component lines. With
             ' ab_CalcAmounts False the existing component amounts are kept but still rounded.
-            ' d_Hours is a running total over the hourly components visited so far, and
             ' Hours-based tax pots add each hourly component's own hours.
-            Dim d_Hours As Decimal
 
             ' initialize
             For Each tax As Reports.TaxLine2 In m_Taxes
@@ -534,7 +532,6 @@ Namespace Reports
                 Select Case cmp.Calculation
                     Case RenbeTix.Support.cEnum.CmpCalculation.Hourly
                         If ab_CalcAmounts Then cmp.Amount = cmp.Hours * cmp.Rate
-                        d_Hours += cmp.Hours
                         m_Hours += cmp.Hours
                     Case RenbeTix.Support.cEnum.CmpCalculation.Piece
                         If ab_CalcAmounts Then cmp.Amount = cmp.Hours * cmp.Rate
