@@ -96,7 +96,7 @@ Friend Class StateWageListReport
           AppState.MainForm.ProgressStart("Generating Form 941:", aobjCoIds.GetUpperBound(0))
           For l_lastsuppressid = 1 To aobjCoIds.GetUpperBound(0)
               AppState.MainForm.ProgressUpdate(l_lastsuppressid, "")
-              ' A company that fails to open is skipped, and its employees are left off the list.
+              ' A company that fails to open is named in a warning, and its employees are left off the list.
               Select Case RenbeTix.clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.CreateCoConsolidation, aobjCoIds(l_lastsuppressid), "")
                   Case RenbeTix.Support.cEnum.OpenCoResults.OpenSuccessfullyForRead, RenbeTix.Support.cEnum.OpenCoResults.OpenSuccessfullyForWrite
                       outclient = New UnemploymentWageListReport(State2)
