@@ -151,7 +151,7 @@ Friend Class EmployeeRecordExporter2
             End If
         Next
 
-        ' An all-zero amount strips down to ".00", so a leading zero is put back.
+        ' An amount under a dollar strips down to ".50" or ".00", so a leading zero is put back.
         If fieldValue.StartsWith(".") Then
             fieldValue = "0" & fieldValue
         End If
@@ -424,7 +424,7 @@ Friend Class MixedRecordExporter
                 Exit For
             End If
         Next
-        ' An all-zero amount strips to ".00", so a leading zero is put back.
+        ' An amount under a dollar strips to ".50" or ".00", so a leading zero is put back.
         If fieldValue.StartsWith(".") Then
             fieldValue = "0" & fieldValue
         End If
