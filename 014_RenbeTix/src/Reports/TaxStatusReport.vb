@@ -604,10 +604,10 @@ Friend Class TaxStatusReport
                 fswExport.Write(Quote)
                 fswExport.WriteLine("")
             Next
+        Finally
             '
             '   Close the file
             '
-        Finally
             fswExport.Close()
         End Try
         '
