@@ -112,6 +112,7 @@ Namespace Reports
       oCmd.CommandText = "SELECT * FROM aCoLv WHERE SAnchor = ?"
       oCmd.Parameters.AddWithValue("@SAnchor", If(as_SAnchor, ""))
       Dim oDr As OleDb.OleDbDataReader = oCmd.ExecuteReader
+
       Try
         oDr.Read()
         mIdCoLv = oDr("Id")
@@ -126,7 +127,6 @@ Namespace Reports
         mMaxBalance = -1
         mMaxCarryOver = -1
         mAccrueDate = #1/1/1753# 'default date
-
       Finally
         oDr.Close()
       End Try
