@@ -41,8 +41,9 @@ Partial Friend Class PayCheck
         Adapt.Fill(Tb)
 
         ' Verified and VoidVerified checks are not overwritten in place. The stored row gets its
-        ' new status and switch bit here, and then the ids are cleared so the rest of Save inserts
-        ' a new aPy row and new child rows. Tb.Rows(0) requires the check to exist already.
+        ' new status and switch bit (a void also its check number) here, and then the ids are
+        ' cleared so the rest of Save inserts a new aPy row and new child rows. Tb.Rows(0) requires
+        ' the check to exist already.
         If _status = cEnum.Status.Verified Or _status = cEnum.Status.VoidVerified Then
             Rw = Tb.Rows(0)
             'If the last operation was a verification or VoidVerification
