@@ -333,7 +333,7 @@ Namespace Reports
             Exit For
          End If
       Next
-      ' With all digits zero, stripping stops at the point and leaves ".00".
+      ' With no dollar digit left, stripping stops at the point (".00", ".50"); a zero is put before it.
       If sWages.StartsWith(".") Then sWages = "0" & sWages
       oElem.InnerText = sWages
 
