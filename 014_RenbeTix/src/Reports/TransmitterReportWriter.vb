@@ -252,8 +252,8 @@ Friend Class TransmitterReportWriter
         objData.SetAttribute("Label", "Gross Wages:")
         ' Twelve whole digits and two cents digits become a decimal string with leading zeros
         ' dropped, so 000000012345 and 67 give 12345.67. An all-zero amount strips down to .00,
-        ' which the next line turns into 0.00. Other amounts under one keep their leading point,
-        ' e.g. .05.
+        ' which the next line turns into 0.00. Other amounts under one get their leading zero too,
+        ' e.g. 0.05.
         sTemp = lrec.Substring(63, 12) & "." & lrec.Substring(75, 2)
         For PaddedLeft = 0 To sTemp.Length - 1
             If sTemp.Substring(PaddedLeft, 1) <> "0" Then
