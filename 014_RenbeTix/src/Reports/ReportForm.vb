@@ -60,16 +60,7 @@ Namespace Reports
             Me.ReportTitle = GetReportTitle2(vIdRp)
             Me.HasData2 = True
             Me.Identifier2 = vIdRp
-            ' Employee reports need only HumanResources. Every other identifier, the 1099 reports
-            ' among them, tests the sum of HumanResources, PayrollProcessing and ReportsOnly.
-            Select Case Me.Identifier2
-                Case RpIdentifier.RpCM_PreDefined1, RpIdentifier.RpCM_PreDefined2, RpIdentifier.RpCM_PreDefined3, _
-                        RpIdentifier.rpCM_UserDefined1, RpIdentifier.rpCM_UserDefined2, RpIdentifier.rpCM_UserDefined3, _
-                        RpIdentifier.rpCM_UserDefined4, RpIdentifier.rpCM_UserDefined5, RpIdentifier.rpCM_UserDefined6
-                    mPermission = UserPermission.HumanResources
-                Case Else
-                    mPermission = CType(UserPermission.HumanResources + UserPermission.PayrollProcessing + UserPermission.ReportsOnly, UserPermission)
-            End Select
+            mPermission = PermissionFor(Me.Identifier2)
             ' CanChangeLayout also gates running: RunReport and RunReportForRange build data only
             ' when it is True.
             Me.CanChangeLayout = AppState.Session2.Permissions.Checked(mPermission)
@@ -143,13 +134,19 @@ Namespace Reports
         End Function
 
         Public Shared Function IsPermitted(ByVal vIdRp As RpIdentifier) As Boolean
+            IsPermitted = AppState.Session2.Permissions.Checked(PermissionFor(vIdRp))
+        End Function
+
+        ' Employee reports need only HumanResources. Every other identifier, the 1099 reports
+        ' among them, tests the sum of HumanResources, PayrollProcessing and ReportsOnly.
+        Private Shared Function PermissionFor(ByVal vIdRp As RpIdentifier) As UserPermission
             Select Case vIdRp
                 Case RpIdentifier.RpCM_PreDefined1, RpIdentifier.RpCM_PreDefined2, RpIdentifier.RpCM_PreDefined3, _
                         RpIdentifier.rpCM_UserDefined1, RpIdentifier.rpCM_UserDefined2, RpIdentifier.rpCM_UserDefined3, _
                         RpIdentifier.rpCM_UserDefined4, RpIdentifier.rpCM_UserDefined5, RpIdentifier.rpCM_UserDefined6
-                    IsPermitted = AppState.Session2.Permissions.Checked(UserPermission.HumanResources)
+                    Return UserPermission.HumanResources
                 Case Else
-                    IsPermitted = AppState.Session2.Permissions.Checked(CType(UserPermission.HumanResources + UserPermission.PayrollProcessing + UserPermission.ReportsOnly, UserPermission))
+                    Return CType(UserPermission.HumanResources + UserPermission.PayrollProcessing + UserPermission.ReportsOnly, UserPermission)
             End Select
         End Function
 
