@@ -1194,7 +1194,7 @@ Friend Class ExportProfile
 	''' <summary>
 	''' Adds one entry per distinct Category, Family and item id; a repeat call returns without
 	''' touching the database. Titles are read from the item's table at the time of the call.
-	''' Fixed-title families are stored with IdItem 1 whatever Id was passed, but the deposit amount,
+	''' Fixed-title families are stored with IdItem 1 whatever Id was passed, except the deposit amount,
 	''' which keeps its deposit's Id. The debit or credit label depends on the family and uses this
 	''' profile's DebitText or CreditText.
 	''' </summary>
