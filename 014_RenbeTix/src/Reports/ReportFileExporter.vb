@@ -54,7 +54,7 @@ Friend MustInherit Class ReportFileExporter : Inherits ReportItemBase
 
 		Dim fileOptions As New RenbeTix.cRpFile(Me.Identifier2)
 
-		Dim writer As System.IO.StreamWriter
+		Dim writer As System.IO.StreamWriter = Nothing
 		Dim delimiter As String
 		Dim quote As String
 
