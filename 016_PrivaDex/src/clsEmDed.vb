@@ -52,27 +52,30 @@ Class clsEmDed
         cmdTemp.Connection = go_Company.Connection
         cmdTemp.CommandText = "SELECT * FROM aCoDed WHERE Id =" & mnIdCoDed
         rdrTemp = cmdTemp.ExecuteReader
-        ' If IdCoDed has no row, the field reads below throw.
-        rdrTemp.Read()
-        msTitle = CType(rdrTemp("Title"), System.String)
-        msAbbreviation = CType(rdrTemp("Abbreviation"), System.String)
-        mnAnchor = CType(rdrTemp("Anchor"), DedAnchor)
-        mnIdHook = CType(rdrTemp("IdHook"), System.Int32)
-        msTaxState = CType(rdrTemp("TaxState"), System.String)
-        msTaxDed = CType(rdrTemp("TaxDed"), TaxDed)
-        mnIdHold = CType(rdrTemp("ReportCode"), System.Int32)
-        mnListPosition = CType(rdrTemp("ListPosition"), System.Int32)
-        msFlags = CType(rdrTemp("Flags"), System.String)
-        msCalculation = CType(rdrTemp("Calculation"), DedCalculation)
-        mdeRate = CType(rdrTemp("Rate0"), System.Decimal)
-        mdeBasis = CType(rdrTemp("Basis"), System.Decimal)
-        mnMaritalStatus = 0
-        mnExemptionsA = 0
-        mnExemptionsB = 0
-        mbUseCutoff = False
-        mbCarryForward = False
-        mdeCutoff = 0
-        rdrTemp.Close()
+        Try
+            ' If IdCoDed has no row, the field reads below throw.
+            rdrTemp.Read()
+            msTitle = CType(rdrTemp("Title"), System.String)
+            msAbbreviation = CType(rdrTemp("Abbreviation"), System.String)
+            mnAnchor = CType(rdrTemp("Anchor"), DedAnchor)
+            mnIdHook = CType(rdrTemp("IdHook"), System.Int32)
+            msTaxState = CType(rdrTemp("TaxState"), System.String)
+            msTaxDed = CType(rdrTemp("TaxDed"), TaxDed)
+            mnIdHold = CType(rdrTemp("ReportCode"), System.Int32)
+            mnListPosition = CType(rdrTemp("ListPosition"), System.Int32)
+            msFlags = CType(rdrTemp("Flags"), System.String)
+            msCalculation = CType(rdrTemp("Calculation"), DedCalculation)
+            mdeRate = CType(rdrTemp("Rate0"), System.Decimal)
+            mdeBasis = CType(rdrTemp("Basis"), System.Decimal)
+            mnMaritalStatus = 0
+            mnExemptionsA = 0
+            mnExemptionsB = 0
+            mbUseCutoff = False
+            mbCarryForward = False
+            mdeCutoff = 0
+        Finally
+            rdrTemp.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Loads a stored employee deduction. Status is not a column read here, so a loaded deduction
@@ -86,39 +89,45 @@ Class clsEmDed
         cmdTemp.Connection = go_Company.Connection
         cmdTemp.CommandText = "SELECT * FROM aEmDed WHERE Id =" & ai_Id
         rdrTemp = cmdTemp.ExecuteReader
-        rdrTemp.Read()
-        mnId = ai_Id
-        msStatus = Status.Active
-        mnIdEm = CType(rdrTemp("IdEm"), System.Int32)
-        mnIdCoDed = CType(rdrTemp("IdCoDed"), System.Int32)
-        ' Flags, Calculation, Rate and Basis are taken from aEmDed, not from aCoDed. The
-        ' employee's own values therefore win over the definition's defaults.
-        msFlags = CType(rdrTemp("Flags"), System.String)
-        msCalculation = CType(rdrTemp("Calculation"), DedCalculation)
-        mdeRate = CType(rdrTemp("Rate"), System.Decimal)
-        mdeBasis = CType(rdrTemp("Basis"), System.Decimal)
-        mnMaritalStatus = CType(rdrTemp("MaritalStatus"), System.Int32)
-        mnExemptionsA = CType(rdrTemp("ExemptionsA"), System.Int32)
-        mnExemptionsB = CType(rdrTemp("ExemptionsB"), System.Int32)
-        mbUseCutoff = CType(rdrTemp("UseCutoff"), System.Boolean)
-        mbCarryForward = CType(rdrTemp("CarryForward"), System.Boolean)
-        mdeCutoff = CType(rdrTemp("Cutoff"), System.Decimal)
-        ' The reader must be closed before the same command runs a second reader. A connection
-        ' allows only one open data reader at a time.
-        rdrTemp.Close()
+        Try
+            rdrTemp.Read()
+            mnId = ai_Id
+            msStatus = Status.Active
+            mnIdEm = CType(rdrTemp("IdEm"), System.Int32)
+            mnIdCoDed = CType(rdrTemp("IdCoDed"), System.Int32)
+            ' Flags, Calculation, Rate and Basis are taken from aEmDed, not from aCoDed. The
+            ' employee's own values therefore win over the definition's defaults.
+            msFlags = CType(rdrTemp("Flags"), System.String)
+            msCalculation = CType(rdrTemp("Calculation"), DedCalculation)
+            mdeRate = CType(rdrTemp("Rate"), System.Decimal)
+            mdeBasis = CType(rdrTemp("Basis"), System.Decimal)
+            mnMaritalStatus = CType(rdrTemp("MaritalStatus"), System.Int32)
+            mnExemptionsA = CType(rdrTemp("ExemptionsA"), System.Int32)
+            mnExemptionsB = CType(rdrTemp("ExemptionsB"), System.Int32)
+            mbUseCutoff = CType(rdrTemp("UseCutoff"), System.Boolean)
+            mbCarryForward = CType(rdrTemp("CarryForward"), System.Boolean)
+            mdeCutoff = CType(rdrTemp("Cutoff"), System.Decimal)
+        Finally
+            ' The reader must be closed before the same command runs a second reader. A connection
+            ' allows only one open data reader at a time.
+            rdrTemp.Close()
+        End Try
         ' GET THE CODED DEDUCTION
         cmdTemp.CommandText = "SELECT * FROM aCoDed WHERE Id =" & mnIdCoDed
         rdrTemp = cmdTemp.ExecuteReader
-        rdrTemp.Read()
-        msTitle = CType(rdrTemp("Title"), System.String)
-        msAbbreviation = CType(rdrTemp("Abbreviation"), System.String)
-        mnAnchor = CType(rdrTemp("Anchor"), DedAnchor)
-        mnIdHook = CType(rdrTemp("IdHook"), System.Int32)
-        msTaxState = CType(rdrTemp("TaxState"), System.String)
-        msTaxDed = CType(rdrTemp("TaxDed"), TaxDed)
-        mnIdHold = CType(rdrTemp("Reportcode"), System.Int32)
-        mnListPosition = CType(rdrTemp("ListPosition"), System.Int32)
-        rdrTemp.Close()
+        Try
+            rdrTemp.Read()
+            msTitle = CType(rdrTemp("Title"), System.String)
+            msAbbreviation = CType(rdrTemp("Abbreviation"), System.String)
+            mnAnchor = CType(rdrTemp("Anchor"), DedAnchor)
+            mnIdHook = CType(rdrTemp("IdHook"), System.Int32)
+            msTaxState = CType(rdrTemp("TaxState"), System.String)
+            msTaxDed = CType(rdrTemp("TaxDed"), TaxDed)
+            mnIdHold = CType(rdrTemp("Reportcode"), System.Int32)
+            mnListPosition = CType(rdrTemp("ListPosition"), System.Int32)
+        Finally
+            rdrTemp.Close()
+        End Try
     End Sub
     Public Sub Save()
         Dim cmd As OleDb.OleDbCommand
