@@ -30,21 +30,23 @@ Imports PrivaDex.RenbeTix.Support
       oCmd.CommandText = "SELECT * FROM aCoLv WHERE Id =" & mIdCoLv
       Dim oDr As OleDb.OleDbDataReader = oCmd.ExecuteReader
 
-      oDr.Read()
-      mTitle = oDr("Title")
-      mAbbreviation = oDr("Abbreviation")
-      mListPosition = oDr("ListPosition")
-      mAnchor = oDr("Anchor")
-      mCalculation = oDr("EarnCalculation")
+      Try
+        oDr.Read()
+        mTitle = oDr("Title")
+        mAbbreviation = oDr("Abbreviation")
+        mListPosition = oDr("ListPosition")
+        mAnchor = oDr("Anchor")
+        mCalculation = oDr("EarnCalculation")
 
-      mBeginningBalance = 0D
-      mRate = 0D
-      mMaxBalance = -1
-      mMaxCarryOver = -1
-      ' VB date literals are read as month/day/year regardless of the current culture.
-      mAccrueDate = #1/1/1753# 'default date
-
-      oDr.Close()
+        mBeginningBalance = 0D
+        mRate = 0D
+        mMaxBalance = -1
+        mMaxCarryOver = -1
+        ' VB date literals are read as month/day/year regardless of the current culture.
+        mAccrueDate = #1/1/1753# 'default date
+      Finally
+        oDr.Close()
+      End Try
     End Sub
 
     ''' <summary>
@@ -59,34 +61,38 @@ Imports PrivaDex.RenbeTix.Support
       oCmd.CommandText = "SELECT * FROM aEmLv WHERE Id =" & ai_Id
       Dim oDr As OleDb.OleDbDataReader = oCmd.ExecuteReader
 
-      oDr.Read()
-      mId = ai_Id
-      mStatus = oDr("Status")
-      mIdEm = oDr("IdEm")
-      mIdCoLv = oDr("IdCoLv")
-      mUseOrLoseAdjustment = oDr("UseOrLoseAdjustment")
+      Try
+        oDr.Read()
+        mId = ai_Id
+        mStatus = oDr("Status")
+        mIdEm = oDr("IdEm")
+        mIdCoLv = oDr("IdCoLv")
+        mUseOrLoseAdjustment = oDr("UseOrLoseAdjustment")
 
-      mBeginningBalance = CDec(oDr("BeginningBalance"))
-      mRate = CDec(oDr("Rate"))
-      mMaxBalance = CDec(oDr("MaxBalance"))
-      mMaxCarryOver = CDec(oDr("MaxCarryOver"))
-      mAccrueDate = CDate(oDr("AccrueDate"))
-
-      ' The connection stays busy while a reader is open, so this one must be closed before the
-      ' next query.
-      oDr.Close()
+        mBeginningBalance = CDec(oDr("BeginningBalance"))
+        mRate = CDec(oDr("Rate"))
+        mMaxBalance = CDec(oDr("MaxBalance"))
+        mMaxCarryOver = CDec(oDr("MaxCarryOver"))
+        mAccrueDate = CDate(oDr("AccrueDate"))
+      Finally
+        ' The connection stays busy while a reader is open, so this one must be closed before the
+        ' next query.
+        oDr.Close()
+      End Try
 
       oCmd.CommandText = "SELECT * FROM aCoLv WHERE Id =" & mIdCoLv
       oDr = oCmd.ExecuteReader
 
-      oDr.Read()
-      mTitle = oDr("Title")
-      mAbbreviation = oDr("Abbreviation")
-      mAnchor = oDr("Anchor")
-      mCalculation = oDr("EarnCalculation")
-      mListPosition = oDr("ListPosition")
-
-      oDr.Close()
+      Try
+        oDr.Read()
+        mTitle = oDr("Title")
+        mAbbreviation = oDr("Abbreviation")
+        mAnchor = oDr("Anchor")
+        mCalculation = oDr("EarnCalculation")
+        mListPosition = oDr("ListPosition")
+      Finally
+        oDr.Close()
+      End Try
     End Sub
 
     ''' <summary>
@@ -108,21 +114,23 @@ Imports PrivaDex.RenbeTix.Support
       oCmd.Parameters.AddWithValue("@SAnchor", If(as_SAnchor, ""))
       Dim oDr As OleDb.OleDbDataReader = oCmd.ExecuteReader
 
-      oDr.Read()
-      mIdCoLv = oDr("Id")
-      mTitle = oDr("Title")
-      mAbbreviation = oDr("Abbreviation")
-      mListPosition = oDr("ListPosition")
-      mAnchor = CType(oDr("Anchor"), Support.cEnum.LvAnchor)
-      mCalculation = CType(oDr("EarnCalculation"), Support.cEnum.LvEarnCalculation)
+      Try
+        oDr.Read()
+        mIdCoLv = oDr("Id")
+        mTitle = oDr("Title")
+        mAbbreviation = oDr("Abbreviation")
+        mListPosition = oDr("ListPosition")
+        mAnchor = CType(oDr("Anchor"), Support.cEnum.LvAnchor)
+        mCalculation = CType(oDr("EarnCalculation"), Support.cEnum.LvEarnCalculation)
 
-      mBeginningBalance = 0D
-      mRate = 0D
-      mMaxBalance = -1
-      mMaxCarryOver = -1
-      mAccrueDate = #1/1/1753# 'default date
-
-      oDr.Close()
+        mBeginningBalance = 0D
+        mRate = 0D
+        mMaxBalance = -1
+        mMaxCarryOver = -1
+        mAccrueDate = #1/1/1753# 'default date
+      Finally
+        oDr.Close()
+      End Try
     End Sub
 
     ''' <summary>
