@@ -51,41 +51,46 @@ Imports PrivaDex.RenbeTix
             SqlCmd.CommandText = "SELECT * FROM aRcTax WHERE Id =" & ai_Id
 
             SqlRead = SqlCmd.ExecuteReader
-            SqlRead.Read()
+            Try
+                SqlRead.Read()
 
-            mi_Id = ai_Id
-            mi_Status = Support.cEnum.Status.Active
-            mi_IdRc = SqlRead("IdRc")
-            mi_IdCoTax = SqlRead("IdCoTax")
-            mi_Calculation = SqlRead("Calculation")
-            mc_Rate = SqlRead("Rate")
-            mc_Basis = SqlRead("Basis")
-            mi_MaritalStatus = SqlRead("MaritalStatus")
-            mi_ExemptionsA = SqlRead("ExemptionsA")
-            mi_ExemptionsB = SqlRead("ExemptionsB")
-            mb_UseCutoff = SqlRead("UseCutoff")
-            mb_CarryForward = SqlRead("CarryForward")
-            mc_Cutoff = SqlRead("Cutoff")
-            SqlRead.Close()
+                mi_Id = ai_Id
+                mi_Status = Support.cEnum.Status.Active
+                mi_IdRc = SqlRead("IdRc")
+                mi_IdCoTax = SqlRead("IdCoTax")
+                mi_Calculation = SqlRead("Calculation")
+                mc_Rate = SqlRead("Rate")
+                mc_Basis = SqlRead("Basis")
+                mi_MaritalStatus = SqlRead("MaritalStatus")
+                mi_ExemptionsA = SqlRead("ExemptionsA")
+                mi_ExemptionsB = SqlRead("ExemptionsB")
+                mb_UseCutoff = SqlRead("UseCutoff")
+                mb_CarryForward = SqlRead("CarryForward")
+                mc_Cutoff = SqlRead("Cutoff")
+            Finally
+                SqlRead.Close()
+            End Try
 
             ' The first reader is closed before this because an OleDb connection carries only one
             ' open reader at a time.
             SqlCmd.CommandText = "SELECT * FROM aCoTax WHERE Id =" & mi_IdCoTax
 
             SqlRead = SqlCmd.ExecuteReader
-            SqlRead.Read()
+            Try
+                SqlRead.Read()
 
-            ms_Title = SqlRead("Title")
-            ms_Abbreviation = SqlRead("Abbreviation")
-            mi_Anchor = SqlRead("Anchor")
-            ms_TaxState = SqlRead("TaxState")
-            mi_TaxDed = SqlRead("TaxDed")
-            ' The reader's name lookup falls back to a case-insensitive match, so "Reportcode"
-            ' finds the ReportCode column.
-            mi_ReportCode = SqlRead("Reportcode")
-            mi_ListPosition = SqlRead("ListPosition")
-
-            SqlRead.Close()
+                ms_Title = SqlRead("Title")
+                ms_Abbreviation = SqlRead("Abbreviation")
+                mi_Anchor = SqlRead("Anchor")
+                ms_TaxState = SqlRead("TaxState")
+                mi_TaxDed = SqlRead("TaxDed")
+                ' The reader's name lookup falls back to a case-insensitive match, so "Reportcode"
+                ' finds the ReportCode column.
+                mi_ReportCode = SqlRead("Reportcode")
+                mi_ListPosition = SqlRead("ListPosition")
+            Finally
+                SqlRead.Close()
+            End Try
 
         End Sub
 
