@@ -45,16 +45,19 @@ Imports PrivaDex.RenbeTix
             SqlCmd.CommandText = "SELECT * FROM aCoCmp WHERE Id = " & mi_IdCoCmp
 
             SqlRead = SqlCmd.ExecuteReader()
-            SqlRead.Read()
-            ms_Title = SqlRead("Title")
-            ms_Abbreviation = SqlRead("Abbreviation")
-            mi_Anchor = SqlRead("Anchor")
-            mi_ListPosition = SqlRead("ListPosition")
-            ms_Flags = SqlRead("Flags")
-            mi_Calculation = SqlRead("Calculation")
-            mc_Rate = SqlRead("Rate")
-            mc_Basis = SqlRead("Basis")
-            SqlRead.Close()
+            Try
+                SqlRead.Read()
+                ms_Title = SqlRead("Title")
+                ms_Abbreviation = SqlRead("Abbreviation")
+                mi_Anchor = SqlRead("Anchor")
+                mi_ListPosition = SqlRead("ListPosition")
+                ms_Flags = SqlRead("Flags")
+                mi_Calculation = SqlRead("Calculation")
+                mc_Rate = SqlRead("Rate")
+                mc_Basis = SqlRead("Basis")
+            Finally
+                SqlRead.Close()
+            End Try
 
         End Sub
 
@@ -72,27 +75,33 @@ Imports PrivaDex.RenbeTix
             SqlCmd.CommandText = "SELECT * FROM aRcCmp WHERE Id = " & ai_Id
 
             SqlRead = SqlCmd.ExecuteReader()
-            SqlRead.Read()
-            mi_Id = ai_Id
-            mi_Status = Support.cEnum.Status.Active
-            mi_IdRc = SqlRead("IdRc")
-            mi_IdCoCmp = SqlRead("IdCoCmp")
-            ms_Flags = SqlRead("Flags")
-            mi_Calculation = SqlRead("Calculation")
-            mc_Rate = SqlRead("Rate")
-            mc_Basis = SqlRead("Basis")
-            SqlRead.Close()
+            Try
+                SqlRead.Read()
+                mi_Id = ai_Id
+                mi_Status = Support.cEnum.Status.Active
+                mi_IdRc = SqlRead("IdRc")
+                mi_IdCoCmp = SqlRead("IdCoCmp")
+                ms_Flags = SqlRead("Flags")
+                mi_Calculation = SqlRead("Calculation")
+                mc_Rate = SqlRead("Rate")
+                mc_Basis = SqlRead("Basis")
+            Finally
+                SqlRead.Close()
+            End Try
 
             ' The first reader is closed before this query because an OleDb connection carries
             ' only one open reader at a time.
             SqlCmd.CommandText = "SELECT * FROM aCoCmp WHERE Id = " & mi_IdCoCmp
             SqlRead = SqlCmd.ExecuteReader()
-            SqlRead.Read()
+            Try
+                SqlRead.Read()
 
-            ms_Title = SqlRead("Title")
-            ms_Abbreviation = SqlRead("Abbreviation")
-            mi_ListPosition = SqlRead("ListPosition")
-            SqlRead.Close()
+                ms_Title = SqlRead("Title")
+                ms_Abbreviation = SqlRead("Abbreviation")
+                mi_ListPosition = SqlRead("ListPosition")
+            Finally
+                SqlRead.Close()
+            End Try
 
         End Sub
 
