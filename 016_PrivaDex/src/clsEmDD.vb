@@ -43,18 +43,21 @@ Class clsEmDD
         cmdToCNN.Connection = go_Company.Connection
         cmdToCNN.CommandText = "SELECT * FROM aEmDD WHERE Id = " & ai_Id
         rdr = cmdToCNN.ExecuteReader
-        rdr.Read()
-        mnId = ai_Id
-        mnIdEm = CType(rdr("IdEm"), System.Int32)
-        msStatus = CType(rdr("Status"), Status)
-        mnListPosition = CType(rdr("ListPosition"), System.Int32)
-        msBankACH = CType(rdr("BankACH"), System.String)
-        msAccount = CType(rdr("Account"), System.String)
-        msCalculation = CType(rdr("Calculation"), DDCalculation)
-        mdeRate = CType(rdr("Rate"), System.Decimal)
-        mbIsActive = CType(rdr("IsActive"), System.Boolean)
-        msTransactionCode = CType(rdr("TransactionCode"), DDTransactionCode)
-        rdr.Close()
+        Try
+            rdr.Read()
+            mnId = ai_Id
+            mnIdEm = CType(rdr("IdEm"), System.Int32)
+            msStatus = CType(rdr("Status"), Status)
+            mnListPosition = CType(rdr("ListPosition"), System.Int32)
+            msBankACH = CType(rdr("BankACH"), System.String)
+            msAccount = CType(rdr("Account"), System.String)
+            msCalculation = CType(rdr("Calculation"), DDCalculation)
+            mdeRate = CType(rdr("Rate"), System.Decimal)
+            mbIsActive = CType(rdr("IsActive"), System.Boolean)
+            msTransactionCode = CType(rdr("TransactionCode"), DDTransactionCode)
+        Finally
+            rdr.Close()
+        End Try
     End Sub
     Public Sub Save()
         Dim cmd As OleDb.OleDbCommand
