@@ -46,18 +46,21 @@ Friend Class clsEmEd
         cmd.Connection = go_Company.Connection
         cmd.CommandText = "SELECT * FROM aEmEd WHERE Id = " & ai_Id
         rdr = cmd.ExecuteReader
-        rdr.Read()
-        mnId = ai_Id
-        mnIdEm = CType(rdr("IdEm"), System.Int32)
-        msStatus = CType(rdr("Status"), Status)
-        mnListPosition = CType(rdr("ListPosition"), System.Int32)
-        msCourse = CType(rdr("Course"), System.String)
-        mdDateStart = CType(rdr("DateStart"), Date)
-        mdDateComplete = CType(rdr("DateComplete"), Date)
-        mbDoesExpire = CType(rdr("DoesExpire"), System.Boolean)
-        mdDateExpire = CType(rdr("DateExpire"), Date)
-        mbStopPay = CType(rdr("StopPay"), System.Boolean)
-        rdr.Close()
+        Try
+            rdr.Read()
+            mnId = ai_Id
+            mnIdEm = CType(rdr("IdEm"), System.Int32)
+            msStatus = CType(rdr("Status"), Status)
+            mnListPosition = CType(rdr("ListPosition"), System.Int32)
+            msCourse = CType(rdr("Course"), System.String)
+            mdDateStart = CType(rdr("DateStart"), Date)
+            mdDateComplete = CType(rdr("DateComplete"), Date)
+            mbDoesExpire = CType(rdr("DoesExpire"), System.Boolean)
+            mdDateExpire = CType(rdr("DateExpire"), Date)
+            mbStopPay = CType(rdr("StopPay"), System.Boolean)
+        Finally
+            rdr.Close()
+        End Try
     End Sub
     Public Sub Save()
         Dim cmd As OleDb.OleDbCommand
