@@ -61,22 +61,25 @@ Imports PrivaDex.RenbeTix
             SqlCmd.CommandText = "SELECT * FROM aRcDD WHERE Id = " & ai_Id
 
             SqlRead = SqlCmd.ExecuteReader
-            SqlRead.Read()
+            Try
+                SqlRead.Read()
 
-            mi_Id = ai_Id
-            mi_IdRc = SqlRead("IdRc")
-            ' Save acts only on Active or Deleted, so a row loaded with any other stored status is not
-            ' written back.
-            mi_Status = SqlRead("Status")
-            mi_ListPosition = SqlRead("ListPosition")
-            ms_BankACH = SqlRead("BankACH")
-            ms_Account = SqlRead("Account")
-            mi_Calculation = SqlRead("Calculation")
-            mc_Rate = SqlRead("Rate")
-            mb_IsActive = SqlRead("IsActive")
-            mi_TransactionCode = SqlRead("TransactionCode")
+                mi_Id = ai_Id
+                mi_IdRc = SqlRead("IdRc")
+                ' Save acts only on Active or Deleted, so a row loaded with any other stored status is not
+                ' written back.
+                mi_Status = SqlRead("Status")
+                mi_ListPosition = SqlRead("ListPosition")
+                ms_BankACH = SqlRead("BankACH")
+                ms_Account = SqlRead("Account")
+                mi_Calculation = SqlRead("Calculation")
+                mc_Rate = SqlRead("Rate")
+                mb_IsActive = SqlRead("IsActive")
+                mi_TransactionCode = SqlRead("TransactionCode")
 
-            SqlRead.Close()
+            Finally
+                SqlRead.Close()
+            End Try
 
         End Sub
 
