@@ -24,7 +24,11 @@ Imports PrivaDex.RenbeTix.Support
 
         'go level by level in order to check a parent made a circular reference
         If iIdCoIncShift <> 0 Then
+          Dim iSteps As Integer = 0
           Do
+            'a chain that has not come back within Count steps loops among other items
+            iSteps += 1
+            If iSteps > Me.Count Then Exit Do
             Dim iIdCoIncShiftNew As Integer = 0
             For Each oEmIncX As clsEmInc In Me
               If oEmIncX.IdCoInc = iIdCoIncShift Then
