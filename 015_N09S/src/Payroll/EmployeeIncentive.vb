@@ -28,20 +28,22 @@ Namespace Reports
       oCmd.CommandText = "SELECT * FROM aCoInc WHERE Id =" & mIdCoInc
       Dim oDr As OleDb.OleDbDataReader = oCmd.ExecuteReader
 
-      oDr.Read()
-      mTitle = oDr("Title")
-      mAbbreviation = oDr("Abbreviation")
-      mAnchor = oDr("Anchor")
-      mReportcode = oDr("ReportCode")
-      mListPosition = oDr("ListPosition")
-      mFlags = oDr("Flags")
-      mCalculation = oDr("Calculation")
-      mRate = oDr("Rate")
-      mBasis = oDr("Basis")
-
-      ' An open reader keeps the connection busy, so it must be closed before the connection is
-      ' used again.
-      oDr.Close()
+      Try
+        oDr.Read()
+        mTitle = oDr("Title")
+        mAbbreviation = oDr("Abbreviation")
+        mAnchor = oDr("Anchor")
+        mReportcode = oDr("ReportCode")
+        mListPosition = oDr("ListPosition")
+        mFlags = oDr("Flags")
+        mCalculation = oDr("Calculation")
+        mRate = oDr("Rate")
+        mBasis = oDr("Basis")
+      Finally
+        ' An open reader keeps the connection busy, so it must be closed before the connection is
+        ' used again.
+        oDr.Close()
+      End Try
 
       mShiftIdCoInc = 0
       mShiftRate = 0
@@ -56,48 +58,51 @@ Namespace Reports
       oCmd.CommandText = "SELECT * FROM aEmInc WHERE Id =" & ai_Id
       Dim oDr As OleDb.OleDbDataReader = oCmd.ExecuteReader
 
-      oDr.Read()
-      mId = ai_Id
-      mStatus = Support.cEnum.Status.Ok
-      mIdEm = oDr("IdEm")
-      mIdCoInc = oDr("IdCoInc")
-      mFlags = oDr("Flags")
-      mCalculation = oDr("Calculation")
-      mRate = oDr("Rate")
-      mBasis = oDr("Basis")
-      ' Shift columns are DBNull for items without a link, and assigning DBNull directly to these
-      ' fields would throw.
-      If IsDBNull(oDr("ShiftIdCoInc")) Then
-        mShiftIdCoInc = 0
-      Else
-        mShiftIdCoInc = CInt(oDr("ShiftIdCoInc"))
-      End If
-      If IsDBNull(oDr("ShiftRate")) Then
-        mShiftRate = 0
-      Else
-        mShiftRate = CDec(oDr("ShiftRate"))
-      End If
-      If IsDBNull(oDr("ShiftMethod")) Then
-        mShiftMethod = Support.cEnum.ShiftMethod.Percent
-      Else
-        mShiftMethod = oDr("ShiftMethod")
-      End If
-
-
-      ' The second query reuses this command and connection, so this reader must be closed first.
-      oDr.Close()
+      Try
+        oDr.Read()
+        mId = ai_Id
+        mStatus = Support.cEnum.Status.Ok
+        mIdEm = oDr("IdEm")
+        mIdCoInc = oDr("IdCoInc")
+        mFlags = oDr("Flags")
+        mCalculation = oDr("Calculation")
+        mRate = oDr("Rate")
+        mBasis = oDr("Basis")
+        ' Shift columns are DBNull for items without a link, and assigning DBNull directly to these
+        ' fields would throw.
+        If IsDBNull(oDr("ShiftIdCoInc")) Then
+          mShiftIdCoInc = 0
+        Else
+          mShiftIdCoInc = CInt(oDr("ShiftIdCoInc"))
+        End If
+        If IsDBNull(oDr("ShiftRate")) Then
+          mShiftRate = 0
+        Else
+          mShiftRate = CDec(oDr("ShiftRate"))
+        End If
+        If IsDBNull(oDr("ShiftMethod")) Then
+          mShiftMethod = Support.cEnum.ShiftMethod.Percent
+        Else
+          mShiftMethod = oDr("ShiftMethod")
+        End If
+      Finally
+        ' The second query reuses this command and connection, so this reader must be closed first.
+        oDr.Close()
+      End Try
 
       oCmd.CommandText = "SELECT * FROM aCoInc WHERE Id =" & mIdCoInc
       oDr = oCmd.ExecuteReader
 
-      oDr.Read()
-      mTitle = oDr("Title")
-      mAbbreviation = oDr("Abbreviation")
-      mAnchor = oDr("Anchor")
-      mReportcode = oDr("Reportcode")
-      mListPosition = oDr("ListPosition")
-
-      oDr.Close()
+      Try
+        oDr.Read()
+        mTitle = oDr("Title")
+        mAbbreviation = oDr("Abbreviation")
+        mAnchor = oDr("Anchor")
+        mReportcode = oDr("Reportcode")
+        mListPosition = oDr("ListPosition")
+      Finally
+        oDr.Close()
+      End Try
     End Sub
 
     ''' <summary>
