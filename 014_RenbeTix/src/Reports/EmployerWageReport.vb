@@ -106,10 +106,6 @@ Namespace Reports
 
                 Loop
 
-                srReader.Close()
-
-            Catch exp As Exception
-                Throw
             Finally
                 If Not srReader Is Nothing Then
                     srReader.Close()
