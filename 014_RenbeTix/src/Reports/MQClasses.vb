@@ -116,13 +116,6 @@ Namespace Reports
 
                 End While
 
-                ' Close the file
-                sIn.Close()
-
-            Catch ex As Exception
-                ' Pass the error on to the caller
-                Throw
-
             Finally
                 If Not sIn Is Nothing Then
                     sIn.Close()
@@ -604,13 +597,6 @@ Namespace Reports
 
                 End While
 
-                ' Close the file
-                sIn.Close()
-
-            Catch ex As Exception
-                ' Pass the error on to the caller
-                Throw
-
             Finally
                 If Not sIn Is Nothing Then
                     sIn.Close()
@@ -824,13 +810,6 @@ Namespace Reports
                     If oItem IsNot Nothing Then AddItemToList(oItem)
 
                 End While
-
-                ' Close the file
-                sIn.Close()
-
-            Catch ex As Exception
-                ' Pass the error on to the caller
-                Throw
 
             Finally
                 If Not sIn Is Nothing Then
