@@ -171,7 +171,6 @@ Friend Class NevadaMagMediaLabels : Inherits LabelPrinter
 					remitTotal += CType(record.Substring(60, 9) + "." + record.Substring(69, 2), Decimal)
 				End If
 			End While
-			reader.Close()
 		Catch exc As Exception
 		Finally
 			If reader IsNot Nothing Then reader.Close()
