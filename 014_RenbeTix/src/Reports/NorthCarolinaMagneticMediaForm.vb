@@ -220,8 +220,6 @@ Friend Class NorthCarolinaMagneticMediaForm
                 End If
             Loop
 
-            SR.Close()
-
         Catch ex As System.IO.IOException
             ' Only IOException warns the user. Any other exception ends reading silently, and the
             ' accounts already added stay on their pages.
