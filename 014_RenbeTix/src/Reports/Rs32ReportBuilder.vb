@@ -54,7 +54,6 @@ Friend Class Rs32ReportBuilder : Inherits MagneticMediaJournalReport
                 rowCount = 0 ' Always reset the row count
                 If record IsNot Nothing Then AppendRecord(record)
             End While
-            reader.Close()
         Catch readError As Exception
 
         Finally
