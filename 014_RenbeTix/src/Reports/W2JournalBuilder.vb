@@ -189,7 +189,6 @@ Friend Class W2JournalBuilder
                 End If
 
             Loop
-            StreamRead.Close()
             ' If the last record already closed its page at the 6-row check, that page is in
             ' ReportDataNode, so it is not appended twice.
             If Not startNewPage Then
