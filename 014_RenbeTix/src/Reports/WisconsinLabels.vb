@@ -109,7 +109,6 @@ Friend Class WisconsinLabels
                     lngNumRows += 1
                 End If
             Loop
-            sr.Close()
         Catch ex As Exception
 
         Finally
