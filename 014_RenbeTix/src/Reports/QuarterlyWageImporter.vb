@@ -90,8 +90,6 @@ Namespace Reports
 
                 Loop
 
-                reader.Close()
-
             Catch ex As System.Exception
             Finally
                 If reader IsNot Nothing Then reader.Close()
