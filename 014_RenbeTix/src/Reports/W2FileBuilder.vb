@@ -110,7 +110,6 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 If xmlNode IsNot Nothing Then AppendNodeToParent(xmlNode)
 
             Loop
-            objReader.Close()
         Catch ex As Exception
 
         Finally
