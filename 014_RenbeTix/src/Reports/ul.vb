@@ -76,8 +76,6 @@ Friend Class EmployeeRecordExporter2
 
             Loop
 
-            receive.Close()
-
         Catch ex As Exception
         Finally
             If receive IsNot Nothing Then receive.Close()
@@ -257,8 +255,6 @@ Friend Class MixedRecordExporter
                 linesUsed = 0
                 If rowElement IsNot Nothing Then AddRecord(rowElement)
             Loop
-
-            reader.Close()
 
         Catch ex As Exception
         Finally
@@ -920,8 +916,6 @@ Friend Class SummaryRecordExporter
                 If rowElement IsNot Nothing Then AddRecord(rowElement)
 
             Loop
-
-            reader.Close()
 
         Catch ex As Exception
         Finally
