@@ -244,7 +244,6 @@ Friend Class AlabamaMagneticMediaReport
       If blCreatingFirst Then
         saStorage.Add(eEmployer)
       End If
-      swRead.Close()
      Catch ioo As System.IO.IOException
       MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
      Catch eee As Exception   ' shouldn't happen
@@ -556,8 +555,6 @@ Friend Class CaliforniaMagneticMediaReport
         saStorage.Add(eEmployer)
       End If
 
-      swRead.Close()
-
      Catch ioo As System.IO.IOException
       MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
      Catch eee As Exception   ' shouldn't happen
@@ -814,7 +811,6 @@ Friend Class ConnecticutMagneticMediaReport
       If blCreatingFirst Then
         saStorage.Add(eEmployer)
       End If
-      swRead.Close()
 
      Catch ioo As System.IO.IOException
       MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
