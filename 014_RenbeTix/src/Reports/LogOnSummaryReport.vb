@@ -5,11 +5,9 @@ Friend Class LogOnSummaryReport
     Inherits ReportPrinterBase
 
     Private Shared TitleText As String
-    Private Shared PermissionGranted As Boolean
 
     Shared Sub New()
         TitleText = "Time-on-Line Log-On Summary"
-        PermissionGranted = AppState.Session2.Permissions.Checked(RenbeTix.Support.cEnum.UserPermission.TimeOnLine)
     End Sub
 
 #Region "Constructors"
@@ -38,8 +36,7 @@ Friend Class LogOnSummaryReport
     End Function
 
     Public Shared Function HasPermission() As Boolean
-        PermissionGranted = AppState.Session2.Permissions.Checked(RenbeTix.Support.cEnum.UserPermission.TimeOnLine)
-        Return PermissionGranted
+        Return AppState.Session2.Permissions.Checked(RenbeTix.Support.cEnum.UserPermission.TimeOnLine)
     End Function
 
     Public Sub Execute()
