@@ -228,10 +228,11 @@ Class VtQuarterlyWageReport
         accntCheck += (MaxRows + 1).ToString & " "
 
         'Year YY, of the period's end
-        accntCheck += Format(CDate(Document.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "yy") & "  "
+        Dim periodEndDate As Date = CDate(Document.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
+        accntCheck += Format(periodEndDate, "yy") & "  "
 
         'End Date MMDDYY
-        Dim datesEnd As String = Format(CDate(Document.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MM dd yy")
+        Dim datesEnd As String = Format(periodEndDate, "MM dd yy")
         accntCheck += datesEnd & "  "
 
         'Due Date MMDDYY
