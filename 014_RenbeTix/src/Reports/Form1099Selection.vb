@@ -160,9 +160,9 @@ Friend Class Form1099Selection
 
       ' SelectedItem is the first selected form when several are selected, so setup opens for that
       ' payee only.
+      If Me.lst.SelectedItem Is Nothing Then Exit Sub
       Dim lo_1099 As TaxFormsReport.F1099ListType = _
          CType(Me.lst.SelectedItem, TaxFormsReport.F1099ListType)
-      If Me.lst.SelectedItem Is Nothing Then Exit Sub
       ' Permission is checked against this payee's ID before the setup dialog opens.
       If RenbeTix.clsCMain.CheckPermissions(AppState.Permissions, Recipient.zcr(lo_1099.IdRc), _
             RenbeTix.Support.cEnum.UserPermission.IndividualAccess) Then
