@@ -71,7 +71,6 @@ Friend Class FixedWidthReport
                 AppendRecord(FunctionReturn)
             End While
 
-            StreamObj.Close()
         Catch ex As Exception
             'Error in processing the search file
         Finally
