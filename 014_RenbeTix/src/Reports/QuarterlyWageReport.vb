@@ -104,10 +104,6 @@ Namespace Reports
 
                 Loop
 
-                srReader.Close()
-
-            Catch exp As Exception
-                Throw
             Finally
                 If Not srReader Is Nothing Then
                     srReader.Close()
