@@ -122,7 +122,6 @@ Namespace Reports
             If oNode IsNot Nothing Then AddNodeToRecord(oNode)
 
          End While
-         oSR.Close()
       Catch exErr As Exception
       Finally
          If oSR IsNot Nothing Then oSR.Close()
