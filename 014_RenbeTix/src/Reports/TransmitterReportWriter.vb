@@ -86,8 +86,6 @@ Friend Class TransmitterReportWriter
                 If objRec IsNot Nothing Then AddW2Record(objRec)
             Loop
 
-            objFile.Close()
-
         Catch ex As Exception
             Dim strError As String = ex.Message
         Finally
