@@ -254,7 +254,6 @@ Friend Class VirginiaMagneticMediaReport
 					Case Else
 				End Select
 			End While
-			objReader.Close()
 		Catch objException As Exception
 			'Leave output file short so error will be noticed
 		Finally
