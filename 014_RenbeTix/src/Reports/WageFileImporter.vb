@@ -114,8 +114,6 @@ Friend Class WageFileImporter
                 AppendRecord(valueElement)
 
             Loop
-            'Closes the file
-            infileText.Close()
 
         Catch errExc As Exception
 
