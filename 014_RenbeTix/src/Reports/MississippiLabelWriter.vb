@@ -68,8 +68,6 @@ Friend Class MississippiLabelWriter
                 recordCount = recordCount + 1
             End While
 
-            reader.Close()
-
 
         Catch xcpt As Exception
         Finally
