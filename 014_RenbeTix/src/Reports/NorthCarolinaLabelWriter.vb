@@ -52,8 +52,6 @@ Friend Class NorthCarolinaLabelWriter
                 End If
             End While
 
-            reader.Close()
-
 
         Catch xcpt As Exception
         Finally
