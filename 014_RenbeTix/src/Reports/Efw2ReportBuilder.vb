@@ -82,7 +82,6 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 height = 0
                 If record IsNot Nothing Then AppendRecord(record)
             End While
-            reader.Close()
         Catch ex As Exception
         Finally
             If reader IsNot Nothing Then reader.Close()
