@@ -83,7 +83,6 @@ Namespace Reports
                     recordCount = 0
                     If objxmlRecord IsNot Nothing Then ImportRcd(objxmlRecord)
                 End While
-                objReader.Close()
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             Finally
@@ -537,7 +536,6 @@ Namespace Reports
                     End If
                     ImportRcd(objxmlRecord)
                 End While
-                objReader.Close()
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             Finally
@@ -705,7 +703,6 @@ Namespace Reports
                     recordCount = 0
                     If objxmlRecord IsNot Nothing Then ImportRcd(objxmlRecord)
                 End While
-                objReader.Close()
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
             Finally
