@@ -46,7 +46,6 @@ Friend Class StateWageReportBuilder : Inherits MagneticMediaJournalReport
                 rowCount = 0 ' Always reset the row count
                 If record IsNot Nothing Then AppendRecord(record)
             End While
-            reader.Close()
         Catch readError As Exception
 
         Finally
