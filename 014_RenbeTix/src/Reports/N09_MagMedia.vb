@@ -150,7 +150,6 @@ Friend Class NewHampshireMagMedia : Inherits ReportBase
             ' Flushes the last employer, which no later RE line will store. If the file has no RE
             ' line, the list stays empty.
             If mInEmployer Then maEmpr.Add(mEmp)
-            msr.Close()
         Catch exi As System.IO.IOException
             System.Windows.Forms.MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
         Catch ex As Exception
@@ -386,7 +385,6 @@ Friend Class NevadaMagMedia : Inherits ReportBase
                 End If
             Loop
             If mInEmployer Then maEmpr.Add(mEmp)
-            msr.Close()
         Catch exi As System.IO.IOException
             System.Windows.Forms.MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
         Catch ex As Exception
@@ -672,7 +670,6 @@ Friend Class NewYorkMagMedia : Inherits ReportBase
                     End If
                 End If
             Loop
-            msr.Close()
             ReportDataElement.SelectSingleNode("//XmitFormData/Totals/CompanyCount").InnerText = mCompanyCount
             ReportDataElement.SelectSingleNode("//XmitFormData/Totals/EmployeeCount").InnerText = mEmployeeCount
 
