@@ -229,7 +229,6 @@ Friend Class NorthDakotaMagneticMediaForm
             If first = True Then
                 E1.Add(ERecord)
             End If
-            SR.Close()
 
         Catch ex As System.IO.IOException
             ' Only IOException warns the user. On any exception the employers already added are
