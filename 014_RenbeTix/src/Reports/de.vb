@@ -41,7 +41,6 @@ Friend Class WageTapeAConverter
 
         Dim element As XmlElement = Nothing
         Dim position As Single = Layout.StartPosition
-        Dim readError As Exception
 
         Try
 
@@ -98,10 +97,6 @@ Friend Class WageTapeAConverter
 
             Loop
 
-            reader.Close()
-
-        Catch readError
-            Throw
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
@@ -375,7 +370,6 @@ Friend Class WageTapeBConverter
 
         Dim element As XmlElement = Nothing
         Dim position As Single = Layout.StartPosition
-        Dim readError As Exception
 
         Try
 
@@ -416,10 +410,6 @@ Friend Class WageTapeBConverter
 
             Loop
 
-            reader.Close()
-
-        Catch readError
-            Throw
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
@@ -622,7 +612,6 @@ Friend Class RecordSetConverter
 
         Dim element As XmlElement = Nothing
         Dim position As Single = Layout.StartPosition
-        Dim readError As Exception
 
         Try
 
@@ -652,10 +641,6 @@ Friend Class RecordSetConverter
                 If element IsNot Nothing Then AppendRecord(element)
 
             Loop
-            reader.Close()
-
-        Catch readError
-            Throw
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
