@@ -84,10 +84,6 @@ Namespace Reports
 
                 Loop
 
-                reader.Close()
-
-            Catch ex As System.Exception
-                Throw
             Finally
                 If reader IsNot Nothing Then reader.Close()
             End Try
