@@ -407,8 +407,6 @@ Namespace Reports
                     If elNew IsNot Nothing Then CreateSection2(elNew)
 
                 Loop
-            Catch ex As Exception
-                Throw
             Finally
                 If reader IsNot Nothing Then reader.Close()
             End Try
@@ -641,8 +639,6 @@ Namespace Reports
                     If elNew IsNot Nothing Then CreateSection2(elNew)
 
                 Loop
-            Catch ex As Exception
-                Throw
             Finally
                 If reader IsNot Nothing Then reader.Close()
             End Try
