@@ -108,7 +108,6 @@ Namespace Reports
 
                 End While
 
-                objReader.Close()
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
@@ -412,8 +411,6 @@ Namespace Reports
 
                 End While
 
-                objReader.Close()
-
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
@@ -647,7 +644,6 @@ Namespace Reports
 
                 End While
 
-                objReader.Close()
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
@@ -810,8 +806,6 @@ Namespace Reports
 
                     If xnRecord IsNot Nothing Then FillReportXML(xnRecord)
                 End While
-
-                objReader.Close()
 
             Catch ex As Exception
                 MessageBox.Show(ex.Message, "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
