@@ -171,7 +171,6 @@ Friend Class KansasMagneticMediaReport
             If lbln_HaveAnyCompaniesBeenRead = True Then
                 larr_Processed_Companies.Add(lstru_Employer)
             End If
-            lstrm_General.Close()
         Catch eX_IO As System.IO.IOException
             MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch eX As Exception
