@@ -337,7 +337,6 @@ Namespace Reports
                 If first = True Then
                     E1.Add(ERecord)
                 End If
-                SR.Close()
 
             Catch ex As System.IO.IOException
                 ' An IOException while opening or reading warns the user. The form is still built
