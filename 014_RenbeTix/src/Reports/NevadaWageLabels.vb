@@ -61,7 +61,6 @@ Namespace Reports
             employeeCount += 1
           End If
         Loop
-        reader.Close()
       Catch ex As Exception
 
       Finally
