@@ -17,8 +17,7 @@ Friend Class RemoteBillingReport : Inherits ReportPrinterBase
 
 		MyBase.Identifier2 = cEnum.RpIdentifier.RemoteBilling
 		MyBase.ReportTitle = RemoteBillingReport._reportTitle
-		RemoteBillingReport._hasPermission = AppState.Session2.Permissions.Checked(cEnum.UserPermission.accHasRemote)
-		MyBase.CanChangeLayout = RemoteBillingReport._hasPermission
+		MyBase.CanChangeLayout = RemoteBillingReport.HasBillingPermission()
 		MyBase.AllowableDates2 = cEnum.RpAllowableDates.anyFromPast
 		MyBase.DefaultDates2 = cEnum.RpDefaultDates.lastMonth
 		MyBase.IsPageNumbered = False
