@@ -97,8 +97,6 @@ Namespace Reports
 					'set the data to the xmlpage
 					If xmlEle IsNot Nothing Then Call SetData(xmlEle)
 				End While
-				'close the file
-				objSR.Close()
 			Catch e As Exception
 				' problem reading file
 			Finally
@@ -677,8 +675,6 @@ Namespace Reports
 					If xmlEle IsNot Nothing Then Call SetData(xmlEle)
 				End While
 
-				'close the file
-				objSR.Close()
 			Catch e As Exception
 				' problem reading file
 			Finally
@@ -894,7 +890,6 @@ Namespace Reports
 					'Add the records
 					If xmlEle IsNot Nothing Then Call SetData(xmlEle)
 				End While
-				objSR.Close()
 			Catch e As Exception
 				' problem reading file
 			Finally
