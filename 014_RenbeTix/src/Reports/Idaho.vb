@@ -65,7 +65,6 @@ Friend Class IdahoLabelReport
                 AcctNo = NewAcctNo
                 rec += 1
             Loop
-            sr.Close()
         Catch ex As Exception
 
         Finally
@@ -556,7 +555,6 @@ Friend Class KentuckyLabelReport
                     DollarValue += CDec(NumberString)
                 End If
             Loop
-            sr.Close()
         Catch ex As Exception
 
         Finally
