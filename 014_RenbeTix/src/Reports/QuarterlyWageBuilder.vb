@@ -90,7 +90,6 @@ Friend Class QuarterlyWageBuilder : Inherits MagneticMediaJournalReport
                 If xmlNode IsNot Nothing Then AppendNodeToParent(xmlNode)
 
             Loop
-            objReader.Close()
         Catch ex As Exception
 
         Finally
