@@ -129,8 +129,6 @@ Namespace Reports
 
                 Loop
 
-                srReader.Close()
-
             Catch exp As Exception
                 MessageBox.Show(exp.Message, "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
