@@ -621,7 +621,6 @@ Friend Class CompanyData
             ' A file with no name row returns Nothing, while any error returns "". Callers see
             ' both.
             Dim companyName As String = CType(cmd.ExecuteScalar, String)
-            cnn.Close()
             Return companyName
         Catch ex As Exception
             Return ""
@@ -644,7 +643,6 @@ Friend Class CompanyData
             ' The connection must be closed on entry. An unknown Id returns Nothing, and an error
             ' returns "".
             Dim companyName As String = CType(cmd.ExecuteScalar, String)
-            cnn.Close()
             Return companyName
         Catch ex As Exception
             Return ""
@@ -672,8 +670,6 @@ Friend Class CompanyData
                 If CType(cmd.ExecuteScalar, Integer) <> 3 Then guid = "UNLOCKED"
             End If
 
-            cmd.Connection.Close()
-
             Return guid
 
         Catch ex As Exception
@@ -694,8 +690,6 @@ Friend Class CompanyData
 
             cmd.CommandText = "SELECT [Value] FROM aCoSetting WHERE [Section] = 'Identification' AND [Key] = 'Remote GUID';"
             Dim remoteGuid As String = CType(cmd.ExecuteScalar, String)
-
-            cmd.Connection.Close()
 
             Return remoteGuid
 
