@@ -438,20 +438,12 @@ Friend Class cCkAct
         ' The status test comes first: any reference at all rules out a hard delete, even when
         ' every referencing record is inactive.
         If lb_DontHaveStatusRecords Then
-            Try
-                lo_Cmd.CommandText = "DELETE FROM aCkAct WHERE Id = " & mi_Id
-                lo_Cmd.ExecuteNonQuery()
-            Catch ex As Exception
-                Throw
-            End Try
+            lo_Cmd.CommandText = "DELETE FROM aCkAct WHERE Id = " & mi_Id
+            lo_Cmd.ExecuteNonQuery()
         ElseIf lb_DontHaveActiveRecords Then
-            Try
-                ' Status values are concatenated as their numeric values into the SQL text.
-                lo_Cmd.CommandText = "UPDATE aCkAct SET Status = " & Status.Void & " WHERE Id = " & mi_Id
-                lo_Cmd.ExecuteNonQuery()
-            Catch ex As Exception
-                Throw
-            End Try
+            ' Status values are concatenated as their numeric values into the SQL text.
+            lo_Cmd.CommandText = "UPDATE aCkAct SET Status = " & Status.Void & " WHERE Id = " & mi_Id
+            lo_Cmd.ExecuteNonQuery()
         Else
             ls_Msg = ms_Title & " cannot be deleted because:" & vbCrLf & vbCrLf
             If lb_HaveEmployeeRecords Then ls_Msg = ls_Msg & vbTab & "It is associated with at least one employee" & vbCrLf
