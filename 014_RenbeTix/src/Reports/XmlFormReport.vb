@@ -115,8 +115,9 @@ Friend Class XmlFormReport
             Merged_PostalCode += (" " & xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(3).InnerText)
             ' The postal field must hold at least 5 characters or Substring throws. The extension is
             ' shown only when it holds 9 or more. For example, "123456789" is shown as "12345-6789".
-            Merged_PostalCode += (" " & xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(4).InnerText.Substring(0, 5))
-            If xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(4).InnerText.Length >= 9 Then Merged_PostalCode += ("-" & xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(4).InnerText.Substring(5, 4))
+            Dim postalField As String = xnParent.ChildNodes(0).ChildNodes(0).ChildNodes(0).ChildNodes(8).ChildNodes(4).InnerText
+            Merged_PostalCode += (" " & postalField.Substring(0, 5))
+            If postalField.Length >= 9 Then Merged_PostalCode += ("-" & postalField.Substring(5, 4))
 
             xeValue.InnerText = Merged_PostalCode
             xeChild.AppendChild(xeValue)
