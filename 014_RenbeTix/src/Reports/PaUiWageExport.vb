@@ -115,14 +115,20 @@ Inherits MagneticMediaReport
         sBuilder.Insert(84, New String(" "c, 62))
         Return sBuilder
     End Function
+    ''' <summary>
+    ''' Month of the period end date, padded to two characters with PadChar, followed by the
+    ''' two-digit year to fill four positions. CDate parses with the current culture. A June 2009
+    ''' end date with "0" padding gives "0609".
+    ''' </summary>
+    Private Function PeriodMonthCode(ByVal xmlDoc As System.Xml.XmlDocument) As String
+        Dim dateEnd As Date = CDate(xmlDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
+        Return dateEnd.Month.ToString.PadLeft(2, PadChar) & (dateEnd.Year Mod 100).ToString.PadLeft(2, "0"c)
+    End Function
     Private Function BuildEmployerRecord(ByVal xmlDoc As System.Xml.XmlDocument) As System.Text.StringBuilder
         Dim sBuilder As System.Text.StringBuilder = BuildCompanyRecord(xmlDoc)
         sBuilder.Remove(1, 4) '*** Report Month 
-        ' Month of the period end date, padded to two characters with PadChar, followed by the
-        ' two-digit year to fill four positions. CDate parses with the current culture. A June 2009
-        ' end date with "0" padding gives "0609".
-        Dim wsValue As String = CDate(xmlDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, PadChar)
-        sBuilder.Insert(1, wsValue & (CDate(xmlDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Year Mod 100).ToString.PadLeft(2, "0"c))
+        Dim wsValue As String = PeriodMonthCode(xmlDoc)
+        sBuilder.Insert(1, wsValue)
         sBuilder.Remove(138, 10)
         wsValue = xmlDoc.SelectSingleNode("//Company/State").InnerText
         ' The state is uppercased and padded to 10. A longer value is not cut.
@@ -192,8 +198,8 @@ Inherits MagneticMediaReport
         sBuilder.Insert(125, "  ")
         sBuilder.Remove(127, 4)
         ' Same four-character month code as the employer record.
-        wsName = CDate(xmlDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, PadChar)
-        sBuilder.Insert(127, wsName & (CDate(xmlDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Year Mod 100).ToString.PadLeft(2, "0"c))
+        wsName = PeriodMonthCode(xmlDoc)
+        sBuilder.Insert(127, wsName)
         sBuilder.Remove(131, 9) '*** UI wages
         wsName = xNode.SelectSingleNode("UIWages").InnerText
         ' Nine positions in cents when two decimals are present. A longer amount is not cut.
