@@ -49,8 +49,9 @@ Friend Class PennsylvaniaMagMediaLabel : Inherits LabelPrinter
         If v_Sender.Length = 0 Then v_Sender = p_Data.SelectSingleNode("//Company/Name").InnerText
         ' DateEnd must parse as a date. The month is padded to two digits and the two-digit year
         ' follows, so a period ending in March 2009 prints as 0309.
-        v_QuarterEnding = CDate(p_Data.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, "0"c)
-        v_QuarterEnding &= (CDate(p_Data.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Year Mod 100).ToString.PadLeft(2, "0"c)
+        Dim v_DateEnd As Date = CDate(p_Data.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
+        v_QuarterEnding = v_DateEnd.Month.ToString.PadLeft(2, "0"c)
+        v_QuarterEnding &= (v_DateEnd.Year Mod 100).ToString.PadLeft(2, "0"c)
 
         '  Create and populate the XML document.
         v_Identifier = p_Data.SelectSingleNode("//Identifier").InnerText
