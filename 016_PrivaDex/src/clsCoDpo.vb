@@ -217,6 +217,7 @@ Friend Class clsCoDpo
             lo_DpoLine.IdCoDpo = mi_Id
             lo_DpoLine.Title = ms_Title
             lo_DpoLine.Save()
+            mo_LineAL.Add(lo_DpoLine)
         Else
             For Each lo_DpoLine As clsCoDpoLine In mo_LineAL
                 lo_DpoLine.IdCoDpo = mi_Id
