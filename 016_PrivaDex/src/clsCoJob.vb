@@ -52,20 +52,23 @@ Friend Class clsCoJob
         lo_Command.Connection = go_Company.Connection
         lo_Command.CommandText = "SELECT * FROM " & ls_TableName & " WHERE Id = " & ai_Id
         lo_Read = lo_Command.ExecuteReader
-        ' The Id must exist in the table, because the field reads below need a current row.
-        lo_Read.Read()
-        mi_Id = ai_Id
-        mi_SId = CType(lo_Read.Item("SId"), Integer)
-        me_JobType = ae_JobType
-        me_Status = CType(lo_Read.Item("Status"), RenbeTix.Support.cEnum.Status)
-        me_RecordType = CType(lo_Read.Item("RecordType"), RenbeTix.Support.cEnum.RecordType)
-        ms_Title = CType(lo_Read.Item("Title"), String)
-        ms_Abbreviation = CType(lo_Read.Item("Abbreviation"), String)
-        mi_ListPosition = CType(lo_Read.Item("ListPosition"), Integer)
-        ' DpGUID is read only for departments. For the other types loaded here, ms_DpGUID stays
-        ' Nothing.
-        If ae_JobType = cEnum.JobType.Department Then ms_DpGUID = CType(lo_Read.Item("DpGUID"), String)
-        lo_Read.Close()
+        Try
+            ' The Id must exist in the table, because the field reads below need a current row.
+            lo_Read.Read()
+            mi_Id = ai_Id
+            mi_SId = CType(lo_Read.Item("SId"), Integer)
+            me_JobType = ae_JobType
+            me_Status = CType(lo_Read.Item("Status"), RenbeTix.Support.cEnum.Status)
+            me_RecordType = CType(lo_Read.Item("RecordType"), RenbeTix.Support.cEnum.RecordType)
+            ms_Title = CType(lo_Read.Item("Title"), String)
+            ms_Abbreviation = CType(lo_Read.Item("Abbreviation"), String)
+            mi_ListPosition = CType(lo_Read.Item("ListPosition"), Integer)
+            ' DpGUID is read only for departments. For the other types loaded here, ms_DpGUID stays
+            ' Nothing.
+            If ae_JobType = cEnum.JobType.Department Then ms_DpGUID = CType(lo_Read.Item("DpGUID"), String)
+        Finally
+            lo_Read.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Inserts when Id is 0 and updates the row with that Id otherwise. OleDbCommandBuilder builds
