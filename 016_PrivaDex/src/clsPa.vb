@@ -373,6 +373,7 @@ Friend Class clsPa
       If me_Status = cEnum.Status.VoidAndModify Then
         me_Status = cEnum.Status.Voided
         mi_CheckNumber = mi_VoidCheckNumber
+        lo_DR.Item("CheckNumber") = mi_CheckNumber
         If cGen.BitCheck(ms_VoidSwitches, cEnum.PySwitches.Exported) Then
           ls_Switches = cGen.BitReset(ms_VoidSwitches, cEnum.PySwitches.Exported)
         Else
@@ -627,9 +628,12 @@ Friend Class clsPa
     mc_Hours = 0
     mc_GrossPay = 0
     mc_NetPay = 0
+    mc_FedPot = 0
+    mc_FedAmount = 0
 
     For Each lo_Cmp In mo_CmpAL
 
+      lc_Hours = 0
       Select Case lo_Cmp.Calculation
         Case cEnum.CmpCalculation.Hourly
           ' With ab_CmpOption False the stored amounts stay as they are, such as the job totals
@@ -662,8 +666,7 @@ Friend Class clsPa
         If cGen.BitCheck(lo_Cmp.Flags, lo_Tax.IdCoTax) Then
           Select Case lo_Tax.Calculation
             Case cEnum.TaxCalculation.PiecesAmount
-              ' The pot gets the hourly total counted up to this component, not this component's
-              ' own hours, so the result depends on component order.
+              ' The pot gets this component's own hourly total.
               lo_Tax.Pot += lc_Hours
             Case Else
               lo_Tax.Pot += lo_Cmp.Amount
@@ -822,13 +825,14 @@ Friend Class clsPa
 
     Dim lc_YTD As Decimal
     Dim lo_Tax As clsPaTaxYTD
+    Dim lb_Found As Boolean
 
     ' A Cutoff of zero or more is a year-to-date cap on this tax; a negative Cutoff means no cap.
     ' With YTD totals, only the part still under the cap is taken, never below zero. For example,
     ' cutoff 7000.00, YTD 6800.00 and 500.00 on this check give 200.00.
     If ao_PaTax.Cutoff >= 0 And ao_PaTax.Calculation <= 1000 Then
       ' With no YTD rows at all, the cap applies to this check alone. If the YTD list has rows but
-      ' none for this tax, the amount is not capped.
+      ' none for this tax, the cap also applies to this check alone.
       If mo_TaxYTDAL.Count = 0 Then
         If ao_PaTax.Amount > ao_PaTax.Cutoff Then
           ao_PaTax.Amount = ao_PaTax.Cutoff
@@ -836,6 +840,7 @@ Friend Class clsPa
       Else
         For Each lo_Tax In mo_TaxYTDAL
           If lo_Tax.IdCoTax = ao_PaTax.IdCoTax Then
+            lb_Found = True
             lc_YTD = lo_Tax.Amount
             If lc_YTD + ao_PaTax.Amount > ao_PaTax.Cutoff Then
               ao_PaTax.Amount = ao_PaTax.Cutoff - lc_YTD
@@ -845,6 +850,9 @@ Friend Class clsPa
             End If
           End If
         Next
+        If Not lb_Found And ao_PaTax.Amount > ao_PaTax.Cutoff Then
+          ao_PaTax.Amount = ao_PaTax.Cutoff
+        End If
       End If
     End If
 
