@@ -45,40 +45,43 @@ Friend Class clsPaCmp
             "FROM aCoCmp LEFT JOIN aRcCmp ON aCoCmp.Id = aRcCmp.IdCoCmp " & _
             "WHERE aRcCmp.Id = " & ai_IdRcCmp
         loRdr = loCmd.ExecuteReader
-        ' Expects the template Id to match a row, and only the first row is read.
-        loRdr.Read()
+        Try
+            ' Expects the template Id to match a row, and only the first row is read.
+            loRdr.Read()
 
-        mi_Id = 0
-        mi_IdPa = 0
-        mi_IdCoCmp = loRdr!IdCoCmp
-        me_Calculation = loRdr!Calculation
-        mc_Hours = 0.0D
-        mc_Rate = loRdr!Rate
-        mc_Basis = loRdr!Basis
+            mi_Id = 0
+            mi_IdPa = 0
+            mi_IdCoCmp = loRdr!IdCoCmp
+            me_Calculation = loRdr!Calculation
+            mc_Hours = 0.0D
+            mc_Rate = loRdr!Rate
+            mc_Basis = loRdr!Basis
 
-        ' Fixed and Variable items start with the template Basis as their amount, so Basis 150.00
-        ' gives Amount 150.00. Every other calculation starts at 0.
-        Select Case me_Calculation
-            Case cEnum.CmpCalculation.Fixed, cEnum.CmpCalculation.Variable
-                mc_Amount = mc_Basis
-            Case Else
-                mc_Amount = 0.0D
-        End Select
-        ms_Flags = loRdr!Flags
+            ' Fixed and Variable items start with the template Basis as their amount, so Basis 150.00
+            ' gives Amount 150.00. Every other calculation starts at 0.
+            Select Case me_Calculation
+                Case cEnum.CmpCalculation.Fixed, cEnum.CmpCalculation.Variable
+                    mc_Amount = mc_Basis
+                Case Else
+                    mc_Amount = 0.0D
+            End Select
+            ms_Flags = loRdr!Flags
 
-        ms_Title = loRdr!Title
-        ms_Abbreviation = loRdr!Abbreviation
-        me_Anchor = loRdr!Anchor
-        mi_ListPosition = loRdr!ListPosition
-        me_ReportCode = loRdr!ReportCode
-        me_Box = loRdr!Box
-        ' Here NonMonetary comes from the NonMonetary bit of ReportCode, and any nonzero result
-        ' gives True. A saved item instead reads its own stored NonMonetary column.
-        mb_NonMonetary = (me_ReportCode And cEnum.ReportCode.NonMonetary)
+            ms_Title = loRdr!Title
+            ms_Abbreviation = loRdr!Abbreviation
+            me_Anchor = loRdr!Anchor
+            mi_ListPosition = loRdr!ListPosition
+            me_ReportCode = loRdr!ReportCode
+            me_Box = loRdr!Box
+            ' Here NonMonetary comes from the NonMonetary bit of ReportCode, and any nonzero result
+            ' gives True. A saved item instead reads its own stored NonMonetary column.
+            mb_NonMonetary = (me_ReportCode And cEnum.ReportCode.NonMonetary)
 
-        mi_Index = 0
+            mi_Index = 0
 
-        loRdr.Close()
+        Finally
+            loRdr.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -92,27 +95,30 @@ Friend Class clsPaCmp
         loCmd.Connection = go_Company.Connection
         loCmd.CommandText = "SELECT Title, Abbreviation, Anchor, ListPosition, ReportCode, Box, aPaCmp.Id, aPaCmp.IdPa, aPaCmp.IdCoCmp, aPaCmp.Calculation, aPaCmp.NonMonetary, aPaCmp.Hours, aPaCmp.Rate, aPaCmp.Amount, aPaCmp.Basis, aPaCmp.Flags FROM aCoCmp LEFT JOIN aPaCmp ON aCoCmp.Id = aPaCmp.IdCoCmp WHERE aPaCmp.Id = " & ai_Id & " ORDER BY ListPosition"
         loRdr = loCmd.ExecuteReader
-        loRdr.Read()
+        Try
+            loRdr.Read()
 
-        mi_Id = loRdr!Id
-        mi_IdPa = loRdr!IdPa
-        mi_IdCoCmp = loRdr!IdCoCmp
-        me_Calculation = loRdr!Calculation
-        mb_NonMonetary = loRdr!NonMonetary
-        mc_Hours = loRdr!Hours
-        mc_Rate = loRdr!Rate
-        mc_Basis = loRdr!Basis
-        mc_Amount = loRdr!Amount
-        ms_Flags = loRdr!Flags
+            mi_Id = loRdr!Id
+            mi_IdPa = loRdr!IdPa
+            mi_IdCoCmp = loRdr!IdCoCmp
+            me_Calculation = loRdr!Calculation
+            mb_NonMonetary = loRdr!NonMonetary
+            mc_Hours = loRdr!Hours
+            mc_Rate = loRdr!Rate
+            mc_Basis = loRdr!Basis
+            mc_Amount = loRdr!Amount
+            ms_Flags = loRdr!Flags
 
-        ms_Title = loRdr!Title
-        ms_Abbreviation = loRdr!Abbreviation
-        me_Anchor = loRdr!Anchor
-        mi_ListPosition = loRdr!ListPosition
-        me_ReportCode = loRdr!ReportCode
-        me_Box = loRdr!Box
+            ms_Title = loRdr!Title
+            ms_Abbreviation = loRdr!Abbreviation
+            me_Anchor = loRdr!Anchor
+            mi_ListPosition = loRdr!ListPosition
+            me_ReportCode = loRdr!ReportCode
+            me_Box = loRdr!Box
 
-        loRdr.Close()
+        Finally
+            loRdr.Close()
+        End Try
 
     End Sub
     ''' <summary>
