@@ -46,26 +46,29 @@ Friend Class clsPaJbCmp
                          "FROM aCoCmp INNER JOIN aPaJbCmp ON aCoCmp.Id = aPaJbCmp.IdCoCmp WHERE aPaJbCmp.Id = " & ai_Id
 
     lo_Rd = lo_Cmd.ExecuteReader
-    lo_Rd.Read()
+    Try
+      lo_Rd.Read()
 
-    mi_Id = lo_Rd("Id")
-    mi_IdPaJb = lo_Rd("IdPaJb")
-    mi_IdCoCmp = lo_Rd("IdCoCmp")
-    me_Calculation = lo_Rd("Calculation")
-    mc_Hours = lo_Rd("Hours")
-    mc_Rate = lo_Rd("Rate")
-    mc_Amount = lo_Rd("Amount")
-    If ab_GetAbbreviations Then
-      ms_Title = lo_Rd("Abbreviation")
-    Else
-      ms_Title = lo_Rd("Title")
-    End If
-    ms_Abbreviation = lo_Rd("Abbreviation")
-    me_Box = lo_Rd("Box")
-    me_ReportCode = lo_Rd("ReportCode")
-    mi_ListPosition = lo_Rd("ListPosition")
+      mi_Id = lo_Rd("Id")
+      mi_IdPaJb = lo_Rd("IdPaJb")
+      mi_IdCoCmp = lo_Rd("IdCoCmp")
+      me_Calculation = lo_Rd("Calculation")
+      mc_Hours = lo_Rd("Hours")
+      mc_Rate = lo_Rd("Rate")
+      mc_Amount = lo_Rd("Amount")
+      If ab_GetAbbreviations Then
+        ms_Title = lo_Rd("Abbreviation")
+      Else
+        ms_Title = lo_Rd("Title")
+      End If
+      ms_Abbreviation = lo_Rd("Abbreviation")
+      me_Box = lo_Rd("Box")
+      me_ReportCode = lo_Rd("ReportCode")
+      mi_ListPosition = lo_Rd("ListPosition")
 
-    lo_Rd.Close()
+    Finally
+      lo_Rd.Close()
+    End Try
 
   End Sub
 
@@ -137,6 +140,7 @@ Friend Class clsPaJbCmp
       End If
 
     Catch e As Exception
+      Throw
     End Try
 
   End Sub
