@@ -259,7 +259,7 @@ Friend Class clsPaTax
             End If
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
