@@ -30,11 +30,7 @@ Partial Friend Class clsPy
                 me_Status = cEnum.Status.Voided
                 mi_CheckNumber = mi_VoidCheckNumber
                 Dim ls_Switches As String
-                If cGen.BitCheck(ms_VoidSwitches, cEnum.PySwitches.Reversal) Then
-                    ls_Switches = cGen.BitReset(ms_VoidSwitches, cEnum.PySwitches.Reversal)
-                Else
-                    ls_Switches = cGen.BitSet(ms_VoidSwitches, cEnum.PySwitches.Reversal)
-                End If
+                ls_Switches = ms_VoidSwitches
                 lo_Row("Switches") = ls_Switches
             Else
                 me_Status = cEnum.Status.Modified
@@ -426,7 +422,7 @@ Partial Friend Class clsPy
                         ' Gross pay is final here, so rate 3 on 1,000.00 gives 30.00.
                         lo_Lv.Amount = System.Decimal.Divide(System.Decimal.Multiply(lo_Lv.Rate, mc_GrossPay), 100)
                     Case 4
-                        If md_PayDate >= lo_Lv.BeginDate And lo_Lv.BeginDate.Year = 2009 Then 'this pay is on or after start date for inclusion
+                        If md_PayDate >= lo_Lv.BeginDate And lo_Lv.BeginDate.Year = md_PayDate.Year Then 'this pay is on or after start date for inclusion
                             ' Amount is set to Rate once and AnnualUpdate flagged when no YTD
                             ' balance exists for this line or its AnnualUpdate is still 0;
                             ' otherwise Amount keeps its earlier value.
