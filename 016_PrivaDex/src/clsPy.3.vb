@@ -9,6 +9,7 @@ Partial Friend Class clsPy
         Dim lc_Amount As Decimal
         Dim lo_Test As clsPyDed
         Dim lo_Cmd As OleDb.OleDbCommand
+        Dim ln_Periods As Integer
 
         ' If not withholding, override amount
         If ao_PyDed.Withhold = False Then
@@ -29,22 +30,24 @@ Partial Friend Class clsPy
                 ao_PyDed.Amount = cGen.Round(ao_PyDed.Amount, cEnum.Round.OneCent)
             Case 15, 3, 4         'Non-Percent Rates
                 lc_Amount = (ao_PyDed.Pot * ao_PyDed.Rate) / 100
+                ln_Periods = Me.me_Frequency
+                If Me.me_Frequency = cEnum.Frequency.Daily Then ln_Periods = 260
                 Select Case ao_PyDed.Anchor
                     Case cEnum.DedAnchor.HI_SDI ' Maximum 4.39 per week
                         ' Pay above the per-period wage base is charged as if annual pay were
                         ' 45639.88, spread over the periods, before the weekly cap below applies.
-                        If ao_PyDed.Pot > (ao_PyDed.Wagebase / Me.me_Frequency) Then
-                            lc_Amount = ((45639.88D / Me.me_Frequency) * ao_PyDed.Rate) / 100
+                        If ao_PyDed.Pot > (ao_PyDed.Wagebase / ln_Periods) Then
+                            lc_Amount = ((45639.88D / ln_Periods) * ao_PyDed.Rate) / 100
                         End If
 
                         ' The weekly cap is scaled to the period length. For example, with
                         ' Frequency 26 the cap is 4.39 * (52 / 26) = 8.78.
-                        If lc_Amount > (4.39 * (52 / Me.me_Frequency)) Then
-                            lc_Amount = 4.39 * (52 / Me.me_Frequency)
+                        If lc_Amount > (4.39 * (52 / ln_Periods)) Then
+                            lc_Amount = 4.39 * (52 / ln_Periods)
                         End If
                     Case cEnum.DedAnchor.NY_SDI ' Maximum .60 per week
-                        If lc_Amount > (0.6 * (52 / Me.me_Frequency)) Then
-                            lc_Amount = 0.6 * (52 / Me.me_Frequency)
+                        If lc_Amount > (0.6 * (52 / ln_Periods)) Then
+                            lc_Amount = 0.6 * (52 / ln_Periods)
                         End If
 
                 End Select
