@@ -349,7 +349,7 @@ Partial Friend Class clsPy
                     End Select
 
                     ' Account for bracketing
-                    lc_AdjPayPot = CalculateBracket(lc_AdjPayPot, 5, lc_FitBracket, lc_FitBracketAlloc)
+                    lc_AdjPayPot = CalculateBracket(lc_AdjPayPot, 6, lc_FitBracket, lc_FitBracketAlloc)
 
                     ' figure exemptions
                     lc_AdjPayPot = lc_AdjPayPot - (99 * ao_PyDed.ExemptionsA)
@@ -694,7 +694,7 @@ Partial Friend Class clsPy
                         Select Case lc_AdjPayPot
                             Case Is <= 13000
                                 lc_FitCredit = 1
-                            Case 13000.01D To 16000
+                            Case 13000.01D To 16300
                                 lc_FitCredit = 0.75
                             Case 16300.01D To 16800
                                 lc_FitCredit = 0.7
