@@ -175,14 +175,17 @@ Partial Friend Class clsPy
 
       Case 105
         lc_Amount = 0
-      ' Unlike the other cases, Daily is not replaced by 260 here, so its raw enum value is the
-      ' period count.
+      ' As in the other cases, Daily is replaced by 260 as the period count.
       Case 100
-        lc_Amount = ao_PyDed.Pot * CInt(ae_Frequency)
+        li_Periods = CType(ae_Frequency, Integer)
+        If ae_Frequency = cEnum.Frequency.Daily Then
+          li_Periods = 260
+        End If
+        lc_Amount = ao_PyDed.Pot * li_Periods
         lc_Amount = lc_Amount - (ao_PyDed.ExemptionsA * 1000)
         lc_Amount = lc_Amount - (ao_PyDed.ExemptionsB * 1500)
         lc_Amount = lc_Amount * ao_PyDed.Rate / 100
-        lc_Amount = lc_Amount / CInt(ae_Frequency)
+        lc_Amount = lc_Amount / li_Periods
     End Select
 
     If ao_PyDed.Round Then
@@ -241,16 +244,12 @@ Partial Friend Class clsPy
     ' A negative wagebase means no limit. Only the first YTD row for this deduction is used.
     If ao_PyDed.Wagebase < 0 Then Exit Sub
 
-    If mo_DedYTDAL.Count = 0 Then
-      If ao_PyDed.Pot > ao_PyDed.Wagebase Then
-        ao_PyDed.Pot = ao_PyDed.Wagebase
-      End If
-    Else
+    If mo_DedYTDAL.Count > 0 Then
       For Each lo_PyDedYTD In mo_DedYTDAL
         If lo_PyDedYTD.IdCoDed = ao_PyDed.IdCoDed Then
           lc_YTDAmount = lo_PyDedYTD.Pot
           If (lc_YTDAmount + ao_PyDed.Pot) <= ao_PyDed.Wagebase Then
-            Exit For
+            Exit Sub
           End If
           ' Only the part of this check's pot that still fits under the wagebase is kept. Example:
           ' wagebase 7000, YTD pot 6500 and check pot 800 give 500.
@@ -261,6 +260,9 @@ Partial Friend Class clsPy
           Exit Sub
         End If
       Next
+    End If
+    If ao_PyDed.Pot > ao_PyDed.Wagebase Then
+      ao_PyDed.Pot = ao_PyDed.Wagebase
     End If
 
   End Sub
