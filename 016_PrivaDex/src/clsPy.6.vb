@@ -67,23 +67,26 @@ Class clsPyDD
         lo_Command.CommandText = "SELECT * FROM aEmDD WHERE Id = " & ai_IdEmDD
 
         Dim lo_Reader As OleDb.OleDbDataReader = lo_Command.ExecuteReader()
-        While lo_Reader.Read
-            ' Id and IdPy stay 0 so that Save inserts a new aPyDD row instead of updating one.
-            mi_Id = 0
-            mi_IdPy = 0
-            mi_ListPosition = CInt(lo_Reader("ListPosition"))
-            ms_BankACH = CStr(lo_Reader("BankACH"))
-            ms_Account = CStr(lo_Reader("Account"))
-            me_Calculation = CInt(lo_Reader("Calculation"))
-            mc_Rate = CDec(lo_Reader("Rate"))
-            ' The amount, cleared flag and processed flag are not copied from the setup. They
-            ' start at zero or False for the new pay record.
-            mc_Amount = 0
-            me_TransactionCode = CInt(lo_Reader("TransactionCode"))
-            mb_Cleared = False
-            mb_IsProcessed = False
-        End While
-        lo_Reader.Close()
+        Try
+            While lo_Reader.Read
+                ' Id and IdPy stay 0 so that Save inserts a new aPyDD row instead of updating one.
+                mi_Id = 0
+                mi_IdPy = 0
+                mi_ListPosition = CInt(lo_Reader("ListPosition"))
+                ms_BankACH = CStr(lo_Reader("BankACH"))
+                ms_Account = CStr(lo_Reader("Account"))
+                me_Calculation = CInt(lo_Reader("Calculation"))
+                mc_Rate = CDec(lo_Reader("Rate"))
+                ' The amount, cleared flag and processed flag are not copied from the setup. They
+                ' start at zero or False for the new pay record.
+                mc_Amount = 0
+                me_TransactionCode = CInt(lo_Reader("TransactionCode"))
+                mb_Cleared = False
+                mb_IsProcessed = False
+            End While
+        Finally
+            lo_Reader.Close()
+        End Try
 
     End Sub
 
