@@ -52,75 +52,78 @@ Friend Class clsPyDed
                              "FROM aCoDed LEFT JOIN aEmDed ON aCoDed.Id = aEmDed.IdCoDed " & _
                              "WHERE (aEmDed.Id = " & ai_IdEmDed & ")"
     lo_Reader = lo_Command.ExecuteReader
-    ' If no aEmDed row has this Id, Read returns False and the first column access below throws.
-    lo_Reader.Read()
+    Try
+      ' If no aEmDed row has this Id, Read returns False and the first column access below throws.
+      lo_Reader.Read()
 
-    li_IdEm = CInt(lo_Reader("IdEm"))
-    mi_Id = 0
-    mi_IdPy = 0
-    mi_IdCoDed = CInt(lo_Reader("IdCoDed"))
-    mi_Calculation = CInt(lo_Reader("Calculation"))
+      li_IdEm = CInt(lo_Reader("IdEm"))
+      mi_Id = 0
+      mi_IdPy = 0
+      mi_IdCoDed = CInt(lo_Reader("IdCoDed"))
+      mi_Calculation = CInt(lo_Reader("Calculation"))
 
-    Select Case mi_Calculation
-      ' For these calculations Basis is the fixed amount. It is also kept as mc_Basis below.
-      Case 6, 5
-        mc_Amount = CDec(lo_Reader("Basis"))
+      Select Case mi_Calculation
+        ' For these calculations Basis is the fixed amount. It is also kept as mc_Basis below.
+        Case 6, 5
+          mc_Amount = CDec(lo_Reader("Basis"))
 
-      Case 15, 4, 9
-        Select Case ai_Quarter
-          Case 0
-            mc_Rate = CDec(lo_Reader("Rate0"))
-          Case 1
-            mc_Rate = CDec(lo_Reader("Rate1"))
-          Case 2
-            mc_Rate = CDec(lo_Reader("Rate2"))
-          Case 3
-            mc_Rate = CDec(lo_Reader("Rate3"))
-        End Select
-        mc_Amount = 0
+        Case 15, 4, 9
+          Select Case ai_Quarter
+            Case 0
+              mc_Rate = CDec(lo_Reader("Rate0"))
+            Case 1
+              mc_Rate = CDec(lo_Reader("Rate1"))
+            Case 2
+              mc_Rate = CDec(lo_Reader("Rate2"))
+            Case 3
+              mc_Rate = CDec(lo_Reader("Rate3"))
+          End Select
+          mc_Amount = 0
 
-      ' This list and the quarterly list above differ from the ones in the aCoDed-only
-      ' constructor. That constructor has no 9, 8, 100 or 101, and it takes fixed rates from
-      ' Rate1.
-      Case 3, 17, 16, 8, 100, 101
-        mc_Rate = CDec(lo_Reader("Rate"))
-        mc_Amount = 0
+        ' This list and the quarterly list above differ from the ones in the aCoDed-only
+        ' constructor. That constructor has no 9, 8, 100 or 101, and it takes fixed rates from
+        ' Rate1.
+        Case 3, 17, 16, 8, 100, 101
+          mc_Rate = CDec(lo_Reader("Rate"))
+          mc_Amount = 0
 
-      Case Else
-        mc_Amount = 0
-    End Select
-    mc_Pot = 0
+        Case Else
+          mc_Amount = 0
+      End Select
+      mc_Pot = 0
 
-    mc_Basis = CDec(lo_Reader("Basis"))
-    mi_MaritalStatus = CInt(lo_Reader("MaritalStatus"))
-    mi_ExemptionsA = CInt(lo_Reader("ExemptionsA"))
-    mi_ExemptionsB = CInt(lo_Reader("ExemptionsB"))
-    ' Starts from "0", so only the Round and Withhold bits set below are present.
-    ms_Switches = "0"
-    ms_Flags = CStr(lo_Reader("Flags"))
+      mc_Basis = CDec(lo_Reader("Basis"))
+      mi_MaritalStatus = CInt(lo_Reader("MaritalStatus"))
+      mi_ExemptionsA = CInt(lo_Reader("ExemptionsA"))
+      mi_ExemptionsB = CInt(lo_Reader("ExemptionsB"))
+      ' Starts from "0", so only the Round and Withhold bits set below are present.
+      ms_Switches = "0"
+      ms_Flags = CStr(lo_Reader("Flags"))
 
-    ms_Title = CStr(lo_Reader("Title"))
-    ms_Abbreviation = CStr(lo_Reader("Abbreviation"))
-    me_Anchor = CInt(lo_Reader("Anchor"))
-    mi_ListPosition = CInt(lo_Reader("ListPosition"))
-    mi_IdHook = CInt(lo_Reader("IdHook"))
-    mb_IsPaired = CBool(lo_Reader("IsPaired"))
-    me_Payer = CInt(lo_Reader("Payer"))
-    me_TaxDed = CInt(lo_Reader("TaxDed"))
-    ms_TaxState = CStr(lo_Reader("TaxState"))
-    me_ReportCode = CInt(lo_Reader("ReportCode"))
+      ms_Title = CStr(lo_Reader("Title"))
+      ms_Abbreviation = CStr(lo_Reader("Abbreviation"))
+      me_Anchor = CInt(lo_Reader("Anchor"))
+      mi_ListPosition = CInt(lo_Reader("ListPosition"))
+      mi_IdHook = CInt(lo_Reader("IdHook"))
+      mb_IsPaired = CBool(lo_Reader("IsPaired"))
+      me_Payer = CInt(lo_Reader("Payer"))
+      me_TaxDed = CInt(lo_Reader("TaxDed"))
+      ms_TaxState = CStr(lo_Reader("TaxState"))
+      me_ReportCode = CInt(lo_Reader("ReportCode"))
 
-    lb_IsLocalTax = CBool(lo_Reader("IsLocalTax"))
+      lb_IsLocalTax = CBool(lo_Reader("IsLocalTax"))
 
-    ' An employee cutoff, when switched on, replaces the company wage base.
-    If CBool(lo_Reader("UseCutoff")) Then
-      mc_Wagebase = CDec(lo_Reader("Cutoff"))
-    Else
-      mc_Wagebase = CDec(lo_Reader("Wagebase"))
-    End If
+      ' An employee cutoff, when switched on, replaces the company wage base.
+      If CBool(lo_Reader("UseCutoff")) Then
+        mc_Wagebase = CDec(lo_Reader("Cutoff"))
+      Else
+        mc_Wagebase = CDec(lo_Reader("Wagebase"))
+      End If
 
-    ' The reader must be closed before the same command runs another query on this connection.
-    lo_Reader.Close()
+    Finally
+      ' The reader must be closed before the same command runs another query on this connection.
+      lo_Reader.Close()
+    End Try
     Select Case mi_Calculation
       Case 1, 10, 11, 12
         ls_Calc = go_Company.GetSetting("Federal", "Round", "0")
@@ -397,6 +400,7 @@ Friend Class clsPyDed
 
 
     Catch lo_Ex As Exception
+      Throw
 
     End Try
 
