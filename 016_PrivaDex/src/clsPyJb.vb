@@ -313,7 +313,7 @@ Friend Class clsPyJb
             Next
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
