@@ -43,24 +43,27 @@ Friend Class clsPyJbInc
 				" INNER JOIN aPyJbInc ON aCoInc.Id = aPyJbInc.IdCoInc" & _
 				" WHERE aPyJbInc.Id = " & ai_Id
 		loDataReader = loCommand.ExecuteReader
-		loDataReader.Read()
-		mi_Id = CInt(loDataReader("Id"))
-		mi_IdPyJb = CInt(loDataReader("IdPyJb"))
-		mi_IdCoInc = CInt(loDataReader("IdCoInc"))
-		me_Calculation = CType(loDataReader("Calculation"), cEnum.IncCalculation)
-		mc_Hours = CDec(loDataReader("Hours"))
-		mc_Rate = CDec(loDataReader("Rate"))
-		mc_Amount = CDec(loDataReader("Amount"))
-		If ab_GetAbbreviations Then
-			ms_Title = CStr(loDataReader("Abbreviation"))
-		Else
-			ms_Title = CStr(loDataReader("Title"))
-		End If
-		ms_Abbreviation = CStr(loDataReader("Abbreviation"))
-		me_Anchor = CType(loDataReader("Anchor"), cEnum.IncAnchor)
-		me_ReportCode = CType(loDataReader("ReportCode"), cEnum.ReportCode)
-		mi_ListPosition = CInt(loDataReader("ListPosition"))
-		loDataReader.Close()
+		Try
+			loDataReader.Read()
+			mi_Id = CInt(loDataReader("Id"))
+			mi_IdPyJb = CInt(loDataReader("IdPyJb"))
+			mi_IdCoInc = CInt(loDataReader("IdCoInc"))
+			me_Calculation = CType(loDataReader("Calculation"), cEnum.IncCalculation)
+			mc_Hours = CDec(loDataReader("Hours"))
+			mc_Rate = CDec(loDataReader("Rate"))
+			mc_Amount = CDec(loDataReader("Amount"))
+			If ab_GetAbbreviations Then
+				ms_Title = CStr(loDataReader("Abbreviation"))
+			Else
+				ms_Title = CStr(loDataReader("Title"))
+			End If
+			ms_Abbreviation = CStr(loDataReader("Abbreviation"))
+			me_Anchor = CType(loDataReader("Anchor"), cEnum.IncAnchor)
+			me_ReportCode = CType(loDataReader("ReportCode"), cEnum.ReportCode)
+			mi_ListPosition = CInt(loDataReader("ListPosition"))
+		Finally
+			loDataReader.Close()
+		End Try
 	End Sub
 
 	''' <summary>
@@ -76,23 +79,26 @@ Friend Class clsPyJbInc
 				" FROM aCoInc" & _
 				" WHERE Id = " & ai_IdCoInc
 		loDataReader = loCommand.ExecuteReader()
-		loDataReader.Read()
+		Try
+			loDataReader.Read()
 
-		mi_Id = 0
-		mi_IdPyJb = 0
-		mi_IdCoInc = ai_IdCoInc
+			mi_Id = 0
+			mi_IdPyJb = 0
+			mi_IdCoInc = ai_IdCoInc
 
-		me_Calculation = CType(loDataReader("Calculation"), cEnum.IncCalculation)
-		mc_Hours = 0
-		mc_Rate = CDec(loDataReader("Rate"))
-		mc_Amount = 0
+			me_Calculation = CType(loDataReader("Calculation"), cEnum.IncCalculation)
+			mc_Hours = 0
+			mc_Rate = CDec(loDataReader("Rate"))
+			mc_Amount = 0
 
-		ms_Title = CStr(loDataReader("Title"))
-		ms_Abbreviation = CStr(loDataReader("Abbreviation"))
-		me_Anchor = CType(loDataReader("Anchor"), cEnum.IncAnchor)
-		me_ReportCode = CType(loDataReader("ReportCode"), cEnum.ReportCode)
-		mi_ListPosition = CInt(loDataReader("ListPosition"))
-		loDataReader.Close()
+			ms_Title = CStr(loDataReader("Title"))
+			ms_Abbreviation = CStr(loDataReader("Abbreviation"))
+			me_Anchor = CType(loDataReader("Anchor"), cEnum.IncAnchor)
+			me_ReportCode = CType(loDataReader("ReportCode"), cEnum.ReportCode)
+			mi_ListPosition = CInt(loDataReader("ListPosition"))
+		Finally
+			loDataReader.Close()
+		End Try
 	End Sub
 
 	''' <summary>
