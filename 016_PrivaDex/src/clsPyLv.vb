@@ -26,37 +26,40 @@ Friend Class clsPyLv
 				" FROM aCoLv LEFT JOIN aEmLv ON aCoLv.Id = aEmLv.IdCoLv" & _
 				" WHERE aEmLv.Id = " & ai_IdEmLv & " ORDER BY ListPosition"
 		loDataReader = loCommand.ExecuteReader()
-		loDataReader.Read()
+		Try
+			loDataReader.Read()
 
-		mi_Id = 0
-		mi_IdPy = 0
-		mi_IdCoLv = CInt(loDataReader("IdCoLv"))
-		me_UseEarn = ae_UseEarn
-		mi_AnnualUpdate = 0
-		mc_Rate = CDec(loDataReader("Rate"))
-		' Only earn lines begin at the employee's AccrueDate. Use lines and the end date get the
-		' fixed date 1/1/1753.
-		If me_UseEarn = LvUseEarn.Earn Then
-			md_BeginDate = CDate(loDataReader("AccrueDate"))
-		Else
-			md_BeginDate = #1/1/1753#
-		End If
-		md_EndDate = #1/1/1753#
+			mi_Id = 0
+			mi_IdPy = 0
+			mi_IdCoLv = CInt(loDataReader("IdCoLv"))
+			me_UseEarn = ae_UseEarn
+			mi_AnnualUpdate = 0
+			mc_Rate = CDec(loDataReader("Rate"))
+			' Only earn lines begin at the employee's AccrueDate. Use lines and the end date get the
+			' fixed date 1/1/1753.
+			If me_UseEarn = LvUseEarn.Earn Then
+				md_BeginDate = CDate(loDataReader("AccrueDate"))
+			Else
+				md_BeginDate = #1/1/1753#
+			End If
+			md_EndDate = #1/1/1753#
 
-		ms_Title = CStr(loDataReader("Title"))
-		ms_Abbreviation = CStr(loDataReader("Abbreviation"))
-		me_Anchor = CType(loDataReader("Anchor"), LvAnchor)
-		mi_ListPosition = CInt(loDataReader("ListPosition"))
-		mb_OvertimeFlag = CBool(loDataReader("OvertimeFlag"))
+			ms_Title = CStr(loDataReader("Title"))
+			ms_Abbreviation = CStr(loDataReader("Abbreviation"))
+			me_Anchor = CType(loDataReader("Anchor"), LvAnchor)
+			mi_ListPosition = CInt(loDataReader("ListPosition"))
+			mb_OvertimeFlag = CBool(loDataReader("OvertimeFlag"))
 
-		If me_UseEarn = LvUseEarn.Earn Then
-			mi_Calculation = CInt(loDataReader("EarnCalculation"))
-		Else
-			mi_Calculation = CInt(loDataReader("UseCalculation"))
-		End If
-		mc_BeginningBalance = CDec(loDataReader("BeginningBalance"))
-		mc_MaxBalance = CDec(loDataReader("MaxBalance"))
-		loDataReader.Close()
+			If me_UseEarn = LvUseEarn.Earn Then
+				mi_Calculation = CInt(loDataReader("EarnCalculation"))
+			Else
+				mi_Calculation = CInt(loDataReader("UseCalculation"))
+			End If
+			mc_BeginningBalance = CDec(loDataReader("BeginningBalance"))
+			mc_MaxBalance = CDec(loDataReader("MaxBalance"))
+		Finally
+			loDataReader.Close()
+		End Try
 	End Sub
 
 	''' <summary>
@@ -97,8 +100,9 @@ Friend Class clsPyLv
 			mc_BeginningBalance = CDec(loDataReader("BeginningBalance"))
 			mc_MaxBalance = CDec(loDataReader("MaxBalance"))
 		Catch loException As Exception
+			Throw
 		Finally
-			loDataReader.Close()
+			If loDataReader IsNot Nothing Then loDataReader.Close()
 		End Try
 	End Sub
 
