@@ -79,15 +79,18 @@ Friend Class clsPa
             "WHERE Id = " & CStr(ai_IdRc)
     lo_DR = lo_Cmd.ExecuteReader
 
-    lo_DR.Read()
-    mi_IdDp = CInt(lo_DR.Item("IdDp"))
-    mi_IdCkAct = CInt(lo_DR.Item("IdCkAct"))
-    mi_IdUser = go_User.Id
-    me_FormType = CType(lo_DR.Item("FormType"), cEnum.Form1099Type)
-    mb_PayByJob = CBool(lo_DR.Item("PayByJob"))
-    me_Frequency = CType(lo_DR.Item("Frequency"), cEnum.Frequency)
+    Try
+      lo_DR.Read()
+      mi_IdDp = CInt(lo_DR.Item("IdDp"))
+      mi_IdCkAct = CInt(lo_DR.Item("IdCkAct"))
+      mi_IdUser = go_User.Id
+      me_FormType = CType(lo_DR.Item("FormType"), cEnum.Form1099Type)
+      mb_PayByJob = CBool(lo_DR.Item("PayByJob"))
+      me_Frequency = CType(lo_DR.Item("Frequency"), cEnum.Frequency)
 
-    lo_DR.Close()
+    Finally
+      lo_DR.Close()
+    End Try
 
     'set up the component elements
     lo_Cmd.CommandText = "SELECT aRcCmp.Id " & _
@@ -170,27 +173,30 @@ Friend Class clsPa
             "WHERE Id = " & CStr(ai_Id)
     lo_DR = lo_Cmd.ExecuteReader
 
-    lo_DR.Read()
-    mi_Id = CInt(lo_DR.Item("Id"))
-    mi_IdRc = CInt(lo_DR.Item("IdRc"))
-    mi_IdDp = CInt(lo_DR.Item("IdDp"))
-    mi_IdCkAct = CInt(lo_DR.Item("IdCkAct"))
-    mi_IdUser = CInt(lo_DR.Item("IdUser"))
-    me_FormType = CType(lo_DR.Item("FormType"), cEnum.Form1099Type)
-    mb_PayByJob = CBool(lo_DR.Item("PayByJob"))
-    me_Status = CType(lo_DR.Item("Status"), cEnum.Status)
-    mc_GrossPay = CDec(lo_DR.Item("GrossPay"))
-    mc_DDAmount = CDec(lo_DR.Item("DDAmount"))
-    mc_NetPay = CDec(lo_DR.Item("NetPay"))
-    md_PayDate = CDate(lo_DR.Item("PayDate"))
-    mi_CheckNumber = CInt(lo_DR.Item("CheckNumber"))
-    mb_Cleared = CBool(lo_DR.Item("Cleared"))
-    md_BeginDate = CDate(lo_DR.Item("BeginDate"))
-    md_EndDate = CDate(lo_DR.Item("EndDate"))
-    me_Frequency = CType(lo_DR.Item("Frequency"), cEnum.Frequency)
-    ms_Switches = CStr(lo_DR.Item("Switches"))
+    Try
+      lo_DR.Read()
+      mi_Id = CInt(lo_DR.Item("Id"))
+      mi_IdRc = CInt(lo_DR.Item("IdRc"))
+      mi_IdDp = CInt(lo_DR.Item("IdDp"))
+      mi_IdCkAct = CInt(lo_DR.Item("IdCkAct"))
+      mi_IdUser = CInt(lo_DR.Item("IdUser"))
+      me_FormType = CType(lo_DR.Item("FormType"), cEnum.Form1099Type)
+      mb_PayByJob = CBool(lo_DR.Item("PayByJob"))
+      me_Status = CType(lo_DR.Item("Status"), cEnum.Status)
+      mc_GrossPay = CDec(lo_DR.Item("GrossPay"))
+      mc_DDAmount = CDec(lo_DR.Item("DDAmount"))
+      mc_NetPay = CDec(lo_DR.Item("NetPay"))
+      md_PayDate = CDate(lo_DR.Item("PayDate"))
+      mi_CheckNumber = CInt(lo_DR.Item("CheckNumber"))
+      mb_Cleared = CBool(lo_DR.Item("Cleared"))
+      md_BeginDate = CDate(lo_DR.Item("BeginDate"))
+      md_EndDate = CDate(lo_DR.Item("EndDate"))
+      me_Frequency = CType(lo_DR.Item("Frequency"), cEnum.Frequency)
+      ms_Switches = CStr(lo_DR.Item("Switches"))
 
-    lo_DR.Close()
+    Finally
+      lo_DR.Close()
+    End Try
 
     '==========================================================================
     'set up the component elements
@@ -290,30 +296,33 @@ Friend Class clsPa
     lo_Cmd.Parameters.Add("PayDate", OleDbType.Date).Value = md_PayDate
     lo_DR = lo_Cmd.ExecuteReader
 
-    Do While lo_DR.Read
-      If CInt(lo_DR.Item("IdCoCmp")) <> li_Last Then
-        If li_Last <> 0 Then
-          mo_CmpYTDAL.Add(lo_Cmp)
+    Try
+      Do While lo_DR.Read
+        If CInt(lo_DR.Item("IdCoCmp")) <> li_Last Then
+          If li_Last <> 0 Then
+            mo_CmpYTDAL.Add(lo_Cmp)
+          End If
+          li_Last = CInt(lo_DR.Item("IdCoCmp"))
+          lo_Cmp = New clsPaCmpYTD
+          lo_Cmp.IdCoCmp = CInt(lo_DR.Item("IdCoCmp"))
+          lo_Cmp.Title = CStr(lo_DR.Item("Title"))
+          lo_Cmp.NonMonetary = CBool(lo_DR.Item("NonMonetary"))
         End If
-        li_Last = CInt(lo_DR.Item("IdCoCmp"))
-        lo_Cmp = New clsPaCmpYTD
-        lo_Cmp.IdCoCmp = CInt(lo_DR.Item("IdCoCmp"))
-        lo_Cmp.Title = CStr(lo_DR.Item("Title"))
-        lo_Cmp.NonMonetary = CBool(lo_DR.Item("NonMonetary"))
-      End If
-      Select Case CInt(lo_DR.Item("Calculation"))
-        Case cEnum.CmpCalculation.Hourly
-          lo_Cmp.Hours += CDec(lo_DR.Item("Hours"))
-        ' Piece and Salary rows keep their quantity in the Hours column, so it is added to Pieces
-        ' rather than Hours.
-        Case cEnum.CmpCalculation.Piece
-          lo_Cmp.Pieces += CDec(lo_DR.Item("Hours"))
-        Case cEnum.CmpCalculation.Salary
-          lo_Cmp.Pieces += CDec(lo_DR.Item("Hours"))
-      End Select
-      lo_Cmp.Amount += CDec(lo_DR.Item("Amount"))
-    Loop
-    lo_DR.Close()
+        Select Case CInt(lo_DR.Item("Calculation"))
+          Case cEnum.CmpCalculation.Hourly
+            lo_Cmp.Hours += CDec(lo_DR.Item("Hours"))
+          ' Piece and Salary rows keep their quantity in the Hours column, so it is added to Pieces
+          ' rather than Hours.
+          Case cEnum.CmpCalculation.Piece
+            lo_Cmp.Pieces += CDec(lo_DR.Item("Hours"))
+          Case cEnum.CmpCalculation.Salary
+            lo_Cmp.Pieces += CDec(lo_DR.Item("Hours"))
+        End Select
+        lo_Cmp.Amount += CDec(lo_DR.Item("Amount"))
+      Loop
+    Finally
+      lo_DR.Close()
+    End Try
     If li_Last <> 0 Then
       mo_CmpYTDAL.Add(lo_Cmp)
     End If
@@ -329,16 +338,19 @@ Friend Class clsPa
             "ORDER BY ListPosition"
     lo_DR = lo_Cmd.ExecuteReader
 
-    Do While lo_DR.Read
-      lo_Tax = New clsPaTaxYTD
-      lo_Tax.Title = CStr(lo_DR.Item("Title"))
-      lo_Tax.IdCoTax = CInt(lo_DR.Item("IdCoTax"))
-      lo_Tax.TaxDed = CType(lo_DR.Item("TaxDed"), cEnum.TaxDed)
-      lo_Tax.Pot = CDec(lo_DR.Item("TotalPot"))
-      lo_Tax.Amount = CDec(lo_DR.Item("TotalAmount"))
-      mo_TaxYTDAL.Add(lo_Tax)
-    Loop
-    lo_DR.Close()
+    Try
+      Do While lo_DR.Read
+        lo_Tax = New clsPaTaxYTD
+        lo_Tax.Title = CStr(lo_DR.Item("Title"))
+        lo_Tax.IdCoTax = CInt(lo_DR.Item("IdCoTax"))
+        lo_Tax.TaxDed = CType(lo_DR.Item("TaxDed"), cEnum.TaxDed)
+        lo_Tax.Pot = CDec(lo_DR.Item("TotalPot"))
+        lo_Tax.Amount = CDec(lo_DR.Item("TotalAmount"))
+        mo_TaxYTDAL.Add(lo_Tax)
+      Loop
+    Finally
+      lo_DR.Close()
+    End Try
 
   End Sub
 
