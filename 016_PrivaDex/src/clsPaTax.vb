@@ -57,54 +57,57 @@ Friend Class clsPaTax
         ' A matching aRcTax row must exist. Only the first row is read, and fields are read
         ' without a check for a missing row.
         lo_DataReader = lo_Command.ExecuteReader
-        lo_DataReader.Read()
+        Try
+            lo_DataReader.Read()
 
-        li_IdRc = lo_DataReader("IdRc")
+            li_IdRc = lo_DataReader("IdRc")
 
-        mi_Id = 0
-        mi_IdPa = 0
-        mi_IdCoTax = lo_DataReader("IdCoTax")
-        mi_Calculation = lo_DataReader("Calculation")
-        mc_Pot = 0
+            mi_Id = 0
+            mi_IdPa = 0
+            mi_IdCoTax = lo_DataReader("IdCoTax")
+            mi_Calculation = lo_DataReader("Calculation")
+            mc_Pot = 0
 
-        ' For calculations 4 and 5, the setup's Basis also seeds Amount. For 3 and 6, the setup's
-        ' rate is copied. Any other calculation leaves Rate at zero.
-        Select Case mi_Calculation
-            Case 4, 5
-                mc_Amount = lo_DataReader("Basis")
-            Case 3, 6
-                mc_Rate = lo_DataReader("Rate")
-                mc_Amount = 0
-            Case Else
-                mc_Amount = 0
-        End Select
+            ' For calculations 4 and 5, the setup's Basis also seeds Amount. For 3 and 6, the setup's
+            ' rate is copied. Any other calculation leaves Rate at zero.
+            Select Case mi_Calculation
+                Case 4, 5
+                    mc_Amount = lo_DataReader("Basis")
+                Case 3, 6
+                    mc_Rate = lo_DataReader("Rate")
+                    mc_Amount = 0
+                Case Else
+                    mc_Amount = 0
+            End Select
 
-        mc_Basis = lo_DataReader("Basis")
-        mi_MaritalStatus = lo_DataReader("MaritalStatus")
-        mi_ExemptionsA = lo_DataReader("ExemptionsA")
-        mi_ExemptionsB = lo_DataReader("ExemptionsB")
-        ' Switches starts as "0". Bit 1 is then set or cleared from the rounding choice below.
-        ms_Switches = "0"
+            mc_Basis = lo_DataReader("Basis")
+            mi_MaritalStatus = lo_DataReader("MaritalStatus")
+            mi_ExemptionsA = lo_DataReader("ExemptionsA")
+            mi_ExemptionsB = lo_DataReader("ExemptionsB")
+            ' Switches starts as "0". Bit 1 is then set or cleared from the rounding choice below.
+            ms_Switches = "0"
 
-        ms_Title = lo_DataReader("Title")
-        ms_Abbreviation = lo_DataReader("Abbreviation")
-        me_Anchor = lo_DataReader("Anchor")
-        mi_ListPosition = lo_DataReader("ListPosition")
-        mi_IdHook = lo_DataReader("IdHook")
-        me_TaxDed = CType(lo_DataReader("TaxDed"), cEnum.TaxDed)
-        ms_TaxState = lo_DataReader("TaxState")
-        me_ReportCode = lo_DataReader("ReportCode")
-        me_Box = lo_DataReader("Box")
+            ms_Title = lo_DataReader("Title")
+            ms_Abbreviation = lo_DataReader("Abbreviation")
+            me_Anchor = lo_DataReader("Anchor")
+            mi_ListPosition = lo_DataReader("ListPosition")
+            mi_IdHook = lo_DataReader("IdHook")
+            me_TaxDed = CType(lo_DataReader("TaxDed"), cEnum.TaxDed)
+            ms_TaxState = lo_DataReader("TaxState")
+            me_ReportCode = lo_DataReader("ReportCode")
+            me_Box = lo_DataReader("Box")
 
-        ' With UseCutoff, the employee's own cutoff applies. Otherwise the company tax's cutoff
-        ' applies. It is aliased CoCutoff because both tables have a Cutoff column.
-        If lo_DataReader("UseCutoff") Then
-            mc_Cutoff = lo_DataReader("Cutoff")
-        Else
-            mc_Cutoff = lo_DataReader("CoCutoff")
-        End If
+            ' With UseCutoff, the employee's own cutoff applies. Otherwise the company tax's cutoff
+            ' applies. It is aliased CoCutoff because both tables have a Cutoff column.
+            If lo_DataReader("UseCutoff") Then
+                mc_Cutoff = lo_DataReader("Cutoff")
+            Else
+                mc_Cutoff = lo_DataReader("CoCutoff")
+            End If
 
-        lo_DataReader.Close()
+        Finally
+            lo_DataReader.Close()
+        End Try
 
         ' FreeStyle rounds by the company-wide Federal setting. State rounds by the setting of the
         ' tax's own state. All other calculations do not round.
@@ -153,38 +156,41 @@ Friend Class clsPaTax
             & "ORDER BY ListPosition"
 
         lo_DataReader = lo_Command.ExecuteReader
-        lo_DataReader.Read()
+        Try
+            lo_DataReader.Read()
 
-        mi_Id = lo_DataReader("Id")
-        mi_IdPa = lo_DataReader("IdPa")
-        mi_IdCoTax = lo_DataReader("IdCoTax")
-        mi_Calculation = lo_DataReader("Calculation")
-        mc_Pot = lo_DataReader("Pot")
-        mc_Rate = lo_DataReader("Rate")
-        mc_Basis = lo_DataReader("Basis")
-        mc_Amount = lo_DataReader("Amount")
-        mi_MaritalStatus = lo_DataReader("MaritalStatus")
-        mi_ExemptionsA = lo_DataReader("ExemptionsA")
-        mi_ExemptionsB = lo_DataReader("ExemptionsB")
-        ms_Switches = lo_DataReader("Switches")
+            mi_Id = lo_DataReader("Id")
+            mi_IdPa = lo_DataReader("IdPa")
+            mi_IdCoTax = lo_DataReader("IdCoTax")
+            mi_Calculation = lo_DataReader("Calculation")
+            mc_Pot = lo_DataReader("Pot")
+            mc_Rate = lo_DataReader("Rate")
+            mc_Basis = lo_DataReader("Basis")
+            mc_Amount = lo_DataReader("Amount")
+            mi_MaritalStatus = lo_DataReader("MaritalStatus")
+            mi_ExemptionsA = lo_DataReader("ExemptionsA")
+            mi_ExemptionsB = lo_DataReader("ExemptionsB")
+            ms_Switches = lo_DataReader("Switches")
 
-        me_TaxDed = CType(lo_DataReader("TaxDed"), cEnum.TaxDed)
+            me_TaxDed = CType(lo_DataReader("TaxDed"), cEnum.TaxDed)
 
-        ms_TaxState = lo_DataReader("TaxState")
+            ms_TaxState = lo_DataReader("TaxState")
 
-        me_ReportCode = lo_DataReader("ReportCode")
+            me_ReportCode = lo_DataReader("ReportCode")
 
-        me_Box = lo_DataReader("Box")
+            me_Box = lo_DataReader("Box")
 
-        mc_Cutoff = lo_DataReader("Cutoff")
+            mc_Cutoff = lo_DataReader("Cutoff")
 
-        ms_Title = lo_DataReader("Title")
-        ms_Abbreviation = lo_DataReader("Abbreviation")
-        me_Anchor = lo_DataReader("Anchor")
-        mi_ListPosition = lo_DataReader("ListPosition")
-        mi_IdHook = lo_DataReader("IdHook")
+            ms_Title = lo_DataReader("Title")
+            ms_Abbreviation = lo_DataReader("Abbreviation")
+            me_Anchor = lo_DataReader("Anchor")
+            mi_ListPosition = lo_DataReader("ListPosition")
+            mi_IdHook = lo_DataReader("IdHook")
 
-        lo_DataReader.Close()
+        Finally
+            lo_DataReader.Close()
+        End Try
 
         ' Round is derived from Switches bit 1, not from current company or state settings.
         mb_Round = cGen.BitCheck(ms_Switches, 1)
