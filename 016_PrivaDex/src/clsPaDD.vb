@@ -33,22 +33,25 @@ Friend Class clsPaDD
         loCmd.Connection = go_Company.Connection
         loCmd.CommandText = "SELECT * FROM aRcDD WHERE Id = " & ai_IdRcDD
         loRdr = loCmd.ExecuteReader
-        ' If no row matches, the fields keep their defaults, with Account left as Nothing. If
-        ' several rows match, the last row's values remain.
-        Do While loRdr.Read
-            mi_Id = 0
-            mi_IdPa = 0
-            mi_ListPosition = loRdr!ListPosition
-            ms_BankACH = loRdr!BankACH
-            ms_Account = loRdr!Account
-            me_Calculation = loRdr!Calculation
-            mc_Rate = loRdr!Rate
-            mc_Amount = 0.0D
-            me_TransactionCode = loRdr!TransactionCode
-            mb_Cleared = False
-            mb_IsProcessed = False
-        Loop
-        loRdr.Close()
+        Try
+            ' If no row matches, the fields keep their defaults, with Account left as Nothing. If
+            ' several rows match, the last row's values remain.
+            Do While loRdr.Read
+                mi_Id = 0
+                mi_IdPa = 0
+                mi_ListPosition = loRdr!ListPosition
+                ms_BankACH = loRdr!BankACH
+                ms_Account = loRdr!Account
+                me_Calculation = loRdr!Calculation
+                mc_Rate = loRdr!Rate
+                mc_Amount = 0.0D
+                me_TransactionCode = loRdr!TransactionCode
+                mb_Cleared = False
+                mb_IsProcessed = False
+            Loop
+        Finally
+            loRdr.Close()
+        End Try
 
     End Sub
     ''' <summary>
@@ -62,20 +65,23 @@ Friend Class clsPaDD
         loCmd.Connection = go_Company.Connection
         loCmd.CommandText = "SELECT * FROM aPaDD WHERE Id = " & ai_Id
         loRdr = loCmd.ExecuteReader
-        Do While loRdr.Read
-            mi_Id = loRdr!Id
-            mi_IdPa = loRdr!IdPa
-            mi_ListPosition = loRdr!ListPosition
-            ms_BankACH = loRdr!BankACH
-            ms_Account = loRdr!Account
-            me_Calculation = loRdr!Calculation
-            mc_Rate = loRdr!Rate
-            mc_Amount = loRdr!Amount
-            me_TransactionCode = loRdr!TransactionCode
-            mb_Cleared = loRdr!Cleared
-            mb_IsProcessed = loRdr!IsProcessed
-        Loop
-        loRdr.Close()
+        Try
+            Do While loRdr.Read
+                mi_Id = loRdr!Id
+                mi_IdPa = loRdr!IdPa
+                mi_ListPosition = loRdr!ListPosition
+                ms_BankACH = loRdr!BankACH
+                ms_Account = loRdr!Account
+                me_Calculation = loRdr!Calculation
+                mc_Rate = loRdr!Rate
+                mc_Amount = loRdr!Amount
+                me_TransactionCode = loRdr!TransactionCode
+                mb_Cleared = loRdr!Cleared
+                mb_IsProcessed = loRdr!IsProcessed
+            Loop
+        Finally
+            loRdr.Close()
+        End Try
 
     End Sub
     ''' <summary>
