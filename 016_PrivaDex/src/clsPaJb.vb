@@ -33,45 +33,51 @@ Friend Class clsPaJb
     lo_Cmd.CommandText = "SELECT IdJ1, IdJ2, IdJ3 FROM aRc WHERE Id = " & ai_IdRc
 
     lo_Rd = lo_Cmd.ExecuteReader
-    lo_Rd.Read()
+    Try
+      lo_Rd.Read()
 
-    mi_Id = 0
-    mi_IdPa = ai_IdPa
-    mi_IdJ1 = lo_Rd("IdJ1")
-    mi_IdJ2 = lo_Rd("IdJ2")
-    mi_IdJ3 = lo_Rd("IdJ3")
+      mi_Id = 0
+      mi_IdPa = ai_IdPa
+      mi_IdJ1 = lo_Rd("IdJ1")
+      mi_IdJ2 = lo_Rd("IdJ2")
+      mi_IdJ3 = lo_Rd("IdJ3")
 
-    lo_Rd.Close()
+    Finally
+      lo_Rd.Close()
+    End Try
 
     mo_JbCmpAL.Clear()
     lo_Cmd.CommandText = "SELECT aCoCmp.Title, aCoCmp.Abbreviation, aRcCmp.IdCoCmp, aRcCmp.Calculation, " & _
                          "aRcCmp.Rate, aRcCmp.Basis FROM aCoCmp INNER JOIN aRcCmp ON aCoCmp.Id = aRcCmp.IdCoCmp " & _
                          "WHERE aRcCmp.IdRc = " & ai_IdRc
     lo_Rd = lo_Cmd.ExecuteReader
-    li_Index = 0
-    Do While lo_Rd.Read()
-      li_Index += 1
-      lo_Cmp = New clsPaJbCmp
-      lo_Cmp.Id = 0
-      lo_Cmp.Title = lo_Rd("Title")
-      lo_Cmp.Abbreviation = lo_Rd("Abbreviation")
-      lo_Cmp.IdCoCmp = lo_Rd("IdCoCmp")
-      lo_Cmp.Hours = 0
-      lo_Cmp.Rate = lo_Rd("Rate")
-      lo_Cmp.Calculation = lo_Rd("Calculation")
-      ' Variable and Fixed components start with the template's Basis as their amount. Hourly,
-      ' Piece and PercentOfSales start at zero because Calculate derives them from Hours.
-      Select Case lo_Cmp.Calculation
-        Case cEnum.CmpCalculation.Variable, cEnum.CmpCalculation.Fixed
-          lo_Cmp.Amount = lo_Rd("Basis")
-        Case cEnum.CmpCalculation.Hourly, cEnum.CmpCalculation.Piece, cEnum.CmpCalculation.PercentOfSales
-          lo_Cmp.Amount = 0
-      End Select
-      ' Index is the 1-based position in load order.
-      lo_Cmp.Index = li_Index
-      mo_JbCmpAL.Add(lo_Cmp)
-    Loop
-    lo_Rd.Close()
+    Try
+      li_Index = 0
+      Do While lo_Rd.Read()
+        li_Index += 1
+        lo_Cmp = New clsPaJbCmp
+        lo_Cmp.Id = 0
+        lo_Cmp.Title = lo_Rd("Title")
+        lo_Cmp.Abbreviation = lo_Rd("Abbreviation")
+        lo_Cmp.IdCoCmp = lo_Rd("IdCoCmp")
+        lo_Cmp.Hours = 0
+        lo_Cmp.Rate = lo_Rd("Rate")
+        lo_Cmp.Calculation = lo_Rd("Calculation")
+        ' Variable and Fixed components start with the template's Basis as their amount. Hourly,
+        ' Piece and PercentOfSales start at zero because Calculate derives them from Hours.
+        Select Case lo_Cmp.Calculation
+          Case cEnum.CmpCalculation.Variable, cEnum.CmpCalculation.Fixed
+            lo_Cmp.Amount = lo_Rd("Basis")
+          Case cEnum.CmpCalculation.Hourly, cEnum.CmpCalculation.Piece, cEnum.CmpCalculation.PercentOfSales
+            lo_Cmp.Amount = 0
+        End Select
+        ' Index is the 1-based position in load order.
+        lo_Cmp.Index = li_Index
+        mo_JbCmpAL.Add(lo_Cmp)
+      Loop
+    Finally
+      lo_Rd.Close()
+    End Try
 
   End Sub
 
@@ -91,15 +97,18 @@ Friend Class clsPaJb
     lo_Cmd.Connection = go_Company.Connection
     lo_Cmd.CommandText = "SELECT * FROM aPaJb WHERE Id = " & ai_Id
     lo_Rd = lo_Cmd.ExecuteReader
-    lo_Rd.Read()
+    Try
+      lo_Rd.Read()
 
-    mi_Id = ai_Id
-    mi_IdPa = lo_Rd("IdPa")
-    mi_IdJ1 = lo_Rd("IdJ1")
-    mi_IdJ2 = lo_Rd("IdJ2")
-    mi_IdJ3 = lo_Rd("IdJ3")
+      mi_Id = ai_Id
+      mi_IdPa = lo_Rd("IdPa")
+      mi_IdJ1 = lo_Rd("IdJ1")
+      mi_IdJ2 = lo_Rd("IdJ2")
+      mi_IdJ3 = lo_Rd("IdJ3")
 
-    lo_Rd.Close()
+    Finally
+      lo_Rd.Close()
+    End Try
 
     If ab_GetAbbreviations Then
       lo_Cmd.CommandText = "SELECT Abbreviation FROM aJ1 WHERE Id = " & mi_IdJ1
