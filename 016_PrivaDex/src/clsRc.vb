@@ -261,35 +261,38 @@ Friend Class clsRc
         If ai_IdDefaultRc <> 0 Then
             lo_Command.CommandText = "SELECT * FROM aRc WHERE Id = " & ai_IdDefaultRc
             lo_DataReader = lo_Command.ExecuteReader
-            ' If no row matches, the defaults set above stay. Every column read here must be
-            ' non-null, or the assignment fails its conversion.
-            While lo_DataReader.Read
-                ' Replaces the checking account found by FindCkAct with the source payee's
-                ' account.
-                mi_IdCkAct = lo_DataReader("IdCkAct")
-                mo_Address.City = lo_DataReader("City")
-                mo_Address.State = lo_DataReader("State")
-                mo_Address.PostalCode = lo_DataReader("PostalCode")
-                mo_Address.IncludeCountry = lo_DataReader("IncludeCountry")
-                mo_Address.Country = lo_DataReader("Country")
-                mo_Address.UseCountryCode = lo_DataReader("UseCountryCode")
-                mo_Address.Province = lo_DataReader("Province")
-                mo_Address.CountryCode = lo_DataReader("CountryCode")
-                me_DDEntryClass = lo_DataReader("DDEntryClass")
-                me_Frequency = lo_DataReader("Frequency")
-                ms_DistributionCodes = lo_DataReader("DistributionCodes")
-                mb_IsIRASEPSIMPLE = lo_DataReader("IsIRASEPSIMPLE")
-                ms_FirstYear = lo_DataReader("FirstYear")
-                ls_Groups = lo_DataReader("Groups")
-                For i = 0 To 7
-                    ' Position i of the Groups string fills mb_Group(i). Save writes the same
-                    ' eight positions, so the indices must stay 0 to 7 on both sides.
-                    mb_Group(i) = cGen.BitCheck(ls_Groups, i)
-                Next
-            End While
-            ' The reader must be closed before this connection runs the line queries below,
-            ' because an OLE DB connection allows one open reader.
-            lo_DataReader.Close()
+            Try
+                ' If no row matches, the defaults set above stay. Every column read here must be
+                ' non-null, or the assignment fails its conversion.
+                While lo_DataReader.Read
+                    ' Replaces the checking account found by FindCkAct with the source payee's
+                    ' account.
+                    mi_IdCkAct = lo_DataReader("IdCkAct")
+                    mo_Address.City = lo_DataReader("City")
+                    mo_Address.State = lo_DataReader("State")
+                    mo_Address.PostalCode = lo_DataReader("PostalCode")
+                    mo_Address.IncludeCountry = lo_DataReader("IncludeCountry")
+                    mo_Address.Country = lo_DataReader("Country")
+                    mo_Address.UseCountryCode = lo_DataReader("UseCountryCode")
+                    mo_Address.Province = lo_DataReader("Province")
+                    mo_Address.CountryCode = lo_DataReader("CountryCode")
+                    me_DDEntryClass = lo_DataReader("DDEntryClass")
+                    me_Frequency = lo_DataReader("Frequency")
+                    ms_DistributionCodes = lo_DataReader("DistributionCodes")
+                    mb_IsIRASEPSIMPLE = lo_DataReader("IsIRASEPSIMPLE")
+                    ms_FirstYear = lo_DataReader("FirstYear")
+                    ls_Groups = lo_DataReader("Groups")
+                    For i = 0 To 7
+                        ' Position i of the Groups string fills mb_Group(i). Save writes the same
+                        ' eight positions, so the indices must stay 0 to 7 on both sides.
+                        mb_Group(i) = cGen.BitCheck(ls_Groups, i)
+                    Next
+                End While
+            Finally
+                ' The reader must be closed before this connection runs the line queries below,
+                ' because an OLE DB connection allows one open reader.
+                lo_DataReader.Close()
+            End Try
         End If
 
         ' Get defaults for new 1099s
@@ -386,68 +389,71 @@ Friend Class clsRc
         lo_Command = New OleDbCommand(ls_SQL, go_Company.Connection)
         lo_DataReader = lo_Command.ExecuteReader
 
-        Dim ls_Groups As String
-        While lo_DataReader.Read
-            mi_Id = lo_DataReader("Id")
-            ms_RcGUID = lo_DataReader("RcGUID")
-            mi_IdCkAct = lo_DataReader("IdCkAct")
-            mi_IdUser = lo_DataReader("IdUser")
-            me_FormType = lo_DataReader("FormType")
-            me_Status = lo_DataReader("Status")
-            mi_ListPosition = lo_DataReader("ListPosition")
-            mo_Name.Prefix = lo_DataReader("Prefix")
-            mo_Name.First = lo_DataReader("FirstName")
-            mo_Name.Middle = lo_DataReader("MiddleName")
-            mo_Name.Last = lo_DataReader("LastName")
-            mo_Name.Suffix = lo_DataReader("Suffix")
-            ms_FederalEIN = lo_DataReader("FederalEIN")
-            ms_SSAN = lo_DataReader("SSAN")
-            ls_Groups = lo_DataReader("Groups")
-            For i = 0 To 7
-                mb_Group(i) = cGen.BitCheck(ls_Groups, i)
-            Next
-            mi_IdDp = lo_DataReader("IdDp")
-            mb_PayByJob = lo_DataReader("PayByJob")
-            mi_IdJ1 = lo_DataReader("IdJ1")
-            mi_IdJ2 = lo_DataReader("IdJ2")
-            mi_IdJ3 = lo_DataReader("IdJ3")
-            mo_Address.Street1 = lo_DataReader("Street1")
-            mo_Address.Street2 = lo_DataReader("Street2")
-            mo_Address.City = lo_DataReader("City")
-            mo_Address.State = lo_DataReader("State")
-            mo_Address.PostalCode = lo_DataReader("PostalCode")
-            mo_Address.IncludeCountry = lo_DataReader("IncludeCountry")
-            mo_Address.Country = lo_DataReader("Country")
-            mo_Address.UseCountryCode = lo_DataReader("UseCountryCode")
-            mo_Address.Province = lo_DataReader("Province")
-            mo_Address.CountryCode = lo_DataReader("CountryCode")
-            ms_HomePhone = lo_DataReader("HomePhone")
-            ms_SpouseName = lo_DataReader("SpouseName")
-            ms_EmergencyPhone = lo_DataReader("EmergencyPhone")
-            ms_ContactName = lo_DataReader("ContactName")
-            ms_MobilePhone = lo_DataReader("MobilePhone")
-            ms_EMailAddress = lo_DataReader("EmailAddress")
-            ms_Sex = lo_DataReader("Sex")
-            md_DateOfBirth = lo_DataReader("DateOfBirth")
-            ms_Race = lo_DataReader("Race")
-            ms_CkMemo = lo_DataReader("CkMemo")
-            ms_Contract = lo_DataReader("Contract")
-            ms_Account = lo_DataReader("Account")
-            md_DateStart = lo_DataReader("DateStart")
-            mb_IsTerminated = lo_DataReader("IsTerminated")
-            md_DateTerminated = lo_DataReader("DateTerminated")
-            ms_TerminationReason = lo_DataReader("TerminationReason")
-            me_DDEntryClass = lo_DataReader("DDEntryClass")
-            me_Frequency = lo_DataReader("Frequency")
-            ms_DistributionCodes = lo_DataReader("DistributionCodes")
-            mb_IsIRASEPSIMPLE = lo_DataReader("IsIRASEPSIMPLE")
-            ms_FirstYear = lo_DataReader("FirstYear")
-            ' Save appends one space to Notes, and this Trim removes it again. Without the
-            ' Trim each load and save would grow the text by a space. Leading and trailing
-            ' spaces the user typed are also lost.
-            ms_Notes = CStr(lo_DataReader("Notes")).Trim
-        End While
-        lo_DataReader.Close()
+        Try
+            Dim ls_Groups As String
+            While lo_DataReader.Read
+                mi_Id = lo_DataReader("Id")
+                ms_RcGUID = lo_DataReader("RcGUID")
+                mi_IdCkAct = lo_DataReader("IdCkAct")
+                mi_IdUser = lo_DataReader("IdUser")
+                me_FormType = lo_DataReader("FormType")
+                me_Status = lo_DataReader("Status")
+                mi_ListPosition = lo_DataReader("ListPosition")
+                mo_Name.Prefix = lo_DataReader("Prefix")
+                mo_Name.First = lo_DataReader("FirstName")
+                mo_Name.Middle = lo_DataReader("MiddleName")
+                mo_Name.Last = lo_DataReader("LastName")
+                mo_Name.Suffix = lo_DataReader("Suffix")
+                ms_FederalEIN = lo_DataReader("FederalEIN")
+                ms_SSAN = lo_DataReader("SSAN")
+                ls_Groups = lo_DataReader("Groups")
+                For i = 0 To 7
+                    mb_Group(i) = cGen.BitCheck(ls_Groups, i)
+                Next
+                mi_IdDp = lo_DataReader("IdDp")
+                mb_PayByJob = lo_DataReader("PayByJob")
+                mi_IdJ1 = lo_DataReader("IdJ1")
+                mi_IdJ2 = lo_DataReader("IdJ2")
+                mi_IdJ3 = lo_DataReader("IdJ3")
+                mo_Address.Street1 = lo_DataReader("Street1")
+                mo_Address.Street2 = lo_DataReader("Street2")
+                mo_Address.City = lo_DataReader("City")
+                mo_Address.State = lo_DataReader("State")
+                mo_Address.PostalCode = lo_DataReader("PostalCode")
+                mo_Address.IncludeCountry = lo_DataReader("IncludeCountry")
+                mo_Address.Country = lo_DataReader("Country")
+                mo_Address.UseCountryCode = lo_DataReader("UseCountryCode")
+                mo_Address.Province = lo_DataReader("Province")
+                mo_Address.CountryCode = lo_DataReader("CountryCode")
+                ms_HomePhone = lo_DataReader("HomePhone")
+                ms_SpouseName = lo_DataReader("SpouseName")
+                ms_EmergencyPhone = lo_DataReader("EmergencyPhone")
+                ms_ContactName = lo_DataReader("ContactName")
+                ms_MobilePhone = lo_DataReader("MobilePhone")
+                ms_EMailAddress = lo_DataReader("EmailAddress")
+                ms_Sex = lo_DataReader("Sex")
+                md_DateOfBirth = lo_DataReader("DateOfBirth")
+                ms_Race = lo_DataReader("Race")
+                ms_CkMemo = lo_DataReader("CkMemo")
+                ms_Contract = lo_DataReader("Contract")
+                ms_Account = lo_DataReader("Account")
+                md_DateStart = lo_DataReader("DateStart")
+                mb_IsTerminated = lo_DataReader("IsTerminated")
+                md_DateTerminated = lo_DataReader("DateTerminated")
+                ms_TerminationReason = lo_DataReader("TerminationReason")
+                me_DDEntryClass = lo_DataReader("DDEntryClass")
+                me_Frequency = lo_DataReader("Frequency")
+                ms_DistributionCodes = lo_DataReader("DistributionCodes")
+                mb_IsIRASEPSIMPLE = lo_DataReader("IsIRASEPSIMPLE")
+                ms_FirstYear = lo_DataReader("FirstYear")
+                ' Save appends one space to Notes, and this Trim removes it again. Without the
+                ' Trim each load and save would grow the text by a space. Leading and trailing
+                ' spaces the user typed are also lost.
+                ms_Notes = CStr(lo_DataReader("Notes")).Trim
+            End While
+        Finally
+            lo_DataReader.Close()
+        End Try
 
         ' Load Cmp
         lo_DataTable.Clear()
