@@ -126,4 +126,35 @@ Public Class PrivaDexTests
         lo_Co.Close()
     End Sub
 
+    <Fact>
+    Public Sub PayRecipientsCountsEachHourOnceForATaxOnHours()
+        Dim ls_File As String = NewCompany("Hours Co")
+        Dim lo_Co As New PrivaDex.Company("Hours Co", True)
+        Dim lo_Rc As New PrivaDex.Recipient(PrivaDex.ppxEnum.FormType.MISC)
+        lo_Rc.LastName = "Lund"
+        lo_Rc.SSAN = "222334444"
+        lo_Rc.Save()
+        ' A tax of 1.00 an hour (calculation 6) on both hourly compensations a new recipient gets.
+        Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_File)
+            lo_Cnn.Open()
+            Dim lo_Cmd As New OleDbCommand("INSERT INTO aRcTax (IdCoTax, IdRc, Calculation, Rate, Basis, MaritalStatus, ExemptionsA, ExemptionsB, UseCutoff, CarryForward, Cutoff) " & _
+                "SELECT MIN(Id), ?, 6, 1, 0, 0, 0, 0, 1, 0, -1 FROM aCoTax", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@IdRc", lo_Rc.Id)
+            lo_Cmd.ExecuteNonQuery()
+            lo_Cmd = New OleDbCommand("UPDATE aRcCmp SET Flags = ? WHERE IdRc = ?", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@Flags", New String("F"c, 70))
+            lo_Cmd.Parameters.AddWithValue("@IdRc", lo_Rc.Id)
+            lo_Cmd.ExecuteNonQuery()
+        End Using
+        Dim lo_Doc As New System.Xml.XmlDocument
+        lo_Doc.LoadXml("<PayrollData><MetaData><Version>1.0</Version></MetaData><Form1099_Record><Recipient_SSAN>222-33-4444</Recipient_SSAN>" & _
+            "<Compensation_Hourly><Compensation_Abbreviation>Rg Cmp</Compensation_Abbreviation><Compensation_Hours>10</Compensation_Hours><Compensation_Rate>20</Compensation_Rate></Compensation_Hourly>" & _
+            "<Compensation_Hourly><Compensation_Abbreviation>OT Cmp</Compensation_Abbreviation><Compensation_Hours>5</Compensation_Hours><Compensation_Rate>30</Compensation_Rate></Compensation_Hourly></Form1099_Record></PayrollData>")
+        Dim lo_Row As DataRow = PrivaDex.Payroll.PayRecipients(lo_Doc, #3/20/2009#, #3/14/2009#, #3/20/2009#, PrivaDex.ppxEnum.ExistingRecordOption.Skip).Tables("Result").Rows(0)
+        Assert.Equal("None", CStr(lo_Row("Problem")))
+        ' Gross 350.00 less 15 hours at 1.00.
+        Assert.Equal(335D, CDec(lo_Row("Net")))
+        lo_Co.Close()
+    End Sub
+
 End Class
