@@ -305,8 +305,7 @@ Partial Friend Class clsPy
     End Sub
 
     ''' <summary>
-    ''' Only the FICA/Medicare total is reset here. The YTD lists are appended to, so each call adds
-    ''' another set of entries to whatever earlier calls left.
+    ''' The YTD lists and the FICA/Medicare total are reset here, so each call rebuilds them.
     ''' </summary>
     Public Sub GetYTD()
         Dim lo_Cmd As OleDbCommand
@@ -319,6 +318,9 @@ Partial Friend Class clsPy
 
         lo_Cmd = New OleDbCommand
         lo_Cmd.Connection = go_Company.Connection
+        mo_IncYTDAL.Clear()
+        mo_LvYTDAL.Clear()
+        mo_DedYTDAL.Clear()
 
         'get YTD totals for incomes
         lo_Cmd.CommandText = "SELECT Title, ListPosition, IdCoInc, NonMonetary, " _
