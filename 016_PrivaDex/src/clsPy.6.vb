@@ -101,20 +101,23 @@ Class clsPyDD
         lo_Command.CommandText = "SELECT * FROM aPyDD WHERE Id = " & ai_Id
 
         Dim lo_Reader As OleDb.OleDbDataReader = lo_Command.ExecuteReader()
-        While lo_Reader.Read
-            mi_Id = CInt(lo_Reader("Id"))
-            mi_IdPy = CInt(lo_Reader("IdPy"))
-            mi_ListPosition = CInt(lo_Reader("ListPosition"))
-            ms_BankACH = CStr(lo_Reader("BankACH"))
-            ms_Account = CStr(lo_Reader("Account"))
-            me_Calculation = CInt(lo_Reader("Calculation"))
-            mc_Rate = CDec(lo_Reader("Rate"))
-            mc_Amount = CDec(lo_Reader("Amount"))
-            me_TransactionCode = CInt(lo_Reader("TransactionCode"))
-            mb_Cleared = CBool(lo_Reader("Cleared"))
-            mb_IsProcessed = CBool(lo_Reader("IsProcessed"))
-        End While
-        lo_Reader.Close()
+        Try
+            While lo_Reader.Read
+                mi_Id = CInt(lo_Reader("Id"))
+                mi_IdPy = CInt(lo_Reader("IdPy"))
+                mi_ListPosition = CInt(lo_Reader("ListPosition"))
+                ms_BankACH = CStr(lo_Reader("BankACH"))
+                ms_Account = CStr(lo_Reader("Account"))
+                me_Calculation = CInt(lo_Reader("Calculation"))
+                mc_Rate = CDec(lo_Reader("Rate"))
+                mc_Amount = CDec(lo_Reader("Amount"))
+                me_TransactionCode = CInt(lo_Reader("TransactionCode"))
+                mb_Cleared = CBool(lo_Reader("Cleared"))
+                mb_IsProcessed = CBool(lo_Reader("IsProcessed"))
+            End While
+        Finally
+            lo_Reader.Close()
+        End Try
 
     End Sub
 
