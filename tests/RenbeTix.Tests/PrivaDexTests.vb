@@ -157,4 +157,56 @@ Public Class PrivaDexTests
         lo_Co.Close()
     End Sub
 
+    <Fact>
+    Public Sub PayEmployeesGivesAConnecticutStatus5EmployeeAt16120AYearThreeQuartersCredit()
+        Dim ls_File As String = NewCompany("CT Co")
+        Dim lo_Co As New PrivaDex.Company("CT Co", True)
+        Dim lo_State As New PrivaDex.CoState()
+        lo_State.Status = 1
+        lo_State.Abbreviation = "CT"
+        lo_State.Save()
+        Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_File)
+            lo_Cnn.Open()
+            ' Connecticut withholding (calculation 2) as company setup stores it; Salary counts toward it.
+            Dim li_IdCoDed As Integer = CInt(New OleDbCommand("SELECT MAX(Id) FROM aCoDed", lo_Cnn).ExecuteScalar) + 1
+            Dim ls_DedGUID As String = Guid.NewGuid.ToString
+            Dim lo_Cmd As New OleDbCommand("INSERT INTO aCoDed (Id, Status, ListPosition, Title, Abbreviation, Anchor, TaxDed, Payer, TaxState, IsLocalTax, ReportCode, " & _
+                "Calculation, Rate0, Rate1, Rate2, Rate3, Basis, Wagebase, IdHook, IsPaired, Flags, DedGUID) VALUES (?, 1, 99, 'CT Tax', 'CT Tax', 0, ?, ?, 'CT', 0, 0, 2, 0, 0, 0, 0, 0, -1, 0, 0, ?, ?)", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@Id", li_IdCoDed)
+            lo_Cmd.Parameters.AddWithValue("@TaxDed", CInt(RenbeTix.Support.cEnum.TaxDed.Tax))
+            lo_Cmd.Parameters.AddWithValue("@Payer", CInt(RenbeTix.Support.cEnum.DedPayer.Employee))
+            lo_Cmd.Parameters.AddWithValue("@Flags", New String("0"c, 70))
+            lo_Cmd.Parameters.AddWithValue("@DedGUID", ls_DedGUID)
+            lo_Cmd.ExecuteNonQuery()
+            lo_Cmd = New OleDbCommand("UPDATE aCoInc SET Flags = ? WHERE Abbreviation = 'Salary'", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@Flags", RenbeTix.Support.cGen.BitSet(New String("0"c, 70), li_IdCoDed))
+            lo_Cmd.ExecuteNonQuery()
+
+            Dim lo_Em As New PrivaDex.Employee()
+            lo_Em.LastName = "Doe"
+            lo_Em.SSAN = "123456789"
+            Dim lo_Income As DataRow = PrivaDex.Company.GetIncomes(0).Tables("Income").Select("Abbreviation = 'Salary'")(0)
+            lo_Em.EmIncomeList.Add(New PrivaDex.Employee.EmIncome(0, CStr(lo_Income("IncGUID"))))
+            lo_Em.UpdateIncList()
+            lo_Em.EmDeductionList.Add(New PrivaDex.Employee.EmDeduction(0, ls_DedGUID))
+            lo_Em.UpdateDedList()
+            lo_Em.Save()
+            ' Filing status 5 is kept on the employee's tax line, as the employee screen stores it.
+            lo_Cmd = New OleDbCommand("UPDATE aEmDed SET MaritalStatus = 5 WHERE IdCoDed = ?", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@IdCoDed", li_IdCoDed)
+            Assert.Equal(1, lo_Cmd.ExecuteNonQuery())
+
+            Dim lo_Doc As New System.Xml.XmlDocument
+            lo_Doc.LoadXml("<Payroll><MetaData><Version>1.0</Version></MetaData><Payroll_Record><Employee_SSAN>123456789</Employee_SSAN>" & _
+                "<Income_Amount><Income_Abbreviation>Salary</Income_Abbreviation><Income_Amount>310</Income_Amount></Income_Amount></Payroll_Record></Payroll>")
+            Assert.True(CBool(PrivaDex.Payroll.PayEmployees(lo_Doc, #3/13/2009#, #3/7/2009#, #3/13/2009#, PrivaDex.ppxEnum.ExistingRecordOption.Skip).Tables("Result").Rows(0)("Paid")))
+            ' 310 a week is 16120 a year: 3120 over the 13000 exemption at 3% is 93.60, less the 0.75
+            ' credit, leaves 23.40 a year, 0.45 a week.
+            lo_Cmd = New OleDbCommand("SELECT Amount FROM aPyDed WHERE IdCoDed = ?", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@IdCoDed", li_IdCoDed)
+            Assert.Equal(0.45D, CDec(lo_Cmd.ExecuteScalar))
+        End Using
+        lo_Co.Close()
+    End Sub
+
 End Class
