@@ -77,30 +77,33 @@ Friend Class clsCoDpoLine
 
         lo_Cmd.CommandText = "SELECT * FROM aCoDpoLine WHERE Id =" & ai_Id
         lo_ReadLine = lo_Cmd.ExecuteReader
+        Try
 
-        ' If no row has this Id, every field keeps its default and Id stays 0, so a later Save
-        ' inserts a new row.
-        Do While lo_ReadLine.Read
+            ' If no row has this Id, every field keeps its default and Id stays 0, so a later Save
+            ' inserts a new row.
+            Do While lo_ReadLine.Read
 
-            mi_Id = lo_ReadLine("Id")
-            mi_IdCoDpo = lo_ReadLine("IdCoDpo")
+                mi_Id = lo_ReadLine("Id")
+                mi_IdCoDpo = lo_ReadLine("IdCoDpo")
 
-            me_Status = lo_ReadLine("Status")
-            me_RecordType = lo_ReadLine("RecordType")
+                me_Status = lo_ReadLine("Status")
+                me_RecordType = lo_ReadLine("RecordType")
 
-            ms_Title = lo_ReadLine("Title")
+                ms_Title = lo_ReadLine("Title")
 
-            mb_ApplyToLiability = lo_ReadLine("ApplyToLiability")
-            mb_IsRefund = lo_ReadLine("IsRefund")
-            mb_ReportIfZero = lo_ReadLine("ReportIfZero")
-            mi_ListPosition = lo_ReadLine("ListPosition")
+                mb_ApplyToLiability = lo_ReadLine("ApplyToLiability")
+                mb_IsRefund = lo_ReadLine("IsRefund")
+                mb_ReportIfZero = lo_ReadLine("ReportIfZero")
+                mi_ListPosition = lo_ReadLine("ListPosition")
 
-            me_Anchor = lo_ReadLine("Anchor")
+                me_Anchor = lo_ReadLine("Anchor")
 
-        Loop
-        ' The shared company connection allows only one open reader at a time, so it is closed
-        ' before any other command runs on it.
-        lo_ReadLine.Close()
+            Loop
+        Finally
+            ' The shared company connection allows only one open reader at a time, so it is closed
+            ' before any other command runs on it.
+            lo_ReadLine.Close()
+        End Try
 
     End Sub
 
