@@ -20,16 +20,19 @@ Public Class clsCoState
         lo_Command.Connection = go_Company.Connection
         lo_Command.CommandText = "SELECT * FROM aCoState WHERE Id =" & ai_Id
         Dim lo_Read As OleDb.OleDbDataReader = lo_Command.ExecuteReader
-        While lo_Read.Read
-            mi_Id = CType(lo_Read.Item("Id"), Integer)
-            me_Status = CType(lo_Read.Item("Status"), RenbeTix.Support.cEnum.Status)
-            ms_Abbreviation = CType(lo_Read.Item("Abbreviation"), String)
-            ms_AccountUI = lo_Read.Item("AccountUI").ToString()
-            ms_AccountWH = lo_Read.Item("AccountWH").ToString()
-            mb_Round = CBool(lo_Read.Item("Round"))
-            mb_MustRound = CBool(lo_Read.Item("MustRound"))
-        End While
-        lo_Read.Close()
+        Try
+            While lo_Read.Read
+                mi_Id = CType(lo_Read.Item("Id"), Integer)
+                me_Status = CType(lo_Read.Item("Status"), RenbeTix.Support.cEnum.Status)
+                ms_Abbreviation = CType(lo_Read.Item("Abbreviation"), String)
+                ms_AccountUI = lo_Read.Item("AccountUI").ToString()
+                ms_AccountWH = lo_Read.Item("AccountWH").ToString()
+                mb_Round = CBool(lo_Read.Item("Round"))
+                mb_MustRound = CBool(lo_Read.Item("MustRound"))
+            End While
+        Finally
+            lo_Read.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Same lookup by abbreviation. A Nothing abbreviation is sent as an empty string. If no row
@@ -41,16 +44,19 @@ Public Class clsCoState
         lo_Command.CommandText = "SELECT * FROM aCoState WHERE Abbreviation = ?"
         lo_Command.Parameters.AddWithValue("@Abbreviation", If(as_Abbreviation, ""))
         Dim lo_Read As OleDb.OleDbDataReader = lo_Command.ExecuteReader
-        While lo_Read.Read
-            mi_Id = CType(lo_Read.Item("Id"), Integer)
-            me_Status = CType(lo_Read.Item("Status"), RenbeTix.Support.cEnum.Status)
-            ms_Abbreviation = CType(lo_Read.Item("Abbreviation"), String)
-            ms_AccountUI = lo_Read.Item("AccountUI").ToString()
-            ms_AccountWH = lo_Read.Item("AccountWH").ToString()
-            mb_Round = CBool(lo_Read.Item("Round"))
-            mb_MustRound = CBool(lo_Read.Item("MustRound"))
-        End While
-        lo_Read.Close()
+        Try
+            While lo_Read.Read
+                mi_Id = CType(lo_Read.Item("Id"), Integer)
+                me_Status = CType(lo_Read.Item("Status"), RenbeTix.Support.cEnum.Status)
+                ms_Abbreviation = CType(lo_Read.Item("Abbreviation"), String)
+                ms_AccountUI = lo_Read.Item("AccountUI").ToString()
+                ms_AccountWH = lo_Read.Item("AccountWH").ToString()
+                mb_Round = CBool(lo_Read.Item("Round"))
+                mb_MustRound = CBool(lo_Read.Item("MustRound"))
+            End While
+        Finally
+            lo_Read.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -72,7 +78,7 @@ Public Class clsCoState
     ''' </summary>
     Public Shared Function Check(ByVal as_Abbreviation As String, ByRef ao_Cnn As OleDb.OleDbConnection) As Boolean
         Dim lo_Command As New OleDb.OleDbCommand
-        lo_Command.Connection = go_Company.Connection
+        lo_Command.Connection = If(ao_Cnn, go_Company.Connection)
         lo_Command.CommandText = "SELECT Status FROM aCoState WHERE Abbreviation = ?"
         lo_Command.Parameters.AddWithValue("@Abbreviation", If(as_Abbreviation, ""))
         If CType(lo_Command.ExecuteScalar, Integer) = 1 Then Return True
