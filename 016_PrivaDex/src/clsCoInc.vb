@@ -98,30 +98,33 @@ Public Class clsCoInc
         lo_Cmd.CommandText = "SELECT * FROM aCoInc WHERE Id =" & ai_Id
         lo_Read = lo_Cmd.ExecuteReader
 
-        ' If no row has this Id, every field keeps its default and Id stays 0, so a later Save
-        ' inserts a new row.
-        Do While lo_Read.Read
-            mi_Id = lo_Read("Id")
-            me_Status = lo_Read("Status")
-            mi_SId = lo_Read("SId")
-            me_RecordType = lo_Read("RecordType")
-            ms_Title = lo_Read("Title")
-            ms_Abbreviation = lo_Read("Abbreviation")
-            mi_ListPosition = lo_Read("ListPosition")
-            me_Anchor = lo_Read("Anchor")
-            ms_Flags = lo_Read("Flags")
-            mi_Pattern = lo_Read("Pattern")
-            me_Calculation = lo_Read("Calculation")
-            mc_Rate = lo_Read("Rate")
-            mc_Basis = lo_Read("Basis")
-            ms_W2Code = lo_Read("W2Code")
-            me_ReportCode = lo_Read("ReportCode")
-            mi_IdCoLv = lo_Read("IdCoLv")
-            ms_IncGUID = lo_Read("IncGUID")
-        Loop
-        ' The shared company connection allows only one open reader at a time, so it is closed
-        ' before any other command runs on it.
-        lo_Read.Close()
+        Try
+            ' If no row has this Id, every field keeps its default and Id stays 0, so a later Save
+            ' inserts a new row.
+            Do While lo_Read.Read
+                mi_Id = lo_Read("Id")
+                me_Status = lo_Read("Status")
+                mi_SId = lo_Read("SId")
+                me_RecordType = lo_Read("RecordType")
+                ms_Title = lo_Read("Title")
+                ms_Abbreviation = lo_Read("Abbreviation")
+                mi_ListPosition = lo_Read("ListPosition")
+                me_Anchor = lo_Read("Anchor")
+                ms_Flags = lo_Read("Flags")
+                mi_Pattern = lo_Read("Pattern")
+                me_Calculation = lo_Read("Calculation")
+                mc_Rate = lo_Read("Rate")
+                mc_Basis = lo_Read("Basis")
+                ms_W2Code = lo_Read("W2Code")
+                me_ReportCode = lo_Read("ReportCode")
+                mi_IdCoLv = lo_Read("IdCoLv")
+                ms_IncGUID = lo_Read("IncGUID")
+            Loop
+        Finally
+            ' The shared company connection allows only one open reader at a time, so it is closed
+            ' before any other command runs on it.
+            lo_Read.Close()
+        End Try
 
     End Sub
 
