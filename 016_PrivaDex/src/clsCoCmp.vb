@@ -61,26 +61,29 @@ Public Class clsCoCmp
         loCmd.Connection = go_Company.Connection
         loCmd.CommandText = "SELECT * FROM aCoCmp WHERE Id =" & CStr(ai_Id)
         Dim loDR As System.Data.OleDb.OleDbDataReader = loCmd.ExecuteReader
-        While loDR.Read
-            mi_Id = CInt(loDR("Id"))
-            me_Status = CType(CInt(loDR("Status")), cEnum.Status)
-            me_RecordType = CType(CInt(loDR("RecordType")), cEnum.RecordType)
-            ms_Title = CStr(loDR("Title"))
-            ms_Abbreviation = CStr(loDR("Abbreviation"))
-            mi_ListPosition = CInt(loDR("ListPosition"))
-            me_Anchor = CType(CInt(loDR("Anchor")), cEnum.CmpAnchor)
-            ms_Flags = CStr(loDR("Flags"))
-            ' Calculations
-            me_Calculation = CType(CInt(loDR("Calculation")), cEnum.CmpCalculation)
-            mc_Rate = CDec(loDR("Rate"))
-            mc_Basis = CDec(loDR("Basis"))
-            ' Reporting
-            me_FormType = CType(CInt(loDR("FormType")), cEnum.Form1099Type)
-            me_Box = CType(CInt(loDR("Box")), cEnum.Form1099Box)
-            mi_ReportCode = CInt(loDR("ReportCode"))
-            ms_CmpGUID = CStr(loDR("CmpGUID"))
-        End While
-        loDR.Close()
+        Try
+            While loDR.Read
+                mi_Id = CInt(loDR("Id"))
+                me_Status = CType(CInt(loDR("Status")), cEnum.Status)
+                me_RecordType = CType(CInt(loDR("RecordType")), cEnum.RecordType)
+                ms_Title = CStr(loDR("Title"))
+                ms_Abbreviation = CStr(loDR("Abbreviation"))
+                mi_ListPosition = CInt(loDR("ListPosition"))
+                me_Anchor = CType(CInt(loDR("Anchor")), cEnum.CmpAnchor)
+                ms_Flags = CStr(loDR("Flags"))
+                ' Calculations
+                me_Calculation = CType(CInt(loDR("Calculation")), cEnum.CmpCalculation)
+                mc_Rate = CDec(loDR("Rate"))
+                mc_Basis = CDec(loDR("Basis"))
+                ' Reporting
+                me_FormType = CType(CInt(loDR("FormType")), cEnum.Form1099Type)
+                me_Box = CType(CInt(loDR("Box")), cEnum.Form1099Box)
+                mi_ReportCode = CInt(loDR("ReportCode"))
+                ms_CmpGUID = CStr(loDR("CmpGUID"))
+            End While
+        Finally
+            loDR.Close()
+        End Try
     End Sub
     Public Sub Save()
         Dim loCmd As New System.Data.OleDb.OleDbCommand
@@ -138,8 +141,7 @@ Public Class clsCoCmp
         Dim loCmd As New System.Data.OleDb.OleDbCommand
         loCmd.Connection = go_Company.Connection
         loCmd.CommandText = "DELETE FROM aCoCmp WHERE Id=" & CStr(mi_Id)
-        loCmd.ExecuteNonQuery()
-        Return False
+        Return loCmd.ExecuteNonQuery() > 0
     End Function
     Public Overloads Shared Function GetTitle(ByVal ai_Id As Integer) As String
         Dim loCmd As New System.Data.OleDb.OleDbCommand
