@@ -2328,16 +2328,19 @@ Public Class Report
         'Create an OleDbDataReader object and assign it to
         'the Command object's ExecuteReader method.
         Dim dr_Reader As OleDbDataReader = cmd_Sql.ExecuteReader
+        Try
 
-        'Read from the Database.
-        dr_Reader.Read()
+            'Read from the Database.
+            dr_Reader.Read()
 
-        'Return the data.
-        GetIdent.Title = CStr(dr_Reader.Item("Title"))
-        GetIdent.Abbreviation = CStr(dr_Reader.Item("Abbreviation"))
-        ' Closing the reader frees the shared connection for the caller's next GetIdent or add-up
-        ' query.
-        dr_Reader.Close()
+            'Return the data.
+            GetIdent.Title = CStr(dr_Reader.Item("Title"))
+            GetIdent.Abbreviation = CStr(dr_Reader.Item("Abbreviation"))
+        Finally
+            ' Closing the reader frees the shared connection for the caller's next GetIdent or
+            ' add-up query.
+            dr_Reader.Close()
+        End Try
 
     End Function
 
