@@ -209,4 +209,27 @@ Public Class PrivaDexTests
         lo_Co.Close()
     End Sub
 
+    <Fact>
+    Public Sub AForm1099SummaryOnACompanyWithNoTaxItemsListsItsPayments()
+        Dim ls_File As String = NewCompany("No Tax Co")
+        ' A company that keeps no 1099 tax items at all (aCoTax has no rows).
+        Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_File)
+            lo_Cnn.Open()
+            Dim lo_Cmd As New OleDbCommand("DELETE FROM aCoTax", lo_Cnn)
+            lo_Cmd.ExecuteNonQuery()
+        End Using
+        Dim lo_Co As New PrivaDex.Company("No Tax Co", True)
+        Dim lo_Rc As New PrivaDex.Recipient(PrivaDex.ppxEnum.FormType.MISC)
+        lo_Rc.LastName = "Lund"
+        lo_Rc.SSAN = "222334444"
+        lo_Rc.Save()
+        Dim lo_Doc As New System.Xml.XmlDocument
+        lo_Doc.LoadXml("<PayrollData><MetaData><Version>1.0</Version></MetaData><Form1099_Record><Recipient_SSAN>222334444</Recipient_SSAN><Compensation_Hourly>" & _
+            "<Compensation_Abbreviation>Rg Cmp</Compensation_Abbreviation><Compensation_Hours>20</Compensation_Hours><Compensation_Rate>40.00</Compensation_Rate></Compensation_Hourly></Form1099_Record></PayrollData>")
+        Assert.True(CBool(PrivaDex.Payroll.PayRecipients(lo_Doc, #3/20/2009#, #3/14/2009#, #3/20/2009#, PrivaDex.ppxEnum.ExistingRecordOption.Skip).Tables("Result").Rows(0)("Paid")))
+        Dim lo_Rows As DataRowCollection = PrivaDex.Report.Summary(#1/1/2009#, #12/31/2009#, False, False, False, True).Tables("Summary").Rows
+        Assert.Contains(lo_Rows.Cast(Of DataRow)(), Function(r) CStr(r("Abbreviation")) = "Rg Cmp" AndAlso CDec(r("Debit")) = 800)
+        lo_Co.Close()
+    End Sub
+
 End Class
