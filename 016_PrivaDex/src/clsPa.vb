@@ -789,6 +789,7 @@ Friend Class clsPa
 
   Private Sub CalculateTax(ByVal ao_PaTax As clsPaTax)
 
+    clsPy.md_WithholdingDate = md_PayDate
     Select Case ao_PaTax.Calculation
       ' Amount is not worked out for these kinds; the amount already on the tax is only capped.
       Case cEnum.TaxCalculation.Cutoff, cEnum.TaxCalculation.FlatHours

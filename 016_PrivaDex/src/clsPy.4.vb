@@ -1176,10 +1176,10 @@ Partial Friend Class clsPy
 
             Case "LA"
 
-                ' md_PayDate picks between two formulas. Pay dates in months 1 to 6 use the
+                ' md_WithholdingDate picks between two formulas. Pay dates in months 1 to 6 use the
                 ' three-tier per-period calculation below; months 7 to 12 use the step-rate
                 ' calculation in the Else branch.
-                If md_PayDate.Month < 7 Then
+                If md_WithholdingDate.Month < 7 Then
                     ' limits depend on the number of exemptions
                     li_ExemptionsA = ao_PyDed.ExemptionsA
                     li_ExemptionsB = ao_PyDed.ExemptionsB
@@ -1751,7 +1751,7 @@ Partial Friend Class clsPy
                 lc_AdjPayPot = ao_PyDed.Pot * li_1
 
                 ' minimum withholding depends on the pay date
-                Select Case md_PayDate
+                Select Case md_WithholdingDate
                     ' Minimum withholding is a share of annual gross: 1.5% for pay dates from the
                     ' cutoff in this Case on, and 3% before it. Example: 26 × 1000 at 1.5% is 390.
                     Case Is >= #4/17/2008#

@@ -11,10 +11,12 @@ Partial Friend Class clsPy
     Private mb_PayByTime As Boolean
     Private me_Status As cEnum.Status
     ''' <summary>
-    ''' Shared by every instance, so each constructor that runs overwrites this date for all
-    ''' paychecks. GetYTD uses it as its cutoff, so it reflects whichever paycheck was built last.
+    ''' Pay date of this paycheck. GetYTD uses it as its cutoff.
     ''' </summary>
-    Private Shared md_PayDate As Date
+    Private md_PayDate As Date
+    ' The pay date the Shared withholding subs read; CalculateDed sets it from md_PayDate and
+    ' clsPa from its own pay date.
+    Friend Shared md_WithholdingDate As Date
     Private mi_CheckNumber As Integer
     Private mb_Cleared As Boolean
     Private md_BeginDate As Date
