@@ -37,14 +37,17 @@ Friend Class clsPyJb
         lo_Cmd.CommandText = "SELECT IdJ1, IdJ2, IdJ3 FROM aEm WHERE Id = ?"
         lo_Cmd.Parameters.AddWithValue("@Id", ai_IdEm)
         lo_Rd = lo_Cmd.ExecuteReader
-        lo_Rd.Read()
+        Try
+            lo_Rd.Read()
 
-        mi_Id = 0 ' new row
-        mi_IdPy = ai_IdPy
-        mi_IdJ1 = lo_Rd!IdJ1
-        mi_IdJ2 = lo_Rd!IdJ2
-        mi_IdJ3 = lo_Rd!IdJ3
-        lo_Rd.Close()
+            mi_Id = 0 ' new row
+            mi_IdPy = ai_IdPy
+            mi_IdJ1 = lo_Rd!IdJ1
+            mi_IdJ2 = lo_Rd!IdJ2
+            mi_IdJ3 = lo_Rd!IdJ3
+        Finally
+            lo_Rd.Close()
+        End Try
 
         'Get employee incs
         mo_JbIncAL.Clear()
@@ -54,51 +57,54 @@ Friend Class clsPyJb
         lo_Cmd.Parameters.AddWithValue("@IdEm", ai_IdEm)
         lo_Rd = lo_Cmd.ExecuteReader
 
-        ' add the other lines
-        Dim li_Loop As Integer
-        li_Loop = 0
+        Try
+            ' add the other lines
+            Dim li_Loop As Integer
+            li_Loop = 0
 
-        Dim lo_PyJbInc As clsPyJbInc
+            Dim lo_PyJbInc As clsPyJbInc
 
-        Do While lo_Rd.Read
+            Do While lo_Rd.Read
 
-            ' Line Index counts from 1 in list order.
-            li_Loop = li_Loop + 1
+                ' Line Index counts from 1 in list order.
+                li_Loop = li_Loop + 1
 
-            lo_PyJbInc = New clsPyJbInc
+                lo_PyJbInc = New clsPyJbInc
 
-            lo_PyJbInc.Id = 0
-            lo_PyJbInc.Title = lo_Rd!Title
-            lo_PyJbInc.Abbreviation = lo_Rd!Abbreviation
-            lo_PyJbInc.IdCoInc = lo_Rd!IdCoInc
-            lo_PyJbInc.Anchor = lo_Rd!Anchor
-            lo_PyJbInc.Hours = 0
-            lo_PyJbInc.Rate = lo_Rd!Rate
-            lo_PyJbInc.Calculation = lo_Rd!Calculation
-            ' Hourly, Piece, PercentOfSales and HourlyNoCount start at 0 because Calculate derives
-            ' their amount from Hours and Rate. HoursAndAmount takes its hours from the Rate
-            ' column.
-            Select Case lo_PyJbInc.Calculation
-                Case RenbeTix.Support.cEnum.IncCalculation.Variable
-                    lo_PyJbInc.Amount = lo_Rd!Basis
-                Case RenbeTix.Support.cEnum.IncCalculation.Fixed
-                    lo_PyJbInc.Amount = lo_Rd!Basis
-                Case RenbeTix.Support.cEnum.IncCalculation.Hourly, RenbeTix.Support.cEnum.IncCalculation.Piece, RenbeTix.Support.cEnum.IncCalculation.PercentOfSales, _
-                        RenbeTix.Support.cEnum.IncCalculation.HourlyNoCount
-                    lo_PyJbInc.Amount = 0
-                Case RenbeTix.Support.cEnum.IncCalculation.Salary
-                    ' CDec turns the reader value into a Decimal so the division is done in
-                    ' Decimal, e.g. 52000 / 26 = 2000.
-                    lo_PyJbInc.Amount = CDec(lo_Rd!Basis) / ae_Frequency
-                Case RenbeTix.Support.cEnum.IncCalculation.HoursAndAmount
-                    lo_PyJbInc.Hours = lo_Rd!Rate
-                    lo_PyJbInc.Amount = lo_Rd!Basis
-            End Select
-            lo_PyJbInc.Index = li_Loop
+                lo_PyJbInc.Id = 0
+                lo_PyJbInc.Title = lo_Rd!Title
+                lo_PyJbInc.Abbreviation = lo_Rd!Abbreviation
+                lo_PyJbInc.IdCoInc = lo_Rd!IdCoInc
+                lo_PyJbInc.Anchor = lo_Rd!Anchor
+                lo_PyJbInc.Hours = 0
+                lo_PyJbInc.Rate = lo_Rd!Rate
+                lo_PyJbInc.Calculation = lo_Rd!Calculation
+                ' Hourly, Piece, PercentOfSales and HourlyNoCount start at 0 because Calculate derives
+                ' their amount from Hours and Rate. HoursAndAmount takes its hours from the Rate
+                ' column.
+                Select Case lo_PyJbInc.Calculation
+                    Case RenbeTix.Support.cEnum.IncCalculation.Variable
+                        lo_PyJbInc.Amount = lo_Rd!Basis
+                    Case RenbeTix.Support.cEnum.IncCalculation.Fixed
+                        lo_PyJbInc.Amount = lo_Rd!Basis
+                    Case RenbeTix.Support.cEnum.IncCalculation.Hourly, RenbeTix.Support.cEnum.IncCalculation.Piece, RenbeTix.Support.cEnum.IncCalculation.PercentOfSales, _
+                            RenbeTix.Support.cEnum.IncCalculation.HourlyNoCount
+                        lo_PyJbInc.Amount = 0
+                    Case RenbeTix.Support.cEnum.IncCalculation.Salary
+                        ' CDec turns the reader value into a Decimal so the division is done in
+                        ' Decimal, e.g. 52000 / 26 = 2000.
+                        lo_PyJbInc.Amount = CDec(lo_Rd!Basis) / ae_Frequency
+                    Case RenbeTix.Support.cEnum.IncCalculation.HoursAndAmount
+                        lo_PyJbInc.Hours = lo_Rd!Rate
+                        lo_PyJbInc.Amount = lo_Rd!Basis
+                End Select
+                lo_PyJbInc.Index = li_Loop
 
-            mo_JbIncAL.Add(lo_PyJbInc)
-        Loop
-        lo_Rd.Close()
+                mo_JbIncAL.Add(lo_PyJbInc)
+            Loop
+        Finally
+            lo_Rd.Close()
+        End Try
 
     End Sub
 
