@@ -259,33 +259,36 @@ Friend Class clsEm
             ' template. Name, SSAN, street, phones and dates keep the blank defaults.
             lo_Cmd.CommandText = "SELECT * FROM aEm WHERE Id = " & CStr(ai_IdDefaultEm)
             lo_DR = lo_Cmd.ExecuteReader
-            Do While lo_DR.Read
-                Me.IdCkAct = CInt(lo_DR.Item("IdCkAct"))
-                Me.Address.City = CStr(lo_DR.Item("City"))
-                ' The template's State replaces the as_State argument. Deductions are picked by
-                ' as_State only when there is no template, so this does not affect which
-                ' deductions are chosen.
-                Me.Address.State = CStr(lo_DR.Item("State"))
-                Me.Address.PostalCode = CStr(lo_DR.Item("PostalCode"))
-                Me.Address.IncludeCountry = CBool(lo_DR.Item("IncludeCountry"))
-                Me.Address.Country = CStr(lo_DR.Item("Country"))
-                Me.Address.UseCountryCode = CBool(lo_DR.Item("UseCountryCode"))
-                Me.Address.Province = CStr(lo_DR.Item("Province"))
-                Me.Address.CountryCode = CStr(lo_DR.Item("CountryCode"))
-                ' The template's whole switch string replaces the default bits set above.
-                Me.Switches = CStr(lo_DR.Item("Switches"))
-                Me.Frequency = CType(lo_DR.Item("Frequency"), cEnum.Frequency)
-                ls_Group = CStr(lo_DR.Item("Groups"))
-                For li_Index = 0 To 7
-                    Me.Group(li_Index) = cGen.BitCheck(ls_Group, li_Index)
-                Next
-                Me.IdDp = CInt(lo_DR.Item("IdDp"))
-                Me.PayByJob = CBool(lo_DR.Item("PayByJob"))
-                Me.IdJ1 = CInt(lo_DR.Item("IdJ1"))
-                Me.IdJ2 = CInt(lo_DR.Item("IdJ2"))
-                Me.IdJ3 = CInt(lo_DR.Item("IdJ3"))
-            Loop
-            lo_DR.Close()
+            Try
+                Do While lo_DR.Read
+                    Me.IdCkAct = CInt(lo_DR.Item("IdCkAct"))
+                    Me.Address.City = CStr(lo_DR.Item("City"))
+                    ' The template's State replaces the as_State argument. Deductions are picked by
+                    ' as_State only when there is no template, so this does not affect which
+                    ' deductions are chosen.
+                    Me.Address.State = CStr(lo_DR.Item("State"))
+                    Me.Address.PostalCode = CStr(lo_DR.Item("PostalCode"))
+                    Me.Address.IncludeCountry = CBool(lo_DR.Item("IncludeCountry"))
+                    Me.Address.Country = CStr(lo_DR.Item("Country"))
+                    Me.Address.UseCountryCode = CBool(lo_DR.Item("UseCountryCode"))
+                    Me.Address.Province = CStr(lo_DR.Item("Province"))
+                    Me.Address.CountryCode = CStr(lo_DR.Item("CountryCode"))
+                    ' The template's whole switch string replaces the default bits set above.
+                    Me.Switches = CStr(lo_DR.Item("Switches"))
+                    Me.Frequency = CType(lo_DR.Item("Frequency"), cEnum.Frequency)
+                    ls_Group = CStr(lo_DR.Item("Groups"))
+                    For li_Index = 0 To 7
+                        Me.Group(li_Index) = cGen.BitCheck(ls_Group, li_Index)
+                    Next
+                    Me.IdDp = CInt(lo_DR.Item("IdDp"))
+                    Me.PayByJob = CBool(lo_DR.Item("PayByJob"))
+                    Me.IdJ1 = CInt(lo_DR.Item("IdJ1"))
+                    Me.IdJ2 = CInt(lo_DR.Item("IdJ2"))
+                    Me.IdJ3 = CInt(lo_DR.Item("IdJ3"))
+                Loop
+            Finally
+                lo_DR.Close()
+            End Try
         End If
 
         ' Without a template, the employee gets every company income anchored as Regular or Tax.
@@ -421,71 +424,74 @@ Friend Class clsEm
         lo_Cmd.Connection = lo_CNN
         lo_Cmd.CommandText = "SELECT * FROM aEm WHERE Id = " & CStr(ai_Id)
         lo_DR = lo_Cmd.ExecuteReader
-        ' If no aEm row matches, every field keeps its type default and mi_Id stays 0. The list
-        ' queries below then search for IdEm 0.
-        Do While lo_DR.Read
-            Me.mi_Id = CInt(lo_DR.Item("Id"))
-            Me.ms_EmGUID = CStr(lo_DR.Item("EmGUID"))
-            Me.mi_IdCkAct = CInt(lo_DR.Item("IdCkAct"))
-            Me.mi_IdUser = CInt(lo_DR.Item("IdUser"))
-            Me.me_Status = CType(lo_DR.Item("Status"), cEnum.Status)
-            Me.mi_ListPosition = CInt(lo_DR.Item("ListPosition"))
-            Me.mo_Name.Prefix = CStr(lo_DR.Item("Prefix"))
-            Me.mo_Name.First = CStr(lo_DR.Item("FirstName"))
-            Me.mo_Name.Middle = CStr(lo_DR.Item("MiddleName"))
-            Me.mo_Name.Last = CStr(lo_DR.Item("LastName"))
-            Me.mo_Name.Suffix = CStr(lo_DR.Item("Suffix"))
-            Me.ms_EmNumber = CStr(lo_DR.Item("EmNumber"))
-            Me.ms_SSAN = CStr(lo_DR.Item("SSAN"))
-            ls_Group = CStr(lo_DR.Item("Groups"))
-            For li_Index = 0 To 7
-                Me.mb_Group(li_Index) = cGen.BitCheck(ls_Group, li_Index)
-            Next
-            Me.mi_IdDp = CInt(lo_DR.Item("IdDp"))
-            Me.mb_PayByJob = CBool(lo_DR.Item("PayByJob"))
-            Me.mi_IdJ1 = CInt(lo_DR.Item("IdJ1"))
-            Me.mi_IdJ2 = CInt(lo_DR.Item("IdJ2"))
-            Me.mi_IdJ3 = CInt(lo_DR.Item("IdJ3"))
-            Me.mo_Address.Street1 = CStr(lo_DR.Item("Street1"))
-            Me.mo_Address.Street2 = CStr(lo_DR.Item("Street2"))
-            Me.mo_Address.City = CStr(lo_DR.Item("City"))
-            Me.mo_Address.State = CStr(lo_DR.Item("State"))
-            Me.mo_Address.PostalCode = CStr(lo_DR.Item("PostalCode"))
-            Me.mo_Address.IncludeCountry = CBool(lo_DR.Item("IncludeCountry"))
-            Me.mo_Address.Country = CStr(lo_DR.Item("Country"))
-            Me.mo_Address.UseCountryCode = CBool(lo_DR.Item("UseCountryCode"))
-            Me.mo_Address.Province = CStr(lo_DR.Item("Province"))
-            Me.mo_Address.CountryCode = CStr(lo_DR.Item("CountryCode"))
-            Me.ms_HomePhone = CStr(lo_DR.Item("HomePhone"))
-            Me.ms_SpouseName = CStr(lo_DR.Item("SpouseName"))
-            Me.ms_EmergencyPhone = CStr(lo_DR.Item("EmergencyPhone"))
-            Me.ms_ContactName = CStr(lo_DR.Item("ContactName"))
-            Me.ms_MobilePhone = CStr(lo_DR.Item("MobilePhone"))
-            Me.ms_EMailAddress = CStr(lo_DR.Item("EmailAddress"))
-            Me.ms_Sex = CStr(lo_DR.Item("Sex"))
-            Me.md_DateOfBirth = CDate(lo_DR.Item("DateOfBirth"))
-            Me.ms_Race = CStr(lo_DR.Item("Race"))
-            Me.ms_CkMemo = CStr(lo_DR.Item("CkMemo"))
-            Me.ms_JobTitle = CStr(lo_DR.Item("JobTitle"))
-            Me.ms_Badge = CStr(lo_DR.Item("Badge"))
-            Me.md_DateHired = CDate(lo_DR.Item("DateHired"))
-            Me.md_DateRehired = CDate(lo_DR.Item("DateRehired"))
-            Me.md_DateRaise = CDate(lo_DR.Item("DateRaise"))
-            Me.md_DateEval = CDate(lo_DR.Item("DateEval"))
-            Me.mb_IsTerminated = CBool(lo_DR.Item("IsTerminated"))
-            Me.md_DateTerminated = CDate(lo_DR.Item("DateTerminated"))
-            Me.ms_TerminationReason = CStr(lo_DR.Item("TerminationReason"))
-            Me.ms_MonthlyEmployment = CStr(lo_DR.Item("MonthlyEmployment"))
-            Me.ms_Switches = CStr(lo_DR.Item("Switches"))
-            Me.me_Frequency = CType(lo_DR.Item("Frequency"), cEnum.Frequency)
-            ' Trim removes the trailing space that Save appends. Reading and saving an employee
-            ' without edits therefore leaves the stored note unchanged.
-            Me.ms_Notes = CStr(lo_DR.Item("Notes")).Trim()
-            Me.ms_RetireAccount = CStr(lo_DR.Item("RetireAccount"))
-            Me.md_RetireDateEligible = CDate(lo_DR.Item("RetireDateEligible"))
-            Me.md_RetireDateEnrollment = CDate(lo_DR.Item("RetireDateEnrollment"))
-        Loop
-        lo_DR.Close()
+        Try
+            ' If no aEm row matches, every field keeps its type default and mi_Id stays 0. The list
+            ' queries below then search for IdEm 0.
+            Do While lo_DR.Read
+                Me.mi_Id = CInt(lo_DR.Item("Id"))
+                Me.ms_EmGUID = CStr(lo_DR.Item("EmGUID"))
+                Me.mi_IdCkAct = CInt(lo_DR.Item("IdCkAct"))
+                Me.mi_IdUser = CInt(lo_DR.Item("IdUser"))
+                Me.me_Status = CType(lo_DR.Item("Status"), cEnum.Status)
+                Me.mi_ListPosition = CInt(lo_DR.Item("ListPosition"))
+                Me.mo_Name.Prefix = CStr(lo_DR.Item("Prefix"))
+                Me.mo_Name.First = CStr(lo_DR.Item("FirstName"))
+                Me.mo_Name.Middle = CStr(lo_DR.Item("MiddleName"))
+                Me.mo_Name.Last = CStr(lo_DR.Item("LastName"))
+                Me.mo_Name.Suffix = CStr(lo_DR.Item("Suffix"))
+                Me.ms_EmNumber = CStr(lo_DR.Item("EmNumber"))
+                Me.ms_SSAN = CStr(lo_DR.Item("SSAN"))
+                ls_Group = CStr(lo_DR.Item("Groups"))
+                For li_Index = 0 To 7
+                    Me.mb_Group(li_Index) = cGen.BitCheck(ls_Group, li_Index)
+                Next
+                Me.mi_IdDp = CInt(lo_DR.Item("IdDp"))
+                Me.mb_PayByJob = CBool(lo_DR.Item("PayByJob"))
+                Me.mi_IdJ1 = CInt(lo_DR.Item("IdJ1"))
+                Me.mi_IdJ2 = CInt(lo_DR.Item("IdJ2"))
+                Me.mi_IdJ3 = CInt(lo_DR.Item("IdJ3"))
+                Me.mo_Address.Street1 = CStr(lo_DR.Item("Street1"))
+                Me.mo_Address.Street2 = CStr(lo_DR.Item("Street2"))
+                Me.mo_Address.City = CStr(lo_DR.Item("City"))
+                Me.mo_Address.State = CStr(lo_DR.Item("State"))
+                Me.mo_Address.PostalCode = CStr(lo_DR.Item("PostalCode"))
+                Me.mo_Address.IncludeCountry = CBool(lo_DR.Item("IncludeCountry"))
+                Me.mo_Address.Country = CStr(lo_DR.Item("Country"))
+                Me.mo_Address.UseCountryCode = CBool(lo_DR.Item("UseCountryCode"))
+                Me.mo_Address.Province = CStr(lo_DR.Item("Province"))
+                Me.mo_Address.CountryCode = CStr(lo_DR.Item("CountryCode"))
+                Me.ms_HomePhone = CStr(lo_DR.Item("HomePhone"))
+                Me.ms_SpouseName = CStr(lo_DR.Item("SpouseName"))
+                Me.ms_EmergencyPhone = CStr(lo_DR.Item("EmergencyPhone"))
+                Me.ms_ContactName = CStr(lo_DR.Item("ContactName"))
+                Me.ms_MobilePhone = CStr(lo_DR.Item("MobilePhone"))
+                Me.ms_EMailAddress = CStr(lo_DR.Item("EmailAddress"))
+                Me.ms_Sex = CStr(lo_DR.Item("Sex"))
+                Me.md_DateOfBirth = CDate(lo_DR.Item("DateOfBirth"))
+                Me.ms_Race = CStr(lo_DR.Item("Race"))
+                Me.ms_CkMemo = CStr(lo_DR.Item("CkMemo"))
+                Me.ms_JobTitle = CStr(lo_DR.Item("JobTitle"))
+                Me.ms_Badge = CStr(lo_DR.Item("Badge"))
+                Me.md_DateHired = CDate(lo_DR.Item("DateHired"))
+                Me.md_DateRehired = CDate(lo_DR.Item("DateRehired"))
+                Me.md_DateRaise = CDate(lo_DR.Item("DateRaise"))
+                Me.md_DateEval = CDate(lo_DR.Item("DateEval"))
+                Me.mb_IsTerminated = CBool(lo_DR.Item("IsTerminated"))
+                Me.md_DateTerminated = CDate(lo_DR.Item("DateTerminated"))
+                Me.ms_TerminationReason = CStr(lo_DR.Item("TerminationReason"))
+                Me.ms_MonthlyEmployment = CStr(lo_DR.Item("MonthlyEmployment"))
+                Me.ms_Switches = CStr(lo_DR.Item("Switches"))
+                Me.me_Frequency = CType(lo_DR.Item("Frequency"), cEnum.Frequency)
+                ' Trim removes the trailing space that Save appends. Reading and saving an employee
+                ' without edits therefore leaves the stored note unchanged.
+                Me.ms_Notes = CStr(lo_DR.Item("Notes")).Trim()
+                Me.ms_RetireAccount = CStr(lo_DR.Item("RetireAccount"))
+                Me.md_RetireDateEligible = CDate(lo_DR.Item("RetireDateEligible"))
+                Me.md_RetireDateEnrollment = CDate(lo_DR.Item("RetireDateEnrollment"))
+            Loop
+        Finally
+            lo_DR.Close()
+        End Try
 
         ' With ab_IncludeLists False all five lists stay empty. A later Save then writes only the
         ' aEm row and leaves the stored children alone.
