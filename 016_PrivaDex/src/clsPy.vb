@@ -96,18 +96,21 @@ Partial Friend Class clsPy
         lo_Cmd.CommandText = "SELECT IdDp, IdCkAct, PayByJob, Frequency FROM aEm " _
             & "WHERE Id = " & ai_IdEm
         lo_Dr = lo_Cmd.ExecuteReader
-        ' The result of Read is not checked. An employee Id with no aEm row leaves the reader
-        ' without data, and the field reads that follow throw.
-        lo_Dr.Read()
-        mi_IdDp = lo_Dr("IdDp")
-        mi_IdCkAct = lo_Dr("IdCkAct")
-        mi_IdUser = go_User.Id   'first initialization comes from current user
-        mb_PayByJob = lo_Dr("PayByJob")
-        ' A new paycheck always starts with PayByTime off. Only a reloaded paycheck takes it from
-        ' the stored row.
-        mb_PayByTime = False
-        me_Frequency = CType(lo_Dr("Frequency"), cEnum.Frequency)
-        lo_Dr.Close()
+        Try
+            ' The result of Read is not checked. An employee Id with no aEm row leaves the reader
+            ' without data, and the field reads that follow throw.
+            lo_Dr.Read()
+            mi_IdDp = lo_Dr("IdDp")
+            mi_IdCkAct = lo_Dr("IdCkAct")
+            mi_IdUser = go_User.Id   'first initialization comes from current user
+            mb_PayByJob = lo_Dr("PayByJob")
+            ' A new paycheck always starts with PayByTime off. Only a reloaded paycheck takes it from
+            ' the stored row.
+            mb_PayByTime = False
+            me_Frequency = CType(lo_Dr("Frequency"), cEnum.Frequency)
+        Finally
+            lo_Dr.Close()
+        End Try
 
         'set weeks per year based on frequency
         mc_Weeks = cGen.Round(52 / me_Frequency, cEnum.Round.OneCent)
@@ -204,30 +207,33 @@ Partial Friend Class clsPy
         lo_Cmd.Connection = go_Company.Connection
         lo_Cmd.CommandText = "SELECT * FROM aPy WHERE Id = " & ai_Id
         Dim lo_Dr As OleDbDataReader = lo_Cmd.ExecuteReader
-        ' An Id with no aPy row leaves the reader without data, and the field reads below then
-        ' throw.
-        lo_Dr.Read()
+        Try
+            ' An Id with no aPy row leaves the reader without data, and the field reads below then
+            ' throw.
+            lo_Dr.Read()
 
-        mi_Id = lo_Dr("Id")
-        mi_IdEm = lo_Dr("IdEm")
-        mi_IdDp = lo_Dr("IdDp")
-        mi_IdCkAct = lo_Dr("IdCkAct")
-        mi_IdUser = lo_Dr("IdUser")
-        mb_PayByJob = lo_Dr("PayByJob")
-        mb_PayByTime = lo_Dr("PayByTime")
-        me_Status = CType(lo_Dr("Status"), cEnum.Status)
-        mc_GrossPay = lo_Dr("GrossPay")
-        mc_DDAmount = lo_Dr("DDAmount")
-        mc_NetPay = lo_Dr("NetPay")
-        md_PayDate = lo_Dr("PayDate")
-        mi_CheckNumber = lo_Dr("CheckNumber")
-        mb_Cleared = lo_Dr("Cleared")
-        md_BeginDate = lo_Dr("BeginDate")
-        md_EndDate = lo_Dr("EndDate")
-        me_Frequency = CType(lo_Dr("Frequency"), cEnum.Frequency)
-        mc_Weeks = lo_Dr("Weeks")
-        ms_Switches = lo_Dr("Switches")
-        lo_Dr.Close()
+            mi_Id = lo_Dr("Id")
+            mi_IdEm = lo_Dr("IdEm")
+            mi_IdDp = lo_Dr("IdDp")
+            mi_IdCkAct = lo_Dr("IdCkAct")
+            mi_IdUser = lo_Dr("IdUser")
+            mb_PayByJob = lo_Dr("PayByJob")
+            mb_PayByTime = lo_Dr("PayByTime")
+            me_Status = CType(lo_Dr("Status"), cEnum.Status)
+            mc_GrossPay = lo_Dr("GrossPay")
+            mc_DDAmount = lo_Dr("DDAmount")
+            mc_NetPay = lo_Dr("NetPay")
+            md_PayDate = lo_Dr("PayDate")
+            mi_CheckNumber = lo_Dr("CheckNumber")
+            mb_Cleared = lo_Dr("Cleared")
+            md_BeginDate = lo_Dr("BeginDate")
+            md_EndDate = lo_Dr("EndDate")
+            me_Frequency = CType(lo_Dr("Frequency"), cEnum.Frequency)
+            mc_Weeks = lo_Dr("Weeks")
+            ms_Switches = lo_Dr("Switches")
+        Finally
+            lo_Dr.Close()
+        End Try
 
         Dim lo_DA As OleDbDataAdapter
         Dim lo_GenDt As DataTable  'general datatable used for multiple purposes
@@ -333,40 +339,43 @@ Partial Friend Class clsPy
          & " ORDER BY ListPosition, IdCoInc "
         lo_Dr = lo_Cmd.ExecuteReader
         li_CoInc = 0
-        Do While lo_Dr.Read
-            ' A change of IdCoInc closes the running total for the previous income and starts a
-            ' new one.
-            If CInt(lo_Dr("IdCoInc")) <> li_CoInc Then
-                'end of each break in income monetary and nonmontary sequential income Id's
-                'separate each break in the sequence by output of the assembled object
-                If li_CoInc <> 0 Then
-                    mo_IncYTDAL.Add(lo_IncYTD)
+        Try
+            Do While lo_Dr.Read
+                ' A change of IdCoInc closes the running total for the previous income and starts a
+                ' new one.
+                If CInt(lo_Dr("IdCoInc")) <> li_CoInc Then
+                    'end of each break in income monetary and nonmontary sequential income Id's
+                    'separate each break in the sequence by output of the assembled object
+                    If li_CoInc <> 0 Then
+                        mo_IncYTDAL.Add(lo_IncYTD)
+                    End If
+                    'get a new Id for next income YTD in the ArrayList
+                    li_CoInc = lo_Dr("IdCoInc")
+                    lo_IncYTD = New clsPyIncYTD()
+                    lo_IncYTD.IdCoInc = lo_Dr("IdCoInc")
+                    lo_IncYTD.Title = lo_Dr("Title")
+                    lo_IncYTD.NonMonetary = lo_Dr("NonMonetary")
                 End If
-                'get a new Id for next income YTD in the ArrayList
-                li_CoInc = lo_Dr("IdCoInc")
-                lo_IncYTD = New clsPyIncYTD()
-                lo_IncYTD.IdCoInc = lo_Dr("IdCoInc")
-                lo_IncYTD.Title = lo_Dr("Title")
-                lo_IncYTD.NonMonetary = lo_Dr("NonMonetary")
-            End If
 
-            ' For pieces and commission, the Hours column is counted as pieces. Calculation types
-            ' not listed add only to Amount.
-            Select Case CInt(lo_Dr("Calculation"))
-                Case 1, 8
-                    'regular or overtime pay
-                    lo_IncYTD.Hours += CDec(lo_Dr("Hours"))
-                Case 2
-                    'pieces
-                    lo_IncYTD.Pieces += CDec(lo_Dr("Hours"))
-                Case 6
-                    'commission
-                    lo_IncYTD.Pieces += CDec(lo_Dr("Hours"))
-            End Select
-            ' Amount is accumulated for every row, whatever the calculation type.
-            lo_IncYTD.Amount += CDec(lo_Dr("Amount"))
-        Loop
-        lo_Dr.Close()
+                ' For pieces and commission, the Hours column is counted as pieces. Calculation types
+                ' not listed add only to Amount.
+                Select Case CInt(lo_Dr("Calculation"))
+                    Case 1, 8
+                        'regular or overtime pay
+                        lo_IncYTD.Hours += CDec(lo_Dr("Hours"))
+                    Case 2
+                        'pieces
+                        lo_IncYTD.Pieces += CDec(lo_Dr("Hours"))
+                    Case 6
+                        'commission
+                        lo_IncYTD.Pieces += CDec(lo_Dr("Hours"))
+                End Select
+                ' Amount is accumulated for every row, whatever the calculation type.
+                lo_IncYTD.Amount += CDec(lo_Dr("Amount"))
+            Loop
+        Finally
+            lo_Dr.Close()
+        End Try
         'add last income in the list to the ArrayList
         If li_CoInc <> 0 Then
             mo_IncYTDAL.Add(lo_IncYTD)
@@ -382,20 +391,23 @@ Partial Friend Class clsPy
          & " GROUP BY Title, ShortTitle, Abbreviation, ListPosition, " _
          & "IdCoLv, UseEarn ORDER BY ListPosition "
         lo_Dr = lo_Cmd.ExecuteReader
-        Do While lo_Dr.Read
-            If Not IsDBNull(lo_Dr("IdCoLv")) Then  'leave that is not setup for display
-                lo_LvYTD = New clsPyLvYTD()
-                lo_LvYTD.Title = lo_Dr("Title")
-                lo_LvYTD.ShortTitle = lo_Dr("ShortTitle")
-                lo_LvYTD.Abbreviation = lo_Dr("Abbreviation")
-                lo_LvYTD.IdCoLv = lo_Dr("IdCoLv")
-                lo_LvYTD.UseEarn = CType(lo_Dr("UseEarn"), cEnum.LvUseEarn)
-                lo_LvYTD.AnnualUpdate = lo_Dr("TotalUpdate")
-                lo_LvYTD.Amount = lo_Dr("TotalAmount")
-                mo_LvYTDAL.Add(lo_LvYTD)
-            End If
-        Loop
-        lo_Dr.Close()
+        Try
+            Do While lo_Dr.Read
+                If Not IsDBNull(lo_Dr("IdCoLv")) Then  'leave that is not setup for display
+                    lo_LvYTD = New clsPyLvYTD()
+                    lo_LvYTD.Title = lo_Dr("Title")
+                    lo_LvYTD.ShortTitle = lo_Dr("ShortTitle")
+                    lo_LvYTD.Abbreviation = lo_Dr("Abbreviation")
+                    lo_LvYTD.IdCoLv = lo_Dr("IdCoLv")
+                    lo_LvYTD.UseEarn = CType(lo_Dr("UseEarn"), cEnum.LvUseEarn)
+                    lo_LvYTD.AnnualUpdate = lo_Dr("TotalUpdate")
+                    lo_LvYTD.Amount = lo_Dr("TotalAmount")
+                    mo_LvYTDAL.Add(lo_LvYTD)
+                End If
+            Loop
+        Finally
+            lo_Dr.Close()
+        End Try
 
         'get YTD totals for deductions
         lo_Cmd.CommandText = "SELECT Title, ListPosition, IdCoDed, Anchor, Payer, " _
@@ -408,21 +420,24 @@ Partial Friend Class clsPy
         lo_Dr = lo_Cmd.ExecuteReader()
         ' The total is reset before the loop so that a repeated call does not double-count it.
         mc_FICAMedYTD = 0
-        Do While lo_Dr.Read
-            lo_DedYTD = New clsPyDedYTD()
-            lo_DedYTD.Title = lo_Dr("Title")
-            lo_DedYTD.IdCoDed = lo_Dr("IdCoDed")
-            lo_DedYTD.Payer = CType(lo_Dr("Payer"), cEnum.DedPayer)
-            lo_DedYTD.TaxDed = CType(lo_Dr("TaxDed"), cEnum.TaxDed)
-            lo_DedYTD.Pot = lo_Dr("TotalPot")
-            lo_DedYTD.Amount = lo_Dr("TotalAmount")
-            mo_DedYTDAL.Add(lo_DedYTD)
-            'add tax deductions to the tax withheld YTD
-            If CInt(lo_Dr("Anchor")) = cEnum.DedAnchor.Medicare Or CInt(lo_Dr("Anchor")) = cEnum.DedAnchor.FICA Then
-                mc_FICAMedYTD += lo_DedYTD.Amount
-            End If
-        Loop
-        lo_Dr.Close()
+        Try
+            Do While lo_Dr.Read
+                lo_DedYTD = New clsPyDedYTD()
+                lo_DedYTD.Title = lo_Dr("Title")
+                lo_DedYTD.IdCoDed = lo_Dr("IdCoDed")
+                lo_DedYTD.Payer = CType(lo_Dr("Payer"), cEnum.DedPayer)
+                lo_DedYTD.TaxDed = CType(lo_Dr("TaxDed"), cEnum.TaxDed)
+                lo_DedYTD.Pot = lo_Dr("TotalPot")
+                lo_DedYTD.Amount = lo_Dr("TotalAmount")
+                mo_DedYTDAL.Add(lo_DedYTD)
+                'add tax deductions to the tax withheld YTD
+                If CInt(lo_Dr("Anchor")) = cEnum.DedAnchor.Medicare Or CInt(lo_Dr("Anchor")) = cEnum.DedAnchor.FICA Then
+                    mc_FICAMedYTD += lo_DedYTD.Amount
+                End If
+            Loop
+        Finally
+            lo_Dr.Close()
+        End Try
     End Sub
 
 End Class
