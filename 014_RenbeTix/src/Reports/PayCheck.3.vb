@@ -48,21 +48,23 @@ Partial Friend Class PayCheck
             Case 15, 3, 4
                 ' Rate is a percent here, e.g. Pot 1000 at Rate 6.2 gives 62.
                 D = deduction.Pot * deduction.Rate / 100
+                Dim periods As Integer = _frequency
+                If CInt(_frequency) = 365 Then periods = 260
                 Select Case deduction.Anchor
                     Case DedAnchor.OASDI  ' HAWAII TDI
                         ' When Pot exceeds the per-period wage base, Pot is ignored and a fixed
                         ' annual figure divided by the frequency is used instead.
-                        If deduction.Pot > deduction.Wagebase / _frequency Then _
-                         D = 45639.88D / _frequency * deduction.Rate / 100
+                        If deduction.Pot > deduction.Wagebase / periods Then _
+                         D = 45639.88D / periods * deduction.Rate / 100
                         ' Caps the amount at 4.39 per week, scaled to the period; for a frequency
                         ' of 26 the cap is 4.39 * 2 = 8.78.
-                        If CDbl(D) > 4.39 * (52 / _frequency) Then _
-                         D = CDec(4.39 * (52 / _frequency))
+                        If CDbl(D) > 4.39 * (52 / periods) Then _
+                         D = CDec(4.39 * (52 / periods))
                     Case DedAnchor.NY_SDI  ' NEW YORK SDI
                         ' Caps the amount at 0.6 per week, scaled the same way; for a frequency of
                         ' 26 the cap is 1.2.
-                        If CDbl(D) > 0.6 * (52 / _frequency) Then _
-                         D = CDec(0.6 * (52 / _frequency))
+                        If CDbl(D) > 0.6 * (52 / periods) Then _
+                         D = CDec(0.6 * (52 / periods))
                 End Select
                 If deduction.Round = True Then
                     deduction.Amount = cGen.Round(D, Round.Multiply)
