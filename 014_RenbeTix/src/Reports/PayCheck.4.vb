@@ -228,7 +228,7 @@ Partial Friend Class PayCheck
                             post_income = post_income - 7384
                     End Select
 
-                    post_income = ComputeBracketTotal(post_income, 5, limits, rates)
+                    post_income = ComputeBracketTotal(post_income, 6, limits, rates)
 
                     post_income = post_income - (99 * deduction.ExemptionsA)
 
