@@ -139,15 +139,16 @@ Partial Friend Class PayCheck
       Case 105
         Amount = 0D
       Case 100
-        ' Unlike the other formulas, this one uses the raw frequency, with no 365-to-260
-        ' substitution. Example: Pot 3000 at 12 periods, one exemption of each kind, Rate 5 gives
-        ' 36000 - 1000 - 1500 = 33500. Then 33500 * 5 / 100 = 1675 for the year, or 139.58 per
-        ' period.
-        Amount = (D.Pot * CInt(Freq))
+        ' As in the other formulas, the 365 frequency is annualized on 260 days. Example: Pot 3000
+        ' at 12 periods, one exemption of each kind, Rate 5 gives 36000 - 1000 - 1500 = 33500.
+        ' Then 33500 * 5 / 100 = 1675 for the year, or 139.58 per period.
+        FreqI = CInt(Freq)
+        If CInt(Freq) = 365 Then FreqI = 260
+        Amount = (D.Pot * FreqI)
         Amount -= D.ExemptionsA * 1000
         Amount -= D.ExemptionsB * 1500
         Amount = (Amount * D.Rate) / 100
-        Amount /= CInt(Freq)
+        Amount /= FreqI
     End Select
     If D.Round Then
       D.Amount = cGen.Round(Amount, cEnum.Round.DOWNNEAREST1)
@@ -183,8 +184,8 @@ Partial Friend Class PayCheck
     Dim Sum As Decimal
     Dim ser As CompanyDeduction
     If D.Wagebase < 0 Then Exit Sub
-    ' With no year-to-date totals, Pot is capped at the whole wage base. With totals present but
-    ' none for this deduction, Pot is left as is. A negative wage base means no limit.
+    ' With no year-to-date total for this deduction, Pot is capped at the whole wage base. A
+    ' negative wage base means no limit.
     If _deductionTotals.Count = 0 Then
       If D.Pot > D.Wagebase Then D.Pot = D.Wagebase
       Exit Sub
@@ -198,9 +199,10 @@ Partial Friend Class PayCheck
           D.Pot = D.Wagebase - Sum
           If D.Pot < 0 Then D.Pot = 0D
         End If
-        Exit For
+        Exit Sub
       End If
     Next
+    If D.Pot > D.Wagebase Then D.Pot = D.Wagebase
   End Sub
   Private Sub LimitAmountToWagebase(ByVal D As Deduction2)
     Dim Sum As Decimal
