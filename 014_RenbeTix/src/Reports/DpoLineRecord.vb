@@ -75,23 +75,27 @@ Namespace Reports
 
             lo_DReader = lo_Command.ExecuteReader
 
-            ' Should several rows match, the last one read wins.
-            While lo_DReader.Read
-                Me.ibCoDpoLineId = CInt(lo_DReader("Id"))
-                Me.ibCoDpoId = CInt(lo_DReader("IdCoDpo"))
-                Me.pe_Status = CType(lo_DReader("Status"), cEnum.Status)
-                Me.pe_RecordType = CType(lo_DReader("RecordType"), cEnum.RecordType)
-                Me.ips_Title = CStr(lo_DReader("Title"))
-                Me.pbo_ApplyToLiability = CBool(lo_DReader("ApplyToLiability"))
-                Me.pbo_IsRefund = CBool(lo_DReader("IsRefund"))
-                Me.pbo_ReportIfZero = CBool(lo_DReader("ReportIfZero"))
-                Me.pi_ListPosition = CInt(lo_DReader("ListPosition"))
-                Me.pe_Anchor = CType(lo_DReader("Anchor"), cEnum.DpoLineAnchor)
-            End While
+            Try
+                ' Should several rows match, the last one read wins.
+                While lo_DReader.Read
+                    Me.ibCoDpoLineId = CInt(lo_DReader("Id"))
+                    Me.ibCoDpoId = CInt(lo_DReader("IdCoDpo"))
+                    Me.pe_Status = CType(lo_DReader("Status"), cEnum.Status)
+                    Me.pe_RecordType = CType(lo_DReader("RecordType"), cEnum.RecordType)
+                    Me.ips_Title = CStr(lo_DReader("Title"))
+                    Me.pbo_ApplyToLiability = CBool(lo_DReader("ApplyToLiability"))
+                    Me.pbo_IsRefund = CBool(lo_DReader("IsRefund"))
+                    Me.pbo_ReportIfZero = CBool(lo_DReader("ReportIfZero"))
+                    Me.pi_ListPosition = CInt(lo_DReader("ListPosition"))
+                    Me.pe_Anchor = CType(lo_DReader("Anchor"), cEnum.DpoLineAnchor)
+                End While
 
-            ' A connection with an open reader cannot run other commands. The reader must be
-            ' closed here before the owner's load loop builds the next line.
-            lo_DReader.Close()
+            Finally
+                ' A connection with an open reader cannot run other commands. The reader must be
+                ' closed here, also when a read throws, before the owner's load loop builds the
+                ' next line.
+                lo_DReader.Close()
+            End Try
 
         End Sub
 #End Region
