@@ -105,30 +105,32 @@ Public Class clsCoInc
         lobj_Comm.CommandText = "SELECT * FROM aCoInc WHERE Id =" & ai_Id
         lobj_Reader = lobj_Comm.ExecuteReader
 
-        While lobj_Reader.Read
+        Try
+            While lobj_Reader.Read
 
-            mi_Id = CInt(lobj_Reader("Id"))
-            menm_Status = CType(lobj_Reader("Status"), cEnum.Status)
-            mi_SId = CInt(lobj_Reader("SId"))
-            menm_RecordType = CType(lobj_Reader("RecordType"), cEnum.RecordType)
-            ms_Title = CStr(lobj_Reader("Title"))
-            ms_Abbreviation = CStr(lobj_Reader("Abbreviation"))
+                mi_Id = CInt(lobj_Reader("Id"))
+                menm_Status = CType(lobj_Reader("Status"), cEnum.Status)
+                mi_SId = CInt(lobj_Reader("SId"))
+                menm_RecordType = CType(lobj_Reader("RecordType"), cEnum.RecordType)
+                ms_Title = CStr(lobj_Reader("Title"))
+                ms_Abbreviation = CStr(lobj_Reader("Abbreviation"))
 
-            mi_ListPosition = CInt(lobj_Reader("ListPosition"))
-            menm_Anchor = CType(lobj_Reader("Anchor"), cEnum.IncAnchor)
-            ms_Flags = CStr(lobj_Reader("Flags"))
-            mi_Pattern = CInt(lobj_Reader("Pattern"))
-            menm_Calculation = CType(lobj_Reader("Calculation"), cEnum.IncCalculation)
-            md_Rate = CDec(lobj_Reader("Rate"))
-            md_Basis = CDec(lobj_Reader("Basis"))
-            ms_W2Code = CStr(lobj_Reader("W2Code"))
-            menm_ReportCode = CType(lobj_Reader("ReportCode"), cEnum.ReportCode)
-            mi_IdCoLv = CInt(lobj_Reader("IdCoLv"))
-            ms_IncGUID = CStr(lobj_Reader("IncGUID"))
+                mi_ListPosition = CInt(lobj_Reader("ListPosition"))
+                menm_Anchor = CType(lobj_Reader("Anchor"), cEnum.IncAnchor)
+                ms_Flags = CStr(lobj_Reader("Flags"))
+                mi_Pattern = CInt(lobj_Reader("Pattern"))
+                menm_Calculation = CType(lobj_Reader("Calculation"), cEnum.IncCalculation)
+                md_Rate = CDec(lobj_Reader("Rate"))
+                md_Basis = CDec(lobj_Reader("Basis"))
+                ms_W2Code = CStr(lobj_Reader("W2Code"))
+                menm_ReportCode = CType(lobj_Reader("ReportCode"), cEnum.ReportCode)
+                mi_IdCoLv = CInt(lobj_Reader("IdCoLv"))
+                ms_IncGUID = CStr(lobj_Reader("IncGUID"))
 
-        End While
-
-        lobj_Reader.Close()
+            End While
+        Finally
+            lobj_Reader.Close()
+        End Try
 
     End Sub
 #End Region
