@@ -39,17 +39,19 @@ Public Class clsCoState
 		Dr = Cmd.ExecuteReader
 
 		' If several rows match, the last one read wins.
-		Do While Dr.Read
-			m_lId = CInt(Dr.Item("Id"))
-			m_stats = CType(Dr.Item("Status"), cEnum.Status)
-			m_sAbbreviation = CStr(Dr.Item("Abbreviation"))
-			m_sAccountUI = Dr.Item("AccountUI").ToString()
-			m_sAccountWH = Dr.Item("AccountWH").ToString()
-			m_bRound = CBool(Dr.Item("Round"))
-			m_bMustRound = CBool(Dr.Item("MustRound"))
-		Loop
-
-		Dr.Close()
+		Try
+			Do While Dr.Read
+				m_lId = CInt(Dr.Item("Id"))
+				m_stats = CType(Dr.Item("Status"), cEnum.Status)
+				m_sAbbreviation = CStr(Dr.Item("Abbreviation"))
+				m_sAccountUI = Dr.Item("AccountUI").ToString()
+				m_sAccountWH = Dr.Item("AccountWH").ToString()
+				m_bRound = CBool(Dr.Item("Round"))
+				m_bMustRound = CBool(Dr.Item("MustRound"))
+			Loop
+		Finally
+			Dr.Close()
+		End Try
 
 	End Sub
 	''' <summary>
@@ -72,17 +74,19 @@ Public Class clsCoState
 		Dr = Cmd.ExecuteReader
 
 		' With no match Id stays 0. With duplicate abbreviations, the last row read wins.
-		Do While Dr.Read
-			m_lId = CInt(Dr.Item("Id"))
-			m_stats = CType(Dr.Item("Status"), cEnum.Status)
-			m_sAbbreviation = CStr(Dr.Item("Abbreviation"))
-			m_sAccountUI = Dr.Item("AccountUI").ToString()
-			m_sAccountWH = Dr.Item("AccountWH").ToString()
-			m_bRound = CBool(Dr.Item("Round"))
-			m_bMustRound = CBool(Dr.Item("MustRound"))
-		Loop
-
-		Dr.Close()
+		Try
+			Do While Dr.Read
+				m_lId = CInt(Dr.Item("Id"))
+				m_stats = CType(Dr.Item("Status"), cEnum.Status)
+				m_sAbbreviation = CStr(Dr.Item("Abbreviation"))
+				m_sAccountUI = Dr.Item("AccountUI").ToString()
+				m_sAccountWH = Dr.Item("AccountWH").ToString()
+				m_bRound = CBool(Dr.Item("Round"))
+				m_bMustRound = CBool(Dr.Item("MustRound"))
+			Loop
+		Finally
+			Dr.Close()
+		End Try
 
 	End Sub
 	''' <summary>
@@ -122,7 +126,7 @@ Public Class clsCoState
 
 		Dim Cmd As New OleDb.OleDbCommand
 
-		Cmd.Connection = AppState.Company.Connection
+		Cmd.Connection = If(ao_Cnn, AppState.Company.Connection)
 		Cmd.CommandText = _
 		 "SELECT Status FROM aCoState WHERE Abbreviation = ?"
 		Cmd.Parameters.AddWithValue("@Abbreviation", If(as_Abbreviation, ""))
