@@ -38,15 +38,18 @@ Namespace Reports
             oleCmd.CommandText = "SELECT IdDp, IdCkAct, PayByJob, FormType, Frequency FROM aRc WHERE Id = ?"
             oleCmd.Parameters.AddWithValue("@Id", ai_IdRc)
             Dim oleRdr As System.Data.OleDb.OleDbDataReader = oleCmd.ExecuteReader()
-            ' Expects a matching aRc row; the field reads below fail when none exists.
-            oleRdr.Read()
-            m_IdDp = oleRdr("IdDp")
-            m_IdCkAct = oleRdr("IdCkAct")
-            m_IdUser = AppState.User.Id
-            m_FormType = oleRdr("FormType")
-            m_PayByJob = oleRdr("PayByJob")
-            m_Frequency = oleRdr("Frequency")
-            oleRdr.Close()
+            Try
+                ' Expects a matching aRc row; the field reads below fail when none exists.
+                oleRdr.Read()
+                m_IdDp = oleRdr("IdDp")
+                m_IdCkAct = oleRdr("IdCkAct")
+                m_IdUser = AppState.User.Id
+                m_FormType = oleRdr("FormType")
+                m_PayByJob = oleRdr("PayByJob")
+                m_Frequency = oleRdr("Frequency")
+            Finally
+                oleRdr.Close()
+            End Try
 
             oleCmd.CommandText = "SELECT aRcCmp.Id FROM aCoCmp INNER JOIN aRcCmp ON aCoCmp.Id = aRcCmp.IdCoCmp WHERE IdRc = ? ORDER BY aCoCmp.ListPosition;"
             oleCmd.Parameters.Clear()
@@ -113,28 +116,30 @@ Namespace Reports
             oleCmd.Parameters.AddWithValue("@Id", ai_Id)
 
             Dim oleRdr As System.Data.OleDb.OleDbDataReader = oleCmd.ExecuteReader()
-            oleRdr.Read()
+            Try
+                oleRdr.Read()
 
-            m_Id = oleRdr("Id")
-            m_IdRc = oleRdr("IdRc")
-            m_IdDp = oleRdr("IdDp")
-            m_IdCkAct = oleRdr("IdCkAct")
-            m_IdUser = oleRdr("IdUser")
-            m_FormType = oleRdr("FormType")
-            m_PayByJob = oleRdr("PayByJob")
-            m_Status = oleRdr("Status")
-            m_GrossPay = oleRdr("GrossPay")
-            m_DDAmount = oleRdr("DDAmount")
-            m_NetPay = oleRdr("NetPay")
-            m_PayDate = oleRdr("PayDate")
-            m_CheckNumber = oleRdr("CheckNumber")
-            m_Cleared = oleRdr("Cleared")
-            m_BeginDate = oleRdr("BeginDate")
-            m_EndDate = oleRdr("EndDate")
-            m_Frequency = oleRdr("Frequency")
-            m_Switches = oleRdr("Switches")
-
-            oleRdr.Close()
+                m_Id = oleRdr("Id")
+                m_IdRc = oleRdr("IdRc")
+                m_IdDp = oleRdr("IdDp")
+                m_IdCkAct = oleRdr("IdCkAct")
+                m_IdUser = oleRdr("IdUser")
+                m_FormType = oleRdr("FormType")
+                m_PayByJob = oleRdr("PayByJob")
+                m_Status = oleRdr("Status")
+                m_GrossPay = oleRdr("GrossPay")
+                m_DDAmount = oleRdr("DDAmount")
+                m_NetPay = oleRdr("NetPay")
+                m_PayDate = oleRdr("PayDate")
+                m_CheckNumber = oleRdr("CheckNumber")
+                m_Cleared = oleRdr("Cleared")
+                m_BeginDate = oleRdr("BeginDate")
+                m_EndDate = oleRdr("EndDate")
+                m_Frequency = oleRdr("Frequency")
+                m_Switches = oleRdr("Switches")
+            Finally
+                oleRdr.Close()
+            End Try
 
             oleCmd.CommandText = "SELECT aPaCmp.Id FROM aCoCmp INNER JOIN aPaCmp ON aCoCmp.Id = aPaCmp.IdCoCmp WHERE IdPa = ? ORDER BY aCoCmp.ListPosition;"
             oleCmd.Parameters.Clear()
@@ -205,34 +210,37 @@ Namespace Reports
             oleCmd.Parameters.Add("@PayDate", System.Data.OleDb.OleDbType.Date).Value = m_PayDate
             Dim oleRdr As System.Data.OleDb.OleDbDataReader = oleCmd.ExecuteReader()
             Dim i_Save As Integer = 0
-            While oleRdr.Read()
-                ' Groups are formed by walking the rows in ORDER BY order and starting a new total
-                ' whenever IdCoCmp changes. This relies on the sort keeping each component's rows
-                ' together. It also relies on no component having Id 0, which i_Save uses for "no
-                ' group yet".
-                If CInt(oleRdr("IdCoCmp")) <> i_Save Then
-                    If i_Save <> 0 Then
-                        m_ComponentYtd.Add(cmp_PYTD)
+            Try
+                While oleRdr.Read()
+                    ' Groups are formed by walking the rows in ORDER BY order and starting a new
+                    ' total whenever IdCoCmp changes. This relies on the sort keeping each
+                    ' component's rows together. It also relies on no component having Id 0, which
+                    ' i_Save uses for "no group yet".
+                    If CInt(oleRdr("IdCoCmp")) <> i_Save Then
+                        If i_Save <> 0 Then
+                            m_ComponentYtd.Add(cmp_PYTD)
+                        End If
+                        i_Save = oleRdr("IdCoCmp")
+                        cmp_PYTD = New Reports.ReportFigures
+                        cmp_PYTD.IdCoCmp = oleRdr("IdCoCmp")
+                        cmp_PYTD.Title = oleRdr("Title")
+                        cmp_PYTD.NonMonetary = oleRdr("NonMonetary")
                     End If
-                    i_Save = oleRdr("IdCoCmp")
-                    cmp_PYTD = New Reports.ReportFigures
-                    cmp_PYTD.IdCoCmp = oleRdr("IdCoCmp")
-                    cmp_PYTD.Title = oleRdr("Title")
-                    cmp_PYTD.NonMonetary = oleRdr("NonMonetary")
-                End If
-                Select Case CInt(oleRdr("Calculation"))
-                    Case RenbeTix.Support.cEnum.CmpCalculation.Hourly
-                        cmp_PYTD.Hours += CDec(oleRdr("Hours"))
-                    ' Piece and PctBase rows both sum the Hours column into Pieces. For those
-                    ' calculations Hours holds the count or the base, not time.
-                    Case RenbeTix.Support.cEnum.CmpCalculation.Piece
-                        cmp_PYTD.Pieces += CDec(oleRdr("Hours"))
-                    Case RenbeTix.Support.cEnum.CmpCalculation.PctBase
-                        cmp_PYTD.Pieces += CDec(oleRdr("Hours"))
-                End Select
-                cmp_PYTD.Amount += CDec(oleRdr("Amount"))
-            End While
-            oleRdr.Close()
+                    Select Case CInt(oleRdr("Calculation"))
+                        Case RenbeTix.Support.cEnum.CmpCalculation.Hourly
+                            cmp_PYTD.Hours += CDec(oleRdr("Hours"))
+                        ' Piece and PctBase rows both sum the Hours column into Pieces. For those
+                        ' calculations Hours holds the count or the base, not time.
+                        Case RenbeTix.Support.cEnum.CmpCalculation.Piece
+                            cmp_PYTD.Pieces += CDec(oleRdr("Hours"))
+                        Case RenbeTix.Support.cEnum.CmpCalculation.PctBase
+                            cmp_PYTD.Pieces += CDec(oleRdr("Hours"))
+                    End Select
+                    cmp_PYTD.Amount += CDec(oleRdr("Amount"))
+                End While
+            Finally
+                oleRdr.Close()
+            End Try
             ' Adds the last group, which the loop closes only on a change of component. With no
             ' rows nothing is added.
             If i_Save <> 0 Then
@@ -247,16 +255,19 @@ Namespace Reports
             oleCmd.Parameters.AddWithValue("@IdRc", m_IdRc)
             oleCmd.Parameters.Add("@PayDate", System.Data.OleDb.OleDbType.Date).Value = m_PayDate
             oleRdr = oleCmd.ExecuteReader()
-            While oleRdr.Read()
-                tax_PYTD = New Reports.TaxYtd
-                tax_PYTD.Title = oleRdr("Title")
-                tax_PYTD.IdCoTax = oleRdr("IdCoTax")
-                tax_PYTD.TaxDed = oleRdr("TaxDed")
-                tax_PYTD.Pot = oleRdr("TotalPot")
-                tax_PYTD.Amount = oleRdr("TotalAmount")
-                m_TaxYtd.Add(tax_PYTD)
-            End While
-            oleRdr.Close()
+            Try
+                While oleRdr.Read()
+                    tax_PYTD = New Reports.TaxYtd
+                    tax_PYTD.Title = oleRdr("Title")
+                    tax_PYTD.IdCoTax = oleRdr("IdCoTax")
+                    tax_PYTD.TaxDed = oleRdr("TaxDed")
+                    tax_PYTD.Pot = oleRdr("TotalPot")
+                    tax_PYTD.Amount = oleRdr("TotalAmount")
+                    m_TaxYtd.Add(tax_PYTD)
+                End While
+            Finally
+                oleRdr.Close()
+            End Try
 
         End Sub
 
