@@ -20,25 +20,28 @@ Friend Class DirectDeposit2
     x_Cmd.CommandText = "SELECT * FROM aEmDD WHERE Id = " & ai_IdEmDD
 
     Dim aio_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
-    ' If no row matches, every field keeps its default and Account stays Nothing.
-    While aio_DataReader.Read
-      ' Id and IdPy stay 0, so Save inserts a new aPyDD row; IdPy must be set before saving.
-      ' Amount, Cleared and IsProcessed start empty because only the template columns are read
-      ' from aEmDD.
-      mo_Id = 0
-      mo_IdPy = 0
-      mo_ListPosition = aio_DataReader.Item("ListPosition")
-      mo_BankACH = aio_DataReader.Item("BankACH")
-      mo_Account = aio_DataReader.Item("Account")
-      mo_Calculation = aio_DataReader.Item("Calculation")
-      mo_Rate = aio_DataReader.Item("Rate")
-      mo_Amount = 0
-      mo_TransactionCode = aio_DataReader.Item("TransactionCode")
-      mo_Cleared = False
-      mo_IsProcessed = False
-    End While
-    ' The reader must be closed before this connection can run another command.
-    aio_DataReader.Close()
+    Try
+      ' If no row matches, every field keeps its default and Account stays Nothing.
+      While aio_DataReader.Read
+        ' Id and IdPy stay 0, so Save inserts a new aPyDD row; IdPy must be set before saving.
+        ' Amount, Cleared and IsProcessed start empty because only the template columns are read
+        ' from aEmDD.
+        mo_Id = 0
+        mo_IdPy = 0
+        mo_ListPosition = aio_DataReader.Item("ListPosition")
+        mo_BankACH = aio_DataReader.Item("BankACH")
+        mo_Account = aio_DataReader.Item("Account")
+        mo_Calculation = aio_DataReader.Item("Calculation")
+        mo_Rate = aio_DataReader.Item("Rate")
+        mo_Amount = 0
+        mo_TransactionCode = aio_DataReader.Item("TransactionCode")
+        mo_Cleared = False
+        mo_IsProcessed = False
+      End While
+    Finally
+      ' The reader must be closed before this connection can run another command.
+      aio_DataReader.Close()
+    End Try
   End Sub
 
   Public Sub New(ByVal ai_Id As Integer)
@@ -52,20 +55,23 @@ Friend Class DirectDeposit2
     x_Cmd.CommandText = "SELECT * FROM aPyDD WHERE Id = " & ai_Id
 
     Dim aio_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
-    While aio_DataReader.Read
-      mo_Id = aio_DataReader.Item("Id")
-      mo_IdPy = aio_DataReader.Item("IdPy")
-      mo_ListPosition = aio_DataReader.Item("ListPosition")
-      mo_BankACH = aio_DataReader.Item("BankACH")
-      mo_Account = aio_DataReader.Item("Account")
-      mo_Calculation = aio_DataReader.Item("Calculation")
-      mo_Rate = aio_DataReader.Item("Rate")
-      mo_Amount = aio_DataReader.Item("Amount")
-      mo_TransactionCode = aio_DataReader.Item("TransactionCode")
-      mo_Cleared = aio_DataReader.Item("Cleared")
-      mo_IsProcessed = aio_DataReader.Item("IsProcessed")
-    End While
-    aio_DataReader.Close()
+    Try
+      While aio_DataReader.Read
+        mo_Id = aio_DataReader.Item("Id")
+        mo_IdPy = aio_DataReader.Item("IdPy")
+        mo_ListPosition = aio_DataReader.Item("ListPosition")
+        mo_BankACH = aio_DataReader.Item("BankACH")
+        mo_Account = aio_DataReader.Item("Account")
+        mo_Calculation = aio_DataReader.Item("Calculation")
+        mo_Rate = aio_DataReader.Item("Rate")
+        mo_Amount = aio_DataReader.Item("Amount")
+        mo_TransactionCode = aio_DataReader.Item("TransactionCode")
+        mo_Cleared = aio_DataReader.Item("Cleared")
+        mo_IsProcessed = aio_DataReader.Item("IsProcessed")
+      End While
+    Finally
+      aio_DataReader.Close()
+    End Try
   End Sub
 
   Public Sub Save()
