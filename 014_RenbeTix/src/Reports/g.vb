@@ -28,13 +28,16 @@ Namespace Reports
             lf_Cmd.Connection = AppState.Company.Connection
             lf_Cmd.CommandText = "SELECT IdJ1, IdJ2, IdJ3 FROM aEm WHERE Id = " & ai_IdEm
             lf_Rd = lf_Cmd.ExecuteReader
-            lf_Rd.Read()
-            mId = 0
-            mPayrollId = ai_IdPy
-            mDimension1Id = lf_Rd("IdJ1")
-            mDimension2Id = lf_Rd("IdJ2")
-            mDimension3Id = lf_Rd("IdJ3")
-            lf_Rd.Close()
+            Try
+                lf_Rd.Read()
+                mId = 0
+                mPayrollId = ai_IdPy
+                mDimension1Id = lf_Rd("IdJ1")
+                mDimension2Id = lf_Rd("IdJ2")
+                mDimension3Id = lf_Rd("IdJ3")
+            Finally
+                lf_Rd.Close()
+            End Try
 
             mIncrements.Clear()
             lf_Cmd.CommandText = "SELECT aCoInc.Title, aCoInc.Abbreviation, aCoInc.Anchor, aEmInc.IdCoInc, aEmInc.Calculation, aEmInc.Rate, aEmInc.Basis FROM aCoInc INNER JOIN aEmInc ON aCoInc.Id = aEmInc.IdCoInc WHERE aEmInc.IdEm = " & ai_IdEm & " ORDER BY aCoInc.ListPosition"
@@ -42,45 +45,48 @@ Namespace Reports
             Dim li_IncPos As Integer
             Dim lo_PyJbInc As PayrollJobIncrement
             li_IncPos = 0
-            ' Index numbers the lines from 1 in the company's ListPosition order.
-            Do While lf_Rd.Read
-                li_IncPos += 1
-                lo_PyJbInc = New PayrollJobIncrement
-                lo_PyJbInc.Id = 0
-                lo_PyJbInc.Title = lf_Rd("Title")
-                lo_PyJbInc.Abbreviation = lf_Rd("Abbreviation")
-                lo_PyJbInc.IdCoInc = lf_Rd("IdCoInc")
-                lo_PyJbInc.Anchor = lf_Rd("Anchor")
-                lo_PyJbInc.Hours = 0
-                lo_PyJbInc.Rate = lf_Rd("Rate")
-                lo_PyJbInc.Calculation = lf_Rd("Calculation")
-                ' This sets a line's starting amount from the employee's Basis. NotChanging and
-                ' Fixed take Basis as the amount. ByHour, PerUnits, ByPercentage and OneTime start
-                ' at 0 and get their amount from CalculateTotals.
-                Select Case lo_PyJbInc.Calculation
-                    Case RenbeTix.Support.cEnum.IncCalculation.NotChanging, _
-                         RenbeTix.Support.cEnum.IncCalculation.Fixed
-                        lo_PyJbInc.Amount = lf_Rd("Basis")
-                    Case RenbeTix.Support.cEnum.IncCalculation.ByHour, _
-                         RenbeTix.Support.cEnum.IncCalculation.PerUnits, _
-                         RenbeTix.Support.cEnum.IncCalculation.ByPercentage, _
-                         RenbeTix.Support.cEnum.IncCalculation.OneTime
-                        lo_PyJbInc.Amount = 0
-                    Case RenbeTix.Support.cEnum.IncCalculation.BySalary
-                        ' The Basis is divided by the frequency's numeric value. With a value of
-                        ' 12, a Basis of 30000 gives 2500. A value of 0 throws a division error.
-                        lo_PyJbInc.Amount = CDec(lf_Rd("Basis")) / ae_Frequency
-                    ' Here the employee's Rate value fills Hours as well as Rate, and the amount
-                    ' is the fixed Basis. CalculateTotals does not recompute this amount and does
-                    ' not count these hours.
-                    Case RenbeTix.Support.cEnum.IncCalculation.FixedWithHours
-                        lo_PyJbInc.Hours = lf_Rd("Rate")
-                        lo_PyJbInc.Amount = lf_Rd("Basis")
-                End Select
-                lo_PyJbInc.Index = li_IncPos
-                mIncrements.Add(lo_PyJbInc)
-            Loop
-            lf_Rd.Close()
+            Try
+                ' Index numbers the lines from 1 in the company's ListPosition order.
+                Do While lf_Rd.Read
+                    li_IncPos += 1
+                    lo_PyJbInc = New PayrollJobIncrement
+                    lo_PyJbInc.Id = 0
+                    lo_PyJbInc.Title = lf_Rd("Title")
+                    lo_PyJbInc.Abbreviation = lf_Rd("Abbreviation")
+                    lo_PyJbInc.IdCoInc = lf_Rd("IdCoInc")
+                    lo_PyJbInc.Anchor = lf_Rd("Anchor")
+                    lo_PyJbInc.Hours = 0
+                    lo_PyJbInc.Rate = lf_Rd("Rate")
+                    lo_PyJbInc.Calculation = lf_Rd("Calculation")
+                    ' This sets a line's starting amount from the employee's Basis. NotChanging
+                    ' and Fixed take Basis as the amount. ByHour, PerUnits, ByPercentage and OneTime
+                    ' start at 0 and get their amount from CalculateTotals.
+                    Select Case lo_PyJbInc.Calculation
+                        Case RenbeTix.Support.cEnum.IncCalculation.NotChanging, _
+                             RenbeTix.Support.cEnum.IncCalculation.Fixed
+                            lo_PyJbInc.Amount = lf_Rd("Basis")
+                        Case RenbeTix.Support.cEnum.IncCalculation.ByHour, _
+                             RenbeTix.Support.cEnum.IncCalculation.PerUnits, _
+                             RenbeTix.Support.cEnum.IncCalculation.ByPercentage, _
+                             RenbeTix.Support.cEnum.IncCalculation.OneTime
+                            lo_PyJbInc.Amount = 0
+                        Case RenbeTix.Support.cEnum.IncCalculation.BySalary
+                            ' The Basis is divided by the frequency's numeric value. With a value of
+                            ' 12, a Basis of 30000 gives 2500. A value of 0 throws a division error.
+                            lo_PyJbInc.Amount = CDec(lf_Rd("Basis")) / ae_Frequency
+                        ' Here the employee's Rate value fills Hours as well as Rate, and the
+                        ' amount is the fixed Basis. CalculateTotals does not recompute this amount
+                        ' and does not count these hours.
+                        Case RenbeTix.Support.cEnum.IncCalculation.FixedWithHours
+                            lo_PyJbInc.Hours = lf_Rd("Rate")
+                            lo_PyJbInc.Amount = lf_Rd("Basis")
+                    End Select
+                    lo_PyJbInc.Index = li_IncPos
+                    mIncrements.Add(lo_PyJbInc)
+                Loop
+            Finally
+                lf_Rd.Close()
+            End Try
 
         End Sub
 
@@ -415,24 +421,27 @@ Namespace Reports
             lf_Cmd.Connection = AppState.Company.Connection
             lf_Cmd.CommandText = "SELECT aCoInc.Title, aCoInc.Anchor, aCoInc.Abbreviation, aCoInc.ReportCode, aCoInc.ListPosition, aPyJbInc.Id, aPyJbInc.IdPyJb, aPyJbInc.IdCoInc, aPyJbInc.Calculation, aPyJbInc.Rate, aPyJbInc.Hours, aPyJbInc.Amount FROM aCoInc INNER JOIN aPyJbInc ON aCoInc.Id = aPyJbInc.IdCoInc WHERE aPyJbInc.Id = " & ai_Id
             lf_Rd = lf_Cmd.ExecuteReader
-            lf_Rd.Read()
-            mId = lf_Rd("Id")
-            mIdPyJb = lf_Rd("IdPyJb")
-            mIdCoInc = lf_Rd("IdCoInc")
-            mCalculation = lf_Rd("Calculation")
-            mHours = lf_Rd("Hours")
-            mRate = lf_Rd("Rate")
-            mAmount = lf_Rd("Amount")
-            If ab_GetAbbreviations Then
-                mTitle = lf_Rd("Abbreviation")
-            Else
-                mTitle = lf_Rd("Title")
-            End If
-            mAbbreviation = lf_Rd("Abbreviation")
-            mAnchor = lf_Rd("Anchor")
-            mReportCode = lf_Rd("ReportCode")
-            mListPosition = lf_Rd("ListPosition")
-            lf_Rd.Close()
+            Try
+                lf_Rd.Read()
+                mId = lf_Rd("Id")
+                mIdPyJb = lf_Rd("IdPyJb")
+                mIdCoInc = lf_Rd("IdCoInc")
+                mCalculation = lf_Rd("Calculation")
+                mHours = lf_Rd("Hours")
+                mRate = lf_Rd("Rate")
+                mAmount = lf_Rd("Amount")
+                If ab_GetAbbreviations Then
+                    mTitle = lf_Rd("Abbreviation")
+                Else
+                    mTitle = lf_Rd("Title")
+                End If
+                mAbbreviation = lf_Rd("Abbreviation")
+                mAnchor = lf_Rd("Anchor")
+                mReportCode = lf_Rd("ReportCode")
+                mListPosition = lf_Rd("ListPosition")
+            Finally
+                lf_Rd.Close()
+            End Try
         End Sub
 
         ''' <summary>
@@ -446,20 +455,23 @@ Namespace Reports
             lf_Cmd.Connection = AppState.Company.Connection
             lf_Cmd.CommandText = "SELECT Title, Abbreviation, Anchor, ReportCode, ListPosition, Calculation, Rate FROM aCoInc WHERE Id = " & ai_IdCoInc
             lf_Rd = lf_Cmd.ExecuteReader
-            lf_Rd.Read()
-            mId = 0
-            mIdPyJb = 0
-            mIdCoInc = ai_IdCoInc
-            mCalculation = lf_Rd("Calculation")
-            mHours = 0
-            mRate = lf_Rd("Rate")
-            mAmount = 0
-            mTitle = lf_Rd("Title")
-            mAbbreviation = lf_Rd("Abbreviation")
-            mAnchor = lf_Rd("Anchor")
-            mReportCode = lf_Rd("ReportCode")
-            mListPosition = lf_Rd("ListPosition")
-            lf_Rd.Close()
+            Try
+                lf_Rd.Read()
+                mId = 0
+                mIdPyJb = 0
+                mIdCoInc = ai_IdCoInc
+                mCalculation = lf_Rd("Calculation")
+                mHours = 0
+                mRate = lf_Rd("Rate")
+                mAmount = 0
+                mTitle = lf_Rd("Title")
+                mAbbreviation = lf_Rd("Abbreviation")
+                mAnchor = lf_Rd("Anchor")
+                mReportCode = lf_Rd("ReportCode")
+                mListPosition = lf_Rd("ListPosition")
+            Finally
+                lf_Rd.Close()
+            End Try
         End Sub
 
         ''' <summary>
