@@ -49,38 +49,40 @@ Class LeavePolicy
         ac_Cms.Parameters.AddWithValue("@IdEmLv", ai_IdEmLv)
 
         ac_Rd = ac_Cms.ExecuteReader
-        ac_Rd.Read()
+        Try
+            ac_Rd.Read()
 
-        mi_Id = 0                                       'Id
-        mi_IdPy = 0                                     'IdPy
-        mi_IdCoLv = ac_Rd.Item("IdCoLv")
-        me_UseEarn = ae_UseEarn
-        mi_AnnualUpdate = 0                             'AnnualUpdate
-        md_Rate = ac_Rd.Item("Rate")
-        ' Only earned entries start at the accrue date. Used entries get the same fixed date as
-        ' EndDate.
-        If me_UseEarn = RenbeTix.Support.cEnum.LvUseEarn.ucc_Earn Then
-            mt_BeginDate = ac_Rd.Item("AccrueDate")     'BeginDate
-        Else
-            mt_BeginDate = #1/1/1753#
-        End If
-        mt_EndDate = #1/1/1753#                         'EndDate
-        ms_Title = ac_Rd.Item("Title")
-        ms_Abbreviation = ac_Rd.Item("Abbreviation")
-        me_Anchor = ac_Rd.Item("Anchor")
-        mi_ListOrder = ac_Rd.Item("ListPosition")       'ListOder
-        mb_OvertimeFlag = ac_Rd.Item("OvertimeFlag")
-        ' The leave type has separate calculations for earning and using, so the kind passed in
-        ' picks the column.
-        If me_UseEarn = RenbeTix.Support.cEnum.LvUseEarn.ucc_Earn Then
-            mi_Calculation = ac_Rd.Item("EarnCalculation")  'Calculaion
-        Else
-            mi_Calculation = ac_Rd.Item("UseCalculation")   'Calculaion
-        End If
-        md_BeginningBalance = ac_Rd.Item("BeginningBalance")    'BeginningBalance
-        md_MaxBalance = ac_Rd.Item("MaxBalance")                'MaxBalance
-
-        ac_Rd.Close()
+            mi_Id = 0                                       'Id
+            mi_IdPy = 0                                     'IdPy
+            mi_IdCoLv = ac_Rd.Item("IdCoLv")
+            me_UseEarn = ae_UseEarn
+            mi_AnnualUpdate = 0                             'AnnualUpdate
+            md_Rate = ac_Rd.Item("Rate")
+            ' Only earned entries start at the accrue date. Used entries get the same fixed date as
+            ' EndDate.
+            If me_UseEarn = RenbeTix.Support.cEnum.LvUseEarn.ucc_Earn Then
+                mt_BeginDate = ac_Rd.Item("AccrueDate")     'BeginDate
+            Else
+                mt_BeginDate = #1/1/1753#
+            End If
+            mt_EndDate = #1/1/1753#                         'EndDate
+            ms_Title = ac_Rd.Item("Title")
+            ms_Abbreviation = ac_Rd.Item("Abbreviation")
+            me_Anchor = ac_Rd.Item("Anchor")
+            mi_ListOrder = ac_Rd.Item("ListPosition")       'ListOder
+            mb_OvertimeFlag = ac_Rd.Item("OvertimeFlag")
+            ' The leave type has separate calculations for earning and using, so the kind passed in
+            ' picks the column.
+            If me_UseEarn = RenbeTix.Support.cEnum.LvUseEarn.ucc_Earn Then
+                mi_Calculation = ac_Rd.Item("EarnCalculation")  'Calculaion
+            Else
+                mi_Calculation = ac_Rd.Item("UseCalculation")   'Calculaion
+            End If
+            md_BeginningBalance = ac_Rd.Item("BeginningBalance")    'BeginningBalance
+            md_MaxBalance = ac_Rd.Item("MaxBalance")                'MaxBalance
+        Finally
+            ac_Rd.Close()
+        End Try
 
     End Sub
 
