@@ -387,8 +387,8 @@ Friend Class Deduction2
   Public Sub Save()
 
 
-    ' Any exception in the save, including the insert or the id lookup, is caught and dropped. In
-    ' that case a new entry keeps Id 0 and the caller is not told.
+    ' Any exception in the save, including the insert or the id lookup, is passed on to the
+    ' caller, as the other lines' saves do, so a line that was not stored is not taken as saved.
     Try
 
       '  Quick access to table.
@@ -455,6 +455,7 @@ Friend Class Deduction2
 
 
     Catch ex As Exception
+      Throw
     End Try
 
   End Sub
