@@ -136,7 +136,7 @@ Class LeavePolicy
             md_MaxBalance = ac_Rd.Item("MaxBalance")             'MaxBalance
         Catch ex As Exception
         Finally
-            ac_Rd.Close()
+            If ac_Rd IsNot Nothing Then ac_Rd.Close()
         End Try
 
     End Sub
