@@ -42,46 +42,49 @@ Friend Class PayrollIncome
             "WHERE aEmInc.Id = ?"
         lo_Cmd.Parameters.AddWithValue("@Id", ai_IdEmInc)
         lo_Rd = lo_Cmd.ExecuteReader
-        lo_Rd.Read()
+        Try
+            lo_Rd.Read()
 
-        mi_Id = 0 'its a new row
-        mi_IdPy = 0 'needs to be set by the payroll
-        mi_IdCoInc = lo_Rd!IdCoInc
-        me_Calculation = lo_Rd!Calculation
-        mc_Hours = 0
-        mc_Rate = lo_Rd!Rate
-        mc_Basis = lo_Rd!Basis
-        ' Seeds Amount from Basis by calculation type. Salary divides Basis by the numeric value
-        ' of ae_Frequency, e.g. Basis 52000 and a frequency value of 26 give 2000. Any other type
-        ' starts at 0.
-        Select Case me_Calculation
-            Case RenbeTix.Support.cEnum.IncCalculation.Salary
-                mc_Amount = mc_Basis / ae_Frequency
-            Case RenbeTix.Support.cEnum.IncCalculation.Variable
-                mc_Amount = mc_Basis
-            Case RenbeTix.Support.cEnum.IncCalculation.Fixed
-                mc_Amount = mc_Basis
-            Case RenbeTix.Support.cEnum.IncCalculation.HoursAndAmount
-                ' For HoursAndAmount the Rate column holds the hours, so Hours is taken from it
-                ' while Basis is the amount.
-                mc_Hours = mc_Rate
-                mc_Amount = mc_Basis
-            Case Else
-                mc_Amount = 0
-        End Select
-        ms_Flags = lo_Rd!Flags
-        ms_Title = lo_Rd!Title
-        ms_Abbreviation = lo_Rd!Abbreviation
-        me_Anchor = lo_Rd!Anchor
+            mi_Id = 0 'its a new row
+            mi_IdPy = 0 'needs to be set by the payroll
+            mi_IdCoInc = lo_Rd!IdCoInc
+            me_Calculation = lo_Rd!Calculation
+            mc_Hours = 0
+            mc_Rate = lo_Rd!Rate
+            mc_Basis = lo_Rd!Basis
+            ' Seeds Amount from Basis by calculation type. Salary divides Basis by the numeric value
+            ' of ae_Frequency, e.g. Basis 52000 and a frequency value of 26 give 2000. Any other type
+            ' starts at 0.
+            Select Case me_Calculation
+                Case RenbeTix.Support.cEnum.IncCalculation.Salary
+                    mc_Amount = mc_Basis / ae_Frequency
+                Case RenbeTix.Support.cEnum.IncCalculation.Variable
+                    mc_Amount = mc_Basis
+                Case RenbeTix.Support.cEnum.IncCalculation.Fixed
+                    mc_Amount = mc_Basis
+                Case RenbeTix.Support.cEnum.IncCalculation.HoursAndAmount
+                    ' For HoursAndAmount the Rate column holds the hours, so Hours is taken from it
+                    ' while Basis is the amount.
+                    mc_Hours = mc_Rate
+                    mc_Amount = mc_Basis
+                Case Else
+                    mc_Amount = 0
+            End Select
+            ms_Flags = lo_Rd!Flags
+            ms_Title = lo_Rd!Title
+            ms_Abbreviation = lo_Rd!Abbreviation
+            me_Anchor = lo_Rd!Anchor
 
-        mi_IdCoLv = lo_Rd!IdCoLv
-        mi_ListPosition = lo_Rd!ListPosition
-        me_ReportCode = lo_Rd!ReportCode
-        ' Any non-zero result of masking ReportCode with the NonMonetary bit converts to True.
-        mb_NonMonetary = (me_ReportCode And RenbeTix.Support.cEnum.ReportCode.NonMonetary)
-        mi_Index = 0
+            mi_IdCoLv = lo_Rd!IdCoLv
+            mi_ListPosition = lo_Rd!ListPosition
+            me_ReportCode = lo_Rd!ReportCode
+            ' Any non-zero result of masking ReportCode with the NonMonetary bit converts to True.
+            mb_NonMonetary = (me_ReportCode And RenbeTix.Support.cEnum.ReportCode.NonMonetary)
+            mi_Index = 0
 
-        lo_Rd.Close()
+        Finally
+            lo_Rd.Close()
+        End Try
 
     End Sub
 
@@ -105,27 +108,30 @@ Friend Class PayrollIncome
             "WHERE aPyInc.Id = ? ORDER BY ListPosition"
         lo_Cmd.Parameters.AddWithValue("@Id", ai_Id)
         lo_Rd = lo_Cmd.ExecuteReader
-        lo_Rd.Read()
+        Try
+            lo_Rd.Read()
 
-        mi_Id = lo_Rd!Id
-        mi_IdPy = lo_Rd!IdPy
-        mi_IdCoInc = lo_Rd!IdCoInc
-        me_Calculation = lo_Rd!Calculation
-        mb_NonMonetary = lo_Rd!NonMonetary
-        mc_Hours = lo_Rd!Hours
-        mc_Rate = lo_Rd!Rate
-        mc_Basis = lo_Rd!Basis
-        mc_Amount = lo_Rd!Amount
-        ms_Flags = lo_Rd!Flags
-        ms_Title = lo_Rd!Title
-        ms_Abbreviation = lo_Rd!Abbreviation
-        me_Anchor = lo_Rd!Anchor
+            mi_Id = lo_Rd!Id
+            mi_IdPy = lo_Rd!IdPy
+            mi_IdCoInc = lo_Rd!IdCoInc
+            me_Calculation = lo_Rd!Calculation
+            mb_NonMonetary = lo_Rd!NonMonetary
+            mc_Hours = lo_Rd!Hours
+            mc_Rate = lo_Rd!Rate
+            mc_Basis = lo_Rd!Basis
+            mc_Amount = lo_Rd!Amount
+            ms_Flags = lo_Rd!Flags
+            ms_Title = lo_Rd!Title
+            ms_Abbreviation = lo_Rd!Abbreviation
+            me_Anchor = lo_Rd!Anchor
 
-        mi_IdCoLv = lo_Rd!IdCoLv
-        mi_ListPosition = lo_Rd!ListPosition
-        me_ReportCode = lo_Rd!ReportCode
+            mi_IdCoLv = lo_Rd!IdCoLv
+            mi_ListPosition = lo_Rd!ListPosition
+            me_ReportCode = lo_Rd!ReportCode
 
-        lo_Rd.Close()
+        Finally
+            lo_Rd.Close()
+        End Try
 
     End Sub
 
@@ -146,41 +152,44 @@ Friend Class PayrollIncome
         lo_Cmd.CommandText = "SELECT * FROM aCoInc WHERE Id = ?"
         lo_Cmd.Parameters.AddWithValue("@Id", ai_IdCoInc)
         lo_Rd = lo_Cmd.ExecuteReader
-        lo_Rd.Read()
+        Try
+            lo_Rd.Read()
 
-        mi_Id = 0 'its a new row
-        mi_IdPy = ai_IdPy
-        mi_IdCoInc = lo_Rd!Id
-        me_Calculation = lo_Rd!Calculation
-        me_ReportCode = lo_Rd!ReportCode
-        ' The explicit comparison yields True only when the NonMonetary bit is set in ReportCode.
-        mb_NonMonetary = (me_ReportCode And RenbeTix.Support.cEnum.ReportCode.NonMonetary) = RenbeTix.Support.cEnum.ReportCode.NonMonetary
-        mc_Hours = 0
-        mc_Rate = lo_Rd!Rate
-        mc_Basis = lo_Rd!Basis
-        mc_Amount = 0
-        ms_Flags = lo_Rd!Flags
-        mi_IdCoLv = lo_Rd!IdCoLv
-        ms_Title = lo_Rd!Title
-        ms_Abbreviation = lo_Rd!Abbreviation
-        me_Anchor = lo_Rd!Anchor
+            mi_Id = 0 'its a new row
+            mi_IdPy = ai_IdPy
+            mi_IdCoInc = lo_Rd!Id
+            me_Calculation = lo_Rd!Calculation
+            me_ReportCode = lo_Rd!ReportCode
+            ' The explicit comparison yields True only when the NonMonetary bit is set in ReportCode.
+            mb_NonMonetary = (me_ReportCode And RenbeTix.Support.cEnum.ReportCode.NonMonetary) = RenbeTix.Support.cEnum.ReportCode.NonMonetary
+            mc_Hours = 0
+            mc_Rate = lo_Rd!Rate
+            mc_Basis = lo_Rd!Basis
+            mc_Amount = 0
+            ms_Flags = lo_Rd!Flags
+            mi_IdCoLv = lo_Rd!IdCoLv
+            ms_Title = lo_Rd!Title
+            ms_Abbreviation = lo_Rd!Abbreviation
+            me_Anchor = lo_Rd!Anchor
 
-        mi_ListPosition = 1000 'just put at end
+            mi_ListPosition = 1000 'just put at end
 
-        ' There is no Case Else here; any calculation not listed keeps the Amount of 0 set above.
-        Select Case me_Calculation
-            Case RenbeTix.Support.cEnum.IncCalculation.Variable
-                mc_Amount = mc_Basis
-            Case RenbeTix.Support.cEnum.IncCalculation.Fixed
-                mc_Amount = mc_Basis
-            Case RenbeTix.Support.cEnum.IncCalculation.HoursAndAmount
-                mc_Amount = mc_Basis
-                mc_Hours = mc_Rate
-            Case RenbeTix.Support.cEnum.IncCalculation.Salary
-                mc_Amount = mc_Basis / ae_Frequency
-        End Select
+            ' There is no Case Else here; any calculation not listed keeps the Amount of 0 set above.
+            Select Case me_Calculation
+                Case RenbeTix.Support.cEnum.IncCalculation.Variable
+                    mc_Amount = mc_Basis
+                Case RenbeTix.Support.cEnum.IncCalculation.Fixed
+                    mc_Amount = mc_Basis
+                Case RenbeTix.Support.cEnum.IncCalculation.HoursAndAmount
+                    mc_Amount = mc_Basis
+                    mc_Hours = mc_Rate
+                Case RenbeTix.Support.cEnum.IncCalculation.Salary
+                    mc_Amount = mc_Basis / ae_Frequency
+            End Select
 
-        lo_Rd.Close()
+        Finally
+            lo_Rd.Close()
+        End Try
 
         lo_Cmd = Nothing
         lo_Rd = Nothing
