@@ -81,16 +81,19 @@ Partial Friend Class PayCheck
     loDbc.CommandText = "SELECT IdDp, IdCkAct, PayByJob, Frequency FROM aEm WHERE Id = ?"
     loDbc.Parameters.AddWithValue("@Id", ai_IdEm)
     loRe = loDbc.ExecuteReader
-    ' The employee id must match one aEm row. If it does not, reading the items fails.
-    loRe.Read()
-    _departmentId = loRe.Item("IdDp")
-    _checkAccountId = loRe.Item("IdCkAct")
-    ' A new check is stamped with the current user, not with a value from aEm.
-    _idUser = AppState.User.Id
-    _payByJob = loRe.Item("PayByJob")
-    _payByTime = false
-    _frequency = loRe.Item("Frequency")
-    loRe.Close
+    Try
+      ' The employee id must match one aEm row. If it does not, reading the items fails.
+      loRe.Read()
+      _departmentId = loRe.Item("IdDp")
+      _checkAccountId = loRe.Item("IdCkAct")
+      ' A new check is stamped with the current user, not with a value from aEm.
+      _idUser = AppState.User.Id
+      _payByJob = loRe.Item("PayByJob")
+      _payByTime = false
+      _frequency = loRe.Item("Frequency")
+    Finally
+      loRe.Close
+    End Try
     ' For example, a Frequency value of 26 gives 52 / 26 = 2 weeks per check.
     _weeks = RenbeTix.Support.cGen.Round(52 / _frequency, RenbeTix.Support.cEnum.Round.OneCent)
     loDbc.CommandText = "SELECT aEmInc.Id FROM aCoInc INNER JOIN aEmInc ON aCoInc.Id = aEmInc.IdCoInc WHERE IdEm = ?" & _
@@ -182,28 +185,31 @@ Partial Friend Class PayCheck
     loDbc.CommandText = "SELECT * FROM aPy WHERE Id = ?"
     loDbc.Parameters.AddWithValue("@Id", ai_Id)
     loRe = loDbc.ExecuteReader
+    Try
 
-    loRe.Read()
-    _id = loRe.Item("Id")
-    _employeeId = loRe.Item("IdEm")
-    _departmentId = loRe.Item("IdDp")
-    _checkAccountId = loRe.Item("IdCkAct")
-    _idUser = loRe.Item("IdUser")
-    _payByJob = loRe.Item("PayByJob")
-    _payByTime = loRe.Item("PayByTime")
-    _status = loRe.Item("Status")
-    _grossPay = loRe.Item("GrossPay")
-    _directDepositAmount = loRe.Item("DDAmount")
-    _netPay = loRe.Item("NetPay")
-    _payDate = loRe.Item("PayDate")
-    _checkNumber = loRe.Item("CheckNumber")
-    _cleared = loRe.Item("Cleared")
-    _beginDate = loRe.Item("BeginDate")
-    _endDate = loRe.Item("EndDate")
-    _frequency = loRe.Item("Frequency")
-    _weeks = loRe.Item("Weeks")
-    _switches = loRe.Item("Switches")
-    loRe.Close
+      loRe.Read()
+      _id = loRe.Item("Id")
+      _employeeId = loRe.Item("IdEm")
+      _departmentId = loRe.Item("IdDp")
+      _checkAccountId = loRe.Item("IdCkAct")
+      _idUser = loRe.Item("IdUser")
+      _payByJob = loRe.Item("PayByJob")
+      _payByTime = loRe.Item("PayByTime")
+      _status = loRe.Item("Status")
+      _grossPay = loRe.Item("GrossPay")
+      _directDepositAmount = loRe.Item("DDAmount")
+      _netPay = loRe.Item("NetPay")
+      _payDate = loRe.Item("PayDate")
+      _checkNumber = loRe.Item("CheckNumber")
+      _cleared = loRe.Item("Cleared")
+      _beginDate = loRe.Item("BeginDate")
+      _endDate = loRe.Item("EndDate")
+      _frequency = loRe.Item("Frequency")
+      _weeks = loRe.Item("Weeks")
+      _switches = loRe.Item("Switches")
+    Finally
+      loRe.Close
+    End Try
     ' A fresh command starts with an empty parameter list. Its one IdPy parameter is then reused
     ' by all four detail queries.
     loDbc = New OleDb.OleDbCommand
@@ -287,34 +293,37 @@ Partial Friend Class PayCheck
     ' reused by the leave and deduction queries below.
     loDbc.Parameters.Add("@PayDate", OleDb.OleDbType.Date).Value = _payDate
     loRe = loDbc.ExecuteReader
-    ' Rows arrive sorted by ListPosition, then IdCoInc, so rows for one income are adjacent. A
-    ' change of IdCoInc closes the previous total. Zero means no total is open yet.
-    liIdCoInc = 0
-    While loRe.Read
-      If CInt(loRe.Item("IdCoInc")) <> liIdCoInc Then
-        If liIdCoInc <> 0 Then
-          _incomeTotals.Add(loGe1)
+    Try
+      ' Rows arrive sorted by ListPosition, then IdCoInc, so rows for one income are adjacent. A
+      ' change of IdCoInc closes the previous total. Zero means no total is open yet.
+      liIdCoInc = 0
+      While loRe.Read
+        If CInt(loRe.Item("IdCoInc")) <> liIdCoInc Then
+          If liIdCoInc <> 0 Then
+            _incomeTotals.Add(loGe1)
+          End If
+          liIdCoInc = loRe.Item("IdCoInc")
+          loGe1 = New PayItem()
+          loGe1.IdCoInc = loRe.Item("IdCoInc")
+          loGe1.Title = loRe.Item("Title")
+          loGe1.NonMonetary = loRe.Item("NonMonetary")
         End If
-        liIdCoInc = loRe.Item("IdCoInc")
-        loGe1 = New PayItem()
-        loGe1.IdCoInc = loRe.Item("IdCoInc")
-        loGe1.Title = loRe.Item("Title")
-        loGe1.NonMonetary = loRe.Item("NonMonetary")
-      End If
-      ' For Pieces and ByJob calculations, the Hours column holds a piece count. Any other
-      ' calculation adds only to Amount.
-      Select Case CInt(loRe.Item("Calculation"))
-        case RenbeTix.Support.cEnum.PyCalc.HourlyTime,
-             RenbeTix.Support.cEnum.PyCalc.Hours
-          loGe1.Hours += CDec(loRe.Item("Hours"))
-        case RenbeTix.Support.cEnum.PyCalc.Pieces
-          loGe1.Pieces += CDec(loRe.Item("Hours"))
-        case RenbeTix.Support.cEnum.PyCalc.ByJob
-          loGe1.Pieces += CDec(loRe.Item("Hours"))
-      End Select
-      loGe1.Amount += CDec(loRe.Item("Amount"))
-    End While
-    loRe.Close
+        ' For Pieces and ByJob calculations, the Hours column holds a piece count. Any other
+        ' calculation adds only to Amount.
+        Select Case CInt(loRe.Item("Calculation"))
+          case RenbeTix.Support.cEnum.PyCalc.HourlyTime,
+               RenbeTix.Support.cEnum.PyCalc.Hours
+            loGe1.Hours += CDec(loRe.Item("Hours"))
+          case RenbeTix.Support.cEnum.PyCalc.Pieces
+            loGe1.Pieces += CDec(loRe.Item("Hours"))
+          case RenbeTix.Support.cEnum.PyCalc.ByJob
+            loGe1.Pieces += CDec(loRe.Item("Hours"))
+        End Select
+        loGe1.Amount += CDec(loRe.Item("Amount"))
+      End While
+    Finally
+      loRe.Close
+    End Try
     ' The last open total is only added here, after the loop. With no rows, nothing is added.
     If liIdCoInc <> 0 Then
       _incomeTotals.Add(loGe1)
@@ -330,47 +339,53 @@ Partial Friend Class PayCheck
 
 
     loRe = loDbc.ExecuteReader
+    Try
 
-    Dim loGj As LeaveType
-    While loRe.Read
-      ' Leave rows with a null IdCoLv are skipped.
-      If Not IsDBNull(loRe.Item("IdCoLv")) Then
-        loGj = New LeaveType
-        loGj.Title = loRe.Item("Title")
-        loGj.ShortTitle = loRe.Item("ShortTitle")
-        loGj.Abbreviation = loRe.Item("Abbreviation")
-        loGj.LeaveTypeId = loRe.Item("IdCoLv")
-        loGj.UseEarn = loRe.Item("UseEarn")
-        loGj.AnnualUpdate = loRe.Item("TotalUpdate")
-        loGj.Amount = loRe.Item("TotalAmount")
-        _leaveTotals.Add(loGj)
-      End If
-    End While
-    loRe.Close
+      Dim loGj As LeaveType
+      While loRe.Read
+        ' Leave rows with a null IdCoLv are skipped.
+        If Not IsDBNull(loRe.Item("IdCoLv")) Then
+          loGj = New LeaveType
+          loGj.Title = loRe.Item("Title")
+          loGj.ShortTitle = loRe.Item("ShortTitle")
+          loGj.Abbreviation = loRe.Item("Abbreviation")
+          loGj.LeaveTypeId = loRe.Item("IdCoLv")
+          loGj.UseEarn = loRe.Item("UseEarn")
+          loGj.AnnualUpdate = loRe.Item("TotalUpdate")
+          loGj.Amount = loRe.Item("TotalAmount")
+          _leaveTotals.Add(loGj)
+        End If
+      End While
+    Finally
+      loRe.Close
+    End Try
     loDbc.CommandText = "SELECT Title, ListPosition, IdCoDed, Anchor, Payer, TaxDed, SUM(Pot) AS" & _
           " TotalPot, SUM(Amount) AS TotalAmount FROM aCoDed INNER JOIN (aPy INNER JOIN " & _
           "aPyDed ON aPy.Id = aPyDed.IdPy) ON aCoDed.Id = aPyDed.IdCoDed WHERE aPy.IdEm = ?" & _
           " AND aPy.PayDate <= ? AND aPy.Status = " & RenbeTix.Support.cEnum.Status.Active & _
           " GROUP BY Title, ListPosition, IdCoDed, Anchor, Payer, TaxDed ORDER BY ListPosition"
     loRe = loDbc.ExecuteReader
-    ' ThresholdFive becomes the year-to-date amount of deductions anchored to Commission or Bonus.
-    ' Other thresholds are not touched here.
-    ThresholdFive=0
-    While loRe.Read
-      loGe = New CompanyDeduction
-      loGe.Title = loRe.Item("Title")
-      loGe.IdCoDed = loRe.Item("IdCoDed")
-      loGe.Payer = loRe.Item("Payer")
-      loGe.TaxDed = loRe.Item("TaxDed")
-      loGe.Pot = loRe.Item("TotalPot")
-      loGe.Amount = loRe.Item("TotalAmount")
-      _deductionTotals.Add(loGe)
-      if CInt(loRe.Item("Anchor")) = RenbeTix.Support.cEnum.DedAnchor.Commission or
-         CInt(loRe.Item("Anchor")) = RenbeTix.Support.cEnum.DedAnchor.Bonus then
-        ThresholdFive += loGe.Amount
-      End if
-    End While
-    loRe.Close
+    Try
+      ' ThresholdFive becomes the year-to-date amount of deductions anchored to Commission or Bonus.
+      ' Other thresholds are not touched here.
+      ThresholdFive=0
+      While loRe.Read
+        loGe = New CompanyDeduction
+        loGe.Title = loRe.Item("Title")
+        loGe.IdCoDed = loRe.Item("IdCoDed")
+        loGe.Payer = loRe.Item("Payer")
+        loGe.TaxDed = loRe.Item("TaxDed")
+        loGe.Pot = loRe.Item("TotalPot")
+        loGe.Amount = loRe.Item("TotalAmount")
+        _deductionTotals.Add(loGe)
+        if CInt(loRe.Item("Anchor")) = RenbeTix.Support.cEnum.DedAnchor.Commission or
+           CInt(loRe.Item("Anchor")) = RenbeTix.Support.cEnum.DedAnchor.Bonus then
+          ThresholdFive += loGe.Amount
+        End if
+      End While
+    Finally
+      loRe.Close
+    End Try
   End Sub
 End Class
 End Namespace
