@@ -844,13 +844,8 @@ Friend Class clsPa
     ' With YTD totals, only the part still under the cap is taken, never below zero. For example,
     ' cutoff 7000.00, YTD 6800.00 and 500.00 on this check give 200.00.
     If ao_PaTax.Cutoff >= 0 And ao_PaTax.Calculation <= 1000 Then
-      ' With no YTD rows at all, the cap applies to this check alone. If the YTD list has rows but
-      ' none for this tax, the cap also applies to this check alone.
-      If mo_TaxYTDAL.Count = 0 Then
-        If ao_PaTax.Amount > ao_PaTax.Cutoff Then
-          ao_PaTax.Amount = ao_PaTax.Cutoff
-        End If
-      Else
+      ' With no YTD row for this tax, the cap applies to this check alone.
+      If mo_TaxYTDAL.Count > 0 Then
         For Each lo_Tax In mo_TaxYTDAL
           If lo_Tax.IdCoTax = ao_PaTax.IdCoTax Then
             lb_Found = True
@@ -863,9 +858,9 @@ Friend Class clsPa
             End If
           End If
         Next
-        If Not lb_Found And ao_PaTax.Amount > ao_PaTax.Cutoff Then
-          ao_PaTax.Amount = ao_PaTax.Cutoff
-        End If
+      End If
+      If Not lb_Found And ao_PaTax.Amount > ao_PaTax.Cutoff Then
+        ao_PaTax.Amount = ao_PaTax.Cutoff
       End If
     End If
 
