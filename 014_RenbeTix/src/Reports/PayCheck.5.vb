@@ -186,10 +186,6 @@ Partial Friend Class PayCheck
     If D.Wagebase < 0 Then Exit Sub
     ' With no year-to-date total for this deduction, Pot is capped at the whole wage base. A
     ' negative wage base means no limit.
-    If _deductionTotals.Count = 0 Then
-      If D.Pot > D.Wagebase Then D.Pot = D.Wagebase
-      Exit Sub
-    End If
     For Each ser In _deductionTotals
       If ser.IdCoDed = D.IdCoDed Then
         Sum = ser.Pot
