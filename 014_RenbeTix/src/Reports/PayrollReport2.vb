@@ -648,12 +648,13 @@ Namespace Reports
 				' indexX holds the employee id only until the row is fetched; the loop below
 				' reuses it as the item index, so the lookup must come first.
 				indexX = CInt(rdr("IdEm"))
-				If indexX > ar.GetUpperBound(0) OrElse CType(alReturned.Item(ar(indexX)), RowDataType).IdRec <> indexX Then Continue While
+				If indexX > ar.GetUpperBound(0) Then Continue While
 				' The ar table maps an employee id to that employee's position in alReturned, so
 				' each pay row lands on the right employee. In include modes 0 and 1 the employee
 				' list comes from the same status and period filter as this query, so each IdEm
 				' here has a row.
 				rowData = CType(alReturned.Item(ar(indexX)), RowDataType)
+				If rowData.IdRec <> indexX Then Continue While
 
 				'----------------
 
@@ -771,8 +772,9 @@ Namespace Reports
 			rdr = AppState.Session.Co.Cmd.ExecuteReader
 			While rdr.Read
 				indexX = CInt(rdr("IdEm"))
-				If indexX > ar.GetUpperBound(0) OrElse CType(alReturned.Item(ar(indexX)), RowDataType).IdRec <> indexX Then Continue While
+				If indexX > ar.GetUpperBound(0) Then Continue While
 				rowData = CType(alReturned.Item(ar(indexX)), RowDataType)
+				If rowData.IdRec <> indexX Then Continue While
 
 				'----------------
 
@@ -860,8 +862,9 @@ Namespace Reports
 			rdr = AppState.Session.Co.Cmd.ExecuteReader
 			While rdr.Read
 				indexX = CInt(rdr("IdEm"))
-				If indexX > ar.GetUpperBound(0) OrElse CType(alReturned.Item(ar(indexX)), RowDataType).IdRec <> indexX Then Continue While
+				If indexX > ar.GetUpperBound(0) Then Continue While
 				rowData = CType(alReturned.Item(ar(indexX)), RowDataType)
+				If rowData.IdRec <> indexX Then Continue While
 
 				'----------------
 
@@ -925,8 +928,9 @@ Namespace Reports
 			While rdr.Read
 
 				indexX = CInt(rdr("IdEm"))
-				If indexX > ar.GetUpperBound(0) OrElse CType(alReturned.Item(ar(indexX)), RowDataType).IdRec <> indexX Then Continue While
+				If indexX > ar.GetUpperBound(0) Then Continue While
 				rowData = CType(alReturned.Item(ar(indexX)), RowDataType)
+				If rowData.IdRec <> indexX Then Continue While
 
 				'===============================================================
 
