@@ -47,11 +47,9 @@ Friend Class PennsylvaniaMagMediaLabel : Inherits LabelPrinter
         ' The company name in p_Data is used only when no transmitter name is set, and the
         ' //Company/Name node must then exist.
         If v_Sender.Length = 0 Then v_Sender = p_Data.SelectSingleNode("//Company/Name").InnerText
-        ' DateEnd must parse as a date. The month is padded to two digits and the two-digit year
-        ' follows, so a period ending in March 2009 prints as 0309.
-        Dim v_DateEnd As Date = CDate(p_Data.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
-        v_QuarterEnding = v_DateEnd.Month.ToString.PadLeft(2, "0"c)
-        v_QuarterEnding &= (v_DateEnd.Year Mod 100).ToString.PadLeft(2, "0"c)
+        ' DateEnd must parse as a date. It is written as the two-digit month and two-digit year
+        ' ("MMyy"), so a period ending in March 2009 prints as 0309.
+        v_QuarterEnding = Format(CDate(p_Data.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MMyy")
 
         '  Create and populate the XML document.
         v_Identifier = p_Data.SelectSingleNode("//Identifier").InnerText
