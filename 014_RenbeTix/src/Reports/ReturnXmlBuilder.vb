@@ -339,14 +339,11 @@ Friend Class ReturnXmlBuilder
         loSub.InnerText = RenbeTix.Support.cGen.FilterString(AppState.Session2.CompanyFormats.Address.PostalCode, "- ")
         loAddress.AppendChild(loSub)
 
-        loRoot.AppendChild(loAddress)
-
         ' An empty stored value is treated as "0" before the implicit Boolean conversion.
-        ' When the flag is true, USAddress is removed and ForeignAddress is written instead.
+        ' When the flag is true, ForeignAddress is written instead of USAddress.
         lcValue = AppState.Session2.CompanyFormats.GetSetting("Address", "Not in U.S.", "0")
         If lcValue = "" Then lcValue = "0"
         If lcValue Then
-            loRoot.RemoveChild(loAddress)
             loAddress = Document.CreateElement("ForeignAddress")
 
             lcValue = AppState.Session2.CompanyFormats.Address.Street1.Trim
@@ -364,9 +361,8 @@ Friend Class ReturnXmlBuilder
             loSub = Document.CreateElement("ForeignCountry")
             loSub.InnerText = AppState.Session2.CompanyFormats.Address.CountryCode.Trim
             loAddress.AppendChild(loSub)
-
-            loRoot.AppendChild(loAddress)
         End If
+        loRoot.AppendChild(loAddress)
 
         Return loRoot
     End Function
