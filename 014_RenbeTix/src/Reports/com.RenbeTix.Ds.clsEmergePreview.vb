@@ -362,8 +362,6 @@ Namespace Reports
 
                qLi = qDpo.LineAL(lwm)
 
-               If TestFirstPage And lwm > 0 Then xeDeposit = Document.CreateElement("Deposit")
-
                If TestFirstPage Then
 
                   PageNbr += 1
@@ -371,7 +369,10 @@ Namespace Reports
                   xePage.SetAttribute("Number", PageNbr)
                   TestFirstPage = False
                   Position = Layout.StartPosition
-                  If lwm > 0 Then xePage.AppendChild(xeDeposit)
+                  If lwm > 0 Then
+                     xeDeposit = Document.CreateElement("Deposit")
+                     xePage.AppendChild(xeDeposit)
+                  End If
 
                End If
 
