@@ -624,10 +624,11 @@ Friend Class PayDateOverviewReport
                 'Add the PayDate Row
                 alMasterList.Add(ltiTempPayDateItem)
             End If
-            If intPdPos = ltdPayDate.Count Then
-                alMasterList.Add(ltiMasterList)
-            End If
         Next
+        ' The last quarter row is added once all its pay date rows are in.
+        If ltdPayDate.Count > 0 Then
+            alMasterList.Add(ltiMasterList)
+        End If
         ' The totals row is always added last. With no pay dates in the period, it is the only row
         ' and every amount is zero.
         alMasterList.Add(ltiTotalsItem)
