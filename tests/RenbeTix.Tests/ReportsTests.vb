@@ -484,7 +484,7 @@ Public Class ReportsTests
         lo_Report.LoadDocument(lo_Source, ls_File)
         lo_Report.ImportFile(ls_File)
         File.Delete(ls_File)
-        Dim lo_Data As XmlElement = CType(GetType(MagneticMediaJournalReport).GetField("_reportDataElement", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(lo_Report), XmlElement)
+        Dim lo_Data As XmlElement = CType(Field(lo_Report, "_reportDataElement"), XmlElement)
         Assert.Equal(1, lo_Data.SelectNodes("*/Record").Count)
     End Sub
     <Fact>

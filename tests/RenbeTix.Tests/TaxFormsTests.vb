@@ -443,7 +443,7 @@ Public Class TaxFormsTests
             "<ReportPeriod><DateEnd>2009-03-31</DateEnd></ReportPeriod><Employee><SSAN>234-56-7890</SSAN>" &
             "<LastName>Lee</LastName><FirstName>Ann</FirstName><MiddleName>B</MiddleName>" &
             "<UIWages>1234.56</UIWages></Employee></Report>")
-        Dim ls_Record As String = GetType(AlabamaWageReport).GetMethod("RecS21_2711SF_1", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(New AlabamaWageReport(), New Object() {lo_Doc, lo_Doc.SelectSingleNode("//Employee")}).ToString()
+        Dim ls_Record As String = Invoke(New AlabamaWageReport(), "RecS21_2711SF_1", lo_Doc, lo_Doc.SelectSingleNode("//Employee")).ToString()
         ' The period, the wages, then the seven-character account padded to its ten columns.
         Assert.Equal("03090001234561234567   ", ls_Record.Substring(127, 23))
     End Sub
