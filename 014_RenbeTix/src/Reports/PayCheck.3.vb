@@ -17,19 +17,18 @@ Partial Friend Class PayCheck
             Exit Sub
         End If
         Dim D As Decimal
-        _withholdingDate = _payDate
         Select Case deduction.Calculation
             ' ______________________________________________________________
             ' Run WITHHOLDING
             ' -------
             Case 1, 10, 11, 12
-                Call CalculateWithholding(deduction, _frequency)
+                Call CalculateWithholding(deduction, _frequency, _payDate)
 
                 ' ______________________________________________________________
                 ' Run BACKUP WITHHOLDING
                 ' -------
             Case 2
-                Call ComputeWithholding(deduction, _frequency, ThresholdOne, ThresholdTwo, ThresholdThree, ThresholdFour, ThresholdFive)
+                Call ComputeWithholding(deduction, _frequency, ThresholdOne, ThresholdTwo, ThresholdThree, ThresholdFour, ThresholdFive, _payDate)
 
                 ' ______________________________________________________________
                 ' Run 401-K
@@ -160,7 +159,7 @@ Partial Friend Class PayCheck
     ''' ApplyCalculation sends only codes 1, 10, 11 and 12 here; Pot is annualized, run through the
     ''' schedule, then returned as a per-period amount.
     ''' </summary>
-    Public Shared Sub CalculateWithholding(ByVal deduction As Deduction2, ByVal payFrequency As Frequency)
+    Public Shared Sub CalculateWithholding(ByVal deduction As Deduction2, ByVal payFrequency As Frequency, ByVal payDate As Date)
         Dim brackets(11) As Decimal
         Dim rates(11) As Decimal
         Dim yearFrequency As Integer = payFrequency
@@ -175,7 +174,7 @@ Partial Friend Class PayCheck
                 '------------------------------------------------------------
                 ' STANDARD
                 '------------------------------------------------------------
-                If _withholdingDate.Month < 4 Then
+                If payDate.Month < 4 Then
                     If deduction.MaritalStatus = 1 Then
                         brackets(0) = 0D
                         rates(0) = 0D
@@ -245,7 +244,7 @@ Partial Friend Class PayCheck
                 ' Subtracts amount of exemption for each exemption claimed
                 D -= deduction.ExemptionsA * 3650
 
-                If _withholdingDate.Month < 4 Then
+                If payDate.Month < 4 Then
                     ' Any nonzero ExemptionsB adds one fixed amount; the count itself does not
                     ' scale it.
                     If deduction.ExemptionsB <> 0 Then D += 2650D
@@ -287,7 +286,7 @@ Partial Friend Class PayCheck
                 '------------------------------------------------------------
                 ' Schedule: Senior Head of Household Tax Credit
                 '------------------------------------------------------------
-                If _withholdingDate.Month < 4 Then
+                If payDate.Month < 4 Then
                     ' Schedule: Senior Head of Household Tax Credit
                     If D <= 8950D Then
                         D = D * 0.204D
@@ -316,7 +315,7 @@ Partial Friend Class PayCheck
                 '------------------------------------------------------------
                 ' Schedule: Dependent Care Credit
                 '------------------------------------------------------------
-                If _withholdingDate.Month < 4 Then
+                If payDate.Month < 4 Then
                     If D <= 4475D Then
                         ' 4475 * 0.204 = 912.9, which is why the plateau is 913.
                         D = D * 0.204D

@@ -6,7 +6,7 @@ Imports RenbeTix.Support
 Namespace Reports
 Partial Friend Class PayCheck
 
-    Public Shared Sub ComputeWithholding(ByVal deduction As Deduction2, ByVal payFrequency As cEnum.Frequency, ByVal grossPay As Decimal, ByVal federalTax As Decimal, ByVal socialSecurity As Decimal, ByVal medicare As Decimal, ByVal ytdFica As Decimal)
+    Public Shared Sub ComputeWithholding(ByVal deduction As Deduction2, ByVal payFrequency As cEnum.Frequency, ByVal grossPay As Decimal, ByVal federalTax As Decimal, ByVal socialSecurity As Decimal, ByVal medicare As Decimal, ByVal ytdFica As Decimal, ByVal payDate As Date)
 
         Dim flag As Boolean
         Dim Temp1 As Decimal
@@ -852,7 +852,7 @@ Partial Friend Class PayCheck
                 post_income = post_income / tf
 
             Case "LA"
-                If _withholdingDate.Month < 7 Then
+                If payDate.Month < 7 Then
 
                     Dim exemptA, exemptB As Integer
                     Dim firstLimit, secondLimit, payAmount As Decimal
@@ -1298,7 +1298,7 @@ Partial Friend Class PayCheck
                 End If
 
                 post_income = deduction.Pot * tf
-                If _withholdingDate >= New Date(2008, 4, 17) Then
+                If payDate >= New Date(2008, 4, 17) Then
                     Temp1 = post_income * 0.015D
                 Else
                     Temp1 = post_income * 0.03D

@@ -13,9 +13,6 @@ Partial Friend Class PayCheck
   ''' LoadYearToDate uses for that instance.
   ''' </summary>
   Private _payDate As Date
-  ' The pay date the Shared withholding subs read; ApplyCalculation sets it from _payDate and
-  ' PayRecord from its own pay date.
-  Friend Shared _withholdingDate As Date
   Private _checkNumber As Int32
   private _cleared As Boolean
   Private _beginDate As DateTime

@@ -660,7 +660,6 @@ Namespace Reports
         ''' Amount is used. A Calculation matching no case keeps its Amount unchanged.
         ''' </summary>
         Private Sub CalculateTax(ByVal tax_Pa As Reports.TaxLine2)
-            Reports.PayCheck._withholdingDate = m_PayDate
             Select Case tax_Pa.Calculation
                 Case RenbeTix.Support.cEnum.TaxCalculation.PctOfAmount, RenbeTix.Support.cEnum.TaxCalculation.PctOfHours
                     Me.ApplyCutoff(tax_Pa)
@@ -679,7 +678,7 @@ Namespace Reports
                     fic.ExemptionsA = tax_Pa.ExemptionsA
                     fic.Calculation = RenbeTix.Support.cEnum.TaxCalculation.FIC
                     fic.Round = tax_Pa.Round
-                    Reports.PayCheck.CalculateWithholding(fic, m_Frequency)
+                    Reports.PayCheck.CalculateWithholding(fic, m_Frequency, m_PayDate)
                     tax_Pa.Amount = fic.Amount
                 Case RenbeTix.Support.cEnum.TaxCalculation.StateInc
                     Dim state As New Reports.Deduction2
@@ -690,7 +689,7 @@ Namespace Reports
                     state.Calculation = RenbeTix.Support.cEnum.TaxCalculation.StateInc
                     state.Round = tax_Pa.Round
                     ' Passes the anchor totals gathered so far in CalculateTotals.
-                    Reports.PayCheck.ComputeWithholding(state, m_Frequency, m_TaxPot, m_TaxAmount, 0D, 0D, 0D)
+                    Reports.PayCheck.ComputeWithholding(state, m_Frequency, m_TaxPot, m_TaxAmount, 0D, 0D, 0D, m_PayDate)
                     tax_Pa.Amount = state.Amount
             End Select
         End Sub
