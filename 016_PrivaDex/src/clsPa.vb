@@ -789,7 +789,6 @@ Friend Class clsPa
 
   Private Sub CalculateTax(ByVal ao_PaTax As clsPaTax)
 
-    clsPy.md_WithholdingDate = md_PayDate
     Select Case ao_PaTax.Calculation
       ' Amount is not worked out for these kinds; the amount already on the tax is only capped.
       Case cEnum.TaxCalculation.Cutoff, cEnum.TaxCalculation.FlatHours
@@ -813,7 +812,7 @@ Friend Class clsPa
         lo_Fed.ExemptionsA = ao_PaTax.ExemptionsA
         lo_Fed.Calculation = cEnum.TaxCalculation.FedFed
         lo_Fed.Round = ao_PaTax.Round
-        clsPy.CalculateDedFederal(lo_Fed, me_Frequency)
+        clsPy.CalculateDedFederal(lo_Fed, me_Frequency, md_PayDate)
         ao_PaTax.Amount = lo_Fed.Amount
 
       Case cEnum.TaxCalculation.FedState
@@ -827,7 +826,7 @@ Friend Class clsPa
         ' The state calculation takes the federal pot and amount summed in Calculate, so it must
         ' follow the federal pass.
         clsPy.CalculateDedState(lo_State, me_Frequency, mc_FedPot, _
-                mc_FedAmount, 0, 0, 0)
+                mc_FedAmount, 0, 0, 0, md_PayDate)
         ao_PaTax.Amount = lo_State.Amount
 
     End Select

@@ -17,14 +17,13 @@ Partial Friend Class clsPy
             Exit Sub
         End If
 
-        md_WithholdingDate = md_PayDate
         Select Case ao_PyDed.Calculation
             Case 1, 10, 11, 12
-                CalculateDedFederal(ao_PyDed, Me.me_Frequency)
+                CalculateDedFederal(ao_PyDed, Me.me_Frequency, md_PayDate)
             Case 2
                 CalculateDedState(ao_PyDed, Me.me_Frequency, Me.mc_FedPot, _
                                     Me.mc_FedAmount, Me.mc_FICAAmount, _
-                                    Me.mc_MedAmount, Me.mc_FICAMedYTD)
+                                    Me.mc_MedAmount, Me.mc_FICAMedYTD, md_PayDate)
             Case 102, 103, 104, 100, 101, 105
                 CalculateDedLocal(ao_PyDed, Me.me_Frequency)
             Case 13
@@ -124,7 +123,8 @@ Partial Friend Class clsPy
     End Sub
 
     Public Shared Sub CalculateDedFederal(ByVal ao_PyDed As clsPyDed, _
-                                           ByVal ae_Frequency As cEnum.Frequency)
+                                           ByVal ae_Frequency As cEnum.Frequency, _
+                                           ByVal ad_PayDate As Date)
         Dim lc_Bracket(11) As Decimal
         Dim lf_Rate(11) As Decimal
         Dim lc_Amount As Decimal
@@ -143,7 +143,7 @@ Partial Friend Class clsPy
             Case 1 ' Tax Tables
                 ' Months January to March use the first set of brackets, and April onward uses
                 ' the second.
-                If md_WithholdingDate.Month < 4 Then
+                If ad_PayDate.Month < 4 Then
                     If ao_PyDed.MaritalStatus = 1 Then ' Married
                         lc_Bracket(0) = 0 : lf_Rate(0) = 0
                         lc_Bracket(1) = 8000 : lf_Rate(1) = 0.1D
@@ -184,7 +184,7 @@ Partial Friend Class clsPy
 
                 ' Each exemption removes 3650 a year. For example, 2 exemptions take 7300 off.
                 lc_Amount -= ao_PyDed.ExemptionsA * 3650 ' Less Exemptions
-                If md_WithholdingDate.Month < 4 Then
+                If ad_PayDate.Month < 4 Then
                     If ao_PyDed.ExemptionsB <> 0 Then lc_Amount += 2650 ' Add line E
                 Else
                     If ao_PyDed.ExemptionsB <> 0 Then lc_Amount += 7180 ' Add line E
@@ -212,7 +212,7 @@ Partial Friend Class clsPy
                 ' The credit is returned as a negative amount.
                 lc_Amount *= -1
             Case 11 ' 97-35 Percent Tables
-                If md_WithholdingDate.Month < 4 Then
+                If ad_PayDate.Month < 4 Then
                     If lc_Amount <= 8950 Then
                         lc_Amount = lc_Amount * 0.204D
                     ElseIf lc_Amount <= 19540 Then
@@ -235,7 +235,7 @@ Partial Friend Class clsPy
                 lc_Amount /= ln_Periods
                 lc_Amount *= -1
             Case 12 ' 94-41 Percent Tables
-                If md_WithholdingDate.Month < 4 Then
+                If ad_PayDate.Month < 4 Then
                     If lc_Amount <= 4475 Then
                         lc_Amount = lc_Amount * 0.204D
                     ElseIf lc_Amount <= 9770 Then

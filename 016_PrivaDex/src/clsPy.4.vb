@@ -15,7 +15,8 @@ Partial Friend Class clsPy
                                         ByVal ac_FedAmount As Decimal, _
                                         ByVal ac_FICAAmount As Decimal, _
                                         ByVal ac_MedAmount As Decimal, _
-                                        ByVal ac_FICAMedYTD As Decimal)
+                                        ByVal ac_FICAMedYTD As Decimal, _
+                                        ByVal ad_PayDate As Date)
         ' Both bracket arrays run 0 to 11 and start at zero on every call. Each state fills
         ' matching slots from index 0 upward, the threshold in lc_FitBracket and the rate in
         ' lc_FitBracketAlloc at the same index, then passes the last filled index to
@@ -1176,10 +1177,10 @@ Partial Friend Class clsPy
 
             Case "LA"
 
-                ' md_WithholdingDate picks between two formulas. Pay dates in months 1 to 6 use the
+                ' ad_PayDate picks between two formulas. Pay dates in months 1 to 6 use the
                 ' three-tier per-period calculation below; months 7 to 12 use the step-rate
                 ' calculation in the Else branch.
-                If md_WithholdingDate.Month < 7 Then
+                If ad_PayDate.Month < 7 Then
                     ' limits depend on the number of exemptions
                     li_ExemptionsA = ao_PyDed.ExemptionsA
                     li_ExemptionsB = ao_PyDed.ExemptionsB
@@ -1751,7 +1752,7 @@ Partial Friend Class clsPy
                 lc_AdjPayPot = ao_PyDed.Pot * li_1
 
                 ' minimum withholding depends on the pay date
-                Select Case md_WithholdingDate
+                Select Case ad_PayDate
                     ' Minimum withholding is a share of annual gross: 1.5% for pay dates from the
                     ' cutoff in this Case on, and 3% before it. Example: 26 × 1000 at 1.5% is 390.
                     Case Is >= #4/17/2008#

@@ -14,9 +14,6 @@ Partial Friend Class clsPy
     ''' Pay date of this paycheck. GetYTD uses it as its cutoff.
     ''' </summary>
     Private md_PayDate As Date
-    ' The pay date the Shared withholding subs read; CalculateDed sets it from md_PayDate and
-    ' clsPa from its own pay date.
-    Friend Shared md_WithholdingDate As Date
     Private mi_CheckNumber As Integer
     Private mb_Cleared As Boolean
     Private md_BeginDate As Date
