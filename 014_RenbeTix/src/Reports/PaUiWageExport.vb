@@ -117,17 +117,16 @@ Inherits MagneticMediaReport
     End Function
     ''' <summary>
     ''' Month of the period end date, padded to two characters with PadChar, followed by the
-    ''' two-digit year to fill four positions. CDate parses with the current culture. A June 2009
-    ''' end date with "0" padding gives "0609".
+    ''' two-digit year to fill four positions. A June 2009 end date with "0" padding gives "0609".
+    ''' PeriodEnd is the DateEnd InitializeReport read, and every company's document is built for it.
     ''' </summary>
-    Private Function PeriodMonthCode(ByVal xmlDoc As System.Xml.XmlDocument) As String
-        Dim dateEnd As Date = CDate(xmlDoc.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
-        Return dateEnd.Month.ToString.PadLeft(2, PadChar) & (dateEnd.Year Mod 100).ToString.PadLeft(2, "0"c)
+    Private Function PeriodMonthCode() As String
+        Return PeriodEnd.Month.ToString.PadLeft(2, PadChar) & (PeriodEnd.Year Mod 100).ToString.PadLeft(2, "0"c)
     End Function
     Private Function BuildEmployerRecord(ByVal xmlDoc As System.Xml.XmlDocument) As System.Text.StringBuilder
         Dim sBuilder As System.Text.StringBuilder = BuildCompanyRecord(xmlDoc)
         sBuilder.Remove(1, 4) '*** Report Month 
-        Dim wsValue As String = PeriodMonthCode(xmlDoc)
+        Dim wsValue As String = PeriodMonthCode()
         sBuilder.Insert(1, wsValue)
         sBuilder.Remove(138, 10)
         wsValue = xmlDoc.SelectSingleNode("//Company/State").InnerText
@@ -198,7 +197,7 @@ Inherits MagneticMediaReport
         sBuilder.Insert(125, "  ")
         sBuilder.Remove(127, 4)
         ' Same four-character month code as the employer record.
-        wsName = PeriodMonthCode(xmlDoc)
+        wsName = PeriodMonthCode()
         sBuilder.Insert(127, wsName)
         sBuilder.Remove(131, 9) '*** UI wages
         wsName = xNode.SelectSingleNode("UIWages").InnerText
