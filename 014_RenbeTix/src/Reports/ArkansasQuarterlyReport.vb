@@ -214,7 +214,7 @@ Friend Class ArkansasQuarterlyReport
         Dim sBar As String = ""
         Dim sBarDesc As String = ""
         Dim sRight As String = "9999"
-        Dim sYear As String = Format(CDate(Document.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "yy")
+        Dim sYear As String = Format(DateEnd2, "yy")
 
         'Compute bar code
         sBar = "WRS209B+" + Document.SelectSingleNode("//Company/StateAccountUI").InnerText
