@@ -135,25 +135,25 @@ Partial Public Class frmMain
   ''' selection stay open. Each event builds its own InvoiceEmailSender, so no state carries over
   ''' from one event to the next.
   ''' </summary>
-  Private Sub ApplyHsActionOne(ByVal intIdInvoice As Integer) Handles mo_Invoice.Display_Click
+  Private Sub mo_Invoice_Display_Click(ByVal intIdInvoice As Integer) Handles mo_Invoice.Display_Click
     Dim oLew As New Reports.InvoiceEmailSender
     oLew.PrepareAndRefresh(intIdInvoice)
 
   End Sub
 
-  Private Sub ApplyHsActionTwo(ByVal intIdInvoice As Integer) Handles mo_Invoice.Print_Click
+  Private Sub mo_Invoice_Print_Click(ByVal intIdInvoice As Integer) Handles mo_Invoice.Print_Click
     Dim oLew As New Reports.InvoiceEmailSender
     oLew.PrepareAndShow(intIdInvoice)
 
   End Sub
 
-  Private Sub ApplyHsActionThree(ByVal intIdInvoice As Integer) Handles mo_Invoice.Post_Click
+  Private Sub mo_Invoice_Post_Click(ByVal intIdInvoice As Integer) Handles mo_Invoice.Post_Click
     Dim oLEw As New Reports.InvoiceEmailSender
     oLEw.PrepareAndPost(intIdInvoice)
 
   End Sub
 
-  Private Sub ApplyHsActionFour(ByVal intIdInvoice As Integer) Handles mo_Invoice.Email_Click
+  Private Sub mo_Invoice_Email_Click(ByVal intIdInvoice As Integer) Handles mo_Invoice.Email_Click
     Dim oLew As New Reports.InvoiceEmailSender
     oLew.SendInvoiceEmail(intIdInvoice)
 
@@ -162,14 +162,14 @@ Partial Public Class frmMain
   ''' <summary>
   ''' Handles Layout_Click, which carries no invoice id. It opens the layout editor with False.
   ''' </summary>
-  Private Sub ResetHsAccount() Handles mo_Invoice.Layout_Click
+  Private Sub mo_Invoice_Layout_Click() Handles mo_Invoice.Layout_Click
     Dim oLew As New Reports.InvoiceEmailSender
     oLew.ShowLayoutEditor(False)
 
   End Sub
 
 
-  Private Sub OpenReportNz(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_PayDates.Click
+  Private Sub mnuRpPD_PayDates_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_PayDates.Click
 
     If clsCMain.ClearAllForms() = True Then
       ' Report classes start in different ways (RunReport, Run, ConfirmAndRun, Generate, Execute,
@@ -180,7 +180,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOe(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Totals.Click
+  Private Sub mnuRpPD_Totals_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Totals.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollTotalsReport
@@ -189,7 +189,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNr(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Deposit.Click
+  Private Sub mnuRpPD_Deposit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Deposit.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.DepositRequirementReport
       ob.RunReport()
@@ -201,7 +201,7 @@ Partial Public Class frmMain
   ''' One handler serves both the payroll and the 1099 General Ledger items. Sender is not read, so
   ''' GeneralLedgerReport runs the same way for both menus.
   ''' </summary>
-  Private Sub OpenReportNv(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_GeneralLedger.Click, _
+  Private Sub mnuRpPD_GeneralLedger_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_GeneralLedger.Click, _
                                                                                                                           mnuRp1099PD_GeneralLedger.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.GeneralLedgerReport
@@ -213,7 +213,7 @@ Partial Public Class frmMain
   ''' <summary>
   ''' Both department General Ledger items, payroll and 1099, run GeneralLedgerReport2 the same way.
   ''' </summary>
-  Private Sub OpenReportNw(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_GLDept.Click, _
+  Private Sub mnuRp1099PD_GLDept_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_GLDept.Click, _
                                                                                                                     mnuRpPD_GLDept.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.GeneralLedgerReport2
@@ -222,7 +222,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOk104(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Summary.Click
+  Private Sub mnuRpPD_Summary_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Summary.Click
 
     If clsCMain.ClearAllForms() = True Then
       ' PayrollReport2 builds the payroll summary and every summary user report. The RpIdentifier
@@ -233,7 +233,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNt(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Details.Click
+  Private Sub mnuRpPD_Details_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Details.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollDetailsReport
       ob.Run()
@@ -241,7 +241,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOb(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Records.Click
+  Private Sub mnuRpPD_Records_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Records.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollRecordsReport
 
@@ -252,7 +252,7 @@ Partial Public Class frmMain
   ''' <summary>
   ''' The check register is shared in the same way between the payroll and 1099 menus.
   ''' </summary>
-  Private Sub OpenReportOd(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_CheckRegister.Click, _
+  Private Sub mnuRpPD_CheckRegister_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_CheckRegister.Click, _
                                                                                                                           mnuRp1099PD_CheckRegister.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.RegisterReport
@@ -261,7 +261,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNy(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Overview.Click
+  Private Sub mnuRpPD_Overview_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpPD_Overview.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayDateOverviewReport
@@ -270,7 +270,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportSp1000(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_Status.Click
+  Private Sub mnuRpTX_Status_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_Status.Click
 
     If clsCMain.ClearAllForms() = True Then
       ' TaxStatusReport is shared by the tax, deduction and 1099 tax status commands, told apart
@@ -281,7 +281,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportSm1002(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_LiabilityByDeposit.Click
+  Private Sub mnuRpTX_LiabilityByDeposit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_LiabilityByDeposit.Click
 
     If clsCMain.ClearAllForms() = True Then
       ' LiabilityReport serves the tax, deduction and 1099 liability reports. The RpIdentifier
@@ -294,7 +294,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportSm1004(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_LiabilityByTax.Click
+  Private Sub mnuRpTX_LiabilityByTax_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_LiabilityByTax.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.LiabilityReport(Support.cEnum.RpIdentifier.RpTX_DetailsByTaxFiscal)
       ob.RunReport()
@@ -312,7 +312,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportPq(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_LocalReports.Click
+  Private Sub mnuRpTX_LocalReports_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_LocalReports.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim f As New Reports.LocalTaxReportSelectForm
@@ -322,7 +322,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOx(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_FUTA_940.Click
+  Private Sub mnuRpTX_FUTA_940_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_FUTA_940.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form940Report2
@@ -332,7 +332,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOz(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_FUTA_WageList.Click
+  Private Sub mnuRpTX_FUTA_WageList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_FUTA_WageList.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.FutaWageListReport
@@ -342,7 +342,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOy(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_FUTA_ExemptList.Click
+  Private Sub mnuRpTX_FUTA_ExemptList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_FUTA_ExemptList.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.FutaExemptReport
@@ -373,7 +373,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportPh(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_FormW2.Click
+  Private Sub mnuRpTX_FormW2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_FormW2.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.W2FormController
@@ -383,7 +383,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportPm(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_FormW3.Click
+  Private Sub mnuRpTX_FormW3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTX_FormW3.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.W3Report
@@ -403,7 +403,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportSp1800(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDN_Status.Click
+  Private Sub mnuRpDN_Status_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDN_Status.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.TaxStatusReport(Support.cEnum.RpIdentifier.RpDN_Status)
@@ -412,7 +412,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportSm1802(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDN_LiabilityByDeposit.Click
+  Private Sub mnuRpDN_LiabilityByDeposit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDN_LiabilityByDeposit.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.LiabilityReport(Support.cEnum.RpIdentifier.RpDN_DetailsByDeposit)
@@ -422,7 +422,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportSm1804(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDN_LiabilityByDeduction.Click
+  Private Sub mnuRpDN_LiabilityByDeduction_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDN_LiabilityByDeduction.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.LiabilityReport(Support.cEnum.RpIdentifier.RpDN_DetailsByDed)
       ob.RunReport()
@@ -430,7 +430,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportSo(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDN_Retirement.Click
+  Private Sub mnuRpDN_Retirement_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDN_Retirement.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.RetirementReport
@@ -440,7 +440,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOk300(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_Overview.Click
+  Private Sub mnuRpSM_Overview_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_Overview.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport2(Support.cEnum.RpIdentifier.RpSM_Overview)
@@ -450,7 +450,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOk301(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_Income.Click
+  Private Sub mnuRpSM_Income_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_Income.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport2(Support.cEnum.RpIdentifier.RpSM_Income)
@@ -460,7 +460,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOk302(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_TaxDed.Click
+  Private Sub mnuRpSM_TaxDed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_TaxDed.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport2(Support.cEnum.RpIdentifier.RpSM_TaxDed)
@@ -469,7 +469,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOk310(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User0.Click
+  Private Sub mnuRpSM_User0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User0.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport2(Support.cEnum.RpIdentifier.RpSM_User0)
@@ -479,7 +479,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOk311(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User1.Click
+  Private Sub mnuRpSM_User1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User1.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport2(Support.cEnum.RpIdentifier.RpSM_User1)
@@ -489,7 +489,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOk312(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User2.Click
+  Private Sub mnuRpSM_User2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User2.Click
 
 
     If clsCMain.ClearAllForms() = True Then
@@ -500,7 +500,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOk313(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User3.Click
+  Private Sub mnuRpSM_User3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User3.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport2(Support.cEnum.RpIdentifier.RpSM_User3)
@@ -510,7 +510,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOk314(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User4.Click
+  Private Sub mnuRpSM_User4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User4.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport2(Support.cEnum.RpIdentifier.RpSM_User4)
@@ -520,7 +520,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOk315(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User5.Click
+  Private Sub mnuRpSM_User5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_User5.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport2(Support.cEnum.RpIdentifier.RpSM_User5)
@@ -531,7 +531,7 @@ Partial Public Class frmMain
   End Sub
 
 
-  Private Sub OpenReportOm320(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_ByEmployee0.Click
+  Private Sub mnuRpSM_ByEmployee0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_ByEmployee0.Click
     If clsCMain.ClearAllForms() = True Then
       ' The by-employee summaries use PayrollReportForm with Accept, not PayrollReport2.
       Dim ob As New Reports.PayrollReportForm(Support.cEnum.RpIdentifier.RpSM_ByEmployee0)
@@ -542,7 +542,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOm321(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_ByEmployee1.Click
+  Private Sub mnuRpSM_ByEmployee1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpSM_ByEmployee1.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReportForm(Support.cEnum.RpIdentifier.RpSM_ByEmployee1)
 
@@ -550,7 +550,7 @@ Partial Public Class frmMain
     End If
   End Sub
 
-  Private Sub OpenReportHl400(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_Overview.Click
+  Private Sub mnuRpCM_Overview_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_Overview.Click
 
     If clsCMain.ClearAllForms() = True Then
       ' ReportForm builds the company summaries for both payroll and 1099, chosen by the RpCM_ or
@@ -562,7 +562,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHl401(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_Income.Click
+  Private Sub mnuRpCM_Income_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_Income.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM_Income)
@@ -572,7 +572,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHl402(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_TaxDed.Click
+  Private Sub mnuRpCM_TaxDed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_TaxDed.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM_TaxDed)
@@ -582,7 +582,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHl410(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User0.Click
+  Private Sub mnuRpCM_User0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User0.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM_User0)
@@ -592,7 +592,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHl411(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User1.Click
+  Private Sub mnuRpCM_User1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User1.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM_User1)
@@ -602,7 +602,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHl412(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User2.Click
+  Private Sub mnuRpCM_User2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User2.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM_User2)
@@ -612,7 +612,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHl413(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User3.Click
+  Private Sub mnuRpCM_User3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User3.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM_User3)
 
@@ -621,7 +621,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHl414(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User4.Click
+  Private Sub mnuRpCM_User4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User4.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM_User4)
@@ -631,7 +631,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHl415(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User5.Click
+  Private Sub mnuRpCM_User5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpCM_User5.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM_User5)
@@ -641,7 +641,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportMn500(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_AddressList.Click
+  Private Sub mnuRpMN_AddressList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_AddressList.Click
 
     If clsCMain.ClearAllForms() = True Then
       ' EmployeeRosterReport builds all payroll employee lists here; the identifier picks the
@@ -653,7 +653,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportMn501(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_BirthdayList.Click
+  Private Sub mnuRpMN_BirthdayList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_BirthdayList.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EmployeeRosterReport(Support.cEnum.RpIdentifier.RpMN_BirthdayList)
@@ -663,7 +663,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportMn502(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_LastRaise.Click
+  Private Sub mnuRpMN_LastRaise_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_LastRaise.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EmployeeRosterReport(Support.cEnum.RpIdentifier.RpMN_LastRaise)
@@ -673,7 +673,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportMn510(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User0.Click
+  Private Sub mnuRpMN_User0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User0.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EmployeeRosterReport(Support.cEnum.RpIdentifier.RpMN_User0)
@@ -683,7 +683,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportMn511(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User1.Click
+  Private Sub mnuRpMN_User1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User1.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EmployeeRosterReport(Support.cEnum.RpIdentifier.RpMN_User1)
@@ -693,7 +693,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportMn512(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User2.Click
+  Private Sub mnuRpMN_User2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User2.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EmployeeRosterReport(Support.cEnum.RpIdentifier.RpMN_User2)
@@ -703,7 +703,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportMn513(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User3.Click
+  Private Sub mnuRpMN_User3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User3.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EmployeeRosterReport(Support.cEnum.RpIdentifier.RpMN_User3)
@@ -713,7 +713,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportMn514(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User4.Click
+  Private Sub mnuRpMN_User4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User4.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EmployeeRosterReport(Support.cEnum.RpIdentifier.RpMN_User4)
@@ -723,7 +723,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportMn515(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User5.Click
+  Private Sub mnuRpMN_User5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_User5.Click
 
     If clsCMain.ClearAllForms() = True Then
 
@@ -734,7 +734,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportMm(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_Education.Click
+  Private Sub mnuRpMN_Education_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_Education.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EducationTrainingReport
@@ -747,7 +747,7 @@ Partial Public Class frmMain
   ''' <summary>
   ''' The new hire list is the address list built with RpMN_AddressListNewHire.
   ''' </summary>
-  Private Sub OpenReportMn503(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_NewHire.Click
+  Private Sub mnuRpMN_NewHire_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_NewHire.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EmployeeRosterReport(Support.cEnum.RpIdentifier.RpMN_AddressListNewHire)
@@ -758,9 +758,9 @@ Partial Public Class frmMain
   End Sub
 
   ''' <summary>
-  ''' Runs RpMN_Terminated for mnuRpMN_Terminated. mnuRpMN_User5 is handled by OpenReportMn515.
+  ''' Runs RpMN_Terminated for mnuRpMN_Terminated. mnuRpMN_User5 is handled by mnuRpMN_User5_Click.
   ''' </summary>
-  Private Sub OpenReportMn515Alternate(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_Terminated.Click
+  Private Sub mnuRpMN_Terminated_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpMN_Terminated.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EmployeeRosterReport(Support.cEnum.RpIdentifier.RpMN_Terminated)
 
@@ -769,7 +769,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHr600(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_Department.Click
+  Private Sub mnuRpDP_Department_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_Department.Click
 
     If clsCMain.ClearAllForms() = True Then
       ' PayrollReport serves the department, job code, user and supplemental reports for payroll
@@ -781,7 +781,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHr601(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_JobCode.Click
+  Private Sub mnuRpDP_JobCode_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_JobCode.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP_JobCode)
@@ -791,7 +791,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHr610(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User0.Click
+  Private Sub mnuRpDP_User0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User0.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP_User0)
@@ -801,7 +801,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHr611(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User1.Click
+  Private Sub mnuRpDP_User1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User1.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP_User1)
@@ -811,7 +811,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHr612(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User2.Click
+  Private Sub mnuRpDP_User2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User2.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP_User2)
@@ -821,7 +821,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHr613(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User3.Click
+  Private Sub mnuRpDP_User3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User3.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP_User3)
@@ -831,7 +831,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHr614(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User4.Click
+  Private Sub mnuRpDP_User4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User4.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP_User4)
@@ -841,7 +841,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHr615(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User5.Click
+  Private Sub mnuRpDP_User5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_User5.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP_User5)
@@ -851,7 +851,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHr616(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_Supplemental0.Click
+  Private Sub mnuRpDP_Supplemental0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_Supplemental0.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP_Supplemental0)
@@ -861,7 +861,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHr617(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_Supplemental1.Click
+  Private Sub mnuRpDP_Supplemental1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpDP_Supplemental1.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP_Supplemental1)
@@ -881,7 +881,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHw(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpLV_Balances.Click
+  Private Sub mnuRpLV_Balances_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpLV_Balances.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.LeaveBalancesReport
@@ -891,7 +891,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportHy(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpLV_Details.Click
+  Private Sub mnuRpLV_Details_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpLV_Details.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.LeaveDetailsReport
@@ -901,7 +901,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportTk(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTM_Dates.Click
+  Private Sub mnuRpTM_Dates_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTM_Dates.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.TimesheetDateListReport
@@ -911,7 +911,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportTl(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTM_Daily.Click
+  Private Sub mnuRpTM_Daily_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTM_Daily.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.TimesheetDailyReport
@@ -921,7 +921,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportTm(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTM_ByEmployee.Click
+  Private Sub mnuRpTM_ByEmployee_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTM_ByEmployee.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.TimesheetDetailReport
@@ -931,7 +931,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportTo(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTM_Summary.Click
+  Private Sub mnuRpTM_Summary_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpTM_Summary.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.TimesheetSummaryReport
@@ -958,7 +958,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNl(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_CoList.Click
+  Private Sub mnuRpOT_CoList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_CoList.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.CompanyListReport
@@ -968,7 +968,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNp1902(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_CoNotes.Click
+  Private Sub mnuRpOT_CoNotes_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_CoNotes.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.NotesReport(Support.cEnum.RpIdentifier.RpOT_CoNotes)
@@ -978,7 +978,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNk(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_CoAddress.Click
+  Private Sub mnuRpOT_CoAddress_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_CoAddress.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.CompanyAddressReport
@@ -988,7 +988,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNn(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_EmSetup.Click
+  Private Sub mnuRpOT_EmSetup_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_EmSetup.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.EmployeeSetupReport
@@ -999,7 +999,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNp1911(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_EmNotes.Click
+  Private Sub mnuRpOT_EmNotes_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_EmNotes.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.NotesReport(Support.cEnum.RpIdentifier.RpOT_EmNotes)
@@ -1009,7 +1009,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNj(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_Abbreviations.Click
+  Private Sub mnuRpOT_Abbreviations_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_Abbreviations.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.AbbreviationReport
@@ -1019,7 +1019,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOg(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_RemoteBilling.Click
+  Private Sub mnuRpOT_RemoteBilling_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRpOT_RemoteBilling.Click
 
     If clsCMain.ClearAllForms() = True Then
       AppSession.Init()
@@ -1065,7 +1065,7 @@ Partial Public Class frmMain
   ''' over to the other. The exceptions are the General Ledger and check register handlers above,
   ''' which serve both menus.
   ''' </summary>
-  Private Sub OpenReportOa(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_PayDates.Click
+  Private Sub mnuRp1099PD_PayDates_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_PayDates.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayDateReport
@@ -1074,7 +1074,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOf(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_Totals.Click
+  Private Sub mnuRp1099PD_Totals_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_Totals.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form1099TotalsReport
@@ -1083,7 +1083,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNs(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_Deposit.Click
+  Private Sub mnuRp1099PD_Deposit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_Deposit.Click
 
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.DepositRequirementReport2
@@ -1093,7 +1093,7 @@ Partial Public Class frmMain
   End Sub
 
 
-  Private Sub OpenReportOl114(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_Summary.Click
+  Private Sub mnuRp1099PD_Summary_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_Summary.Click
 
     If clsCMain.ClearAllForms() = True Then
       ' 1099 summaries use ReportForm2, while payroll summaries use PayrollReport2.
@@ -1103,7 +1103,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportNu(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_Details.Click
+  Private Sub mnuRp1099PD_Details_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_Details.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form1099DetailsReport
       ob.Execute()
@@ -1111,14 +1111,14 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOc(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_Records.Click
+  Private Sub mnuRp1099PD_Records_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099PD_Records.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form1099RecordsReport
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportSp1001(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Status.Click
+  Private Sub mnuRp1099TX_Status_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Status.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.TaxStatusReport(Support.cEnum.RpIdentifier.RpTX1099_Status)
       ob.Run()
@@ -1126,7 +1126,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportSm1003(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_LiabilityByDeposit.Click
+  Private Sub mnuRp1099TX_LiabilityByDeposit_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_LiabilityByDeposit.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.LiabilityReport(Support.cEnum.RpIdentifier.RpTX1099_DetailsByDeposit)
       ob.RunReport()
@@ -1134,7 +1134,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportSm1005(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_LiabilityByTax.Click
+  Private Sub mnuRp1099TX_LiabilityByTax_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_LiabilityByTax.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.LiabilityReport(Support.cEnum.RpIdentifier.RpTX1099_DetailsByTaxFiscal)
       ob.RunReport()
@@ -1142,7 +1142,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportPd(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form945.Click
+  Private Sub mnuRp1099TX_Form945_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form945.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form945Report
       ob.BuildReport()
@@ -1150,7 +1150,7 @@ Partial Public Class frmMain
 
   End Sub
 
-  Private Sub OpenReportOp(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form1096.Click
+  Private Sub mnuRp1099TX_Form1096_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form1096.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form1096Report
 
@@ -1158,7 +1158,7 @@ Partial Public Class frmMain
     End If
   End Sub
 
-  Private Sub OpenReportOq1130(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form1099MISC.Click
+  Private Sub mnuRp1099TX_Form1099MISC_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form1099MISC.Click
     If clsCMain.ClearAllForms() = True Then
       ' TaxFormsReport opens a selector for each 1099 form; the identifier picks MISC, DIV, INT or
       ' R.
@@ -1168,7 +1168,7 @@ Partial Public Class frmMain
     End If
   End Sub
 
-  Private Sub OpenReportOq1132(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form1099DIV.Click
+  Private Sub mnuRp1099TX_Form1099DIV_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form1099DIV.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.TaxFormsReport(Support.cEnum.RpIdentifier.RpTX1099_Form1099DIV)
 
@@ -1176,7 +1176,7 @@ Partial Public Class frmMain
     End If
   End Sub
 
-  Private Sub OpenReportOq1131(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form1099INT.Click
+  Private Sub mnuRp1099TX_Form1099INT_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form1099INT.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.TaxFormsReport(Support.cEnum.RpIdentifier.RpTX1099_Form1099INT)
 
@@ -1184,7 +1184,7 @@ Partial Public Class frmMain
     End If
   End Sub
 
-  Private Sub OpenReportOq1133(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form1099R.Click
+  Private Sub mnuRp1099TX_Form1099R_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099TX_Form1099R.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.TaxFormsReport(Support.cEnum.RpIdentifier.RpTX1099_Form1099R)
 
@@ -1192,42 +1192,42 @@ Partial Public Class frmMain
     End If
   End Sub
 
-  Private Sub OpenReportOl350(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_Overview.Click
+  Private Sub mnuRp1099SM_Overview_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_Overview.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm2(Support.cEnum.RpIdentifier.RpSM1099_Overview)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportOl360(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_User0.Click
+  Private Sub mnuRp1099SM_User0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_User0.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm2(Support.cEnum.RpIdentifier.RpSM1099_User0)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportOl361(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_User1.Click
+  Private Sub mnuRp1099SM_User1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_User1.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm2(Support.cEnum.RpIdentifier.RpSM1099_User1)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportOl362(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_User2.Click
+  Private Sub mnuRp1099SM_User2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_User2.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm2(Support.cEnum.RpIdentifier.RpSM1099_User2)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportOl363(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_User3.Click
+  Private Sub mnuRp1099SM_User3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_User3.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm2(Support.cEnum.RpIdentifier.RpSM1099_User3)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportOo370(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_ByRecipient0.Click
+  Private Sub mnuRp1099SM_ByRecipient0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_ByRecipient0.Click
     If clsCMain.ClearAllForms() = True Then
       ' The by-recipient summaries use ReportController, started through Proceed.
       Dim ob As New Reports.ReportController(Support.cEnum.RpIdentifier.RpSM1099_ByRecipient0)
@@ -1235,49 +1235,49 @@ Partial Public Class frmMain
     End If
   End Sub
 
-  Private Sub OpenReportOo371(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_ByRecipient1.Click
+  Private Sub mnuRp1099SM_ByRecipient1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099SM_ByRecipient1.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportController(Support.cEnum.RpIdentifier.RpSM1099_ByRecipient1)
       ob.Proceed()
     End If
   End Sub
 
-  Private Sub OpenReportHl450(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099CM_Overview.Click
+  Private Sub mnuRp1099CM_Overview_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099CM_Overview.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM1099_Overview)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportHl460(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099CM_User0.Click
+  Private Sub mnuRp1099CM_User0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099CM_User0.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM1099_User0)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportHl461(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099CM_User1.Click
+  Private Sub mnuRp1099CM_User1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099CM_User1.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM1099_User1)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportHl462(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099CM_User2.Click
+  Private Sub mnuRp1099CM_User2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099CM_User2.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM1099_User2)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportHl463(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099CM_User3.Click
+  Private Sub mnuRp1099CM_User3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099CM_User3.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.ReportForm(Support.cEnum.RpIdentifier.RpCM1099_User3)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportMo550(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_AddressList.Click
+  Private Sub mnuRp1099MN_AddressList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_AddressList.Click
     If clsCMain.ClearAllForms() = True Then
       ' The 1099 recipient lists use Form1099Report, not EmployeeRosterReport.
       Dim ob As New Reports.Form1099Report(Support.cEnum.RpIdentifier.RpMN1099_AddressList)
@@ -1285,42 +1285,42 @@ Partial Public Class frmMain
     End If
   End Sub
 
-  Private Sub OpenReportMo551(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_BirthdayList.Click
+  Private Sub mnuRp1099MN_BirthdayList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_BirthdayList.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form1099Report(Support.cEnum.RpIdentifier.RpMN1099_BirthdayList)
       ob.Run()
     End If
   End Sub
 
-  Private Sub OpenReportMo560(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_User0.Click
+  Private Sub mnuRp1099MN_User0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_User0.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form1099Report(Support.cEnum.RpIdentifier.RpMN1099_User0)
       ob.Run()
     End If
   End Sub
 
-  Private Sub OpenReportMo561(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_User1.Click
+  Private Sub mnuRp1099MN_User1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_User1.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form1099Report(Support.cEnum.RpIdentifier.RpMN1099_User1)
       ob.Run()
     End If
   End Sub
 
-  Private Sub OpenReportMo562(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_User2.Click
+  Private Sub mnuRp1099MN_User2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_User2.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form1099Report(Support.cEnum.RpIdentifier.RpMN1099_User2)
       ob.Run()
     End If
   End Sub
 
-  Private Sub OpenReportMo563(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_User3.Click
+  Private Sub mnuRp1099MN_User3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_User3.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form1099Report(Support.cEnum.RpIdentifier.RpMN1099_User3)
       ob.Run()
     End If
   End Sub
 
-  Private Sub OpenReportMo552(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_Terminated.Click
+  Private Sub mnuRp1099MN_Terminated_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099MN_Terminated.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.Form1099Report(Support.cEnum.RpIdentifier.RpMN1099_Terminated)
       ob.Run()
@@ -1331,28 +1331,28 @@ Partial Public Class frmMain
   ''' The 1099 department reports use the same PayrollReport class as the payroll ones, with
   ''' RpDP1099_ identifiers.
   ''' </summary>
-  Private Sub OpenReportHr650(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_Department.Click
+  Private Sub mnuRp1099DP_Department_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_Department.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP1099_Department)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportHr651(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_JobCode.Click
+  Private Sub mnuRp1099DP_JobCode_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_JobCode.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP1099_JobCode)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportHr660(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User0.Click
+  Private Sub mnuRp1099DP_User0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User0.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP1099_User0)
       ob.RunReport()
     End If
   End Sub
 
-  Private Sub OpenReportHr661(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User1.Click
+  Private Sub mnuRp1099DP_User1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User1.Click
     If clsCMain.ClearAllForms() = True Then
       Dim ob As New Reports.PayrollReport(Support.cEnum.RpIdentifier.RpDP1099_User1)
       ob.RunReport()
