@@ -16,74 +16,74 @@ Partial Public Class frmMain
     ''' stops when it returns False, so nothing new opens unless the open forms were cleared. New
     ''' handlers should keep that call first, after any permission check.
     ''' </summary>
-    Private Sub RunReport662Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User2.Click
+    Private Sub mnuRp1099DP_User2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User2.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New PayrollReport(cEnum.RpIdentifier.rp1099DP_User2)
         rptResults.RunReport()
     End Sub
 
-    Private Sub RunReport663Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User3.Click
+    Private Sub mnuRp1099DP_User3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User3.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New PayrollReport(cEnum.RpIdentifier.rp1099DP_User3)
         rptResults.RunReport()
     End Sub
 
-    Private Sub RunReport664Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User4.Click
+    Private Sub mnuRp1099DP_User4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User4.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New PayrollReport(cEnum.RpIdentifier.rp1099DP_User4)
         rptResults.RunReport()
     End Sub
 
-    Private Sub RunReport665Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User5.Click
+    Private Sub mnuRp1099DP_User5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_User5.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New PayrollReport(cEnum.RpIdentifier.rp1099DP_User5)
         rptResults.RunReport()
     End Sub
 
-    Private Sub RunReport666Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_Supplemental0.Click
+    Private Sub mnuRp1099DP_Supplemental0_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_Supplemental0.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New PayrollReport(cEnum.RpIdentifier.rp1099DP_Supplemental0)
         rptResults.RunReport()
     End Sub
 
-    Private Sub RunReport667Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_Supplemental1.Click
+    Private Sub mnuRp1099DP_Supplemental1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099DP_Supplemental1.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New PayrollReport(cEnum.RpIdentifier.rp1099DP_Supplemental1)
         rptResults.RunReport()
     End Sub
 
 
-    Private Sub RunTaxWizardClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_CoList.Click
+    Private Sub mnuRp1099OT_CoList_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_CoList.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New CompanyListReport()
         rptResults.RunReport()
     End Sub
 
-    Private Sub RunReport1902Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_CoNotes.Click
+    Private Sub mnuRp1099OT_CoNotes_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_CoNotes.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New NotesReport(cEnum.RpIdentifier.rp1099OT_CoNotes)
         rptResults.Refresh()
     End Sub
 
-    Private Sub RunSummaryClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_CoAddress.Click
+    Private Sub mnuRp1099OT_CoAddress_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_CoAddress.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New CompanyAddressReport()
         rptResults.RunReport()
     End Sub
 
-    Private Sub RunQuarterlyClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_RcSetup.Click
+    Private Sub mnuRp1099OT_RcSetup_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_RcSetup.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New RecipientSetupForm()
         rptResults.ShowCurrentRecipient()
     End Sub
 
-    Private Sub RunReport1921Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_RcNotes.Click
+    Private Sub mnuRp1099OT_RcNotes_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_RcNotes.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New NotesReport(cEnum.RpIdentifier.rp1099OT_RcNotes)
         rptResults.Refresh()
     End Sub
 
-    Private Sub RunExportClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_Abbreviations.Click
+    Private Sub mnuRp1099OT_Abbreviations_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_Abbreviations.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New AbbreviationReport
         rptResults.GenerateReport()
@@ -93,7 +93,7 @@ Partial Public Class frmMain
     ''' AppSession.Init runs on every click, before the user check. When CurrentUserIsValid is False
     ''' the report is skipped without any message.
     ''' </summary>
-    Private Sub RunSecuredTaskClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_RemoteBilling.Click
+    Private Sub mnuRp1099OT_RemoteBilling_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRp1099OT_RemoteBilling.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Call AppSession.Init()
         If AppSession.CurrentUserIsValid() Then
@@ -225,7 +225,7 @@ Partial Public Class frmMain
         frmInstance.ShowDialog()
     End Sub
 
-    Private Sub RunMaintenanceClick(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuUtReportLayout.Click
+    Private Sub mnuUtReportLayout_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuUtReportLayout.Click
         If clsCMain.ClearAllForms() = False Then Exit Sub
         Dim rptResults As New AllReports()
         rptResults.ShowLayoutEditor(False)
