@@ -675,7 +675,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub PayrollFactor1Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupInc.Click
+    Private Sub mnuSetupInc_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupInc.Click
         If clsCMain.ClearAllForms() = True Then
             ' frmCoFacSel.DefInstance is indexed by PayrollFactor, so each setup item gets the
             ' selection form for its own factor.
@@ -683,55 +683,55 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub PayrollFactor14Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupLv.Click
+    Private Sub mnuSetupLv_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupLv.Click
         If clsCMain.ClearAllForms() = True Then
             frmCoFacSel.DefInstance(RenbeTix.Support.cEnum.PayrollFactor.Leave).Show()
         End If
     End Sub
 
-    Private Sub PayrollFactor2Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupTax.Click
+    Private Sub mnuSetupTax_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupTax.Click
         If clsCMain.ClearAllForms() = True Then
             frmCoFacSel.DefInstance(RenbeTix.Support.cEnum.PayrollFactor.Tax).Show()
         End If
     End Sub
 
-    Private Sub PayrollFactor3Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupDed.Click
+    Private Sub mnuSetupDed_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupDed.Click
         If clsCMain.ClearAllForms() = True Then
             frmCoFacSel.DefInstance(RenbeTix.Support.cEnum.PayrollFactor.Deduction).Show()
         End If
     End Sub
 
-    Private Sub PayrollFactor4Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099MISCCmp.Click
+    Private Sub mnuSetup1099MISCCmp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099MISCCmp.Click
         If clsCMain.ClearAllForms() = True Then
             frmCoFacSel.DefInstance(RenbeTix.Support.cEnum.PayrollFactor.Misc).Show()
         End If
     End Sub
 
-    Private Sub PayrollFactor5Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099DIVCmp.Click
+    Private Sub mnuSetup1099DIVCmp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099DIVCmp.Click
         If clsCMain.ClearAllForms() = True Then
             frmCoFacSel.DefInstance(RenbeTix.Support.cEnum.PayrollFactor.Div).Show()
         End If
     End Sub
 
-    Private Sub PayrollFactor6Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099INTCmp.Click
+    Private Sub mnuSetup1099INTCmp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099INTCmp.Click
         If clsCMain.ClearAllForms() = True Then
             frmCoFacSel.DefInstance(RenbeTix.Support.cEnum.PayrollFactor.Int).Show()
         End If
     End Sub
 
-    Private Sub PayrollFactor7Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099RCmp.Click
+    Private Sub mnuSetup1099RCmp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099RCmp.Click
         If clsCMain.ClearAllForms() = True Then
             frmCoFacSel.DefInstance(RenbeTix.Support.cEnum.PayrollFactor.R).Show()
         End If
     End Sub
 
-    Private Sub PayrollFactor10Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099Tax.Click
+    Private Sub mnuSetup1099Tax_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099Tax.Click
         If clsCMain.ClearAllForms() = True Then
             frmCoFacSel.DefInstance(RenbeTix.Support.cEnum.PayrollFactor.FormTax).Show()
         End If
     End Sub
 
-    Private Sub PayrollFactor11Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099Ded.Click
+    Private Sub mnuSetup1099Ded_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetup1099Ded.Click
         If clsCMain.ClearAllForms() = True Then
             frmCoFacSel.DefInstance(RenbeTix.Support.cEnum.PayrollFactor.FormDed).Show()
         End If
@@ -746,7 +746,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub PayrollFactor12Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupCkAct.Click
+    Private Sub mnuSetupCkAct_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSetupCkAct.Click
         If clsCMain.ClearAllForms() = True Then
             frmCoFacSel.DefInstance(RenbeTix.Support.cEnum.PayrollFactor.Check).Show()
         End If
