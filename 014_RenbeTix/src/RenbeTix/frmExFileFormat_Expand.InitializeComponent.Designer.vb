@@ -1,7 +1,7 @@
 Namespace RenbeTix
 Partial Public Class frmExFileFormat_Expand
 
-    ' InitializeComponent for the controls that frmExFileFormat_Expand.Designer.vb, .2.designer.vb and
+    ' InitializeComponent for the controls that frmExFileFormat_Expand.Designer.vb, .OptionControls.Designer.vb and
     ' .vb declare: 36 column slots (label above a drop box) in pnlIn, which scrolls inside pnlOut,
     ' the payroll and employee field lists and the file options. DropBox.ColNumber is the slot's
     ' column, which RefreshDropBoxes and OK match items by.
