@@ -102,20 +102,19 @@ Partial Public Class frmExFileFormat_Expand
     ''' <summary>
     ''' Drags a copy of the list entry. The list item itself is never changed.
     ''' </summary>
-    Private Sub BeginListDrag(ByVal cpExpand As Object, ByVal cupayroll As MouseEventArgs) Handles lstEm.MouseDown, lstPayroll.MouseDown
-        Dim lstPayroll As ListBox = CType(cpExpand, ListBox)
-        Dim lstPayroll1 As ListBox = lstPayroll
+    Private Sub BeginListDrag(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lstEm.MouseDown, lstPayroll.MouseDown
+        Dim lstSource As ListBox = CType(sender, ListBox)
 
-        Dim nSelctedIndex As Integer = lstPayroll1.IndexFromPoint(New Point(cupayroll.X, cupayroll.Y))
+        Dim nSelctedIndex As Integer = lstSource.IndexFromPoint(New Point(e.X, e.Y))
         Dim struSourcePayroll As clsRpItem
         Dim struDestUnion As clsRpItem
         Dim dtobj As DataObject
 
         If nSelctedIndex >= 0 Then
-            lstPayroll.SetSelected(nSelctedIndex, True)
+            lstSource.SetSelected(nSelctedIndex, True)
             _nextItemIndex += 1
 
-            struSourcePayroll = CType(lstPayroll.Items(nSelctedIndex), clsRpItem)
+            struSourcePayroll = CType(lstSource.Items(nSelctedIndex), clsRpItem)
 
             struDestUnion = New clsRpItem
             struDestUnion.Abbreviation = struSourcePayroll.Abbreviation
@@ -127,11 +126,11 @@ Partial Public Class frmExFileFormat_Expand
             struDestUnion.Status = Support.cEnum.Status.Dropped
             dtobj = New DataObject(_itemFormat.Name, struDestUnion)
 
-            lstPayroll.DoDragDrop(dtobj, DragDropEffects.Copy)
+            lstSource.DoDragDrop(dtobj, DragDropEffects.Copy)
         End If
     End Sub
 
-    Private Sub DropItem(ByVal cpExpand As Object, ByVal cupayroll As DragEventArgs) Handles _
+    Private Sub DropItem(ByVal sender As Object, ByVal e As DragEventArgs) Handles _
         DropTarget00.DragDrop, ColumnBox01.DragDrop, ColumnBox02.DragDrop, ColumnBox03.DragDrop, ColumnBox04.DragDrop, ColumnBox05.DragDrop, _
         ColumnBox06.DragDrop, ColumnBox07.DragDrop, ColumnBox08.DragDrop, ColumnBox09.DragDrop, ColumnBox10.DragDrop, DropTarget11.DragDrop, _
         DropTarget12.DragDrop, DropTarget13.DragDrop, DropTarget14.DragDrop, DropTarget15.DragDrop, DropTarget16.DragDrop, DropTarget17.DragDrop, _
@@ -144,8 +143,8 @@ Partial Public Class frmExFileFormat_Expand
         Dim struNewUnion As clsRpItem 'payroll item from move
         Dim dropbox2 As RenbeTix.Controls.DropBox
 
-        dropbox2 = CType(cpExpand, RenbeTix.Controls.DropBox)
-        If Not cupayroll.Data.GetDataPresent(_itemFormat.Name) Then Exit Sub
+        dropbox2 = CType(sender, RenbeTix.Controls.DropBox)
+        If Not e.Data.GetDataPresent(_itemFormat.Name) Then Exit Sub
 
         'change source dropbox to not used
         For Each struOldUnion In _reportItems
@@ -157,7 +156,7 @@ Partial Public Class frmExFileFormat_Expand
         Next
 
         'define new use of union within dest dropbox
-        struNewUnion = CType(cupayroll.Data.GetData(_itemFormat.Name), clsRpItem)
+        struNewUnion = CType(e.Data.GetData(_itemFormat.Name), clsRpItem)
         struNewUnion.LinNumber = dropbox2.LinNumber
         struNewUnion.ColNumber = dropbox2.ColNumber
         struNewUnion.Status = Support.cEnum.Status.Active
@@ -168,21 +167,21 @@ Partial Public Class frmExFileFormat_Expand
         RefreshDropBoxes()
     End Sub
 
-    Private Sub DragEnterCopy(ByVal cpExpand As Object, ByVal cupayroll As DragEventArgs) Handles _
+    Private Sub DragEnterCopy(ByVal sender As Object, ByVal e As DragEventArgs) Handles _
         DropTarget00.DragEnter, ColumnBox01.DragEnter, ColumnBox02.DragEnter, ColumnBox03.DragEnter, ColumnBox04.DragEnter, ColumnBox05.DragEnter, _
         ColumnBox06.DragEnter, ColumnBox07.DragEnter, ColumnBox08.DragEnter, ColumnBox09.DragEnter, ColumnBox10.DragEnter, DropTarget11.DragEnter, _
         DropTarget12.DragEnter, DropTarget13.DragEnter, DropTarget14.DragEnter, DropTarget15.DragEnter, DropTarget16.DragEnter, DropTarget17.DragEnter, _
         DropTarget18.DragEnter, DropTarget19.DragEnter, DropTarget20.DragEnter, DropTarget21.DragEnter, DropTarget22.DragEnter, DropTarget23.DragEnter, _
         DropTarget24.DragEnter, DropTarget25.DragEnter, DropTarget26.DragEnter, DropTarget27.DragEnter, DropTarget28.DragEnter, DropTarget29.DragEnter, _
         DropTarget30.DragEnter, DropTarget31.DragEnter, drp32.DragEnter, drp33.DragEnter, drp34.DragEnter, drp35.DragEnter
-        cupayroll.Effect = DragDropEffects.Copy
+        e.Effect = DragDropEffects.Copy
     End Sub
 
     ''' <summary>
     ''' Moving out of a slot retires the slot's item and empties the box before the drag starts. If
     ''' the drag ends outside a drop box, the item is gone from the layout.
     ''' </summary>
-    Private Sub StartBoxDrag(ByVal cpExpand As Object, ByVal cupayroll As MouseEventArgs) Handles _
+    Private Sub StartBoxDrag(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _
         DropTarget00.MouseDown, ColumnBox01.MouseDown, ColumnBox02.MouseDown, ColumnBox03.MouseDown, ColumnBox04.MouseDown, ColumnBox05.MouseDown, _
         ColumnBox06.MouseDown, ColumnBox07.MouseDown, ColumnBox08.MouseDown, ColumnBox09.MouseDown, ColumnBox10.MouseDown, DropTarget11.MouseDown, _
         DropTarget12.MouseDown, DropTarget13.MouseDown, DropTarget14.MouseDown, DropTarget15.MouseDown, DropTarget16.MouseDown, DropTarget17.MouseDown, _
@@ -194,7 +193,7 @@ Partial Public Class frmExFileFormat_Expand
         Dim dtobj As DataObject
         Dim dropbox2 As RenbeTix.Controls.DropBox
 
-        dropbox2 = CType(cpExpand, RenbeTix.Controls.DropBox)
+        dropbox2 = CType(sender, RenbeTix.Controls.DropBox)
         _nextItemIndex += 1
 
         'start source as empty in dest
