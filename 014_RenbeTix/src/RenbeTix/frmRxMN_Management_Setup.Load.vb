@@ -7,7 +7,7 @@ Namespace RenbeTix
 Partial Public Class frmRxMN_Management_Setup
     Inherits Form
 
-    Private Sub LoadSetupItems(ByVal s As Object, ByVal t As System.EventArgs) Handles MyBase.Load
+    Private Sub LoadSetupItems(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim cmd As New OleDbCommand
         cmd.Connection = AppState.Company.Connection

@@ -18,7 +18,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
         _managementOptions = New Reports.Form1099Report(ae_Identifier)
     End Sub
 
-    Private Sub OnOkClick(ByVal s As System.Object, ByVal t As System.EventArgs) Handles btnOK.Click
+    Private Sub OnOkClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' If you turn off both the active and inactive flags, you get a blank report.
         If Not chkActive.Checked And Not chkInactive.Checked Then
             Const cs_Message As String = "You have elected not to include either active or inactive employees.  " & _
@@ -88,7 +88,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
     ''' Items are only marked Deleted here. Nothing is saved until OK, so Cancel keeps the stored
     ''' layout.
     ''' </summary>
-    Private Sub OnClearClick(ByVal s As System.Object, ByVal t As System.EventArgs) Handles btnClear.Click
+    Private Sub OnClearClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
 
         For Each lo_Item As clsRpItem In _managementOptions._rpItems
             lo_Item.Status = cEnum.Status.Deleted
@@ -97,21 +97,21 @@ Partial Public Class frmRxMN_Management_Setup_1099
         RefreshDropBoxes()
     End Sub
 
-    Private Sub OnCancelClick(ByVal s As System.Object, ByVal t As System.EventArgs) Handles btnCancel.Click
+    Private Sub OnCancelClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
         DialogResult = DialogResult.Cancel
         Close()
     End Sub
 
-    Private Sub OnHelpClick(ByVal s As System.Object, ByVal t As System.EventArgs) Handles btnHelp.Click
+    Private Sub OnHelpClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
 
         ShowHelpTopic()
     End Sub
 
-    Private Sub OnHelpRequested(ByVal s As Object, ByVal t As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
+    Private Sub OnHelpRequested(ByVal sender As Object, ByVal e As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
 
         ' Marking the request handled stops the default F1 processing from also running.
-        t.Handled = True
+        e.Handled = True
         ShowHelpTopic()
     End Sub
 
@@ -120,7 +120,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
         cGen.ShowHelpTopic(CType(Reports.AppState.MainForm, System.Windows.Forms.Form), "RpMN_Setup")
     End Sub
 
-    Private Sub OnFormClosing(ByVal s As Object, ByVal t As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub OnFormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' This runs on every close (OK, Cancel or the window's close box), so the stack is popped
         ' exactly once per form.

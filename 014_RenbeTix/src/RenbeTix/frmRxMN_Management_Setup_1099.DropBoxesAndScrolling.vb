@@ -12,8 +12,8 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
 #Region " DropBox Manipulation"
 
-    Private Sub StartItemDrag(ByVal s As Object, _
-                              ByVal t As MouseEventArgs) _
+    Private Sub StartItemDrag(ByVal sender As Object, _
+                              ByVal e As MouseEventArgs) _
                           Handles lstCmp.MouseDown, _
                                   lstMan.MouseDown, _
                                   lstTax.MouseDown, _
@@ -21,10 +21,10 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
         Dim index As Integer
         Dim dragData As DataObject
-        Dim sourceList As ListBox = CType(s, ListBox)
+        Dim sourceList As ListBox = CType(sender, ListBox)
 
         ' Source list defined, find dragged item index.
-        index = sourceList.IndexFromPoint(t.X, t.Y)
+        index = sourceList.IndexFromPoint(e.X, e.Y)
 
         ' IndexFromPoint gives a negative value when the press is not on an item, so no drag
         ' starts.
@@ -58,7 +58,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
     End Sub
 
-    Private Sub HandleItemDrop(ByVal s As Object, ByVal t As System.Windows.Forms.DragEventArgs) _
+    Private Sub HandleItemDrop(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) _
                   Handles drp00.DragDrop, _
                           drp01.DragDrop, _
                           drp02.DragDrop, _
@@ -97,8 +97,8 @@ Partial Public Class frmRxMN_Management_Setup_1099
                           drp35.DragDrop
 
         Dim dropped As New clsRpItem
-        Dim targetBox As Controls.DropBox = CType(s, Controls.DropBox)
-        If Not t.Data.GetDataPresent(_dataFormat.Name) Then Exit Sub
+        Dim targetBox As Controls.DropBox = CType(sender, Controls.DropBox)
+        If Not e.Data.GetDataPresent(_dataFormat.Name) Then Exit Sub
         ' For the selected report item, look in the item list
         ' for an item with this index.  If found, set the Item Level
         ' of the list Item to DELETE.
@@ -114,7 +114,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
         ' Extract the data from the drop box item.  Assign an item level
         ' of DISPLAY.  Add it to the item list.
-        dropped = CType(t.Data.GetData(_dataFormat.Name), clsRpItem)
+        dropped = CType(e.Data.GetData(_dataFormat.Name), clsRpItem)
         dropped.LinNumber = targetBox.LinNumber
         dropped.ColNumber = targetBox.ColNumber
         dropped.Status = Support.cEnum.Status.DISPLAY
@@ -126,7 +126,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
     End Sub
 
-    Private Sub OnDragEnterBox(ByVal s As Object, ByVal t As DragEventArgs) _
+    Private Sub OnDragEnterBox(ByVal sender As Object, ByVal e As DragEventArgs) _
                   Handles drp00.DragEnter, _
                           drp01.DragEnter, _
                           drp02.DragEnter, _
@@ -164,11 +164,11 @@ Partial Public Class frmRxMN_Management_Setup_1099
                           drp34.DragEnter, _
                           drp35.DragEnter
         ' Always offers Copy. Which boxes take part is decided by AllowDrop in UpdateDropBoxes.
-        t.Effect = DragDropEffects.Copy
+        e.Effect = DragDropEffects.Copy
     End Sub
 
-    Private Sub OnDropBoxMouseDown(ByVal s As Object, _
-                                   ByVal t As System.Windows.Forms.MouseEventArgs) _
+    Private Sub OnDropBoxMouseDown(ByVal sender As Object, _
+                                   ByVal e As System.Windows.Forms.MouseEventArgs) _
                               Handles drp00.MouseDown, _
                                       drp01.MouseDown, _
                                       drp02.MouseDown, _
@@ -207,7 +207,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
                                       drp35.MouseDown
 
         Dim dragData As DataObject
-        Dim dragged As Controls.DropBox = CType(s, Controls.DropBox)
+        Dim dragged As Controls.DropBox = CType(sender, Controls.DropBox)
 
         ' Only a box holding an item from the list starts a drag.
         If Not _managementOptions._rpItems.Contains(dragged.RpItem) Then Exit Sub
@@ -335,7 +335,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
     End Sub
 
-    Private Sub OnColumnsChanged(ByVal s As Object, ByVal t As EventArgs) _
+    Private Sub OnColumnsChanged(ByVal sender As Object, ByVal e As EventArgs) _
                             Handles nudColumns.ValueChanged
 
         ' Up to 8 columns fit without scrolling. Any more switches to the scrolling panel.
@@ -431,7 +431,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
     End Sub
 
-    Private Sub ScrollToEnd(ByVal s As Object, ByVal t As EventArgs) _
+    Private Sub ScrollToEnd(ByVal sender As Object, ByVal e As EventArgs) _
                             Handles btnRight.Click
 
         Dim target As Integer
@@ -466,7 +466,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
     End Sub
 
-    Private Sub ResetScrollPosition(ByVal s As Object, ByVal t As EventArgs) Handles btnLeft.Click
+    Private Sub ResetScrollPosition(ByVal sender As Object, ByVal e As EventArgs) Handles btnLeft.Click
         pnlIn.Left = 0
     End Sub
 
@@ -487,19 +487,19 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
 #Region " TextBox Handlers"
 
-    Private Sub OnTextValidatingCapitalise(ByVal s As Object, _
-                                           ByVal t As System.ComponentModel.CancelEventArgs) _
+    Private Sub OnTextValidatingCapitalise(ByVal sender As Object, _
+                                           ByVal e As System.ComponentModel.CancelEventArgs) _
                                         Handles txtTitle.Validating, txtButton.Validating
         If AppState.User.Setting_AutoCapitals Then
             ' Runs when focus leaves the box. Cancel is never set, so capitalising never blocks
             ' leaving the field.
-            CType(s, TextBox).Text = Support.cGen.ProperNoun(CType(s, TextBox).Text)
+            CType(sender, TextBox).Text = Support.cGen.ProperNoun(CType(sender, TextBox).Text)
         End If
 
     End Sub
 
-    Private Sub OnKeyPressTabOnEnter(ByVal s As Object, _
-                                     ByVal t As System.Windows.Forms.KeyPressEventArgs) _
+    Private Sub OnKeyPressTabOnEnter(ByVal sender As Object, _
+                                     ByVal e As System.Windows.Forms.KeyPressEventArgs) _
                                      Handles txtTitle.KeyPress, _
                                              txtButton.KeyPress, _
                                              nudColumns.KeyPress, _
@@ -513,10 +513,10 @@ Partial Public Class frmRxMN_Management_Setup_1099
 
         ' Enter arrives as character 13. Setting Handled keeps the Enter from reaching the control
         ' after the tab is sent.
-        If Convert.ToInt32(t.KeyChar) = Keys.Enter And _
+        If Convert.ToInt32(e.KeyChar) = Keys.Enter And _
            AppState.User.Setting_TabOnEnter Then
             Support.cGen.SendTab()
-            t.Handled = True
+            e.Handled = True
         End If
 
     End Sub

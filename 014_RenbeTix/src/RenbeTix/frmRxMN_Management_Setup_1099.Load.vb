@@ -13,7 +13,7 @@ Partial Public Class frmRxMN_Management_Setup_1099
     ''' set and on AppState.Company.Connection being open, since ExecuteReader is called without
     ''' opening it.
     ''' </summary>
-    Private Sub LoadManagementSetup(ByVal s As Object, ByVal t As System.EventArgs) Handles MyBase.Load
+    Private Sub LoadManagementSetup(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Load all of the required data
         Dim xCmd As New OleDbCommand, xRs As OleDbDataReader
