@@ -292,18 +292,18 @@ Namespace RenbeTix
         Private Sub ResetCompanyGuid(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkCoGUID.LinkClicked
 
             Dim msg As String
-            Dim prj As String
-            Dim siq As DialogResult
+            Dim caption As String
+            Dim answer As DialogResult
 
             msg = "This will generate a new GUID and assign it to this company." & ControlChars.NewLine
             msg &= "Is that what you want to do?"
 
-            prj = "Reset GUID"
+            caption = "Reset GUID"
 
             ' Button2 (No) is the default, so pressing Enter does not replace the identifier.
-            siq = MessageBox.Show(msg, prj, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
+            answer = MessageBox.Show(msg, caption, MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
 
-            If siq = DialogResult.Yes Then
+            If answer = DialogResult.Yes Then
 
                 Dim g As Guid
                 Dim s As String
@@ -931,7 +931,7 @@ Namespace RenbeTix
             Dim id As Integer
             Dim count As Integer
             Dim e As Reports.PayRecord
-            Dim eg As Reports.Form1099Report2
+            Dim report As Reports.Form1099Report2
 
             Dim cmd As OleDbCommand
 
@@ -957,10 +957,10 @@ Namespace RenbeTix
                 e = New Reports.PayRecord(id, False)
 
                 ' initialize the report
-                eg = New Reports.Form1099Report2
+                report = New Reports.Form1099Report2
 
                 ' setup the report
-                eg.RunForm1099Report(e)
+                report.RunForm1099Report(e)
 
                 ' push it on the form stack
                 Reports.AppState.Session.FormStack.Push(Me)
@@ -1022,16 +1022,16 @@ Namespace RenbeTix
         Private Sub CleanPayrollRecords() Handles rpbAction_Clean.ClickRun
 
             Dim msg As String
-            Dim siq As DialogResult
+            Dim answer As DialogResult
             Dim cmd As OleDbCommand
 
             msg = "This will permanently remove all payroll records that are marked as modified, voided, or deleted.  " & _
             "Is that really what you want to do?"
 
             ' Button2 (No) is the default, so Enter does not delete anything.
-            siq = MessageBox.Show(msg, "Clean Payroll Records", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
+            answer = MessageBox.Show(msg, "Clean Payroll Records", MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2)
 
-            If siq = DialogResult.Yes Then
+            If answer = DialogResult.Yes Then
 
                 cmd = New OleDbCommand
                 cmd.Connection = Reports.AppState.Company.Connection
