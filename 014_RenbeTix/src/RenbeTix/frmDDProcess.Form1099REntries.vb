@@ -42,7 +42,7 @@ Partial Public Class frmDDProcess
         If chkIncludeForm1099R.Checked Then
             ' The date query stays empty when the form is not included. No batch is then written
             ' and FileGenerated is left as it was.
-            sSQL = sSQL & "SELECT DISTINCT PayDate FROM aPa INNER JOIN aPaDD ON aPa.Id = aPaDD.IdPa WHERE PayDate BETWEEN #" & cGen.SqlDate(_startDate) & "# AND #" & cGen.SqlDate(_endDate) & "# AND Status = " & CStr(1) & " AND FormType = " & CStr(8) & " "
+            sSQL = sSQL & "SELECT DISTINCT PayDate FROM aPa INNER JOIN aPaDD ON aPa.Id = aPaDD.IdPa WHERE PayDate BETWEEN #" & cGen.SqlDate(_startDate) & "# AND #" & cGen.SqlDate(_endDate) & "# AND Status = " & CInt(cEnum.Status.Active) & " AND FormType = " & CInt(cEnum.Form1099Type.R) & " "
             If chkExcludeProcessed.Checked Then
                 sSQL &= "AND IsProcessed = 0 "
             End If
@@ -144,7 +144,7 @@ Partial Public Class frmDDProcess
                 Next
 
                 'Entry detail records
-                cmd.CommandText = "SELECT aRc.Id as IdRc, FirstName, MiddleName, LastName, SSAN, aPa.IdCkAct, aPaDD.Id as IdPaDD, BankACH, aPaDD.Account, Amount, TransactionCode, IsProcessed FROM aRc INNER JOIN (aPa INNER JOIN aPaDD ON aPa.Id = aPaDD.IdPa) ON aRc.Id = aPa.IdRc WHERE aPa.Status = " & CStr(1) & " AND aPa.PayDate = #" & cGen.SqlDate(dtPayDates(iDate)) & "# AND aPa.FormType = " & CStr(8) & " ORDER BY aPa.IdCkAct, aRc.ListPosition"
+                cmd.CommandText = "SELECT aRc.Id as IdRc, FirstName, MiddleName, LastName, SSAN, aPa.IdCkAct, aPaDD.Id as IdPaDD, BankACH, aPaDD.Account, Amount, TransactionCode, IsProcessed FROM aRc INNER JOIN (aPa INNER JOIN aPaDD ON aPa.Id = aPaDD.IdPa) ON aRc.Id = aPa.IdRc WHERE aPa.Status = " & CInt(cEnum.Status.Active) & " AND aPa.PayDate = #" & cGen.SqlDate(dtPayDates(iDate)) & "# AND aPa.FormType = " & CInt(cEnum.Form1099Type.R) & " ORDER BY aPa.IdCkAct, aRc.ListPosition"
                 da = New OleDbDataAdapter()
                 da.SelectCommand = cmd
                 dt = New DataTable()
