@@ -15,10 +15,10 @@ Partial Public Class frmExFileFormat_Expand
 		' transparent so the button background shows through.
 		btnImage = New Bitmap(btnLeft.Image)
 		btnImage.MakeTransparent(Color.White)
-		btnLeft.Image = CType(btnImage, Image)
+		btnLeft.Image = btnImage
 		btnImage = New Bitmap(btnRight.Image)
 		btnImage.MakeTransparent(Color.White)
-		btnRight.Image = CType(btnImage, Image)
+		btnRight.Image = btnImage
 		'load combos and lists
 		_selectionHistory = Reports.ReportItemBase.LoadBreakouts(cEnum.RpIdentifier.Ex_Options)
 		' The counter starts at zero because the loop below uses it both to number active
