@@ -53,7 +53,7 @@ Partial Public Class frmDDProcess
     ' cnt stays -1 when Include Deposit is unchecked or no dates match, so no batch is written and
     ' FileGenerated is left as it was.
     cnt = -1
-    If Not rule.Trim = CStr("") Then
+    If Not rule.Trim = "" Then
       cmd.CommandText = rule
       dr = cmd.ExecuteReader()
       While dr.Read()
