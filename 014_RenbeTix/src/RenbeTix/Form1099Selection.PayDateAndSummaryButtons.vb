@@ -6,7 +6,7 @@ Partial Public Class Form1099Selection
 
 #Region "Report Options"
 
-   Private Sub RunOaReport() Handles rpbPD_PayDates.ClickLayout
+   Private Sub EditPdPayDatesLayout() Handles rpbPD_PayDates.ClickLayout
 
       ' Every Layout and Run handler pushes this form onto FormStack before building the report
       ' object; keep the push first when adding a handler. Each click builds a new report object
@@ -22,35 +22,35 @@ Partial Public Class Form1099Selection
    ''' The run call differs by report class: Generate here, and Execute, ShowReport, RunReport,
    ''' Proceed or Run elsewhere. Use the call that matches the class being built.
    ''' </summary>
-   Private Sub PrintOaReport() Handles rpbPD_PayDates.ClickRun
+   Private Sub RunPdPayDates() Handles rpbPD_PayDates.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayDateReport
       oRp.Generate()
 
    End Sub
-   Private Sub RunOfReport() Handles rpbPD_Totals.ClickLayout
+   Private Sub EditPdTotalsLayout() Handles rpbPD_Totals.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099TotalsReport
       oRp.ShowLayoutEditor(False)
 
    End Sub
-   Private Sub PrintOfReport() Handles rpbPD_Totals.ClickRun
+   Private Sub RunPdTotals() Handles rpbPD_Totals.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099TotalsReport
       oRp.Execute()
 
    End Sub
-   Private Sub RunNsReport() Handles rpbPD_Deposit.ClickLayout
+   Private Sub EditPdDepositLayout() Handles rpbPD_Deposit.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.DepositRequirementReport2
       oRp.ShowLayoutEditor(False)
 
    End Sub
-   Private Sub PrintNsReport() Handles rpbPD_Deposit.ClickRun
+   Private Sub RunPdDeposit() Handles rpbPD_Deposit.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.DepositRequirementReport2
@@ -58,14 +58,14 @@ Partial Public Class Form1099Selection
       oRp.ShowReport()
 
    End Sub
-   Private Sub RunNvReport() Handles rpbPD_GeneralLedger.ClickLayout
+   Private Sub EditPdGeneralLedgerLayout() Handles rpbPD_GeneralLedger.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.GeneralLedgerReport
       oRp.ShowLayoutEditor(False)
 
    End Sub
-   Private Sub ShowExSetupFive() Handles rpbPD_GeneralLedger.ClickSetup
+   Private Sub SetupPdGeneralLedger() Handles rpbPD_GeneralLedger.ClickSetup
 
       ' Unlike the summary-style setups, this one does not push this form onto FormStack and does
       ' not check the dialog result, so no caption changes after it closes.
@@ -74,7 +74,7 @@ Partial Public Class Form1099Selection
       oSetup.Dispose()
 
    End Sub
-   Private Sub PrintNvReport() Handles rpbPD_GeneralLedger.ClickRun
+   Private Sub RunPdGeneralLedger() Handles rpbPD_GeneralLedger.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.GeneralLedgerReport
@@ -83,14 +83,14 @@ Partial Public Class Form1099Selection
       oRp.RunReport()
 
    End Sub
-   Private Sub RunNwReport() Handles rpbPD_GeneralLedger_Dept.ClickLayout
+   Private Sub EditPdGeneralLedgerDeptLayout() Handles rpbPD_GeneralLedger_Dept.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.GeneralLedgerReport2
       oRp.ShowLayoutEditor(False)
 
    End Sub
-   Private Sub ShowExSetupSix() Handles rpbPD_GeneralLedger_Dept.ClickSetup
+   Private Sub SetupPdGeneralLedgerDept() Handles rpbPD_GeneralLedger_Dept.ClickSetup
 
       ' Same flow as the general ledger setup, with the department ledger identifier.
       Dim oSetup As New frmExSetup(cEnum.ExIdentifier.PD_GeneralLedger_Dept)
@@ -98,14 +98,14 @@ Partial Public Class Form1099Selection
       oSetup.Dispose()
 
    End Sub
-   Private Sub PrintNwReport() Handles rpbPD_GeneralLedger_Dept.ClickRun
+   Private Sub RunPdGeneralLedgerDept() Handles rpbPD_GeneralLedger_Dept.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.GeneralLedgerReport2
       oRp.RunReport()
 
    End Sub
-   Private Sub RunPdSummaryReport() Handles rpbPD_Summary.ClickLayout
+   Private Sub EditPdSummaryLayout() Handles rpbPD_Summary.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       ' The PD summary sits with the PD buttons but uses ReportForm2 and the summary setup dialog,
@@ -134,14 +134,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintPdSummaryReport() Handles rpbPD_Summary.ClickRun
+   Private Sub RunPdSummary() Handles rpbPD_Summary.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099PD_Summary)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunNuReport() Handles rpbPD_Details.ClickLayout
+   Private Sub EditPdDetailsLayout() Handles rpbPD_Details.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099DetailsReport
@@ -155,28 +155,28 @@ Partial Public Class Form1099Selection
       oSetup.ShowDialog()
 
    End Sub
-   Private Sub PrintNuReport() Handles rpbPD_Details.ClickRun
+   Private Sub RunPdDetails() Handles rpbPD_Details.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099DetailsReport
       oRp.Execute()
 
    End Sub
-   Private Sub RunOcReport() Handles rpbPD_Records.ClickLayout
+   Private Sub EditPdRecordsLayout() Handles rpbPD_Records.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099RecordsReport
       oRp.ShowLayoutEditor(False)
 
    End Sub
-   Private Sub PrintOcReport() Handles rpbPD_Records.ClickRun
+   Private Sub RunPdRecords() Handles rpbPD_Records.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099RecordsReport
       oRp.RunReport()
 
    End Sub
-   Private Sub RunOdReport() Handles rpbPD_CheckRegister.ClickLayout
+   Private Sub EditPdCheckRegisterLayout() Handles rpbPD_CheckRegister.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.RegisterReport
@@ -212,7 +212,7 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub RunSmOverviewReport() Handles rpbSM_Overview.ClickLayout
+   Private Sub EditSmOverviewLayout() Handles rpbSM_Overview.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099SM_Overview)
@@ -233,7 +233,7 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintSmOverviewReport() Handles rpbSM_Overview.ClickRun
+   Private Sub RunSmOverview() Handles rpbSM_Overview.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099SM_Overview)
@@ -244,7 +244,7 @@ Partial Public Class Form1099Selection
    ''' The numbered user buttons differ only in control, identifier and menu item; when copying one,
    ''' all three must carry the same number or the wrong caption gets refreshed.
    ''' </summary>
-   Private Sub RunSmUser0Report() Handles rpbSM_User0.ClickLayout
+   Private Sub EditSmUser0Layout() Handles rpbSM_User0.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099SM_User0)
@@ -261,14 +261,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintSmUser0Report() Handles rpbSM_User0.ClickRun
+   Private Sub RunSmUser0() Handles rpbSM_User0.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099SM_User0)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunSmUser1Report() Handles rpbSM_User1.ClickLayout
+   Private Sub EditSmUser1Layout() Handles rpbSM_User1.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099SM_User1)
@@ -285,14 +285,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintSmUser1Report() Handles rpbSM_User1.ClickRun
+   Private Sub RunSmUser1() Handles rpbSM_User1.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099SM_User1)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunSmUser2Report() Handles rpbSM_User2.ClickLayout
+   Private Sub EditSmUser2Layout() Handles rpbSM_User2.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099SM_User2)
@@ -309,14 +309,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintSmUser2Report() Handles rpbSM_User2.ClickRun
+   Private Sub RunSmUser2() Handles rpbSM_User2.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099SM_User2)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunSmUser3Report() Handles rpbSM_User3.ClickLayout
+   Private Sub EditSmUser3Layout() Handles rpbSM_User3.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099SM_User3)
@@ -333,14 +333,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintSmUser3Report() Handles rpbSM_User3.ClickRun
+   Private Sub RunSmUser3() Handles rpbSM_User3.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm2(cEnum.RpIdentifier.Rp1099SM_User3)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunSmByRecipient0Report() Handles rpbSM_ByRecipient0.ClickLayout
+   Private Sub EditSmByRecipient0Layout() Handles rpbSM_ByRecipient0.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       ' The by-recipient buttons use ReportController and run through Proceed, yet their setup
@@ -362,14 +362,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintSmByRecipient0Report() Handles rpbSM_ByRecipient0.ClickRun
+   Private Sub RunSmByRecipient0() Handles rpbSM_ByRecipient0.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportController(cEnum.RpIdentifier.Rp1099SM_ByRecipient0)
       oRp.Proceed()
 
    End Sub
-   Private Sub RunSmByRecipient1Report() Handles rpbSM_ByRecipient1.ClickLayout
+   Private Sub EditSmByRecipient1Layout() Handles rpbSM_ByRecipient1.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportController(cEnum.RpIdentifier.Rp1099SM_ByRecipient1)
@@ -386,14 +386,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintSmByRecipient1Report() Handles rpbSM_ByRecipient1.ClickRun
+   Private Sub RunSmByRecipient1() Handles rpbSM_ByRecipient1.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportController(cEnum.RpIdentifier.Rp1099SM_ByRecipient1)
       oRp.Proceed()
 
    End Sub
-   Private Sub RunCmOverviewReport() Handles rpbCM_Overview.ClickLayout
+   Private Sub EditCmOverviewLayout() Handles rpbCM_Overview.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       ' CM buttons use ReportForm, not ReportForm2 as the SM buttons do; layout and run stay on
@@ -415,14 +415,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintCmOverviewReport() Handles rpbCM_Overview.ClickRun
+   Private Sub RunCmOverview() Handles rpbCM_Overview.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm(cEnum.RpIdentifier.Rp1099CM_Overview)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunCmUser0Report() Handles rpbCM_User0.ClickLayout
+   Private Sub EditCmUser0Layout() Handles rpbCM_User0.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm(cEnum.RpIdentifier.Rp1099CM_User0)
@@ -439,14 +439,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintCmUser0Report() Handles rpbCM_User0.ClickRun
+   Private Sub RunCmUser0() Handles rpbCM_User0.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm(cEnum.RpIdentifier.Rp1099CM_User0)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunCmUser1Report() Handles rpbCM_User1.ClickLayout
+   Private Sub EditCmUser1Layout() Handles rpbCM_User1.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm(cEnum.RpIdentifier.Rp1099CM_User1)
@@ -463,14 +463,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintCmUser1Report() Handles rpbCM_User1.ClickRun
+   Private Sub RunCmUser1() Handles rpbCM_User1.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm(cEnum.RpIdentifier.Rp1099CM_User1)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunCmUser2Report() Handles rpbCM_User2.ClickLayout
+   Private Sub EditCmUser2Layout() Handles rpbCM_User2.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm(cEnum.RpIdentifier.Rp1099CM_User2)
@@ -487,14 +487,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintCmUser2Report() Handles rpbCM_User2.ClickRun
+   Private Sub RunCmUser2() Handles rpbCM_User2.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm(cEnum.RpIdentifier.Rp1099CM_User2)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunCmUser3Report() Handles rpbCM_User3.ClickLayout
+   Private Sub EditCmUser3Layout() Handles rpbCM_User3.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm(cEnum.RpIdentifier.Rp1099CM_User3)
@@ -511,14 +511,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintCmUser3Report() Handles rpbCM_User3.ClickRun
+   Private Sub RunCmUser3() Handles rpbCM_User3.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.ReportForm(cEnum.RpIdentifier.Rp1099CM_User3)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunMnAddressListReport() Handles rpbMN_AddressList.ClickLayout
+   Private Sub EditMnAddressListLayout() Handles rpbMN_AddressList.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       ' MN buttons build Form1099Report and run it through Run.
@@ -541,14 +541,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintMnAddressListReport() Handles rpbMN_AddressList.ClickRun
+   Private Sub RunMnAddressList() Handles rpbMN_AddressList.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_AddressList)
       oRp.Run()
 
    End Sub
-   Private Sub RunMnBirthdayListReport() Handles rpbMN_BirthdayList.ClickLayout
+   Private Sub EditMnBirthdayListLayout() Handles rpbMN_BirthdayList.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_BirthdayList)
@@ -565,14 +565,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintMnBirthdayListReport() Handles rpbMN_BirthdayList.ClickRun
+   Private Sub RunMnBirthdayList() Handles rpbMN_BirthdayList.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_BirthdayList)
       oRp.Run()
 
    End Sub
-   Private Sub RunMnTerminatedReport() Handles rpbMN_Terminated.ClickLayout
+   Private Sub EditMnTerminatedLayout() Handles rpbMN_Terminated.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_Terminated)
@@ -589,14 +589,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintMnTerminatedReport() Handles rpbMN_Terminated.ClickRun
+   Private Sub RunMnTerminated() Handles rpbMN_Terminated.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_Terminated)
       oRp.Run()
 
    End Sub
-   Private Sub RunMnUser0Report() Handles rpbMN_User0.ClickLayout
+   Private Sub EditMnUser0Layout() Handles rpbMN_User0.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_User0)
@@ -613,14 +613,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintMnUser0Report() Handles rpbMN_User0.ClickRun
+   Private Sub RunMnUser0() Handles rpbMN_User0.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_User0)
       oRp.Run()
 
    End Sub
-   Private Sub RunMnUser1Report() Handles rpbMN_User1.ClickLayout
+   Private Sub EditMnUser1Layout() Handles rpbMN_User1.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_User1)
@@ -637,14 +637,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintMnUser1Report() Handles rpbMN_User1.ClickRun
+   Private Sub RunMnUser1() Handles rpbMN_User1.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_User1)
       oRp.Run()
 
    End Sub
-   Private Sub RunMnUser2Report() Handles rpbMN_User2.ClickLayout
+   Private Sub EditMnUser2Layout() Handles rpbMN_User2.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_User2)
@@ -661,14 +661,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintMnUser2Report() Handles rpbMN_User2.ClickRun
+   Private Sub RunMnUser2() Handles rpbMN_User2.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_User2)
       oRp.Run()
 
    End Sub
-   Private Sub RunMnUser3Report() Handles rpbMN_User3.ClickLayout
+   Private Sub EditMnUser3Layout() Handles rpbMN_User3.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_User3)
@@ -685,14 +685,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintMnUser3Report() Handles rpbMN_User3.ClickRun
+   Private Sub RunMnUser3() Handles rpbMN_User3.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.Form1099Report(cEnum.RpIdentifier.Rp1099MN_User3)
       oRp.Run()
 
    End Sub
-   Private Sub RunDpDepartmentReport() Handles rpbDP_DepartmentOverview.ClickLayout
+   Private Sub EditDpDepartmentOverviewLayout() Handles rpbDP_DepartmentOverview.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       ' DP buttons build PayrollReport with a 1099 identifier.
@@ -714,14 +714,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintDpDepartmentReport() Handles rpbDP_DepartmentOverview.ClickRun
+   Private Sub RunDpDepartmentOverview() Handles rpbDP_DepartmentOverview.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayrollReport(cEnum.RpIdentifier.Rp1099DP_Department)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunDpJobCodeReport() Handles rpbDP_JobCodeOverview.ClickLayout
+   Private Sub EditDpJobCodeOverviewLayout() Handles rpbDP_JobCodeOverview.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayrollReport(cEnum.RpIdentifier.Rp1099DP_JobCode)
@@ -738,14 +738,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintDpJobCodeReport() Handles rpbDP_JobCodeOverview.ClickRun
+   Private Sub RunDpJobCodeOverview() Handles rpbDP_JobCodeOverview.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayrollReport(cEnum.RpIdentifier.Rp1099DP_JobCode)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunDpUser0Report() Handles rpbDP_User0.ClickLayout
+   Private Sub EditDpUser0Layout() Handles rpbDP_User0.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayrollReport(cEnum.RpIdentifier.Rp1099DP_User0)
@@ -762,14 +762,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintDpUser0Report() Handles rpbDP_User0.ClickRun
+   Private Sub RunDpUser0() Handles rpbDP_User0.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayrollReport(cEnum.RpIdentifier.Rp1099DP_User0)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunDpUser1Report() Handles rpbDP_User1.ClickLayout
+   Private Sub EditDpUser1Layout() Handles rpbDP_User1.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayrollReport(cEnum.RpIdentifier.Rp1099DP_User1)
@@ -786,14 +786,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintDpUser1Report() Handles rpbDP_User1.ClickRun
+   Private Sub RunDpUser1() Handles rpbDP_User1.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayrollReport(cEnum.RpIdentifier.Rp1099DP_User1)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunDpUser2Report() Handles rpbDP_User2.ClickLayout
+   Private Sub EditDpUser2Layout() Handles rpbDP_User2.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayrollReport(cEnum.RpIdentifier.Rp1099DP_User2)
@@ -810,14 +810,14 @@ Partial Public Class Form1099Selection
       End If
 
    End Sub
-   Private Sub PrintDpUser2Report() Handles rpbDP_User2.ClickRun
+   Private Sub RunDpUser2() Handles rpbDP_User2.ClickRun
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayrollReport(cEnum.RpIdentifier.Rp1099DP_User2)
       oRp.RunReport()
 
    End Sub
-   Private Sub RunDpUser3Report() Handles rpbDP_User3.ClickLayout
+   Private Sub EditDpUser3Layout() Handles rpbDP_User3.ClickLayout
 
       Reports.AppState.Session.FormStack.Push(Me)
       Dim oRp As New Reports.PayrollReport(cEnum.RpIdentifier.Rp1099DP_User3)

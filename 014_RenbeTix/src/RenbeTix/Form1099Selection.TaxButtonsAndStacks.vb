@@ -20,7 +20,7 @@ Partial Public Class Form1099Selection
     End If
   End Sub
 
-  Private Sub PreviewDepartmentUser3() Handles rpbDP_User3.ClickRun
+  Private Sub RunDpUser3() Handles rpbDP_User3.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New PayrollReport(cEnum.RpIdentifier.User_63)
     Report.RunReport()
@@ -29,7 +29,7 @@ Partial Public Class Form1099Selection
 #End Region
 #Region " User 4 "
 
-  Private Sub PrintDepartmentUser4() Handles rpbDP_User4.ClickLayout
+  Private Sub EditDpUser4Layout() Handles rpbDP_User4.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New PayrollReport(cEnum.RpIdentifier.User_64)
     Report.ShowLayoutEditor(False)
@@ -44,7 +44,7 @@ Partial Public Class Form1099Selection
     End If
   End Sub
 
-  Private Sub PreviewDepartmentUser4() Handles rpbDP_User4.ClickRun
+  Private Sub RunDpUser4() Handles rpbDP_User4.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New PayrollReport(cEnum.RpIdentifier.User_64)
     Report.RunReport()
@@ -53,7 +53,7 @@ Partial Public Class Form1099Selection
 #End Region
 #Region " User 5 "
 
-  Private Sub PrintDepartmentUser5() Handles rpbDP_User5.ClickLayout
+  Private Sub EditDpUser5Layout() Handles rpbDP_User5.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New PayrollReport(cEnum.RpIdentifier.User_65)
     Report.ShowLayoutEditor(False)
@@ -68,7 +68,7 @@ Partial Public Class Form1099Selection
     End If
   End Sub
 
-  Private Sub PreviewDepartmentUser5() Handles rpbDP_User5.ClickRun
+  Private Sub RunDpUser5() Handles rpbDP_User5.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New PayrollReport(cEnum.RpIdentifier.User_65)
     Report.RunReport()
@@ -81,7 +81,7 @@ Partial Public Class Form1099Selection
 
 #Region " Supplemental 0 "
 
-  Private Sub PrintDepartmentSupplemental0() Handles rpbDP_Supplemental0.ClickLayout
+  Private Sub EditDpSupplemental0Layout() Handles rpbDP_Supplemental0.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New PayrollReport(cEnum.RpIdentifier.Supplemental0)
     Report.ShowLayoutEditor(False)
@@ -96,7 +96,7 @@ Partial Public Class Form1099Selection
     End If
   End Sub
 
-  Private Sub PreviewDepartmentSupplemental0() Handles rpbDP_Supplemental0.ClickRun
+  Private Sub RunDpSupplemental0() Handles rpbDP_Supplemental0.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New PayrollReport(cEnum.RpIdentifier.Supplemental0)
     Report.RunReport()
@@ -105,7 +105,7 @@ Partial Public Class Form1099Selection
 #End Region
 #Region " Supplemental 1 "
 
-  Private Sub PrintDepartmentSupplemental1() Handles rpbDP_Supplemental1.ClickLayout
+  Private Sub EditDpSupplemental1Layout() Handles rpbDP_Supplemental1.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New PayrollReport(cEnum.RpIdentifier.Supplemental1)
     Report.ShowLayoutEditor(False)
@@ -120,7 +120,7 @@ Partial Public Class Form1099Selection
     End If
   End Sub
 
-  Private Sub PreviewDepartmentSupplemental1() Handles rpbDP_Supplemental1.ClickRun
+  Private Sub RunDpSupplemental1() Handles rpbDP_Supplemental1.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New PayrollReport(cEnum.RpIdentifier.Supplemental1)
     Report.RunReport()
@@ -132,70 +132,70 @@ Partial Public Class Form1099Selection
 
 #Region " Tax Reports and Forms "
 
-  Private Sub PrintSummaryReport() Handles rpbTX_Status.ClickLayout
+  Private Sub EditTxStatusLayout() Handles rpbTX_Status.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New TaxStatusReport(cEnum.RpIdentifier.TaxStatus)
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub PreviewSummaryReport() Handles rpbTX_Status.ClickRun
+  Private Sub RunTxStatus() Handles rpbTX_Status.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New TaxStatusReport(cEnum.RpIdentifier.TaxStatus)
     Report.Run()
   End Sub
 
-  Private Sub PrintManagementReport() Handles rpbTX_LiabilityByDeposit.ClickLayout
+  Private Sub EditTxLiabilityByDepositLayout() Handles rpbTX_LiabilityByDeposit.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New LiabilityReport(cEnum.RpIdentifier.tax1099depliab)
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub ConfigureManagementReport() Handles rpbTX_LiabilityByDeposit.ClickSetup
+  Private Sub SetupTxLiabilityByDeposit() Handles rpbTX_LiabilityByDeposit.ClickSetup
     Dim Setup As New LiabilityReportSetupForm(cEnum.RpIdentifier.tax1099depliab)
     Setup.ShowDialog()
   End Sub
 
-  Private Sub PreviewManagementReport() Handles rpbTX_LiabilityByDeposit.ClickRun
+  Private Sub RunTxLiabilityByDeposit() Handles rpbTX_LiabilityByDeposit.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New LiabilityReport(cEnum.RpIdentifier.tax1099depliab)
     Report.RunReport()
   End Sub
 
-  Private Sub PrintSecondManagementReport() Handles rpbTX_LiabilityByTax.ClickLayout
+  Private Sub EditTxLiabilityByTaxLayout() Handles rpbTX_LiabilityByTax.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New LiabilityReport(cEnum.RpIdentifier.tax1099taxliab)
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub ConfigureSecondManagementReport() Handles rpbTX_LiabilityByTax.ClickSetup
+  Private Sub SetupTxLiabilityByTax() Handles rpbTX_LiabilityByTax.ClickSetup
     Dim Setup As New LiabilityReportSetupForm(cEnum.RpIdentifier.tax1099taxliab)
     Setup.ShowDialog()
   End Sub
 
-  Private Sub PreviewSecondManagementReport() Handles rpbTX_LiabilityByTax.ClickRun
+  Private Sub RunTxLiabilityByTax() Handles rpbTX_LiabilityByTax.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New LiabilityReport(cEnum.RpIdentifier.tax1099taxliab)
     Report.RunReport()
   End Sub
 
-  Private Sub PrintPayDatesReport() Handles rpbTX_Form945.ClickLayout
+  Private Sub EditTxForm945Layout() Handles rpbTX_Form945.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New Form945Report
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub PreviewPayDatesReport() Handles rpbTX_Form945.ClickSetup
+  Private Sub SetupTxForm945() Handles rpbTX_Form945.ClickSetup
     Dim Report As New Form945Report
     Report.ShowSetup()
   End Sub
 
-  Private Sub ViewPayDatesReport() Handles rpbTX_Form945.ClickRun
+  Private Sub RunTxForm945() Handles rpbTX_Form945.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New Form945Report
     Report.BuildReport()
   End Sub
 
-  Private Sub PrintOverviewReport() Handles rpbTX_Form1096.ClickLayout
+  Private Sub EditTxForm1096Layout() Handles rpbTX_Form1096.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New Form1096Report
     Report.ShowLayoutEditor(False)
@@ -210,69 +210,69 @@ Partial Public Class Form1099Selection
     Rp.Show()
   End Sub
 
-  Private Sub PrintForm1099First() Handles rpbTX_Form1099MISC.ClickLayout
+  Private Sub EditTxForm1099MISCLayout() Handles rpbTX_Form1099MISC.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New TaxFormsReport(cEnum.RpIdentifier.Form1099Misc)
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub ConfigureForm1099First() Handles rpbTX_Form1099MISC.ClickSetup
+  Private Sub SetupTxForm1099MISC() Handles rpbTX_Form1099MISC.ClickSetup
     Dim Report As New frmRxTX_US_1099_Options(cEnum.RpIdentifier.Form1099Misc)
     Report.ShowDialog()
   End Sub
 
-  Private Sub PreviewForm1099First() Handles rpbTX_Form1099MISC.ClickRun
+  Private Sub RunTxForm1099MISC() Handles rpbTX_Form1099MISC.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New TaxFormsReport(cEnum.RpIdentifier.Form1099Misc)
     Report.ShowSelector()
   End Sub
 
-  Private Sub PrintForm1099Second() Handles rpbTX_Form1099DIV.ClickLayout
+  Private Sub EditTxForm1099DIVLayout() Handles rpbTX_Form1099DIV.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New TaxFormsReport(cEnum.RpIdentifier.Form1099Div)
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub ConfigureForm1099Second() Handles rpbTX_Form1099DIV.ClickSetup
+  Private Sub SetupTxForm1099DIV() Handles rpbTX_Form1099DIV.ClickSetup
     Dim Report As New frmRxTX_US_1099_Options(cEnum.RpIdentifier.Form1099Div)
     Report.ShowDialog()
   End Sub
 
-  Private Sub PreviewForm1099Second() Handles rpbTX_Form1099DIV.ClickRun
+  Private Sub RunTxForm1099DIV() Handles rpbTX_Form1099DIV.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New TaxFormsReport(cEnum.RpIdentifier.Form1099Div)
     Report.ShowSelector()
   End Sub
 
-  Private Sub PrintForm1099Third() Handles rpbTX_Form1099INT.ClickLayout
+  Private Sub EditTxForm1099INTLayout() Handles rpbTX_Form1099INT.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New TaxFormsReport(cEnum.RpIdentifier.Form1099Int)
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub ConfigureForm1099Third() Handles rpbTX_Form1099INT.ClickSetup
+  Private Sub SetupTxForm1099INT() Handles rpbTX_Form1099INT.ClickSetup
     Dim Report As New frmRxTX_US_1099_Options(cEnum.RpIdentifier.Form1099Int)
     Report.ShowDialog()
   End Sub
 
-  Private Sub PreviewForm1099Third() Handles rpbTX_Form1099INT.ClickRun
+  Private Sub RunTxForm1099INT() Handles rpbTX_Form1099INT.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New TaxFormsReport(cEnum.RpIdentifier.Form1099Int)
     Report.ShowSelector()
   End Sub
 
-  Private Sub PrintForm1099Fourth() Handles rpbTX_Form1099R.ClickLayout
+  Private Sub EditTxForm1099RLayout() Handles rpbTX_Form1099R.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New TaxFormsReport(cEnum.RpIdentifier.Form1099R)
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub ConfigureForm1099Fourth() Handles rpbTX_Form1099R.ClickSetup
+  Private Sub SetupTxForm1099R() Handles rpbTX_Form1099R.ClickSetup
     Dim Report As New frmRxTX_US_1099_Options(cEnum.RpIdentifier.Form1099R)
     Report.ShowDialog()
   End Sub
 
-  Private Sub PreviewForm1099Fourth() Handles rpbTX_Form1099R.ClickRun
+  Private Sub RunTxForm1099R() Handles rpbTX_Form1099R.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New TaxFormsReport(cEnum.RpIdentifier.Form1099R)
     Report.ShowSelector()
@@ -281,13 +281,13 @@ Partial Public Class Form1099Selection
 #End Region
 #Region " Other "
 
-  Private Sub PrintDirectory() Handles rpbOT_CoList.ClickLayout
+  Private Sub EditOtCoListLayout() Handles rpbOT_CoList.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New CompanyListReport
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub PreviewDirectory() Handles rpbOT_CoList.ClickRun
+  Private Sub RunOtCoList() Handles rpbOT_CoList.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New CompanyListReport
     Report.RunReport()
@@ -298,25 +298,25 @@ Partial Public Class Form1099Selection
     Setup.ShowDialog()
   End Sub
 
-  Private Sub PrintContactSetup() Handles rpbOT_CoNotes.ClickLayout
+  Private Sub EditOtCoNotesLayout() Handles rpbOT_CoNotes.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New NotesReport(cEnum.RpIdentifier.CoNotes)
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub PreviewContactSetup() Handles rpbOT_CoNotes.ClickRun
+  Private Sub RunOtCoNotes() Handles rpbOT_CoNotes.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New NotesReport(cEnum.RpIdentifier.CoNotes)
     Report.Refresh()
   End Sub
 
-  Private Sub PrintAddressSetup() Handles rpbCoAddress.ClickLayout
+  Private Sub EditCoAddressLayout() Handles rpbCoAddress.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New CompanyAddressReport
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub PreviewAddressSetup() Handles rpbCoAddress.ClickRun
+  Private Sub RunCoAddress() Handles rpbCoAddress.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New CompanyAddressReport
     Report.RunReport()
@@ -327,36 +327,36 @@ Partial Public Class Form1099Selection
     Setup.ShowDialog()
   End Sub
 
-  Private Sub PrintListSetup() Handles rpbOT_RcSetup.ClickLayout
+  Private Sub EditOtRcSetupLayout() Handles rpbOT_RcSetup.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New RecipientSetupForm()
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub PreviewListSetup() Handles rpbOT_RcSetup.ClickRun
+  Private Sub RunOtRcSetup() Handles rpbOT_RcSetup.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New RecipientSetupForm()
     Report.ShowCurrentRecipient()
   End Sub
 
-  Private Sub PrintSecondContactSetup() Handles rpbOT_RcNotes.ClickLayout
+  Private Sub EditOtRcNotesLayout() Handles rpbOT_RcNotes.ClickLayout
     AppState.Session.FormStack.Push(Me)
     Dim Report As New NotesReport(cEnum.RpIdentifier.RcNotes)
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub PreviewSecondContactSetup() Handles rpbOT_RcNotes.ClickRun
+  Private Sub RunOtRcNotes() Handles rpbOT_RcNotes.ClickRun
     AppState.Session.FormStack.Push(Me)
     Dim Report As New NotesReport(cEnum.RpIdentifier.RcNotes)
     Report.Refresh()
   End Sub
 
-  Private Sub PrintOtherList() Handles rpbOT_Abbreviations.ClickLayout
+  Private Sub EditOtAbbreviationsLayout() Handles rpbOT_Abbreviations.ClickLayout
     Dim Report As New AbbreviationReport()
     Report.ShowLayoutEditor(False)
   End Sub
 
-  Private Sub PreviewOtherList() Handles rpbOT_Abbreviations.ClickRun
+  Private Sub RunOtAbbreviations() Handles rpbOT_Abbreviations.ClickRun
     Dim Report As New AbbreviationReport()
     Report.GenerateReport()
   End Sub
