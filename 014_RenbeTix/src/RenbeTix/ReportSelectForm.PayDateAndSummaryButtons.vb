@@ -18,7 +18,7 @@ Partial Public Class ReportSelectForm
     ''' control or its event breaks the binding at compile time. Opens the layout editor for
     ''' PayDateListReport.
     ''' </summary>
-    Private Sub OpenLedger() Handles rpbPD_PayDates.ClickLayout
+    Private Sub EditPdPayDatesLayout() Handles rpbPD_PayDates.ClickLayout
         ' Every Layout and Run handler pushes this form onto the session form stack before the
         ' report object is created. The form is therefore already on the stack while the report's
         ' constructor and editor or run method execute.
@@ -30,43 +30,43 @@ Partial Public Class ReportSelectForm
         rp.ShowLayoutEditor(False)
     End Sub
 
-    Private Sub PreviewLedger() Handles rpbPD_PayDates.ClickRun
+    Private Sub RunPdPayDates() Handles rpbPD_PayDates.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayDateListReport
         rp.RunReport()
     End Sub
 
-    Private Sub OpenJournal() Handles rpbPD_Totals.ClickLayout
+    Private Sub EditPdTotalsLayout() Handles rpbPD_Totals.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollTotalsReport
         rp.ShowLayoutEditor(False)
     End Sub
 
-    Private Sub PreviewJournal() Handles rpbPD_Totals.ClickRun
+    Private Sub RunPdTotals() Handles rpbPD_Totals.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollTotalsReport
         rp.RunReport()
     End Sub
 
-    Private Sub OpenStatement() Handles rpbPD_Deposit.ClickLayout
+    Private Sub EditPdDepositLayout() Handles rpbPD_Deposit.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.DepositRequirementReport
         rp.ShowLayoutEditor(False)
     End Sub
 
-    Private Sub PreviewStatement() Handles rpbPD_Deposit.ClickRun
+    Private Sub RunPdDeposit() Handles rpbPD_Deposit.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.DepositRequirementReport
         rp.RunReport()
     End Sub
 
-    Private Sub OpenChecks() Handles rpbPD_GeneralLedger.ClickLayout
+    Private Sub EditPdGeneralLedgerLayout() Handles rpbPD_GeneralLedger.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.GeneralLedgerReport
         rp.ShowLayoutEditor(False)
     End Sub
 
-    Private Sub ShowExportSetupFive() Handles rpbPD_GeneralLedger.ClickSetup
+    Private Sub SetupPdGeneralLedger() Handles rpbPD_GeneralLedger.ClickSetup
         ' The export setup dialog is keyed by ExIdentifier, not RpIdentifier. Its result is not
         ' checked, no caption is refreshed, and nothing is pushed onto the form stack before it
         ' opens.
@@ -75,19 +75,19 @@ Partial Public Class ReportSelectForm
         f.Dispose()
     End Sub
 
-    Private Sub PreviewChecks() Handles rpbPD_GeneralLedger.ClickRun
+    Private Sub RunPdGeneralLedger() Handles rpbPD_GeneralLedger.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.GeneralLedgerReport
         rp.RunReport()
     End Sub
 
-    Private Sub OpenDeposits() Handles rpbPD_GeneralLedger_Dept.ClickLayout
+    Private Sub EditPdGeneralLedgerDeptLayout() Handles rpbPD_GeneralLedger_Dept.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.GeneralLedgerReport2
         rp.ShowLayoutEditor(False)
     End Sub
 
-    Private Sub ShowExportSetupSix() Handles rpbPD_GeneralLedger_Dept.ClickSetup
+    Private Sub SetupPdGeneralLedgerDept() Handles rpbPD_GeneralLedger_Dept.ClickSetup
         ' This is the same export setup form, keyed by GeneralLedger_Dept. The layout and run
         ' handlers for this button use GeneralLedgerReport2.
         Dim f As New frmExSetup(ExIdentifier.GeneralLedger_Dept)
@@ -95,13 +95,13 @@ Partial Public Class ReportSelectForm
         f.Dispose()
     End Sub
 
-    Private Sub PreviewDeposits() Handles rpbPD_GeneralLedger_Dept.ClickRun
+    Private Sub RunPdGeneralLedgerDept() Handles rpbPD_GeneralLedger_Dept.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.GeneralLedgerReport2
         rp.RunReport()
     End Sub
 
-    Private Sub OpenPdSummary() Handles rpbPD_Summary.ClickLayout
+    Private Sub EditPdSummaryLayout() Handles rpbPD_Summary.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         ' PayrollReport2 serves several buttons, and the RpIdentifier given to its constructor
         ' alone decides which report it is. Layout, Setup, Run and both captions for one button
@@ -133,7 +133,7 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewPdSummary() Handles rpbPD_Summary.ClickRun
+    Private Sub RunPdSummary() Handles rpbPD_Summary.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.PayrollDeductions_Summary)
         ' PayrollReport2 is started through ConfirmAndRun, not RunReport. Each report class on
@@ -142,7 +142,7 @@ Partial Public Class ReportSelectForm
         rp.ConfirmAndRun()
     End Sub
 
-    Private Sub OpenContacts() Handles rpbPD_Details.ClickLayout
+    Private Sub EditPdDetailsLayout() Handles rpbPD_Details.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         ' Opens the layout editor for PayrollDetailsReport. The Run handler for this button uses
         ' the same class.
@@ -157,26 +157,26 @@ Partial Public Class ReportSelectForm
         f.ShowDialog()
     End Sub
 
-    Private Sub PreviewContacts() Handles rpbPD_Details.ClickRun
+    Private Sub RunPdDetails() Handles rpbPD_Details.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollDetailsReport
         ' PayrollDetailsReport is started with Run, not RunReport.
         rp.Run()
     End Sub
 
-    Private Sub OpenPayroll() Handles rpbPD_Records.ClickLayout
+    Private Sub EditPdRecordsLayout() Handles rpbPD_Records.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollRecordsReport
         rp.ShowLayoutEditor(False)
     End Sub
 
-    Private Sub PreviewPayroll() Handles rpbPD_Records.ClickRun
+    Private Sub RunPdRecords() Handles rpbPD_Records.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollRecordsReport
         rp.RunReport()
     End Sub
 
-    Private Sub OpenReconcile() Handles rpbPD_CheckRegister.ClickLayout
+    Private Sub EditPdCheckRegisterLayout() Handles rpbPD_CheckRegister.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         ' Opens the layout editor for RegisterReport, the class the Run handler uses when the
         ' reconcile flow is off.
@@ -213,7 +213,7 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub OpenRoster() Handles rpbPD_Overview.ClickLayout
+    Private Sub EditPdOverviewLayout() Handles rpbPD_Overview.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         ' PayDateOverviewReport serves Layout and Run here. Its setup goes through the shared
         ' summary setup form under PayrollDeductions_Overview.
@@ -233,7 +233,7 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewRoster() Handles rpbPD_Overview.ClickRun
+    Private Sub RunPdOverview() Handles rpbPD_Overview.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayDateOverviewReport
         rp.RunReport()
@@ -247,7 +247,7 @@ Partial Public Class ReportSelectForm
     ''' Summary reports all run through PayrollReport2, told apart only by the RpIdentifier passed
     ''' in.
     ''' </summary>
-    Private Sub OpenSmOverview() Handles rpbSM_Overview.ClickLayout
+    Private Sub EditSmOverviewLayout() Handles rpbSM_Overview.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_Overview)
         rp.ShowLayoutEditor(False)
@@ -262,13 +262,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewSmOverview() Handles rpbSM_Overview.ClickRun
+    Private Sub RunSmOverview() Handles rpbSM_Overview.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_Overview)
         rp.ConfirmAndRun()
     End Sub
 
-    Private Sub OpenSmIncome() Handles rpbSM_Income.ClickLayout
+    Private Sub EditSmIncomeLayout() Handles rpbSM_Income.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_Income)
         rp.ShowLayoutEditor(False)
@@ -283,13 +283,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewSmIncome() Handles rpbSM_Income.ClickRun
+    Private Sub RunSmIncome() Handles rpbSM_Income.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_Income)
         rp.ConfirmAndRun()
     End Sub
 
-    Private Sub OpenSmTaxDed() Handles rpbSM_TaxDed.ClickLayout
+    Private Sub EditSmTaxDedLayout() Handles rpbSM_TaxDed.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_TaxDed)
         rp.ShowLayoutEditor(False)
@@ -304,7 +304,7 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewSmTaxDed() Handles rpbSM_TaxDed.ClickRun
+    Private Sub RunSmTaxDed() Handles rpbSM_TaxDed.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_TaxDed)
         rp.ConfirmAndRun()
@@ -314,7 +314,7 @@ Partial Public Class ReportSelectForm
     ''' Summary_User0 to Summary_User5 differ only in control, menu item and identifier. A new slot
     ''' needs all three handlers plus its own button and menu caption pair.
     ''' </summary>
-    Private Sub OpenSmUser0() Handles rpbSM_User0.ClickLayout
+    Private Sub EditSmUser0Layout() Handles rpbSM_User0.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User0)
         rp.ShowLayoutEditor(False)
@@ -329,13 +329,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewSmUser0() Handles rpbSM_User0.ClickRun
+    Private Sub RunSmUser0() Handles rpbSM_User0.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User0)
         rp.ConfirmAndRun()
     End Sub
 
-    Private Sub OpenSmUser1() Handles rpbSM_User1.ClickLayout
+    Private Sub EditSmUser1Layout() Handles rpbSM_User1.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User1)
         rp.ShowLayoutEditor(False)
@@ -350,13 +350,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewSmUser1() Handles rpbSM_User1.ClickRun
+    Private Sub RunSmUser1() Handles rpbSM_User1.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User1)
         rp.ConfirmAndRun()
     End Sub
 
-    Private Sub OpenSmUser2() Handles rpbSM_User2.ClickLayout
+    Private Sub EditSmUser2Layout() Handles rpbSM_User2.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User2)
         rp.ShowLayoutEditor(False)
@@ -371,13 +371,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewSmUser2() Handles rpbSM_User2.ClickRun
+    Private Sub RunSmUser2() Handles rpbSM_User2.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User2)
         rp.ConfirmAndRun()
     End Sub
 
-    Private Sub OpenSmUser3() Handles rpbSM_User3.ClickLayout
+    Private Sub EditSmUser3Layout() Handles rpbSM_User3.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User3)
         rp.ShowLayoutEditor(False)
@@ -392,13 +392,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewSmUser3() Handles rpbSM_User3.ClickRun
+    Private Sub RunSmUser3() Handles rpbSM_User3.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User3)
         rp.ConfirmAndRun()
     End Sub
 
-    Private Sub OpenSmUser4() Handles rpbSM_User4.ClickLayout
+    Private Sub EditSmUser4Layout() Handles rpbSM_User4.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User4)
         rp.ShowLayoutEditor(False)
@@ -413,13 +413,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewSmUser4() Handles rpbSM_User4.ClickRun
+    Private Sub RunSmUser4() Handles rpbSM_User4.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User4)
         rp.ConfirmAndRun()
     End Sub
 
-    Private Sub OpenSmUser5() Handles rpbSM_User5.ClickLayout
+    Private Sub EditSmUser5Layout() Handles rpbSM_User5.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User5)
         rp.ShowLayoutEditor(False)
@@ -434,7 +434,7 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewSmUser5() Handles rpbSM_User5.ClickRun
+    Private Sub RunSmUser5() Handles rpbSM_User5.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReport2(RpIdentifier.Summary_User5)
         rp.ConfirmAndRun()
@@ -444,7 +444,7 @@ Partial Public Class ReportSelectForm
 
 #Region "SUMMARY BY EMPLOYEE"
 
-    Private Sub OpenByEmployee0() Handles rpbSM_ByEmployee0.ClickLayout
+    Private Sub EditSmByEmployee0Layout() Handles rpbSM_ByEmployee0.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         ' The by-employee reports use PayrollReportForm but share frmRxSM_Summary_Setup with the
         ' summary group. The NonYTD and YTD variants differ only by identifier.
@@ -461,14 +461,14 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewByEmployee0() Handles rpbSM_ByEmployee0.ClickRun
+    Private Sub RunSmByEmployee0() Handles rpbSM_ByEmployee0.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReportForm(RpIdentifier.SummaryByEmployee_NonYTD)
         ' PayrollReportForm is started with Accept rather than a run method.
         rp.Accept()
     End Sub
 
-    Private Sub OpenByEmployee1() Handles rpbSM_ByEmployee1.ClickLayout
+    Private Sub EditSmByEmployee1Layout() Handles rpbSM_ByEmployee1.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReportForm(RpIdentifier.SummaryByEmployee_YTD)
         rp.ShowLayoutEditor(False)
@@ -485,7 +485,7 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewByEmployee1() Handles rpbSM_ByEmployee1.ClickRun
+    Private Sub RunSmByEmployee1() Handles rpbSM_ByEmployee1.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.PayrollReportForm(RpIdentifier.SummaryByEmployee_YTD)
         rp.Accept()
@@ -495,7 +495,7 @@ Partial Public Class ReportSelectForm
 
 #Region "COMBINED REPORTING"
 
-    Private Sub OpenCmOverview() Handles rpbCM_Overview.ClickLayout
+    Private Sub EditCmOverviewLayout() Handles rpbCM_Overview.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         ' Combined reports use ReportForm and their own setup form, frmRxCM_Combined_Setup.
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_Overview)
@@ -513,13 +513,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewCmOverview() Handles rpbCM_Overview.ClickRun
+    Private Sub RunCmOverview() Handles rpbCM_Overview.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_Overview)
         rp.RunReport()
     End Sub
 
-    Private Sub OpenCmIncome() Handles rpbCM_Income.ClickLayout
+    Private Sub EditCmIncomeLayout() Handles rpbCM_Income.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_Income)
         rp.ShowLayoutEditor(False)
@@ -535,13 +535,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewCmIncome() Handles rpbCM_Income.ClickRun
+    Private Sub RunCmIncome() Handles rpbCM_Income.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_Income)
         rp.RunReport()
     End Sub
 
-    Private Sub OpenCmTaxDed() Handles rpbCM_TaxDed.ClickLayout
+    Private Sub EditCmTaxDedLayout() Handles rpbCM_TaxDed.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_TaxDed)
         rp.ShowLayoutEditor(False)
@@ -556,7 +556,7 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewCmTaxDed() Handles rpbCM_TaxDed.ClickRun
+    Private Sub RunCmTaxDed() Handles rpbCM_TaxDed.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_TaxDed)
         rp.RunReport()
@@ -566,7 +566,7 @@ Partial Public Class ReportSelectForm
     ''' Combined_User0 to Combined_User5 differ only in control, menu item and identifier, and each
     ''' keeps the "..." suffix on its captions.
     ''' </summary>
-    Private Sub OpenCmUser0() Handles rpbCM_User0.ClickLayout
+    Private Sub EditCmUser0Layout() Handles rpbCM_User0.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User0)
         rp.ShowLayoutEditor(False)
@@ -581,13 +581,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewCmUser0() Handles rpbCM_User0.ClickRun
+    Private Sub RunCmUser0() Handles rpbCM_User0.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User0)
         rp.RunReport()
     End Sub
 
-    Private Sub OpenCmUser1() Handles rpbCM_User1.ClickLayout
+    Private Sub EditCmUser1Layout() Handles rpbCM_User1.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User1)
         rp.ShowLayoutEditor(False)
@@ -602,13 +602,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewCmUser1() Handles rpbCM_User1.ClickRun
+    Private Sub RunCmUser1() Handles rpbCM_User1.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User1)
         rp.RunReport()
     End Sub
 
-    Private Sub OpenCmUser2() Handles rpbCM_User2.ClickLayout
+    Private Sub EditCmUser2Layout() Handles rpbCM_User2.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User2)
         rp.ShowLayoutEditor(False)
@@ -623,13 +623,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewCmUser2() Handles rpbCM_User2.ClickRun
+    Private Sub RunCmUser2() Handles rpbCM_User2.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User2)
         rp.RunReport()
     End Sub
 
-    Private Sub OpenCmUser3() Handles rpbCM_User3.ClickLayout
+    Private Sub EditCmUser3Layout() Handles rpbCM_User3.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User3)
         rp.ShowLayoutEditor(False)
@@ -644,13 +644,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewCmUser3() Handles rpbCM_User3.ClickRun
+    Private Sub RunCmUser3() Handles rpbCM_User3.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User3)
         rp.RunReport()
     End Sub
 
-    Private Sub OpenCmUser4() Handles rpbCM_User4.ClickLayout
+    Private Sub EditCmUser4Layout() Handles rpbCM_User4.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User4)
         rp.ShowLayoutEditor(False)
@@ -665,13 +665,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewCmUser4() Handles rpbCM_User4.ClickRun
+    Private Sub RunCmUser4() Handles rpbCM_User4.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User4)
         rp.RunReport()
     End Sub
 
-    Private Sub OpenCmUser5() Handles rpbCM_User5.ClickLayout
+    Private Sub EditCmUser5Layout() Handles rpbCM_User5.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User5)
         rp.ShowLayoutEditor(False)
@@ -686,7 +686,7 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewCmUser5() Handles rpbCM_User5.ClickRun
+    Private Sub RunCmUser5() Handles rpbCM_User5.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.ReportForm(RpIdentifier.Combined_User5)
         rp.RunReport()
@@ -696,7 +696,7 @@ Partial Public Class ReportSelectForm
 
 #Region "MANAGEMENT REPORTING"
 
-    Private Sub OpenMnAddressList() Handles rpbMN_AddressList.ClickLayout
+    Private Sub EditMnAddressListLayout() Handles rpbMN_AddressList.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         ' The address, birthday and last-raise lists share EmployeeRosterReport and
         ' frmRxMN_Management_Setup and are told apart only by identifier.
@@ -715,13 +715,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewMnAddressList() Handles rpbMN_AddressList.ClickRun
+    Private Sub RunMnAddressList() Handles rpbMN_AddressList.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.EmployeeRosterReport(RpIdentifier.Management_AddressList)
         rp.RunReport()
     End Sub
 
-    Private Sub OpenMnBirthdayList() Handles rpbMN_BirthdayList.ClickLayout
+    Private Sub EditMnBirthdayListLayout() Handles rpbMN_BirthdayList.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.EmployeeRosterReport(RpIdentifier.Management_BirthdayList)
         rp.ShowLayoutEditor(False)
@@ -736,13 +736,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewMnBirthdayList() Handles rpbMN_BirthdayList.ClickRun
+    Private Sub RunMnBirthdayList() Handles rpbMN_BirthdayList.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.EmployeeRosterReport(RpIdentifier.Management_BirthdayList)
         rp.RunReport()
     End Sub
 
-    Private Sub OpenMnLastRaise() Handles rpbMN_LastRaise.ClickLayout
+    Private Sub EditMnLastRaiseLayout() Handles rpbMN_LastRaise.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.EmployeeRosterReport(RpIdentifier.Management_LastRaise)
         rp.ShowLayoutEditor(False)
@@ -757,13 +757,13 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub PreviewMnLastRaise() Handles rpbMN_LastRaise.ClickRun
+    Private Sub RunMnLastRaise() Handles rpbMN_LastRaise.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.EmployeeRosterReport(RpIdentifier.Management_LastRaise)
         rp.RunReport()
     End Sub
 
-    Private Sub OpenEducation() Handles rpbMN_Education.ClickLayout
+    Private Sub EditMnEducationLayout() Handles rpbMN_Education.ClickLayout
         Reports.AppState.Session.FormStack.Push(Me)
         ' EducationTrainingReport takes no identifier, unlike the other management reports.
         Dim rp As New Reports.EducationTrainingReport
@@ -777,7 +777,7 @@ Partial Public Class ReportSelectForm
         f.ShowDialog()
     End Sub
 
-    Private Sub PreviewEducation() Handles rpbMN_Education.ClickRun
+    Private Sub RunMnEducation() Handles rpbMN_Education.ClickRun
         Reports.AppState.Session.FormStack.Push(Me)
         Dim rp As New Reports.EducationTrainingReport
         ' EducationTrainingReport is started with Run, not RunReport.

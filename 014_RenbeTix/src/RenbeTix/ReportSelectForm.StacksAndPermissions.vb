@@ -14,7 +14,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbDN_LiabilityByDed_RunClick "
 
-	Private Sub RunReport1804() Handles rpbDN_LiabilityByDed.ClickRun
+	Private Sub RunDnLiabilityByDed() Handles rpbDN_LiabilityByDed.ClickRun
 
 		' A new report object is built on every click, so no state is carried over from an earlier
 		' run.
@@ -29,7 +29,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbDN_Retirement_LayoutClick "
 
-	Private Sub RunSoReport() Handles rpbDN_Retirement.ClickLayout
+	Private Sub EditDnRetirementLayout() Handles rpbDN_Retirement.ClickLayout
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -60,7 +60,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbDN_Retirement_RunClick "
 
-	Private Sub PrintSoReport() Handles rpbDN_Retirement.ClickRun
+	Private Sub RunDnRetirement() Handles rpbDN_Retirement.ClickRun
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -73,7 +73,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbCoList_LayoutClick "
 
-	Private Sub RunNlReport() Handles rpbCoList.ClickLayout
+	Private Sub EditCoListLayout() Handles rpbCoList.ClickLayout
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -86,7 +86,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbCoList_RunClick "
 
-	Private Sub PrintNlReport() Handles rpbCoList.ClickRun
+	Private Sub RunCoList() Handles rpbCoList.ClickRun
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -111,7 +111,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbCoNotes_LayoutClick "
 
-	Private Sub RunNpReport1902() Handles rpbCoNotes.ClickLayout
+	Private Sub EditCoNotesLayout() Handles rpbCoNotes.ClickLayout
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -124,7 +124,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbCoNotes_RunClick "
 
-	Private Sub PrintNpReport1902() Handles rpbCoNotes.ClickRun
+	Private Sub RunCoNotes() Handles rpbCoNotes.ClickRun
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -137,7 +137,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbCoAddress_LayoutClick "
 
-	Private Sub RunNkReport() Handles rpbCoAddress.ClickLayout
+	Private Sub EditCoAddressLayout() Handles rpbCoAddress.ClickLayout
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -150,7 +150,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbCoAddress_RunClick "
 
-	Private Sub PrintNkReport() Handles rpbCoAddress.ClickRun
+	Private Sub RunCoAddress() Handles rpbCoAddress.ClickRun
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -175,7 +175,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbEmSetup_LayoutClick "
 
-	Private Sub RunNnReport() Handles rpbEmSetup.ClickLayout
+	Private Sub EditEmSetupLayout() Handles rpbEmSetup.ClickLayout
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -188,7 +188,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbEmSetup_RunClick "
 
-	Private Sub PrintNnReport() Handles rpbEmSetup.ClickRun
+	Private Sub RunEmSetup() Handles rpbEmSetup.ClickRun
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -201,7 +201,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbEmNotes_LayoutClick "
 
-	Private Sub RunNpReport1911() Handles rpbEmNotes.ClickLayout
+	Private Sub EditEmNotesLayout() Handles rpbEmNotes.ClickLayout
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -214,7 +214,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbEmNotes_RunClick "
 
-	Private Sub PrintNpReport1911() Handles rpbEmNotes.ClickRun
+	Private Sub RunEmNotes() Handles rpbEmNotes.ClickRun
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -227,7 +227,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbAbbreviations_LayoutClick "
 
-	Private Sub RunNjReport() Handles rpbAbbreviations.ClickLayout
+	Private Sub EditAbbreviationsLayout() Handles rpbAbbreviations.ClickLayout
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -240,7 +240,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbAbbreviations_RunClick "
 
-	Private Sub PrintNjReport() Handles rpbAbbreviations.ClickRun
+	Private Sub RunAbbreviations() Handles rpbAbbreviations.ClickRun
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -253,7 +253,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbRmBilling_LayoutClick "
 
-    Private Sub RunOgReport() Handles rpbRmBilling.ClickLayout
+    Private Sub EditRmBillingLayout() Handles rpbRmBilling.ClickLayout
 
         ' The session is initialised and checked before anything is pushed or opened. With no
         ' valid user the click does nothing.
@@ -275,7 +275,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbRmBilling_RunClick "
 
-    Private Sub PrintOgReport() Handles rpbRmBilling.ClickRun
+    Private Sub RunRmBilling() Handles rpbRmBilling.ClickRun
 
         ' Same session check as the billing layout; the report runs only for a valid user.
         AppSession.Init()
@@ -296,7 +296,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbCoSetup_LayoutClick "
 
-	Private Sub RunNmReport() Handles rpbCoSetup.ClickLayout
+	Private Sub EditCoSetupLayout() Handles rpbCoSetup.ClickLayout
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -309,7 +309,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbCoSetup_RunClick "
 
-	Private Sub PrintNmReport() Handles rpbCoSetup.ClickRun
+	Private Sub RunCoSetup() Handles rpbCoSetup.ClickRun
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -322,7 +322,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbInvoicing_LayoutClick "
 
-	Private Sub RunNoReport() Handles rpbInvoicing.ClickLayout
+	Private Sub EditInvoicingLayout() Handles rpbInvoicing.ClickLayout
 
 		AppState.Session.FormStack.Push(Me)
 
@@ -335,7 +335,7 @@ Partial Public Class ReportSelectForm : Inherits System.Windows.Forms.Form
 
 #Region " Event:rpbInvoicing_RunClick "
 
-	Private Sub PrintNoReport() Handles rpbInvoicing.ClickRun
+	Private Sub RunInvoicing() Handles rpbInvoicing.ClickRun
 
 		AppState.Session.FormStack.Push(Me)
 

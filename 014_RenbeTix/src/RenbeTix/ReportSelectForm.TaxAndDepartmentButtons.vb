@@ -13,7 +13,7 @@ Partial Public Class ReportSelectForm
     ''' Each click builds a new report object, so nothing from an earlier click on this screen
     ''' carries over to the next report.
     ''' </summary>
-    Private Sub OpenNewHireReport() Handles rpbMN_NewHire.ClickLayout
+    Private Sub EditMnNewHireLayout() Handles rpbMN_NewHire.ClickLayout
         ' This screen is pushed onto the session form stack before the report or its editor is
         ' opened.
         AppState.Session.FormStack.Push(Me)
@@ -37,12 +37,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunNewHireQuick() Handles rpbMN_NewHire.ClickRun
+    Private Sub RunMnNewHire() Handles rpbMN_NewHire.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_NewHire)).RunReport
     End Sub
 
-    Private Sub OpenTerminatedReport() Handles rpbMN_Terminated.ClickLayout
+    Private Sub EditMnTerminatedLayout() Handles rpbMN_Terminated.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_Terminated)).ShowLayoutEditor(False)
     End Sub
@@ -56,12 +56,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunTerminatedQuick() Handles rpbMN_Terminated.ClickRun
+    Private Sub RunMnTerminated() Handles rpbMN_Terminated.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_Terminated)).RunReport
     End Sub
 
-    Private Sub OpenUser0Report() Handles rpbMN_User0.ClickLayout
+    Private Sub EditMnUser0Layout() Handles rpbMN_User0.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User0)).ShowLayoutEditor(False)
     End Sub
@@ -75,12 +75,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunUser0Quick() Handles rpbMN_User0.ClickRun
+    Private Sub RunMnUser0() Handles rpbMN_User0.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User0)).RunReport
     End Sub
 
-    Private Sub OpenUser1Report() Handles rpbMN_User1.ClickLayout
+    Private Sub EditMnUser1Layout() Handles rpbMN_User1.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User1)).ShowLayoutEditor(False)
     End Sub
@@ -94,12 +94,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunUser1Quick() Handles rpbMN_User1.ClickRun
+    Private Sub RunMnUser1() Handles rpbMN_User1.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User1)).RunReport
     End Sub
 
-    Private Sub OpenUser2Report() Handles rpbMN_User2.ClickLayout
+    Private Sub EditMnUser2Layout() Handles rpbMN_User2.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User2)).ShowLayoutEditor(False)
     End Sub
@@ -113,12 +113,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunUser2Quick() Handles rpbMN_User2.ClickRun
+    Private Sub RunMnUser2() Handles rpbMN_User2.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User2)).RunReport
     End Sub
 
-    Private Sub OpenUser3Report() Handles rpbMN_User3.ClickLayout
+    Private Sub EditMnUser3Layout() Handles rpbMN_User3.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User3)).ShowLayoutEditor(False)
     End Sub
@@ -132,12 +132,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunUser3Quick() Handles rpbMN_User3.ClickRun
+    Private Sub RunMnUser3() Handles rpbMN_User3.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User3)).RunReport
     End Sub
 
-    Private Sub OpenUser4Report() Handles rpbMN_User4.ClickLayout
+    Private Sub EditMnUser4Layout() Handles rpbMN_User4.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User4)).ShowLayoutEditor(False)
     End Sub
@@ -151,12 +151,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunUser4Quick() Handles rpbMN_User4.ClickRun
+    Private Sub RunMnUser4() Handles rpbMN_User4.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User4)).RunReport
     End Sub
 
-    Private Sub OpenUser5Report() Handles rpbMN_User5.ClickLayout
+    Private Sub EditMnUser5Layout() Handles rpbMN_User5.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User5)).ShowLayoutEditor(False)
     End Sub
@@ -170,7 +170,7 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunUser5Quick() Handles rpbMN_User5.ClickRun
+    Private Sub RunMnUser5() Handles rpbMN_User5.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New EmployeeRosterReport(RpIdentifier.MN_User5)).RunReport
     End Sub
@@ -192,7 +192,7 @@ Partial Public Class ReportSelectForm
         DispForm.Show()
     End Sub
 
-    Private Sub OpenBalancesReport() Handles rpbLV_Balances.ClickLayout
+    Private Sub EditLvBalancesLayout() Handles rpbLV_Balances.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New LeaveBalancesReport).ShowLayoutEditor(False)
     End Sub
@@ -208,12 +208,12 @@ Partial Public Class ReportSelectForm
         SetupForm.ShowDialog()
     End Sub
 
-    Private Sub RunBalancesDirect() Handles rpbLV_Balances.ClickRun
+    Private Sub RunLvBalances() Handles rpbLV_Balances.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New LeaveBalancesReport).RunReport
     End Sub
 
-    Private Sub OpenDetailsReport() Handles rpbLV_Details.ClickLayout
+    Private Sub EditLvDetailsLayout() Handles rpbLV_Details.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New LeaveDetailsReport).ShowLayoutEditor(False)
     End Sub
@@ -225,7 +225,7 @@ Partial Public Class ReportSelectForm
         SetupForm.ShowDialog()
     End Sub
 
-    Private Sub RunDetailsQuick() Handles rpbLV_Details.ClickRun
+    Private Sub RunLvDetails() Handles rpbLV_Details.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New LeaveDetailsReport).RefreshReport
     End Sub
@@ -234,17 +234,17 @@ Partial Public Class ReportSelectForm
 
 #Region " Time Management "
 
-    Private Sub OpenTaxSummaryReport() Handles rpbTM_Dates.ClickLayout
+    Private Sub EditTmDatesLayout() Handles rpbTM_Dates.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New TimesheetDateListReport).ShowLayoutEditor(False)
     End Sub
 
-    Private Sub RunTaxSummaryQuick() Handles rpbTM_Dates.ClickRun
+    Private Sub RunTmDates() Handles rpbTM_Dates.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New TimesheetDateListReport).Generate
     End Sub
 
-    Private Sub OpenTaxDetailReport() Handles rpbTM_DailyDetail.ClickLayout
+    Private Sub EditTmDailyDetailLayout() Handles rpbTM_DailyDetail.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New TimesheetDailyReport).ShowLayoutEditor(False)
     End Sub
@@ -253,7 +253,7 @@ Partial Public Class ReportSelectForm
     ''' ShowDialog(Me) makes this screen the owner, which keeps the dialog above it until the dialog
     ''' is closed.
     ''' </summary>
-    Private Sub ShowTaxOptionsOne() Handles rpbTM_DailyDetail.ClickSetup
+    Private Sub SetupTmDailyDetail() Handles rpbTM_DailyDetail.ClickSetup
         AppState.FormStack.Push(Me)
         ' DetailSetupForm takes the report identifier, so one form class sets up both the daily
         ' detail and the employee detail reports.
@@ -261,44 +261,44 @@ Partial Public Class ReportSelectForm
         SetupForm.ShowDialog(Me)
     End Sub
 
-    Private Sub RunTaxDetailQuick() Handles rpbTM_DailyDetail.ClickRun
+    Private Sub RunTmDailyDetail() Handles rpbTM_DailyDetail.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New TimesheetDailyReport).Run
     End Sub
 
-    Private Sub OpenTaxSupplementReport() Handles rpbTM_EmployeeDetail.ClickLayout
+    Private Sub EditTmEmployeeDetailLayout() Handles rpbTM_EmployeeDetail.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New TimesheetDetailReport).ShowLayoutEditor(False)
     End Sub
 
-    Private Sub ShowTaxOptionsTwo() Handles rpbTM_EmployeeDetail.ClickSetup
+    Private Sub SetupTmEmployeeDetail() Handles rpbTM_EmployeeDetail.ClickSetup
         AppState.FormStack.Push(Me)
         Dim SetupForm As DetailSetupForm = New DetailSetupForm(RpIdentifier.TK_EmployeeDetail)
         SetupForm.ShowDialog(Me)
     End Sub
 
-    Private Sub RunTaxSupplementQuick() Handles rpbTM_EmployeeDetail.ClickRun
+    Private Sub RunTmEmployeeDetail() Handles rpbTM_EmployeeDetail.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New TimesheetDetailReport).RunReport
     End Sub
 
-    Private Sub OpenTaxWithholdingReport() Handles rpbTM_Summary.ClickLayout
+    Private Sub EditTmSummaryLayout() Handles rpbTM_Summary.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New TimesheetSummaryReport).ShowLayoutEditor(False)
     End Sub
 
-    Private Sub ConfigureTaxSummary() Handles rpbTM_Summary.ClickSetup
+    Private Sub SetupTmSummary() Handles rpbTM_Summary.ClickSetup
         AppState.FormStack.Push(Me)
         Dim SetupForm As frmRxTM_Summary_Setup = New frmRxTM_Summary_Setup
         SetupForm.ShowDialog(Me)
     End Sub
 
-    Private Sub RunTaxWithholdingQuick() Handles rpbTM_Summary.ClickRun
+    Private Sub RunTmSummary() Handles rpbTM_Summary.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New TimesheetSummaryReport).Execute
     End Sub
 
-    Private Sub OpenTaxFilingReport() Handles rpbTM_CertifiedPayroll.ClickLayout
+    Private Sub EditTmCertifiedPayrollLayout() Handles rpbTM_CertifiedPayroll.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New CertifiedPayrollReport).ShowLayoutEditor(False)
     End Sub
@@ -325,7 +325,7 @@ Partial Public Class ReportSelectForm
     ''' PayrollReport takes the identifier, so one class serves every department, job-code, user and
     ''' supplemental slot. The identifier alone decides which report is laid out or run.
     ''' </summary>
-    Private Sub OpenDepartmentReport() Handles rpbDP_DepartmentOverview.ClickLayout
+    Private Sub EditDpDepartmentOverviewLayout() Handles rpbDP_DepartmentOverview.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_Department)).ShowLayoutEditor(False)
     End Sub
@@ -343,12 +343,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunDepartmentQuick() Handles rpbDP_DepartmentOverview.ClickRun
+    Private Sub RunDpDepartmentOverview() Handles rpbDP_DepartmentOverview.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_Department)).RunReport()
     End Sub
 
-    Private Sub OpenJobCodeReport() Handles rpbDP_JobCodeOverview.ClickLayout
+    Private Sub EditDpJobCodeOverviewLayout() Handles rpbDP_JobCodeOverview.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_JobCode)).ShowLayoutEditor(False)
     End Sub
@@ -362,12 +362,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunJobCodeQuick() Handles rpbDP_JobCodeOverview.ClickRun
+    Private Sub RunDpJobCodeOverview() Handles rpbDP_JobCodeOverview.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_JobCode)).RunReport()
     End Sub
 
-    Private Sub OpenDepartmentUser0Report() Handles rpbDP_User0.ClickLayout
+    Private Sub EditDpUser0Layout() Handles rpbDP_User0.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User0)).ShowLayoutEditor(False)
     End Sub
@@ -381,12 +381,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunDepartmentUser0Quick() Handles rpbDP_User0.ClickRun
+    Private Sub RunDpUser0() Handles rpbDP_User0.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User0)).RunReport()
     End Sub
 
-    Private Sub OpenDepartmentUser1Report() Handles rpbDP_User1.ClickLayout
+    Private Sub EditDpUser1Layout() Handles rpbDP_User1.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User1)).ShowLayoutEditor(False)
     End Sub
@@ -400,12 +400,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunDepartmentUser1Quick() Handles rpbDP_User1.ClickRun
+    Private Sub RunDpUser1() Handles rpbDP_User1.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User1)).RunReport()
     End Sub
 
-    Private Sub OpenDepartmentUser2Report() Handles rpbDP_User2.ClickLayout
+    Private Sub EditDpUser2Layout() Handles rpbDP_User2.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User2)).ShowLayoutEditor(False)
     End Sub
@@ -419,12 +419,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunDepartmentUser2Quick() Handles rpbDP_User2.ClickRun
+    Private Sub RunDpUser2() Handles rpbDP_User2.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User2)).RunReport()
     End Sub
 
-    Private Sub OpenDepartmentUser3Report() Handles rpbDP_User3.ClickLayout
+    Private Sub EditDpUser3Layout() Handles rpbDP_User3.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User3)).ShowLayoutEditor(False)
     End Sub
@@ -438,12 +438,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunDepartmentUser3Quick() Handles rpbDP_User3.ClickRun
+    Private Sub RunDpUser3() Handles rpbDP_User3.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User3)).RunReport()
     End Sub
 
-    Private Sub OpenDepartmentUser4Report() Handles rpbDP_User4.ClickLayout
+    Private Sub EditDpUser4Layout() Handles rpbDP_User4.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User4)).ShowLayoutEditor(False)
     End Sub
@@ -457,12 +457,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunDepartmentUser4Quick() Handles rpbDP_User4.ClickRun
+    Private Sub RunDpUser4() Handles rpbDP_User4.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User4)).RunReport()
     End Sub
 
-    Private Sub OpenDepartmentUser5Report() Handles rpbDP_User5.ClickLayout
+    Private Sub EditDpUser5Layout() Handles rpbDP_User5.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User5)).ShowLayoutEditor(False)
     End Sub
@@ -476,12 +476,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunDepartmentUser5Quick() Handles rpbDP_User5.ClickRun
+    Private Sub RunDpUser5() Handles rpbDP_User5.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_User5)).RunReport()
     End Sub
 
-    Private Sub OpenDepartmentSupp0Report() Handles rpbDP_Supplemental0.ClickLayout
+    Private Sub EditDpSupplemental0Layout() Handles rpbDP_Supplemental0.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_Supp0)).ShowLayoutEditor(False)
     End Sub
@@ -499,12 +499,12 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunDepartmentSupp0Quick() Handles rpbDP_Supplemental0.ClickRun
+    Private Sub RunDpSupplemental0() Handles rpbDP_Supplemental0.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_Supp0)).RunReport()
     End Sub
 
-    Private Sub OpenDepartmentSupp1Report() Handles rpbDP_Supplemental1.ClickLayout
+    Private Sub EditDpSupplemental1Layout() Handles rpbDP_Supplemental1.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_Supp1)).ShowLayoutEditor(False)
     End Sub
@@ -518,7 +518,7 @@ Partial Public Class ReportSelectForm
         End If
     End Sub
 
-    Private Sub RunDepartmentSupp1Quick() Handles rpbDP_Supplemental1.ClickRun
+    Private Sub RunDpSupplemental1() Handles rpbDP_Supplemental1.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New PayrollReport(RpIdentifier.DP_Supp1)).RunReport()
     End Sub
@@ -531,17 +531,17 @@ Partial Public Class ReportSelectForm
     ''' TaxStatusReport and LiabilityReport are shared by the federal tax and deduction liability
     ''' sections. Only the FX_ or DN_ identifier decides which report is produced.
     ''' </summary>
-    Private Sub OpenPayrollReport() Handles rpbTX_Status.ClickLayout
+    Private Sub EditTxStatusLayout() Handles rpbTX_Status.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New TaxStatusReport(RpIdentifier.FX_Status)).ShowLayoutEditor(False)
     End Sub
 
-    Private Sub RunPayrollQuick() Handles rpbTX_Status.ClickRun
+    Private Sub RunTxStatus() Handles rpbTX_Status.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New TaxStatusReport(RpIdentifier.FX_Status)).Run()
     End Sub
 
-    Private Sub OpenPayrollSummaryReport() Handles rpbTX_LiabilityByDeposit.ClickLayout
+    Private Sub EditTxLiabilityByDepositLayout() Handles rpbTX_LiabilityByDeposit.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New LiabilityReport(RpIdentifier.FX_LiabilityByDeposit)).ShowLayoutEditor(False)
     End Sub
@@ -550,29 +550,29 @@ Partial Public Class ReportSelectForm
     ''' The liability setup is opened modally with no push, and its result is not checked, so no
     ''' caption on this screen is refreshed afterwards.
     ''' </summary>
-    Private Sub ConfigurePayrollSummary() Handles rpbTX_LiabilityByDeposit.ClickSetup
+    Private Sub SetupTxLiabilityByDeposit() Handles rpbTX_LiabilityByDeposit.ClickSetup
         Dim SetupForm As LiabilityReportSetupForm
         SetupForm = New LiabilityReportSetupForm(RpIdentifier.FX_LiabilityByDeposit)
         SetupForm.ShowDialog()
     End Sub
 
-    Private Sub RunPayrollSummaryQuick() Handles rpbTX_LiabilityByDeposit.ClickRun
+    Private Sub RunTxLiabilityByDeposit() Handles rpbTX_LiabilityByDeposit.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New LiabilityReport(RpIdentifier.FX_LiabilityByDeposit)).RunReport()
     End Sub
 
-    Private Sub OpenPayrollDetailReport() Handles rpbTX_LiabilityByTax.ClickLayout
+    Private Sub EditTxLiabilityByTaxLayout() Handles rpbTX_LiabilityByTax.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New LiabilityReport(RpIdentifier.FX_LiabilityByTax)).ShowLayoutEditor(False)
     End Sub
 
-    Private Sub ConfigurePayrollDetail() Handles rpbTX_LiabilityByTax.ClickSetup
+    Private Sub SetupTxLiabilityByTax() Handles rpbTX_LiabilityByTax.ClickSetup
         Dim SetupForm As LiabilityReportSetupForm
         SetupForm = New LiabilityReportSetupForm(RpIdentifier.FX_LiabilityByTax)
         SetupForm.ShowDialog()
     End Sub
 
-    Private Sub RunPayrollDetailQuick() Handles rpbTX_LiabilityByTax.ClickRun
+    Private Sub RunTxLiabilityByTax() Handles rpbTX_LiabilityByTax.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New LiabilityReport(RpIdentifier.FX_LiabilityByTax)).RunReport()
     End Sub
@@ -593,7 +593,7 @@ Partial Public Class ReportSelectForm
     ''' The local tax selector is opened non-modally as an MDI child of the primary window. This
     ''' screen is pushed after it is shown.
     ''' </summary>
-    Private Sub OpenStateTaxReport() Handles rpbTX_Local.ClickRun
+    Private Sub OpenLocalTaxSelector() Handles rpbTX_Local.ClickRun
         Dim DispForm As New LocalTaxReportSelectForm
         DispForm.MdiParent = AppState.Session.fPrimary
         DispForm.Show()
@@ -615,7 +615,7 @@ Partial Public Class ReportSelectForm
     ''' H, 3 Form 944, and any other value, including the default 0, Form 941. The setup and run
     ''' handlers below use the same mapping, so all three must be changed together.
     ''' </summary>
-    Private Sub OpenCompanyTypeReport() Handles rpbTX_Form941.ClickLayout
+    Private Sub EditTxForm941Layout() Handles rpbTX_Form941.ClickLayout
         ' The filing type is read again on every click, so a change to the company's federal
         ' settings takes effect without reopening this screen. A missing key falls back to "0" and
         ' so to the Form 941 branch. A stored value that is not numeric makes CInt throw before
@@ -641,7 +641,7 @@ Partial Public Class ReportSelectForm
     ''' handlers. Nothing is pushed onto the form stack on this path. Schedule H is set up through
     ''' ShowSettings, the other three through ShowSetup.
     ''' </summary>
-    Private Sub RunCompanyTypeQuick() Handles rpbTX_Form941.ClickSetup
+    Private Sub SetupTxForm941() Handles rpbTX_Form941.ClickSetup
         Select Case CInt(AppState.Company.GetKeyString("Federal", "Company Type", CStr(0)))
             Case 1
                 Call (New Form943Report).ShowSetup()
@@ -659,7 +659,7 @@ Partial Public Class ReportSelectForm
     ''' RunReport or ProcessReport), so a new company type needs its own call here as well as a new
     ''' Case.
     ''' </summary>
-    Private Sub RunCompanyTypeReport() Handles rpbTX_Form941.ClickRun
+    Private Sub RunTxForm941() Handles rpbTX_Form941.ClickRun
         Select Case CInt(AppState.Company.GetKeyString("Federal", "Company Type", CStr(0)))
             Case 1
                 AppState.Session.FormStack.Push(Me)
@@ -676,7 +676,7 @@ Partial Public Class ReportSelectForm
         End Select
     End Sub
 
-    Private Sub OpenW2Report() Handles rpbTX_FormW2.ClickLayout
+    Private Sub EditTxFormW2Layout() Handles rpbTX_FormW2.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New W2FormController).ShowLayoutEditor(False)
     End Sub
@@ -684,7 +684,7 @@ Partial Public Class ReportSelectForm
     ''' <summary>
     ''' The run button opens the W-2 selector rather than producing the report straight away.
     ''' </summary>
-    Private Sub RunW2Quick() Handles rpbTX_FormW2.ClickRun
+    Private Sub RunTxFormW2() Handles rpbTX_FormW2.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New W2FormController).OpenW2Selector()
     End Sub
@@ -692,11 +692,11 @@ Partial Public Class ReportSelectForm
     ''' <summary>
     ''' The W-3 layout, run and setup handlers open without pushing this screen onto the form stack.
     ''' </summary>
-    Private Sub OpenW3Report() Handles rpbTX_FormW3.ClickLayout
+    Private Sub EditTxFormW3Layout() Handles rpbTX_FormW3.ClickLayout
         Call (New W3Report).ShowLayoutEditor(False)
     End Sub
 
-    Private Sub RunW3Quick() Handles rpbTX_FormW3.ClickRun
+    Private Sub RunTxFormW3() Handles rpbTX_FormW3.ClickRun
         Call (New W3Report).GenerateForm()
     End Sub
 
@@ -724,38 +724,38 @@ Partial Public Class ReportSelectForm
     ''' <summary>
     ''' Same report class as the federal status report, selected here by the DN_Status identifier.
     ''' </summary>
-    Private Sub OpenPayrollYtdReport() Handles rpbDN_Status.ClickLayout
+    Private Sub EditDnStatusLayout() Handles rpbDN_Status.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New TaxStatusReport(RpIdentifier.DN_Status)).ShowLayoutEditor(False)
     End Sub
 
-    Private Sub RunPayrollYtdQuick() Handles rpbDN_Status.ClickRun
+    Private Sub RunDnStatus() Handles rpbDN_Status.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New TaxStatusReport(RpIdentifier.DN_Status)).Run()
     End Sub
 
-    Private Sub OpenPayrollYtdSummaryReport() Handles rpbDN_LiabilityByDeposit.ClickLayout
+    Private Sub EditDnLiabilityByDepositLayout() Handles rpbDN_LiabilityByDeposit.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New LiabilityReport(RpIdentifier.DN_LiabilityByDeposit)).ShowLayoutEditor(False)
     End Sub
 
-    Private Sub ConfigurePayrollYtdSummary() Handles rpbDN_LiabilityByDeposit.ClickSetup
+    Private Sub SetupDnLiabilityByDeposit() Handles rpbDN_LiabilityByDeposit.ClickSetup
         Dim SetupForm As LiabilityReportSetupForm
         SetupForm = New LiabilityReportSetupForm(RpIdentifier.DN_LiabilityByDeposit)
         SetupForm.ShowDialog()
     End Sub
 
-    Private Sub RunPayrollYtdSummaryQuick() Handles rpbDN_LiabilityByDeposit.ClickRun
+    Private Sub RunDnLiabilityByDeposit() Handles rpbDN_LiabilityByDeposit.ClickRun
         AppState.Session.FormStack.Push(Me)
         Call (New LiabilityReport(RpIdentifier.DN_LiabilityByDeposit)).RunReport()
     End Sub
 
-    Private Sub OpenPayrollYtdDetailReport() Handles rpbDN_LiabilityByDed.ClickLayout
+    Private Sub EditDnLiabilityByDedLayout() Handles rpbDN_LiabilityByDed.ClickLayout
         AppState.Session.FormStack.Push(Me)
         Call (New LiabilityReport(RpIdentifier.DN_LiabilityByDed)).ShowLayoutEditor(False)
     End Sub
 
-    Private Sub ConfigurePayrollYtdDetail() Handles rpbDN_LiabilityByDed.ClickSetup
+    Private Sub SetupDnLiabilityByDed() Handles rpbDN_LiabilityByDed.ClickSetup
         Dim SetupForm As LiabilityReportSetupForm
         SetupForm = New LiabilityReportSetupForm(RpIdentifier.DN_LiabilityByDed)
         SetupForm.ShowDialog()
