@@ -369,8 +369,8 @@ Partial Public Class Form1099Selection
     ' before.
     AppState.Session.FormStack.Push(Me)
     Dim Stack As New clsRpStack(DirectCast(cboStack.SelectedItem, cListItem).Id)
-    Dim SQL As New StackPrintJob(Stack)
-    SQL.Print(False)
+    Dim PrintJob As New StackPrintJob(Stack)
+    PrintJob.Print(False)
     AppState.Session.FormStack.Pop()
   End Sub
 
@@ -381,8 +381,8 @@ Partial Public Class Form1099Selection
     If AppSession.CurrentUserIsValid() Then
       AppState.Session.FormStack.Push(Me)
       Dim Stack As New clsRpStack(DirectCast(cboStack.SelectedItem, cListItem).Id)
-      Dim SQL As New StackPrintJob(Stack)
-      SQL.Print(True)
+      Dim PrintJob As New StackPrintJob(Stack)
+      PrintJob.Print(True)
       AppState.Session.FormStack.Pop()
     End If
   End Sub
