@@ -307,7 +307,7 @@ Partial Public Class cDbCompany
     End Sub
 
     ''' <summary>
-    ''' AddDpoPostingRule and AddDpoLineItem under the names the updates (cDbCompany.21) call.
+    ''' AddDpoPostingRule and AddDpoLineItem under the names the updates (cDbCompany.VersionChanges) call.
     ''' </summary>
     Public Shared Sub AddDepositOptions(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoAnchor, ByVal as_State As String)
         AddDpoPostingRule(ao_CNN, ae_Anchor, as_State)
@@ -416,7 +416,7 @@ Partial Public Class cDbCompany
     ''' <summary>
     ''' The default deductions by group (AddDefaultSetDed): health insurers (DedAdd), pension funds
     ''' (FpsAdd), social security (OssAdd) and the second pillar (P2Add), all paid by the employee
-    ''' and posted to the Deduction line (as cDbCompany.10's deductions are).
+    ''' and posted to the Deduction line (as cDbCompany.RetirementPlans' deductions are).
     ''' </summary>
     Private Shared Sub DedAdd(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
         InsertCoDed(ao_CNN, ae_Anchor, "**", cEnum.DedPayer.Employee, Find_IdCoDpoLine(ao_CNN, cEnum.DpoLineAnchor.Deduction, "**"))
@@ -435,9 +435,9 @@ Partial Public Class cDbCompany
     End Sub
 
     ''' <summary>
-    ''' A state's levy the company pays, which the updates (cDbCompany.19 to .21) add after its
-    ''' payee and line and then look up by that state: it takes the state of the posting rule
-    ''' added last, as AddStateDeduction's do.
+    ''' A state's levy the company pays, which the updates (cDbCompany.Update08Pre, .UpdateMethods
+    ''' and .VersionChanges) add after its payee and line and then look up by that state: it takes
+    ''' the state of the posting rule added last, as AddStateDeduction's do.
     ''' </summary>
     Private Shared Sub fCreateCoDed(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
         Dim lo_State As Object = New OleDbCommand("SELECT TaxState FROM aCoDpo WHERE Id = (SELECT MAX(Id) FROM aCoDpo)", ao_CNN).ExecuteScalar()
