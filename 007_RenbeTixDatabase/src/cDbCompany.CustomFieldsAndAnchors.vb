@@ -15,9 +15,9 @@ Partial Public Class cDbCompany
         sql = "SELECT Id"
         sql &= " FROM aRpItem"
         sql &= " WHERE RpIdentifier = " & CInt(identifier)
-        ' Only items still in family 15 are picked up. Each one found is given a new family below,
-        ' so the same identifier is not processed twice unless that new family value is 15.
-        sql &= " AND Family = " & 15
+        ' Only items still in family Blank (15) are picked up. Each one found is given a new family
+        ' below, so the same identifier is not processed twice unless that new family is Blank.
+        sql &= " AND Family = " & CInt(cEnum.RpItemFamily.Blank)
 
         command = New System.Data.OleDb.OleDbCommand(sql, connection)
         id = command.ExecuteScalar()
@@ -33,10 +33,14 @@ Partial Public Class cDbCompany
                      cEnum.RpIdentifier.LbCost
 
                     item.Family = cEnum.RpItemFamily.Report
-                ' These identifiers are matched by number rather than by enum member. Case order
-                ' matters: the first matching branch decides the family.
-                Case 350, 360, 361, 362, 363, 370, 371, _
-                     450, 460, 461, 462, 463
+                ' Case order matters: the first matching branch decides the family.
+                Case cEnum.RpIdentifier.SM_Overview_1099, cEnum.RpIdentifier.SM_User0_1099, _
+                     cEnum.RpIdentifier.SM_User1_1099, cEnum.RpIdentifier.SM_User2_1099, _
+                     cEnum.RpIdentifier.SM_User3_1099, cEnum.RpIdentifier.SM_ByRecipient0, _
+                     cEnum.RpIdentifier.SM_ByRecipient1, _
+                     cEnum.RpIdentifier.CM_Overview_1099, cEnum.RpIdentifier.CM_User0_1099, _
+                     cEnum.RpIdentifier.CM_User1_1099, cEnum.RpIdentifier.CM_User2_1099, _
+                     cEnum.RpIdentifier.CM_User3_1099
 
                     item.Family = cEnum.RpItemFamily.System
                 Case Else
@@ -202,25 +206,24 @@ Partial Public Class cDbCompany
 
     Private Shared Sub AddIncAnchors(ByRef connection As System.Data.OleDb.OleDbConnection)
 
-        ' The casts do not check that a number is a defined IncAnchor member. Anchors 1 to 17 are
-        ' passed in ascending order.
-        aa(connection, CType(1, cEnum.IncAnchor))
-        aa(connection, CType(2, cEnum.IncAnchor))
-        aa(connection, CType(3, cEnum.IncAnchor))
-        aa(connection, CType(4, cEnum.IncAnchor))
-        aa(connection, CType(5, cEnum.IncAnchor))
-        aa(connection, CType(6, cEnum.IncAnchor))
-        aa(connection, CType(7, cEnum.IncAnchor))
-        aa(connection, CType(8, cEnum.IncAnchor))
-        aa(connection, CType(9, cEnum.IncAnchor))
-        aa(connection, CType(10, cEnum.IncAnchor))
-        aa(connection, CType(11, cEnum.IncAnchor))
-        aa(connection, CType(12, cEnum.IncAnchor))
-        aa(connection, CType(13, cEnum.IncAnchor))
-        aa(connection, CType(14, cEnum.IncAnchor))
-        aa(connection, CType(15, cEnum.IncAnchor))
-        aa(connection, CType(16, cEnum.IncAnchor))
-        aa(connection, CType(17, cEnum.IncAnchor))
+        ' Anchors 1 to 17 are passed in ascending order.
+        aa(connection, cEnum.IncAnchor.RegularWages)
+        aa(connection, cEnum.IncAnchor.OvertimeWages)
+        aa(connection, cEnum.IncAnchor.DoubletimeWages)
+        aa(connection, cEnum.IncAnchor.PieceWork)
+        aa(connection, cEnum.IncAnchor.Salary)
+        aa(connection, cEnum.IncAnchor.Tips)
+        aa(connection, cEnum.IncAnchor.Bonus)
+        aa(connection, cEnum.IncAnchor.Commission)
+        aa(connection, cEnum.IncAnchor.Reimbursement)
+        aa(connection, cEnum.IncAnchor.FringeBenefits)
+        aa(connection, cEnum.IncAnchor.Meals)
+        aa(connection, cEnum.IncAnchor.ThirdPartySick)
+        aa(connection, cEnum.IncAnchor.ThirdPartySickNoTax)
+        aa(connection, cEnum.IncAnchor.LifeInsurance50000)
+        aa(connection, cEnum.IncAnchor.Vacation)
+        aa(connection, cEnum.IncAnchor.Sick)
+        aa(connection, cEnum.IncAnchor.Personal)
 
     End Sub
 
