@@ -521,7 +521,7 @@ Partial Public Class cDbCompany
     ''' <summary>
     ''' Adds the company income with the anchor (AddIncAnchors).
     ''' </summary>
-    Private Shared Sub aa(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.IncAnchor)
+    Private Shared Sub AddIncAnchor(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.IncAnchor)
         InsertIncomeRecord_CoMaster(ao_CNN, ae_Anchor)
     End Sub
 
