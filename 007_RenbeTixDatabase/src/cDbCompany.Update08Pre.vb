@@ -10,44 +10,44 @@ Partial Public Class cDbCompany
   ''' Upserts one company-wide report setting, stored with State '**', IdRef 0 and Quarter
   ''' NotApplicable. A Nothing key or value is written as an empty string.
   ''' </summary>
-  Private Shared Sub Ov(ByVal fbn_CNN As OleDb.OleDbConnection, ByVal fbo_Identifier As RpIdentifier, ByVal fbp_Key As String, _
-                             ByVal fbq_Value As String)
-    Dim fbr_CMD As New OleDb.OleDbCommand
-    fbr_CMD.Connection = fbn_CNN
-    Dim fbs_Id As Int32
-    Dim fbt_Ex As Exception
+  Private Shared Sub Ov(ByVal ao_CNN As OleDb.OleDbConnection, ByVal ae_Identifier As RpIdentifier, ByVal as_Key As String, _
+                             ByVal as_Value As String)
+    Dim lo_CMD As New OleDb.OleDbCommand
+    lo_CMD.Connection = ao_CNN
+    Dim li_Id As Int32
+    Dim lo_Ex As Exception
     ' Any exception is caught and rethrown by the Catch below, so callers can tell a
     ' failed write from a successful one.
     Try
 
-      With fbr_CMD
+      With lo_CMD
         .CommandText = "SELECT Id FROM aRpSetting WHERE Identifier = " & _
-                      CInt(fbo_Identifier) & " AND State = '**' AND IdRef = 0 AND Quarter = " & _
+                      CInt(ae_Identifier) & " AND State = '**' AND IdRef = 0 AND Quarter = " & _
                       CInt(RpQuarter.NotApplicable) & " AND [Key] = ?"
-        .Parameters.AddWithValue("@Key", If(fbp_Key, String.Empty))
+        .Parameters.AddWithValue("@Key", If(as_Key, String.Empty))
         ' When no row matches, ExecuteScalar returns Nothing and CInt turns that into 0, so the
         ' insert branch runs.
-        fbs_Id = CInt(.ExecuteScalar())
+        li_Id = CInt(.ExecuteScalar())
         ' OleDb binds ? placeholders by position, not by name. The lookup's @Key must be
         ' cleared, or it would fill the UPDATE's only placeholder instead of @Value.
         .Parameters.Clear()
         ' If several rows match, ExecuteScalar yields only the first Id, and only that row is
         ' updated.
-        If fbs_Id > 0 Then
-          .CommandText = "UPDATE aRpSetting SET [Value] = ? WHERE Id =" & fbs_Id
-          .Parameters.AddWithValue("@Value", If(fbq_Value, String.Empty))
+        If li_Id > 0 Then
+          .CommandText = "UPDATE aRpSetting SET [Value] = ? WHERE Id =" & li_Id
+          .Parameters.AddWithValue("@Value", If(as_Value, String.Empty))
 
         Else
           .CommandText = "INSERT INTO aRpSetting (Identifier,State,IdRef,Quarter,[Key],[Value]) VALUES (" & _
-                          CInt(fbo_Identifier) & _
+                          CInt(ae_Identifier) & _
                           ",'**',0," & CInt(RpQuarter.NotApplicable) & ",?,?)"
-          .Parameters.AddWithValue("@Key", If(fbp_Key, String.Empty))
-          .Parameters.AddWithValue("@Value", If(fbq_Value, String.Empty))
+          .Parameters.AddWithValue("@Key", If(as_Key, String.Empty))
+          .Parameters.AddWithValue("@Value", If(as_Value, String.Empty))
         End If
         .ExecuteNonQuery()
       End With
 
-    Catch fbt_Ex
+    Catch lo_Ex
       Throw
     End Try
 
@@ -57,25 +57,25 @@ Partial Public Class cDbCompany
   ''' This per-state, per-quarter variant always inserts and never looks up first, so calling it
   ''' twice with the same key adds a second row. Failures are passed on to the caller as well.
   ''' </summary>
-  Private Shared Sub Ov(ByVal fbn_CNN As OleDb.OleDbConnection, ByVal fbo_Identifier As RpIdentifier, ByVal fbp_Key As String, _
-                             ByVal fbq_Value As String, ByVal fawb_Quarter As Int32, ByVal fbr_State As String)
-    Dim fqae_CMD As New OleDb.OleDbCommand
-    fqae_CMD.Connection = fbn_CNN
-    Dim fqaf_Ex As Exception
+  Private Shared Sub Ov(ByVal ao_CNN As OleDb.OleDbConnection, ByVal ae_Identifier As RpIdentifier, ByVal as_Key As String, _
+                             ByVal as_Value As String, ByVal ai_Quarter As Int32, ByVal as_State As String)
+    Dim lo_CMD As New OleDb.OleDbCommand
+    lo_CMD.Connection = ao_CNN
+    Dim lo_Ex As Exception
     Try
 
-      With fqae_CMD
+      With lo_CMD
         ' Quarter is concatenated into the text. The parameters must be added as @State, @Key,
         ' @Value to match the order of the three ? placeholders.
         .CommandText = "INSERT INTO aRpSetting (Identifier,State,IdRef,Quarter,[Key],[Value]) VALUES (" & _
-                        CInt(fbo_Identifier) & ",?,0," & fawb_Quarter & ",?,?)"
-        .Parameters.AddWithValue("@State", If(fbr_State, String.Empty))
-        .Parameters.AddWithValue("@Key", If(fbp_Key, String.Empty))
-        .Parameters.AddWithValue("@Value", If(fbq_Value, String.Empty))
+                        CInt(ae_Identifier) & ",?,0," & ai_Quarter & ",?,?)"
+        .Parameters.AddWithValue("@State", If(as_State, String.Empty))
+        .Parameters.AddWithValue("@Key", If(as_Key, String.Empty))
+        .Parameters.AddWithValue("@Value", If(as_Value, String.Empty))
         .ExecuteNonQuery()
       End With
 
-    Catch fqaf_Ex
+    Catch lo_Ex
       Throw
     End Try
 
@@ -88,126 +88,126 @@ Partial Public Class cDbCompany
   Public Shared Sub Update_08_Pre1(ByVal ao_CNN As OleDb.OleDbConnection)
     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-    Dim fixz_DAP As OleDb.OleDbDataAdapter
-    Dim fiya_CMB As OleDb.OleDbCommandBuilder
-    Dim fiyb_CMD As OleDb.OleDbCommand
-    Dim fiyc_DTA As DataTable
-    Dim fiyd_DTB As DataTable
-    Dim fiye_DRW As DataRow
-    Dim fiyf_DRW As DataRow
-    Dim fiyg_Flags As String
-    Dim fiyh_CoDed As Integer
-    Dim fiyi_EmDed As Integer
+    Dim lo_DAP As OleDb.OleDbDataAdapter
+    Dim lo_CMB As OleDb.OleDbCommandBuilder
+    Dim lo_CMD As OleDb.OleDbCommand
+    Dim lo_DTA As DataTable
+    Dim lo_DTB As DataTable
+    Dim lo_Row As DataRow
+    Dim lo_NewRow As DataRow
+    Dim ls_Flags As String
+    Dim li_CoDed As Integer
+    Dim li_EmDed As Integer
 
     Try
-      fiyb_CMD = New OleDb.OleDbCommand
-      fiyb_CMD.Connection = ao_CNN
+      lo_CMD = New OleDb.OleDbCommand
+      lo_CMD.Connection = ao_CNN
 
       ' Everything below is skipped when the company has no Mississippi unemployment deduction.
-      fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUnemployment) & _
+      lo_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUnemployment) & _
                               " AND TaxState = 'MS'"
-      If CInt(fiyb_CMD.ExecuteScalar()) > 0 Then
+      If CInt(lo_CMD.ExecuteScalar()) > 0 Then
         '-- UIC(R) breakouts for Mississippi State...
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDpo WHERE Anchor = " & CInt(DpoAnchor.UicOptions) & _
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpo WHERE Anchor = " & CInt(DpoAnchor.UicOptions) & _
                                 " AND TaxState = 'MS'"
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fOvDpo(ao_CNN, DpoAnchor.UicOptions, "MS")
         End If
         ' This count uses the anchor alone, not the state, so any existing row with this anchor
         ' skips the create. The same holds for the other anchor checks in these steps.
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.ErUicrZones)
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.ErUicrZones)
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fOvDpoLine(ao_CNN, DpoLineAnchor.ErUicrZones, "MS")
         End If
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUnemploymentR)
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUnemploymentR)
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fCreateCoDed(ao_CNN, DedAnchor.ErUnemploymentR)
         End If
 
         ' Both Ids are read after the creates, so the new deduction has an Id even on the first
         ' run.
-        fiyh_CoDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemployment, "MS")
-        fiyi_EmDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemploymentR, "MS")
+        li_CoDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemployment, "MS")
+        li_EmDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemploymentR, "MS")
 
-        fiyb_CMD.CommandText = "SELECT Id, Flags FROM aCoDed"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiyc_DTA = New DataTable
-        fixz_DAP.Fill(fiyc_DTA)
+        lo_CMD.CommandText = "SELECT Id, Flags FROM aCoDed"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_DTA = New DataTable
+        lo_DAP.Fill(lo_DTA)
 
         ' Every company deduction whose Flags carry the unemployment deduction's Id also gets
         ' the new Id set. The breakout then follows each link the unemployment deduction already
         ' has.
-        For Each fiye_DRW In fiyc_DTA.Rows
+        For Each lo_Row In lo_DTA.Rows
           ' CStr on a NULL Flags throws, which ends the whole step through the outer Catch. Rows
           ' updated before that stay updated, since no transaction is used.
-          fiyg_Flags = CStr(fiye_DRW("Flags"))
-          If BitCheck(fiyg_Flags, fiyh_CoDed) Then
-            fiyg_Flags = BitSet(fiyg_Flags, fiyi_EmDed)
-            fiyb_CMD.CommandText = "UPDATE aCoDed SET Flags = '" & fiyg_Flags & "'" & _
-                                     " WHERE Id = " & CInt(fiye_DRW("Id"))
-            fiyb_CMD.ExecuteNonQuery()
+          ls_Flags = CStr(lo_Row("Flags"))
+          If BitCheck(ls_Flags, li_CoDed) Then
+            ls_Flags = BitSet(ls_Flags, li_EmDed)
+            lo_CMD.CommandText = "UPDATE aCoDed SET Flags = '" & ls_Flags & "'" & _
+                                     " WHERE Id = " & CInt(lo_Row("Id"))
+            lo_CMD.ExecuteNonQuery()
           End If
         Next
 
         ' Takes an employee's unemployment row only when that employee has no row for the new
         ' deduction yet, so a rerun never copies an employee twice.
-        fiyb_CMD.CommandText = "SELECT * FROM aEmDed WHERE IdCoDed = " & fiyh_CoDed & " AND IdEm NOT IN " & _
-                               "(SELECT IdEm FROM aEmDed WHERE IdCoDed = " & fiyi_EmDed & ")"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiyc_DTA = New DataTable
-        fixz_DAP.Fill(fiyc_DTA)
+        lo_CMD.CommandText = "SELECT * FROM aEmDed WHERE IdCoDed = " & li_CoDed & " AND IdEm NOT IN " & _
+                               "(SELECT IdEm FROM aEmDed WHERE IdCoDed = " & li_EmDed & ")"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_DTA = New DataTable
+        lo_DAP.Fill(lo_DTA)
 
         ' Loads at most one row, only to give the table the aEmDed schema. The command builder
         ' derives its INSERT from this SELECT. The loaded row is never changed, so Update below
         ' only inserts.
-        fiyb_CMD.CommandText = "SELECT TOP 1 * FROM aEmDed"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiya_CMB = New OleDb.OleDbCommandBuilder(fixz_DAP)
-        fiyd_DTB = New DataTable
-        fixz_DAP.Fill(fiyd_DTB)
+        lo_CMD.CommandText = "SELECT TOP 1 * FROM aEmDed"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_CMB = New OleDb.OleDbCommandBuilder(lo_DAP)
+        lo_DTB = New DataTable
+        lo_DAP.Fill(lo_DTB)
 
-        For Each fiye_DRW In fiyc_DTA.Rows
+        For Each lo_Row In lo_DTA.Rows
           ' The new row copies the employee's calculation settings from the unemployment row.
           ' Only IdCoDed and Rate are set here.
-          fiyf_DRW = fiyd_DTB.NewRow
-          fiyf_DRW.Item("IdCoDed") = fiyi_EmDed
-          fiyf_DRW.Item("IdEm") = fiye_DRW.Item("IdEm")
-          fiyf_DRW.Item("Flags") = fiye_DRW.Item("Flags")
-          fiyf_DRW.Item("Calculation") = fiye_DRW.Item("Calculation")
-          fiyf_DRW.Item("Rate") = 0D '-- No Rate is being entered under Company Setup.
-          fiyf_DRW.Item("Basis") = fiye_DRW.Item("Basis")
-          fiyf_DRW.Item("MaritalStatus") = fiye_DRW.Item("MaritalStatus")
-          fiyf_DRW.Item("ExemptionsA") = fiye_DRW.Item("ExemptionsA")
-          fiyf_DRW.Item("ExemptionsB") = fiye_DRW.Item("ExemptionsB")
-          fiyf_DRW.Item("UseCutoff") = fiye_DRW.Item("UseCutoff")
-          fiyf_DRW.Item("CarryForward") = fiye_DRW.Item("CarryForward")
-          fiyf_DRW.Item("Cutoff") = fiye_DRW.Item("Cutoff")
-          fiyd_DTB.Rows.Add(fiyf_DRW)
+          lo_NewRow = lo_DTB.NewRow
+          lo_NewRow.Item("IdCoDed") = li_EmDed
+          lo_NewRow.Item("IdEm") = lo_Row.Item("IdEm")
+          lo_NewRow.Item("Flags") = lo_Row.Item("Flags")
+          lo_NewRow.Item("Calculation") = lo_Row.Item("Calculation")
+          lo_NewRow.Item("Rate") = 0D '-- No Rate is being entered under Company Setup.
+          lo_NewRow.Item("Basis") = lo_Row.Item("Basis")
+          lo_NewRow.Item("MaritalStatus") = lo_Row.Item("MaritalStatus")
+          lo_NewRow.Item("ExemptionsA") = lo_Row.Item("ExemptionsA")
+          lo_NewRow.Item("ExemptionsB") = lo_Row.Item("ExemptionsB")
+          lo_NewRow.Item("UseCutoff") = lo_Row.Item("UseCutoff")
+          lo_NewRow.Item("CarryForward") = lo_Row.Item("CarryForward")
+          lo_NewRow.Item("Cutoff") = lo_Row.Item("Cutoff")
+          lo_DTB.Rows.Add(lo_NewRow)
         Next
-        ' fiyb_CMD is shared by every adapter in this method. Its CommandText must still be the
+        ' lo_CMD is shared by every adapter in this method. Its CommandText must still be the
         ' TOP 1 query when Update runs, because the builder reads the select text at that point
         ' to build the INSERT.
-        fixz_DAP.Update(fiyd_DTB)
+        lo_DAP.Update(lo_DTB)
 
         ' Runs after the inserts, so the rows just added, whose Flags came from the unemployment
         ' row, also get the new Id set.
-        fiyb_CMD.CommandText = "SELECT Id, Flags FROM aEmDed"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiya_CMB = New OleDb.OleDbCommandBuilder(fixz_DAP)
-        fiyc_DTA = New DataTable
-        fixz_DAP.Fill(fiyc_DTA)
+        lo_CMD.CommandText = "SELECT Id, Flags FROM aEmDed"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_CMB = New OleDb.OleDbCommandBuilder(lo_DAP)
+        lo_DTA = New DataTable
+        lo_DAP.Fill(lo_DTA)
 
-        For Each fiye_DRW In fiyc_DTA.Rows
-          fiyg_Flags = CStr(fiye_DRW("Flags"))
-          If BitCheck(fiyg_Flags, fiyh_CoDed) Then
-            fiyg_Flags = BitSet(fiyg_Flags, fiyi_EmDed)
-            fiyb_CMD.CommandText = "UPDATE aEmDed SET Flags = '" & fiyg_Flags & "'" & _
-                                     " WHERE Id = " & CInt(fiye_DRW("Id"))
-            fiyb_CMD.ExecuteNonQuery()
+        For Each lo_Row In lo_DTA.Rows
+          ls_Flags = CStr(lo_Row("Flags"))
+          If BitCheck(ls_Flags, li_CoDed) Then
+            ls_Flags = BitSet(ls_Flags, li_EmDed)
+            lo_CMD.CommandText = "UPDATE aEmDed SET Flags = '" & ls_Flags & "'" & _
+                                     " WHERE Id = " & CInt(lo_Row("Id"))
+            lo_CMD.ExecuteNonQuery()
           End If
         Next
       End If
@@ -225,159 +225,159 @@ Partial Public Class cDbCompany
   Public Shared Sub Update_08_Pre2(ByVal ao_CNN As OleDb.OleDbConnection)
     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-    Dim fixz_DAP As OleDb.OleDbDataAdapter
-    Dim fiya_CMB As OleDb.OleDbCommandBuilder
-    Dim fiyb_CMD As OleDb.OleDbCommand
-    Dim fiyc_DTA As DataTable
-    Dim fiyd_DTB As DataTable
-    Dim fiye_DRW As DataRow
-    Dim fiyf_DRW As DataRow
-    Dim fiyg_Flags As String
-    Dim fiyh_CoDed As Integer
-    Dim fiyi_EmDed As Integer
-    Dim fiyk_UICr As Integer
+    Dim lo_DAP As OleDb.OleDbDataAdapter
+    Dim lo_CMB As OleDb.OleDbCommandBuilder
+    Dim lo_CMD As OleDb.OleDbCommand
+    Dim lo_DTA As DataTable
+    Dim lo_DTB As DataTable
+    Dim lo_Row As DataRow
+    Dim lo_NewRow As DataRow
+    Dim ls_Flags As String
+    Dim li_CoDed As Integer
+    Dim li_EmDed As Integer
+    Dim li_UICr As Integer
 
     Try
-      fiyb_CMD = New OleDb.OleDbCommand
-      fiyb_CMD.Connection = ao_CNN
+      lo_CMD = New OleDb.OleDbCommand
+      lo_CMD.Connection = ao_CNN
 
-      fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUnemployment) & _
+      lo_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUnemployment) & _
                               " AND TaxState = 'ID'"
-      If CInt(fiyb_CMD.ExecuteScalar()) > 0 Then
+      If CInt(lo_CMD.ExecuteScalar()) > 0 Then
         '-- UICS breakouts for Idaho State...
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDpo WHERE Anchor = " & CInt(DpoAnchor.UicOptions) & _
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpo WHERE Anchor = " & CInt(DpoAnchor.UicOptions) & _
                                 " AND TaxState = 'ID'"
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fOvDpo(ao_CNN, DpoAnchor.UicOptions, "ID")
         End If
 
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.ErUicsMandatory)
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.ErUicsMandatory)
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fOvDpoLine(ao_CNN, DpoLineAnchor.ErUicsMandatory, "ID")
         End If
 
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.ErUicsOptional)
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.ErUicsOptional)
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fOvDpoLine(ao_CNN, DpoLineAnchor.ErUicsOptional, "ID")
         End If
 
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUicsMandatory)
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUicsMandatory)
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fCreateCoDed(ao_CNN, DedAnchor.ErUicsMandatory)
         End If
 
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUicsOptional)
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUicsOptional)
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fCreateCoDed(ao_CNN, DedAnchor.ErUicsOptional)
         End If
 
-        fiyh_CoDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemployment, "ID")
-        fiyi_EmDed = fRetCoDedId(ao_CNN, DedAnchor.ErUicsMandatory, "ID")
-        fiyk_UICr = fRetCoDedId(ao_CNN, DedAnchor.ErUicsOptional, "ID")
+        li_CoDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemployment, "ID")
+        li_EmDed = fRetCoDedId(ao_CNN, DedAnchor.ErUicsMandatory, "ID")
+        li_UICr = fRetCoDedId(ao_CNN, DedAnchor.ErUicsOptional, "ID")
 
-        fiyb_CMD.CommandText = "SELECT Id, Flags FROM aCoDed"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiyc_DTA = New DataTable
-        fixz_DAP.Fill(fiyc_DTA)
+        lo_CMD.CommandText = "SELECT Id, Flags FROM aCoDed"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_DTA = New DataTable
+        lo_DAP.Fill(lo_DTA)
 
-        For Each fiye_DRW In fiyc_DTA.Rows
-          fiyg_Flags = CStr(fiye_DRW("Flags"))
-          If BitCheck(fiyg_Flags, fiyh_CoDed) Then
-            fiyg_Flags = BitSet(fiyg_Flags, fiyi_EmDed)
+        For Each lo_Row In lo_DTA.Rows
+          ls_Flags = CStr(lo_Row("Flags"))
+          If BitCheck(ls_Flags, li_CoDed) Then
+            ls_Flags = BitSet(ls_Flags, li_EmDed)
             ' Both new Ids are set on the same Flags value before the single UPDATE.
-            fiyg_Flags = BitSet(fiyg_Flags, fiyk_UICr)
-            fiyb_CMD.CommandText = "UPDATE aCoDed SET Flags = '" & fiyg_Flags & "'" & _
-                                     " WHERE Id = " & CInt(fiye_DRW("Id"))
-            fiyb_CMD.ExecuteNonQuery()
+            ls_Flags = BitSet(ls_Flags, li_UICr)
+            lo_CMD.CommandText = "UPDATE aCoDed SET Flags = '" & ls_Flags & "'" & _
+                                     " WHERE Id = " & CInt(lo_Row("Id"))
+            lo_CMD.ExecuteNonQuery()
           End If
         Next
 
-        fiyb_CMD.CommandText = "SELECT * FROM aEmDed WHERE IdCoDed = " & fiyh_CoDed & " AND IdEm NOT IN " & _
-                               "(SELECT IdEm FROM aEmDed WHERE IdCoDed = " & fiyi_EmDed & ")"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiyc_DTA = New DataTable
-        fixz_DAP.Fill(fiyc_DTA)
+        lo_CMD.CommandText = "SELECT * FROM aEmDed WHERE IdCoDed = " & li_CoDed & " AND IdEm NOT IN " & _
+                               "(SELECT IdEm FROM aEmDed WHERE IdCoDed = " & li_EmDed & ")"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_DTA = New DataTable
+        lo_DAP.Fill(lo_DTA)
 
-        fiyb_CMD.CommandText = "SELECT TOP 1 * FROM aEmDed"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiya_CMB = New OleDb.OleDbCommandBuilder(fixz_DAP)
-        fiyd_DTB = New DataTable
-        fixz_DAP.Fill(fiyd_DTB)
+        lo_CMD.CommandText = "SELECT TOP 1 * FROM aEmDed"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_CMB = New OleDb.OleDbCommandBuilder(lo_DAP)
+        lo_DTB = New DataTable
+        lo_DAP.Fill(lo_DTB)
 
-        For Each fiye_DRW In fiyc_DTA.Rows
-          fiyf_DRW = fiyd_DTB.NewRow
-          fiyf_DRW.Item("IdCoDed") = fiyi_EmDed
-          fiyf_DRW.Item("IdEm") = fiye_DRW.Item("IdEm")
-          fiyf_DRW.Item("Flags") = fiye_DRW.Item("Flags")
-          fiyf_DRW.Item("Calculation") = fiye_DRW.Item("Calculation")
-          fiyf_DRW.Item("Rate") = 0D '-- No Rate shows up under Employee Setup.
-          fiyf_DRW.Item("Basis") = fiye_DRW.Item("Basis")
-          fiyf_DRW.Item("MaritalStatus") = fiye_DRW.Item("MaritalStatus")
-          fiyf_DRW.Item("ExemptionsA") = fiye_DRW.Item("ExemptionsA")
-          fiyf_DRW.Item("ExemptionsB") = fiye_DRW.Item("ExemptionsB")
-          fiyf_DRW.Item("UseCutoff") = fiye_DRW.Item("UseCutoff")
-          fiyf_DRW.Item("CarryForward") = fiye_DRW.Item("CarryForward")
-          fiyf_DRW.Item("Cutoff") = fiye_DRW.Item("Cutoff")
-          fiyd_DTB.Rows.Add(fiyf_DRW)
+        For Each lo_Row In lo_DTA.Rows
+          lo_NewRow = lo_DTB.NewRow
+          lo_NewRow.Item("IdCoDed") = li_EmDed
+          lo_NewRow.Item("IdEm") = lo_Row.Item("IdEm")
+          lo_NewRow.Item("Flags") = lo_Row.Item("Flags")
+          lo_NewRow.Item("Calculation") = lo_Row.Item("Calculation")
+          lo_NewRow.Item("Rate") = 0D '-- No Rate shows up under Employee Setup.
+          lo_NewRow.Item("Basis") = lo_Row.Item("Basis")
+          lo_NewRow.Item("MaritalStatus") = lo_Row.Item("MaritalStatus")
+          lo_NewRow.Item("ExemptionsA") = lo_Row.Item("ExemptionsA")
+          lo_NewRow.Item("ExemptionsB") = lo_Row.Item("ExemptionsB")
+          lo_NewRow.Item("UseCutoff") = lo_Row.Item("UseCutoff")
+          lo_NewRow.Item("CarryForward") = lo_Row.Item("CarryForward")
+          lo_NewRow.Item("Cutoff") = lo_Row.Item("Cutoff")
+          lo_DTB.Rows.Add(lo_NewRow)
         Next
-        fixz_DAP.Update(fiyd_DTB)
+        lo_DAP.Update(lo_DTB)
 
         ' The second copy again reads the unemployment rows, not the mandatory rows just added,
         ' and checks against the optional deduction. An employee missing only one of the two
         ' gets just that one.
-        fiyb_CMD.CommandText = "SELECT * FROM aEmDed WHERE IdCoDed = " & fiyh_CoDed & " AND IdEm NOT IN " & _
-                               "(SELECT IdEm FROM aEmDed WHERE IdCoDed = " & fiyk_UICr & ")"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiyc_DTA = New DataTable
-        fixz_DAP.Fill(fiyc_DTA)
+        lo_CMD.CommandText = "SELECT * FROM aEmDed WHERE IdCoDed = " & li_CoDed & " AND IdEm NOT IN " & _
+                               "(SELECT IdEm FROM aEmDed WHERE IdCoDed = " & li_UICr & ")"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_DTA = New DataTable
+        lo_DAP.Fill(lo_DTA)
 
         ' The shared command is reset to the TOP 1 query here, because the lines above changed
         ' its text for the NOT IN select.
-        fiyb_CMD.CommandText = "SELECT TOP 1 * FROM aEmDed"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiya_CMB = New OleDb.OleDbCommandBuilder(fixz_DAP)
-        fiyd_DTB = New DataTable
-        fixz_DAP.Fill(fiyd_DTB)
+        lo_CMD.CommandText = "SELECT TOP 1 * FROM aEmDed"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_CMB = New OleDb.OleDbCommandBuilder(lo_DAP)
+        lo_DTB = New DataTable
+        lo_DAP.Fill(lo_DTB)
 
-        For Each fiye_DRW In fiyc_DTA.Rows
-          fiyf_DRW = fiyd_DTB.NewRow
-          fiyf_DRW.Item("IdCoDed") = fiyk_UICr
-          fiyf_DRW.Item("IdEm") = fiye_DRW.Item("IdEm")
-          fiyf_DRW.Item("Flags") = fiye_DRW.Item("Flags")
-          fiyf_DRW.Item("Calculation") = fiye_DRW.Item("Calculation")
-          fiyf_DRW.Item("Rate") = 0D '-- No Rate shows up under Employee Setup.
-          fiyf_DRW.Item("Basis") = fiye_DRW.Item("Basis")
-          fiyf_DRW.Item("MaritalStatus") = fiye_DRW.Item("MaritalStatus")
-          fiyf_DRW.Item("ExemptionsA") = fiye_DRW.Item("ExemptionsA")
-          fiyf_DRW.Item("ExemptionsB") = fiye_DRW.Item("ExemptionsB")
-          fiyf_DRW.Item("UseCutoff") = fiye_DRW.Item("UseCutoff")
-          fiyf_DRW.Item("CarryForward") = fiye_DRW.Item("CarryForward")
-          fiyf_DRW.Item("Cutoff") = fiye_DRW.Item("Cutoff")
-          fiyd_DTB.Rows.Add(fiyf_DRW)
+        For Each lo_Row In lo_DTA.Rows
+          lo_NewRow = lo_DTB.NewRow
+          lo_NewRow.Item("IdCoDed") = li_UICr
+          lo_NewRow.Item("IdEm") = lo_Row.Item("IdEm")
+          lo_NewRow.Item("Flags") = lo_Row.Item("Flags")
+          lo_NewRow.Item("Calculation") = lo_Row.Item("Calculation")
+          lo_NewRow.Item("Rate") = 0D '-- No Rate shows up under Employee Setup.
+          lo_NewRow.Item("Basis") = lo_Row.Item("Basis")
+          lo_NewRow.Item("MaritalStatus") = lo_Row.Item("MaritalStatus")
+          lo_NewRow.Item("ExemptionsA") = lo_Row.Item("ExemptionsA")
+          lo_NewRow.Item("ExemptionsB") = lo_Row.Item("ExemptionsB")
+          lo_NewRow.Item("UseCutoff") = lo_Row.Item("UseCutoff")
+          lo_NewRow.Item("CarryForward") = lo_Row.Item("CarryForward")
+          lo_NewRow.Item("Cutoff") = lo_Row.Item("Cutoff")
+          lo_DTB.Rows.Add(lo_NewRow)
         Next
-        fixz_DAP.Update(fiyd_DTB)
+        lo_DAP.Update(lo_DTB)
 
         ' Runs after both inserts, so rows added for either new deduction are covered.
-        fiyb_CMD.CommandText = "SELECT Id, Flags FROM aEmDed"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiya_CMB = New OleDb.OleDbCommandBuilder(fixz_DAP)
-        fiyc_DTA = New DataTable
-        fixz_DAP.Fill(fiyc_DTA)
+        lo_CMD.CommandText = "SELECT Id, Flags FROM aEmDed"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_CMB = New OleDb.OleDbCommandBuilder(lo_DAP)
+        lo_DTA = New DataTable
+        lo_DAP.Fill(lo_DTA)
 
-        For Each fiye_DRW In fiyc_DTA.Rows
-          fiyg_Flags = CStr(fiye_DRW("Flags"))
-          If BitCheck(fiyg_Flags, fiyh_CoDed) Then
-            fiyg_Flags = BitSet(fiyg_Flags, fiyi_EmDed)
-            fiyg_Flags = BitSet(fiyg_Flags, fiyk_UICr)
-            fiyb_CMD.CommandText = "UPDATE aEmDed SET Flags = '" & fiyg_Flags & "'" & _
-                                     " WHERE Id = " & CInt(fiye_DRW("Id"))
-            fiyb_CMD.ExecuteNonQuery()
+        For Each lo_Row In lo_DTA.Rows
+          ls_Flags = CStr(lo_Row("Flags"))
+          If BitCheck(ls_Flags, li_CoDed) Then
+            ls_Flags = BitSet(ls_Flags, li_EmDed)
+            ls_Flags = BitSet(ls_Flags, li_UICr)
+            lo_CMD.CommandText = "UPDATE aEmDed SET Flags = '" & ls_Flags & "'" & _
+                                     " WHERE Id = " & CInt(lo_Row("Id"))
+            lo_CMD.ExecuteNonQuery()
           End If
         Next
       End If
@@ -395,107 +395,107 @@ Partial Public Class cDbCompany
   Public Shared Sub Update_08_Pre3(ByVal ao_CNN As OleDb.OleDbConnection)
     System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-    Dim fixz_DAP As OleDb.OleDbDataAdapter
-    Dim fiya_CMB As OleDb.OleDbCommandBuilder
-    Dim fiyb_CMD As OleDb.OleDbCommand
-    Dim fiyc_DTA As DataTable
-    Dim fiyd_DTB As DataTable
-    Dim fiye_DRW As DataRow
-    Dim fiyf_DRW As DataRow
-    Dim fiyg_Flags As String
-    Dim fiyh_CoDed As Integer
-    Dim fiyi_EmDed As Integer
+    Dim lo_DAP As OleDb.OleDbDataAdapter
+    Dim lo_CMB As OleDb.OleDbCommandBuilder
+    Dim lo_CMD As OleDb.OleDbCommand
+    Dim lo_DTA As DataTable
+    Dim lo_DTB As DataTable
+    Dim lo_Row As DataRow
+    Dim lo_NewRow As DataRow
+    Dim ls_Flags As String
+    Dim li_CoDed As Integer
+    Dim li_EmDed As Integer
 
     Try
-      fiyb_CMD = New OleDb.OleDbCommand
-      fiyb_CMD.Connection = ao_CNN
+      lo_CMD = New OleDb.OleDbCommand
+      lo_CMD.Connection = ao_CNN
 
-      fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUnemployment) & _
+      lo_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUnemployment) & _
                               " AND TaxState = 'ME'"
-      If CInt(fiyb_CMD.ExecuteScalar()) > 0 Then
+      If CInt(lo_CMD.ExecuteScalar()) > 0 Then
         '-- UICS breakouts for Maine State...
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDpo WHERE Anchor = " & CInt(DpoAnchor.UicOptions) & _
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpo WHERE Anchor = " & CInt(DpoAnchor.UicOptions) & _
                                 " AND TaxState = 'ME'"
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fOvDpo(ao_CNN, DpoAnchor.UicOptions, "ME")
         End If
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.UicMeBonusRate)
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.UicMeBonusRate)
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fOvDpoLine(ao_CNN, DpoLineAnchor.UicMeBonusRate, "ME")
         End If
-        fiyb_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.BonusUicME)
-        If CInt(fiyb_CMD.ExecuteScalar()) = 0 Then
+        lo_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.BonusUicME)
+        If CInt(lo_CMD.ExecuteScalar()) = 0 Then
           fCreateCoDed(ao_CNN, DedAnchor.BonusUicME)
         End If
 
-        fiyh_CoDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemployment, "ME")
-        fiyi_EmDed = fRetCoDedId(ao_CNN, DedAnchor.BonusUicME, "ME")
+        li_CoDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemployment, "ME")
+        li_EmDed = fRetCoDedId(ao_CNN, DedAnchor.BonusUicME, "ME")
 
-        fiyb_CMD.CommandText = "SELECT Id, Flags FROM aCoDed"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiyc_DTA = New DataTable
-        fixz_DAP.Fill(fiyc_DTA)
+        lo_CMD.CommandText = "SELECT Id, Flags FROM aCoDed"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_DTA = New DataTable
+        lo_DAP.Fill(lo_DTA)
 
-        For Each fiye_DRW In fiyc_DTA.Rows
-          fiyg_Flags = CStr(fiye_DRW("Flags"))
-          If BitCheck(fiyg_Flags, fiyh_CoDed) Then
-            fiyg_Flags = BitSet(fiyg_Flags, fiyi_EmDed)
-            fiyb_CMD.CommandText = "UPDATE aCoDed SET Flags = '" & fiyg_Flags & "'" & _
-                                     " WHERE Id = " & CInt(fiye_DRW("Id"))
-            fiyb_CMD.ExecuteNonQuery()
+        For Each lo_Row In lo_DTA.Rows
+          ls_Flags = CStr(lo_Row("Flags"))
+          If BitCheck(ls_Flags, li_CoDed) Then
+            ls_Flags = BitSet(ls_Flags, li_EmDed)
+            lo_CMD.CommandText = "UPDATE aCoDed SET Flags = '" & ls_Flags & "'" & _
+                                     " WHERE Id = " & CInt(lo_Row("Id"))
+            lo_CMD.ExecuteNonQuery()
           End If
         Next
 
-        fiyb_CMD.CommandText = "SELECT * FROM aEmDed WHERE IdCoDed = " & fiyh_CoDed & " AND IdEm NOT IN " & _
-                               "(SELECT IdEm FROM aEmDed WHERE IdCoDed = " & fiyi_EmDed & ")"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiyc_DTA = New DataTable
-        fixz_DAP.Fill(fiyc_DTA)
+        lo_CMD.CommandText = "SELECT * FROM aEmDed WHERE IdCoDed = " & li_CoDed & " AND IdEm NOT IN " & _
+                               "(SELECT IdEm FROM aEmDed WHERE IdCoDed = " & li_EmDed & ")"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_DTA = New DataTable
+        lo_DAP.Fill(lo_DTA)
 
-        fiyb_CMD.CommandText = "SELECT TOP 1 * FROM aEmDed"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiya_CMB = New OleDb.OleDbCommandBuilder(fixz_DAP)
-        fiyd_DTB = New DataTable
-        fixz_DAP.Fill(fiyd_DTB)
+        lo_CMD.CommandText = "SELECT TOP 1 * FROM aEmDed"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_CMB = New OleDb.OleDbCommandBuilder(lo_DAP)
+        lo_DTB = New DataTable
+        lo_DAP.Fill(lo_DTB)
 
-        For Each fiye_DRW In fiyc_DTA.Rows
-          fiyf_DRW = fiyd_DTB.NewRow
-          fiyf_DRW.Item("IdCoDed") = fiyi_EmDed
-          fiyf_DRW.Item("IdEm") = fiye_DRW.Item("IdEm")
-          fiyf_DRW.Item("Flags") = fiye_DRW.Item("Flags")
-          fiyf_DRW.Item("Calculation") = fiye_DRW.Item("Calculation")
+        For Each lo_Row In lo_DTA.Rows
+          lo_NewRow = lo_DTB.NewRow
+          lo_NewRow.Item("IdCoDed") = li_EmDed
+          lo_NewRow.Item("IdEm") = lo_Row.Item("IdEm")
+          lo_NewRow.Item("Flags") = lo_Row.Item("Flags")
+          lo_NewRow.Item("Calculation") = lo_Row.Item("Calculation")
           ' Every new Maine employee row gets 0.05 whatever the unemployment row's rate is.
           ' Employees who already have the bonus deduction are excluded by the NOT IN above, so
           ' their rate is left as it is.
-          fiyf_DRW.Item("Rate") = 0.05D
-          fiyf_DRW.Item("Basis") = fiye_DRW.Item("Basis")
-          fiyf_DRW.Item("MaritalStatus") = fiye_DRW.Item("MaritalStatus")
-          fiyf_DRW.Item("ExemptionsA") = fiye_DRW.Item("ExemptionsA")
-          fiyf_DRW.Item("ExemptionsB") = fiye_DRW.Item("ExemptionsB")
-          fiyf_DRW.Item("UseCutoff") = fiye_DRW.Item("UseCutoff")
-          fiyf_DRW.Item("CarryForward") = fiye_DRW.Item("CarryForward")
-          fiyf_DRW.Item("Cutoff") = fiye_DRW.Item("Cutoff")
-          fiyd_DTB.Rows.Add(fiyf_DRW)
+          lo_NewRow.Item("Rate") = 0.05D
+          lo_NewRow.Item("Basis") = lo_Row.Item("Basis")
+          lo_NewRow.Item("MaritalStatus") = lo_Row.Item("MaritalStatus")
+          lo_NewRow.Item("ExemptionsA") = lo_Row.Item("ExemptionsA")
+          lo_NewRow.Item("ExemptionsB") = lo_Row.Item("ExemptionsB")
+          lo_NewRow.Item("UseCutoff") = lo_Row.Item("UseCutoff")
+          lo_NewRow.Item("CarryForward") = lo_Row.Item("CarryForward")
+          lo_NewRow.Item("Cutoff") = lo_Row.Item("Cutoff")
+          lo_DTB.Rows.Add(lo_NewRow)
         Next
-        fixz_DAP.Update(fiyd_DTB)
+        lo_DAP.Update(lo_DTB)
 
-        fiyb_CMD.CommandText = "SELECT Id, Flags FROM aEmDed"
-        fixz_DAP = New OleDb.OleDbDataAdapter
-        fixz_DAP.SelectCommand = fiyb_CMD
-        fiya_CMB = New OleDb.OleDbCommandBuilder(fixz_DAP)
-        fiyc_DTA = New DataTable
-        fixz_DAP.Fill(fiyc_DTA)
+        lo_CMD.CommandText = "SELECT Id, Flags FROM aEmDed"
+        lo_DAP = New OleDb.OleDbDataAdapter
+        lo_DAP.SelectCommand = lo_CMD
+        lo_CMB = New OleDb.OleDbCommandBuilder(lo_DAP)
+        lo_DTA = New DataTable
+        lo_DAP.Fill(lo_DTA)
 
-        For Each fiye_DRW In fiyc_DTA.Rows
-          fiyg_Flags = CStr(fiye_DRW("Flags"))
-          If BitCheck(fiyg_Flags, fiyh_CoDed) Then
-            fiyg_Flags = BitSet(fiyg_Flags, fiyi_EmDed)
-            fiyb_CMD.CommandText = "UPDATE aEmDed SET Flags = '" & fiyg_Flags & "'" & _
-                                     " WHERE Id = " & CInt(fiye_DRW("Id"))
-            fiyb_CMD.ExecuteNonQuery()
+        For Each lo_Row In lo_DTA.Rows
+          ls_Flags = CStr(lo_Row("Flags"))
+          If BitCheck(ls_Flags, li_CoDed) Then
+            ls_Flags = BitSet(ls_Flags, li_EmDed)
+            lo_CMD.CommandText = "UPDATE aEmDed SET Flags = '" & ls_Flags & "'" & _
+                                     " WHERE Id = " & CInt(lo_Row("Id"))
+            lo_CMD.ExecuteNonQuery()
           End If
         Next
       End If
