@@ -637,11 +637,11 @@ Partial Public Class cDbCompany
 #Region " Reports "
 
     ''' <summary>
-    ''' A system report's company-wide default setting (Ov).
+    ''' A system report's company-wide default setting (WriteRpSetting).
     ''' </summary>
     Private Sub SystemReportDefault(ByVal ao_CNN As OleDbConnection, ByVal ae_Identifier As cEnum.RpIdentifier, _
                                     ByVal as_Key As String, ByVal as_Value As String)
-        Ov(ao_CNN, ae_Identifier, as_Key, as_Value)
+        WriteRpSetting(ao_CNN, ae_Identifier, as_Key, as_Value)
     End Sub
 
     ''' <summary>
@@ -657,7 +657,7 @@ Partial Public Class cDbCompany
             Case "Lines Per Row" : ls_Column = "LinesPerRow"
             Case "Columns Per Page" : ls_Column = "ColumnsPerPage"
             Case Else
-                Ov(ao_CNN, ae_Identifier, as_Key, as_Value)
+                WriteRpSetting(ao_CNN, ae_Identifier, as_Key, as_Value)
                 Exit Sub
         End Select
         Dim lo_Cmd As New OleDbCommand("UPDATE aRpController SET " & ls_Column & " = ? WHERE Identifier = ?", ao_CNN)

@@ -10,7 +10,7 @@ Partial Public Class cDbCompany
   ''' Upserts one company-wide report setting, stored with State '**', IdRef 0 and Quarter
   ''' NotApplicable. A Nothing key or value is written as an empty string.
   ''' </summary>
-  Private Shared Sub Ov(ByVal ao_CNN As OleDb.OleDbConnection, ByVal ae_Identifier As RpIdentifier, ByVal as_Key As String, _
+  Private Shared Sub WriteRpSetting(ByVal ao_CNN As OleDb.OleDbConnection, ByVal ae_Identifier As RpIdentifier, ByVal as_Key As String, _
                              ByVal as_Value As String)
     Dim lo_CMD As New OleDb.OleDbCommand
     lo_CMD.Connection = ao_CNN
@@ -57,7 +57,7 @@ Partial Public Class cDbCompany
   ''' This per-state, per-quarter variant always inserts and never looks up first, so calling it
   ''' twice with the same key adds a second row. Failures are passed on to the caller as well.
   ''' </summary>
-  Private Shared Sub Ov(ByVal ao_CNN As OleDb.OleDbConnection, ByVal ae_Identifier As RpIdentifier, ByVal as_Key As String, _
+  Private Shared Sub WriteRpSetting(ByVal ao_CNN As OleDb.OleDbConnection, ByVal ae_Identifier As RpIdentifier, ByVal as_Key As String, _
                              ByVal as_Value As String, ByVal ai_Quarter As Int32, ByVal as_State As String)
     Dim lo_CMD As New OleDb.OleDbCommand
     lo_CMD.Connection = ao_CNN
