@@ -1,4 +1,4 @@
-' The names Documents.Print.vb uses for cPrBase's members (print arguments, margins, brushes, fonts,
+' The names cPrTX_ND_SFN41263.vb uses for cPrBase's members (print arguments, margins, brushes, fonts,
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_ND_SFN41263
 
