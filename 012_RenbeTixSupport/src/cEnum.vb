@@ -58,7 +58,7 @@ Public Class cEnum
     End Enum
 
     ''' <summary>
-    ''' TaxAnchor under the name cDbCompany.20 (007) uses.
+    ''' TaxAnchor under the name cDbCompany.UpdateMethods (007) uses.
     ''' </summary>
     Public Enum TxAnchor
         MdIncome = TaxAnchor.MdIncome
@@ -300,7 +300,7 @@ Public Class cEnum
         ' cUser's name for a user added by hand: an ordinary record.
         Personal = Normal
         ' Check styles and accounts (005, 007): Standard styles are predefined (stored as 4, see
-        ' cDbCompany.10), User records (styles, users, incomes) are the user's own, ordinary ones;
+        ' cDbCompany.RetirementPlans), User records (styles, users, incomes) are the user's own, ordinary ones;
         ' NotSet is a style not yet saved; a new account (Name) is a Normal one.
         NotSet = 0
         Standard = 4
@@ -860,8 +860,8 @@ Public Class cEnum
         Words1RC = CHECKMICR_PayTo2Lines
         Words2 = CHECK_PayeeNameAndAddress
         Words3RC = CHECKMICR_Memo
-        ' Names the check XML builders (014 CheckXmlBuilder.3/.5/.7, Default.CheckElement) use; each
-        ' stands at the place of the same element in CheckXmlBuilder.8's list of cases.
+        ' Names the check XML builders (014 CheckXmlBuilder.PayrollCheck/.Form1099Check/.PaymentCheck/.BlankAndAlignmentChecks) use; each
+        ' stands at the place of the same element in CheckXmlBuilder.TestCheck's list of cases.
         CheckVoid = CHECK_CheckNumber
         Amount_wDollar = CHECK_AmountInWords
         AmountText = CHECK_AmountWithDollarSign_Leading
@@ -1397,7 +1397,7 @@ Public Class cEnum
         Agricultural = 1
         Household = 2
         Annual = 3
-        ' frmCoMod.7 (the form each type files) and frmCoModCommon list the four types in order.
+        ' frmCoMod.FederalAndStates (the form each type files) and frmCoModCommon list the four types in order.
         Form941 = Regular
         Sole_Proprietor = Regular
         ' frmPmtEFTPSBatchProcess: the type it files under EFTPS code 09435 (Form 943).
@@ -1453,7 +1453,7 @@ Public Class cEnum
         Balanced = 1
         CompanyZero = 2
         OmitCompany = 3
-        ' Names frmDDProcess.* and frmCoMod.8 use: the first of each pair picks the 200 (mixed) batch
+        ' Names frmDDProcess.* and frmCoMod.DirectDepositJobsNotes use: the first of each pair picks the 200 (mixed) batch
         ' with offsets, the second also writes the offset.
         IatSummaryBalancing = Balanced
         ebalTotals = Balanced
@@ -1478,7 +1478,7 @@ Public Class cEnum
         FEIN_RightSpace = 4
         FEIN_Right9 = 5
         FEIN_Right2 = 6
-        ' Names frmDDOrgMod, frmDDProcess.3 and clsDDOrg use, by the text each writes.
+        ' Names frmDDOrgMod, frmDDProcess.Processing and clsDDOrg use, by the text each writes.
         OriginatorACH = ACH
         OriginatorIncludesID = ACH
         LeftSpace = FEIN_LeftSpace
@@ -2658,7 +2658,7 @@ Public Class cEnum
         ' income tax, FICA, Medicare and FUTA go to every employee (Pre_Tax_Deduction), added or fixed
         ' income tax and EIC only when set (Post_Param_Ded_Adv). UpdateTaxData's state income and UI
         ' taxes go to every employee of the state (Standard), its added and fixed income taxes only
-        ' when set (Add), as do cDbCompany.11's deductions (Normal) and SIMPLE 401k
+        ' when set (Add), as do cDbCompany.AnchorDeds's deductions (Normal) and SIMPLE 401k
         ' (TaxDeferredEmployeeContribution).
         Add = Never
         Normal = Never
@@ -3524,7 +3524,7 @@ Public Class cEnum
         Expand = Universal
         ExportExpand = Expand
         InAb = 20
-        ' Names 014's export files use for the export formats above (Conversions.ex lists its targets in
+        ' Names 014's export files use for the export formats above (frmExSetup.Constructor lists its targets in
         ' the same order as frmExSetup's groups; frmExSetup's Ex* names carry each group's settings).
         NineTen = CaltaNorSolutions
         CaltaNor = CaltaNorSolutions
@@ -3555,7 +3555,7 @@ Public Class cEnum
         ExReportFormatExpand = Expand
         ExpandApplications = Expand
         ExpandExport = Expand
-        ' Conversions.ex's target without an option group (Expand's is grpUniversal); no listed format has it.
+        ' frmExSetup.Constructor's target without an option group (Expand's is grpUniversal); no listed format has it.
         DataPlus = 19
         doi = Expand
         glo = CaltaNorSolutions
@@ -3777,7 +3777,7 @@ Public Class cEnum
         Box43 = INT_BondInterest
         Box50 = R_GrossDistribution
         Box60 = TAX_Federal
-        ' Co.1099CM: MiscBoxN / IntBoxN / AnyBoxN by the number, the others by their place in the list.
+        ' frmRxCM_Combined_Setup_1099: MiscBoxN / IntBoxN / AnyBoxN by the number, the others by their place in the list.
         MiscBox1 = MISC_Rents
         MiscBox2 = MISC_Royalties
         MiscBox3 = MISC_OtherIncome
@@ -3806,7 +3806,7 @@ Public Class cEnum
         AnyBox4 = TAX_Local
         Blank0 = DED_EarlyWithdrawal
         Blank11 = DED_InvestmentExpenses
-        ' frmRxDP_Department_Setup_1099: the same list as Co.1099CM, place by place.
+        ' frmRxDP_Department_Setup_1099: the same list as frmRxCM_Combined_Setup_1099, place by place.
         R1_Rents = MISC_Rents
         R2_Royalties = MISC_Royalties
         R3_OtherIncome = MISC_OtherIncome
@@ -5787,8 +5787,8 @@ Public Class cEnum
         DedOnlyDebit = 9016
         DedOnlyCredit = 9017
         NetPay = 9018
-        ' Names 014's Expand export files use for the fields above (frmExFileFormat_Expand.5 lists its
-        ' int* names in this enum's order; clsEx_Expand.3 notes each field's position; clsEx_Expand.5
+        ' Names 014's Expand export files use for the fields above (frmExFileFormat_Expand.ReportItems lists its
+        ' int* names in this enum's order; clsEx_Expand.ExportField notes each field's position; clsEx_Expand.TaxRowsAndHeaders
         ' gives each column's title).
         intPayDate = PayDate
         intPayItem = PayrollItem
@@ -5965,7 +5965,7 @@ Public Class cEnum
         ppExpandExportEmployeeJobClassCode = JobClassAbbreviation
         ppExpandExportEmployeeJobCategory = JobCategory
         ppExpandExportEmployeeJobCategoryCode = JobCategoryAbbreviation
-        ' The default column set of frmExFileFormat_Expand.4 is clsEx_Expand.5's default header row.
+        ' The default column set of frmExFileFormat_Expand.ColumnsAndDragDrop is clsEx_Expand.TaxRowsAndHeaders's default header row.
         OriginatingCode = JobCode
         IdentificationCode = AccountNo
         BatchNumber = PayDate
@@ -5990,7 +5990,7 @@ Public Class cEnum
         DataFoundInPenBin = SummaryJobMulti
         ObjectAsColumn = DetailEm
         SummaryDataAndStabySalaryData = DetailEm
-        ' The "All" item groups of the detail options (frmExDetailOp_Expand, clsEx_Expand.6 and the
+        ' The "All" item groups of the detail options (frmExDetailOp_Expand, clsEx_Expand.EvaluateExpansion and the
         ' C-Store account setup test the same families for each).
         DrId = AllDebits
         CrId = AllCredits
@@ -10379,14 +10379,14 @@ Public Class cEnum
     End Enum
 
     Public Enum DDCompanyIdType As Byte
-        ' frmDDProcess.8's name for the "Company Id Option" setting.
+        ' frmDDProcess.Form1099MiscEntries's name for the "Company Id Option" setting.
         FederalEmployerId = DDCompanyIdOption.EIN
         DUNS = DDCompanyIdOption.DUNS
         AssignedByYourBank = DDCompanyIdOption.Assigned
     End Enum
 
     Public Enum CompanyIDOption As Byte
-        ' frmDDProcess.6's name for the "Company Id Option" setting.
+        ' frmDDProcess.Form1099IntEntries's name for the "Company Id Option" setting.
         SSA__EIN = DDCompanyIdOption.EIN
         DUNS_Number = DDCompanyIdOption.DUNS
         User_Assigned = DDCompanyIdOption.Assigned
@@ -10575,7 +10575,7 @@ Public Class cEnum
     End Enum
 
     Public Enum CompanyType As Integer
-        ' The "Federal", "Company Type" setting (CoType) under the names ReportSelectForm.5 and
+        ' The "Federal", "Company Type" setting (CoType) under the names ReportSelectForm.StacksAndPermissions and
         ' frmRpStackMod use.
         Corporation = CoType.Regular
         Employer = CoType.Regular
@@ -10616,7 +10616,7 @@ Public Class cEnum
     End Enum
 
     Public Enum FormType As Integer
-        ' aRc.FormType (Form1099Type) under frmDDProcess.8's names.
+        ' aRc.FormType (Form1099Type) under frmDDProcess.Form1099MiscEntries's names.
         Form1099Misc = Form1099Type.MISC
         Form1099INT = Form1099Type.INT
     End Enum
