@@ -8,7 +8,7 @@ Imports RenbeTix.Support
 Imports Reports
 Imports Xunit
 
-' Entry screens whose saved values split (issue 20): the batch setups give a column the family the
+' Entry screens whose saved values split: the batch setups give a column the family the
 ' batch forms read back when they process it, and a timesheet row saved twice from the same screen
 ' (after "stop and fix the data") stays one time record.
 Public Class BatchTimesheetTests

@@ -8,7 +8,7 @@ Imports RenbeTix.Support
 Imports Reports
 Imports Xunit
 
-' Names that mean one thing with one value (issue 20): a new checking account and a new 1099
+' Names that mean one thing with one value: a new checking account and a new 1099
 ' compensation item start on a choice their forms list; pay records made from the items 007 seeds
 ' pay what is entered, are found where the pay lists look (status 1) and leave them when deleted.
 ' AppState, PayCheck, PayRecord and the forms are Friend: N09P lets RenbeTix.Tests see them.
