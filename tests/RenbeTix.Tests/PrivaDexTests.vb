@@ -162,7 +162,7 @@ Public Class PrivaDexTests
         Dim ls_File As String = NewCompany("CT Co")
         Dim lo_Co As New PrivaDex.Company("CT Co", True)
         Dim lo_State As New PrivaDex.CoState()
-        lo_State.Status = 1
+        lo_State.Status = RenbeTix.Support.cEnum.Status.Active
         lo_State.Abbreviation = "CT"
         lo_State.Save()
         Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_File)
