@@ -365,7 +365,7 @@ Public Class cEnum
         ' Names the database part (007) uses; new ones numbered after the members above.
         Company = Department
         Division = JobCode
-        ' Breakout kinds under other spellings in 014 (reports helper).
+        ' Breakout kinds under other spellings in 014.
         Assign = 9
         Job = Department
         Job1 = JobCode
@@ -405,7 +405,7 @@ Public Class cEnum
         Export = 2
         ' Names the database part (007) uses; new ones numbered after the members above.
         HQ = Report
-        ' Report date options under other spellings in 014 (reports helper).
+        ' Report date options under other spellings in 014.
         general = Export
         Job = Export
         DeptJobRecipient = Report
@@ -5143,7 +5143,7 @@ Public Class cEnum
         ByDate = 2
         ByPayee = 3
         ByType = 4
-        ' Names used in 014 under other spellings (reports helper).
+        ' Names used in 014 under other spellings.
         [Date] = ByDate
         Type = ByType
         Payee = ByPayee
@@ -5166,7 +5166,7 @@ Public Class cEnum
         DeductionPaymentDD = 8
         Account = 100
         Total = 101
-        ' Names used in 014 under other spellings (reports helper).
+        ' Names used in 014 under other spellings.
         eAll = Account
         ePyChk = PayrollCheck
         ePyDD = PayrollDD
@@ -6121,7 +6121,7 @@ Public Class cEnum
         ' Names the setup program (015) uses.
         MiFmLFm_FL = FirstMiddleLast
         LastFirstMidPre = LastFirstMiddle
-        ' Name formats under other spellings in 014 (reports helper); formats with no counterpart get new values from 200.
+        ' Name formats under other spellings in 014; formats with no counterpart get new values from 200.
         ' company, account, salutation, truncated, export-field and other formats with no counterpart: new values
         AccountFirstLastMI = 200
         AddressLine30_CityStateZIP = 201
@@ -6395,7 +6395,7 @@ Public Class cEnum
         UpToQuarter = 5
         QuarterAndAnnual = 6
         TimeDate = 7
-        ' Report date options under other spellings in 014 (reports helper).
+        ' Report date options under other spellings in 014.
         Any = All
         MonthOnly = Month
         QuarterOnly = Quarter
@@ -6482,7 +6482,7 @@ Public Class cEnum
         TotalFunded2 = CombinedContributionYTD
         _FundedA1 = ContributionYTD
         _FundedP1 = Contribution
-        ' Names used in 014 under other spellings (reports helper).
+        ' Names used in 014 under other spellings.
         ' retirement setup lists the ten contribution items in the enum's order
         BeginningBalance = Income
         Employee_Distributions = IncomeYTD
@@ -6503,7 +6503,7 @@ Public Class cEnum
         Range = 4
         Annual = 5
         TimeDate = 6
-        ' Report date options under other spellings in 014 (reports helper).
+        ' Report date options under other spellings in 014.
         DateRange = Range
         CurrentQuarter = Quarter
         CurrentMonth = Month
@@ -6566,7 +6566,7 @@ Public Class cEnum
         Comma = 1
         Semicolon = 2
         Space = 3
-        ' Names used in 014 under other spellings (reports helper).
+        ' Names used in 014 under other spellings.
         DelimTab = Tab
         DelimComma = Comma
         DelimSemicolon = Semicolon
@@ -7081,7 +7081,7 @@ Public Class cEnum
         TitleExtra = SM_User0
         TitleExtraCmp = SM_User0_1099
         Year = MC_EmLabels
-        ' Report-side names used by 014 under other spellings (reports helper). Aliases take the canonical member's value;
+        ' Report-side names used by 014 under other spellings. Aliases take the canonical member's value;
         ' names with no canonical counterpart get new values from 30001 up (one per distinct report/kind).
         ARClient = 30001
         W2ListEmployee = 30002
@@ -9418,7 +9418,7 @@ Public Class cEnum
         Textual = Predefined
         Titles = Contribution
         Format = Management
-        ' Report-item families under other spellings in 014 (reports helper): aliases of the family they stand for.
+        ' Report-item families under other spellings in 014: aliases of the family they stand for.
         OneTimeEarnings = BatchIncomeAmount
         OneTimeDeductions = BatchCompensationAmount
         ' frmPyBatch and frmPaBatch read leave, tax, deduction and compensation amount columns under the
@@ -9674,7 +9674,7 @@ Public Class cEnum
         Valuation = 118
         Year = Name
         Year3 = SSAN
-        ' Management items under other spellings in 014 (reports helper); items with no counterpart get new values from 200.
+        ' Management items under other spellings in 014; items with no counterpart get new values from 200.
         ' items with no counterpart in the management list: new values
         FT_PT_8020 = 200
         AverageWeeklyHours = 201
@@ -10041,7 +10041,7 @@ Public Class cEnum
         Classic = 7
         ClassicLine = 8
         ClassicDoubleLine = 9
-        ' Names used in 014 under other spellings (reports helper).
+        ' Names used in 014 under other spellings.
         ' the layout form's style list and cRxLayout's Select list name the nine styles in the enum's order
         CenteredOnPageBorderUpper = Box
         CenteredOnPageBorderTitleCase = BoxDouble
