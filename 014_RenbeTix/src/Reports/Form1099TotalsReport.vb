@@ -334,7 +334,7 @@ Namespace Reports
 
                             ' Add calculation elements
                             xT = Document.CreateElement("Amount")
-                            xT.InnerText = CStr(Format(CDec(totalAmount), "0.00"))
+                            xT.InnerText = Format(totalAmount, "0.00")
                             xI.AppendChild(xT)
 
                             ' Update section total and add item to page
@@ -433,7 +433,7 @@ Namespace Reports
 
                             ' Add calculation elements
                             xT = Document.CreateElement("Amount")
-                            xT.InnerText = CStr(Format(CDec(totalAmount), "0.00"))
+                            xT.InnerText = Format(totalAmount, "0.00")
                             xI.AppendChild(xT)
 
                             ' Update section total and add item to page
