@@ -1418,8 +1418,7 @@ Public Class cGen
         ls_HelpTopicName = "N09.chm::/" & as_Topic & ".htm"
 
         ' Show the help file
-        Dim lo_Form As Form = ao_Form
-        Help.ShowHelp(lo_Form, ls_HelpFileName, HelpNavigator.Topic, ls_HelpTopicName)
+        Help.ShowHelp(ao_Form, ls_HelpFileName, HelpNavigator.Topic, ls_HelpTopicName)
     End Sub
 
 #End Region
