@@ -40,7 +40,7 @@ Public Class RecordTypeStatusTests
 
     <Fact>
     Public Sub StatusesAreTheOnesTheListsRead()
-        ' Company Setup archives the company (frmCoMod.6); the archive list then shows it.
+        ' Company Setup archives the company (frmCoMod.FormAndIdentityTabs); the archive list then shows it.
         AppState.Company.IdentificationStatusSave("Acme", cEnum.Status.ClosedSale, AppState.Program.Connection)
         Using lo_Form As New frmCoSelArchive()
             lo_Form.GetType().GetMethod("PopulateList", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Form, Nothing)
