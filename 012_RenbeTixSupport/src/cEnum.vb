@@ -5965,7 +5965,7 @@ Public Class cEnum
         ppExpandExportEmployeeJobClassCode = JobClassAbbreviation
         ppExpandExportEmployeeJobCategory = JobCategory
         ppExpandExportEmployeeJobCategoryCode = JobCategoryAbbreviation
-        ' The default column set of frmExFileFormat_Expand.ColumnsAndDragDrop is clsEx_Expand.TaxRowsAndHeaders's default header row.
+        ' The default column set of frmExFileFormat_Expand.SpecsAndDragDrop is clsEx_Expand.TaxRowsAndHeaders's default header row.
         OriginatingCode = JobCode
         IdentificationCode = AccountNo
         BatchNumber = PayDate
