@@ -462,28 +462,28 @@ Partial Public Class cDbCompany
     ''' <summary>
     ''' aCoDed.Id of the deduction with the anchor for the state, or 0.
     ''' </summary>
-    Private Shared Function fRetCoDedId(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
+    Private Shared Function Find_IdCoDed(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
         Return FindIdByAnchor(ao_CNN, "aCoDed", ae_Anchor, If(as_State, ""))
     End Function
 
     Private Shared Function GetDed(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
-        Return fRetCoDedId(ao_CNN, ae_Anchor, as_State)
+        Return Find_IdCoDed(ao_CNN, ae_Anchor, as_State)
     End Function
 
     Private Shared Function FindIdAnchor(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
-        Return fRetCoDedId(ao_CNN, ae_Anchor, as_State)
+        Return Find_IdCoDed(ao_CNN, ae_Anchor, as_State)
     End Function
 
     Private Shared Function Find_IdHook(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
-        Return fRetCoDedId(ao_CNN, ae_Anchor, as_State)
+        Return Find_IdCoDed(ao_CNN, ae_Anchor, as_State)
     End Function
 
     Private Shared Function Find_DedAnchorId(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
-        Return fRetCoDedId(ao_CNN, ae_Anchor, as_State)
+        Return Find_IdCoDed(ao_CNN, ae_Anchor, as_State)
     End Function
 
     Private Shared Function IncGetIdDedicate(ByVal ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
-        Return fRetCoDedId(ao_CNN, ae_Anchor, as_State)
+        Return Find_IdCoDed(ao_CNN, ae_Anchor, as_State)
     End Function
 
     ''' <summary>

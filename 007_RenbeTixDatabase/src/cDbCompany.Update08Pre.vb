@@ -126,8 +126,8 @@ Partial Public Class cDbCompany
 
         ' Both Ids are read after the creates, so the new deduction has an Id even on the first
         ' run.
-        li_CoDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemployment, "MS")
-        li_EmDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemploymentR, "MS")
+        li_CoDed = Find_IdCoDed(ao_CNN, DedAnchor.ErUnemployment, "MS")
+        li_EmDed = Find_IdCoDed(ao_CNN, DedAnchor.ErUnemploymentR, "MS")
 
         lo_CMD.CommandText = "SELECT Id, Flags FROM aCoDed"
         lo_DAP = New OleDb.OleDbDataAdapter
@@ -271,9 +271,9 @@ Partial Public Class cDbCompany
           fCreateCoDed(ao_CNN, DedAnchor.ErUicsOptional)
         End If
 
-        li_CoDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemployment, "ID")
-        li_EmDed = fRetCoDedId(ao_CNN, DedAnchor.ErUicsMandatory, "ID")
-        li_UICr = fRetCoDedId(ao_CNN, DedAnchor.ErUicsOptional, "ID")
+        li_CoDed = Find_IdCoDed(ao_CNN, DedAnchor.ErUnemployment, "ID")
+        li_EmDed = Find_IdCoDed(ao_CNN, DedAnchor.ErUicsMandatory, "ID")
+        li_UICr = Find_IdCoDed(ao_CNN, DedAnchor.ErUicsOptional, "ID")
 
         lo_CMD.CommandText = "SELECT Id, Flags FROM aCoDed"
         lo_DAP = New OleDb.OleDbDataAdapter
@@ -428,8 +428,8 @@ Partial Public Class cDbCompany
           fCreateCoDed(ao_CNN, DedAnchor.BonusUicME)
         End If
 
-        li_CoDed = fRetCoDedId(ao_CNN, DedAnchor.ErUnemployment, "ME")
-        li_EmDed = fRetCoDedId(ao_CNN, DedAnchor.BonusUicME, "ME")
+        li_CoDed = Find_IdCoDed(ao_CNN, DedAnchor.ErUnemployment, "ME")
+        li_EmDed = Find_IdCoDed(ao_CNN, DedAnchor.BonusUicME, "ME")
 
         lo_CMD.CommandText = "SELECT Id, Flags FROM aCoDed"
         lo_DAP = New OleDb.OleDbDataAdapter
