@@ -55,11 +55,11 @@ Partial Public Class cDbCompany
                 PatternType = DedPatternType.Public_Enterprise
                 ' TaxFedAdd and TaxFedFix hook to the existing TaxFed deduction through
                 ' IdAnchor. The TaxFed record must therefore be made before either of them.
-                IdAnchor = Find_DedAnchorId(db, DedAnchor.TaxFed, TaxState)
+                IdAnchor = Find_IdCoDed(db, DedAnchor.TaxFed, TaxState)
             Case DedAnchor.TaxFedFix
                 AnchorLine = DpoLineAnchor.TaxFed
                 PatternType = DedPatternType.Compensation
-                IdAnchor = Find_DedAnchorId(db, DedAnchor.TaxFed, TaxState)
+                IdAnchor = Find_IdCoDed(db, DedAnchor.TaxFed, TaxState)
 
             Case DedAnchor.TaxFICA_E
                 AnchorLine = DpoLineAnchor.TaxESSI

@@ -466,26 +466,6 @@ Partial Public Class cDbCompany
         Return FindIdByAnchor(ao_CNN, "aCoDed", ae_Anchor, If(as_State, ""))
     End Function
 
-    Private Shared Function GetDed(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
-        Return Find_IdCoDed(ao_CNN, ae_Anchor, as_State)
-    End Function
-
-    Private Shared Function FindIdAnchor(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
-        Return Find_IdCoDed(ao_CNN, ae_Anchor, as_State)
-    End Function
-
-    Private Shared Function Find_IdHook(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
-        Return Find_IdCoDed(ao_CNN, ae_Anchor, as_State)
-    End Function
-
-    Private Shared Function Find_DedAnchorId(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
-        Return Find_IdCoDed(ao_CNN, ae_Anchor, as_State)
-    End Function
-
-    Private Shared Function IncGetIdDedicate(ByVal ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor, ByVal as_State As String) As Integer
-        Return Find_IdCoDed(ao_CNN, ae_Anchor, as_State)
-    End Function
-
     ''' <summary>
     ''' aCoTax.Id of the tax with the anchor for the state, or 0.
     ''' </summary>

@@ -241,17 +241,17 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Invoice
             DrN.Item("Family") = RpItemFamily.Dedicate
-            ' Every IncGetIdDedicate call passes "**" as a third argument, and so do the TaxAnchor
+            ' Every Find_IdCoDed call passes "**" as a third argument, and so do the TaxAnchor
             ' lookups further down. The IncAnchor, CmpAnchor and LvAnchor lookups pass no third
             ' argument.
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invoicee, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invoicee, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 2
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Invoice
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.AMisc1, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.AMisc1, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
@@ -265,7 +265,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Invoice
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Contributed, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Contributed, "**")
             DrN.Item("LinNumber") = 0  'Line don't applicable here
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -301,7 +301,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Invoice
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invested, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invested, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
@@ -315,7 +315,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Invoice
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.NumDef, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.NumDef, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -345,14 +345,14 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Asset
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invoicee, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invoicee, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 2
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Asset
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.AMisc1, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.AMisc1, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
@@ -366,7 +366,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Asset
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Contributed, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Contributed, "**")
             DrN.Item("LinNumber") = 0  'Line don't applicable here
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -401,7 +401,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Asset
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invested, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invested, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
@@ -415,7 +415,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Asset
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.NumDef, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.NumDef, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -524,14 +524,14 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Costs
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invoicee, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invoicee, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 1
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Costs
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.AMisc1, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.AMisc1, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 2
             CP.Rows.Add(DrN)
@@ -545,14 +545,14 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Costs
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.NbrAction, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.NbrAction, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 4
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Costs
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Contributed, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Contributed, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -573,28 +573,28 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Costs
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Description, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Description, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 1
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Costs
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invested, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invested, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 2
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Costs
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.PriceNot, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.PriceNot, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 4
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Costs
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.NumDef, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.NumDef, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -713,14 +713,14 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Company_
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invoicee, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invoicee, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 2
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Company_
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.AMisc1, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.AMisc1, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
@@ -734,7 +734,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Company_
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Contributed, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Contributed, "**")
             DrN.Item("LinNumber") = 0  'Line don't applicable here
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -762,7 +762,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Company_
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invested, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invested, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
@@ -776,7 +776,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Company_
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.NumDef, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.NumDef, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -808,21 +808,21 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Income
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invoicee, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invoicee, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 2
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Income
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.AMisc1, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.AMisc1, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Income
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invested, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invested, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 4
             CP.Rows.Add(DrN)
@@ -922,21 +922,21 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Income3
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invoicee, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invoicee, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 1
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Income3
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.AMisc1, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.AMisc1, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 2
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Income3
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invested, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invested, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
@@ -950,7 +950,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.Income3
             DrN.Item("Family") = RpItemFamily.Contributed
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Contributed, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Contributed, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -1321,28 +1321,28 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.DedicateSummary
             DrN.Item("Family") = RpItemFamily.Dedicate2
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invoicee, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invoicee, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 1
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.DedicateSummary
             DrN.Item("Family") = RpItemFamily.Dedicate2
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.AMisc1, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.AMisc1, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 2
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.DedicateSummary
             DrN.Item("Family") = RpItemFamily.Dedicate2
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invested, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invested, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.DedicateSummary
             DrN.Item("Family") = RpItemFamily.Dedicate2
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Value, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Value, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 4
             CP.Rows.Add(DrN)
@@ -1376,28 +1376,28 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.DedicateSummary2
             DrN.Item("Family") = RpItemFamily.Dedicate2
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invoicee, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invoicee, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 1
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.DedicateSummary2
             DrN.Item("Family") = RpItemFamily.Dedicate2
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.AMisc1, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.AMisc1, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 2
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.DedicateSummary2
             DrN.Item("Family") = RpItemFamily.Dedicate2
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invested, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invested, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.DedicateSummary2
             DrN.Item("Family") = RpItemFamily.Dedicate2
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Value, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Value, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 4
             CP.Rows.Add(DrN)
@@ -2112,7 +2112,7 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invoicee, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invoicee, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
@@ -2121,14 +2121,14 @@ Partial Public Class cDbCompany
             DrN.Item("Family") = RpItemFamily.Dedicate
             ' Misc and Reference are dedicated items that only the employee summaries use in this
             ' method.
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Misc, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Misc, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 4
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Reference, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Reference, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -2163,21 +2163,21 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Value, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Value, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.AMisc1, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.AMisc1, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 4
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invested, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invested, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -2215,21 +2215,21 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary2
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invoicee, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invoicee, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary2
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Misc, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Misc, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 4
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary2
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Reference, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Reference, "**")
             DrN.Item("LinNumber") = 0 'Line don't applicable here
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)
@@ -2264,21 +2264,21 @@ Partial Public Class cDbCompany
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary2
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Value, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Value, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 3
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary2
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.AMisc1, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.AMisc1, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 4
             CP.Rows.Add(DrN)
             DrN = CP.NewRow
             DrN.Item("RpIdentifier") = RpIdentifier.EmployeeSummary2
             DrN.Item("Family") = RpItemFamily.Dedicate
-            DrN.Item("IdItem") = IncGetIdDedicate(Cnt, DedAnchor.Invested, "**")
+            DrN.Item("IdItem") = Find_IdCoDed(Cnt, DedAnchor.Invested, "**")
             DrN.Item("LinNumber") = 1
             DrN.Item("ColNumber") = 5
             CP.Rows.Add(DrN)

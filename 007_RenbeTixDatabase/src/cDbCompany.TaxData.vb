@@ -145,7 +145,7 @@ Partial Public Class cDbCompany
                     dRow("SAnchor") = 0
                     ' Takes the hook of this state's TxInc record, so the TxInc record must
                     ' already be saved before this anchor is created.
-                    dRow("IdHook") = Find_IdHook(cn, cEnum.DedAnchor.TxInc, sState)
+                    dRow("IdHook") = Find_IdCoDed(cn, cEnum.DedAnchor.TxInc, sState)
                     dRow("IsPaired") = False
                     dRow("Pattern") = 0
                     dRow("PatternType") = CType(16, cEnum.DedPatternType)
@@ -184,7 +184,7 @@ Partial Public Class cDbCompany
                     dRow("Payer") = cEnum.DedPayer.Employee
                     dRow("Anchor") = cEnum.DedAnchor.TxIncFix
                     dRow("SAnchor") = 0
-                    dRow("IdHook") = Find_IdHook(cn, cEnum.DedAnchor.TxInc, sState)
+                    dRow("IdHook") = Find_IdCoDed(cn, cEnum.DedAnchor.TxInc, sState)
                     dRow("IsPaired") = True
                     dRow("Pattern") = 0
                     ' Stored as 512 for every state, while UpdateAuto and UpdateManual get 131072

@@ -72,10 +72,10 @@ Partial Public Class cDbCompany
            cEnum.DedAnchor.WyWorkersCompensation)
 
        'Find the old and the new Id for workers comp.
-       ln_WaIdCoDed = FindIdAnchor(ao_CNN, _
+       ln_WaIdCoDed = Find_IdCoDed(ao_CNN, _
          cEnum.DedAnchor.WorkersComp, "WY")
        ' This must follow the SetupSdDed call above, or the new deduction has no Id to find.
-       ln_AzIdCoDed = FindIdAnchor(ao_CNN, _
+       ln_AzIdCoDed = Find_IdCoDed(ao_CNN, _
          cEnum.DedAnchor.WyWorkersCompensation, "WY")
 
        lo_Cmd.CommandText = "SELECT Id, Flags FROM aCoDed"

@@ -196,8 +196,8 @@ Partial Public Class cDbCompany
         AddLiab(ao_CNN, cEnum.DedAnchor.ERAD)
       End If
 
-      li_IdLAOld = GetDed(ao_CNN, cEnum.DedAnchor.FLUTax, "NJ")
-      li_IdLANew = GetDed(ao_CNN, cEnum.DedAnchor.ERAD, "NJ")
+      li_IdLAOld = Find_IdCoDed(ao_CNN, cEnum.DedAnchor.FLUTax, "NJ")
+      li_IdLANew = Find_IdCoDed(ao_CNN, cEnum.DedAnchor.ERAD, "NJ")
 
       ' Each row with these anchors has the new ERAD deduction's Id passed to cGen.BitReset
       ' against its own Flags string, and the result is written back to that row.
