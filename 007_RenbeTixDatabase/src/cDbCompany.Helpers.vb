@@ -325,14 +325,6 @@ Partial Public Class cDbCompany
         Return FindIdByAnchor(ao_CNN, "aCoDpo", ae_Anchor, as_State)
     End Function
 
-    Private Shared Sub fOvDpo(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoAnchor, ByVal as_State As String)
-        InsertCoDpo(ao_CNN, ae_Anchor, as_State)
-    End Sub
-
-    Private Shared Sub SetupSdDpo(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoAnchor, ByVal as_State As String)
-        InsertCoDpo(ao_CNN, ae_Anchor, as_State)
-    End Sub
-
     Private Shared Sub fOvDpoLine(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoLineAnchor, ByVal as_State As String)
         InsertCoDpoLine(ao_CNN, ae_Anchor, as_State)
     End Sub

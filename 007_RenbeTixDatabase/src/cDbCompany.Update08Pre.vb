@@ -111,7 +111,7 @@ Partial Public Class cDbCompany
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpo WHERE Anchor = " & CInt(DpoAnchor.UicOptions) & _
                                 " AND TaxState = 'MS'"
         If CInt(lo_CMD.ExecuteScalar()) = 0 Then
-          fOvDpo(ao_CNN, DpoAnchor.UicOptions, "MS")
+          InsertCoDpo(ao_CNN, DpoAnchor.UicOptions, "MS")
         End If
         ' This count uses the anchor alone, not the state, so any existing row with this anchor
         ' skips the create. The same holds for the other anchor checks in these steps.
@@ -248,7 +248,7 @@ Partial Public Class cDbCompany
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpo WHERE Anchor = " & CInt(DpoAnchor.UicOptions) & _
                                 " AND TaxState = 'ID'"
         If CInt(lo_CMD.ExecuteScalar()) = 0 Then
-          fOvDpo(ao_CNN, DpoAnchor.UicOptions, "ID")
+          InsertCoDpo(ao_CNN, DpoAnchor.UicOptions, "ID")
         End If
 
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.ErUicsMandatory)
@@ -417,7 +417,7 @@ Partial Public Class cDbCompany
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpo WHERE Anchor = " & CInt(DpoAnchor.UicOptions) & _
                                 " AND TaxState = 'ME'"
         If CInt(lo_CMD.ExecuteScalar()) = 0 Then
-          fOvDpo(ao_CNN, DpoAnchor.UicOptions, "ME")
+          InsertCoDpo(ao_CNN, DpoAnchor.UicOptions, "ME")
         End If
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.UicMeBonusRate)
         If CInt(lo_CMD.ExecuteScalar()) = 0 Then

@@ -53,7 +53,7 @@ Partial Public Class cDbCompany
        ln_Count = lo_Cmd.ExecuteScalar()
        ' Each setup runs only when its count is zero, so rerunning does not create a second
        ' record.
-       If ln_Count = 0 Then SetupSdDpo(ao_CNN, _
+       If ln_Count = 0 Then InsertCoDpo(ao_CNN, _
            cEnum.DpoAnchor.WyDeptEmplSecurity, "WY")
 
        'Does the old W/C exist at the dpoline level.
