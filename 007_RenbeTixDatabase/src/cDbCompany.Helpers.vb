@@ -325,14 +325,6 @@ Partial Public Class cDbCompany
         Return FindIdByAnchor(ao_CNN, "aCoDpo", ae_Anchor, as_State)
     End Function
 
-    Private Shared Sub fOvDpoLine(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoLineAnchor, ByVal as_State As String)
-        InsertCoDpoLine(ao_CNN, ae_Anchor, as_State)
-    End Sub
-
-    Private Shared Sub SetupSdDpoLine(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoLineAnchor, ByVal as_State As String)
-        InsertCoDpoLine(ao_CNN, ae_Anchor, as_State)
-    End Sub
-
     ''' <summary>
     ''' The state's line item with the anchor (CoDedPrimaryCreateState posts a levy to it), added
     ''' under the state's last tax payee where AddStateTaxes gave it none.

@@ -117,7 +117,7 @@ Partial Public Class cDbCompany
         ' skips the create. The same holds for the other anchor checks in these steps.
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.ErUicrZones)
         If CInt(lo_CMD.ExecuteScalar()) = 0 Then
-          fOvDpoLine(ao_CNN, DpoLineAnchor.ErUicrZones, "MS")
+          InsertCoDpoLine(ao_CNN, DpoLineAnchor.ErUicrZones, "MS")
         End If
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUnemploymentR)
         If CInt(lo_CMD.ExecuteScalar()) = 0 Then
@@ -253,12 +253,12 @@ Partial Public Class cDbCompany
 
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.ErUicsMandatory)
         If CInt(lo_CMD.ExecuteScalar()) = 0 Then
-          fOvDpoLine(ao_CNN, DpoLineAnchor.ErUicsMandatory, "ID")
+          InsertCoDpoLine(ao_CNN, DpoLineAnchor.ErUicsMandatory, "ID")
         End If
 
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.ErUicsOptional)
         If CInt(lo_CMD.ExecuteScalar()) = 0 Then
-          fOvDpoLine(ao_CNN, DpoLineAnchor.ErUicsOptional, "ID")
+          InsertCoDpoLine(ao_CNN, DpoLineAnchor.ErUicsOptional, "ID")
         End If
 
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.ErUicsMandatory)
@@ -421,7 +421,7 @@ Partial Public Class cDbCompany
         End If
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDpoLine WHERE Anchor = " & CInt(DpoLineAnchor.UicMeBonusRate)
         If CInt(lo_CMD.ExecuteScalar()) = 0 Then
-          fOvDpoLine(ao_CNN, DpoLineAnchor.UicMeBonusRate, "ME")
+          InsertCoDpoLine(ao_CNN, DpoLineAnchor.UicMeBonusRate, "ME")
         End If
         lo_CMD.CommandText = "SELECT Count(*) FROM aCoDed WHERE Anchor = " & CInt(DedAnchor.BonusUicME)
         If CInt(lo_CMD.ExecuteScalar()) = 0 Then

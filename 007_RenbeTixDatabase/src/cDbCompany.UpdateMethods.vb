@@ -60,7 +60,7 @@ Partial Public Class cDbCompany
        lo_Cmd.CommandText = "SELECT Count(*) FROM aCoDpoLine " & _
            "WHERE Anchor = " & cEnum.DpoLineAnchor.DeptL_AndI_Wyoming
        ln_Count = lo_Cmd.ExecuteScalar()
-       If ln_Count = 0 Then SetupSdDpoLine(ao_CNN, _
+       If ln_Count = 0 Then InsertCoDpoLine(ao_CNN, _
            cEnum.DpoLineAnchor.DeptL_AndI_Wyoming, "WY")
 
        'Assign the new W/C the same flag as the old.  This way, in the for loop below,
