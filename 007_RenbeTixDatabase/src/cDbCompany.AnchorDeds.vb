@@ -41,7 +41,7 @@ Partial Public Class cDbCompany
         End Select
 
         ' find the next id
-        nIdCoDpoLine = Find_NextIdCoDpoLine(sConn, DpoLineAnchor.Fed, "**")
+        nIdCoDpoLine = Find_IdCoDpoLine(sConn, DpoLineAnchor.Fed, "**")
         ' Both ids and the flags are read before the Try. A failure in these lookups reaches the
         ' caller as an exception, while later failures do not.
         sFlags = cGen.SetFlags(sConn, sFlags, nPattern)
@@ -86,7 +86,7 @@ Partial Public Class cDbCompany
                     dr("Pattern") = nPattern
                     dr("PatternType") = DedPatternType.ByEePre
                     dr("Flags") = sFlags
-                    ' "**" matches the state code passed to Find_NextIdCoDpoLine above. Keep the
+                    ' "**" matches the state code passed to Find_IdCoDpoLine above. Keep the
                     ' two in step if either one changes.
                     dr("TaxState") = "**"
                     dr("StateSetup") = False
@@ -417,7 +417,7 @@ Partial Public Class cDbCompany
         nIdCoDed = Find_NextIdCoDed(sConn)
 
         ' find the next id
-        nIdCoDpoLine = Find_NextIdCoDpoLine(sConn, DpoLineAnchor.Fed, "**")
+        nIdCoDpoLine = Find_IdCoDpoLine(sConn, DpoLineAnchor.Fed, "**")
         ' The pattern is 0 here, so these rows' flags are built the same way as those of the
         ' non-cafeteria anchors above.
         sFlags = cGen.SetFlags(sConn, sFlags, 0)

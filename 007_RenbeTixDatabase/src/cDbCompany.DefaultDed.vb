@@ -92,7 +92,7 @@ Partial Public Class cDbCompany
 
         ' Every record, the EIC ones included, is attached to the line found for its
         ' AnchorLine under TaxState "**".
-        IdCoDpoLine = Find_CoDpoLineId(db, AnchorLine, TaxState)
+        IdCoDpoLine = Find_IdCoDpoLine(db, AnchorLine, TaxState)
 
         ' The id and line lookups above sit outside the Try. Their exceptions reach the
         ' caller without a message box, unlike errors from the insert.

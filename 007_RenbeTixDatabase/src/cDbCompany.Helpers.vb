@@ -358,18 +358,6 @@ Partial Public Class cDbCompany
         Return CInt(lo_Value)
     End Function
 
-    Private Shared Function Find_NextIdCoDpoLine(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoLineAnchor, ByVal as_State As String) As Integer
-        Return Find_IdCoDpoLine(ao_CNN, ae_Anchor, as_State)
-    End Function
-
-    Private Shared Function FindCoDpoLineId(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoLineAnchor, ByVal as_State As String) As Integer
-        Return Find_IdCoDpoLine(ao_CNN, ae_Anchor, as_State)
-    End Function
-
-    Private Shared Function Find_CoDpoLineId(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DpoLineAnchor, ByVal as_State As String) As Integer
-        Return Find_IdCoDpoLine(ao_CNN, ae_Anchor, as_State)
-    End Function
-
 #End Region
 
 #Region " Deductions and Taxes "

@@ -79,7 +79,7 @@ Partial Public Class cDbCompany
         End Select
         ' -----------------------------------------------------------------------
         ' Create corresponding line in aCoDpoLine.
-        dpo = Find_NextIdCoDpoLine(cn, _
+        dpo = Find_IdCoDpoLine(cn, _
                                          DpoLineAnchor.Deduction, _
                                          "**")
 
@@ -116,7 +116,7 @@ Partial Public Class cDbCompany
                 Case DedAnchor.DED401a
                     ' 900 401(a) - Money Purchase Plan *******************************
                     myRow("Id") = id                                    ' integer 4
-                    ' dpo comes from Find_NextIdCoDpoLine with the Deduction anchor and "**".
+                    ' dpo comes from Find_IdCoDpoLine with the Deduction anchor and "**".
                     ' Every case also writes "**" to TaxState.
                     myRow("IdCoDpoLine") = dpo                          ' integer 4
                     myRow("Status") = Status.Active                     ' integer 4

@@ -258,7 +258,7 @@ Partial Public Class cDbCompany
      ln_IdCoDed = Find_NextIdCoDed(ao_CNN)
      le_PatternType = cEnum.DedPatternType.Simple
      ln_Pattern = 1561
-     ln_IdCoDpoLine = FindCoDpoLineId(ao_CNN, cEnum.DpoLineAnchor.NoneOrNotApplicable, "**")
+     ln_IdCoDpoLine = Find_IdCoDpoLine(ao_CNN, cEnum.DpoLineAnchor.NoneOrNotApplicable, "**")
      lc_Flags = cGen.SetFlags(ao_CNN, lc_Init, ln_Pattern)
      lo_Adp.SelectCommand = New OleDbCommand( _
        "SELECT TOP 1 * " & _
@@ -320,7 +320,7 @@ Partial Public Class cDbCompany
      ln_IdCoDed = Find_NextIdCoDed(ao_CNN)
      le_PatternType = cEnum.DedPatternType.SimpleMatch
      ln_Pattern = 0
-     ln_IdCoDpoLine = FindCoDpoLineId(ao_CNN, cEnum.DpoLineAnchor.NoneOrNotApplicable, "**")
+     ln_IdCoDpoLine = Find_IdCoDpoLine(ao_CNN, cEnum.DpoLineAnchor.NoneOrNotApplicable, "**")
      lc_Flags = cGen.SetFlags(ao_CNN, lc_Init, ln_Pattern)
      lo_Adp.SelectCommand = New OleDbCommand( _
        "SELECT TOP 1 * " & _
