@@ -416,10 +416,6 @@ Partial Public Class cDbCompany
         InsertCoDed(ao_CNN, ae_Anchor, CStr(lo_State), cEnum.DedPayer.Company)
     End Sub
 
-    Private Shared Sub SetupSdDed(ByRef ao_CNN As OleDbConnection, ByVal ae_Anchor As cEnum.DedAnchor)
-        fCreateCoDed(ao_CNN, ae_Anchor)
-    End Sub
-
     ''' <summary>
     ''' A liability the company pays.
     ''' </summary>

@@ -68,13 +68,13 @@ Partial Public Class cDbCompany
        lo_Cmd.CommandText = "SELECT Count(*) FROM aCoDed " & _
            "WHERE Anchor = " & cEnum.DedAnchor.WyWorkersCompensation
        ln_Count = lo_Cmd.ExecuteScalar()
-       If ln_Count = 0 Then SetupSdDed(ao_CNN, _
+       If ln_Count = 0 Then fCreateCoDed(ao_CNN, _
            cEnum.DedAnchor.WyWorkersCompensation)
 
        'Find the old and the new Id for workers comp.
        ln_WaIdCoDed = Find_IdCoDed(ao_CNN, _
          cEnum.DedAnchor.WorkersComp, "WY")
-       ' This must follow the SetupSdDed call above, or the new deduction has no Id to find.
+       ' This must follow the fCreateCoDed call above, or the new deduction has no Id to find.
        ln_AzIdCoDed = Find_IdCoDed(ao_CNN, _
          cEnum.DedAnchor.WyWorkersCompensation, "WY")
 
