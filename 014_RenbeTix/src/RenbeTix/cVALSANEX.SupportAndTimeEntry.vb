@@ -7,7 +7,7 @@ Imports Reports
 Namespace RenbeTix
 Public Class cVALSANEX_Support
    ' ==============================================================================
-   ' -                            ¦ (internal) GenerateRandomName ¦               -
+   ' -                            ¦ (internal) GenerateRandomPassword ¦               -
    ' -                        --------------------------------------              -
    ' ==============================================================================
    '  Purpose:
@@ -21,7 +21,7 @@ Public Class cVALSANEX_Support
    '  Assumes:
    '     Nothing.
    ' ==============================================================================
-   Friend Shared Function GenerateRandomName() As String
+   Friend Shared Function GenerateRandomPassword() As String
       'Generates random password of the form:
       'CVCVD where
       '     "C" = constonant (i.e. b, d, f, etc.)

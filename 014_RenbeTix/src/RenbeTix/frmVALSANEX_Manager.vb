@@ -279,7 +279,7 @@ Public Class frmVALSANEX_Manager
 
                     ' The password choice and the change requirement apply only to new users.
                     If rdoPasswords_Random.Checked Then
-                        .Password = cVALSANEX_Support.GenerateRandomName()
+                        .Password = cVALSANEX_Support.GenerateRandomPassword()
                     Else
                         .Password = txtPasswords_Fixed.Text
                     End If
@@ -394,7 +394,7 @@ Public Class frmVALSANEX_Manager
                     .UserName = sUserName
 
                     If rdoPasswords_Random.Checked Then
-                        .Password = cVALSANEX_Support.GenerateRandomName()
+                        .Password = cVALSANEX_Support.GenerateRandomPassword()
                     Else
                         .Password = txtPasswords_Fixed.Text
                     End If
