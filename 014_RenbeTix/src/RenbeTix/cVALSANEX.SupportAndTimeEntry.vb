@@ -7,7 +7,7 @@ Imports Reports
 Namespace RenbeTix
 Public Class cVALSANEX_Support
    ' ==============================================================================
-   ' -                            ¦ (internal) GenerateRandomPassword ¦               -
+   ' -                            ¦ (internal) GenerateRandomPassword ¦           -
    ' -                        --------------------------------------              -
    ' ==============================================================================
    '  Purpose:
