@@ -150,7 +150,7 @@ Public Class clsIm_Legacy_PyStandard
         ' here and counted later.
         If CType(lds_Record.Active, String) = "A" Then
           '*** active record
-          id_Pr = Employee.dbs(CStr(lds_Record.SSAN))
+          id_Pr = Employee.FindForPayrollImport(CStr(lds_Record.SSAN))
           If id_Pr.Id = 0 Then
             '*** no employee with this id
             lb_Process = False

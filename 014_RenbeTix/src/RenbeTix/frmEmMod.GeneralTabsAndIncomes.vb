@@ -771,7 +771,7 @@ Partial Public Class frmEmMod
                         AppState.MainForm.ProgressUpdate(dd_i, "")
                         em = New Employee(CInt(dr.Item("IdEm")), True)
                         em.IncAL.dnq()
-                        em.dbs(AppState.Company.Connection)
+                        em.SaveIncomeItems(AppState.Company.Connection)
                     Next
                 End If
 
@@ -793,7 +793,7 @@ Partial Public Class frmEmMod
                             End If
                         Next
                         em.IncAL.dnq()
-                        em.dbs(AppState.Company.Connection)
+                        em.SaveIncomeItems(AppState.Company.Connection)
                     Next
                 End If
 

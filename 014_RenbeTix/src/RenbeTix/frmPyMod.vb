@@ -232,7 +232,7 @@ Public Class frmPyMod
                     Return fmPer.DialogResult
                 End If
             Else
-                se = Reports.Employee.dbs(li.Id, Reports.AppState.Company.NameFormat) & vbNewLine & vbNewLine
+                se = Reports.Employee.GetFormattedName(li.Id, Reports.AppState.Company.NameFormat) & vbNewLine & vbNewLine
                 se &= "You do not have permission to enter or modify payroll data for this employee.  See your administrator."
                 MessageBox.Show(se, "No Permission", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Return cEnum.PayrollSequence.Continue

@@ -16,7 +16,7 @@ Public Class frmPyModPermission
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 
-        lblMessage.Text = Reports.Employee.dbs(ai_IdEm, Reports.AppState.Company.NameFormat) & vbNewLine & vbNewLine & _
+        lblMessage.Text = Reports.Employee.GetFormattedName(ai_IdEm, Reports.AppState.Company.NameFormat) & vbNewLine & vbNewLine & _
             "You do not have permission to enter or modify payroll data for this employee.  See your administrator."
     End Sub
 

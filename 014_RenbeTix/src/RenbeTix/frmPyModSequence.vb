@@ -16,7 +16,7 @@ Public Class frmPyModSequence
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 
-        lblMessage.Text = Reports.Employee.dbs(ai_IdEm, Reports.AppState.Company.NameFormat) & vbNewLine & vbNewLine & _
+        lblMessage.Text = Reports.Employee.GetFormattedName(ai_IdEm, Reports.AppState.Company.NameFormat) & vbNewLine & vbNewLine & _
             "A payroll record dated " & Format(ad_LastDate, Reports.AppState.Company.DateFormat) & _
             " has already been entered for this employee.  Entering a record dated " & _
             Format(ad_PayDate, Reports.AppState.Company.DateFormat) & _

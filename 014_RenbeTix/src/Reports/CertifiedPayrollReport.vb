@@ -302,14 +302,14 @@ Friend Class CertifiedPayrollReport : Inherits ReportBase
         'get the workclass
         Select Case tProject.WorkClass
             Case cCertifiedProject.ppWorkClass.JobTitle : lData.WorkClass = nName
-            Case cCertifiedProject.ppWorkClass.Custom0 : lData.WorkClass = Employee.dbs(oPy.IdEm, 0)
-            Case cCertifiedProject.ppWorkClass.Custom1 : lData.WorkClass = Employee.dbs(oPy.IdEm, 1)
-            Case cCertifiedProject.ppWorkClass.Custom2 : lData.WorkClass = Employee.dbs(oPy.IdEm, 2)
-            Case cCertifiedProject.ppWorkClass.Custom3 : lData.WorkClass = Employee.dbs(oPy.IdEm, 3)
-            Case cCertifiedProject.ppWorkClass.Custom4 : lData.WorkClass = Employee.dbs(oPy.IdEm, 4)
-            Case cCertifiedProject.ppWorkClass.Custom5 : lData.WorkClass = Employee.dbs(oPy.IdEm, 5)
-            Case cCertifiedProject.ppWorkClass.Custom6 : lData.WorkClass = Employee.dbs(oPy.IdEm, 6)
-            Case cCertifiedProject.ppWorkClass.Custom7 : lData.WorkClass = Employee.dbs(oPy.IdEm, 7)
+            Case cCertifiedProject.ppWorkClass.Custom0 : lData.WorkClass = Employee.GetCustomValue(oPy.IdEm, 0)
+            Case cCertifiedProject.ppWorkClass.Custom1 : lData.WorkClass = Employee.GetCustomValue(oPy.IdEm, 1)
+            Case cCertifiedProject.ppWorkClass.Custom2 : lData.WorkClass = Employee.GetCustomValue(oPy.IdEm, 2)
+            Case cCertifiedProject.ppWorkClass.Custom3 : lData.WorkClass = Employee.GetCustomValue(oPy.IdEm, 3)
+            Case cCertifiedProject.ppWorkClass.Custom4 : lData.WorkClass = Employee.GetCustomValue(oPy.IdEm, 4)
+            Case cCertifiedProject.ppWorkClass.Custom5 : lData.WorkClass = Employee.GetCustomValue(oPy.IdEm, 5)
+            Case cCertifiedProject.ppWorkClass.Custom6 : lData.WorkClass = Employee.GetCustomValue(oPy.IdEm, 6)
+            Case cCertifiedProject.ppWorkClass.Custom7 : lData.WorkClass = Employee.GetCustomValue(oPy.IdEm, 7)
             Case cCertifiedProject.ppWorkClass.Department : lData.WorkClass = JobRecord.GetTitle(oPy.IdDp, JobType.Department)
             Case cCertifiedProject.ppWorkClass.JobCode : lData.WorkClass = JobRecord.GetTitle(iJob, JobType.L1)
             Case cCertifiedProject.ppWorkClass.JobClass : lData.WorkClass = JobRecord.GetTitle(iJob, JobType.L2)

@@ -450,28 +450,28 @@ Partial Friend Class CheckXmlBuilder
               dataNode.SetAttribute("Label", RenbeTix.clsCoCustom.LoadTitle(RenbeTix.Support.cEnum.RecordCategory.Employee, 0))
               ' Custom employee fields 0 to 7 pair the company's title for that slot, used as the
               ' label, with this employee's stored value.
-              dataNode.InnerText = Employee.dbs(emp.Id, 0)
+              dataNode.InnerText = Employee.GetCustomValue(emp.Id, 0)
             Case RenbeTix.Support.cEnum.CkElement.C_CustomEmployee1
               dataNode.SetAttribute("Label", RenbeTix.clsCoCustom.LoadTitle(RenbeTix.Support.cEnum.RecordCategory.Employee, 1))
-              dataNode.InnerText = Employee.dbs(emp.Id, 1)
+              dataNode.InnerText = Employee.GetCustomValue(emp.Id, 1)
             Case RenbeTix.Support.cEnum.CkElement.C_CustomEmployee2
               dataNode.SetAttribute("Label", RenbeTix.clsCoCustom.LoadTitle(RenbeTix.Support.cEnum.RecordCategory.Employee, 2))
-              dataNode.InnerText = Employee.dbs(emp.Id, 2)
+              dataNode.InnerText = Employee.GetCustomValue(emp.Id, 2)
             Case RenbeTix.Support.cEnum.CkElement.C_CustomEmployee3
               dataNode.SetAttribute("Label", RenbeTix.clsCoCustom.LoadTitle(RenbeTix.Support.cEnum.RecordCategory.Employee, 3))
-              dataNode.InnerText = Employee.dbs(emp.Id, 3)
+              dataNode.InnerText = Employee.GetCustomValue(emp.Id, 3)
             Case RenbeTix.Support.cEnum.CkElement.C_CustomEmployee4
               dataNode.SetAttribute("Label", RenbeTix.clsCoCustom.LoadTitle(RenbeTix.Support.cEnum.RecordCategory.Employee, 4))
-              dataNode.InnerText = Employee.dbs(emp.Id, 4)
+              dataNode.InnerText = Employee.GetCustomValue(emp.Id, 4)
             Case RenbeTix.Support.cEnum.CkElement.C_CustomEmployee5
               dataNode.SetAttribute("Label", RenbeTix.clsCoCustom.LoadTitle(RenbeTix.Support.cEnum.RecordCategory.Employee, 5))
-              dataNode.InnerText = Employee.dbs(emp.Id, 5)
+              dataNode.InnerText = Employee.GetCustomValue(emp.Id, 5)
             Case RenbeTix.Support.cEnum.CkElement.C_CustomEmployee6
               dataNode.SetAttribute("Label", RenbeTix.clsCoCustom.LoadTitle(RenbeTix.Support.cEnum.RecordCategory.Employee, 6))
-              dataNode.InnerText = Employee.dbs(emp.Id, 6)
+              dataNode.InnerText = Employee.GetCustomValue(emp.Id, 6)
             Case RenbeTix.Support.cEnum.CkElement.C_CustomEmployee7
               dataNode.SetAttribute("Label", RenbeTix.clsCoCustom.LoadTitle(RenbeTix.Support.cEnum.RecordCategory.Employee, 7))
-              dataNode.InnerText = Employee.dbs(emp.Id, 7)
+              dataNode.InnerText = Employee.GetCustomValue(emp.Id, 7)
             Case RenbeTix.Support.cEnum.CkElement.C_JobNumber
               dataNode.InnerText = JobRecord.GetTitle(payRecord.IdDp, RenbeTix.Support.cEnum.JobType.Dp)
             Case RenbeTix.Support.cEnum.CkElement.C_JobNumber1

@@ -1434,7 +1434,7 @@ Friend Class EmployeeRosterReport
                 ElseIf SmItemType.Family = RpItemFamily.Custom Then
                     ' Custom values are fetched per employee and item id rather than from the main
                     ' query, which is why custom items add nothing to the SELECT.
-                    SmItemType.Text = Employee.dbs(CInt(DataRow("Id")), RpItem.IdItem)
+                    SmItemType.Text = Employee.GetCustomValue(CInt(DataRow("Id")), RpItem.IdItem)
 
                 ElseIf SmItemType.Family = RpItemFamily.Info Then
                     AppState.Session.Co.Cmd.CommandText = ("SELECT Rate, Basis, Calculation" _

@@ -54,7 +54,7 @@ Friend Class IncomeReport
         Dim xAL As New ArrayList
         Dim Position As Single
 
-        Filter2 = ": " & Employee.dbs(IdEm, AppState.Session2.CompanyFormats.NameFormat)
+        Filter2 = ": " & Employee.GetFormattedName(IdEm, AppState.Session2.CompanyFormats.NameFormat)
 
 #End Region
 

@@ -206,7 +206,7 @@ Namespace Reports
                 vlEleLn = Document.CreateElement("Line")
                 vlEleLn.SetAttribute("Type", "Data")
                 vlEleVal = Document.CreateElement("Name")
-                vlEleVal.InnerText = Employee.dbs(Id, AppState.Session.Co.NameFormat)
+                vlEleVal.InnerText = Employee.GetFormattedName(Id, AppState.Session.Co.NameFormat)
                 vlEleLn.AppendChild(vlEleVal)
                 'Loop for every Leave Type
                 For Each yy As clsRpItem In _rpItems

@@ -87,7 +87,7 @@ Friend Class PayrollRecordReport
         StrTmp = anKeyPayroll.Id & " " & RenbeTix.Support.cGen.StatusAsString(anKeyPayroll.Status)
         xnlChild.SetAttribute("Record", StrTmp)
 
-        StrTmp = anKeyPayroll.IdEm & " " & Employee.dbs(anKeyPayroll.IdEm, RenbeTix.Support.cEnum.FormatName.LastName)
+        StrTmp = anKeyPayroll.IdEm & " " & Employee.GetFormattedName(anKeyPayroll.IdEm, RenbeTix.Support.cEnum.FormatName.LastName)
 
         xnlChild.SetAttribute("Employee", StrTmp)
 

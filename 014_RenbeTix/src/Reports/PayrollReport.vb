@@ -1165,8 +1165,8 @@ Namespace Reports
 
                             Case Support.cEnum.Breakout.EmployeeType1
                                 rw_SumType.EmployeeOrRecipientId = reader.IdEm
-                                rw_SumType.Name = Employee.dbs(reader.IdEm, AppState.Company.NameFormat)
-                                rw_SumType.Position(rw_BreakCount) = Employee.dbs(rw_SumType.EmployeeOrRecipientId)
+                                rw_SumType.Name = Employee.GetFormattedName(reader.IdEm, AppState.Company.NameFormat)
+                                rw_SumType.Position(rw_BreakCount) = Employee.GetListPosition(rw_SumType.EmployeeOrRecipientId)
 
                             Case Support.cEnum.Breakout.J1
                                 rw_SumType.JobCodeId = 1
@@ -1284,8 +1284,8 @@ Namespace Reports
 
                             Case Support.cEnum.Breakout.EmployeeType1
                                 rw_SumType.EmployeeOrRecipientId = reader.IdEm
-                                rw_SumType.Name = Employee.dbs(reader.IdEm, AppState.Company.NameFormat)
-                                rw_SumType.Position(rw_BreakCount) = Employee.dbs(rw_SumType.EmployeeOrRecipientId)
+                                rw_SumType.Name = Employee.GetFormattedName(reader.IdEm, AppState.Company.NameFormat)
+                                rw_SumType.Position(rw_BreakCount) = Employee.GetListPosition(rw_SumType.EmployeeOrRecipientId)
 
                             Case Support.cEnum.Breakout.J1
                                 rw_SumType.JobCodeId = goJobTimekeeping.Dimension1Id
@@ -1580,8 +1580,8 @@ Namespace Reports
 
                                 Case Support.cEnum.Breakout.EmployeeType1
                                     rw_SumType.EmployeeOrRecipientId = reader.IdEm
-                                    rw_SumType.Name = Employee.dbs(reader.IdEm, AppState.Company.NameFormat)
-                                    rw_SumType.Position(rw_BreakCount) = Employee.dbs(rw_SumType.EmployeeOrRecipientId)
+                                    rw_SumType.Name = Employee.GetFormattedName(reader.IdEm, AppState.Company.NameFormat)
+                                    rw_SumType.Position(rw_BreakCount) = Employee.GetListPosition(rw_SumType.EmployeeOrRecipientId)
 
                                 Case Support.cEnum.Breakout.J1
                                     rw_SumType.JobCodeId = goJobTimekeeping.Dimension1Id

@@ -207,7 +207,7 @@ Friend Class TimesheetDetailReport
         Dim cHd As Decimal
 
         ' Get the employee's name for the page title
-        SmartTitle = Employee.dbs(EmployeeId, AppState.Session2.CompanyFormats.NameFormat)
+        SmartTitle = Employee.GetFormattedName(EmployeeId, AppState.Session2.CompanyFormats.NameFormat)
         ' The filter text is the employee's name in the company name format, prefixed with ": ".
         Filter2 = ": " & SmartTitle
 

@@ -31,24 +31,8 @@ Partial Class Employee
         Return GetFormattedName(ai_Id, ae_FormatName)
     End Function
 
-    Public Shared Function dbs(ByVal ai_Id As Integer, ByVal ae_FormatName As cEnum.FormatName) As String
-        Return GetFormattedName(ai_Id, ae_FormatName)
-    End Function
-
-    Public Shared Function dbs(ByVal ai_Id As Integer, ByVal ai_Index As Integer) As String
-        Return GetCustomValue(ai_Id, ai_Index)
-    End Function
-
     Public Shared Function GetUserField(ByVal ai_Id As Integer, ByVal ai_Index As Integer) As String
         Return GetCustomValue(ai_Id, ai_Index)
-    End Function
-
-    Public Shared Function dbs(ByVal ai_Id As Integer) As Integer
-        Return GetListPosition(ai_Id)
-    End Function
-
-    Public Shared Function dbs(ByVal as_SSAN As String) As EmPayrollImportType
-        Return FindForPayrollImport(as_SSAN)
     End Function
 
     Public Shared Function IdEm_BySsan(ByVal as_SSAN As String) As Integer
@@ -94,10 +78,6 @@ Partial Class Employee
     Public Shared Function yvz(ByVal ai_Id As Integer) As Date
         Return GetLastPayDate(ai_Id)
     End Function
-
-    Public Sub dbs(ByRef ai_CN As OleDbConnection)
-        SaveIncomeItems(ai_CN)
-    End Sub
 
     Public Sub yvt()
         Save()
