@@ -221,7 +221,7 @@ Public Class frmPyMod
         li = CType(toPayList(currentIndex), cListItem)
 
         'Get permission
-        If Not clsCMain.CheckPermissions(Reports.AppState.Permissions, Reports.Employee.ywb(li.Id), cEnum.UserPermission.PyModify) Then
+        If Not clsCMain.CheckPermissions(Reports.AppState.Permissions, Reports.Employee.GetGroups(li.Id), cEnum.UserPermission.PyModify) Then
             If toPayList.Count > 1 Then
                 ' The previous employee's figures are cleared so they are not left on screen
                 ' behind the permission dialog.
@@ -1480,7 +1480,7 @@ Public Class frmPyMod
 
         ' Printing needs PyCkPrint for this employee. The record is saved first, and nothing is
         ' printed unless the save goes ahead.
-        If Not clsCMain.CheckPermissions(Reports.AppState.Permissions, Reports.Employee.ywb(payroll.IdEm), cEnum.UserPermission.PyCkPrint) Then
+        If Not clsCMain.CheckPermissions(Reports.AppState.Permissions, Reports.Employee.GetGroups(payroll.IdEm), cEnum.UserPermission.PyCkPrint) Then
             m_Txt = "You don't have permission to print this check.  Check with your system administrator."
             MessageBox.Show(m_Txt, "No Permission", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub

@@ -225,7 +225,7 @@ Public Class frmUtDeleteByEmployee
                         ' in neither total, which is why the empty-result message mentions
                         ' permissions.
                         If clsCMain.CheckPermissions(AppState.Permissions _
-                                , Employee.ID_EM(iEmployeeId) _
+                                , Employee.GetGroups(iEmployeeId) _
                                 , cEnum.UserPermission.Delete) Then
 
                             'check to see if any checks have been issued for

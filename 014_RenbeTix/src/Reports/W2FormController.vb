@@ -321,7 +321,7 @@ Class W2FormController
                 w2Item.IdEm = idEm
                 ' Permission is checked for each form. A form that fails is still listed, and
                 ' Display marks it NO PERMISSION.
-                w2Item.PermissionOK = clsCMain.CheckPermissions(AppState.Permissions, Employee.ywb(idEm), UserPermission.RpTX_W2)
+                w2Item.PermissionOK = clsCMain.CheckPermissions(AppState.Permissions, Employee.GetGroups(idEm), UserPermission.RpTX_W2)
                 w2Item.IsPrimary = True
                 w2Item.Name = cGen.FormatName(AppState.Company.NameFormat, row("FirstName"), row("MiddleName"), row("LastName"), row("Prefix"), row("Suffix"))
                 w2Item.ControlNumber = namePrefix
@@ -348,7 +348,7 @@ Class W2FormController
                         w2Item = New W2ListType
                         w2Item.Index = w2Index
                         w2Item.IdEm = idEm
-                        w2Item.PermissionOK = clsCMain.CheckPermissions(AppState.Permissions, Employee.ywb(idEm), UserPermission.RpTX_W2)
+                        w2Item.PermissionOK = clsCMain.CheckPermissions(AppState.Permissions, Employee.GetGroups(idEm), UserPermission.RpTX_W2)
                         ' Only the first form of an employee is primary. BuildW2Record adds
                         ' third-party sick pay to primary forms only, so those amounts are not
                         ' repeated on the extra forms.

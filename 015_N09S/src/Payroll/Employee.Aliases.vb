@@ -55,10 +55,6 @@ Partial Class Employee
         Return GetGroups(ai_Id)
     End Function
 
-    Public Shared Function ywb(ByVal ai_Id As Integer) As Boolean()
-        Return GetGroups(ai_Id)
-    End Function
-
     Public Shared Function GetPermissionFlags(ByVal ai_Id As Integer) As Boolean()
         Return GetGroups(ai_Id)
     End Function
@@ -68,10 +64,6 @@ Partial Class Employee
     End Function
 
     Public Shared Function GetAccessRights(ByVal ai_Id As Integer) As Boolean()
-        Return GetGroups(ai_Id)
-    End Function
-
-    Public Shared Function ID_EM(ByVal ai_Id As Integer) As Boolean()
         Return GetGroups(ai_Id)
     End Function
 
