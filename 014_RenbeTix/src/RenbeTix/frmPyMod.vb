@@ -243,8 +243,8 @@ Public Class frmPyMod
         ' from the run's dates; otherwise the saved record is loaded by IdAux.
         If li.IdAux = 0 Then
             'Does an earlier payroll record need to get entered?
-            dt = Reports.Employee.yvz(li.Id)
-            ' When the pay date is earlier than the date yvz returns for the employee, the
+            dt = Reports.Employee.GetLastPayDate(li.Id)
+            ' When the pay date is earlier than the date GetLastPayDate returns for the employee, the
             ' sequence dialog decides whether to stop here or move on. Any result other than Stop
             ' is passed straight back to the caller.
             If payDate < dt Then
@@ -1182,7 +1182,7 @@ Public Class frmPyMod
 
         SetCheckNumber()
 
-        dt_Begin = Reports.Employee.yvz(payroll.IdEm)
+        dt_Begin = Reports.Employee.GetLastPayDate(payroll.IdEm)
 
         ' Deleting a record out of date order can affect later calculations, so the user must
         ' confirm with Yes; No is the default.

@@ -67,10 +67,6 @@ Partial Class Employee
         Return GetGroups(ai_Id)
     End Function
 
-    Public Shared Function yvz(ByVal ai_Id As Integer) As Date
-        Return GetLastPayDate(ai_Id)
-    End Function
-
     Public Sub yvt()
         Save()
     End Sub
