@@ -337,7 +337,7 @@ Partial Public Class frmEmMod
 
         ' Each section below is copied into _employee and its flag cleared before the group,
         ' archive and tax checks run. A save rejected further down keeps these copies, and only
-        ' yvt and the default-employee setting are skipped.
+        ' Save and the default-employee setting are skipped.
         If Me._basicDirty = True Then Me.SaveIdentity()
         If Me._addressChanged = True Then Me.SaveAddress()
         If Me._isPrinting = True Then Me.SavePersonal()
@@ -407,9 +407,9 @@ Partial Public Class frmEmMod
                 cboStatus.Focus() : cboStatus.DroppedDown = True : Return False
             End If
         End If
-        ' yvt runs only after the name, group, archive and tax checks have all passed.
+        ' Save runs only after the name, group, archive and tax checks have all passed.
         If Me.ValidateTaxConfiguration() = True Then
-            Me._employee.yvt()
+            Me._employee.Save()
             clsPMain.IdSelected = Me._employee.Id
             Dim defaultId As Integer = CInt(AppState.Company.atx("Employees", "Id Default", "0"))
             ' Unticking clears the default only if this employee holds it, so another employee's

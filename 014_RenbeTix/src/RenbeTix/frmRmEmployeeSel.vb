@@ -327,7 +327,7 @@ Public Class frmRmEmployeeSel
         ' Line feeds become CR/LF so the notes break into lines in Windows text controls.
         em.Notes = xnRemote.SelectSingleNode("//Notes/Text").InnerText.Replace(Chr(10), vbCrLf)
 
-        em.Write()
+        em.Save()
         ' The set is marked Processed and locked only after the employee has been written locally.
         Do
             savResult = AppSession.Service.EmSet_SetStatusAndAvailability(id, Status.Processed, Availability.LockedByProcessor)

@@ -339,7 +339,7 @@ Namespace RenbeTix
                             lclsEmployee.DateTerminated = lnodEmployees.SelectSingleNode("TermDate").InnerText
                             lclsEmployee.TerminationReason = lnodEmployees.SelectSingleNode("TermReason").InnerText
                             lclsEmployee.Status = cEnum.Status.Inactive
-                            lclsEmployee.mUpd()
+                            lclsEmployee.Save()
                             If lstrNotes.Length > 0 Then lstrNotes = lstrNotes & vbCrLf
                             lstrNotes = lstrNotes & "Terminated: (This employee was terminated by the client)" & vbCrLf
                         End If

@@ -67,18 +67,6 @@ Partial Class Employee
         Return GetGroups(ai_Id)
     End Function
 
-    Public Sub yvt()
-        Save()
-    End Sub
-
-    Public Sub Write()
-        Save()
-    End Sub
-
-    Public Sub mUpd()
-        Save()
-    End Sub
-
     Public Sub yvw()
         LoadCustomFields()
     End Sub
