@@ -193,8 +193,8 @@ Partial Public Class frmEmMod
             custom = New clsCoCustom(cEnum.RecordCategory.Employee, 7)
             lblCustom7.Text = custom.Title
             inp7.Mode = custom.FieldType
-            ' When CustomAvailable is False, yvw must run before any Custom value is read.
-            If Me._employee.CustomAvailable = False Then Me._employee.yvw()
+            ' When CustomAvailable is False, LoadCustomFields must run before any Custom value is read.
+            If Me._employee.CustomAvailable = False Then Me._employee.LoadCustomFields()
             inp0.Text = Me._employee.Custom0 : inp1.Text = Me._employee.Custom1 : inp2.Text = Me._employee.Custom2 : inp3.Text = Me._employee.Custom3
             inp4.Text = Me._employee.Custom4 : inp5.Text = Me._employee.Custom5 : inp6.Text = Me._employee.Custom6 : inp7.Text = Me._employee.Custom7
         End If

@@ -61,7 +61,7 @@ Friend Class EmployeeLabelReport
             ' Print each of the selected labels
             ctr = Itm.Id
             Rec = New Employee(ctr, False)
-            Rec.Load()
+            Rec.LoadCustomFields()
             For Each Rpi In ltRpi
                 ' An item id not matched within its family is skipped without adding a Line.
                 Select Case Rpi.Family

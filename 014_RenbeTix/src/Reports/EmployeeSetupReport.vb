@@ -392,7 +392,7 @@ Friend Class EmployeeSetupReport
     Dim CustomInfo As clsCoCustom
     If AppState.Session.Pg.Feature(ProgramFeature.Custom) Then
       ' Custom values are loaded on demand before Custom0 to Custom7 are read.
-      If Not Em.CustomAvailable Then Em.performRefresh()
+      If Not Em.CustomAvailable Then Em.LoadCustomFields()
       Dim Custom As XmlElement = Document.CreateElement("Custom")
 
       Dim CustomNode As XmlElement

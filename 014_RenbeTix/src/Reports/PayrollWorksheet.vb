@@ -205,7 +205,7 @@ Namespace Reports
                 End If
 
                 rec = New Employee(struc.Id, True)
-                rec.cmReadDetail()
+                rec.LoadCustomFields()
 
                 ' create line element
                 el = Document.CreateElement("Line")

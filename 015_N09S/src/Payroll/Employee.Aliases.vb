@@ -67,23 +67,7 @@ Partial Class Employee
         Return GetGroups(ai_Id)
     End Function
 
-    Public Sub yvw()
-        LoadCustomFields()
-    End Sub
-
     Public Sub LoadCustom()
-        LoadCustomFields()
-    End Sub
-
-    Public Sub performRefresh()
-        LoadCustomFields()
-    End Sub
-
-    Public Sub cmReadDetail()
-        LoadCustomFields()
-    End Sub
-
-    Public Sub Load()
         LoadCustomFields()
     End Sub
 
