@@ -420,7 +420,7 @@ Friend Class PayrollReportForm
         End Select
 
         ' Report the breadcrumb.
-        Filter2 = ": " & Employee.FullFormat(iIdEm, AppState.Session2.CompanyFormats.NameFormat)
+        Filter2 = ": " & Employee.GetFormattedName(iIdEm, AppState.Session2.CompanyFormats.NameFormat)
 
         ' Build report structures.
         BuildReportXml()

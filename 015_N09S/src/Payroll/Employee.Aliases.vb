@@ -19,10 +19,6 @@ Partial Class Employee
         Return GetFormattedName(ai_Id, ae_FormatName)
     End Function
 
-    Public Shared Function FullFormat(ByVal ai_Id As Integer, ByVal ae_FormatName As cEnum.FormatName) As String
-        Return GetFormattedName(ai_Id, ae_FormatName)
-    End Function
-
     Public Shared Function EmpAsString(ByVal ai_Id As Integer, ByVal ae_FormatName As cEnum.FormatName) As String
         Return GetFormattedName(ai_Id, ae_FormatName)
     End Function
