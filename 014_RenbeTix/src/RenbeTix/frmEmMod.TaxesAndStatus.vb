@@ -90,9 +90,9 @@ Partial Public Class frmEmMod
                         i = i + 1
                         Reports.AppState.MainForm.ProgressUpdate(i, "")
                         oDedE = New Reports.EmployeeDeduction(CInt(dr("Id")), li.Id)
-                        oDedE.dgj()
+                        oDedE.SaveDeduction()
                         ' This overload builds a fresh Employee for that id rather than using
-                        ' oDedE, so dgj is called on oDedE first.
+                        ' oDedE, so SaveDeduction is called on oDedE first.
                         If calculation <> 0 Then CopyTaxValues(CInt(dr("Id")), calculation)
                     Next
                 End If
@@ -134,8 +134,8 @@ Partial Public Class frmEmMod
                         oDedI.MaritalStatus = oDedE.MaritalStatus
                         oDedI.ExemptionsA = oDedE.ExemptionsA
                         oDedI.ExemptionsB = oDedE.ExemptionsB
-                        ' dgj is called only for deductions tied to an employee (IdEm not zero).
-                        If oDedI.IdEm <> 0 Then oDedI.dgj()
+                        ' SaveDeduction is called only for deductions tied to an employee (IdEm not zero).
+                        If oDedI.IdEm <> 0 Then oDedI.SaveDeduction()
                         Exit For
                     End If
                 Next

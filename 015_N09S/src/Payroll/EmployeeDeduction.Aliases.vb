@@ -12,9 +12,5 @@ Partial Class EmployeeDeduction
         SaveDeduction()
     End Sub
 
-    Public Sub dgj()
-        SaveDeduction()
-    End Sub
-
 End Class
 End Namespace
