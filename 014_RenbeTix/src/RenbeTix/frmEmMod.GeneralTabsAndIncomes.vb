@@ -641,7 +641,7 @@ Partial Public Class frmEmMod
             Next
             ' The list is refreshed and the editor opened when any selected item was newly added.
             If a_any_b = True Then
-                _employee.IncAL.dnq()
+                _employee.IncAL.ApplyOvertimeRates()
                 _hasUnsavedChanges = False
                 PopulateIncomeList()
                 EditSelectedIncome()
@@ -706,7 +706,7 @@ Partial Public Class frmEmMod
             ' DoEvents lets the form repaint after the dialog closes and before the longer updates
             ' below.
             Application.DoEvents()
-            _employee.IncAL.dnq()
+            _employee.IncAL.ApplyOvertimeRates()
             _employee.IncAL.a()
 
             If ss_f.dtpDateRaise.Value <> _employee.DateRaise Then
@@ -770,7 +770,7 @@ Partial Public Class frmEmMod
                         dd_i += 1
                         AppState.MainForm.ProgressUpdate(dd_i, "")
                         em = New Employee(CInt(dr.Item("IdEm")), True)
-                        em.IncAL.dnq()
+                        em.IncAL.ApplyOvertimeRates()
                         em.SaveIncomeItems(AppState.Company.Connection)
                     Next
                 End If
@@ -792,7 +792,7 @@ Partial Public Class frmEmMod
                                 Exit For
                             End If
                         Next
-                        em.IncAL.dnq()
+                        em.IncAL.ApplyOvertimeRates()
                         em.SaveIncomeItems(AppState.Company.Connection)
                     Next
                 End If

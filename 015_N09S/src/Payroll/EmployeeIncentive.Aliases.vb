@@ -7,10 +7,6 @@ Namespace Reports
 ''' </summary>
 Partial Class IncomeList
 
-    Public Sub dnq()
-        ApplyOvertimeRates()
-    End Sub
-
     Public Sub a()
         BreakShiftCycles()
     End Sub
