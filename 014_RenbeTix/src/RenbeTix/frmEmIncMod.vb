@@ -268,7 +268,7 @@ Public Class frmEmIncMod
 		' The lock on calculation and rate depends on the income list, so the list is reloaded
 		' before the controls are refreshed.
 		If frmShift.ShowDialog(CType(Me, System.Windows.Forms.IWin32Window)) = DialogResult.OK Then
-            Me.m_collEmInc.Reload()
+            Me.m_collEmInc.BreakShiftCycles()
 
 			' Reload data
 			SetControlValues()

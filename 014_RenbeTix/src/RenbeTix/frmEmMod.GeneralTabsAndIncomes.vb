@@ -707,7 +707,7 @@ Partial Public Class frmEmMod
             ' below.
             Application.DoEvents()
             _employee.IncAL.ApplyOvertimeRates()
-            _employee.IncAL.a()
+            _employee.IncAL.BreakShiftCycles()
 
             If ss_f.dtpDateRaise.Value <> _employee.DateRaise Then
                 _employee.DateRaise = ss_f.dtpDateRaise.Value

@@ -7,14 +7,6 @@ Namespace Reports
 ''' </summary>
 Partial Class IncomeList
 
-    Public Sub a()
-        BreakShiftCycles()
-    End Sub
-
-    Public Sub Reload()
-        BreakShiftCycles()
-    End Sub
-
 End Class
 End Namespace
 
