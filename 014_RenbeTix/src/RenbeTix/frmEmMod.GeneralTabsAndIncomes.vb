@@ -633,7 +633,7 @@ Partial Public Class frmEmMod
                     adp.Fill(tbl)
                     For Each dr As DataRow In tbl.Rows
                         i_ee = New Income2(CInt(dr.Item("Id")), cls.Id)
-                        i_ee.dni()
+                        i_ee.Save()
                     Next
 
                 End If

@@ -16,10 +16,6 @@ Namespace Reports
 ''' </summary>
 Partial Class Income2
 
-    Public Sub dni()
-        Save()
-    End Sub
-
     ''' <summary>
     ''' The employee's own rate for a company pay item (aEmInc), or 0 when the employee lacks it.
     ''' </summary>
