@@ -88,10 +88,10 @@ Partial Public Class frmRcMod
 
             ' set each row's factor
             For Each vadrRow In vadtRowTable.Rows
-               ' These items belong to other recipients and are written through lss. They never
+               ' These items belong to other recipients and are written through Save. They never
                ' enter TaxAL.
                vacNewFactor = New Reports.TaxItem(CInt(vadrRow("Id")), vapTax.Id, _recipient.FormType)
-               vacNewFactor.lss()
+               vacNewFactor.Save()
             Next
          End If
       Next

@@ -33,16 +33,8 @@ End Namespace
 
 Namespace Reports
 ''' <summary>
-''' The other names N09P's files give TaxItem's and EmployeeLeave's members.
+''' The other names N09P's files give EmployeeLeave's members.
 ''' </summary>
-Partial Class TaxItem
-
-    Public Sub lss()
-        Save()
-    End Sub
-
-End Class
-
 Partial Class EmployeeLeave
 
     Public Sub Insert()
