@@ -845,7 +845,7 @@ Friend Class Form1099Report
                     End With
                 ElseIf DataCell.Family = RenbeTix.Support.cEnum.RpItemFamily.ClientItem Then
                     ' One lookup per record and custom column.
-                    DataCell.Text = Recipient.kxq(dr.Item("Id"), RpItem.IdItem)
+                    DataCell.Text = Recipient.GetCustomValue(dr.Item("Id"), RpItem.IdItem)
                 ElseIf DataCell.Family = RenbeTix.Support.cEnum.RpItemFamily.Vendor_Compensation Then
                     ' Runs one query per record and column. A missing row or a null value makes
                     ' the read or the cast throw, and the cell is left blank.

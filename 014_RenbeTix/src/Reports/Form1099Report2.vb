@@ -86,7 +86,7 @@ Friend Class Form1099Report2
         Buff = Record.Id & " " & cGen.StatusAsString(Record.Status)
         BasicInfoX.SetAttribute("Record", Buff)
 
-        Buff = Record.IdRc & " " & Recipient.kxq(Record.IdRc, cEnum.FormatName.AutonumberFirst)
+        Buff = Record.IdRc & " " & Recipient.GetFormattedName(Record.IdRc, cEnum.FormatName.AutonumberFirst)
         BasicInfoX.SetAttribute("Recipient", Buff)
 
         Buff = Record.IdDp & " " & JobRecord.GetTitle(Record.IdDp, cEnum.JobType.Department)

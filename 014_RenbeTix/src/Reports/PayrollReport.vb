@@ -2034,8 +2034,8 @@ Namespace Reports
 
                             Case Support.cEnum.Breakout.EmployeeType2
                                 rw_SumType.EmployeeOrRecipientId = reader.IdRc
-                                rw_SumType.Name = Recipient.kxq(reader.IdRc, AppState.Company.NameFormat)
-                                rw_SumType.Position(rw_BreakCount) = Recipient.kxq(rw_SumType.EmployeeOrRecipientId)
+                                rw_SumType.Name = Recipient.GetFormattedName(reader.IdRc, AppState.Company.NameFormat)
+                                rw_SumType.Position(rw_BreakCount) = Recipient.GetListPosition(rw_SumType.EmployeeOrRecipientId)
 
                             Case Support.cEnum.Breakout.J1
                                 rw_SumType.JobCodeId = 1
@@ -2146,8 +2146,8 @@ Namespace Reports
 
                             Case Support.cEnum.Breakout.EmployeeType2
                                 rw_SumType.EmployeeOrRecipientId = reader.IdRc
-                                rw_SumType.Name = Recipient.kxq(reader.IdRc, AppState.Company.NameFormat)
-                                rw_SumType.Position(rw_BreakCount) = Recipient.kxq(rw_SumType.EmployeeOrRecipientId)
+                                rw_SumType.Name = Recipient.GetFormattedName(reader.IdRc, AppState.Company.NameFormat)
+                                rw_SumType.Position(rw_BreakCount) = Recipient.GetListPosition(rw_SumType.EmployeeOrRecipientId)
 
                             Case Support.cEnum.Breakout.J1
                                 rw_SumType.JobCodeId = goJobtimesheet.IdJ1
@@ -2420,8 +2420,8 @@ Namespace Reports
 
                                 Case Support.cEnum.Breakout.EmployeeType2
                                     rw_SumType.EmployeeOrRecipientId = reader.IdRc
-                                    rw_SumType.Name = Recipient.kxq(reader.IdRc, AppState.Company.NameFormat)
-                                    rw_SumType.Position(rw_BreakCount) = Recipient.kxq(rw_SumType.EmployeeOrRecipientId)
+                                    rw_SumType.Name = Recipient.GetFormattedName(reader.IdRc, AppState.Company.NameFormat)
+                                    rw_SumType.Position(rw_BreakCount) = Recipient.GetListPosition(rw_SumType.EmployeeOrRecipientId)
 
                                 Case Support.cEnum.Breakout.J1
                                     rw_SumType.JobCodeId = goJobTimekeeping.IdJ1

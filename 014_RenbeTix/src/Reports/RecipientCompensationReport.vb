@@ -61,7 +61,7 @@ Friend Class RecipientCompensationReport
         Dim YPosition As Single
 
         AllPayrollsArray = New ArrayList()
-        Filter2 = ": " & Recipient.kxq(aiIdRc, AppState.Session2.CompanyFormats.NameFormat)
+        Filter2 = ": " & Recipient.GetFormattedName(aiIdRc, AppState.Session2.CompanyFormats.NameFormat)
 
         Me.BuildReportXml()
         Me.WriteLayoutXml()
@@ -72,7 +72,7 @@ Friend Class RecipientCompensationReport
         ReportDataNode = Document.CreateElement("ReportData")
         AllPayrollsArray.Clear()
 
-        ListName = Recipient.kxq(aiIdRc, AppState.AppSettings2.NameFormat)
+        ListName = Recipient.GetFormattedName(aiIdRc, AppState.AppSettings2.NameFormat)
 
         AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT aRcCmp.Id FROM aCoCmp INNER JOIN aRcCmp ON aCoCmp.Id = aRcCmp.IdCoCmp WHERE aRcCmp.IdRc = " &
                                     aiIdRc & " ORDER BY ListPosition"

@@ -66,7 +66,7 @@ Friend Class RecipientTaxReport
 
         Cont = 0
         AllTaxesArray = New ArrayList()
-        Filter2 = ": " & Recipient.kxq(aiIdRc, AppState.Session2.CompanyFormats.NameFormat)
+        Filter2 = ": " & Recipient.GetFormattedName(aiIdRc, AppState.Session2.CompanyFormats.NameFormat)
 
         Me.BuildReportXml()
         Me.WriteLayoutXml()
@@ -77,7 +77,7 @@ Friend Class RecipientTaxReport
         ReportDataNode = Document.CreateElement("ReportData")
         AllTaxesArray.Clear()
 
-        ListName = Recipient.kxq(aiIdRc, AppState.AppSettings2.NameFormat)
+        ListName = Recipient.GetFormattedName(aiIdRc, AppState.AppSettings2.NameFormat)
 
         AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT aRcTax.Id FROM aCoTax INNER JOIN aRcTax ON aCoTax.Id = aRcTax.IdCoTax WHERE aRcTax.IdRc = " &
                                     aiIdRc & " ORDER BY ListPosition"

@@ -7,10 +7,6 @@ Namespace Reports
 ''' </summary>
 Partial Class Recipient
 
-    Public Shared Function kxq(ByVal ai_Id As Integer, ByVal ae_FormatName As cEnum.FormatName) As String
-        Return GetFormattedName(ai_Id, ae_FormatName)
-    End Function
-
     Public Shared Function GetName(ByVal ai_Id As Integer, ByVal ae_FormatName As cEnum.FormatName) As String
         Return GetFormattedName(ai_Id, ae_FormatName)
     End Function
@@ -102,14 +98,6 @@ Partial Class Recipient
     Public Sub LoadCustom()
         LoadCustomFields()
     End Sub
-
-    Public Shared Function kxq(ByVal ai_Id As Integer, ByVal ai_Index As Integer) As String
-        Return GetCustomValue(ai_Id, ai_Index)
-    End Function
-
-    Public Shared Function kxq(ByVal ai_Id As Integer) As Integer
-        Return GetListPosition(ai_Id)
-    End Function
 
     Public Shared ReadOnly Property Id(ByVal ai_Id As Integer) As Boolean()
         Get
