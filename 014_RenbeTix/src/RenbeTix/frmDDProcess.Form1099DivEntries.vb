@@ -152,7 +152,7 @@ Partial Public Class frmDDProcess
                     ElseIf CDec(dr("Amount")) = 0.0 And (TrCode = 22 Or TrCode = 32 Or TrCode = 42 Or TrCode = 52) Then
                         CurrentNonchkIntDebit += 1
 
-                    ElseIf Not clsCMain.CheckPermissions(_permissions, Recipient.zcr(CInt(dr("IdRc"))), cEnum.UserPermission.DDExport) Then
+                    ElseIf Not clsCMain.CheckPermissions(_permissions, Recipient.GetGroups(CInt(dr("IdRc"))), cEnum.UserPermission.DDExport) Then
                         NoPermissionCount += 1
                     Else
 

@@ -170,7 +170,7 @@ Namespace RenbeTix
                 i_IdRc = CType(mo_ToPayAL(i_Row), cListItem).Id
                 ' Permission is checked before the query, so a recipient without permission is
                 ' counted only under i_SkipNoAccountCount and never as having no records.
-                If Not clsCMain.CheckPermissions(AppState.Permissions, Recipient.FoId(i_IdRc), cEnum.UserPermission.PaEnter) Then
+                If Not clsCMain.CheckPermissions(AppState.Permissions, Recipient.GetGroups(i_IdRc), cEnum.UserPermission.PaEnter) Then
                     i_SkipNoAccountCount += 1
                     Continue For
                 End If

@@ -290,7 +290,7 @@ Public Class frmPaMod
         ToPayItem = CType(ToPayAL.Item(Index), cListItem)
 
         'Check permissions
-        If Not clsCMain.CheckPermissions(AppState.Permissions, Recipient.Id(ToPayItem.Id), UserPermission.DoPayroll) Then
+        If Not clsCMain.CheckPermissions(AppState.Permissions, Recipient.GetGroups(ToPayItem.Id), UserPermission.DoPayroll) Then
             ' With several recipients the user chooses in frmPaModPermission, and any answer other
             ' than GoNext is handed back so the caller can move or close. ClearDisplay keeps the
             ' previous recipient's figures from showing behind the dialog.
@@ -1007,7 +1007,7 @@ Public Class frmPaMod
     Private Sub btnCheck_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCheck.Click
 
         ' Printing needs its own permission, separate from the DoPayroll check made in Fill.
-        If Not clsCMain.CheckPermissions(AppState.Permissions, Recipient.Id(PayRecord.IdRc), UserPermission.PaChPrint) Then
+        If Not clsCMain.CheckPermissions(AppState.Permissions, Recipient.GetGroups(PayRecord.IdRc), UserPermission.PaChPrint) Then
             Dim message As String
             message = "You don't have permission to print this check.  Check with your system administrator."
             MessageBox.Show(message, "No Permission", MessageBoxButtons.OK, MessageBoxIcon.Warning)

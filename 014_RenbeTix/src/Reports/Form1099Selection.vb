@@ -164,7 +164,7 @@ Friend Class Form1099Selection
       Dim lo_1099 As TaxFormsReport.F1099ListType = _
          CType(Me.lst.SelectedItem, TaxFormsReport.F1099ListType)
       ' Permission is checked against this payee's ID before the setup dialog opens.
-      If RenbeTix.clsCMain.CheckPermissions(AppState.Permissions, Recipient.zcr(lo_1099.IdRc), _
+      If RenbeTix.clsCMain.CheckPermissions(AppState.Permissions, Recipient.GetGroups(lo_1099.IdRc), _
             RenbeTix.Support.cEnum.UserPermission.IndividualAccess) Then
          Using lo_RC As New RecipientSetupForm2(Me.mo_Form1099RC, lo_1099.IdRc)
             lo_RC.ShowDialog()

@@ -47,10 +47,6 @@ Partial Class Recipient
         Return GetGroups(ai_Id)
     End Function
 
-    Public Shared Function zcr(ByVal ai_Id As Integer) As Boolean()
-        Return GetGroups(ai_Id)
-    End Function
-
     Public Shared Function GetPermissionFlags(ByVal ai_Id As Integer) As Boolean()
         Return GetGroups(ai_Id)
     End Function
@@ -64,10 +60,6 @@ Partial Class Recipient
     End Function
 
     Public Shared Function GetPermissionGroups(ByVal ai_Id As Integer) As Boolean()
-        Return GetGroups(ai_Id)
-    End Function
-
-    Public Shared Function FoId(ByVal ai_Id As Integer) As Boolean()
         Return GetGroups(ai_Id)
     End Function
 
@@ -98,12 +90,6 @@ Partial Class Recipient
     Public Sub LoadCustom()
         LoadCustomFields()
     End Sub
-
-    Public Shared ReadOnly Property Id(ByVal ai_Id As Integer) As Boolean()
-        Get
-            Return GetGroups(ai_Id)
-        End Get
-    End Property
 
 End Class
 End Namespace
