@@ -311,7 +311,7 @@ Public Class frmPaMod
             Else
                 ' A lone recipient leaves nowhere to move to, so the window stops after the
                 ' warning.
-                lstr_Msg = Recipient.Title(ToPayItem.Id, AppState.Company.NameFormat)
+                lstr_Msg = Recipient.GetFormattedName(ToPayItem.Id, AppState.Company.NameFormat)
                 lstr_Msg = lstr_Msg & vbCrLf & vbCrLf
                 lstr_Msg = lstr_Msg & "You do not have permission to enter or modify payroll data for this recipient.  See your administrator."
 

@@ -18,7 +18,7 @@ Public Class frmPaModPermission
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 
-        lblMessage.Text = Recipient.Title(ai_IdRc, AppState.Company.NameFormat) & vbCrLf & vbCrLf & _
+        lblMessage.Text = Recipient.GetFormattedName(ai_IdRc, AppState.Company.NameFormat) & vbCrLf & vbCrLf & _
             "You do not have permission to enter or modify payroll data for this recipient.  See your administrator."
     End Sub
 

@@ -23,10 +23,6 @@ Partial Class Recipient
         Return GetFormattedName(ai_Id, ae_FormatName)
     End Function
 
-    Public Shared Function Title(ByVal ai_Id As Integer, ByVal ae_FormatName As cEnum.FormatName) As String
-        Return GetFormattedName(ai_Id, ae_FormatName)
-    End Function
-
     Public Shared Function FormatName(ByVal ai_Id As Integer, ByVal ae_FormatName As cEnum.FormatName) As String
         Return GetFormattedName(ai_Id, ae_FormatName)
     End Function
