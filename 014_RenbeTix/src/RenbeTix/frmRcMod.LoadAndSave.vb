@@ -287,7 +287,7 @@ Partial Public Class frmRcMod
         End If
 
         'All ok to pass
-        _recipient.Write()
+        _recipient.Save()
         'Set the main to this as the active (helps when adding records)
         clsPMain.IdSelected = _recipient.Id
 
