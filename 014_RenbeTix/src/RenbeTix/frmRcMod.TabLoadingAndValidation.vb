@@ -261,10 +261,10 @@ Partial Public Class frmRcMod
             oX = New clsCoCustom(cEnum.RecordCategory.Recipient, 7)
             lblCustom7.Text = oX.Title
             customInput7.Mode = oX.FieldType
-            ' When CustomAvailable is False, zcp runs before Custom0 through Custom7 are copied
+            ' When CustomAvailable is False, LoadCustomFields runs before Custom0 through Custom7 are copied
             ' into the slots.
             If _recipient.CustomAvailable = False Then
-                _recipient.zcp()
+                _recipient.LoadCustomFields()
             End If
 
             CustomInputSlot0.Text = _recipient.Custom0

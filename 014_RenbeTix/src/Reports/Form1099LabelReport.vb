@@ -92,7 +92,7 @@ Friend Class Form1099LabelReport
             ' Obtain the recipient record
             Employee = New Recipient(ViewIdItem)
             ' Called on each recipient before any of its fields are read.
-            Employee.zcp()
+            Employee.LoadCustomFields()
 
             ' Iterate through rpItems for this view
             For Each ViewRpItem In ViewRpItems

@@ -191,7 +191,7 @@ Friend Class Form1099WorksheetReport
         HeadingWritten = False
       End If
       RxWk = New Recipient(RcInList.Id)
-      RxWk.zcp()
+      RxWk.LoadCustomFields()
       NewItemNode = Document.CreateElement("Line")
 
       NewColumnNode = Document.CreateElement("Name")

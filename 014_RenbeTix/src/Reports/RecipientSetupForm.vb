@@ -370,10 +370,10 @@ Friend Class RecipientSetupForm : Inherits ReportPrinterBase
 
 		position += (Me.Layout.BodyHeight * 2)
 		If AppState.Session.Pg.Feature(RenbeTix.Support.cEnum.ProgramFeature.EmRc_Custom) Then
-			' zcp is called only when CustomAvailable is False, before Custom0 to Custom7 are
+			' LoadCustomFields is called only when CustomAvailable is False, before Custom0 to Custom7 are
 			' read.
 			If Not rc.CustomAvailable Then
-				rc.zcp()
+				rc.LoadCustomFields()
 			End If
 			sectionElement = Me.Document.CreateElement("Custom")
 

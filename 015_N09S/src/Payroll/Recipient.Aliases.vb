@@ -75,10 +75,6 @@ Partial Class Recipient
         Return FindIdByFederalEin(fein) <> 0
     End Function
 
-    Public Sub zcp()
-        LoadCustomFields()
-    End Sub
-
     Public Sub LoadCustom()
         LoadCustomFields()
     End Sub
