@@ -221,10 +221,10 @@ Friend Class ExportReport
 				mLineType = "Debit"
 				' Rounding accounts are not broken out, so every id is 1, the same value AddLine
 				' uses for a breakout that is not in use.
-				AddAccountLine(clsExAccount.eyl(mExIdentifier, cEnum.ExCategory.Payroll, cEnum.ExFamily.E13, 1, 1, 1, 1, 1))
+				AddAccountLine(clsExAccount.FindAccount(mExIdentifier, cEnum.ExCategory.Payroll, cEnum.ExFamily.E13, 1, 1, 1, 1, 1))
 				mLineTitle = "Adjustment for Rounding"
 				mLineType = "Credit"
-				AddAccountLine(clsExAccount.eyl(mExIdentifier, cEnum.ExCategory.Payroll, cEnum.ExFamily.E14, 1, 1, 1, 1, 1))
+				AddAccountLine(clsExAccount.FindAccount(mExIdentifier, cEnum.ExCategory.Payroll, cEnum.ExFamily.E14, 1, 1, 1, 1, 1))
 				' An empty line with no title, type or account separates the payroll block from
 				' the sections that follow.
 				mLineTitle = "" : mLineType = "" : AddAccountLine("")
@@ -310,10 +310,10 @@ Friend Class ExportReport
 				AppState.MainForm.ProgressUpdate(5, "")
 				mLineTitle = "Adjustment for Rounding"
 				mLineType = "Debit"
-				AddAccountLine(clsExAccount.eyl(mExIdentifier, cEnum.ExCategory.f1099, cEnum.ExFamily.E13, 1, 1, 1, 1, 1))
+				AddAccountLine(clsExAccount.FindAccount(mExIdentifier, cEnum.ExCategory.f1099, cEnum.ExFamily.E13, 1, 1, 1, 1, 1))
 				mLineTitle = "Adjustment for Rounding"
 				mLineType = "Credit"
-				AddAccountLine(clsExAccount.eyl(mExIdentifier, cEnum.ExCategory.f1099, cEnum.ExFamily.E14, 1, 1, 1, 1, 1))
+				AddAccountLine(clsExAccount.FindAccount(mExIdentifier, cEnum.ExCategory.f1099, cEnum.ExFamily.E14, 1, 1, 1, 1, 1))
 			End If
 			'' End
 			' Progress Bar
@@ -395,7 +395,7 @@ Friend Class ExportReport
 				End Select
 			End If
 		Next
-		peL.SetAttribute("Account", clsExAccount.eyl(mExIdentifier, mCategory, mFamily, mItemId, idDep, idJob1, idJob2, idJob3))
+		peL.SetAttribute("Account", clsExAccount.FindAccount(mExIdentifier, mCategory, mFamily, mItemId, idDep, idJob1, idJob2, idJob3))
 		' Add Line
 		mPage.AppendChild(peL)
 		' The line that crosses BreakPosition stays on the current page; the next line starts a

@@ -395,7 +395,7 @@ Namespace Reports
                         ' The account is looked up with item 1 and 1 for every dimension. That is
                         ' the same value the Add methods pass for dimensions that are not broken
                         ' out.
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.RoundingDebit, 1, 1, 1, 1, 1)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.RoundingDebit, 1, 1, 1, 1, 1)
                         line.DebitAmount = expectedTotal - Me._debitTotal
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                         ' After the adjustment the running total equals the target, so the totals
@@ -424,7 +424,7 @@ Namespace Reports
                             line.Breakouts(i).Position = 0
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.RoundingCredit, 1, 1, 1, 1, 1)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.RoundingCredit, 1, 1, 1, 1, 1)
                         ' This is signed like the debit adjustment. Example: with a target of
                         ' 1000.00 and credits of 1000.02, the line credits -0.02.
                         line.CreditAmount = expectedTotal - Me._creditTotal
@@ -509,7 +509,7 @@ Namespace Reports
                                     line.Family = RenbeTix.Support.cEnum.ExFamily.DepositLine
                                     line.SortLevel = DpoRecord.GetListPositionById(dpoIndex)
                                     line.Title2 = DpoLineRecord.GetLineTitle(lineIndex)
-                                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CashDisbursementReport, RenbeTix.Support.cEnum.ExFamily.DepositLine, lineIndex, 1, 1, 1, 1)
+                                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CashDisbursementReport, RenbeTix.Support.cEnum.ExFamily.DepositLine, lineIndex, 1, 1, 1, 1)
                                     line.ItemId = lineIndex
                                     ' position is 1 after the header. Example: a line whose own
                                     ' position is 4 sorts at 5.
@@ -542,7 +542,7 @@ Namespace Reports
                             line.Family = RenbeTix.Support.cEnum.ExFamily.DepositPayment
                             line.SortLevel = DpoRecord.GetListPositionById(dpoIndex)
                             line.Title2 = "Deposit Amount"
-                            line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CashDisbursementReport, RenbeTix.Support.cEnum.ExFamily.DepositPayment, dpoIndex, 1, 1, 1, 1)
+                            line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CashDisbursementReport, RenbeTix.Support.cEnum.ExFamily.DepositPayment, dpoIndex, 1, 1, 1, 1)
                             line.ItemId = 1
                             line.ListPosition = position
                             position = position + 1
@@ -576,7 +576,7 @@ Namespace Reports
                                     line.Family = RenbeTix.Support.cEnum.ExFamily.DepositLine
                                     line.SortLevel = DpoRecord.GetListPositionById(dpoIndex)
                                     line.Title2 = DpoLineRecord.GetLineTitle(lineIndex)
-                                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CashDisbursementReport, RenbeTix.Support.cEnum.ExFamily.DepositRefund, lineIndex, 1, 1, 1, 1)
+                                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CashDisbursementReport, RenbeTix.Support.cEnum.ExFamily.DepositRefund, lineIndex, 1, 1, 1, 1)
                                     line.ItemId = lineIndex
                                     ' Refund positions are not folded into maxPosition. Their
                                     ' placement after the deposit amount line comes only from the
@@ -657,7 +657,7 @@ Namespace Reports
                                     line.Family = RenbeTix.Support.cEnum.ExFamily.DepositLine
                                     line.SortLevel = DpoRecord.GetListPositionById(dpoIndex)
                                     line.Title2 = DpoLineRecord.GetLineTitle(lineIndex)
-                                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.DeductionPaymentReport, RenbeTix.Support.cEnum.ExFamily.DepositLine, lineIndex, 1, 1, 1, 1)
+                                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.DeductionPaymentReport, RenbeTix.Support.cEnum.ExFamily.DepositLine, lineIndex, 1, 1, 1, 1)
                                     line.ItemId = lineIndex
                                     line.ListPosition = position + DpoLineRecord.GetLinePosition(lineIndex)
                                     If line.ListPosition > maxPosition Then
@@ -686,7 +686,7 @@ Namespace Reports
                             line.Family = RenbeTix.Support.cEnum.ExFamily.DepositPayment
                             line.SortLevel = DpoRecord.GetListPositionById(dpoIndex)
                             line.Title2 = "Deposit Amount"
-                            line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.DeductionPaymentReport, RenbeTix.Support.cEnum.ExFamily.DepositPayment, dpoIndex, 1, 1, 1, 1)
+                            line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.DeductionPaymentReport, RenbeTix.Support.cEnum.ExFamily.DepositPayment, dpoIndex, 1, 1, 1, 1)
                             line.ItemId = 1
                             line.ListPosition = position
                             position = position + 1
@@ -712,7 +712,7 @@ Namespace Reports
                                     line.Family = RenbeTix.Support.cEnum.ExFamily.DepositLine
                                     line.SortLevel = DpoRecord.GetListPositionById(dpoIndex)
                                     line.Title2 = DpoLineRecord.GetLineTitle(lineIndex)
-                                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.DeductionPaymentReport, RenbeTix.Support.cEnum.ExFamily.DepositRefund, lineIndex, 1, 1, 1, 1)
+                                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.DeductionPaymentReport, RenbeTix.Support.cEnum.ExFamily.DepositRefund, lineIndex, 1, 1, 1, 1)
                                     line.ItemId = lineIndex
                                     line.ListPosition = position + DpoLineRecord.GetLinePosition(lineIndex)
                                     line.Breakouts = New LedgerLine.BreakType(3) {}
@@ -839,7 +839,7 @@ Namespace Reports
                             line.Breakouts(i).Position = 0
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.RoundingDebit, 1, 1, 1, 1, 1)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.RoundingDebit, 1, 1, 1, 1, 1)
                         line.DebitAmount = expectedTotal - Me._debitTotal
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                         Me._debitTotal = expectedTotal
@@ -864,7 +864,7 @@ Namespace Reports
                             line.Breakouts(i).Position = 0
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.RoundingCredit, 1, 1, 1, 1, 1)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.RoundingCredit, 1, 1, 1, 1, 1)
                         line.CreditAmount = expectedTotal - Me._creditTotal
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                         Me._creditTotal = expectedTotal
@@ -1102,7 +1102,7 @@ Namespace Reports
                         End Select
                         i = i + 1
                     Next
-                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollAmount, income.IdCoInc, deptId, 1, 1, 1)
+                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollAmount, income.IdCoInc, deptId, 1, 1, 1)
                     line.DebitAmount = income.Amount
                     line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                     Me._debitTotal = Me._debitTotal + income.Amount
@@ -1166,7 +1166,7 @@ Namespace Reports
                             End Select
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollDeduction, deduction.IdCoDed, deptId, 1, 1, 1)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollDeduction, deduction.IdCoDed, deptId, 1, 1, 1)
                         line.DebitAmount = deduction.Amount
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                         Me._debitTotal = Me._debitTotal + deduction.Amount
@@ -1229,7 +1229,7 @@ Namespace Reports
                     End Select
                     i = i + 1
                 Next
-                line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, 1, 1, 1)
+                line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, 1, 1, 1)
                 line.CreditAmount = check.NetPay
                 line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                 Me._creditTotal = Me._creditTotal + check.NetPay
@@ -1292,7 +1292,7 @@ Namespace Reports
                         End Select
                         i = i + 1
                     Next
-                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.RemittanceDed, deduction.IdCoDed, deptId, 1, 1, 1)
+                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.RemittanceDed, deduction.IdCoDed, deptId, 1, 1, 1)
                     line.CreditAmount = deduction.Amount
                     line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                     Me._creditTotal = Me._creditTotal + deduction.Amount
@@ -1357,7 +1357,7 @@ Namespace Reports
                             End Select
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.FringeAmount, income.IdCoInc, deptId, 1, 1, 1)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.FringeAmount, income.IdCoInc, deptId, 1, 1, 1)
                         line.CreditAmount = income.Amount
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                         Me._creditTotal = Me._creditTotal + income.Amount
@@ -1477,7 +1477,7 @@ Namespace Reports
                         End Select
                         i = i + 1
                     Next
-                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollAmount, income.IdCoInc, deptId, job1Id, job2Id, job3Id)
+                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollAmount, income.IdCoInc, deptId, job1Id, job2Id, job3Id)
                     line.DebitAmount = income.Amount
                     line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                     Me._debitTotal = Me._debitTotal + income.Amount
@@ -1559,7 +1559,7 @@ Namespace Reports
                             End Select
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollDeduction, deduction.IdCoDed, deptId, job1Id, job2Id, job3Id)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollDeduction, deduction.IdCoDed, deptId, job1Id, job2Id, job3Id)
                         line.DebitAmount = deduction.Amount
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                         Me._debitTotal = Me._debitTotal + deduction.Amount
@@ -1639,7 +1639,7 @@ Namespace Reports
                     End Select
                     i = i + 1
                 Next
-                line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, job1Id, job2Id, job3Id)
+                line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, job1Id, job2Id, job3Id)
                 line.CreditAmount = check.NetPay
                 line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                 Me._creditTotal = Me._creditTotal + check.NetPay
@@ -1717,7 +1717,7 @@ Namespace Reports
                         End Select
                         i = i + 1
                     Next
-                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.RemittanceDed, deduction.IdCoDed, deptId, job1Id, job2Id, job3Id)
+                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.RemittanceDed, deduction.IdCoDed, deptId, job1Id, job2Id, job3Id)
                     line.CreditAmount = deduction.Amount
                     line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                     Me._creditTotal = Me._creditTotal + deduction.Amount
@@ -1799,7 +1799,7 @@ Namespace Reports
                             End Select
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.FringeAmount, income.IdCoInc, deptId, job1Id, job2Id, job3Id)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.FringeAmount, income.IdCoInc, deptId, job1Id, job2Id, job3Id)
                         line.CreditAmount = income.Amount
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                         Me._creditTotal = Me._creditTotal + income.Amount
@@ -1941,7 +1941,7 @@ Namespace Reports
                             End Select
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollAmount, jobIncome.IdCoInc, deptId, job1Id, job2Id, job3Id)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollAmount, jobIncome.IdCoInc, deptId, job1Id, job2Id, job3Id)
                         line.DebitAmount = jobIncome.Amount
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                         Me._debitTotal = Me._debitTotal + jobIncome.Amount
@@ -2029,7 +2029,7 @@ Namespace Reports
                                 End Select
                                 i = i + 1
                             Next
-                            line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollDeduction, deduction.IdCoDed, deptId, job1Id, job2Id, job3Id)
+                            line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.PayrollDeduction, deduction.IdCoDed, deptId, job1Id, job2Id, job3Id)
                             line.DebitAmount = RenbeTix.Support.cGen.Round(deduction.Amount * ratio, RenbeTix.Support.cEnum.Round.Cent)
                             line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                             Me._debitTotal = Me._debitTotal + RenbeTix.Support.cGen.Round(deduction.Amount * ratio, RenbeTix.Support.cEnum.Round.Cent)
@@ -2110,7 +2110,7 @@ Namespace Reports
                         End Select
                         i = i + 1
                     Next
-                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, job1Id, job2Id, job3Id)
+                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, job1Id, job2Id, job3Id)
                     line.CreditAmount = RenbeTix.Support.cGen.Round(check.NetPay * ratio, RenbeTix.Support.cEnum.Round.Cent)
                     line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                     Me._creditTotal = Me._creditTotal + RenbeTix.Support.cGen.Round(check.NetPay * ratio, RenbeTix.Support.cEnum.Round.Cent)
@@ -2188,7 +2188,7 @@ Namespace Reports
                             End Select
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.RemittanceDed, deduction.IdCoDed, deptId, job1Id, job2Id, job3Id)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.RemittanceDed, deduction.IdCoDed, deptId, job1Id, job2Id, job3Id)
                         line.CreditAmount = RenbeTix.Support.cGen.Round(deduction.Amount * ratio, RenbeTix.Support.cEnum.Round.Cent)
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                         Me._creditTotal = Me._creditTotal + RenbeTix.Support.cGen.Round(deduction.Amount * ratio, RenbeTix.Support.cEnum.Round.Cent)
@@ -2270,7 +2270,7 @@ Namespace Reports
                                 End Select
                                 i = i + 1
                             Next
-                            line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.FringeAmount, jobIncome.IdCoInc, deptId, job1Id, job2Id, job3Id)
+                            line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.CheckRegisterReport, RenbeTix.Support.cEnum.ExFamily.FringeAmount, jobIncome.IdCoInc, deptId, job1Id, job2Id, job3Id)
                             line.CreditAmount = jobIncome.Amount
                             line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                             Me._creditTotal = Me._creditTotal + jobIncome.Amount
@@ -2353,7 +2353,7 @@ Namespace Reports
                         End Select
                         i = i + 1
                     Next
-                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Amount, component.IdCoCmp, deptId, 1, 1, 1)
+                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Amount, component.IdCoCmp, deptId, 1, 1, 1)
                     line.DebitAmount = component.Amount
                     line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                     Me._debitTotal = Me._debitTotal + component.Amount
@@ -2415,7 +2415,7 @@ Namespace Reports
                     End Select
                     i = i + 1
                 Next
-                line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, 1, 1, 1)
+                line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, 1, 1, 1)
                 line.CreditAmount = payRec.NetPay
                 line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                 Me._creditTotal = Me._creditTotal + payRec.NetPay
@@ -2477,7 +2477,7 @@ Namespace Reports
                         End Select
                         i = i + 1
                     Next
-                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Deduction, tax.IdCoTax, deptId, 1, 1, 1)
+                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Deduction, tax.IdCoTax, deptId, 1, 1, 1)
                     line.CreditAmount = tax.Amount
                     line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                     Me._creditTotal = Me._creditTotal + tax.Amount
@@ -2541,7 +2541,7 @@ Namespace Reports
                             End Select
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.FringeAmount, component.IdCoCmp, deptId, 1, 1, 1)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.FringeAmount, component.IdCoCmp, deptId, 1, 1, 1)
                         line.CreditAmount = component.Amount
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                         Me._creditTotal = Me._creditTotal + component.Amount
@@ -2655,7 +2655,7 @@ Namespace Reports
                         End Select
                         i = i + 1
                     Next
-                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Amount, component.IdCoCmp, deptId, job1Id, job2Id, job3Id)
+                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Amount, component.IdCoCmp, deptId, job1Id, job2Id, job3Id)
                     line.DebitAmount = component.Amount
                     line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                     Me._debitTotal = Me._debitTotal + component.Amount
@@ -2733,7 +2733,7 @@ Namespace Reports
                     End Select
                     i = i + 1
                 Next
-                line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, job1Id, job2Id, job3Id)
+                line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, job1Id, job2Id, job3Id)
                 line.CreditAmount = payRec.NetPay
                 line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                 Me._creditTotal = Me._creditTotal + payRec.NetPay
@@ -2811,7 +2811,7 @@ Namespace Reports
                         End Select
                         i = i + 1
                     Next
-                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Deduction, tax.IdCoTax, deptId, job1Id, job2Id, job3Id)
+                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Deduction, tax.IdCoTax, deptId, job1Id, job2Id, job3Id)
                     line.CreditAmount = tax.Amount
                     line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                     Me._creditTotal = Me._creditTotal + tax.Amount
@@ -2891,7 +2891,7 @@ Namespace Reports
                             End Select
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.FringeAmount, component.IdCoCmp, deptId, job1Id, job2Id, job3Id)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.FringeAmount, component.IdCoCmp, deptId, job1Id, job2Id, job3Id)
                         line.CreditAmount = component.Amount
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                         Me._creditTotal = Me._creditTotal + component.Amount
@@ -3018,7 +3018,7 @@ Namespace Reports
                             End Select
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Amount, jobComponent.IdCoCmp, deptId, job1Id, job2Id, job3Id)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Amount, jobComponent.IdCoCmp, deptId, job1Id, job2Id, job3Id)
                         line.DebitAmount = jobComponent.Amount
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Debit
                         Me._debitTotal = Me._debitTotal + jobComponent.Amount
@@ -3096,7 +3096,7 @@ Namespace Reports
                         End Select
                         i = i + 1
                     Next
-                    line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, job1Id, job2Id, job3Id)
+                    line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.NetPay, 1, deptId, job1Id, job2Id, job3Id)
                     line.CreditAmount = RenbeTix.Support.cGen.Round(payRec.NetPay * ratio, RenbeTix.Support.cEnum.Round.Cent)
                     line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                     Me._creditTotal = Me._creditTotal + RenbeTix.Support.cGen.Round(payRec.NetPay * ratio, RenbeTix.Support.cEnum.Round.Cent)
@@ -3178,7 +3178,7 @@ Namespace Reports
                             End Select
                             i = i + 1
                         Next
-                        line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Deduction, tax.IdCoTax, deptId, job1Id, job2Id, job3Id)
+                        line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.Form1099Deduction, tax.IdCoTax, deptId, job1Id, job2Id, job3Id)
                         line.CreditAmount = RenbeTix.Support.cGen.Round(tax.Amount * ratio, RenbeTix.Support.cEnum.Round.Cent)
                         line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                         Me._creditTotal = Me._creditTotal + RenbeTix.Support.cGen.Round(tax.Amount * ratio, RenbeTix.Support.cEnum.Round.Cent)
@@ -3258,7 +3258,7 @@ Namespace Reports
                                 End Select
                                 i = i + 1
                             Next
-                            line.Account = RenbeTix.clsExAccount.eyl(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.FringeAmount, jobComponent.IdCoCmp, deptId, job1Id, job2Id, job3Id)
+                            line.Account = RenbeTix.clsExAccount.FindAccount(RenbeTix.Support.cEnum.ExIdentifier.Payroll, RenbeTix.Support.cEnum.ExCategory.Form1099Report, RenbeTix.Support.cEnum.ExFamily.FringeAmount, jobComponent.IdCoCmp, deptId, job1Id, job2Id, job3Id)
                             line.CreditAmount = jobComponent.Amount
                             line.DebitOrCredit = RenbeTix.Support.cEnum.DebitOrCredit.Credit
                             Me._creditTotal = Me._creditTotal + jobComponent.Amount

@@ -6,13 +6,6 @@ Namespace RenbeTix
 ''' </summary>
 Partial Class clsExAccount
 
-    Public Shared Function eyl(ByVal p_ExIdentifier As cEnum.ExIdentifier, ByVal p_ExCategory As cEnum.ExCategory, _
-                               ByVal p_ExFamily As cEnum.ExFamily, ByVal p_IdItem As Integer, _
-                               ByVal p_IdDp As Integer, ByVal p_IdJ1 As Integer, _
-                               ByVal p_IdJ2 As Integer, ByVal p_IdJ3 As Integer) As String
-        Return FindAccount(p_ExIdentifier, p_ExCategory, p_ExFamily, p_IdItem, p_IdDp, p_IdJ1, p_IdJ2, p_IdJ3)
-    End Function
-
     Public Shared Function GetExportAccountFromMapping(ByVal p_ExIdentifier As cEnum.ExIdentifier, _
                                                        ByVal p_ExCategory As cEnum.ExCategory, _
                                                        ByVal p_ExFamily As cEnum.ExFamily, _
