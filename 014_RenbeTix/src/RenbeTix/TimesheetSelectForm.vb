@@ -163,7 +163,7 @@ Public Class TimesheetSelectForm
             ' The mode comes from the company's "Timesheet" / "Current Mode" setting, with
             ' CStr(10) as the fallback argument. A mode with no matching Case opens no form, but
             ' this form is still pushed onto the stack.
-            lppMode = CType(Reports.AppState.Company.atx("Timesheet", "Current Mode", CStr(10)), TGeneral.ppTmMode)
+            lppMode = CType(Reports.AppState.Company.GetSetting("Timesheet", "Current Mode", CStr(10)), TGeneral.ppTmMode)
             Select Case lppMode
                 Case TGeneral.ppTmMode.A_Mode
                     Dim ftmA As New RenbeTix.frmTmModeA(llstSel)
@@ -244,7 +244,7 @@ Public Class TimesheetSelectForm
 
             '* find out what mode we are in
             Dim lppMode As TGeneral.ppTmMode
-            lppMode = CType(Reports.AppState.Company.atx("Timesheet", "Current Mode", CStr(10)), TGeneral.ppTmMode)
+            lppMode = CType(Reports.AppState.Company.GetSetting("Timesheet", "Current Mode", CStr(10)), TGeneral.ppTmMode)
 
             '* launch the processing form
             Dim fsyProcess As New frmTmProcess(llstSel)

@@ -29,7 +29,7 @@ Partial Public Class frmCoMod
 			End If
 			
 			'Validate SSAN if Payer is employer
-			If CInt(Reports.AppState.Company.atx("Federal", "Household Payer", CStr(1))) = 1 Then
+			If CInt(Reports.AppState.Company.GetSetting("Federal", "Household Payer", CStr(1))) = 1 Then
 				'Employer is the payer
 				txtFederalSSAN.Text = cGen.FormatString(txtFederalSSAN.Text, cEnum.ValidateDataType.Social_Security_Number, False)
 				If Not cGen.IsValid(txtFederalSSAN.Text, cEnum.ValidateDataType.Social_Security_Number, True) Then

@@ -21,8 +21,8 @@ Partial Public Class frmDDProcess
 
     Private Sub WriteDirectDepositFile(ByVal Cmd As OleDbCommand, ByVal wrtr As StreamWriter)
 
-        Dim Include_SSAN As Boolean = AppState.Company.atx("Direct Deposit", "Include SSAN", "1")
-        Dim RemoveDashes As Boolean = AppState.Company.atx("Direct Deposit", "Remove Dashes", "1")
+        Dim Include_SSAN As Boolean = AppState.Company.GetSetting("Direct Deposit", "Include SSAN", "1")
+        Dim RemoveDashes As Boolean = AppState.Company.GetSetting("Direct Deposit", "Remove Dashes", "1")
 
         Dim g As String
         Dim ndx, IdxOfMatchingCkAct As Integer
@@ -87,18 +87,18 @@ Partial Public Class frmDDProcess
                 If _isPayroll Then
                     StrBld.Insert(20, "PAYROLL" & New String(" "c, 13))
                 Else
-                    g = AppState.Company.atx("Direct Deposit", "Discretionary Data", "")
+                    g = AppState.Company.GetSetting("Direct Deposit", "Discretionary Data", "")
                     If g.Trim.Length > 0 Then
                         StrBld.Insert(20, g.PadRight(20, " "c))
                     End If
                 End If
-                Select Case CByte(AppState.Company.atx("Direct Deposit", "Company Id Option", CByte(1)))
+                Select Case CByte(AppState.Company.GetSetting("Direct Deposit", "Company Id Option", CByte(1)))
                     Case CByte(1)
-                        g = "1" & AppState.Company.atx("Federal", "EIN", "")
+                        g = "1" & AppState.Company.GetSetting("Federal", "EIN", "")
                     Case CByte(2)
-                        g = "3" & AppState.Company.atx("Direct Deposit", "Company Id DUNS", "")
+                        g = "3" & AppState.Company.GetSetting("Direct Deposit", "Company Id DUNS", "")
                     Case CByte(3)
-                        g = "9" & AppState.Company.atx("Direct Deposit", "Company Id Assigned", "")
+                        g = "9" & AppState.Company.GetSetting("Direct Deposit", "Company Id Assigned", "")
                 End Select
                 g = cGen.FilterString(g, "- ,.")
                 StrBld.Insert(40, g)
@@ -106,7 +106,7 @@ Partial Public Class frmDDProcess
                 If _isPayroll Then
                     g = "PAYROLL   "
                 Else
-                    g = UCase(AppState.Company.atx("Direct Deposit", "Description DIV", "DIVIDEND  ")).PadRight(10, " "c)
+                    g = UCase(AppState.Company.GetSetting("Direct Deposit", "Description DIV", "DIVIDEND  ")).PadRight(10, " "c)
                 End If
                 StrBld.Insert(53, g)
                 g = Format(PaidDates(ndx), "yyMMdd")
@@ -287,7 +287,7 @@ Partial Public Class frmDDProcess
                         g = cGen.FilterString(g, ".")
                         g = g.PadLeft(10, "0"c)
                         StrBld.Insert(29, g)
-                        g = AppState.Company.atx("Federal", "EIN", "")
+                        g = AppState.Company.GetSetting("Federal", "EIN", "")
                         StrBld.Insert(39, cGen.FilterString(g, "-"))
                         StrBld.Insert(54, AppState.Company.Name.ToUpper)       ' Company Name
                         StrBld.Insert(76, "  ")
@@ -325,13 +325,13 @@ Partial Public Class frmDDProcess
                 g = cGen.FilterString(g, ".")
                 g = g.PadLeft(12, "0"c)
                 StrBld.Insert(32, g)
-                Select Case CByte(AppState.Company.atx("Direct Deposit", "Company Id Option", CByte(1)))
+                Select Case CByte(AppState.Company.GetSetting("Direct Deposit", "Company Id Option", CByte(1)))
                     Case CByte(1)
-                        g = "1" & AppState.Company.atx("Federal", "EIN", "")
+                        g = "1" & AppState.Company.GetSetting("Federal", "EIN", "")
                     Case CByte(2)
-                        g = "3" & AppState.Company.atx("Direct Deposit", "Company Id DUNS", "")
+                        g = "3" & AppState.Company.GetSetting("Direct Deposit", "Company Id DUNS", "")
                     Case CByte(3)
-                        g = "9" & AppState.Company.atx("Direct Deposit", "Company Id Assigned", "")
+                        g = "9" & AppState.Company.GetSetting("Direct Deposit", "Company Id Assigned", "")
                 End Select
                 g = cGen.FilterString(g, "- ,.")
                 StrBld.Insert(44, g)

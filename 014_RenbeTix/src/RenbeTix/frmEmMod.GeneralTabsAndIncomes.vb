@@ -296,8 +296,8 @@ Partial Public Class frmEmMod
     Private Sub PadEmployeeNumber(ByVal x As Object, ByVal y As System.ComponentModel.CancelEventArgs) Handles txtEmNumber.Validating
         ' Both settings are company-level strings. The defaults "0" and "6" turn padding off and
         ' use six digits, so "42" becomes "000042". PadLeft never shortens longer text.
-        If CBool(AppState.Company.atx("Employees", "Auto Pad Em Number", "0")) Then
-            Dim i_i As Integer = CInt(AppState.Company.atx("Employees", "Digits in Em Number", "6"))
+        If CBool(AppState.Company.GetSetting("Employees", "Auto Pad Em Number", "0")) Then
+            Dim i_i As Integer = CInt(AppState.Company.GetSetting("Employees", "Digits in Em Number", "6"))
             txtEmNumber.Text = txtEmNumber.Text.PadLeft(i_i, "0"c)
         End If
     End Sub
@@ -690,7 +690,7 @@ Partial Public Class frmEmMod
             End If
         Next
 
-        ss = AppState.Company.atx("Settings", "Automatic Last Raise", "False")
+        ss = AppState.Company.GetSetting("Settings", "Automatic Last Raise", "False")
         ' An empty setting becomes "0", because CBool("") throws while "0" converts to False.
         If ss = "" Then ss = "0"
         If CBool(ss) = True Then

@@ -360,7 +360,7 @@ Partial Public Class frmEmMod
         ' This runs before the later checks, so a rejected save still records the number. The
         ' setting's default "0" reads as False. Only a numeric EmNumber is stored, through Double:
         ' "0012" is saved as "12" and "A12" is skipped.
-        If _employee.Id = 0 AndAlso CBool(AppState.Company.atx("Employees", "Auto Increment Em Number", "0")) Then
+        If _employee.Id = 0 AndAlso CBool(AppState.Company.GetSetting("Employees", "Auto Increment Em Number", "0")) Then
             If IsNumeric(_employee.EmNumber) Then
                 Dim lastNumber As Double = CDbl(_employee.EmNumber)
                 AppState.Company.yse("Employees", "Last Em Number", CStr(lastNumber))
@@ -411,7 +411,7 @@ Partial Public Class frmEmMod
         If Me.ValidateTaxConfiguration() = True Then
             Me._employee.Save()
             clsPMain.IdSelected = Me._employee.Id
-            Dim defaultId As Integer = CInt(AppState.Company.atx("Employees", "Id Default", "0"))
+            Dim defaultId As Integer = CInt(AppState.Company.GetSetting("Employees", "Id Default", "0"))
             ' Unticking clears the default only if this employee holds it, so another employee's
             ' default is kept.
             If chkDefaultEm.Checked Then

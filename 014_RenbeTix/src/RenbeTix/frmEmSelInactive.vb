@@ -43,7 +43,7 @@ Partial Public Class frmEmSelInactive
         Else
             Me.Text = " Archived Employees"
         End If
-        bMarkDefault = AppState.Company.atx("Employees", "Mark Default", "1")
+        bMarkDefault = AppState.Company.GetSetting("Employees", "Mark Default", "1")
     End Sub
 #End Region
 
@@ -53,7 +53,7 @@ Partial Public Class frmEmSelInactive
         Dim sText As String, sStat As String, iIndex As Integer
 
         sStat = ""
-        iDefault = AppState.Company.atx("Employees", "Id Default", "0")
+        iDefault = AppState.Company.GetSetting("Employees", "Id Default", "0")
         Select Case sStatus
             Case cEnum.Status.Inactive
                 ' CStr on an enum gives its numeric value, which is placed directly into the SQL

@@ -77,12 +77,12 @@ Public Class frmEmSettings
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 
         'Default employee
-        Dim EmId As Integer = AppState.Company.atx("Employees", "Id Default", "0")   '0 = None selected.
+        Dim EmId As Integer = AppState.Company.GetSetting("Employees", "Id Default", "0")   '0 = None selected.
         Call SetDefaultEm(EmId)
-        chkMarkDefault.Checked = AppState.Company.atx("Employees", "Mark Default", "1")
+        chkMarkDefault.Checked = AppState.Company.GetSetting("Employees", "Mark Default", "1")
 
         'Get the next available em number. try and get from settings, last em number.
-        lastEm = AppState.Company.atx("Employees", "Last Em Number", "0")
+        lastEm = AppState.Company.GetSetting("Employees", "Last Em Number", "0")
         ' A stored 0 means no last number was saved, so the highest EmNumber in the table is used
         ' instead. An empty table or a non-integer maximum falls into the Catch, so the dialog
         ' shows 1.
@@ -104,15 +104,15 @@ Public Class frmEmSettings
         lastEm = lastEm + 1 ' Display the next available.
 
         'Auto increment.
-        chkAutoIncrement.Checked = AppState.Company.atx("Employees", "Auto Increment Em Number", "0")
+        chkAutoIncrement.Checked = AppState.Company.GetSetting("Employees", "Auto Increment Em Number", "0")
         txtAutoIncrement.Text = lastEm
 
         'Auto pad
-        chkAutoPad.Checked = AppState.Company.atx("Employees", "Auto Pad Em Number", "0")
+        chkAutoPad.Checked = AppState.Company.GetSetting("Employees", "Auto Pad Em Number", "0")
         ' The stored digit count must stay within the 1 to 10 range of nudAutoPad, or setting
         ' Value throws.
-        nudAutoPad.Value = CInt(AppState.Company.atx("Employees", "Digits in Em Number", "6"))
-        chkAutoPadApply.Checked = AppState.Company.atx("Employees", "Auto Pad Apply", "0")
+        nudAutoPad.Value = CInt(AppState.Company.GetSetting("Employees", "Digits in Em Number", "6"))
+        chkAutoPadApply.Checked = AppState.Company.GetSetting("Employees", "Auto Pad Apply", "0")
 
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub

@@ -1450,7 +1450,7 @@ Public Class frmMMProcess
         sbRecord.Insert(6, " ")
 
         'set the company's fein
-        sData = Reports.AppState.Company.atx("Federal", "EIN", "").Replace("-", "")
+        sData = Reports.AppState.Company.GetSetting("Federal", "EIN", "").Replace("-", "")
         If ValidFein(sData, False) = False Then
             mrsResults.AddItem("  Error: Missing or invalid company FEIN.")
         End If
@@ -1560,7 +1560,7 @@ Public Class frmMMProcess
         End If
 
         'set the comapny filer type
-        Select Case CInt(Reports.AppState.Company.atx("Federal", "Company Type", CStr(Support.cEnum.TransmitterType.NotApparent)))
+        Select Case CInt(Reports.AppState.Company.GetSetting("Federal", "Company Type", CStr(Support.cEnum.TransmitterType.NotApparent)))
             Case Support.cEnum.TransmitterType.PayrollAgent : sData = "A"
             Case Support.cEnum.TransmitterType.PayrollHotel : sData = "H"
             ' Any other or missing company type, the NotApparent default included, writes "R".
@@ -2776,7 +2776,7 @@ Public Class frmMMProcess
                     ' AL combines the ten-digit withholding account, the nine-digit company EIN
                     ' and a blank into 20 characters, 247 to 266.
                     sControl = clsCoState.GetAccountWH("AL").PadLeft(10, "0")
-                    sControl = sControl & Reports.AppState.Company.atx("Federal", "EIN", "").Replace("-", "").PadLeft(9, "0")
+                    sControl = sControl & Reports.AppState.Company.GetSetting("Federal", "EIN", "").Replace("-", "").PadLeft(9, "0")
                     sControl = sControl & " "
                 Case "GA"
                     'individual State WH records were combined into the RT record
@@ -2939,7 +2939,7 @@ Public Class frmMMProcess
                 ' MD blanks this block and puts the company EIN at 327, followed by a blank at
                 ' 336.
                 sbRecord.Insert(307, New String(" ", 30))
-                sData = Reports.AppState.Company.atx("Federal", "EIN", "").Replace("-", "")
+                sData = Reports.AppState.Company.GetSetting("Federal", "EIN", "").Replace("-", "")
                 sbRecord.Insert(327, sData)
                 sbRecord.Insert(336, " ")
             Case Else
@@ -3012,7 +3012,7 @@ Public Class frmMMProcess
 
             Case "AR"
 
-                sControl = Reports.AppState.Company.atx("Federal", "EIN", "").Replace("-", "")
+                sControl = Reports.AppState.Company.GetSetting("Federal", "EIN", "").Replace("-", "")
                 ' AR puts the company EIN at 337, padded to 75 characters and ending at 411.
                 sbRecord.Insert(337, sControl.PadRight(75, " "))
 
@@ -3247,7 +3247,7 @@ Public Class frmMMProcess
             Case "GA"
 
                 ' GA: the company EIN at 473 and five blanks, ending at 486.
-                sControl = Reports.AppState.Company.atx("Federal", "EIN", "").Replace("-", "")
+                sControl = Reports.AppState.Company.GetSetting("Federal", "EIN", "").Replace("-", "")
                 sbRecord.Insert(473, sControl)
                 sbRecord.Insert(482, New String(" ", 5))
 
@@ -3543,7 +3543,7 @@ Public Class frmMMProcess
         sbRecord.Insert(330, sControl)
 
         'add location number
-        sControl = Reports.AppState.Company.atx("State Additional IN", "LocationNumber", "   ")
+        sControl = Reports.AppState.Company.GetSetting("State Additional IN", "LocationNumber", "   ")
         If IsNothing(sControl) Then
             sControl = "   "
         End If
@@ -3660,7 +3660,7 @@ Public Class frmMMProcess
         sbRecord.Insert(9, "2009")
 
         'insert ein
-        sData = Reports.AppState.Company.atx("Federal", "EIN", "").Replace("-", "")
+        sData = Reports.AppState.Company.GetSetting("Federal", "EIN", "").Replace("-", "")
         sbRecord.Insert(13, sData)
 
         'insert withholding account number
@@ -3847,7 +3847,7 @@ Public Class frmMMProcess
         sbRecord.Insert(256, sData)
 
         'add the signatory name
-        sData = Reports.AppState.Company.atx("Signatory", "Name", "")
+        sData = Reports.AppState.Company.GetSetting("Signatory", "Name", "")
         If sData.Length > 28 Then
             sData = sData.Substring(0, 28)
         End If
@@ -3855,7 +3855,7 @@ Public Class frmMMProcess
         sbRecord.Insert(268, sData.PadRight(28, " "))
 
         'add the signatory title
-        sData = Reports.AppState.Company.atx("Signatory", "Title", "")
+        sData = Reports.AppState.Company.GetSetting("Signatory", "Title", "")
         If sData.Length > 15 Then
             sData = sData.Substring(0, 15)
         End If
@@ -3866,7 +3866,7 @@ Public Class frmMMProcess
         sbRecord.Insert(311, sData)
 
         'add the signatory telephone number
-        sData = Reports.AppState.Company.atx("Signatory", "Telephone", "")
+        sData = Reports.AppState.Company.GetSetting("Signatory", "Telephone", "")
         sData = sData.Replace("(", "")
         sData = sData.Replace(")", "")
         sData = sData.Replace("-", "")

@@ -71,15 +71,15 @@ Public Class frmPyMod
         checkPrinted = False
         currentIndex = 0
 
-        afterTheFact = CBool(Reports.AppState.Company.atx("Settings", "After the Fact", "False"))
+        afterTheFact = CBool(Reports.AppState.Company.GetSetting("Settings", "After the Fact", "False"))
         ' An empty setting counts as "1", which allows zero net pay. The negative net pay and
         ' check leave settings below count as "0" when empty.
-        sql = Reports.AppState.Company.atx("Settings", "Zero Net Pay", "True")
+        sql = Reports.AppState.Company.GetSetting("Settings", "Zero Net Pay", "True")
         If sql = "" Then
             sql = "1"
         End If
         allowZeroNetPay = CBool(sql)
-        sql = Reports.AppState.Company.atx("Settings", "Negative Net Pay", "False")
+        sql = Reports.AppState.Company.GetSetting("Settings", "Negative Net Pay", "False")
         If sql = "" Then
             sql = "0"
         End If
@@ -87,13 +87,13 @@ Public Class frmPyMod
 
         ' CBool("-1") is True, so the minimum wage warning is on unless the setting says
         ' otherwise.
-        minWageWarning = CBool(Reports.AppState.Company.atx("Settings", "Min Wage Warning", "-1"))
-        minWage = CDec(Reports.AppState.Company.atx("Settings", "Min Wage", Format(6.55D, "0.00")))
+        minWageWarning = CBool(Reports.AppState.Company.GetSetting("Settings", "Min Wage Warning", "-1"))
+        minWage = CDec(Reports.AppState.Company.GetSetting("Settings", "Min Wage", Format(6.55D, "0.00")))
 
         'Setup Add Lines
-        addIncomes = CBool(Reports.AppState.Company.atx("Settings", "Add Incomes", "0"))
-        addTaxes = CBool(Reports.AppState.Company.atx("Settings", "Add Taxes", "0"))
-        addDeductions = CBool(Reports.AppState.Company.atx("Settings", "Add Deductions", "0"))
+        addIncomes = CBool(Reports.AppState.Company.GetSetting("Settings", "Add Incomes", "0"))
+        addTaxes = CBool(Reports.AppState.Company.GetSetting("Settings", "Add Taxes", "0"))
+        addDeductions = CBool(Reports.AppState.Company.GetSetting("Settings", "Add Deductions", "0"))
 
         'Fill Check Account combobox
         cmdCheckAccount = Reports.AppState.Session.Co.Cmd
@@ -172,7 +172,7 @@ Public Class frmPyMod
 
         grdLv.ColumnCalc()
 
-        sql = Reports.AppState.Company.atx("Settings", "Check Leave", "False")
+        sql = Reports.AppState.Company.GetSetting("Settings", "Check Leave", "False")
         If sql = "" Then
             sql = "0"
         End If

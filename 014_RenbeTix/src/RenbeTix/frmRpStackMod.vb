@@ -52,7 +52,7 @@ Public Class frmRpStackMod
         LoadTree()
 
         'Expand all?
-        chkExpand.Checked = CType(Reports.AppState.Company.atx("Program", "Report Stack Expand", "0"), Boolean)
+        chkExpand.Checked = CType(Reports.AppState.Company.GetSetting("Program", "Report Stack Expand", "0"), Boolean)
 
         'Period
         PeriodCombo.DisplayMember = "Display"
@@ -477,7 +477,7 @@ Public Class frmRpStackMod
         tn.Nodes.Add(lo_Node)
 
         '*Federal
-        Select Case CInt(Reports.AppState.Company.atx("Federal", "Company Type", CType(0, String)))
+        Select Case CInt(Reports.AppState.Company.GetSetting("Federal", "Company Type", CType(0, String)))
 
             '*Federal Tax Reports
             Case cEnum.CompanyType.Government

@@ -67,9 +67,9 @@ Public Class frmTmModeB
         EntryGrid.ColumnCalc()
 
         'get the option setting
-        mo_ClockOption = CType(AppState.Company.atx("Timesheet", "Type-1 Clock Option", CStr(1)), TGeneral.ppTmClockOption)
+        mo_ClockOption = CType(AppState.Company.GetSetting("Timesheet", "Type-1 Clock Option", CStr(1)), TGeneral.ppTmClockOption)
         ' Both options fall back to 1 when the company setting is absent.
-        mo_RoundOption = CType(AppState.Company.atx("Timesheet", "Type-1 Round Option", CStr(1)), TGeneral.ppTmRoundOption)
+        mo_RoundOption = CType(AppState.Company.GetSetting("Timesheet", "Type-1 Round Option", CStr(1)), TGeneral.ppTmRoundOption)
 
         'get the bitmaps for the date scroll buttons
         Dim o_Bmp As Bitmap

@@ -37,7 +37,7 @@ Public Class frmTmModeF
         mAlEm = ao_EmAL
         ' Company setting, with "5" as the default. CType throws if the stored text is not an
         ' integer.
-        miRows = CType(AppState.Company.atx("Timesheet", "Type-1 Days Displayed", "5"), Integer)
+        miRows = CType(AppState.Company.GetSetting("Timesheet", "Type-1 Days Displayed", "5"), Integer)
 
         EntryGrid.Clear()
         ' Widths are fractions of the grid: 3/23 and 5/23. With the designer width of 460 that
@@ -62,8 +62,8 @@ Public Class frmTmModeF
         EntryGrid.Column(7).Alignment = ContentAlignment.MiddleRight
         EntryGrid.Column(7).Text = "Hours"
         EntryGrid.ColumnCalc()
-        mtmClockOption = CType(AppState.Company.atx("Timesheet", "Type-1 Clock Option", "1"), TGeneral.ppTmClockOption)
-        mtmRoundOption = CType(AppState.Company.atx("Timesheet", "Type-1 Round Option", "1"), TGeneral.ppTmRoundOption)
+        mtmClockOption = CType(AppState.Company.GetSetting("Timesheet", "Type-1 Clock Option", "1"), TGeneral.ppTmClockOption)
+        mtmRoundOption = CType(AppState.Company.GetSetting("Timesheet", "Type-1 Round Option", "1"), TGeneral.ppTmRoundOption)
 
         ' Works on a copy of each button image so white can be made transparent.
         Dim lBitmap As New Bitmap(btnLeft.Image)

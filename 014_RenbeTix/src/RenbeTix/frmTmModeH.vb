@@ -87,10 +87,10 @@ Public Class frmTmModeH
 
         '----- Set Last Navigation Option
         If mal_Em.Count > 1 Then
-            me_NavOption = CType(Reports.AppState.Company.atx( _
+            me_NavOption = CType(Reports.AppState.Company.GetSetting( _
              "Timesheet", "Mode H Nav Option", 1), ppTmNavOption)
         Else
-            me_NavOption = CType(Reports.AppState.Company.atx( _
+            me_NavOption = CType(Reports.AppState.Company.GetSetting( _
              "Timesheet", "Mode H Nav Option", 2), ppTmNavOption)
         End If
         me_NavSaved = me_NavOption
@@ -164,33 +164,33 @@ Public Class frmTmModeH
         ' The overtime option decides which income codes exist and which cutoffs are read. With
         ' None, mi_IncOT is 0, cboInc holds only the regular income, and the overtime rules are
         ' never used.
-        me_OTOption = CType(Reports.AppState.Company.atx("Timesheet", _
+        me_OTOption = CType(Reports.AppState.Company.GetSetting("Timesheet", _
          "Type-3 Overtime Option", CStr(ppTmOTOption.None)), ppTmOTOption)
         Select Case me_OTOption
             Case ppTmOTOption.None
                 lco_Dt = clsCoInc.GetIdByAnchor(RenbeTix.Support.cEnum.IncAnchor.Regular)
-                mi_IncRg = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTNone Regular", CStr(lco_Dt)), Integer)
+                mi_IncRg = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTNone Regular", CStr(lco_Dt)), Integer)
                 mi_IncOT = 0
             Case ppTmOTOption.Payroll
                 lco_Dt = clsCoInc.GetIdByAnchor(RenbeTix.Support.cEnum.IncAnchor.Regular)
-                mi_IncRg = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTPayroll Regular", CStr(lco_Dt)), Integer)
+                mi_IncRg = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTPayroll Regular", CStr(lco_Dt)), Integer)
                 lco_Dt = clsCoInc.GetIdByAnchor(RenbeTix.Support.cEnum.IncAnchor.Overtime)
-                mi_IncOT = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTPayroll Overtime", CStr(lco_Dt)), Integer)
+                mi_IncOT = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTPayroll Overtime", CStr(lco_Dt)), Integer)
                 ' Cutoffs are stored as text. The defaults are 40 payroll hours and 8 daily hours.
-                md_CutPayroll = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTPayroll CutPayroll", "40"), Decimal)
+                md_CutPayroll = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTPayroll CutPayroll", "40"), Decimal)
             Case ppTmOTOption.Daily
                 lco_Dt = clsCoInc.GetIdByAnchor(RenbeTix.Support.cEnum.IncAnchor.Regular)
-                mi_IncRg = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTDaily Regular", CStr(lco_Dt)), Integer)
+                mi_IncRg = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTDaily Regular", CStr(lco_Dt)), Integer)
                 lco_Dt = clsCoInc.GetIdByAnchor(RenbeTix.Support.cEnum.IncAnchor.Overtime)
-                mi_IncOT = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTDaily Overtime", CStr(lco_Dt)), Integer)
-                md_CutDaily = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTDaily CutDaily", "8"), Decimal)
+                mi_IncOT = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTDaily Overtime", CStr(lco_Dt)), Integer)
+                md_CutDaily = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTDaily CutDaily", "8"), Decimal)
             Case ppTmOTOption.Both
                 lco_Dt = clsCoInc.GetIdByAnchor(RenbeTix.Support.cEnum.IncAnchor.Regular)
-                mi_IncRg = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTBoth Regular", CStr(lco_Dt)), Integer)
+                mi_IncRg = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTBoth Regular", CStr(lco_Dt)), Integer)
                 lco_Dt = clsCoInc.GetIdByAnchor(RenbeTix.Support.cEnum.IncAnchor.Overtime)
-                mi_IncOT = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTBoth Overtime", CStr(lco_Dt)), Integer)
-                md_CutDaily = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTBoth CutDaily", "8"), Decimal)
-                md_CutPayroll = CType(Reports.AppState.Company.atx("Timesheet", "Type-3 OTBoth CutPayroll", "40"), Decimal)
+                mi_IncOT = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTBoth Overtime", CStr(lco_Dt)), Integer)
+                md_CutDaily = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTBoth CutDaily", "8"), Decimal)
+                md_CutPayroll = CType(Reports.AppState.Company.GetSetting("Timesheet", "Type-3 OTBoth CutPayroll", "40"), Decimal)
         End Select
         cboInc.Items.Add(New cListItem(clsCoInc.GetTitle(mi_IncRg), mi_IncRg))
         If mi_IncOT <> 0 Then
@@ -203,11 +203,11 @@ Public Class frmTmModeH
         '----- Set Last Dates
         Dim ld_Bg As Date
 
-        chkBeginning.Checked = CBool(Reports.AppState.Company.atx( _
+        chkBeginning.Checked = CBool(Reports.AppState.Company.GetSetting( _
          "Timesheet", "Mode H Beginning Lock", "0"))
 
         'Retreive Beginning Date
-        ld_Bg = CDate(Reports.AppState.Company.atx( _
+        ld_Bg = CDate(Reports.AppState.Company.GetSetting( _
          "Timesheet", "Mode H Beginning Date", CStr(Today)))
 
         'Set Current Date or Start of Period
@@ -218,15 +218,15 @@ Public Class frmTmModeH
         End If
 
         'Set Date
-        ld_Bg = CDate(Reports.AppState.Company.atx( _
+        ld_Bg = CDate(Reports.AppState.Company.GetSetting( _
                                          "Timesheet", "Mode H Current Date", CStr(ld_Bg)))
         dtpDate.Value = ld_Bg
 
-        chkEnding.Checked = CBool(Reports.AppState.Company.atx( _
+        chkEnding.Checked = CBool(Reports.AppState.Company.GetSetting( _
          "Timesheet", "Mode H Ending Lock", "0"))
 
         'Retreive Ending Date
-        ld_Bg = CDate(Reports.AppState.Company.atx( _
+        ld_Bg = CDate(Reports.AppState.Company.GetSetting( _
          "Timesheet", "Mode H Ending Date", CStr(ld_Bg.AddDays(4))))
         ' This keeps the saved ending date from falling before the beginning date.
         If ld_Bg < dtpBeginning.Value Then ld_Bg = dtpBeginning.Value

@@ -90,9 +90,9 @@ Public Class frmTmModeJ
         If mal_Em.Count > 1 Then
             ' The stored navigation option is read with a fallback that differs when more than one
             ' employee is listed.
-            mtm_Nav = AppState.Company.atx("Timesheet", "Mode J Nav Option", 1)
+            mtm_Nav = AppState.Company.GetSetting("Timesheet", "Mode J Nav Option", 1)
         Else
-            mtm_Nav = AppState.Company.atx("Timesheet", "Mode J Nav Option", 2)
+            mtm_Nav = AppState.Company.GetSetting("Timesheet", "Mode J Nav Option", 2)
         End If
         mtm_NavDefault = mtm_Nav
 
@@ -187,8 +187,8 @@ Public Class frmTmModeJ
 
         ' Set Date pickers and display boxes
         '-----------------------------------------------------
-        chkBeginning.Checked = AppState.Company.atx("Timesheet", "Mode J Beginning Lock", "0")
-        ldt_Date = AppState.Company.atx("Timesheet", "Mode J Beginning Date", Today)
+        chkBeginning.Checked = AppState.Company.GetSetting("Timesheet", "Mode J Beginning Lock", "0")
+        ldt_Date = AppState.Company.GetSetting("Timesheet", "Mode J Beginning Date", Today)
 
         If chkBeginning.Checked Then
             dtpBeginning.Value = ldt_Date
@@ -196,11 +196,11 @@ Public Class frmTmModeJ
             dtpBeginning.Value = Today
         End If
 
-        ldt_Date = AppState.Company.atx("Timesheet", "Mode J Current Date", ldt_Date)
+        ldt_Date = AppState.Company.GetSetting("Timesheet", "Mode J Current Date", ldt_Date)
         dtpDate.Value = ldt_Date
 
-        chkEnding.Checked = AppState.Company.atx("Timesheet", "Mode J Ending Lock", "0")
-        ldt_Date = AppState.Company.atx("Timesheet", "Mode J Ending Date", ldt_Date.AddDays(4))
+        chkEnding.Checked = AppState.Company.GetSetting("Timesheet", "Mode J Ending Lock", "0")
+        ldt_Date = AppState.Company.GetSetting("Timesheet", "Mode J Ending Date", ldt_Date.AddDays(4))
         ' The stored ending date is never allowed before the beginning date.
         If ldt_Date < dtpBeginning.Value Then ldt_Date = dtpBeginning.Value
         If chkEnding.Checked Then

@@ -185,7 +185,7 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
         record.Insert(68, New String(" ", 126))
         record.Remove(194, 1)
         ' 
-        field = AppState.Company.atx("State Additional CA", "Wage Plan", "S")
+        field = AppState.Company.GetSetting("State Additional CA", "Wage Plan", "S")
         ' The wage plan code comes from the company's "State Additional CA" settings and defaults
         ' to "S". It fills the single position at 194.
         record.Insert(194, field)
@@ -205,7 +205,7 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
         '
         record.Remove(255, 3)
         ' 
-        field = AppState.Company.atx("State Additional CA", "Branch", "000")
+        field = AppState.Company.GetSetting("State Additional CA", "Branch", "000")
         ' The branch code defaults to "000" and fills 255–257.
         record.Insert(255, field)
         '

@@ -164,7 +164,7 @@ Friend Class CheckSummaryPrinter
         '' will be called after the report is saved but before it is printed
         '' if option "Assign Numbers" is set, set the check numbers
         '' according to configuration
-        If CBool(AppState.Company.atx("Summary Options", "Assign Numbers", "0")) Then
+        If CBool(AppState.Company.GetSetting("Summary Options", "Assign Numbers", "0")) Then
             ' Only the check at currentIndex is numbered. Each call uses up one number from the
             ' sequence.
             AssignCheckNumber()
@@ -176,7 +176,7 @@ Friend Class CheckSummaryPrinter
         ' Numbering runs before MyBase.DoPost, so the new number is already written into the
         ' report document that gets posted. Posting has its own setting, separate from the print
         ' setting.
-        If CBool(AppState.Company.atx("Summary Options", "Assign Numbers Post", "0")) Then
+        If CBool(AppState.Company.GetSetting("Summary Options", "Assign Numbers Post", "0")) Then
             AssignCheckNumber()
         End If
         MyBase.DoPost()
@@ -433,7 +433,7 @@ Friend Class CheckSummaryPrinter
         paycheckRecord = New PayCheck(idRecord, True)
         employeeRecord = New Employee(paycheckRecord.IdEm, False)
 
-        ReportTitle = AppState.Company.atx("Summary Options", "Payroll Report Title", "Payroll Summary")
+        ReportTitle = AppState.Company.GetSetting("Summary Options", "Payroll Report Title", "Payroll Summary")
         Filter2 = ": " & employeeRecord.Name.FormattedAs(AppState.Session.Co.NameFormat)
 
         DateStart2 = paycheckRecord.PayDate
@@ -936,7 +936,7 @@ Friend Class CheckSummaryPrinter
         If CBool(AppState.Session.Co.GetSetting("Summary Options", "Payroll Include Message", "0")) Then
             text = ""
 
-            Select Case CInt(AppState.Company.atx("Check Options", "Payroll Message Option", "0"))
+            Select Case CInt(AppState.Company.GetSetting("Check Options", "Payroll Message Option", "0"))
                 Case 0
                     text = ""
                 Case 1 '' Config
@@ -1035,7 +1035,7 @@ Friend Class CheckSummaryPrinter
         payee = New Recipient(payment.IdRc)
 
         ReportTitle = _
-            AppState.Company.atx( _
+            AppState.Company.GetSetting( _
                 "Summary Options", _
                 "Form 1099 Report Title", _
                 "Pay Summary")
@@ -1531,7 +1531,7 @@ Friend Class CheckSummaryPrinter
         '' Setup the Report
         If depositor.TaxDed = TaxDeductionKind.dtx_Tax Then
             ReportTitle = _
-                AppState.Company.atx( _
+                AppState.Company.GetSetting( _
                     "Summary Options", _
                     "Tax Deposit Report Title", _
                     "Deposit Summary")
@@ -1539,7 +1539,7 @@ Friend Class CheckSummaryPrinter
         Else
 
             ReportTitle = _
-                AppState.Company.atx( _
+                AppState.Company.GetSetting( _
                     "Summary Options", _
                     "Ded Payment Report Title", _
                     "Payment Summary")
@@ -1758,7 +1758,7 @@ Friend Class CheckSummaryPrinter
                 Case 1 '' Config
                     text = depositor.CheckMemo
                 Case 2 '' FEIN
-                    text = AppState.Company.atx("Federal", "EIN", "")
+                    text = AppState.Company.GetSetting("Federal", "EIN", "")
                 Case 3 '' UI Number
                     text = clsCoState.GetAccountUI(depositor.CheckMemoUI)
                 Case 4 '' WH Number

@@ -589,7 +589,7 @@ Partial Class CheckXmlBuilder
          Case 1
             memo = dpo.CheckMemo
          Case 2
-            memo = AppState.Company.atx("Federal", "EIN", "")
+            memo = AppState.Company.GetSetting("Federal", "EIN", "")
          Case 3
             coState = New RenbeTix.clsCoState(dpo.CheckMemoUI)
             memo = coState.AccountUI

@@ -168,7 +168,7 @@ Friend Class Deduction2
            cEnum.DedCalculation.Bracket,
            cEnum.DedCalculation.BracketCT,
            cEnum.DedCalculation.BracketPA
-        x_Round = AppState.AppSettings2.atx("Federal", "Round", "0")
+        x_Round = AppState.AppSettings2.GetSetting("Federal", "Round", "0")
         ' A blank setting becomes "0" because converting an empty string to Boolean throws. "0"
         ' converts to False.
         If x_Round = "" Then x_Round = "0"
@@ -186,7 +186,7 @@ Friend Class Deduction2
       Case cEnum.DedCalculation.Taxable
         Select Case mo_Anchor
           Case cEnum.DedAnchor.Federal
-            x_Round = AppState.AppSettings2.atx("Federal", "Round", "0")
+            x_Round = AppState.AppSettings2.GetSetting("Federal", "Round", "0")
             If x_Round = "" Then x_Round = "0"
             mo_Round = x_Round
           Case cEnum.DedAnchor.State

@@ -305,11 +305,11 @@ Friend Class Form1096Report
             xReportData.AppendChild(xRxTX1096_Data)
 
             xRxTX1096_Data = Document.CreateElement("Id-SSAN")
-            xRxTX1096_Data.InnerText = AppState.Company.atx("Federal", "EIN", "")
+            xRxTX1096_Data.InnerText = AppState.Company.GetSetting("Federal", "EIN", "")
             xReportData.AppendChild(xRxTX1096_Data)
         Else
             xRxTX1096_Data = Document.CreateElement("Id-FEIN")
-            xRxTX1096_Data.InnerText = AppState.Company.atx("Federal", "EIN", "")
+            xRxTX1096_Data.InnerText = AppState.Company.GetSetting("Federal", "EIN", "")
             xReportData.AppendChild(xRxTX1096_Data)
 
             xRxTX1096_Data = Document.CreateElement("Id-SSAN")

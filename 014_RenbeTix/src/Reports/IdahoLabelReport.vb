@@ -691,13 +691,13 @@ Friend Class LouisianaLabelReport
         Else
             Str10 = clsCoState.GetAccountUI("LA")
             Str1Text = " " & AppState.Company.Name
-            Str2 = AppState.Company.atx("Contact", "Name", "")
-            Str3 = AppState.Company.atx("Contact", "Telephone", "")
-            Str4 = AppState.Company.atx("Address", "Street1", "")
-            Str5 = AppState.Company.atx("Address", "Street2", "")
-            Str1 = AppState.Company.atx("Address", "City", "")
-            w = AppState.Company.atx("Address", "State", "")
-            yr = AppState.Company.atx("Address", "Postal Code", "")
+            Str2 = AppState.Company.GetSetting("Contact", "Name", "")
+            Str3 = AppState.Company.GetSetting("Contact", "Telephone", "")
+            Str4 = AppState.Company.GetSetting("Address", "Street1", "")
+            Str5 = AppState.Company.GetSetting("Address", "Street2", "")
+            Str1 = AppState.Company.GetSetting("Address", "City", "")
+            w = AppState.Company.GetSetting("Address", "State", "")
+            yr = AppState.Company.GetSetting("Address", "Postal Code", "")
         End If
 
         NewPage = True

@@ -46,7 +46,7 @@ Friend Class LocalTaxReportSelectForm
             If cboShow.Items.Count > 1 Then
                 Dim i As Integer
                 ' The saved choice is written back in sup_Closing.
-                Dim in_DefaultDept As Integer = AppState.Company.atx("Report:General", "Default Local Report List", "0")
+                Dim in_DefaultDept As Integer = AppState.Company.GetSetting("Report:General", "Default Local Report List", "0")
                 For i = 0 To cboShow.Items.Count - 1
                     If CType(cboShow.Items(i), cListItem).Id = in_DefaultDept Then
                         cboShow.SelectedIndex = i

@@ -107,7 +107,7 @@ Namespace Reports
             Case 1
                ' A company with no stored Federal Round setting gets the default "0", which
                ' converts to False.
-               Me.mk_Round = CType(AppState.Company.atx("Federal", "Round", "0"), Boolean)
+               Me.mk_Round = CType(AppState.Company.GetSetting("Federal", "Round", "0"), Boolean)
 
                '':::State Tax ::::::::::::::::::::::::::
             Case 2

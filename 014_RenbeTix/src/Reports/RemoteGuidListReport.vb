@@ -153,7 +153,7 @@ Friend Class RemoteGuidListReport
                 '
                 '   Extract GUID File
                 '
-                file.Guid = AppState.Company.atx("Identification", "Remote GUID", "Not Found")
+                file.Guid = AppState.Company.GetSetting("Identification", "Remote GUID", "Not Found")
                 AppState.Company.atx(True)
                 '
                 '   Clear the current user's company link

@@ -833,7 +833,7 @@ Friend Class TaxFormsReport
         Dim prNameFormat As FormatName
         ' Sensitive output forces the 3-letter name format. Otherwise the report's own name
         ' setting is used, with _3lfmi as its default.
-        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.atx("Report:TX_Form1099_MISC", "Name Format", CInt(FormatName._3lfmi))
+        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.GetSetting("Report:TX_Form1099_MISC", "Name Format", CInt(FormatName._3lfmi))
         Dim prRc As New Recipient(prF1099List.IdRc)
         Dim prRc1099 As New Rc1099Record(prF1099List.IdRc)
 
@@ -956,7 +956,7 @@ Friend Class TaxFormsReport
     '-------------------------------------------------------------------
     Friend Shared Function LoadDivData(ByVal prF1099List As F1099ListType, Optional ByVal prSensitive As Boolean = False) As F1099DIVType
         Dim prNameFormat As FormatName
-        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.atx("Report:TX_Form1099_DIV", "Name Format", CInt(FormatName._3lfmi))
+        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.GetSetting("Report:TX_Form1099_DIV", "Name Format", CInt(FormatName._3lfmi))
         Dim prRc As New Recipient(prF1099List.IdRc)
         Dim prRc1099 As New Rc1099Record(prF1099List.IdRc)
 
@@ -1058,7 +1058,7 @@ Friend Class TaxFormsReport
     '-------------------------------------------------------------------
     Friend Shared Function LoadIntData(ByVal prF1099List As F1099ListType, Optional ByVal prSensitive As Boolean = False) As F1099INTType
         Dim prNameFormat As FormatName
-        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.atx("Report:TX_Form1099_INT", "Name Format", CInt(FormatName._3lfmi))
+        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.GetSetting("Report:TX_Form1099_INT", "Name Format", CInt(FormatName._3lfmi))
         Dim prRc As New Recipient(prF1099List.IdRc)
         Dim prRc1099 As New Rc1099Record(prF1099List.IdRc)
 
@@ -1142,7 +1142,7 @@ Friend Class TaxFormsReport
     '-------------------------------------------------------------------
     Friend Shared Function LoadRData(ByVal prF1099List As F1099ListType, Optional ByVal prSensitive As Boolean = False) As F1099RType
         Dim prNameFormat As FormatName
-        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.atx("Report:TX_Form1099_r", "Name Format", CInt(FormatName._3lfmi))
+        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.GetSetting("Report:TX_Form1099_r", "Name Format", CInt(FormatName._3lfmi))
         Dim prRc As New Recipient(prF1099List.IdRc)
         Dim prRc1099 As New Rc1099Record(prF1099List.IdRc)
 

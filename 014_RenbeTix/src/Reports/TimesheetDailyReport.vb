@@ -216,9 +216,9 @@ Friend Class TimesheetDailyReport
     ' Punch times for the B, C, F, KHourly and L modes use the Type-1 option. I_Mode uses the
     ' Type-3 option. Both default to 1.
     Dim xTypeClockOption As ppTmClockOption = _
-     CType(AppState.Company.atx("Timesheet", "Type-1 Clock Option", 1), ppTmClockOption)
+     CType(AppState.Company.GetSetting("Timesheet", "Type-1 Clock Option", 1), ppTmClockOption)
     Dim xDeferClockOption As ppTmClockOption = _
-     CType(AppState.Company.atx("Timesheet", "Type-3 Clock Option", 1), ppTmClockOption)
+     CType(AppState.Company.GetSetting("Timesheet", "Type-3 Clock Option", 1), ppTmClockOption)
 
     BuildReportXml()
     WriteLayoutXml()

@@ -357,8 +357,8 @@ Friend Class TimesheetDetailReport
         IncludeAmount = CBool(ReadDefaultSetting("Include Amount", "0"))
 
         ' Get the clock options
-        ClockOptionType1 = AppState.AppSettings2.atx("Timesheet", "Type-1 Clock Option", 1)
-        ClockOptionType3 = AppState.AppSettings2.atx("Timesheet", "Type-3 Clock Option", 1)
+        ClockOptionType1 = AppState.AppSettings2.GetSetting("Timesheet", "Type-1 Clock Option", 1)
+        ClockOptionType3 = AppState.AppSettings2.GetSetting("Timesheet", "Type-3 Clock Option", 1)
 
         ' Initialize the xml document
         BuildReportXml()

@@ -10,10 +10,6 @@ Namespace Reports
 Partial Class CompanyData
 
 #Region " Settings (aCoSetting) "
-    Public Function atx(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
     Public Function ReadSetting(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
