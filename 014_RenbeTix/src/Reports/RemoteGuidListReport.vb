@@ -154,7 +154,7 @@ Friend Class RemoteGuidListReport
                 '   Extract GUID File
                 '
                 file.Guid = AppState.Company.GetSetting("Identification", "Remote GUID", "Not Found")
-                AppState.Company.atx(True)
+                AppState.Company.Close(True)
                 '
                 '   Clear the current user's company link
                 '

@@ -310,10 +310,6 @@ Partial Class CompanyData
         Return OpenById(companyId)
     End Function
 
-    Public Sub atx(ByVal closeAll As Boolean)
-        Close(closeAll)
-    End Sub
-
     Public Sub CloseCompany(Optional ByVal closeAll As Boolean = False)
         Close(closeAll)
     End Sub
