@@ -132,27 +132,27 @@ Public Class frmCoModStateAdditional
       Case "AZ"
         ' OK stores check boxes as "1" or "0". The "0" default leaves the box unchecked for a
         ' company with nothing saved.
-        Me.chkAZ_Reimbursable.Checked = AppState.Company.GSA("State Additional AZ", "Reimbursable Employer", "0")
-        Me.chkAZ_MagMedia.Checked = AppState.Company.GSA("State Additional AZ", "Mag Media Filer", "0")
-        Me.chkAZ_Branch.Checked = AppState.Company.GSA("State Additional AZ", "Branch Numbers", "0")
-        Me.chkAZ_JobTraining.Checked = AppState.Company.GSA("State Additional AZ", "Job Training Exempt", "0")
+        Me.chkAZ_Reimbursable.Checked = AppState.Company.GetSetting("State Additional AZ", "Reimbursable Employer", "0")
+        Me.chkAZ_MagMedia.Checked = AppState.Company.GetSetting("State Additional AZ", "Mag Media Filer", "0")
+        Me.chkAZ_Branch.Checked = AppState.Company.GetSetting("State Additional AZ", "Branch Numbers", "0")
+        Me.chkAZ_JobTraining.Checked = AppState.Company.GetSetting("State Additional AZ", "Job Training Exempt", "0")
 
       Case "CA"
         ' If the saved key matches no item, the loop selects nothing.
-        l_s = AppState.Company.GSA("State Additional CA", "Wage Plan", "S")
+        l_s = AppState.Company.GetSetting("State Additional CA", "Wage Plan", "S")
         For l_i = 0 To cboCA_WageCode.Items.Count - 1
           If CType(Me.cboCA_WageCode.Items(l_i), cListItem).Key = l_s Then
             Me.cboCA_WageCode.SelectedIndex = l_i
             Exit For
           End If
         Next
-        Me.txtCA_Branch.Text = AppState.Company.GSA("State Additional CA", "Branch", "000")
+        Me.txtCA_Branch.Text = AppState.Company.GetSetting("State Additional CA", "Branch", "000")
 
       Case "FL"
-        Me.chkFL_Electric.Checked = AppState.Company.GSA("State Additional FL", "Electric UI Payment", "0")
+        Me.chkFL_Electric.Checked = AppState.Company.GetSetting("State Additional FL", "Electric UI Payment", "0")
 
       Case "IL"
-        Me.txtIL_Plant.Text = AppState.Company.GSA("State Additional IL", "Plant", "")
+        Me.txtIL_Plant.Text = AppState.Company.GetSetting("State Additional IL", "Plant", "")
 
       Case "IN"
         ' Indiana is read and saved through Session.Co rather than Company. Both sides must keep
@@ -162,24 +162,24 @@ Public Class frmCoModStateAdditional
         txtIN_LocationNumber.Text = AppState.Session.Co.GetSetting("State Additional IN", "LocationNumber", "")
 
       Case "LA"
-        Me.chkLA_Electric.Checked = AppState.Company.GSA("State Additional LA", "Electric UI Payment", "0")
+        Me.chkLA_Electric.Checked = AppState.Company.GetSetting("State Additional LA", "Electric UI Payment", "0")
 
       Case "NJ"
-        Me.txtNJ_Syn.Text = AppState.Company.GSA("State Additional NJ", "Syn Code", "000000")
+        Me.txtNJ_Syn.Text = AppState.Company.GetSetting("State Additional NJ", "Syn Code", "000000")
 
       Case "OH"
-        Me.txtOH_Unit.Text = AppState.Company.GSA("State Additional OH", "Unit", "000")
+        Me.txtOH_Unit.Text = AppState.Company.GetSetting("State Additional OH", "Unit", "000")
 
 			Case "SC"
 				' The default matches the date the designer gives the picker. OK saves the
 				' picker's Date, and CDate turns the stored value back into a Date.
-				Me.dtpSC_Establish.Value = CDate(AppState.Company.GSA("State Additional SC", "Establish Date", New DateTime(1753, 1, 1, 0, 0, 0, 0)))
-				Me.dtpSC_Accomplish.Value = CDate(AppState.Company.GSA("State Additional SC", "Accomplish Date", New DateTime(1753, 1, 1, 0, 0, 0, 0)))
+				Me.dtpSC_Establish.Value = CDate(AppState.Company.GetSetting("State Additional SC", "Establish Date", New DateTime(1753, 1, 1, 0, 0, 0, 0)))
+				Me.dtpSC_Accomplish.Value = CDate(AppState.Company.GetSetting("State Additional SC", "Accomplish Date", New DateTime(1753, 1, 1, 0, 0, 0, 0)))
 
       Case "TX"
-        Me.txtTX_CountyCode.Text = AppState.Company.GSA("State Additional TX", "County Code", "")
-        Me.txtTX_MostEmployees.Text = AppState.Company.GSA("State Additional TX", "Most Employees", "")
-        Me.txtTX_NAICSCode.Text = AppState.Company.GSA("State Additional TX", "NAICS Code", "")
+        Me.txtTX_CountyCode.Text = AppState.Company.GetSetting("State Additional TX", "County Code", "")
+        Me.txtTX_MostEmployees.Text = AppState.Company.GetSetting("State Additional TX", "Most Employees", "")
+        Me.txtTX_NAICSCode.Text = AppState.Company.GetSetting("State Additional TX", "NAICS Code", "")
 
     End Select
 	End Sub

@@ -8,12 +8,12 @@ Public Class frmCoModState_TX_UICalc
     Private Sub frmCoModState_TX_UICalc_Load(ByVal Sender As Object, ByVal E As System.EventArgs) Handles MyBase.Load
 
         ' Retrieve the saved values from the Variables table.
-        Me.txtGeneralRate.Text = Reports.AppState.Company.varGet("Texas UI Calc", "General Rate", "0.00%")
-        Me.txtObligationRate.Text = Reports.AppState.Company.varGet("Texas UI Calc", "Obligation Rate", "0.00%")
-        Me.txtDeficitRate.Text = Reports.AppState.Company.varGet("Texas UI Calc", "Deficit Rate", "0.00%")
+        Me.txtGeneralRate.Text = Reports.AppState.Company.GetSetting("Texas UI Calc", "General Rate", "0.00%")
+        Me.txtObligationRate.Text = Reports.AppState.Company.GetSetting("Texas UI Calc", "Obligation Rate", "0.00%")
+        Me.txtDeficitRate.Text = Reports.AppState.Company.GetSetting("Texas UI Calc", "Deficit Rate", "0.00%")
         ' The training rate defaults to 0.10%; the other rates default to 0.00%.
-        Me.txtTrainingRate.Text = Reports.AppState.Company.varGet("Texas UI Calc", "Training Rate", Format(0.1D, "#0.00####\%"))
-        Me.txtReplenishmentRate.Text = Reports.AppState.Company.varGet("Texas UI Calc", "Replenishment Rate", "0.00%")
+        Me.txtTrainingRate.Text = Reports.AppState.Company.GetSetting("Texas UI Calc", "Training Rate", Format(0.1D, "#0.00####\%"))
+        Me.txtReplenishmentRate.Text = Reports.AppState.Company.GetSetting("Texas UI Calc", "Replenishment Rate", "0.00%")
 
         Call UpdateRates()
 

@@ -56,7 +56,7 @@ Namespace RenbeTix
             txtPayDate.Text = Format(md_PayDate, AppState.Company.DateFormat)
             ' Both the default "1" and the "True" or "False" text saved by cCmd_OK convert with
             ' CBool.
-            chkDD.Checked = CBool(AppState.Company.Seti("Form 1099 Cloning Option", "Include Direct Deposit Data", "1"))
+            chkDD.Checked = CBool(AppState.Company.GetSetting("Form 1099 Cloning Option", "Include Direct Deposit Data", "1"))
 
             ol_Cmd.Connection = AppState.Company.Connection
             ' Only dates with at least one Paid record are offered. The list is sorted in

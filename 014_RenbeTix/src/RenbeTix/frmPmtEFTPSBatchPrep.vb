@@ -110,7 +110,7 @@ Public Class frmPmtEFTPSBatchPrep
         Me.txtDate.Text = Format(oParent.DateOfPayment, "MM/dd/yyyy")
         ' Two decimals, e.g. 1234.5 shows as 1234.50.
         Me.txtAmount.Text = Format(oParent.PaymentAmount, "0.00")
-        Me.txtPIN.Text = Reports.AppState.Company.XString("EFTPS Batch", "Taxpayer PIN", "")
+        Me.txtPIN.Text = Reports.AppState.Company.GetSetting("EFTPS Batch", "Taxpayer PIN", "")
     End Sub
     ''' <summary>
     ''' Rebuilds the list ordered by ListPosition and reselects the saved registration; an unknown

@@ -18,10 +18,6 @@ Partial Class CompanyData
         Return GetSetting(section, key, defaultValue)
     End Function
 
-    Public Function GSA(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
     Public Function DatabaseSetting(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
@@ -67,10 +63,6 @@ Partial Class CompanyData
     End Function
 
     Public Function InitGet(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function varGet(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
 
@@ -151,14 +143,6 @@ Partial Class CompanyData
     End Function
 
     Public Function GetVar(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function Seti(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function XString(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
 
