@@ -143,7 +143,7 @@ Public Class frmCkReconcileClear
         Dim x As Integer
         Dim vLstItm As ListViewItem
 
-        Dim eNameFormat As cEnum.FormatName = Reports.AppState.Company.Get("Check Options", "Payroll Name Format", cEnum.FormatName.LastSpaceFirstMI)
+        Dim eNameFormat As cEnum.FormatName = Reports.AppState.Company.GetSetting("Check Options", "Payroll Name Format", cEnum.FormatName.LastSpaceFirstMI)
 
         Reports.AppState.Session.Co.Cmd.CommandText = "SELECT aPy.Id, Cleared, PayDate, CheckNumber, NetPay, DDAmount" _
          & ", Prefix, FirstName, MiddleName, LastName, Suffix" _

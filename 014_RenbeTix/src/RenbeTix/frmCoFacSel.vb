@@ -153,7 +153,7 @@ Public Class frmCoFacSel
 
 		' The stored setting is the string written by SortList, "True" or "False", converted to
 		' Boolean here; when nothing is stored the default "False" means list order.
-		chk.Checked = Reports.AppState.Company.GetVar("Program", m_sVar, "False")
+		chk.Checked = Reports.AppState.Company.GetSetting("Program", m_sVar, "False")
 		m_fLoaded = True
 		' This is the only full load during Display; the earlier CheckedChanged call was skipped
 		' by the m_fLoaded guard.

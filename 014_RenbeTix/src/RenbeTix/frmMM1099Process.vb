@@ -591,7 +591,7 @@ Public Class frmMM1099Process
         Message.Insert(5, MessageSegment)
 
         '   Name = Transmitter's TIN, Length = 9, Position = 7
-        MessageSegment = AppState.Company.Key("Federal", "EIN", "")
+        MessageSegment = AppState.Company.GetSetting("Federal", "EIN", "")
         MessageSegment = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "TIN", MessageSegment)
         ' Hyphens are stripped, so "12-3456789" becomes "123456789".
         MessageSegment = MessageSegment.Replace("-", "")
@@ -710,7 +710,7 @@ Public Class frmMM1099Process
         Message.Insert(295, MessageSegment)
 
         '   Name = Transmitter's Contact Name, Length = 40, Position = 304
-        MessageSegment = AppState.Company.Key("Contact", "Name", "")
+        MessageSegment = AppState.Company.GetSetting("Contact", "Name", "")
         MessageSegment = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Contact Name", MessageSegment)
         MessageSegment = MessageSegment.ToUpper.Trim
         If MessageSegment = "" Then
@@ -722,7 +722,7 @@ Public Class frmMM1099Process
         Message.Insert(303, MessageSegment)
 
         '   Name = Transmitter's Contact Phone Number, Length = 15, Position = 344
-        MessageSegment = AppState.Company.Key("Contact", "Telephone", "")
+        MessageSegment = AppState.Company.GetSetting("Contact", "Telephone", "")
         MessageSegment = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Contact Telephone", MessageSegment)
         ' Punctuation and spaces are removed: "(800) 555-0199" becomes "8005550199".
         MessageSegment = MessageSegment.Replace("-", "")
@@ -739,7 +739,7 @@ Public Class frmMM1099Process
         Message.Insert(343, MessageSegment)
 
         '   Name = Transmitter's Contact Email Address, Length = 35, Position = 359
-        MessageSegment = AppState.Company.Key("Contact", "Email", "")
+        MessageSegment = AppState.Company.GetSetting("Contact", "Email", "")
         MessageSegment = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Contact Email", MessageSegment).Trim
         ' A missing email is logged as a warning, unlike the other transmitter fields, which log
         ' errors.
@@ -826,7 +826,7 @@ Public Class frmMM1099Process
         Message.Insert(5, New String(" "c, 6))                             '   Name = Blank, Length = 6, Position = 6
 
         '   Name = Payer's TIN, Length = 9, Position = 12
-        MessageSegment = AppState.Company.Key("Federal", "EIN", "").Replace("-", "").Trim
+        MessageSegment = AppState.Company.GetSetting("Federal", "EIN", "").Replace("-", "").Trim
         If MessageSegment = "" And ab_FirstRecord Then
             '   Write to error log.
             Me.LogCount = Me.LogCount + 1
@@ -1181,7 +1181,7 @@ Public Class frmMM1099Process
         Message.Insert(215, MessageSegment)
 
         '   Insert payer contact telephone
-        MessageSegment = AppState.Company.Key("Contact", "Telephone", "")
+        MessageSegment = AppState.Company.GetSetting("Contact", "Telephone", "")
         MessageSegment = MessageSegment.Replace("-", "")
         MessageSegment = MessageSegment.Replace("(", "")
         MessageSegment = MessageSegment.Replace(")", "")

@@ -273,8 +273,8 @@ Public Class frmPyBatch
         End If
 
         ' When a setting is missing, zero net pay is allowed and negative net pay is not.
-        pbZeroOK = CBool(AppState.Company.KeyValue("Settings", "Zero Net Pay", "True"))
-        pbNegativeOK = CBool(AppState.Company.KeyValue("Settings", "Negative Net Pay", "False"))
+        pbZeroOK = CBool(AppState.Company.GetSetting("Settings", "Zero Net Pay", "True"))
+        pbNegativeOK = CBool(AppState.Company.GetSetting("Settings", "Negative Net Pay", "False"))
         piReportRow = 0
         piRecordsCreated = 0
         piZeroFound = 0

@@ -109,7 +109,7 @@ Public Class frmRcSettings
         Dim Save As Integer
 
         '   Form 1099-MISC Default Recipient
-        Save = CInt(Reports.AppState.Company.ReturnKey("Recipients", "Id Default MISC", "0"))
+        Save = CInt(Reports.AppState.Company.GetSetting("Recipients", "Id Default MISC", "0"))
         ' Save holds the stored recipient Id. A missing key gives 0, which matches only None
         ' Selected, and a non-numeric stored value makes CInt throw.
         cmd = New OleDb.OleDbCommand
@@ -151,7 +151,7 @@ Public Class frmRcSettings
         End If
 
         '   Form 1099-DIV Default Recipient
-        Save = CInt(Reports.AppState.Company.ReturnKey("Recipients", "Id Default DIV", "0"))
+        Save = CInt(Reports.AppState.Company.GetSetting("Recipients", "Id Default DIV", "0"))
         cmd = New OleDb.OleDbCommand
         cmd.Connection = Reports.AppState.Company.Connection
         cmd.CommandText = _
@@ -185,7 +185,7 @@ Public Class frmRcSettings
         End If
 
         '   Form 1099-INT Default Recipient
-        Save = CInt(Reports.AppState.Company.ReturnKey("Recipients", "Id Default INT", "0"))
+        Save = CInt(Reports.AppState.Company.GetSetting("Recipients", "Id Default INT", "0"))
         cmd = New OleDb.OleDbCommand
         cmd.Connection = Reports.AppState.Company.Connection
         cmd.CommandText = _
@@ -219,7 +219,7 @@ Public Class frmRcSettings
         End If
 
         '   Form 1099-R Default Recipient
-        Save = CInt(Reports.AppState.Company.ReturnKey("Recipients", "Id Default R", "0"))
+        Save = CInt(Reports.AppState.Company.GetSetting("Recipients", "Id Default R", "0"))
         cmd = New OleDb.OleDbCommand
         cmd.Connection = Reports.AppState.Company.Connection
         cmd.CommandText = _

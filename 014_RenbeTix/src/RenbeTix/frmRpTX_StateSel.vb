@@ -62,7 +62,7 @@ Public Class frmRpTX_StateSel
                 ' With nothing saved, the default is "**", so the first visit shows all states.
                 ' Example: states CA, NY and TX give items 0 to 3, with All States at 3. A saved
                 ' "NY" selects item 1.
-                Dim lsLast As String = AppState.Company.ReadValue("Report:General", "Default State Report List", "**")
+                Dim lsLast As String = AppState.Company.GetSetting("Report:General", "Default State Report List", "**")
                 For liLoop = 0 To cboShow.Items.Count - 1
                     If CType(cboShow.Items(liLoop), cListItem).Key = lsLast Then
                         cboShow.SelectedIndex = liLoop

@@ -35,7 +35,7 @@ Public Class frmTechSupport_Email
             vMessage &= "-> Company Name: " & AppState.Company.Name & vbCrLf
             vMessage &= "-> Company File: " & AppState.Company.Database & vbCrLf
             ' The empty default still writes the line for a company with no remote identification.
-            vMessage &= "-> Remote GUID: " & AppState.Company.Setting("Identification", "Remote GUID", "") & vbCrLf
+            vMessage &= "-> Remote GUID: " & AppState.Company.GetSetting("Identification", "Remote GUID", "") & vbCrLf
 
             vMessage &= "-> Backup Data: "
             If chkBackup.Checked Then

@@ -89,7 +89,7 @@ Public Class frmTmMode
             ' The saved mode is read as text and defaults to "10" when nothing is stored. A stored
             ' value that is not numeric makes CInt throw.
             Dim ppCurMode As TGeneral.ppTmMode = _
-             CType(CInt(AppState.Company.Read("Timesheet", "Current Mode", CStr(10))), TGeneral.ppTmMode)
+             CType(CInt(AppState.Company.GetSetting("Timesheet", "Current Mode", CStr(10))), TGeneral.ppTmMode)
             Dim i As Int32
             For i = 0 To .Items.Count - 1
                 If CType(.Items(i), cListItem).Id = CType(ppCurMode, Int32) Then

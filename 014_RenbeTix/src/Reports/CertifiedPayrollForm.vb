@@ -44,7 +44,7 @@ Friend Class CertifiedPayrollForm
         End With
 
         ' With no stored end date, today's date is used.
-        dtpWeekEnding.Value = cGen.SavedDate(AppState.Company.Ini("Payroll", "End Date", Format(Today, "MM/dd/yyyy")))
+        dtpWeekEnding.Value = cGen.SavedDate(AppState.Company.GetSetting("Payroll", "End Date", Format(Today, "MM/dd/yyyy")))
         ' Proposes the payroll number after the last one saved.
         txtNumber.Text = CStr(mParent.LastPayroll + 1)
         chkFinal.Checked = mParent.FinalPayroll

@@ -398,9 +398,9 @@ Friend Class CheckSelectionForm
 
         ' A valid number is required when either the print or the email numbering setting is on. A
         ' missing setting defaults to "0", which CBool reads as False. Or evaluates both lookups.
-        If CBool(AppState.Company.Setting("Summary Options", _
+        If CBool(AppState.Company.GetSetting("Summary Options", _
                             "Assign Numbers", "0")) = True Or _
-           CBool(AppState.Company.Setting("Summary Options", _
+           CBool(AppState.Company.GetSetting("Summary Options", _
                             "Assign Numbers Email", "0")) = True Then
 
             If Not Me.OkTOPrint Then
@@ -435,7 +435,7 @@ Friend Class CheckSelectionForm
         l.Add(t)
 
         ' Only the "Assign Numbers" setting requires a number before printing summaries.
-        If CBool(AppState.Company.Setting("Summary Options", _
+        If CBool(AppState.Company.GetSetting("Summary Options", _
                            "Assign Numbers", "0")) = True Then
 
             If Not Me.OkTOPrint Then
@@ -471,7 +471,7 @@ Friend Class CheckSelectionForm
 
         ' Posting summaries uses its own setting, "Assign Numbers Post", to decide whether a
         ' number is required.
-        If CBool(AppState.Company.Setting("Summary Options", _
+        If CBool(AppState.Company.GetSetting("Summary Options", _
                          "Assign Numbers Post", "0")) = True Then
 
             If Not Me.OkTOPrint Then
@@ -501,7 +501,7 @@ Friend Class CheckSelectionForm
 
         l.Add(t)
 
-        If CBool(AppState.Company.Setting("Summary Options", _
+        If CBool(AppState.Company.GetSetting("Summary Options", _
                             "Assign Numbers Email", "0")) Then
 
             If Not Me.OkTOPrint Then

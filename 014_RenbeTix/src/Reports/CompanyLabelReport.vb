@@ -77,17 +77,17 @@ Friend Class CompanyLabelReport
                             Case 2 : Tmpstring = Document.CreateElement("Line")
                                 Tmpstring.InnerText = Rec.Name : lNode.AppendChild(Tmpstring)
                             Case 33 : Tmpstring = Document.CreateElement("Line")
-                                Tmpstring.InnerText = Rec.GetValue("Contact", "Name", "") : lNode.AppendChild(Tmpstring)
+                                Tmpstring.InnerText = Rec.GetSetting("Contact", "Name", "") : lNode.AppendChild(Tmpstring)
                             Case 100 : Tmpstring = Document.CreateElement("Line")
-                                Tmpstring.InnerText = Rec.GetValue("Contact", "Telephone", "") : lNode.AppendChild(Tmpstring)
+                                Tmpstring.InnerText = Rec.GetSetting("Contact", "Telephone", "") : lNode.AppendChild(Tmpstring)
                             Case 101 : Tmpstring = Document.CreateElement("Line")
-                                Tmpstring.InnerText = Rec.GetValue("Contact", "Fax", "") : lNode.AppendChild(Tmpstring)
+                                Tmpstring.InnerText = Rec.GetSetting("Contact", "Fax", "") : lNode.AppendChild(Tmpstring)
                             Case 35 : Tmpstring = Document.CreateElement("Line")
-                                Tmpstring.InnerText = Rec.GetValue("Contact", "Email", "") : lNode.AppendChild(Tmpstring)
+                                Tmpstring.InnerText = Rec.GetSetting("Contact", "Email", "") : lNode.AppendChild(Tmpstring)
                             Case 6 : Tmpstring = Document.CreateElement("Line")
-                                Tmpstring.InnerText = Rec.GetValue("Federal", "EIN", "") : lNode.AppendChild(Tmpstring)
+                                Tmpstring.InnerText = Rec.GetSetting("Federal", "EIN", "") : lNode.AppendChild(Tmpstring)
                             Case 102 : Tmpstring = Document.CreateElement("Line")
-                                Tmpstring.InnerText = Rec.GetValue("Federal", "Legal Name", "") : lNode.AppendChild(Tmpstring)
+                                Tmpstring.InnerText = Rec.GetSetting("Federal", "Legal Name", "") : lNode.AppendChild(Tmpstring)
                         End Select
                 End Select
             Next

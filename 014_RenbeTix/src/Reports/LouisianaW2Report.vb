@@ -135,7 +135,7 @@ Friend Class LouisianaW2Report
 
         nSB.Remove(252, 1)
 
-        Dim UIElPu As String = AppState.Company.ReadValue("State Additional LA", "Electric UI Payment", "0")
+        Dim UIElPu As String = AppState.Company.GetSetting("State Additional LA", "Electric UI Payment", "0")
         ' The setting fills the single position removed above, so it is written as a one-character
         ' flag. The employee records read the same setting.
         nSB.Insert(252, UIElPu)
@@ -184,7 +184,7 @@ Friend Class LouisianaW2Report
         nSB.Insert(307, New String(" "c, 49))
 
         nSB.Remove(356, 3)
-        Dim ElPa As String = AppState.Company.ReadValue("State Additional LA", "Electric UI Payment", "0")
+        Dim ElPa As String = AppState.Company.GetSetting("State Additional LA", "Electric UI Payment", "0")
         ' CBool takes "0" or "False" as off. A setting that is neither numeric nor a Boolean word
         ' throws InvalidCastException.
         If CBool(ElPa) Then

@@ -46,20 +46,8 @@ Partial Class CompanyData
         Return GetSetting(section, key, defaultValue)
     End Function
 
-    Public Function GetValue(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
     Public Function GetOrganizationProperty(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function Setting(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function Key(ByVal section As String, ByVal keyName As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, keyName, defaultValue)
     End Function
 
     Public Function InitGet(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
@@ -75,10 +63,6 @@ Partial Class CompanyData
     End Function
 
     Public Function GetIniString(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function ReturnKey(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
 
@@ -102,10 +86,6 @@ Partial Class CompanyData
         Return GetSetting(section, key, defaultValue)
     End Function
 
-    Public Function ReadValue(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
     Public Function ReadCustomSetting(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
@@ -122,10 +102,6 @@ Partial Class CompanyData
         Return GetSetting(section, key, defaultValue)
     End Function
 
-    Public Function KeyValue(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
     Public Function GetAppSetting(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
@@ -138,23 +114,7 @@ Partial Class CompanyData
         Return GetSetting(section, key, defaultValue)
     End Function
 
-    Public Function [Get](ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function GetVar(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
     Public Function IniValue(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function Read(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function Ini(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
 
