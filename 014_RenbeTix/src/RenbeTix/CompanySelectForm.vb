@@ -237,13 +237,13 @@ Public Class CompanySelectForm
             Then
                 ' Employee groups ("Em Groups") are persisted for pmEdit and "Rc Groups" for
                 ' pmAdmin. The "0" default means False.
-                Dim bUseGroups As Boolean = CBool(Reports.AppState.Company.GetControlData( _
+                Dim bUseGroups As Boolean = CBool(Reports.AppState.Company.GetSetting( _
                         "Em Groups", _
                         "Use Groups", _
                         "0"))
                 Reports.AppState.Company.UpdatePersistedData( _
                     Reports.AppState.Program.Connection, cEnum.ProgramMode.pmEdit, bUseGroups)
-                bUseGroups = CBool(Reports.AppState.Company.GetControlData( _
+                bUseGroups = CBool(Reports.AppState.Company.GetSetting( _
                         "Rc Groups", _
                         "Use Groups", "0"))
                 Reports.AppState.Company.UpdatePersistedData( _

@@ -64,26 +64,26 @@ Public Class PaySelectForm
         Dim DefPayDate As Date = DateSerial(CInt(Reports.AppState.Program.Year), Month(Today), _
                                 DateAndTime.Day(Today))
         ' ..get lock states
-        chkPayDate.Checked = CType(Reports.AppState.Company.InitGet("Payroll 1099", _
+        chkPayDate.Checked = CType(Reports.AppState.Company.GetSetting("Payroll 1099", _
                     "Pay Date Lock", "0"), Boolean)
         ' ..get pay date
         If chkPayDate.Checked Then
             ' The stored pay date is used only when locked. Begin and end dates below are always
             ' read from the store; their locks only enable or disable the pickers.
-            dtpPayDate.Value = cGen.SavedDate(Reports.AppState.Company.InitGet("Payroll 1099", _
+            dtpPayDate.Value = cGen.SavedDate(Reports.AppState.Company.GetSetting("Payroll 1099", _
                         "Pay Date", Format(DefPayDate, "MM/dd/yyyy")))
         Else
             dtpPayDate.Value = DefPayDate
         End If
         ' ..get begin date.
-        chkBeginDate.Checked = CType(Reports.AppState.Company.InitGet("Payroll 1099", _
+        chkBeginDate.Checked = CType(Reports.AppState.Company.GetSetting("Payroll 1099", _
                     "Begin Lock", "0"), Boolean)
-        dtpBeginDate.Value = cGen.SavedDate(Reports.AppState.Company.InitGet("Payroll 1099", _
+        dtpBeginDate.Value = cGen.SavedDate(Reports.AppState.Company.GetSetting("Payroll 1099", _
                     "Begin Date", Format(DefPayDate, "MM/dd/yyyy")))
         ' ..get end date.
-        chkEndDate.Checked = CType(Reports.AppState.Company.InitGet("Payroll 1099", _
+        chkEndDate.Checked = CType(Reports.AppState.Company.GetSetting("Payroll 1099", _
                     "End Lock", "0"), Boolean)
-        dtpEndDate.Value = cGen.SavedDate(Reports.AppState.Company.InitGet("Payroll 1099", _
+        dtpEndDate.Value = cGen.SavedDate(Reports.AppState.Company.GetSetting("Payroll 1099", _
                     "End Date", Format(DefPayDate, "MM/dd/yyyy")))
 
         ' ..set sort field.

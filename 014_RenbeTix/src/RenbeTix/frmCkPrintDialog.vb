@@ -51,12 +51,12 @@ Public Class frmCkPrintDialog
             Case CkFamily.eCkPayroll
                 ' The name format comes from the company settings, with 7 passed as the default. A
                 ' non-numeric stored value makes CInt throw.
-                Dim leFormat As cEnum.FormatName = CType(CInt(Reports.AppState.Company.IniReadValue("Check Option", "Payroll Name Format", CStr(7))), cEnum.FormatName)
+                Dim leFormat As cEnum.FormatName = CType(CInt(Reports.AppState.Company.GetSetting("Check Option", "Payroll Name Format", CStr(7))), cEnum.FormatName)
                 Dim loItem As Reports.PayCheck = CType(moItem, Reports.PayCheck)
                 lsNumberText = CStr(loItem.CheckNumber)
                 lsNowText = "Check number " & lsNumberText & " to '" & Reports.Employee.NameInCheckForm(loItem.IdEm, leFormat)
             Case CkFamily.eCk1099
-                Dim laFormat As cEnum.FormatName = CType(CInt(Reports.AppState.Company.IniReadValue("Check Option", "Form 1099 Name Format", CStr(7))), cEnum.FormatName)
+                Dim laFormat As cEnum.FormatName = CType(CInt(Reports.AppState.Company.GetSetting("Check Option", "Form 1099 Name Format", CStr(7))), cEnum.FormatName)
                 Dim loItem As Reports.PayRecord = CType(moItem, Reports.PayRecord)
                 lsNumberText = CStr(loItem.CheckNumber)
                 lsNowText = "Check number " & lsNumberText & " to '" & Reports.Recipient.NameInCheckForm(loItem.IdRc, laFormat)

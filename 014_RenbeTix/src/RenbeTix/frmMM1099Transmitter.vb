@@ -31,12 +31,12 @@ Public Class frmMM1099Transmitter
         ' Transmitter message
         txtTransmitterName.Text = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Name", AppState.Company.Name)
         txtTransmitterCode.Text = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Control Code", "")
-        s = AppState.Company.GetElementValue("Federal", "EIN", "")
+        s = AppState.Company.GetSetting("Federal", "EIN", "")
         txtTransmitterTIN.Text = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "TIN", s)
 
         ' Contact message
         txtContactCompany.Text = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Contact Company", AppState.Company.Name)
-        s = AppState.Company.GetElementValue("Contact", "Name", "")
+        s = AppState.Company.GetSetting("Contact", "Name", "")
         txtContactName.Text = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Contact Name", s)
         ' Only the first line of the company address is offered as the default.
         s = AppState.Company.Address.Lines2(0)
@@ -47,9 +47,9 @@ Public Class frmMM1099Transmitter
         usrState.Text = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Contact State", s)
         s = AppState.Company.Address.PostalCode
         txtContactPostalCode.Text = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Contact Postal Code", s)
-        s = AppState.Company.GetElementValue("Contact", "Telephone", "")
+        s = AppState.Company.GetSetting("Contact", "Telephone", "")
         txtContactTelephone.Text = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Contact Telephone", s)
-        s = AppState.Company.GetElementValue("Contact", "Email", "")
+        s = AppState.Company.GetSetting("Contact", "Email", "")
         txtContactEmail.Text = AppState.Program.GetSetting("Form 1099 Mag Media Xmitter", "Contact Email", s)
 
         ' Agent message

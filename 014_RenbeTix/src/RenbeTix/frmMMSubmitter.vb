@@ -59,14 +59,14 @@ Public Class frmMMSubmitter
         txtPostalCode.Text = Reports.AppState.Program.GetSetting("Mag Media Submitter", "Postal Code", "")
         ' A company contact value is only the default. A stored submitter setting, once saved,
         ' takes precedence over it.
-        Dim strDefault As String = Reports.AppState.Company.Registry_GetData("Contact", "Name", "")
+        Dim strDefault As String = Reports.AppState.Company.GetSetting("Contact", "Name", "")
         txtContact.Text = Reports.AppState.Program.GetSetting("Mag Media Submitter", "Contact", strDefault)
-        strDefault = Reports.AppState.Company.Registry_GetData("Contact", "Telephone", "")
+        strDefault = Reports.AppState.Company.GetSetting("Contact", "Telephone", "")
         txtTelephone.Text = Reports.AppState.Program.GetSetting("Mag Media Submitter", "Telephone", strDefault)
         txtExtension.Text = Reports.AppState.Program.GetSetting("Mag Media Submitter", "Extension", "")
-        strDefault = Reports.AppState.Company.Registry_GetData("Contact", "Email", "")
+        strDefault = Reports.AppState.Company.GetSetting("Contact", "Email", "")
         txtEmail.Text = Reports.AppState.Program.GetSetting("Mag Media Submitter", "Email", strDefault)
-        strDefault = Reports.AppState.Company.Registry_GetData("Contact", "Fax", "")
+        strDefault = Reports.AppState.Company.GetSetting("Contact", "Fax", "")
         txtFAX.Text = Reports.AppState.Program.GetSetting("Mag Media Submitter", "FAX", strDefault)
 
         ' Advanced fields

@@ -242,8 +242,8 @@ Namespace RenbeTix
 			' Despite the "Skip" names, True means the record is saved: zero-net records are saved
 			' by default, and negative-net records are only counted and left unsaved unless the
 			' setting is True.
-			lb_SkipZeroNet = CBool(AppState.Company.UserIniGet("Settings", "Zero Net Pay", "True"))
-			lb_SkipNegativeNet = CBool(AppState.Company.UserIniGet("Settings", "Negative Net Pay", "False"))
+			lb_SkipZeroNet = CBool(AppState.Company.GetSetting("Settings", "Zero Net Pay", "True"))
+			lb_SkipNegativeNet = CBool(AppState.Company.GetSetting("Settings", "Negative Net Pay", "False"))
 
 			ll_cnt3 = 0
 			ll_RecordsCreated = 0

@@ -127,9 +127,9 @@ Public Class frmPmtSel
 
         ' The defaults are All periods, sort by Date and Descending order. The saved indices must
         ' stay within each combo's item count.
-        cboPeriod.SelectedIndex = CInt(AppState.Company.GetIniString("Payment", "Period Index", "0"))
-        cboSort.SelectedIndex = CInt(AppState.Company.GetIniString("Payment", "Sort By Index", "3"))
-        cboOrder.SelectedIndex = CInt(AppState.Company.GetIniString("Payment", "Sort Order Index", "1"))
+        cboPeriod.SelectedIndex = CInt(AppState.Company.GetSetting("Payment", "Period Index", "0"))
+        cboSort.SelectedIndex = CInt(AppState.Company.GetSetting("Payment", "Sort By Index", "3"))
+        cboOrder.SelectedIndex = CInt(AppState.Company.GetSetting("Payment", "Sort Order Index", "1"))
 
         ' From here on a selection change or the form becoming visible reloads the list.
         mFirstTime = True
@@ -347,7 +347,7 @@ Public Class frmPmtSel
 
         ' If the saved Id no longer matches any entry, the selection stays on "All Deposits and
         ' Payments".
-        Dim vInclude as integer = CInt(AppState.Company.GetIniString("Payment", "Include Id", "-1"))
+        Dim vInclude as integer = CInt(AppState.Company.GetSetting("Payment", "Include Id", "-1"))
 
         Dim i As Integer
         For i = 0 To cboInclude.Items.Count - 1

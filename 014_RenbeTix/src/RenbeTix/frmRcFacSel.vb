@@ -108,7 +108,7 @@ Partial Public Class frmRcFacSel
 				strName &= "WHERE TaxDed = " & cEnum.TaxDeductionKind.Ded & " "
 		End Select
 		' Apply alphabetical or list sorting to the query.
-		If AppHost.AppContext.Company.IniValue("Program", mNewTitle, "False") Then
+		If AppHost.AppContext.Company.GetSetting("Program", mNewTitle, "False") Then
 			strName &= " ORDER BY Title"
 		Else
 			strName &= " ORDER BY ListPosition"

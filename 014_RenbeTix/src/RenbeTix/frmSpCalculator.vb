@@ -300,7 +300,7 @@ Public Class frmSpCalculator
 
         ' These labels must match those written in btnApply_Click. Any other value falls through
         ' to 24 Decimal.
-        Select Case CStr(AppState.Company.GetINI("Time Calculator", "Format Option", "12 Hour"))
+        Select Case CStr(AppState.Company.GetSetting("Time Calculator", "Format Option", "12 Hour"))
             Case "12 Hour"
                 enuClockType = enClockType.Twelve
 
@@ -313,8 +313,8 @@ Public Class frmSpCalculator
             Case Else
                 enuClockType = enClockType.DecimalTwentyFour
         End Select
-        blnAutoOvertime = AppState.Company.GetINI("Time Calculator", "Overtime Option", "0")
-        strOvertimeStart = AppState.Company.GetINI("Time Calculator", "Overtime Start", "40")
+        blnAutoOvertime = AppState.Company.GetSetting("Time Calculator", "Overtime Option", "0")
+        strOvertimeStart = AppState.Company.GetSetting("Time Calculator", "Overtime Start", "40")
         ' This must run before Add_Row so the list holds its initial empty range.
         Set_ClockType()
         Add_Row()

@@ -124,7 +124,7 @@ Public Class frmTmType1_Setup
 
         'Retrieve Settings
         'OT Option
-        X = CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 Overtime Option", CStr(0)))
+        X = CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 Overtime Option", CStr(0)))
         ' A value outside 0 to 3 checks no button. The option controls then stay disabled, as the
         ' designer left them.
         Select Case X
@@ -142,7 +142,7 @@ Public Class frmTmType1_Setup
         i_AnchorId = clsCoInc.GetIdByAnchor(cEnum.IncAnchor.Regular)
         ' When the setting has never been saved, it defaults to the Id of the Regular-anchored
         ' income. CInt throws if the stored text is not an integer.
-        i_Parameter = CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTNone Regular", CStr(i_AnchorId)))
+        i_Parameter = CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTNone Regular", CStr(i_AnchorId)))
         For i = 0 To cboOTNone.Items.Count - 1
             If CType(cboOTNone.Items(i), cListItem).Id = i_Parameter Then
                 cboOTNone.SelectedIndex = i
@@ -156,9 +156,9 @@ Public Class frmTmType1_Setup
         End If
 
         'OTPayroll
-        txtOTPayroll.Text = Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTPayroll CutPayroll", "40")
+        txtOTPayroll.Text = Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTPayroll CutPayroll", "40")
 
-        i_Parameter = CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTPayroll Regular", CStr(i_AnchorId)))
+        i_Parameter = CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTPayroll Regular", CStr(i_AnchorId)))
         For i = 0 To cboOTPayroll_Rg.Items.Count - 1
             If CType(cboOTPayroll_Rg.Items(i), cListItem).Id = i_Parameter Then
                 cboOTPayroll_Rg.SelectedIndex = i
@@ -170,9 +170,9 @@ Public Class frmTmType1_Setup
         End If
 
         'OTDaily
-        txtOTDaily.Text = Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTDaily CutDaily", "8")
+        txtOTDaily.Text = Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTDaily CutDaily", "8")
 
-        i_Parameter = CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTDaily Regular", CStr(i_AnchorId)))
+        i_Parameter = CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTDaily Regular", CStr(i_AnchorId)))
         For i = 0 To cboOTDaily_Rg.Items.Count - 1
             If CType(cboOTDaily_Rg.Items(i), cListItem).Id = i_Parameter Then
                 cboOTDaily_Rg.SelectedIndex = i
@@ -184,10 +184,10 @@ Public Class frmTmType1_Setup
         End If
 
         'OTBoth
-        txtOTBoth_Daily.Text = Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTBoth CutDaily", "8")
-        txtOTBoth_Payroll.Text = Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTBoth CutPayroll", "40")
+        txtOTBoth_Daily.Text = Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTBoth CutDaily", "8")
+        txtOTBoth_Payroll.Text = Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTBoth CutPayroll", "40")
 
-        i_Parameter = CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTBoth Regular", CStr(i_AnchorId)))
+        i_Parameter = CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTBoth Regular", CStr(i_AnchorId)))
         For i = 0 To cboOTBoth_Rg.Items.Count - 1
             If CType(cboOTBoth_Rg.Items(i), cListItem).Id = i_Parameter Then
                 cboOTBoth_Rg.SelectedIndex = i
@@ -203,7 +203,7 @@ Public Class frmTmType1_Setup
 
         ' i_AnchorId is reused and now holds the overtime anchor, so every regular-hours lookup
         ' has to run before this line and every overtime lookup after it.
-        i_Parameter = CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTPayroll Overtime", CStr(i_AnchorId)))
+        i_Parameter = CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTPayroll Overtime", CStr(i_AnchorId)))
         For i = 0 To cboOTPayroll_Ot.Items.Count - 1
             If CType(cboOTPayroll_Ot.Items(i), cListItem).Id = i_Parameter Then
                 cboOTPayroll_Ot.SelectedIndex = i
@@ -214,7 +214,7 @@ Public Class frmTmType1_Setup
             cboOTPayroll_Ot.SelectedIndex = 0
         End If
 
-        i_Parameter = CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTDaily Overtime", CStr(i_AnchorId)))
+        i_Parameter = CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTDaily Overtime", CStr(i_AnchorId)))
         For i = 0 To cboOTDaily_Ot.Items.Count - 1
             If CType(cboOTDaily_Ot.Items(i), cListItem).Id = i_Parameter Then
                 cboOTDaily_Ot.SelectedIndex = i
@@ -225,7 +225,7 @@ Public Class frmTmType1_Setup
             cboOTDaily_Ot.SelectedIndex = 0
         End If
 
-        i_Parameter = CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 OTBoth Overtime", CStr(i_AnchorId)))
+        i_Parameter = CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 OTBoth Overtime", CStr(i_AnchorId)))
         For i = 0 To cboOTBoth_Ot.Items.Count - 1
             If CType(cboOTBoth_Ot.Items(i), cListItem).Id = i_Parameter Then
                 cboOTBoth_Ot.SelectedIndex = i
@@ -245,7 +245,7 @@ Public Class frmTmType1_Setup
 
         ' Unlike the income lists, there is no fallback to index 0 here. A stored Id outside 1 to
         ' 4 leaves nothing selected.
-        i_ClockOption = CType(CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 Clock Option", CStr(1))), TGeneral.ppTmClockOption)
+        i_ClockOption = CType(CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 Clock Option", CStr(1))), TGeneral.ppTmClockOption)
         For i = 0 To cboClockOption.Items.Count - 1
             If CType(cboClockOption.Items(i), cListItem).Id = CInt(i_ClockOption) Then
                 cboClockOption.SelectedIndex = i
@@ -260,7 +260,7 @@ Public Class frmTmType1_Setup
         cboRoundOption.Items.Add(New cListItem("To the nearest quarter hour (0.25 hours)", 3))
         cboRoundOption.Items.Add(New cListItem("Up to the next quarter hour (0.25 hours)", 4))
 
-        i_RoundOption = CType(CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 Round Option", CStr(1))), TGeneral.ppTmRoundOption)
+        i_RoundOption = CType(CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 Round Option", CStr(1))), TGeneral.ppTmRoundOption)
         For i = 0 To cboRoundOption.Items.Count - 1
             If CType(cboRoundOption.Items(i), cListItem).Id = CInt(i_RoundOption) Then
                 cboRoundOption.SelectedIndex = i
@@ -270,7 +270,7 @@ Public Class frmTmType1_Setup
 
         ' Setting Value outside Minimum (1 in the designer) and Maximum throws, so the stored day
         ' count must stay within that range.
-        nud.Value = CInt(Reports.AppState.Company.AppIniGet("Timesheet", "Type-1 Days Displayed", "5"))
+        nud.Value = CInt(Reports.AppState.Company.GetSetting("Timesheet", "Type-1 Days Displayed", "5"))
 
     End Sub ' Load
 

@@ -22,9 +22,9 @@ Namespace RenbeTix
 				Handles MyBase.Load
 			DateCalendar.Left = CalendarPanel.Width / 2 - DateCalendar.Width / 2
 
-			dtpBeginning.Value = AppState.Company.GetIni("Form 1099", "Begin Date", Format(Today, AppState.Company.DateFormat))
+			dtpBeginning.Value = AppState.Company.GetSetting("Form 1099", "Begin Date", Format(Today, AppState.Company.DateFormat))
 
-			dtpEnding.Value = AppState.Company.GetIni("Form 1099", "End Date", Format(Today, AppState.Company.DateFormat))
+			dtpEnding.Value = AppState.Company.GetSetting("Form 1099", "End Date", Format(Today, AppState.Company.DateFormat))
 
 			FillListPayDates()
 

@@ -22,10 +22,6 @@ Partial Class CompanyData
         Return GetSetting(section, key, defaultValue)
     End Function
 
-    Public Function AppIniGet(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
     Public Function GetProperty(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
@@ -47,22 +43,6 @@ Partial Class CompanyData
     End Function
 
     Public Function GetOrganizationProperty(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function InitGet(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function GetElementValue(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function Registry_GetData(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function GetIniString(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
 
@@ -90,31 +70,11 @@ Partial Class CompanyData
         Return GetSetting(section, key, defaultValue)
     End Function
 
-    Public Function GetControlData(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function IniReadValue(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function UserIniGet(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
     Public Function GetAppSetting(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
 
-    Public Function GetIni(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
     Public Function ReadString(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Function IniValue(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
 
