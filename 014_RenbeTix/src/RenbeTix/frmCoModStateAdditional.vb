@@ -193,28 +193,28 @@ Public Class frmCoModStateAdditional
     Select Case mstrState
       Case "AZ"
         l_s = If(Me.chkAZ_Reimbursable.Checked, "1", "0")
-        AppState.Company.SSA("State Additional AZ", "Reimbursable Employer", l_s)
+        AppState.Company.SaveSetting("State Additional AZ", "Reimbursable Employer", l_s)
         l_s = If(Me.chkAZ_MagMedia.Checked, "1", "0")
-        AppState.Company.SSA("State Additional AZ", "Mag Media Filer", l_s)
+        AppState.Company.SaveSetting("State Additional AZ", "Mag Media Filer", l_s)
         l_s = If(Me.chkAZ_Branch.Checked, "1", "0")
-        AppState.Company.SSA("State Additional AZ", "Branch Numbers", l_s)
+        AppState.Company.SaveSetting("State Additional AZ", "Branch Numbers", l_s)
         l_s = If(Me.chkAZ_JobTraining.Checked, "1", "0")
-        AppState.Company.SSA("State Additional AZ", "Job Training Exempt", l_s)
+        AppState.Company.SaveSetting("State Additional AZ", "Job Training Exempt", l_s)
 
       Case "CA"
         If Me.cboCA_WageCode.SelectedItem IsNot Nothing Then
-          AppState.Company.SSA("State Additional CA", "Wage Plan", _
+          AppState.Company.SaveSetting("State Additional CA", "Wage Plan", _
             CType(Me.cboCA_WageCode.SelectedItem, cListItem).Key)
         End If
-        AppState.Company.SSA("State Additional CA", "Branch", Me.txtCA_Branch.Text)
+        AppState.Company.SaveSetting("State Additional CA", "Branch", Me.txtCA_Branch.Text)
 
       Case "FL"
         l_s = If(Me.chkFL_Electric.Checked, "1", "0")
-        AppState.Company.SSA("State Additional FL", "Electric UI Payment", l_s)
+        AppState.Company.SaveSetting("State Additional FL", "Electric UI Payment", l_s)
 
 
       Case "IL"
-        AppState.Company.SSA("State Additional IL", "Plant", Me.txtIL_Plant.Text)
+        AppState.Company.SaveSetting("State Additional IL", "Plant", Me.txtIL_Plant.Text)
 
       Case "IN"
         AppState.Session.Co.SaveSetting("State Additional IN", "County", txtIN_County.Text)
@@ -223,22 +223,22 @@ Public Class frmCoModStateAdditional
 
       Case "LA"
         l_s = If(Me.chkLA_Electric.Checked, "1", "0")
-        AppState.Company.SSA("State Additional LA", "Electric UI Payment", l_s)
+        AppState.Company.SaveSetting("State Additional LA", "Electric UI Payment", l_s)
 
       Case "NJ"
-        AppState.Company.SSA("State Additional NJ", "Syn Code", Me.txtNJ_Syn.Text)
+        AppState.Company.SaveSetting("State Additional NJ", "Syn Code", Me.txtNJ_Syn.Text)
 
       Case "OH"
-        AppState.Company.SSA("State Additional OH", "Unit", Me.txtOH_Unit.Text)
+        AppState.Company.SaveSetting("State Additional OH", "Unit", Me.txtOH_Unit.Text)
 
       Case "SC"
-        AppState.Company.SSA("State Additional SC", "Establish Date", Me.dtpSC_Establish.Value)
-        AppState.Company.SSA("State Additional SC", "Accomplish Date", Me.dtpSC_Accomplish.Value)
+        AppState.Company.SaveSetting("State Additional SC", "Establish Date", Me.dtpSC_Establish.Value)
+        AppState.Company.SaveSetting("State Additional SC", "Accomplish Date", Me.dtpSC_Accomplish.Value)
 
       Case "TX"
-        AppState.Company.SSA("State Additional TX", "County Code", Me.txtTX_CountyCode.Text)
-        AppState.Company.SSA("State Additional TX", "Most Employees", Me.txtTX_MostEmployees.Text)
-        AppState.Company.SSA("State Additional TX", "NAICS Code", Me.txtTX_NAICSCode.Text)
+        AppState.Company.SaveSetting("State Additional TX", "County Code", Me.txtTX_CountyCode.Text)
+        AppState.Company.SaveSetting("State Additional TX", "Most Employees", Me.txtTX_MostEmployees.Text)
+        AppState.Company.SaveSetting("State Additional TX", "NAICS Code", Me.txtTX_NAICSCode.Text)
 
     End Select
 

@@ -99,11 +99,11 @@ Public Class frmCoModState_TX_UICalc
     Private Sub StoreVars()
 
         ' Save the values to the Variables table.
-        Reports.AppState.Company.varPut("Texas UI Calc", "General Rate", Me.txtGeneralRate.Text)
-        Reports.AppState.Company.varPut("Texas UI Calc", "Obligation Rate", Me.txtObligationRate.Text)
-        Reports.AppState.Company.varPut("Texas UI Calc", "Deficit Rate", Me.txtDeficitRate.Text)
-        Reports.AppState.Company.varPut("Texas UI Calc", "Training Rate", Me.txtTrainingRate.Text)
-        Reports.AppState.Company.varPut("Texas UI Calc", "Replenishment Rate", Me.txtReplenishmentRate.Text)
+        Reports.AppState.Company.SaveSetting("Texas UI Calc", "General Rate", Me.txtGeneralRate.Text)
+        Reports.AppState.Company.SaveSetting("Texas UI Calc", "Obligation Rate", Me.txtObligationRate.Text)
+        Reports.AppState.Company.SaveSetting("Texas UI Calc", "Deficit Rate", Me.txtDeficitRate.Text)
+        Reports.AppState.Company.SaveSetting("Texas UI Calc", "Training Rate", Me.txtTrainingRate.Text)
+        Reports.AppState.Company.SaveSetting("Texas UI Calc", "Replenishment Rate", Me.txtReplenishmentRate.Text)
 
     End Sub
 

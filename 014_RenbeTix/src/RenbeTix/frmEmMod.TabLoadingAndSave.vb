@@ -363,7 +363,7 @@ Partial Public Class frmEmMod
         If _employee.Id = 0 AndAlso CBool(AppState.Company.GetSetting("Employees", "Auto Increment Em Number", "0")) Then
             If IsNumeric(_employee.EmNumber) Then
                 Dim lastNumber As Double = CDbl(_employee.EmNumber)
-                AppState.Company.yse("Employees", "Last Em Number", CStr(lastNumber))
+                AppState.Company.SaveSetting("Employees", "Last Em Number", CStr(lastNumber))
             End If
         End If
 
@@ -415,9 +415,9 @@ Partial Public Class frmEmMod
             ' Unticking clears the default only if this employee holds it, so another employee's
             ' default is kept.
             If chkDefaultEm.Checked Then
-                AppState.Company.yse("Employees", "Id Default", CStr(Me._employee.Id))
+                AppState.Company.SaveSetting("Employees", "Id Default", CStr(Me._employee.Id))
             Else
-                If defaultId = Me._employee.Id Then AppState.Company.yse("Employees", "Id Default", "0")
+                If defaultId = Me._employee.Id Then AppState.Company.SaveSetting("Employees", "Id Default", "0")
             End If
             btnCancel.Text = "Close"
             Return True

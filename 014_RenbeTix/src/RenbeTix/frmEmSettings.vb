@@ -142,21 +142,21 @@ Public Class frmEmSettings
         End If
 
         Em = cboDefaultEm.SelectedItem
-        Call AppState.Company.yse("Employees", "Id Default", CStr(Em.Id))
-        Call AppState.Company.yse("Employees", "Mark Default", CStr(chkMarkDefault.Checked))
+        Call AppState.Company.SaveSetting("Employees", "Id Default", CStr(Em.Id))
+        Call AppState.Company.SaveSetting("Employees", "Mark Default", CStr(chkMarkDefault.Checked))
 
         ' The stored setting is the last number used, and DisplaySettings adds 1 back. Entering
         ' 100 stores 99, and the dialog shows 100 when opened again.
         MAX = CInt(txtAutoIncrement.Text) - 1
-        Call AppState.Company.yse("Employees", _
+        Call AppState.Company.SaveSetting("Employees", _
                 "Auto Increment Em Number", CStr(chkAutoIncrement.Checked))
-        Call AppState.Company.yse("Employees", "Last Em Number", CStr(MAX))
+        Call AppState.Company.SaveSetting("Employees", "Last Em Number", CStr(MAX))
 
-        Call AppState.Company.yse("Employees", "Auto Pad Em Number", _
+        Call AppState.Company.SaveSetting("Employees", "Auto Pad Em Number", _
                             CStr(chkAutoPad.Checked))
-        Call AppState.Company.yse("Employees", "Digits in Em Number", _
+        Call AppState.Company.SaveSetting("Employees", "Digits in Em Number", _
                 CStr(nudAutoPad.Value))
-        Call AppState.Company.yse("Employees", "Auto Pad Apply", _
+        Call AppState.Company.SaveSetting("Employees", "Auto Pad Apply", _
                 CStr(chkAutoPadApply.Checked))
 
 

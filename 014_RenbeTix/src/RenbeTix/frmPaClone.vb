@@ -88,7 +88,7 @@ Namespace RenbeTix
         Private Sub cCmd_OK(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
             ' The option is saved before cloning starts, so it is kept even if zClone fails.
-            AppState.Company.Putset("Form 1099 Cloning Option", "Include Direct Deposit Data", CStr(chkDD.Checked))
+            AppState.Company.SaveSetting("Form 1099 Cloning Option", "Include Direct Deposit Data", CStr(chkDD.Checked))
 
             zClone()
             Close()

@@ -175,7 +175,7 @@ Public Class frmRpStackMod
         clsPMain.IdSelected = moi.Id
 
         'Expand all?
-        Reports.AppState.Company.yse("Program", "Report Stack Expand", CType(CInt(chkExpand.Checked), String))
+        Reports.AppState.Company.SaveSetting("Program", "Report Stack Expand", CType(CInt(chkExpand.Checked), String))
 
         Return True
 

@@ -251,11 +251,11 @@ Public Class frmTmModeH
     ''' </summary>
     Private Sub frmTmModeH_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         '----- Set Last Date
-        Reports.AppState.Company.yse("Timesheet", "Mode H Beginning Lock", CStr(chkBeginning.Checked))
-        Reports.AppState.Company.yse("Timesheet", "Mode H Beginning Date", CStr(dtpBeginning.Value))
-        Reports.AppState.Company.yse("Timesheet", "Mode H Ending Lock", CStr(chkEnding.Checked))
-        Reports.AppState.Company.yse("Timesheet", "Mode H Ending Date", CStr(dtpEnding.Value))
-        Reports.AppState.Company.yse("Timesheet", "Mode H Current Date", CStr(dtpDate.Value))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Mode H Beginning Lock", CStr(chkBeginning.Checked))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Mode H Beginning Date", CStr(dtpBeginning.Value))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Mode H Ending Lock", CStr(chkEnding.Checked))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Mode H Ending Date", CStr(dtpEnding.Value))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Mode H Current Date", CStr(dtpDate.Value))
 
         '----- Remove Reference to Form
         Reports.AppState.FormStack.Pop()
@@ -1222,7 +1222,7 @@ Public Class frmTmModeH
 
         '----- Set to Option
         If ab_Save Then
-            Reports.AppState.Company.yse("Timesheet", "Mode H Nav Option", CStr(ae_Option))
+            Reports.AppState.Company.SaveSetting("Timesheet", "Mode H Nav Option", CStr(ae_Option))
             me_NavSaved = me_NavOption
         End If
     End Sub

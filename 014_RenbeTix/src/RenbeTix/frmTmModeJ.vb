@@ -218,11 +218,11 @@ Public Class frmTmModeJ
 
     Private Sub frmTmModeJ_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
 
-        AppState.Company.yse("Timesheet", "Mode J Beginning Lock", chkBeginning.Checked)
-        AppState.Company.yse("Timesheet", "Mode J Beginning Date", dtpBeginning.Value)
-        AppState.Company.yse("Timesheet", "Mode J Ending Lock", chkEnding.Checked)
-        AppState.Company.yse("Timesheet", "Mode J Ending Date", dtpEnding.Value)
-        AppState.Company.yse("Timesheet", "Mode J Current Date", dtpDate.Value)
+        AppState.Company.SaveSetting("Timesheet", "Mode J Beginning Lock", chkBeginning.Checked)
+        AppState.Company.SaveSetting("Timesheet", "Mode J Beginning Date", dtpBeginning.Value)
+        AppState.Company.SaveSetting("Timesheet", "Mode J Ending Lock", chkEnding.Checked)
+        AppState.Company.SaveSetting("Timesheet", "Mode J Ending Date", dtpEnding.Value)
+        AppState.Company.SaveSetting("Timesheet", "Mode J Current Date", dtpDate.Value)
 
         AppState.FormStack.Pop()
 
@@ -904,7 +904,7 @@ Public Class frmTmModeJ
         mtm_Nav = nav
 
         If SaveSetting Then
-            AppState.Company.yse("Timesheet", "Mode J Nav Option", nav)
+            AppState.Company.SaveSetting("Timesheet", "Mode J Nav Option", nav)
             mtm_NavDefault = mtm_Nav
         End If
 

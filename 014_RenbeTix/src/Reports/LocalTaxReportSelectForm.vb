@@ -150,7 +150,7 @@ Friend Class LocalTaxReportSelectForm
         If cboShow.Items.Count > 1 And cboShow.SelectedIndex <> -1 Then
             in_RpSelection = CType(CType(cboShow.SelectedItem, cListItem).Id, _
                     Integer)
-            AppState.Company.yse("Report:General", "Default Local Report List", CStr(in_RpSelection))
+            AppState.Company.SaveSetting("Report:General", "Default Local Report List", CStr(in_RpSelection))
         End If
         ' Removes this form from the form stack when it closes.
         AppState.FormStack.Pop()

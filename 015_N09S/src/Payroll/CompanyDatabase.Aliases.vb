@@ -90,19 +90,11 @@ Partial Class CompanyData
         SaveSetting(section, key, settingValue)
     End Sub
 
-    Public Sub yse(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
     Public Sub SetCoSetting(ByVal section As String, ByVal key As String, ByVal settingValue As String)
         SaveSetting(section, key, settingValue)
     End Sub
 
     Public Sub SaveDatabaseSetting(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
-    Public Sub SSA(ByVal section As String, ByVal key As String, ByVal settingValue As String)
         SaveSetting(section, key, settingValue)
     End Sub
 
@@ -119,10 +111,6 @@ Partial Class CompanyData
     End Sub
 
     Public Sub InitSet(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
-    Public Sub varPut(ByVal section As String, ByVal key As String, ByVal settingValue As String)
         SaveSetting(section, key, settingValue)
     End Sub
 
@@ -163,10 +151,6 @@ Partial Class CompanyData
     End Sub
 
     Public Sub SetOption(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
-    Public Sub Putset(ByVal section As String, ByVal key As String, ByVal settingValue As String)
         SaveSetting(section, key, settingValue)
     End Sub
 
