@@ -289,7 +289,7 @@ Public Class frmCoFacSel
 		Dim sSql As String
 		lstItem = lst.SelectedItem
 		' Write new sort option
-		Reports.AppState.Company.SetVar("Program", m_sVar, CType(chk.Checked, String))
+		Reports.AppState.Company.SaveSetting("Program", m_sVar, CType(chk.Checked, String))
 		' Writes every row's ListPosition from its current index, so with alphabetical sorting
 		' checked the alphabetical order becomes the stored order.
 		For nCount = 0 To lst.Items.Count - 1

@@ -84,16 +84,16 @@ Public Class frmRcSettings
         ' SelectedItem is always set here because GetSettings falls back to index 0 and the lists
         ' are DropDownList. Choosing None Selected saves Id 0.
         Choice = cboDefaultMISC.SelectedItem()
-        Reports.AppState.Company.WriteKey("Recipients", "Id Default MISC", Choice.Id)
+        Reports.AppState.Company.SaveSetting("Recipients", "Id Default MISC", Choice.Id)
 
         Choice = cboDefaultINT.SelectedItem()
-        Reports.AppState.Company.WriteKey("Recipients", "Id Default INT", Choice.Id)
+        Reports.AppState.Company.SaveSetting("Recipients", "Id Default INT", Choice.Id)
 
         Choice = cboDefaultDIV.SelectedItem()
-        Reports.AppState.Company.WriteKey("Recipients", "Id Default DIV", Choice.Id)
+        Reports.AppState.Company.SaveSetting("Recipients", "Id Default DIV", Choice.Id)
 
         Choice = cboDefaultR.SelectedItem()
-        Reports.AppState.Company.WriteKey("Recipients", "Id Default R", Choice.Id)
+        Reports.AppState.Company.SaveSetting("Recipients", "Id Default R", Choice.Id)
 
         Me.Close()
 

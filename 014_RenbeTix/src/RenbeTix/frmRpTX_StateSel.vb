@@ -245,7 +245,7 @@ Public Class frmRpTX_StateSel
         ' the stored value alone. Both sides of And are evaluated, and each is safe on its own.
         If cboShow.Items.Count > 1 And cboShow.SelectedIndex <> -1 Then
             Dim lsDefault As String = CType(cboShow.SelectedItem, cListItem).Key
-            AppState.Company.WriteValue("Report:General", "Default State Report List", lsDefault)
+            AppState.Company.SaveSetting("Report:General", "Default State Report List", lsDefault)
         End If
 
         ' This runs on every close, including Escape, because btnClose is the form's CancelButton.

@@ -109,7 +109,7 @@ Public Class frmTmMode
 
             ' The mode is stored as its integer in text form, which is the form the Load handler
             ' reads back.
-            AppState.Company.Write("Timesheet", "Current Mode", CStr(CType(ppTmMode, Int32)))
+            AppState.Company.SaveSetting("Timesheet", "Current Mode", CStr(CType(ppTmMode, Int32)))
 
             Close()
         End With

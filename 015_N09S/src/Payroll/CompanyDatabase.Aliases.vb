@@ -122,10 +122,6 @@ Partial Class CompanyData
         SaveSetting(section, key, settingValue)
     End Sub
 
-    Public Sub WriteKey(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
     Public Sub WritePref(ByVal section As String, ByVal key As String, ByVal settingValue As String)
         SaveSetting(section, key, settingValue)
     End Sub
@@ -146,19 +142,7 @@ Partial Class CompanyData
         SaveSetting(section, key, settingValue)
     End Sub
 
-    Public Sub SetVar(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
     Public Sub SetOption(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
-    Public Sub WriteValue(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
-    Public Sub Write(ByVal section As String, ByVal key As String, ByVal settingValue As String)
         SaveSetting(section, key, settingValue)
     End Sub
 
