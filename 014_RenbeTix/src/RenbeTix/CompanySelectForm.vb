@@ -252,11 +252,11 @@ Public Class CompanySelectForm
                 ' Stamping this copy's GUID into the company data lets the lock check above accept
                 ' the file next time.
                 sKey = Reports.AppState.Program.GetSetting("Program", "GUID", "")
-                Reports.AppState.Company.UpdateControlData( _
+                Reports.AppState.Company.SaveSetting( _
                     "Identification", "GUID", sKey)
                 ' Without a saved Authorization setting, "1" is stored as the Lock Option.
                 sKey = Reports.AppState.Program.GetSetting("Program", "Authorization", CStr(1))
-                Reports.AppState.Company.UpdateControlData( _
+                Reports.AppState.Company.SaveSetting( _
                     "Identification", "Lock Option", sKey)
             End If
             ' The list refreshes even when opening failed, since the file is already registered.

@@ -561,19 +561,19 @@ Public Class PaySelectForm
 
         ' Booleans are saved as "True"/"False"; Load's default "0" converts to False. Dates use
         ' MM/dd/yyyy, as Load's defaults do.
-        Reports.AppState.Company.InitSet("Payroll 1099", _
+        Reports.AppState.Company.SaveSetting("Payroll 1099", _
                     "Pay Date Lock", CType(chkPayDate.Checked, String))
-        Reports.AppState.Company.InitSet("Payroll 1099", _
+        Reports.AppState.Company.SaveSetting("Payroll 1099", _
                     "Pay Date", Format(dtpPayDate.Value, "MM/dd/yyyy"))
-        Reports.AppState.Company.InitSet("Payroll 1099", _
+        Reports.AppState.Company.SaveSetting("Payroll 1099", _
                     "Begin Lock", CType(chkBeginDate.Checked, String))
-        Reports.AppState.Company.InitSet( _
+        Reports.AppState.Company.SaveSetting( _
                     "Payroll 1099", _
                     "Begin Date", Format(dtpBeginDate.Value, "MM/dd/yyyy"))
-        Reports.AppState.Company.InitSet( _
+        Reports.AppState.Company.SaveSetting( _
                     "Payroll 1099", _
                     "End Lock", CType(chkEndDate.Checked, String))
-        Reports.AppState.Company.InitSet( _
+        Reports.AppState.Company.SaveSetting( _
                     "Payroll 1099", _
                     "End Date", Format(dtpEndDate.Value, "MM/dd/yyyy"))
 

@@ -364,10 +364,10 @@ Public Class frmPmtSel
     ''' </summary>
     Private Sub SaveFromPrefs()
         Dim vIncludeId as integer = CType(cboInclude.SelectedItem, cListItem).Id
-        AppState.Company.SetIniString("Payment", "Include Id", CStr(vIncludeId))
-        AppState.Company.SetIniString("Payment", "Period Index", CStr(cboPeriod.SelectedIndex))
-        AppState.Company.SetIniString("Payment", "Sort By Index", CStr(cboSort.SelectedIndex))
-        AppState.Company.SetIniString("Payment", "Sort Order Index", CStr(cboOrder.SelectedIndex))
+        AppState.Company.SaveSetting("Payment", "Include Id", CStr(vIncludeId))
+        AppState.Company.SaveSetting("Payment", "Period Index", CStr(cboPeriod.SelectedIndex))
+        AppState.Company.SaveSetting("Payment", "Sort By Index", CStr(cboSort.SelectedIndex))
+        AppState.Company.SaveSetting("Payment", "Sort Order Index", CStr(cboOrder.SelectedIndex))
     End Sub
 
     Private Sub frmPaymentList_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged

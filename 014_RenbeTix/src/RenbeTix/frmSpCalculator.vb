@@ -359,11 +359,11 @@ Public Class frmSpCalculator
                 strTemp = "24 Decimal"
         End Select
 
-        AppState.Company.SetINI("Time Calculator", "Format Option", strTemp)
+        AppState.Company.SaveSetting("Time Calculator", "Format Option", strTemp)
         ' CStr writes "True" or "False", which Load converts back to Boolean. The default of "0"
         ' means off.
-        AppState.Company.SetINI("Time Calculator", "Overtime Option", CStr(blnAutoOvertime))
-        AppState.Company.SetINI("Time Calculator", "Overtime Start", strOvertimeStart)
+        AppState.Company.SaveSetting("Time Calculator", "Overtime Option", CStr(blnAutoOvertime))
+        AppState.Company.SaveSetting("Time Calculator", "Overtime Start", strOvertimeStart)
         DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub

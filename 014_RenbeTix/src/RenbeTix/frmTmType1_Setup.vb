@@ -414,49 +414,49 @@ Public Class frmTmType1_Setup
         End If
         ' Load maps 0, 1, 2 and 3 to None, Payroll, Daily and Both. These enum values must stay 0
         ' to 3 in that order, or the choice will not reload.
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 Overtime Option", CStr(CInt(ie_OTOption)))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 Overtime Option", CStr(CInt(ie_OTOption)))
 
         ' Reading .Id needs a selected item. Load provides one for each income list whenever
         ' aCoInc returned at least one row.
         l_Parameter = CType(cboOTNone.SelectedItem, cListItem).Id
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 OTNone Regular", CStr(l_Parameter))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 OTNone Regular", CStr(l_Parameter))
 
         ' The threshold is stored as typed, up to MaxLength 5 characters, and Load puts it back
         ' into the text box as text.
-        Reports.AppState.Company.AppIniPut("TimeSheet", "Type-1 OTPayroll CutPayroll", txtOTPayroll.Text)
+        Reports.AppState.Company.SaveSetting("TimeSheet", "Type-1 OTPayroll CutPayroll", txtOTPayroll.Text)
 
         l_Parameter = CType(cboOTPayroll_Rg.SelectedItem, cListItem).Id
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 OTPayroll Regular", CStr(l_Parameter))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 OTPayroll Regular", CStr(l_Parameter))
 
         l_Parameter = CType(cboOTPayroll_Ot.SelectedItem, cListItem).Id
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 OTPayroll Overtime", CStr(l_Parameter))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 OTPayroll Overtime", CStr(l_Parameter))
 
-        Reports.AppState.Company.AppIniPut("TimeSheet", "Type-1 OTDaily CutDaily", txtOTDaily.Text)
+        Reports.AppState.Company.SaveSetting("TimeSheet", "Type-1 OTDaily CutDaily", txtOTDaily.Text)
 
         l_Parameter = CType(cboOTDaily_Rg.SelectedItem, cListItem).Id
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 OTDaily Regular", CStr(l_Parameter))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 OTDaily Regular", CStr(l_Parameter))
 
         l_Parameter = CType(cboOTDaily_Ot.SelectedItem, cListItem).Id
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 OTDaily Overtime", CStr(l_Parameter))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 OTDaily Overtime", CStr(l_Parameter))
 
-        Reports.AppState.Company.AppIniPut("TimeSheet", "Type-1 OTBoth CutDaily", txtOTBoth_Daily.Text)
-        Reports.AppState.Company.AppIniPut("TimeSheet", "Type-1 OTBoth CutPayroll", txtOTBoth_Payroll.Text)
+        Reports.AppState.Company.SaveSetting("TimeSheet", "Type-1 OTBoth CutDaily", txtOTBoth_Daily.Text)
+        Reports.AppState.Company.SaveSetting("TimeSheet", "Type-1 OTBoth CutPayroll", txtOTBoth_Payroll.Text)
 
         l_Parameter = CType(cboOTBoth_Rg.SelectedItem, cListItem).Id
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 OTBoth Regular", CStr(l_Parameter))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 OTBoth Regular", CStr(l_Parameter))
 
         l_Parameter = CType(cboOTBoth_Ot.SelectedItem, cListItem).Id
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 OTBoth Overtime", CStr(l_Parameter))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 OTBoth Overtime", CStr(l_Parameter))
 
         i_ClockOption = CType(CType(cboClockOption.SelectedItem, cListItem).Id, TGeneral.ppTmClockOption)
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 Clock Option", CStr(CInt(i_ClockOption)))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 Clock Option", CStr(CInt(i_ClockOption)))
 
         i_RoundOption = CType(CType(cboRoundOption.SelectedItem, cListItem).Id, TGeneral.ppTmRoundOption)
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 Round Option", CStr(CInt(i_RoundOption)))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 Round Option", CStr(CInt(i_RoundOption)))
 
         ' The value comes from a NumericUpDown with the default of no decimal places, so it is
         ' written as a whole number that Load can read back with CInt.
-        Reports.AppState.Company.AppIniPut("Timesheet", "Type-1 Days Displayed", CStr(nud.Value))
+        Reports.AppState.Company.SaveSetting("Timesheet", "Type-1 Days Displayed", CStr(nud.Value))
 
         ' All settings are already written by this point. Cancel closes without writing any of
         ' them.

@@ -102,19 +102,7 @@ Partial Class CompanyData
         SaveSetting(section, key, settingValue)
     End Sub
 
-    Public Sub AppIniPut(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
     Public Sub PutSetupValue(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
-    Public Sub InitSet(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
-    Public Sub SetIniString(ByVal section As String, ByVal key As String, ByVal settingValue As String)
         SaveSetting(section, key, settingValue)
     End Sub
 
@@ -127,14 +115,6 @@ Partial Class CompanyData
     End Sub
 
     Public Sub WriteOption(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
-    Public Sub SetINI(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
-
-    Public Sub UpdateControlData(ByVal section As String, ByVal key As String, ByVal settingValue As String)
         SaveSetting(section, key, settingValue)
     End Sub
 
