@@ -329,7 +329,7 @@ Friend Class NotesReport
                 xParagraphs = Split(xPara, " ", , CompareMethod.Binary)
                 Filter2 = ": " & xR.Name.FormattedAs(AppState.Session.Co.NameFormat)
             Case Else
-                xPara = AppState.Company.ValueAt("Company Setup", "Notes", "")
+                xPara = AppState.Company.GetMemo("Company Setup", "Notes", "")
                 xPara = Replace(xPara, strPar, strReplace)
                 xParagraphs = Split(xPara, " ", , CompareMethod.Binary)
                 Filter2 = ""

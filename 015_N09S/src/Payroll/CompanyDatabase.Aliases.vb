@@ -126,10 +126,6 @@ Partial Class CompanyData
         SaveSetting(section, key, settingValue)
     End Sub
 
-    Public Function ValueAt(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetMemo(section, key, defaultValue)
-    End Function
-
     ' frmCoMod hands the notes with each apostrophe doubled, and SaveMemo doubles them itself.
     Public Sub SetMemo(ByVal section As String, ByVal key As String, ByVal memoValue As String)
         SaveMemo(section, key, memoValue.Replace("''", "'"))
