@@ -59,7 +59,7 @@ Friend Class CompanyLabelReport
             ' The label is tagged with its slot on the sheet before the slot is advanced.
             lNode = Me.CreateLabelElement(LabelStartPosition)
             Rec = New CompanyData(AppState.RegistrySettings.Connection)
-            Rec.xCompanyRead(Itm.Id) : ' Print each of the selected labels
+            Rec.OpenById(Itm.Id) : ' Print each of the selected labels
             For Each Rpi In ltRpi
                 Select Case Rpi.Family
                     Case RpItemFamily.Address

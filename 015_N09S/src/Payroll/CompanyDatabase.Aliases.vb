@@ -154,10 +154,6 @@ Partial Class CompanyData
         Return OpenById(companyId)
     End Function
 
-    Public Function xCompanyRead(ByVal companyId As Integer) As Boolean
-        Return OpenById(companyId)
-    End Function
-
     Public Sub CloseCompany(Optional ByVal closeAll As Boolean = False)
         Close(closeAll)
     End Sub
