@@ -92,7 +92,7 @@ Namespace RenbeTix
 
             Else
                 'Set up working user info
-                AppState.Company.SetWorkUser(False)
+                AppState.Company.SetActive(False)
                 ' This runs before the folder check, so it applies even if the folder is then
                 ' rejected.
                 If Not IsNothing(cVALSANEX.CurrentUser) Then cVALSANEX.CurrentUser.IdCompany = 0

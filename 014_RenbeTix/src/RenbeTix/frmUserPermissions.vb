@@ -94,7 +94,7 @@ Public Class frmUserPermissions
         ' the one currently open. In that case the open company is marked closed and reopened
         ' through OpenCompany. The reset of CurrentUser.IdCompany comes first.
         If (mUser.Id = AppState.User.Id) And (item.Id = AppState.Company.Id) Then
-            AppState.Company.Open = False
+            AppState.Company.SetActive(False)
             If Not IsNothing(cVALSANEX.CurrentUser) Then cVALSANEX.CurrentUser.IdCompany = 0
             clsCMain.OpenCompany(cEnum.OpenCoCaller.ccuPermissionsSet, item.Id, "")
         End If

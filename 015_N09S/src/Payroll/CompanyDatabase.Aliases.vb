@@ -168,19 +168,6 @@ Partial Class CompanyData
         mId = 0 : mName = "" : mDatabase = ""
     End Sub
 
-    Public Sub SetWorkUser(ByVal active As Boolean)
-        SetActive(active)
-    End Sub
-
-    Public Property Open() As Boolean
-        Get
-            Return IsOpen
-        End Get
-        Set(ByVal value As Boolean)
-            SetActive(value)
-        End Set
-    End Property
-
 #End Region
 
 #Region " Company list (aCompany) "
