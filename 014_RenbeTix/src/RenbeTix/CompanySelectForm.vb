@@ -241,12 +241,12 @@ Public Class CompanySelectForm
                         "Em Groups", _
                         "Use Groups", _
                         "0"))
-                Reports.AppState.Company.UpdatePersistedData( _
+                Reports.AppState.Company.UpdateGroupUsage( _
                     Reports.AppState.Program.Connection, cEnum.ProgramMode.pmEdit, bUseGroups)
                 bUseGroups = CBool(Reports.AppState.Company.GetSetting( _
                         "Rc Groups", _
                         "Use Groups", "0"))
-                Reports.AppState.Company.UpdatePersistedData( _
+                Reports.AppState.Company.UpdateGroupUsage( _
                     Reports.AppState.Program.Connection, cEnum.ProgramMode.pmAdmin, bUseGroups)
                 clsPMain.Init()
                 ' Stamping this copy's GUID into the company data lets the lock check above accept

@@ -126,7 +126,7 @@ Partial Public Class frmRcGroups
   Private Sub recordData()
     Dim company As CompanyData = AppState.Company
     Dim conn As System.Data.OleDb.OleDbConnection = AppState.Program.Connection
-    company.SetModeEnabled(conn, cEnum.ProgramMode.Form1099, Me.chk.Checked)
+    company.UpdateGroupUsage(conn, cEnum.ProgramMode.Form1099, Me.chk.Checked)
     ' CInt(True) is -1 in VB, so this writes "-1" or "0".
     AppState.Company.WriteSetting("Rc Groups", "Use Groups", CStr(CInt(Me.chk.Checked)))
     AppState.Company.WriteSetting("Rc Groups", "Group 0", Me.txtA.Text)

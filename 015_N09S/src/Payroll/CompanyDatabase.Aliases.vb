@@ -179,14 +179,6 @@ Partial Class CompanyData
         UpdateGroupUsage(cnn, mode, useGroups)
     End Sub
 
-    Public Sub SetModeEnabled(ByVal cnn As OleDbConnection, ByVal mode As cEnum.ProgramMode, ByVal useGroups As Boolean)
-        UpdateGroupUsage(cnn, mode, useGroups)
-    End Sub
-
-    Public Sub UpdatePersistedData(ByVal cnn As OleDbConnection, ByVal mode As cEnum.ProgramMode, ByVal useGroups As Boolean)
-        UpdateGroupUsage(cnn, mode, useGroups)
-    End Sub
-
     Public Sub IdentificationStatusSave(ByVal companyName As String, ByVal companyStatus As cEnum.Status, ByVal cnn As OleDbConnection)
         UpdateCompanyName(companyName, companyStatus, cnn)
     End Sub
