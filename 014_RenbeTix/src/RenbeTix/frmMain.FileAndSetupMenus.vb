@@ -271,7 +271,7 @@ Partial Public Class frmMain
                 Reports.AppState.Company.SetActive(False) ' clear up program properties
                 If Not IsNothing(cVALSANEX.CurrentUser) Then cVALSANEX.CurrentUser.IdCompany = 0
                 ' unlock the current company - leave it in the case of accidental deletion
-                Reports.CompanyData.UnlockCompany(ls_Msg, Reports.AppState.Program.Connection)
+                Reports.CompanyData.DeleteCompany(ls_Msg, Reports.AppState.Program.Connection)
                 ' must delete the company file AFTER the company has been closed
                 ' if you have deleted the current company - close the database to allow its removal
                 ' remove the company file from the file system

@@ -203,10 +203,6 @@ Partial Class CompanyData
         SaveCompany(companyName, fileSpec, listPosition, coGuid, cnn)
     End Sub
 
-    Public Shared Sub UnlockCompany(ByVal fileSpec As String, ByVal cnn As OleDbConnection)
-        DeleteCompany(fileSpec, cnn)
-    End Sub
-
     Public Shared Sub RemoveCompany(ByVal fileSpec As String, ByVal cnn As OleDbConnection)
         DeleteCompany(fileSpec, cnn)
     End Sub
