@@ -192,7 +192,7 @@ Public Class CompanySelectForm
         dlg.DefaultExt = "D09"
         dlg.ShowDialog()
         Dim sMessage As String
-        Dim sFileSpec As String = Reports.CompanyData.FindFile(dlg.FileName)
+        Dim sFileSpec As String = Reports.CompanyData.ReadCompanyName(dlg.FileName)
         If sFileSpec <> "" Then
             Dim sKey As String = _
                 Reports.CompanyData.GetCompanyKey(dlg.FileName, True)

@@ -46,7 +46,7 @@ Public Class frmCoNew
         Select Case lo_Db.CreateJet(txtName.Text.Trim, Reports.AppState.Program.Version, ls_File)
             Case cEnum.NewCoStatus.DONE
                 ' Enter the new file in the company list under this copy's GUID, then open it.
-                ls_Key = Reports.CompanyData.ReadCompanyKey(ls_File)
+                ls_Key = Reports.CompanyData.ReadCompanyName(ls_File)
                 Reports.CompanyData.TakePossession(ls_Key, ls_File, 0, Reports.CompanyData.GetMachineName(ls_File), Reports.AppState.Program.Connection)
                 If clsCMain.OpenCompany(cEnum.OpenCoCaller.Open, 0, ls_File) = cEnum.OpenCoResults.Opened Then
                     clsPMain.Init()

@@ -182,7 +182,7 @@ Partial Public Class frmMain
             ' verify key is not in use by another instance of the software - if it is give the user a message and end
 
             ' what if the user selects a file not associated with this software?
-            ls_File = Reports.CompanyData.ReadCompanyKey(lo.FileName)
+            ls_File = Reports.CompanyData.ReadCompanyName(lo.FileName)
             ' The ShowDialog result is not checked. A cancel leaves FileName empty, and that case
             ' goes only through this key test.
             If ls_File <> "" Then

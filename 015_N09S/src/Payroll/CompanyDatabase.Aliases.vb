@@ -210,14 +210,6 @@ Partial Class CompanyData
 #End Region
 
 #Region " A company file that is not open "
-    Public Shared Function ReadCompanyKey(ByVal fileSpec As String) As String
-        Return ReadCompanyName(fileSpec)
-    End Function
-
-    Public Shared Function FindFile(ByVal fileSpec As String) As String
-        Return ReadCompanyName(fileSpec)
-    End Function
-
     Public Shared Function CompanyNameFrmCompanyFile(ByVal fileSpec As String) As String
         Return ReadCompanyName(fileSpec)
     End Function
