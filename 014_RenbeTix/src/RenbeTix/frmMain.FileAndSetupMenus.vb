@@ -209,7 +209,7 @@ Partial Public Class frmMain
                 End If
                 ' take possession of the company file
                 ' get current machine name
-                ls_Msg = Reports.CompanyData.GetMachineName(lo.FileName)
+                ls_Msg = Reports.CompanyData.ReadGuid(lo.FileName)
                 ' Possession is taken only after both the lock check and the year check pass.
                 ' Moving this call above either check would stamp a file that is then refused.
                 Reports.CompanyData.TakePossession(ls_File, lo.FileName, 0, ls_Msg, Reports.AppState.Program.Connection)

@@ -214,10 +214,6 @@ Partial Class CompanyData
         Return ReadCompanyName(fileSpec)
     End Function
 
-    Public Shared Function GetMachineName(ByVal fileSpec As String) As String
-        Return ReadGuid(fileSpec)
-    End Function
-
     Public Shared Function GetFileGuid(ByVal fileSpec As String) As String
         Return ReadGuid(fileSpec)
     End Function
