@@ -395,7 +395,7 @@ Namespace RenbeTix
                 cDbCommon.Update_08_2_04_Cm(AppState.Program.Connection)
                 ' This step changes the program database, not the company database, using the
                 ' company id and its folder name.
-                cDbCommon.Update_08_2_04_Co(AppState.Program.Connection, ado_co.Id, CompanyData.GetCoNameFolder(ado_co.Database))
+                cDbCommon.Update_08_2_04_Co(AppState.Program.Connection, ado_co.Id, CompanyData.ReadRemoteGuid(ado_co.Database))
                 ado_co.SetCoSetting("Identification", "Version", "3.08.2.04")
             End If
             ' Version 3.2.2 of RenbeTix Payroll

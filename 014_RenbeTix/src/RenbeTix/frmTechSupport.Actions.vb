@@ -387,7 +387,7 @@ Partial Public Class frmTechSupport
         ' This update writes to the program database, not the company file. The company's Id and
         ' SQL Server path are passed so the program database can record them.
         Database.cDbCommon.Update_08_2_04_Cm(Reports.AppState.Program.Connection)
-        SqlServer = Reports.CompanyData.PathSqlServer(Reports.AppState.Company.Database)
+        SqlServer = Reports.CompanyData.ReadRemoteGuid(Reports.AppState.Company.Database)
         Database.cDbCommon.Update_08_2_04_Co(Reports.AppState.Program.Connection, Reports.AppState.Company.Id, SqlServer)
 
         MessageBox.Show("Update 3.08.2.04 Activated")
@@ -445,7 +445,7 @@ Partial Public Class frmTechSupport
         ' The common-database part runs before the company part. Both use the program connection,
         ' and the SQL Server path comes from the open company's database.
         Database.cDbCommon.Update_08_2_04_Cm(Reports.AppState.Program.Connection)
-        SqlServer = Reports.CompanyData.PathSqlServer(Reports.AppState.Company.Database)
+        SqlServer = Reports.CompanyData.ReadRemoteGuid(Reports.AppState.Company.Database)
         Database.cDbCommon.Update_08_2_04_Co(Reports.AppState.Program.Connection, Reports.AppState.Company.Id, SqlServer)
 
         Database.cDbCompany.Update_08_2_05(Reports.AppState.Company.Connection)

@@ -230,14 +230,6 @@ Partial Class CompanyData
         Return ReadGuid(fileSpec, checkLock)
     End Function
 
-    Public Shared Function PathSqlServer(ByVal fileSpec As String) As String
-        Return ReadRemoteGuid(fileSpec)
-    End Function
-
-    Public Shared Function GetCoNameFolder(ByVal fileSpec As String) As String
-        Return ReadRemoteGuid(fileSpec)
-    End Function
-
 #End Region
 
 End Class
