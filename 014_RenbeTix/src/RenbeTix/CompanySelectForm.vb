@@ -231,7 +231,7 @@ Public Class CompanySelectForm
             Dim sGuid As String = Reports.CompanyData.GetFileGuid(dlg.FileName)
             ' The file is registered in aCompany before opening it, so fillList below shows it
             ' even if opening fails.
-            Reports.CompanyData.SaveFileSetting(sFileSpec, dlg.FileName, 0, sGuid, Reports.AppState.Program.Connection)
+            Reports.CompanyData.SaveCompany(sFileSpec, dlg.FileName, 0, sGuid, Reports.AppState.Program.Connection)
             If clsCMain.OpenCompany(cEnum.OpenCoCaller.ccoSelAdd, 0, dlg.FileName) = _
                     cEnum.OpenCoResults.ccPgFound _
             Then

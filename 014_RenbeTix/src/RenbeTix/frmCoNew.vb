@@ -47,7 +47,7 @@ Public Class frmCoNew
             Case cEnum.NewCoStatus.DONE
                 ' Enter the new file in the company list under this copy's GUID, then open it.
                 ls_Key = Reports.CompanyData.ReadCompanyName(ls_File)
-                Reports.CompanyData.TakePossession(ls_Key, ls_File, 0, Reports.CompanyData.ReadGuid(ls_File), Reports.AppState.Program.Connection)
+                Reports.CompanyData.SaveCompany(ls_Key, ls_File, 0, Reports.CompanyData.ReadGuid(ls_File), Reports.AppState.Program.Connection)
                 If clsCMain.OpenCompany(cEnum.OpenCoCaller.Open, 0, ls_File) = cEnum.OpenCoResults.Opened Then
                     clsPMain.Init()
                     Reports.AppState.Company.SetSetting("Identification", "GUID", Reports.AppState.Program.GetSetting("Program", "GUID", ""))

@@ -212,7 +212,7 @@ Partial Public Class frmMain
                 ls_Msg = Reports.CompanyData.ReadGuid(lo.FileName)
                 ' Possession is taken only after both the lock check and the year check pass.
                 ' Moving this call above either check would stamp a file that is then refused.
-                Reports.CompanyData.TakePossession(ls_File, lo.FileName, 0, ls_Msg, Reports.AppState.Program.Connection)
+                Reports.CompanyData.SaveCompany(ls_File, lo.FileName, 0, ls_Msg, Reports.AppState.Program.Connection)
                 ' set the database and place the GUID and the date of possession into the file
                 ' get the company constants and tax formula's from the database and load them into program settings
 

@@ -191,14 +191,6 @@ Partial Class CompanyData
         Return AddState(abbreviation)
     End Function
 
-    Public Shared Sub TakePossession(ByVal companyName As String, ByVal fileSpec As String, ByVal listPosition As Integer, ByVal coGuid As String, ByVal cnn As OleDbConnection)
-        SaveCompany(companyName, fileSpec, listPosition, coGuid, cnn)
-    End Sub
-
-    Public Shared Sub SaveFileSetting(ByVal companyName As String, ByVal fileSpec As String, ByVal listPosition As Integer, ByVal coGuid As String, ByVal cnn As OleDbConnection)
-        SaveCompany(companyName, fileSpec, listPosition, coGuid, cnn)
-    End Sub
-
     Public Shared Sub AddCompanyToDBAlias(ByVal companyName As String, ByVal fileSpec As String, ByVal listPosition As Integer, ByVal coGuid As String, ByVal cnn As OleDbConnection)
         SaveCompany(companyName, fileSpec, listPosition, coGuid, cnn)
     End Sub
