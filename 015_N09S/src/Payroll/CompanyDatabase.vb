@@ -958,18 +958,10 @@ Friend Class CompanyData
 #End Region
 #End Region
 
-    ' The names ExportProfile and IncomeList give GetSetting and SaveSetting.
+    ' The name IncomeList gives GetSetting.
     Public Function ReadPreference(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
-
-    Public Function br(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Return GetSetting(section, key, defaultValue)
-    End Function
-
-    Public Sub aas(ByVal section As String, ByVal key As String, ByVal settingValue As String)
-        SaveSetting(section, key, settingValue)
-    End Sub
 
 End Class
 End Namespace

@@ -424,14 +424,14 @@ Friend Class ExportProfile
     ''' through here.
     ''' </summary>
     Public Function ReadExportSetting(ByVal sName As String, ByVal sDefault As String) As String
-        Dim sResult As String = AppSession.up.br(sRegistryKey, sName, sDefault)
+        Dim sResult As String = AppSession.up.GetSetting(sRegistryKey, sName, sDefault)
         Return (sResult)
     End Function
     ''' <summary>
     ''' Writes under the same key that ReadExportSetting reads.
     ''' </summary>
     Public Sub WriteExportSetting(ByVal sName As String, ByVal sValue As String)
-        AppSession.up.aas(sRegistryKey, sName, sValue)
+        AppSession.up.SaveSetting(sRegistryKey, sName, sValue)
     End Sub
 #End Region
 #Region "Internal Methods"
