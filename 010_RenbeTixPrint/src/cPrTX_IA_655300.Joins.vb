@@ -11,24 +11,6 @@ Partial Class cPrTX_IA_655300
         End Set
     End Property
 
-    Private Property Bin_X() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Private Property Bin_Y() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
-
     Private Property bl_BrStd() As Brush
         Get
             Return BodyBrush
@@ -44,15 +26,6 @@ Partial Class cPrTX_IA_655300
         End Get
         Set(ByVal value As Pen)
             BorderPen = value
-        End Set
-    End Property
-
-    Private Property bm_PrintFormData() As Boolean
-        Get
-            Return Permission
-        End Get
-        Set(ByVal value As Boolean)
-            Permission = value
         End Set
     End Property
 
@@ -72,31 +45,5 @@ Partial Class cPrTX_IA_655300
     Private Sub PrInit()
         Prepare()
     End Sub
-
-    Private Function PrintSetup(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub PrintVariables(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Property X() As Single
-        Get
-            Return LMargin
-        End Get
-        Set(ByVal value As Single)
-            LMargin = value
-        End Set
-    End Property
-
-    Private Property Y() As Single
-        Get
-            Return TMargin
-        End Get
-        Set(ByVal value As Single)
-            TMargin = value
-        End Set
-    End Property
 
 End Class
