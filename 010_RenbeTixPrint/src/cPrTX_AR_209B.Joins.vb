@@ -20,14 +20,6 @@ Partial Class cPrTX_AR_209B
         End Set
     End Property
 
-    Private Sub InitializeComponent()
-        Prepare()
-    End Sub
-
-    Private Sub LeftStr(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Property m_PingDateFormat() As String
         Get
             Return DateFormatDefault
@@ -54,10 +46,6 @@ Partial Class cPrTX_AR_209B
             BorderPen = value
         End Set
     End Property
-
-    Private Function RiteStr(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
 
     Private Property SpaceMode() As Font
         Get

@@ -19,7 +19,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
 
         mudt_PrArgs = au_PrArgs
 
-        InitializeComponent()
+        Prepare()
 
         ' The output type selects which of three layers get drawn: form art, barcode and header,
         ' and data. CoverSheet draws all three, Form leaves out the form art, and Data draws only
@@ -127,9 +127,9 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
             ' This returns before any drawing when the current page is not to be printed, so none
             ' of the three layers run.
             If Not DoPrintCurrent Then
-                sYPos = RiteStr("", "", "None")
+                sYPos = Header("", "", "None")
                 sXPos = XPos
-                LeftStr(sXPos, sYPos)
+                NoPermission(sXPos, sYPos)
                 pnNormal.Dispose()
                 pnStrk2.Dispose()
                 dsh1.Dispose()
@@ -1356,9 +1356,9 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
         With mudt_PrArgs.Graphics
 
             If Not DoPrintCurrent Then
-                sYPos = RiteStr("", "", "None")
+                sYPos = Header("", "", "None")
                 sXPos = XPos
-                LeftStr(sXPos, sYPos)
+                NoPermission(sXPos, sYPos)
                 pnNormal.Dispose()
                 Return
             End If
