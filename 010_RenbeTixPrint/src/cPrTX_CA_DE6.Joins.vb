@@ -2,30 +2,12 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_CA_DE6
 
-    Private Property fl_MarginBottom() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
-
     Private Property fl_MarginLeft() As Single
         Get
             Return LMargin
         End Get
         Set(ByVal value As Single)
             LMargin = value
-        End Set
-    End Property
-
-    Private Property fl_MarginRight() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
         End Set
     End Property
 

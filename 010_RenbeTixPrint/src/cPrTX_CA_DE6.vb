@@ -83,8 +83,8 @@ Public Class cPrTX_CA_DE6
         fl_MarginLeft -= 16
         fl_MarginTop -= 24
 
-        fl_MarginRight -= 16
-        fl_MarginBottom -= 24
+        LPos -= 16
+        TPos -= 24
 
         p_Thin = New Pen(Color.Black)
         p_Solid = New Pen(Color.Black)
@@ -100,7 +100,7 @@ Public Class cPrTX_CA_DE6
             ' report data is read.
             If Not pr_Authorized Then
                 fl_Y = Print_Unauthorized("", "", "None")
-                fl_X = fl_MarginRight
+                fl_X = LPos
                 Print_Unauthorized(fl_X, fl_Y)
                 p_Thin.Dispose()
                 p_Solid.Dispose()
@@ -251,32 +251,32 @@ Public Class cPrTX_CA_DE6
                 ' Address lines start at row 16. Each later line advances i only when it is
                 ' non-blank, so empty parts leave no gap. The company name is always printed.
                 i = 16
-                fl_X = fl_MarginRight + 100 - fl_CharWidth
-                fl_Y = fl_MarginBottom + l_Space * i - fl_RightMargin
+                fl_X = LPos + 100 - fl_CharWidth
+                fl_Y = TPos + l_Space * i - fl_RightMargin
                 s_Temp = pr_Args.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
                 .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                 s_Temp = pr_Args.RpXML.SelectSingleNode("//Company/DoingBusinessAs").InnerText.ToUpper
                 If s_Temp.Trim.Length > 0 Then
                     i += 1
-                    fl_X = fl_MarginRight + 100 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * i - fl_RightMargin
+                    fl_X = LPos + 100 - fl_CharWidth
+                    fl_Y = TPos + l_Space * i - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
                 End If
 
                 s_Temp = pr_Args.RpXML.SelectSingleNode("//Company/Street1").InnerText.ToUpper
                 If s_Temp.Trim.Length > 0 Then
                     i += 1
-                    fl_X = fl_MarginRight + 100 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * i - fl_RightMargin
+                    fl_X = LPos + 100 - fl_CharWidth
+                    fl_Y = TPos + l_Space * i - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
                 End If
 
                 s_Temp = pr_Args.RpXML.SelectSingleNode("//Company/Street2").InnerText.ToUpper
                 If s_Temp.Trim.Length > 0 Then
                     i += 1
-                    fl_X = fl_MarginRight + 100 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * i - fl_RightMargin
+                    fl_X = LPos + 100 - fl_CharWidth
+                    fl_Y = TPos + l_Space * i - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
                 End If
 
@@ -287,20 +287,20 @@ Public Class cPrTX_CA_DE6
                 s_Temp = s_Temp & " " & pr_Args.RpXML.SelectSingleNode("//Company/PostalCode").InnerText.ToUpper
                 If s_Temp.Trim.Length > 0 Then
                     i += 1
-                    fl_X = fl_MarginRight + 100 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * i - fl_RightMargin
+                    fl_X = LPos + 100 - fl_CharWidth
+                    fl_Y = TPos + l_Space * i - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
                 End If
 
-                fl_X = fl_MarginRight + 740 - fl_CharWidth
-                fl_Y = fl_MarginBottom + l_Space * 8 - fl_RightMargin
+                fl_X = LPos + 740 - fl_CharWidth
+                fl_Y = TPos + l_Space * 8 - fl_RightMargin
                 ' Takes characters 3 and 4 of the year, so a four-digit year prints its last two
                 ' digits. Text shorter than four characters throws.
                 s_Temp = pr_Args.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText.Substring(2, 2)
                 .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
-                fl_X = fl_MarginRight + 770 - fl_CharWidth
-                fl_Y = fl_MarginBottom + l_Space * 8 - fl_RightMargin
+                fl_X = LPos + 770 - fl_CharWidth
+                fl_Y = TPos + l_Space * 8 - fl_RightMargin
                 ' Types 1 and 2 move the quarter 8 units right.
                 If printPageSummary Then
                     fl_X += 8
@@ -308,8 +308,8 @@ Public Class cPrTX_CA_DE6
                 s_Temp = pr_Args.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
                 .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
-                fl_X = fl_MarginRight + 680 - fl_CharWidth
-                fl_Y = fl_MarginBottom + l_Space * 11 - fl_RightMargin
+                fl_X = LPos + 680 - fl_CharWidth
+                fl_Y = TPos + l_Space * 11 - fl_RightMargin
                 ' Hyphens in the account number become spaces, as with the SSN below.
                 s_Temp = pr_Args.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText.Replace("-", " ")
                 .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
@@ -323,13 +323,13 @@ Public Class cPrTX_CA_DE6
                 ' other than 1 to 3.
                 If printLastPage Or printPageSummary Then
                     s_Temp = CStr(pr_Args.Page)
-                    fl_X = fl_MarginRight + 170 - .MeasureString(s_Temp, f_fReportData).Width
-                    fl_Y = fl_MarginBottom + l_Space * 6 - fl_RightMargin
+                    fl_X = LPos + 170 - .MeasureString(s_Temp, f_fReportData).Width
+                    fl_Y = TPos + l_Space * 6 - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     s_Temp = pr_Args.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
-                    fl_X = fl_MarginRight + 210 - .MeasureString(s_Temp, f_fReportData).Width
-                    fl_Y = fl_MarginBottom + l_Space * 6 - fl_RightMargin
+                    fl_X = LPos + 210 - .MeasureString(s_Temp, f_fReportData).Width
+                    fl_Y = TPos + l_Space * 6 - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
                 Else
                     fl_X = fl_MarginLeft + 100 - fl_CharWidth
@@ -351,31 +351,31 @@ Public Class cPrTX_CA_DE6
                 End If
                 s_Temp = s_Temp.Trim
                 If s_Temp.Length > 0 Then
-                    fl_X = fl_MarginRight + 100 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 13 - fl_RightMargin
+                    fl_X = LPos + 100 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 13 - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
                 End If
 
                 ' The X mark is drawn whenever the option is "1". The label beside it is drawn
                 ' only with the form detail.
                 If pr_Args.RpXML.SelectSingleNode("//Options/VoluntaryDI").InnerText = "1" Then
-                    fl_X = fl_MarginRight + 120 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 22 - fl_RightMargin
+                    fl_X = LPos + 120 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 22 - fl_RightMargin
                     .DrawString("X", f_fReportData, br_Text, fl_X, fl_Y)
                     If pr_Args.IsDisplayed Or printDetail Then
-                        fl_X = fl_MarginRight + 150 - fl_CharWidth
-                        fl_Y = fl_MarginBottom + l_Space * 22 - fl_RightMargin
+                        fl_X = LPos + 150 - fl_CharWidth
+                        fl_Y = TPos + l_Space * 22 - fl_RightMargin
                         .DrawString("VOLUNTARY PLAN DI", f_fReportData, br_Text, fl_X, fl_Y)
                     End If
                 End If
 
                 If pr_Args.RpXML.SelectSingleNode("//Options/NoPayroll").InnerText = "1" Then
-                    fl_X = fl_MarginRight + 512 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 22 - fl_RightMargin
+                    fl_X = LPos + 512 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 22 - fl_RightMargin
                     .DrawString("X", f_fReportData, br_Text, fl_X, fl_Y)
                     If pr_Args.IsDisplayed Or printDetail Then
-                        fl_X = fl_MarginRight + 530 - fl_CharWidth
-                        fl_Y = fl_MarginBottom + l_Space * 22 - fl_RightMargin + 4
+                        fl_X = LPos + 530 - fl_CharWidth
+                        fl_Y = TPos + l_Space * 22 - fl_RightMargin + 4
                         f_Small = New Font("Courier New", 7, FontStyle.Regular)
                         .DrawString("No Payroll", f_Small, br_Text, fl_X, fl_Y)
                         f_Small.Dispose()
@@ -383,12 +383,12 @@ Public Class cPrTX_CA_DE6
                 End If
 
                 If pr_Args.RpXML.SelectSingleNode("//Options/Final").InnerText = "1" Then
-                    fl_X = fl_MarginRight + 612 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 22 - fl_RightMargin
+                    fl_X = LPos + 612 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 22 - fl_RightMargin
                     .DrawString("X", f_fReportData, br_Text, fl_X, fl_Y)
                     If pr_Args.IsDisplayed Or printDetail Then
-                        fl_X = fl_MarginRight + 640 - fl_CharWidth
-                        fl_Y = fl_MarginBottom + l_Space * 22 - fl_RightMargin + 4
+                        fl_X = LPos + 640 - fl_CharWidth
+                        fl_Y = TPos + l_Space * 22 - fl_RightMargin + 4
                         f_Small = New Font("Courier New", 7, FontStyle.Regular)
                         .DrawString("Final Return", f_Small, br_Text, fl_X, fl_Y)
                         f_Small.Dispose()
@@ -397,8 +397,8 @@ Public Class cPrTX_CA_DE6
                     ' FinalDate is drawn unless it equals 1/1/1753. CDate throws if FinalDate is
                     ' not a date.
                     If CDate(s_Temp) <> CDate("1/1/1753") Then
-                        fl_X = fl_MarginRight + 640 - fl_CharWidth
-                        fl_Y = fl_MarginBottom + l_Space * 22 - fl_RightMargin + 14
+                        fl_X = LPos + 640 - fl_CharWidth
+                        fl_Y = TPos + l_Space * 22 - fl_RightMargin + 14
                         f_Small = New Font("Courier New", 7, FontStyle.Regular)
                         .DrawString(s_Temp, f_Small, br_Text, fl_X, fl_Y)
                         f_Small.Dispose()
@@ -414,8 +414,8 @@ Public Class cPrTX_CA_DE6
                         s_Temp = Format(i, "#,##0")
                     End If
                     s_Temp = s_Temp.Replace(",", " ")
-                    fl_X = fl_MarginRight + 560 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 20 - fl_RightMargin
+                    fl_X = LPos + 560 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 20 - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     s_Temp = pr_Args.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText.ToUpper
@@ -424,8 +424,8 @@ Public Class cPrTX_CA_DE6
                         s_Temp = Format(i, "#,##0")
                     End If
                     s_Temp = s_Temp.Replace(",", " ")
-                    fl_X = fl_MarginRight + 640 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 20 - fl_RightMargin
+                    fl_X = LPos + 640 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 20 - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     s_Temp = pr_Args.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText.ToUpper
@@ -434,8 +434,8 @@ Public Class cPrTX_CA_DE6
                         s_Temp = Format(i, "#,##0")
                     End If
                     s_Temp = s_Temp.Replace(",", " ")
-                    fl_X = fl_MarginRight + 730 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 20 - fl_RightMargin
+                    fl_X = LPos + 730 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 20 - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
                 End If
 
@@ -448,13 +448,13 @@ Public Class cPrTX_CA_DE6
 
                     s_Temp = xsr_Node.SelectSingleNode("SSAN").InnerText
                     s_Temp = s_Temp.Replace("-", " ")
-                    fl_X = fl_MarginRight + 110 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 25 + l_Space * (x * 4) - fl_RightMargin
+                    fl_X = LPos + 110 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 25 + l_Space * (x * 4) - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     s_Temp = xsr_Node.SelectSingleNode("FirstName").InnerText.ToUpper
-                    fl_X = fl_MarginRight + 270 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 25 + l_Space * (x * 4) - fl_RightMargin
+                    fl_X = LPos + 270 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 25 + l_Space * (x * 4) - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     s_Temp = xsr_Node.SelectSingleNode("MiddleName").InnerText.ToUpper
@@ -462,8 +462,8 @@ Public Class cPrTX_CA_DE6
                     If s_Temp.Length > 0 Then
                         s_Temp = s_Temp.Substring(0, 1)
                     End If
-                    fl_X = fl_MarginRight + 460 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 25 + l_Space * (x * 4) - fl_RightMargin
+                    fl_X = LPos + 460 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 25 + l_Space * (x * 4) - fl_RightMargin
                     ' Types 1 and 2 move the initial 7 units left.
                     If printPageSummary Then
                         fl_X -= 7
@@ -471,8 +471,8 @@ Public Class cPrTX_CA_DE6
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     s_Temp = xsr_Node.SelectSingleNode("LastName").InnerText.ToUpper
-                    fl_X = fl_MarginRight + 480 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 25 + l_Space * (x * 4) - fl_RightMargin
+                    fl_X = LPos + 480 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 25 + l_Space * (x * 4) - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     ' Amounts keep two decimals, and both the comma and the point become spaces,
@@ -480,22 +480,22 @@ Public Class cPrTX_CA_DE6
                     s_Temp = Format(CDec(xsr_Node.SelectSingleNode("UIWages").InnerText), "#,##0.00")
                     s_Temp = s_Temp.Replace(",", " ")
                     s_Temp = s_Temp.Replace(".", " ")
-                    fl_X = fl_MarginRight + 130 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 27 + l_Space * (x * 4) - fl_RightMargin
+                    fl_X = LPos + 130 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 27 + l_Space * (x * 4) - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     s_Temp = Format(CDec(xsr_Node.SelectSingleNode("WHWages").InnerText), "#,##0.00")
                     s_Temp = s_Temp.Replace(",", " ")
                     s_Temp = s_Temp.Replace(".", " ")
-                    fl_X = fl_MarginRight + 370 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 27 + l_Space * (x * 4) - fl_RightMargin
+                    fl_X = LPos + 370 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 27 + l_Space * (x * 4) - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     s_Temp = Format(CDec(xsr_Node.SelectSingleNode("WHAmount").InnerText), "#,##0.00")
                     s_Temp = s_Temp.Replace(",", " ")
                     s_Temp = s_Temp.Replace(".", " ")
-                    fl_X = fl_MarginRight + 620 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 27 + l_Space * (x * 4) - fl_RightMargin
+                    fl_X = LPos + 620 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 27 + l_Space * (x * 4) - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     x += 1
@@ -506,22 +506,22 @@ Public Class cPrTX_CA_DE6
                 s_Temp = Format(CDec(ax_PageNode.SelectSingleNode("UIWages").InnerText), "#,##0.00")
                 s_Temp = s_Temp.Replace(",", " ")
                 s_Temp = s_Temp.Replace(".", " ")
-                fl_X = fl_MarginRight + 130 - fl_CharWidth
-                fl_Y = fl_MarginBottom + l_Space * 54 - fl_RightMargin
+                fl_X = LPos + 130 - fl_CharWidth
+                fl_Y = TPos + l_Space * 54 - fl_RightMargin
                 .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                 s_Temp = Format(CDec(ax_PageNode.SelectSingleNode("WHWages").InnerText), "#,##0.00")
                 s_Temp = s_Temp.Replace(",", " ")
                 s_Temp = s_Temp.Replace(".", " ")
-                fl_X = fl_MarginRight + 370 - fl_CharWidth
-                fl_Y = fl_MarginBottom + l_Space * 54 - fl_RightMargin
+                fl_X = LPos + 370 - fl_CharWidth
+                fl_Y = TPos + l_Space * 54 - fl_RightMargin
                 .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                 s_Temp = Format(CDec(ax_PageNode.SelectSingleNode("WHAmount").InnerText), "#,##0.00")
                 s_Temp = s_Temp.Replace(",", " ")
                 s_Temp = s_Temp.Replace(".", " ")
-                fl_X = fl_MarginRight + 620 - fl_CharWidth
-                fl_Y = fl_MarginBottom + l_Space * 54 - fl_RightMargin
+                fl_X = LPos + 620 - fl_CharWidth
+                fl_Y = TPos + l_Space * 54 - fl_RightMargin
                 .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                 ' Grand totals for the whole wage list print only on page 1. Each sits 10 to 30
@@ -530,35 +530,35 @@ Public Class cPrTX_CA_DE6
                     s_Temp = Format(CDec(pr_Args.RpXML.SelectSingleNode("//WageList/UIWages").InnerText), "#,##0.00")
                     s_Temp = s_Temp.Replace(",", " ")
                     s_Temp = s_Temp.Replace(".", " ")
-                    fl_X = fl_MarginRight + 120 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 57 - fl_RightMargin
+                    fl_X = LPos + 120 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 57 - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     s_Temp = Format(CDec(pr_Args.RpXML.SelectSingleNode("//WageList/WHWages").InnerText), "#,##0.00")
                     s_Temp = s_Temp.Replace(",", " ")
                     s_Temp = s_Temp.Replace(".", " ")
-                    fl_X = fl_MarginRight + 350 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 57 - fl_RightMargin
+                    fl_X = LPos + 350 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 57 - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                     s_Temp = Format(CDec(pr_Args.RpXML.SelectSingleNode("//WageList/WHAmount").InnerText), "#,##0.00")
                     s_Temp = s_Temp.Replace(",", " ")
                     s_Temp = s_Temp.Replace(".", " ")
-                    fl_X = fl_MarginRight + 590 - fl_CharWidth
-                    fl_Y = fl_MarginBottom + l_Space * 57 - fl_RightMargin
+                    fl_X = LPos + 590 - fl_CharWidth
+                    fl_Y = TPos + l_Space * 57 - fl_RightMargin
                     .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
                 End If
 
                 ' Title and phone use the same X as the signature lines drawn with the form detail
                 ' (335 and 515) and sit 15 units above them.
                 s_Temp = pr_Args.RpXML.SelectSingleNode("//Preparer/Title").InnerText
-                fl_X = fl_MarginRight + 335
-                fl_Y = fl_MarginBottom + l_Space * 60 - 15
+                fl_X = LPos + 335
+                fl_Y = TPos + l_Space * 60 - 15
                 .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
                 s_Temp = pr_Args.RpXML.SelectSingleNode("//Preparer/Telephone").InnerText
-                fl_X = fl_MarginRight + 515
-                fl_Y = fl_MarginBottom + l_Space * 60 - 15
+                fl_X = LPos + 515
+                fl_Y = TPos + l_Space * 60 - 15
                 .DrawString(s_Temp, f_fReportData, br_Text, fl_X, fl_Y)
 
             End If
