@@ -20,30 +20,12 @@ Partial Class cPrTX_CO_UITR1
         End Set
     End Property
 
-    Private Property CheckBase() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
-
     Private Property CheckLeft() As Single
         Get
             Return LPos
         End Get
         Set(ByVal value As Single)
             LPos = value
-        End Set
-    End Property
-
-    Private Property IsCheck() As Boolean
-        Get
-            Return Permission
-        End Get
-        Set(ByVal value As Boolean)
-            Permission = value
         End Set
     End Property
 
@@ -64,14 +46,6 @@ Partial Class cPrTX_CO_UITR1
             TMargin = value
         End Set
     End Property
-
-    Private Function PrintCheck(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub PrintVoid(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
 
     Private Function ReduceSize(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
         Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)

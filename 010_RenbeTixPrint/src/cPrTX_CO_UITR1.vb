@@ -82,7 +82,7 @@ Public Class cPrTX_CO_UITR1
 		Me.PageLeft -= 15
 		Me.PageTop -= 29
 		Me.CheckLeft -= 15
-		Me.CheckBase -= 29
+		Me.TPos -= 29
 
 		'Set up the body fonts
 		fnt9 = New Font(Me.PrArgs.FontFamily_OCRA, 10.0!, FontStyle.Regular)
@@ -93,12 +93,12 @@ Public Class cPrTX_CO_UITR1
 		'Get the graphics object
 		Dim g As Graphics = Me.PrArgs.Graphics
 
-		' When IsCheck is False, the form is not drawn. PrintCheck is called with empty values and
-		' "None", PrintVoid is drawn at the returned Y, and the method returns.
-		If Not Me.IsCheck Then
-			sngY = Me.PrintCheck("", "", "None")
+		' When Permission is False, the form is not drawn. Header is called with empty values and
+		' "None", NoPermission is drawn at the returned Y, and the method returns.
+		If Not Me.Permission Then
+			sngY = Me.Header("", "", "None")
 			sngX = Me.CheckLeft
-			Call Me.PrintVoid(sngX, sngY)
+			Call Me.NoPermission(sngX, sngY)
 
 			fnt9.Dispose()
 			fnt10.Dispose()
@@ -327,43 +327,43 @@ Public Class cPrTX_CO_UITR1
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
 			' Header figures are right-aligned by subtracting the measured width from the field's
 			' right edge.
-			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 245 - g.MeasureString(strng, fnt9).Width, Me.CheckBase + 198)
+			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 245 - g.MeasureString(strng, fnt9).Width, Me.TPos + 198)
 
 			' Quarter 3 prints as "3/" followed by the last two digits of Year. Year must have at
 			' least four characters or Substring throws.
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText & "/" & _
 			   Me.PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText.Substring(2, 2)
-			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 395 - g.MeasureString(strng, fnt9).Width, Me.CheckBase + 198)
+			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 395 - g.MeasureString(strng, fnt9).Width, Me.TPos + 198)
 
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText
 			' CDate parses with the current culture before the date is reformatted to MM/dd/yy. An
 			' unparsable DateDue throws.
 			strng = Format(CDate(strng), Me._DateFormat)
-			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 685 - g.MeasureString(strng, fnt9).Width, Me.CheckBase + 198)
+			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 685 - g.MeasureString(strng, fnt9).Width, Me.TPos + 198)
 
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 685 - g.MeasureString(strng, fnt9).Width, Me.CheckBase + 266)
+			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 685 - g.MeasureString(strng, fnt9).Width, Me.TPos + 266)
 
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_Wagebase").InnerText
 			' The wage base and rate use the smaller OCR-A font to fit inside the item 10 and item
 			' 12 blanks.
-			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 237 - g.MeasureString(strng, fnt10).Width, Me.CheckBase + 673)
+			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 237 - g.MeasureString(strng, fnt10).Width, Me.TPos + 673)
 
 			' UI_Rate is read as a percent and printed as a fraction, so "2.5" prints as 0.025.
 			' CStr uses the current culture's decimal separator.
 			strng = CStr(CDbl(Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText) * 0.01R)
-			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 292 - g.MeasureString(strng, fnt10).Width, Me.CheckBase + 739)
+			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 292 - g.MeasureString(strng, fnt10).Width, Me.TPos + 739)
 
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
 			' Name and address lines are cut down to fit 310 wide. Each address line sits one font
 			' height below the previous one, starting under the name at y 271.
 			strng = Me.ReduceSize(strng, 310.0!, fnt9)
-			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 136, Me.CheckBase + 271)
+			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 136, Me.TPos + 271)
 
 			Dim adrCompany As New cPrAddress(Me.PrArgs.RpXML.SelectSingleNode("//Company"))
 			For iCntr = 0 To adrCompany.Lines.GetUpperBound(0)
 				strng = Me.ReduceSize(adrCompany.Lines(iCntr).ToUpper, 310.0!, fnt9)
-				g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 136, Me.CheckBase + 271 + (fnt9.Height * (iCntr + 1)))
+				g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 136, Me.TPos + 271 + (fnt9.Height * (iCntr + 1)))
 			Next
 		End If
 
@@ -376,25 +376,25 @@ Public Class cPrTX_CO_UITR1
 			If strng = "Form" Then
 				' The mark is an X made of two diagonals across an 8 by 8 square inside the
 				' 11-point box.
-				g.DrawLine(Me.BlackPen, Me.CheckLeft + 274, Me.CheckBase + 465, Me.CheckLeft + 274 + 8, Me.CheckBase + 465 + 8)
-				g.DrawLine(Me.BlackPen, Me.CheckLeft + 274, Me.CheckBase + 465 + 8, Me.CheckLeft + 274 + 8, Me.CheckBase + 465)
+				g.DrawLine(Me.BlackPen, Me.CheckLeft + 274, Me.TPos + 465, Me.CheckLeft + 274 + 8, Me.TPos + 465 + 8)
+				g.DrawLine(Me.BlackPen, Me.CheckLeft + 274, Me.TPos + 465 + 8, Me.CheckLeft + 274 + 8, Me.TPos + 465)
 			ElseIf strng = "MagMedia" Then
-				g.DrawLine(Me.BlackPen, Me.CheckLeft + 372, Me.CheckBase + 465, Me.CheckLeft + 372 + 8, Me.CheckBase + 465 + 8)
-				g.DrawLine(Me.BlackPen, Me.CheckLeft + 372, Me.CheckBase + 465 + 8, Me.CheckLeft + 372 + 8, Me.CheckBase + 465)
+				g.DrawLine(Me.BlackPen, Me.CheckLeft + 372, Me.TPos + 465, Me.CheckLeft + 372 + 8, Me.TPos + 465 + 8)
+				g.DrawLine(Me.BlackPen, Me.CheckLeft + 372, Me.TPos + 465 + 8, Me.CheckLeft + 372 + 8, Me.TPos + 465)
 			ElseIf strng = "Internet" Then
-				g.DrawLine(Me.BlackPen, Me.CheckLeft + 566, Me.CheckBase + 465, Me.CheckLeft + 566 + 8, Me.CheckBase + 465 + 8)
-				g.DrawLine(Me.BlackPen, Me.CheckLeft + 566, Me.CheckBase + 465 + 8, Me.CheckLeft + 566 + 8, Me.CheckBase + 465)
+				g.DrawLine(Me.BlackPen, Me.CheckLeft + 566, Me.TPos + 465, Me.CheckLeft + 566 + 8, Me.TPos + 465 + 8)
+				g.DrawLine(Me.BlackPen, Me.CheckLeft + 566, Me.TPos + 465 + 8, Me.CheckLeft + 566 + 8, Me.TPos + 465)
 			End If
 
 			'Month 1
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 475 - g.MeasureString(strng, fnt9).Width, Me.CheckBase + 533)
+			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 475 - g.MeasureString(strng, fnt9).Width, Me.TPos + 533)
 			'Month 2
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 588 - g.MeasureString(strng, fnt9).Width, Me.CheckBase + 533)
+			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 588 - g.MeasureString(strng, fnt9).Width, Me.TPos + 533)
 			'Month 3
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 701 - g.MeasureString(strng, fnt9).Width, Me.CheckBase + 533)
+			g.DrawString(strng, fnt9, Me.BlackBrush, Me.CheckLeft + 701 - g.MeasureString(strng, fnt9).Width, Me.TPos + 533)
 
 			'9. Subject (Total) Wages
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText
@@ -408,8 +408,8 @@ Public Class cPrTX_CO_UITR1
 
 			' Dollars are right-aligned to x 718 and pennies to x 750, so both columns line up on
 			' their right edges whatever the digit count.
-			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.CheckBase + 631)
-			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.CheckBase + 631)
+			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.TPos + 631)
+			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.TPos + 631)
 
 			'10. subject Wages (excess)
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText
@@ -417,8 +417,8 @@ Public Class cPrTX_CO_UITR1
 			sDollars = strng.Substring(0, strng.Length - 2)
 			sPennies = strng.Substring(strng.Length - 2, 2)
 
-			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.CheckBase + 665)
-			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.CheckBase + 665)
+			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.TPos + 665)
+			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.TPos + 665)
 
 			'11. Taxable Wages
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
@@ -426,8 +426,8 @@ Public Class cPrTX_CO_UITR1
 			sDollars = strng.Substring(0, strng.Length - 2)
 			sPennies = strng.Substring(strng.Length - 2, 2)
 
-			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.CheckBase + 699)
-			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.CheckBase + 699)
+			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.TPos + 699)
+			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.TPos + 699)
 
 			'12. Amount Due
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
@@ -435,8 +435,8 @@ Public Class cPrTX_CO_UITR1
 			sDollars = strng.Substring(0, strng.Length - 2)
 			sPennies = strng.Substring(strng.Length - 2, 2)
 
-			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.CheckBase + 733)
-			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.CheckBase + 733)
+			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.TPos + 733)
+			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.TPos + 733)
 
 			'13. Interest
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText
@@ -444,8 +444,8 @@ Public Class cPrTX_CO_UITR1
 			sDollars = strng.Substring(0, strng.Length - 2)
 			sPennies = strng.Substring(strng.Length - 2, 2)
 
-			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.CheckBase + 766)
-			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.CheckBase + 766)
+			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.TPos + 766)
+			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.TPos + 766)
 
 			'14. Penalty
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_Penalty").InnerText
@@ -453,8 +453,8 @@ Public Class cPrTX_CO_UITR1
 			sDollars = strng.Substring(0, strng.Length - 2)
 			sPennies = strng.Substring(strng.Length - 2, 2)
 
-			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.CheckBase + 801)
-			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.CheckBase + 801)
+			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.TPos + 801)
+			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.TPos + 801)
 
 			'15. Debit or credit
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//UIData/UI_Credit").InnerText
@@ -465,8 +465,8 @@ Public Class cPrTX_CO_UITR1
 				sDollars = strng.Substring(0, strng.Length - 2)
 				sPennies = strng.Substring(strng.Length - 2, 2)
 
-				g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.CheckBase + 834)
-				g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.CheckBase + 834)
+				g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.TPos + 834)
+				g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.TPos + 834)
 			End If
 
 			'16. TOTAL Amount Due
@@ -475,11 +475,11 @@ Public Class cPrTX_CO_UITR1
 			sDollars = strng.Substring(0, strng.Length - 2)
 			sPennies = strng.Substring(strng.Length - 2, 2)
 
-			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.CheckBase + 867)
-			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.CheckBase + 867)
+			g.DrawString(sDollars, fnt9, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(sDollars, fnt9).Width, Me.TPos + 867)
+			g.DrawString(sPennies, fnt9, Me.BlackBrush, Me.CheckLeft + 750 - g.MeasureString(sPennies, fnt9).Width, Me.TPos + 867)
 
 			' The signatory name and phone use the form's PageLeft/PageTop offsets rather than the
-			' CheckLeft/CheckBase offsets used by the other figures. They are drawn only in the
+			' CheckLeft/TPos offsets used by the other figures. They are drawn only in the
 			' _ShowCheck layer.
 			Call Me.SwapFont(fnt8, New Font("Arial", 10.0!, FontStyle.Regular))
 			'20. Name of Preparer
@@ -512,7 +512,7 @@ Public Class cPrTX_CO_UITR1
 		Me.PageLeft -= 16
 		Me.PageTop -= 26
 		Me.CheckLeft -= 26
-		Me.CheckBase -= 26
+		Me.TPos -= 26
 
 		'Fonts
 		Dim fnt10 As Font = New Font(Me.PrArgs.FontFamily_OCRA, 10.0!, FontStyle.Regular)
@@ -520,11 +520,11 @@ Public Class cPrTX_CO_UITR1
 		'Get the graphics object
 		Dim g As Graphics = Me.PrArgs.Graphics
 
-		' Same early exit as on the primary page: no form content is drawn when IsCheck is False.
-		If Not Me.IsCheck Then
-			sngY = Me.PrintCheck("", "", "None")
+		' Same early exit as on the primary page: no form content is drawn when Permission is False.
+		If Not Me.Permission Then
+			sngY = Me.Header("", "", "None")
 			sngX = Me.CheckLeft
-			Call Me.PrintVoid(sngX, sngY)
+			Call Me.NoPermission(sngX, sngY)
 
 			fnt10.Dispose()
 			Return
@@ -602,28 +602,28 @@ Public Class cPrTX_CO_UITR1
 
 			'#### HEADER DATA ####
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 250 - g.MeasureString(strng, fnt10).Width, Me.CheckBase + 191)
+			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 250 - g.MeasureString(strng, fnt10).Width, Me.TPos + 191)
 
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText & "/" & _
 			   Me.PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText.Substring(2, 2)
-			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 395 - g.MeasureString(strng, fnt10).Width, Me.CheckBase + 191)
+			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 395 - g.MeasureString(strng, fnt10).Width, Me.TPos + 191)
 
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText
 			strng = Format(CDate(strng), Me._DateFormat)
-			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(strng, fnt10).Width, Me.CheckBase + 195)
+			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 718 - g.MeasureString(strng, fnt10).Width, Me.TPos + 195)
 
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 716 - g.MeasureString(strng, fnt10).Width, Me.CheckBase + 263)
+			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 716 - g.MeasureString(strng, fnt10).Width, Me.TPos + 263)
 
 			'#### COMPANY ####
 			strng = Me.PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
 			strng = Me.ReduceSize(strng, 310.0!, fnt10)
-			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 136, Me.CheckBase + 271)
+			g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 136, Me.TPos + 271)
 
 			Dim adrCompany As New cPrAddress(Me.PrArgs.RpXML.SelectSingleNode("//Company"))
 			For iCntr = 0 To adrCompany.Lines.GetUpperBound(0)
 				strng = Me.ReduceSize(adrCompany.Lines(iCntr).ToUpper, 310.0!, fnt10)
-				g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 136, Me.CheckBase + 271 + (fnt10.Height * (iCntr + 1)))
+				g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 136, Me.TPos + 271 + (fnt10.Height * (iCntr + 1)))
 			Next
 		End If
 
@@ -659,13 +659,13 @@ Public Class cPrTX_CO_UITR1
 					strng = strng.Replace("-", " ")
 				End If
 
-				g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 45, Me.CheckBase + sngY)
+				g.DrawString(strng, fnt10, Me.BlackBrush, Me.CheckLeft + 45, Me.TPos + sngY)
 
 				' Centers the name in a 385-wide column that starts at x 192. A name 185 wide
 				' gives (385 - 185) / 2 = 100, so it is drawn at x 292. A name wider than 385
 				' gives a negative offset and starts left of the column.
 				sngX = (385 - g.MeasureString(sName, fnt10).Width) / 2
-				g.DrawString(sName, fnt10, Me.BlackBrush, Me.CheckLeft + (192 + sngX), Me.CheckBase + sngY)
+				g.DrawString(sName, fnt10, Me.BlackBrush, Me.CheckLeft + (192 + sngX), Me.TPos + sngY)
 
 				strng = nodeWage.SelectSingleNode("UIWages").InnerText
 				' Same decimal-point removal and dollar/penny split as on the primary page, so
@@ -673,8 +673,8 @@ Public Class cPrTX_CO_UITR1
 				strng = strng.Remove(strng.Length - 3, 1)
 				sDollars = strng.Substring(0, strng.Length - 2)
 				sPennies = strng.Substring(strng.Length - 2, 2)
-				g.DrawString(sDollars, fnt10, Me.BlackBrush, Me.CheckLeft + 719 - g.MeasureString(sDollars, fnt10).Width, Me.CheckBase + sngY)
-				g.DrawString(sPennies, fnt10, Me.BlackBrush, Me.CheckLeft + 755 - g.MeasureString(sPennies, fnt10).Width, Me.CheckBase + sngY)
+				g.DrawString(sDollars, fnt10, Me.BlackBrush, Me.CheckLeft + 719 - g.MeasureString(sDollars, fnt10).Width, Me.TPos + sngY)
+				g.DrawString(sPennies, fnt10, Me.BlackBrush, Me.CheckLeft + 755 - g.MeasureString(sPennies, fnt10).Width, Me.TPos + sngY)
 
 				sngY += 33.5!
 			Next
@@ -683,8 +683,8 @@ Public Class cPrTX_CO_UITR1
 			strng = strng.Remove(strng.Length - 3, 1)
 			sDollars = strng.Substring(0, strng.Length - 2)
 			sPennies = strng.Substring(strng.Length - 2, 2)
-			g.DrawString(sDollars, fnt10, Me.BlackBrush, Me.CheckLeft + 262 - g.MeasureString(sDollars, fnt10).Width, Me.CheckBase + 956)
-			g.DrawString(sPennies, fnt10, Me.BlackBrush, Me.CheckLeft + 298 - g.MeasureString(sPennies, fnt10).Width, Me.CheckBase + 956)
+			g.DrawString(sDollars, fnt10, Me.BlackBrush, Me.CheckLeft + 262 - g.MeasureString(sDollars, fnt10).Width, Me.TPos + 956)
+			g.DrawString(sPennies, fnt10, Me.BlackBrush, Me.CheckLeft + 298 - g.MeasureString(sPennies, fnt10).Width, Me.TPos + 956)
 
 			' The right-hand total is this page's own UIWages, looked up again by page number. The
 			' left-hand total at x 262 is the report-wide UI_SubjectWages.
@@ -692,8 +692,8 @@ Public Class cPrTX_CO_UITR1
 			strng = strng.Remove(strng.Length - 3, 1)
 			sDollars = strng.Substring(0, strng.Length - 2)
 			sPennies = strng.Substring(strng.Length - 2, 2)
-			g.DrawString(sDollars, fnt10, Me.BlackBrush, Me.CheckLeft + 719 - g.MeasureString(sDollars, fnt10).Width, Me.CheckBase + 956)
-			g.DrawString(sPennies, fnt10, Me.BlackBrush, Me.CheckLeft + 755 - g.MeasureString(sPennies, fnt10).Width, Me.CheckBase + 956)
+			g.DrawString(sDollars, fnt10, Me.BlackBrush, Me.CheckLeft + 719 - g.MeasureString(sDollars, fnt10).Width, Me.TPos + 956)
+			g.DrawString(sPennies, fnt10, Me.BlackBrush, Me.CheckLeft + 755 - g.MeasureString(sPennies, fnt10).Width, Me.TPos + 956)
 		End If
 
 		fnt10.Dispose()
