@@ -38,23 +38,6 @@ Partial Class cPrTX_CT_UC2
         End Set
     End Property
 
-    Private Function DrawPreprint(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub DrawText(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Property HeaderPreprint() As Boolean
-        Get
-            Return Permission
-        End Get
-        Set(ByVal value As Boolean)
-            Permission = value
-        End Set
-    End Property
-
     Private Sub InitPage()
         Prepare()
     End Sub

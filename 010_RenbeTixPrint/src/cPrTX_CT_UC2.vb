@@ -89,13 +89,13 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
 
         Dim g As Graphics = PrArgs.Graphics
 
-        ' Without HeaderPreprint the page is drawn by DrawPreprint and DrawText alone.
-        ' DrawPreprint's return value becomes the y where DrawText starts, and the header,
+        ' Without Permission the page is drawn by Header and NoPermission alone.
+        ' Header's return value becomes the y where NoPermission starts, and the header,
         ' body and footer blocks below are skipped entirely.
-        If Me.HeaderPreprint = False Then
-            sf2 = DrawPreprint("", "", "None")
+        If Me.Permission = False Then
+            sf2 = Header("", "", "None")
             sf = XStart
-            DrawText(sf, sf2)
+            NoPermission(sf, sf2)
             RegularPen.Dispose()
             gray.Dispose()
             Exit Sub
@@ -862,10 +862,10 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
 
         Dim g As Graphics = PrArgs.Graphics
 
-        If Me.HeaderPreprint = False Then
-            sf2 = DrawPreprint("", "", "None")
+        If Me.Permission = False Then
+            sf2 = Header("", "", "None")
             sf = XStart
-            DrawText(sf, sf2)
+            NoPermission(sf, sf2)
             RegularPen.Dispose()
             gray.Dispose()
             Exit Sub
@@ -1265,10 +1265,10 @@ Public Class cPrTX_CT_UC2 : Inherits cPrBase
 
         Dim g As Graphics = PrArgs.Graphics
 
-        If Me.HeaderPreprint = False Then
-            sf2 = DrawPreprint("", "", "None")
+        If Me.Permission = False Then
+            sf2 = Header("", "", "None")
             sf = XStart
-            DrawText(sf, sf2)
+            NoPermission(sf, sf2)
             RegularPen.Dispose()
             gray.Dispose()
             Exit Sub
