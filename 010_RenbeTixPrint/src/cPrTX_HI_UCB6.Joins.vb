@@ -2,10 +2,6 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_HI_UCB6
 
-    Private Function GetPrintSetting(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Property pb_Print() As Boolean
         Get
             Return Permission

@@ -111,7 +111,7 @@ Public Class cPrTX_HI_UCB6
 		'
 		If Not pb_Print Then
 
-			lf_yPos = GetPrintSetting("", "", "None")
+			lf_yPos = Header("", "", "None")
 			lf_xPos = pr_xAdjust
 			PrintNotAvailable(lf_xPos, lf_yPos)
 
@@ -1016,7 +1016,7 @@ Public Class cPrTX_HI_UCB6
 		'
 		If Not pb_Print Then
 
-			lf_yPos = GetPrintSetting("", "", "None")
+			lf_yPos = Header("", "", "None")
 			lf_xPos = pr_xAdjust
 			PrintNotAvailable(lf_xPos, lf_yPos)
 
