@@ -38,15 +38,6 @@ Partial Class cPrTX_IL_UI340
         End Set
     End Property
 
-    Private Property dbPrnBtmEnd() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
-
     Private Property dbPrnLeft() As Single
         Get
             Return LMargin
@@ -62,15 +53,6 @@ Partial Class cPrTX_IL_UI340
         End Get
         Set(ByVal value As Boolean)
             Permission = value
-        End Set
-    End Property
-
-    Private Property dbPrnRghtEnd() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
         End Set
     End Property
 
@@ -106,10 +88,6 @@ Partial Class cPrTX_IL_UI340
 
     Private Sub InitBaseLocals()
         Prepare()
-    End Sub
-
-    Private Sub RowRestore(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
     End Sub
 
     Private Property tpPrArgs() As PrArgsType

@@ -83,8 +83,8 @@ Public Class cPrTX_IL_UI340
         Me.dbPrnLeft = Me.dbPrnLeft - 25.0F
         Me.dbPrnTop = Me.dbPrnTop - 45.0F
 
-        Me.dbPrnRghtEnd = Me.dbPrnRghtEnd - 25.0F
-        Me.dbPrnBtmEnd = Me.dbPrnBtmEnd - 45.0F
+        Me.LPos = Me.LPos - 25.0F
+        Me.TPos = Me.TPos - 45.0F
 
         Dim gr As Graphics = tpPrArgs.Graphics
         Dim dbNodeValue As String
@@ -115,12 +115,12 @@ Public Class cPrTX_IL_UI340
         ' This is the only non-black brush, used for the magnetic-media notice.
         Dim dbBrushHighlight As Brush = New SolidBrush(Color.FromArgb(255, 255, 0, 255))    ' Magenta
 
-        ' Nothing is drawn when dbPrnReady is False. The method calls RowRestore and exits before
+        ' Nothing is drawn when dbPrnReady is False. The method calls NoPermission and exits before
         ' any form or data output.
         If Not Me.dbPrnReady Then
             dbPrnY = Me.DrawTextBoxString("", "", "None")
-            dbPrnX = Me.dbPrnRghtEnd
-            Me.RowRestore(dbPrnX, dbPrnY)
+            dbPrnX = Me.LPos
+            Me.NoPermission(dbPrnX, dbPrnY)
             dbFontRptPosition.Dispose()
             dbPenBlueSolid.Dispose()
             dbPenBlueThick.Dispose()
@@ -771,17 +771,17 @@ Public Class cPrTX_IL_UI340
             ' The total page count fills the blank in "Page No. 1 of ___ Pages". Page 1's own
             ' number is already part of the printed text.
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
-            dbPrnX = Me.dbPrnRghtEnd + 980
-            dbPrnY = Me.dbPrnBtmEnd + 55
+            dbPrnX = Me.LPos + 980
+            dbPrnY = Me.TPos + 55
             gr.DrawString(dbNodeValue, dbFontRptPosition, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Company Name 
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-            ' Data fields are placed from dbPrnRghtEnd and dbPrnBtmEnd. These were shifted on
+            ' Data fields are placed from LPos and TPos. These were shifted on
             ' entry by the same 25 and 45 as the form's left and top, which keeps the data aligned
             ' with the form.
-            dbPrnX = Me.dbPrnRghtEnd + 235.0F
-            dbPrnY = Me.dbPrnBtmEnd + 120.0F
+            dbPrnX = Me.LPos + 235.0F
+            dbPrnY = Me.TPos + 120.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Company address lines
@@ -792,15 +792,15 @@ Public Class cPrTX_IL_UI340
             ' name. With a line height of 10, the first address line is at BtmEnd + 135.
             For i = 0 To dbCmpAddress.Lines2.GetUpperBound(0)
                 dbNodeValue = Me.DrawTextBoxString(dbCmpAddress.Lines2(i).ToUpper, 280, Me.dbFontBold)
-                dbPrnX = Me.dbPrnRghtEnd + 235.0F
-                dbPrnY = Me.dbPrnBtmEnd + 120.0F + ((Me.dbPrintedLineHeight + 5) * (i + 1))
+                dbPrnX = Me.LPos + 235.0F
+                dbPrnY = Me.TPos + 120.0F + ((Me.dbPrintedLineHeight + 5) * (i + 1))
                 gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
             Next i
 
             ' State Account UI Number
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-            dbPrnX = Me.dbPrnRghtEnd + 155.0F
-            dbPrnY = Me.dbPrnBtmEnd + 192.8F
+            dbPrnX = Me.LPos + 155.0F
+            dbPrnY = Me.TPos + 192.8F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' State Account Year
@@ -808,40 +808,40 @@ Public Class cPrTX_IL_UI340
             ' Year must have at least four characters because Substring(2, 2) keeps the last two
             ' of a four-digit year. "2008" with quarter "3" prints "08 / 3".
             dbNodeValue &= " / " & tpPrArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
-            dbPrnX = Me.dbPrnRghtEnd + 280.0F
-            dbPrnY = Me.dbPrnBtmEnd + 192.8F
+            dbPrnX = Me.LPos + 280.0F
+            dbPrnY = Me.TPos + 192.8F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' State Account Quarter Ended
             dbNodeValue = Format(CDate(tpPrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), gs_DATEFORMAT99)
             ' CDate parses DateEnd with the current culture and throws on an empty or unparseable
             ' value. The result is then printed in gs_DATEFORMAT99.
-            dbPrnX = Me.dbPrnRghtEnd + 344.0F
-            dbPrnY = Me.dbPrnBtmEnd + 192.8F
+            dbPrnX = Me.LPos + 344.0F
+            dbPrnY = Me.TPos + 192.8F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark FEIN NUMBER
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-            dbPrnX = Me.dbPrnRghtEnd + 430.0F
+            dbPrnX = Me.LPos + 430.0F
             dbPrnY = Me.dbPrnTop + 235.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             'Month 1 employee count
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-            dbPrnX = Me.dbPrnRghtEnd + 195.625F
-            dbPrnY = Me.dbPrnBtmEnd + 335.0F
+            dbPrnX = Me.LPos + 195.625F
+            dbPrnY = Me.TPos + 335.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             'Month 2 employee count
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-            dbPrnX = Me.dbPrnRghtEnd + 308.125F
-            dbPrnY = Me.dbPrnBtmEnd + 335.0F
+            dbPrnX = Me.LPos + 308.125F
+            dbPrnY = Me.TPos + 335.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             'Month 3 employee count
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-            dbPrnX = Me.dbPrnRghtEnd + 413.125F
-            dbPrnY = Me.dbPrnBtmEnd + 335.0F
+            dbPrnX = Me.LPos + 413.125F
+            dbPrnY = Me.TPos + 335.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark TOTAL WAGES PAID - TOTAL
@@ -851,68 +851,68 @@ Public Class cPrTX_IL_UI340
             ' rest of the page from being drawn.
             dbPrnTotalWages = CDec(dbNodeValue)
             dbTotalWagesLen = gr.MeasureString(dbNodeValue, Me.dbFontBold).Width
-            dbPrnX = Me.dbPrnRghtEnd + 590.0F - dbTotalWagesLen
-            dbPrnY = Me.dbPrnBtmEnd + 365.0F
+            dbPrnX = Me.LPos + 590.0F - dbTotalWagesLen
+            dbPrnY = Me.TPos + 365.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark Less WAGES in excess 
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText
             dbTotalWagesLen = gr.MeasureString(dbNodeValue, Me.dbFontBold).Width
-            dbPrnX = Me.dbPrnRghtEnd + 590.0F - dbTotalWagesLen
-            dbPrnY = Me.dbPrnBtmEnd + 389.0F
+            dbPrnX = Me.LPos + 590.0F - dbTotalWagesLen
+            dbPrnY = Me.TPos + 389.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark TAXABLE WAGES
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
             dbTotalWagesLen = gr.MeasureString(dbNodeValue, Me.dbFontBold).Width
-            dbPrnX = Me.dbPrnRghtEnd + 590.0F - dbTotalWagesLen
-            dbPrnY = Me.dbPrnBtmEnd + 413.0F
+            dbPrnX = Me.LPos + 590.0F - dbTotalWagesLen
+            dbPrnY = Me.TPos + 413.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark CONTRIBUTION DUE
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
             dbTotalWagesLen = gr.MeasureString(dbNodeValue, Me.dbFontBold).Width
-            dbPrnX = Me.dbPrnRghtEnd + 590.0F - dbTotalWagesLen
+            dbPrnX = Me.LPos + 590.0F - dbTotalWagesLen
             If dbPrnTotalWages < 50000 Then
-                dbPrnY = Me.dbPrnBtmEnd + 437.0F
+                dbPrnY = Me.TPos + 437.0F
             Else
-                dbPrnY = Me.dbPrnBtmEnd + 461.0F
+                dbPrnY = Me.TPos + 461.0F
             End If
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark ADD INTEREST
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText
             dbTotalWagesLen = gr.MeasureString(dbNodeValue, Me.dbFontBold).Width
-            dbPrnX = Me.dbPrnRghtEnd + 590.0F - dbTotalWagesLen
-            dbPrnY = Me.dbPrnBtmEnd + 490.0F
+            dbPrnX = Me.LPos + 590.0F - dbTotalWagesLen
+            dbPrnY = Me.TPos + 490.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark ADD PENALTY
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//UIData/UI_Penalty").InnerText
             dbTotalWagesLen = gr.MeasureString(dbNodeValue, Me.dbFontBold).Width
-            dbPrnX = Me.dbPrnRghtEnd + 590.0F - dbTotalWagesLen
-            dbPrnY = Me.dbPrnBtmEnd + 514.0F
+            dbPrnX = Me.LPos + 590.0F - dbTotalWagesLen
+            dbPrnY = Me.TPos + 514.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark ADD PREVIOUS UNDERPAYMENT
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//UIData/UI_Underpayment").InnerText
             dbTotalWagesLen = gr.MeasureString(dbNodeValue, Me.dbFontBold).Width
-            dbPrnX = Me.dbPrnRghtEnd + 590.0F - dbTotalWagesLen
-            dbPrnY = Me.dbPrnBtmEnd + 538.0F
+            dbPrnX = Me.LPos + 590.0F - dbTotalWagesLen
+            dbPrnY = Me.TPos + 538.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark DEDUCT PREVIOUS OVERPAYMENT
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//UIData/UI_Overpayment").InnerText
             dbTotalWagesLen = gr.MeasureString(dbNodeValue, Me.dbFontBold).Width
-            dbPrnX = Me.dbPrnRghtEnd + 590.0F - dbTotalWagesLen
-            dbPrnY = Me.dbPrnBtmEnd + 567.0F
+            dbPrnX = Me.LPos + 590.0F - dbTotalWagesLen
+            dbPrnY = Me.TPos + 567.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark TOTAL PAYMENT DUE
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//UIData/UI_AmountDue").InnerText
             dbTotalWagesLen = gr.MeasureString(dbNodeValue, Me.dbFontBold).Width
-            dbPrnX = Me.dbPrnRghtEnd + 590.0F - dbTotalWagesLen
-            dbPrnY = Me.dbPrnBtmEnd + 601.0F
+            dbPrnX = Me.LPos + 590.0F - dbTotalWagesLen
+            dbPrnY = Me.TPos + 601.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark Signatory Title
@@ -933,15 +933,15 @@ Public Class cPrTX_IL_UI340
                 ' non-blank telephone must be at least 14 characters long or Substring throws.
                 ' "(555) 555-0100" gives "555" here.
                 Dim dbNodeValue1 As String = dbNodeValue.Substring(1, 3)
-                dbPrnX = Me.dbPrnRghtEnd + 205.625F
-                dbPrnY = Me.dbPrnBtmEnd + 745.125F
+                dbPrnX = Me.LPos + 205.625F
+                dbPrnY = Me.TPos + 745.125F
                 gr.DrawString(dbNodeValue1, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
                 ' Characters 5 to 13 of "(555) 555-0100" are " 555-0100", including the leading
                 ' space.
                 Dim dbNodeValue2 As String = dbNodeValue.Substring(5, 9)
                 dbPrnX = Me.dbPrnLeft + 233.625F
-                dbPrnY = Me.dbPrnBtmEnd + 745.125F
+                dbPrnY = Me.TPos + 745.125F
                 gr.DrawString(dbNodeValue2, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
             End If
 
@@ -962,7 +962,7 @@ Public Class cPrTX_IL_UI340
             ' workers than the form has rows. The third worker (i = 2) lands at BtmEnd + 225.6. If
             ' no Page node matched, xnReport is Nothing and this loop throws.
             For Each dbWagesNode In xnReport.SelectNodes("Employee")
-                dbPrnWageY = (Me.dbPrnBtmEnd + 192.0F) + (i * 16.8)   '16.8 worker rows
+                dbPrnWageY = (Me.TPos + 192.0F) + (i * 16.8)   '16.8 worker rows
 
                 'Mark SSN
                 dbNodeValue = dbWagesNode.SelectSingleNode("SSAN").InnerText()
@@ -991,7 +991,7 @@ Public Class cPrTX_IL_UI340
                     dbNodeValue &= dbWagesNode.SelectSingleNode("MiddleName").InnerText().Substring(0, 1) & ". "
                 End If
                 dbNodeValue &= dbWagesNode.SelectSingleNode("LastName").InnerText
-                dbPrnWageX = Me.dbPrnRghtEnd + 750.0F
+                dbPrnWageX = Me.LPos + 750.0F
                 gr.DrawString(dbNodeValue, dbFontRptPosition, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
                 dbWageData = dbWagesNode.SelectSingleNode("UIWages").InnerText
@@ -1005,7 +1005,7 @@ Public Class cPrTX_IL_UI340
                 dbTotalWagesLen = gr.MeasureString(dbWageWhole, dbFontRptPosition).Width
                 ' Subtracting the measured width right-aligns the dollars so they always end at
                 ' RghtEnd + 990. A value 30 units wide starts at RghtEnd + 960.
-                dbPrnWageX = Me.dbPrnRghtEnd + 990.0F - dbTotalWagesLen
+                dbPrnWageX = Me.LPos + 990.0F - dbTotalWagesLen
                 gr.DrawString(dbWageWhole, dbFontRptPosition, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
                 ' Mark Total Pay Amount CENTS + same for YTD amount
@@ -1013,24 +1013,24 @@ Public Class cPrTX_IL_UI340
                 ' The cents are exactly the two characters after the dot, so at least two digits
                 ' must follow it: "1234.5" throws here and "1234.567" prints "56". The dollars end
                 ' at RghtEnd + 990 and the cents start at RghtEnd + 996.
-                dbPrnWageX = Me.dbPrnRghtEnd + 996.0F
+                dbPrnWageX = Me.LPos + 996.0F
                 gr.DrawString(dbWageFraction, dbFontRptPosition, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
                 i += 1  ' Next worker row
             Next
 
             ' Mark total wages paid
-            dbPrnWageY = Me.dbPrnBtmEnd + 812.4F
+            dbPrnWageY = Me.TPos + 812.4F
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText
             j = dbNodeValue.IndexOf(".")
             dbWageWhole = dbNodeValue.Substring(0, j)
             dbTotalWagesLen = gr.MeasureString(dbWageWhole, dbFontRptPosition).Width
-            dbPrnWageX = Me.dbPrnRghtEnd + 990.0F - dbTotalWagesLen
+            dbPrnWageX = Me.LPos + 990.0F - dbTotalWagesLen
             gr.DrawString(dbWageWhole, dbFontRptPosition, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
             ' Mark CENTS Same as prev (YTD NOT APPLICABLE)
             dbWageFraction = dbNodeValue.Substring(j + 1, 2)
-            dbPrnWageX = Me.dbPrnRghtEnd + 996.0F
+            dbPrnWageX = Me.LPos + 996.0F
             gr.DrawString(dbWageFraction, dbFontRptPosition, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
         End If  ' Last/Display page
@@ -1059,8 +1059,8 @@ Public Class cPrTX_IL_UI340
         ' The continuation layout shifts top and bottom by 44, one less than page 1.
         Me.dbPrnTop = Me.dbPrnTop - 44.0F
 
-        Me.dbPrnRghtEnd = Me.dbPrnRghtEnd - 25.0F
-        Me.dbPrnBtmEnd = Me.dbPrnBtmEnd - 44.0F
+        Me.LPos = Me.LPos - 25.0F
+        Me.TPos = Me.TPos - 44.0F
 
         Dim i As Integer
         Dim j As Integer
@@ -1084,8 +1084,8 @@ Public Class cPrTX_IL_UI340
         ' The same not-ready exit as page 1, taken before any drawing.
         If Not Me.dbPrnReady Then
             dbPrnY = Me.DrawTextBoxString("", "", "None")
-            dbPrnX = Me.dbPrnRghtEnd
-            Me.RowRestore(dbPrnX, dbPrnY)
+            dbPrnX = Me.LPos
+            Me.NoPermission(dbPrnX, dbPrnY)
             dbFontRptPosition.Dispose()
             dbPenBlueSolid.Dispose()
             dbPenBlueThick.Dispose()
@@ -1340,8 +1340,8 @@ Public Class cPrTX_IL_UI340
             ' Mark account number
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
             ' The account number is printed on every continuation sheet, not only the first.
-            dbPrnX = Me.dbPrnRghtEnd + 185.0F
-            dbPrnY = Me.dbPrnBtmEnd + 131.0F
+            dbPrnX = Me.LPos + 185.0F
+            dbPrnY = Me.TPos + 131.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Get row height
@@ -1350,8 +1350,8 @@ Public Class cPrTX_IL_UI340
             Dim dbLineHeight As Single = drSize.Height
 
             ' Mark company name
-            dbPrnX = Me.dbPrnRghtEnd + 55.0F
-            dbPrnY = Me.dbPrnBtmEnd + 165.0F
+            dbPrnX = Me.LPos + 55.0F
+            dbPrnY = Me.TPos + 165.0F
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
             ' The company name gets the same 440 width as the address lines below it.
             dbNodeValue = Me.DrawTextBoxString(dbNodeValue.ToUpper, 440, Me.dbFontBold)
@@ -1364,20 +1364,20 @@ Public Class cPrTX_IL_UI340
             ' 440, where page 1 uses Lines2 and adds 5.
             For i = 0 To dbCmpAddress.Lines.GetUpperBound(0)
                 dbNodeValue = Me.DrawTextBoxString(dbCmpAddress.Lines(i).ToUpper, 440, Me.dbFontBold)
-                dbPrnX = Me.dbPrnRghtEnd + 55.0F
-                dbPrnY = Me.dbPrnBtmEnd + 165.0F + (Me.dbPrintedLineHeight * (i + 1))
+                dbPrnX = Me.LPos + 55.0F
+                dbPrnY = Me.TPos + 165.0F + (Me.dbPrintedLineHeight * (i + 1))
                 gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
             Next i
 
             ' Mark End quarter
             dbNodeValue = Format(CDate(tpPrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), gs_DATEFORMAT99)
-            dbPrnX = Me.dbPrnRghtEnd + 560.0F
-            dbPrnY = Me.dbPrnBtmEnd + 136.0F
+            dbPrnX = Me.LPos + 560.0F
+            dbPrnY = Me.TPos + 136.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' Mark Page# ---------------------------------------------------------
-            dbPrnX = Me.dbPrnRghtEnd + 750.0F
-            dbPrnY = Me.dbPrnBtmEnd + 136.0F
+            dbPrnX = Me.LPos + 750.0F
+            dbPrnY = Me.TPos + 136.0F
             ' The sheet number printed is the requested page number itself, so the first
             ' continuation sheet shows 2.
             gr.DrawString(tpPrArgs.Page.ToString, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
@@ -1387,8 +1387,8 @@ Public Class cPrTX_IL_UI340
             dbNodeValue = tpPrArgs.RpXML.SelectSingleNode("//Company/PlantCode").InnerText
             ' PlantCode must be present in the Company node even if empty, since InnerText on a
             ' missing node throws.
-            dbPrnX = Me.dbPrnRghtEnd + 750.0F
-            dbPrnY = Me.dbPrnBtmEnd + 215.0F
+            dbPrnX = Me.LPos + 750.0F
+            dbPrnY = Me.TPos + 215.0F
             gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnX, dbPrnY)
 
             ' ------------------------------------------------------------------
@@ -1407,22 +1407,22 @@ Public Class cPrTX_IL_UI340
             For Each dbWagesNode In xnReport.SelectNodes("Employee")
                 ' Continuation rows are 34.5 units apart, starting at BtmEnd + 371. The fourth
                 ' worker (i = 3) lands at BtmEnd + 474.5.
-                dbPrnWageY = (Me.dbPrnBtmEnd + 371.0F) + (i * 34.5)
+                dbPrnWageY = (Me.TPos + 371.0F) + (i * 34.5)
                 'Mark SSN
                 dbNodeValue = dbWagesNode.SelectSingleNode("SSAN").InnerText()
                 ' The SSN rules match page 1: an 11-character value is split at fixed offsets 0, 4
                 ' and 7, and any other length prints nothing.
                 If dbNodeValue.Trim.Length = 11 Then
                     ' Mark First 3 SSN
-                    dbPrnWageX = Me.dbPrnRghtEnd + 60.0F
+                    dbPrnWageX = Me.LPos + 60.0F
                     gr.DrawString(dbNodeValue.Substring(0, 3), Me.dbFontBold, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
                     ' Mark middle 2 SSN
-                    dbPrnWageX = Me.dbPrnRghtEnd + 105.0F
+                    dbPrnWageX = Me.LPos + 105.0F
                     gr.DrawString(dbNodeValue.Substring(4, 2), Me.dbFontBold, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
                     ' Mark Last 4 SSN
-                    dbPrnWageX = Me.dbPrnRghtEnd + 140.0F
+                    dbPrnWageX = Me.LPos + 140.0F
                     gr.DrawString(dbNodeValue.Substring(7, 4), Me.dbFontBold, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
                 End If
 
@@ -1434,7 +1434,7 @@ Public Class cPrTX_IL_UI340
                     dbNodeValue &= dbWagesNode.SelectSingleNode("MiddleName").InnerText().Substring(0, 1) & ". "
                 End If
                 dbNodeValue &= dbWagesNode.SelectSingleNode("LastName").InnerText
-                dbPrnWageX = Me.dbPrnRghtEnd + 255.0F
+                dbPrnWageX = Me.LPos + 255.0F
                 gr.DrawString(dbNodeValue, Me.dbFontBold, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
                 dbWageData = dbWagesNode.SelectSingleNode("UIWages").InnerText
@@ -1445,19 +1445,19 @@ Public Class cPrTX_IL_UI340
                 ' least two digits must follow it, and the dollars end at RghtEnd + 630.
                 dbWageWhole = dbWageData.Substring(0, j)
                 drSize = gr.MeasureString(dbWageWhole, Me.dbFontBold)
-                dbPrnWageX = Me.dbPrnRghtEnd + 630.0F - drSize.Width
+                dbPrnWageX = Me.LPos + 630.0F - drSize.Width
                 gr.DrawString(dbWageWhole, Me.dbFontBold, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
                 ' Mark Total Pay Amount CENTS + same for YTD amount
                 dbWageFraction = dbWageData.Substring(j + 1, 2)
-                dbPrnWageX = Me.dbPrnRghtEnd + 645.0F
+                dbPrnWageX = Me.LPos + 645.0F
                 gr.DrawString(dbWageFraction, Me.dbFontBold, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
                 i += 1
             Next
 
             ' Mark total wages paid
-            dbPrnWageY = Me.dbPrnBtmEnd + 1005.0F
+            dbPrnWageY = Me.TPos + 1005.0F
             ' The sheet total comes from the UIWages child of this page's own node, not from the
             ' report-wide UIData total that page 1 prints. It must also contain a dot followed by
             ' two digits.
@@ -1465,12 +1465,12 @@ Public Class cPrTX_IL_UI340
             j = dbNodeValue.IndexOf(".")
             dbWageWhole = dbNodeValue.Substring(0, j)
             drSize = gr.MeasureString(dbWageWhole, Me.dbFontBold)
-            dbPrnWageX = Me.dbPrnRghtEnd + 630.0F - drSize.Width
+            dbPrnWageX = Me.LPos + 630.0F - drSize.Width
             gr.DrawString(dbWageWhole, Me.dbFontBold, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
             ' Mark CENTS Same as prev (YTD NOT APPLICABLE)
             dbWageFraction = dbNodeValue.Substring(j + 1, 2)
-            dbPrnWageX = Me.dbPrnRghtEnd + 645.0F
+            dbPrnWageX = Me.LPos + 645.0F
             gr.DrawString(dbWageFraction, Me.dbFontBold, Me.dbBrushBlack, dbPrnWageX, dbPrnWageY)
 
         End If
