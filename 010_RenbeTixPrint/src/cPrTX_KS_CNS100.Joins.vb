@@ -2,23 +2,6 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_KS_CNS100
 
-    Private Sub AddressError(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function AddressErrorString(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Property bIsValidAddress() As Boolean
-        Get
-            Return Permission
-        End Get
-        Set(ByVal value As Boolean)
-            Permission = value
-        End Set
-    End Property
-
     Private Property drawBrush() As Brush
         Get
             Return BodyBrush

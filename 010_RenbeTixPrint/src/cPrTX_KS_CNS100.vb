@@ -128,10 +128,10 @@ Public Class cPrTX_KS_CNS100
 
 		' With no valid address, only the address error is drawn and nothing else goes on the
 		' page.
-		If Not bIsValidAddress Then
-			sngY = AddressErrorString("", "", "None")
+		If Not Permission Then
+			sngY = Header("", "", "None")
 			sngX = physEnvX
-			AddressError(sngX, sngY)
+			NoPermission(sngX, sngY)
 			DisposeDrawingObjects(penBlack15, penBlack20, penBlack30, penDashBold20, penDarkGray, brHeader)
 			Return
 		End If
@@ -1140,10 +1140,10 @@ Public Class cPrTX_KS_CNS100
 		fontLineHeight = gr.MeasureString("X", drawFontPlain).Height * 0.8
 
 		' Same rule as the primary form: an invalid address draws only the error.
-		If Not bIsValidAddress Then
-			sngY = AddressErrorString("", "", "None")
+		If Not Permission Then
+			sngY = Header("", "", "None")
 			sngX = physEnvX
-			AddressError(sngX, sngY)
+			NoPermission(sngX, sngY)
 			DisposeDrawingObjects(penBlack, penDashBold20, penDarkGray)
 			Return
 		End If
