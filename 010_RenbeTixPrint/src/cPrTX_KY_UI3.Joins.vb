@@ -11,51 +11,6 @@ Partial Class cPrTX_KY_UI3
         End Set
     End Property
 
-    Private Property bm_LayoutPrior() As Boolean
-        Get
-            Return Permission
-        End Get
-        Set(ByVal value As Boolean)
-            Permission = value
-        End Set
-    End Property
-
-    Private Property bn_LeftFront() As Single
-        Get
-            Return LMargin
-        End Get
-        Set(ByVal value As Single)
-            LMargin = value
-        End Set
-    End Property
-
-    Private Property bo_TopFront() As Single
-        Get
-            Return TMargin
-        End Get
-        Set(ByVal value As Single)
-            TMargin = value
-        End Set
-    End Property
-
-    Private Property bp_LeftBack() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Private Property bq_TopBack() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
-
     Private Property ce_Font() As Font
         Get
             Return BodyFont

@@ -88,23 +88,23 @@ Public Class cPrTX_KY_UI3
         Dim lr_PrintX, lr_PrintY As Single
 
         'Adjust margins
-        Me.bn_LeftFront -= 25
+        Me.LMargin -= 25
         ' These change the instance margins themselves, so the shift carries into every later use
         ' of them on this object. Front and back move by the same amounts, which keeps the form
         ' text and the data in step.
-        Me.bo_TopFront -= 14
-        Me.bp_LeftBack -= 25
-        Me.bq_TopBack -= 14
+        Me.TMargin -= 14
+        Me.LPos -= 25
+        Me.TPos -= 14
 
         'Get drawing object, fonts and brushes
         With bl_PrArgs.Graphics
 
 #Region " PRIOR TO LAYOUT "
-            ' With bm_LayoutPrior False, page one draws only through ct_PrintCheck. It returns
+            ' With Permission False, page one draws only through ct_PrintCheck. It returns
             ' before any form text or data.
-            If Not bm_LayoutPrior Then
+            If Not Permission Then
                 lr_PrintY = Me.ct_PrintCheck("", "", "None")
-                lr_PrintX = Me.bp_LeftBack
+                lr_PrintX = Me.LPos
                 Me.ct_PrintCheck(lr_PrintX, lr_PrintY)
                 DisposeAll(lo_PenThin, lo_PenDots, lo_PenUnderline, lo_Brush, lr_Font)
                 Exit Sub
@@ -113,251 +113,251 @@ Public Class cPrTX_KY_UI3
 
 #Region " FRONT "
             ' Or evaluates both sides, and when IsDisplayed is True every layer draws whatever
-            ' OutputType set. Form text is placed from bn_LeftFront and bo_TopFront, while the
-            ' data layers use bp_LeftBack and bq_TopBack. That lets the two be moved apart to
+            ' OutputType set. Form text is placed from LMargin and TMargin, while the
+            ' data layers use LPos and TPos. That lets the two be moved apart to
             ' match a preprinted form.
             If bl_PrArgs.IsDisplayed Or Me.fw_Front Then
                 'Title
                 lr_Font = SwitchFont(lr_Font, New Font("Arial", 12, FontStyle.Bold))
-                lr_PrintX = Me.bn_LeftFront + 50
-                lr_PrintY = Me.bo_TopFront + 50
+                lr_PrintX = Me.LMargin + 50
+                lr_PrintY = Me.TMargin + 50
                 .DrawString("Kentucky Form UI-3 (Front)", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Arial", 10, FontStyle.Regular))
-                lr_PrintX = Me.bn_LeftFront + 100
-                lr_PrintY = Me.bo_TopFront + 100
+                lr_PrintX = Me.LMargin + 100
+                lr_PrintY = Me.TMargin + 100
                 .DrawString("This is a multi-page report. Page two must be", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = Me.bn_LeftFront + 100
-                lr_PrintY = Me.bo_TopFront + 115
+                lr_PrintX = Me.LMargin + 100
+                lr_PrintY = Me.TMargin + 115
                 .DrawString("printed on the back of page one. The form (in", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = Me.bn_LeftFront + 100
-                lr_PrintY = Me.bo_TopFront + 130
+                lr_PrintX = Me.LMargin + 100
+                lr_PrintY = Me.TMargin + 130
                 .DrawString("the bottom 1/3 of the page) must be separated", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = Me.bn_LeftFront + 100
-                lr_PrintY = Me.bo_TopFront + 145
+                lr_PrintX = Me.LMargin + 100
+                lr_PrintY = Me.TMargin + 145
                 .DrawString("from the rest of the first page by cutting along", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = Me.bn_LeftFront + 100
-                lr_PrintY = Me.bo_TopFront + 160
+                lr_PrintX = Me.LMargin + 100
+                lr_PrintY = Me.TMargin + 160
                 .DrawString("the dotted line before mailing.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 'Scissors
-                lr_PrintX = (Me.bn_LeftFront + 406)
-                lr_PrintY = (Me.bo_TopFront + 200)
+                lr_PrintX = (Me.LMargin + 406)
+                lr_PrintY = (Me.TMargin + 200)
                 ' The vertical line runs from 200 to 400 below the top and ends where the scissors
                 ' are drawn at 400.
                 .DrawLine(lo_PenThin, lr_PrintX, lr_PrintY, lr_PrintX, lr_PrintY + 200)
-                lr_PrintX = Me.bn_LeftFront + 400
-                lr_PrintY = Me.bo_TopFront + 400
+                lr_PrintX = Me.LMargin + 400
+                lr_PrintY = Me.TMargin + 400
                 Me.cu_DrawScissors(lr_PrintX, lr_PrintY, 12, 0)
                 lr_Font = SwitchFont(lr_Font, New Font("Arial", 10, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 390)
-                lr_PrintY = (Me.bo_TopFront + 719)
+                lr_PrintX = (Me.LMargin + 390)
+                lr_PrintY = (Me.TMargin + 719)
                 .DrawString("Cut Here", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 'Dotted cut line
-                lr_PrintX = (Me.bn_LeftFront + 0)
-                lr_PrintY = (Me.bo_TopFront + 736)
+                lr_PrintX = (Me.LMargin + 0)
+                lr_PrintY = (Me.TMargin + 736)
                 ' The dotted line at 736 spans 850 across. Everything from 751 down belongs to the
                 ' tear-off form.
                 .DrawLine(lo_PenDots, lr_PrintX, lr_PrintY, lr_PrintX + 850, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 11, FontStyle.Bold))
-                lr_PrintX = (Me.bn_LeftFront + 131)
-                lr_PrintY = (Me.bo_TopFront + 751)
+                lr_PrintX = (Me.LMargin + 131)
+                lr_PrintY = (Me.TMargin + 751)
                 .DrawString("Employer's Quarterly Unemployment Wage and Tax Report", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Arial", 16, FontStyle.Bold))
-                lr_PrintX = (Me.bn_LeftFront + 75)
-                lr_PrintY = (Me.bo_TopFront + 760)
+                lr_PrintX = (Me.LMargin + 75)
+                lr_PrintY = (Me.TMargin + 760)
                 .DrawString("UI-3", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 77)
-                lr_PrintY = (Me.bo_TopFront + 808)
+                lr_PrintX = (Me.LMargin + 77)
+                lr_PrintY = (Me.TMargin + 808)
                 .DrawString("KEIN", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 77)
-                lr_PrintY = (Me.bo_TopFront + 825)
+                lr_PrintX = (Me.LMargin + 77)
+                lr_PrintY = (Me.TMargin + 825)
                 .DrawString("FEIN", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 77)
-                lr_PrintY = (Me.bo_TopFront + 842)
+                lr_PrintX = (Me.LMargin + 77)
+                lr_PrintY = (Me.TMargin + 842)
                 .DrawString("Qtr/Yr", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 77)
-                lr_PrintY = (Me.bo_TopFront + 858)
+                lr_PrintX = (Me.LMargin + 77)
+                lr_PrintY = (Me.TMargin + 858)
                 .DrawString("Due Date", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 270)
-                lr_PrintY = (Me.bo_TopFront + 805)
+                lr_PrintX = (Me.LMargin + 270)
+                lr_PrintY = (Me.TMargin + 805)
                 .DrawString("Rate", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 260)
-                lr_PrintY = (Me.bo_TopFront + 792)
+                lr_PrintX = (Me.LMargin + 260)
+                lr_PrintY = (Me.TMargin + 792)
                 .DrawString("Number of Employees", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 324)
-                lr_PrintY = (Me.bo_TopFront + 814)
+                lr_PrintX = (Me.LMargin + 324)
+                lr_PrintY = (Me.TMargin + 814)
                 .DrawString("1", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 332)
-                lr_PrintY = (Me.bo_TopFront + 812)
+                lr_PrintX = (Me.LMargin + 332)
+                lr_PrintY = (Me.TMargin + 812)
                 .DrawString("st", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 342)
-                lr_PrintY = (Me.bo_TopFront + 814)
+                lr_PrintX = (Me.LMargin + 342)
+                lr_PrintY = (Me.TMargin + 814)
                 .DrawString("Mo.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 324)
-                lr_PrintY = (Me.bo_TopFront + 846)
+                lr_PrintX = (Me.LMargin + 324)
+                lr_PrintY = (Me.TMargin + 846)
                 .DrawString("2", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 332)
-                lr_PrintY = (Me.bo_TopFront + 844)
+                lr_PrintX = (Me.LMargin + 332)
+                lr_PrintY = (Me.TMargin + 844)
                 .DrawString("nd", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 342)
-                lr_PrintY = (Me.bo_TopFront + 846)
+                lr_PrintX = (Me.LMargin + 342)
+                lr_PrintY = (Me.TMargin + 846)
                 .DrawString("Mo.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 324)
-                lr_PrintY = (Me.bo_TopFront + 879)
+                lr_PrintX = (Me.LMargin + 324)
+                lr_PrintY = (Me.TMargin + 879)
                 .DrawString("3", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 332)
-                lr_PrintY = (Me.bo_TopFront + 877)
+                lr_PrintX = (Me.LMargin + 332)
+                lr_PrintY = (Me.TMargin + 877)
                 .DrawString("rd", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 342)
-                lr_PrintY = (Me.bo_TopFront + 879)
+                lr_PrintX = (Me.LMargin + 342)
+                lr_PrintY = (Me.TMargin + 879)
                 .DrawString("Mo.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
                 'Bar code
                 lr_Font = SwitchFont(lr_Font, New Font("OCRA", 10, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 96)
-                lr_PrintY = (Me.bo_TopFront + 995)
+                lr_PrintX = (Me.LMargin + 96)
+                lr_PrintY = (Me.TMargin + 995)
                 .DrawString("UI39912", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 'Underlines
-                lr_PrintX = (Me.bn_LeftFront + 108)
-                lr_PrintY = (Me.bo_TopFront + 1032)
+                lr_PrintX = (Me.LMargin + 108)
+                lr_PrintY = (Me.TMargin + 1032)
                 ' The bar runs 51.5 from 108 and ends at 159.5. The vertical bar at 158 drops 50
                 ' from the same height, so the two meet in a corner.
                 .DrawLine(lo_PenUnderline, lr_PrintX, lr_PrintY, lr_PrintX + 51.5F, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 158)
-                lr_PrintY = (Me.bo_TopFront + 1032)
+                lr_PrintX = (Me.LMargin + 158)
+                lr_PrintY = (Me.TMargin + 1032)
                 .DrawLine(lo_PenUnderline, lr_PrintX, lr_PrintY, lr_PrintX, lr_PrintY + 50)
                 'Address
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8.5F, FontStyle.Bold))
-                lr_PrintX = (Me.bn_LeftFront + 250)
-                lr_PrintY = (Me.bo_TopFront + 997)
+                lr_PrintX = (Me.LMargin + 250)
+                lr_PrintY = (Me.TMargin + 997)
                 .DrawString("Division of Unemployment Insurance", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 250)
-                lr_PrintY = (Me.bo_TopFront + 1014)
+                lr_PrintX = (Me.LMargin + 250)
+                lr_PrintY = (Me.TMargin + 1014)
                 .DrawString("P.O. Box 2003", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 250)
-                lr_PrintY = (Me.bo_TopFront + 1031)
+                lr_PrintX = (Me.LMargin + 250)
+                lr_PrintY = (Me.TMargin + 1031)
                 .DrawString("Frankfort, KY 40602-2003", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 6, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 365)
-                lr_PrintY = (Me.bo_TopFront + 1070)
+                lr_PrintX = (Me.LMargin + 365)
+                lr_PrintY = (Me.TMargin + 1070)
                 .DrawString("UI-3 (R. 5/99)", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 8, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 650)
-                lr_PrintY = (Me.bo_TopFront + 765)
+                lr_PrintX = (Me.LMargin + 650)
+                lr_PrintY = (Me.TMargin + 765)
                 .DrawString("Dollars", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 795)
-                lr_PrintY = (Me.bo_TopFront + 765)
+                lr_PrintX = (Me.LMargin + 795)
+                lr_PrintY = (Me.TMargin + 765)
                 .DrawString("Cents", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 477)
-                lr_PrintY = (Me.bo_TopFront + 793)
+                lr_PrintX = (Me.LMargin + 477)
+                lr_PrintY = (Me.TMargin + 793)
                 .DrawString("1.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 793)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 793)
                 .DrawString("Gross", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 803)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 803)
                 .DrawString("Wages", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_PrintX = (Me.bn_LeftFront + 477)
-                lr_PrintY = (Me.bo_TopFront + 825)
+                lr_PrintX = (Me.LMargin + 477)
+                lr_PrintY = (Me.TMargin + 825)
                 .DrawString("2.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 825)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 825)
                 .DrawString("Excess", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 835)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 835)
                 .DrawString("Wages", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_PrintX = (Me.bn_LeftFront + 477)
-                lr_PrintY = (Me.bo_TopFront + 857)
+                lr_PrintX = (Me.LMargin + 477)
+                lr_PrintY = (Me.TMargin + 857)
                 .DrawString("3.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 857)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 857)
                 .DrawString("Taxable", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 867)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 867)
                 .DrawString("Wages", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_PrintX = (Me.bn_LeftFront + 477)
-                lr_PrintY = (Me.bo_TopFront + 889)
+                lr_PrintX = (Me.LMargin + 477)
+                lr_PrintY = (Me.TMargin + 889)
                 .DrawString("4.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 889)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 889)
                 .DrawString("Tax", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 899)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 899)
                 .DrawString("Due", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_PrintX = (Me.bn_LeftFront + 477)
-                lr_PrintY = (Me.bo_TopFront + 921)
+                lr_PrintX = (Me.LMargin + 477)
+                lr_PrintY = (Me.TMargin + 921)
                 .DrawString("5.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 921)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 921)
                 .DrawString("SCUF", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 931)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 931)
                 .DrawString("Due", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_PrintX = (Me.bn_LeftFront + 477)
-                lr_PrintY = (Me.bo_TopFront + 953)
+                lr_PrintX = (Me.LMargin + 477)
+                lr_PrintY = (Me.TMargin + 953)
                 .DrawString("6.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 953)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 953)
                 .DrawString("Interest", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 963)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 963)
                 .DrawString("Due", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_PrintX = (Me.bn_LeftFront + 477)
-                lr_PrintY = (Me.bo_TopFront + 985)
+                lr_PrintX = (Me.LMargin + 477)
+                lr_PrintY = (Me.TMargin + 985)
                 .DrawString("7.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 985)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 985)
                 .DrawString("Penalty", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 995)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 995)
                 .DrawString("Due", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_PrintX = (Me.bn_LeftFront + 477)
-                lr_PrintY = (Me.bo_TopFront + 1012)
+                lr_PrintX = (Me.LMargin + 477)
+                lr_PrintY = (Me.TMargin + 1012)
                 .DrawString("8.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 1012)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 1012)
                 .DrawString("Prior Amount", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 1022)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 1022)
                 .DrawString("Due", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Bold Or FontStyle.Italic))
-                lr_PrintX = (Me.bn_LeftFront + 505)
-                lr_PrintY = (Me.bo_TopFront + 1022)
+                lr_PrintX = (Me.LMargin + 505)
+                lr_PrintY = (Me.TMargin + 1022)
                 .DrawString("or", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Font = SwitchFont(lr_Font, New Font("Times New Roman", 7, FontStyle.Regular))
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 1032)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 1032)
                 .DrawString("Overpayment", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_PrintX = (Me.bn_LeftFront + 477)
-                lr_PrintY = (Me.bo_TopFront + 1049)
+                lr_PrintX = (Me.LMargin + 477)
+                lr_PrintY = (Me.TMargin + 1049)
                 .DrawString("9.", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 1049)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 1049)
                 .DrawString("Total", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
-                lr_PrintX = (Me.bn_LeftFront + 488)
-                lr_PrintY = (Me.bo_TopFront + 1059)
+                lr_PrintX = (Me.LMargin + 488)
+                lr_PrintY = (Me.TMargin + 1059)
                 .DrawString("Amount Due", lr_Font, lo_Brush, lr_PrintX, lr_PrintY)
             End If
 #End Region
@@ -366,35 +366,35 @@ Public Class cPrTX_KY_UI3
             If bl_PrArgs.IsDisplayed Or Me.fx_BackA Then
                 'Company
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-                lr_PrintX = Me.bp_LeftBack + 130
-                lr_PrintY = Me.bq_TopBack + 805
+                lr_PrintX = Me.LPos + 130
+                lr_PrintY = Me.TPos + 805
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-                lr_PrintX = Me.bp_LeftBack + 130
-                lr_PrintY = Me.bq_TopBack + 822
+                lr_PrintX = Me.LPos + 130
+                lr_PrintY = Me.TPos + 822
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
                 lr_Str = lr_Str & " " & bl_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText
-                lr_PrintX = Me.bp_LeftBack + 130
-                lr_PrintY = Me.bq_TopBack + 839
+                lr_PrintX = Me.LPos + 130
+                lr_PrintY = Me.TPos + 839
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 ' CDate parses with the current culture. It throws InvalidCastException if DateDue
                 ' cannot be read as a date.
                 lr_Str = Format(CDate(bl_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText), Me.ci_DateFormat)
-                lr_PrintX = Me.bp_LeftBack + 130
-                lr_PrintY = Me.bq_TopBack + 855
+                lr_PrintX = Me.LPos + 130
+                lr_PrintY = Me.TPos + 855
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
                 ' CDec also parses with the current culture. The format pads to two integer digits
                 ' and three decimals, so 2.7 prints as "02.700".
                 Dim lr_Dec As Decimal = CDec(bl_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText)
                 lr_Str = Format(lr_Dec, "00.000")
-                lr_PrintX = Me.bp_LeftBack + 260
-                lr_PrintY = Me.bq_TopBack + 822
+                lr_PrintX = Me.LPos + 260
+                lr_PrintY = Me.TPos + 822
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
-                lr_PrintX = Me.bp_LeftBack + 77
-                lr_PrintY = Me.bq_TopBack + 894
+                lr_PrintX = Me.LPos + 77
+                lr_PrintY = Me.TPos + 894
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper()
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 Dim lx_Company As New cPrAddress( _
@@ -403,8 +403,8 @@ Public Class cPrTX_KY_UI3
                 ' one step below the name. With a spacing of 15 the first line prints at 909.
                 For li_Idx As Integer = 0 To lx_Company.Lines.GetUpperBound(0)
                     lr_Str = Me.ct_PrintCheck(lx_Company.Lines(li_Idx).ToUpper, 225, Me.ce_Font)
-                    lr_PrintX = Me.bp_LeftBack + 77
-                    lr_PrintY = Me.bq_TopBack + 894 + (Me.cf_ItemSpace * (li_Idx + 1))
+                    lr_PrintX = Me.LPos + 77
+                    lr_PrintY = Me.TPos + 894 + (Me.cf_ItemSpace * (li_Idx + 1))
                     .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 Next
             End If
@@ -416,16 +416,16 @@ Public Class cPrTX_KY_UI3
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
                 ' Right alignment: the text starts its measured width to the left of 446, so it
                 ' ends there. A count 20 wide starts at 426.
-                lr_PrintX = Me.bp_LeftBack + 446 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 814
+                lr_PrintX = Me.LPos + 446 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 814
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-                lr_PrintX = Me.bp_LeftBack + 446 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 846
+                lr_PrintX = Me.LPos + 446 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 846
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-                lr_PrintX = Me.bp_LeftBack + 446 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 878
+                lr_PrintX = Me.LPos + 446 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 878
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
                 'UI values - Right aligned
@@ -434,50 +434,50 @@ Public Class cPrTX_KY_UI3
                 ' last two digits then fall in the Cents column. The value must carry exactly two
                 ' decimal places for the cents to line up.
                 lr_Str = lr_Str.Replace(".", "")
-                ' All amounts end at 817 from bp_LeftBack, so values of different widths still
+                ' All amounts end at 817 from LPos, so values of different widths still
                 ' line up on the right.
-                lr_PrintX = Me.bp_LeftBack + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 795
+                lr_PrintX = Me.LPos + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 795
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText
                 lr_Str = lr_Str.Replace(".", "")
-                lr_PrintX = Me.bp_LeftBack + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 827
+                lr_PrintX = Me.LPos + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 827
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
                 lr_Str = lr_Str.Replace(".", "")
-                lr_PrintX = Me.bp_LeftBack + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 859
+                lr_PrintX = Me.LPos + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 859
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
                 lr_Str = lr_Str.Replace(".", "")
-                lr_PrintX = Me.bp_LeftBack + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 891
+                lr_PrintX = Me.LPos + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 891
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//UIData/UI_SCUFTaxDue").InnerText
                 lr_Str = lr_Str.Replace(".", "")
-                lr_PrintX = Me.bp_LeftBack + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 923
+                lr_PrintX = Me.LPos + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 923
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText
                 lr_Str = lr_Str.Replace(".", "")
-                lr_PrintX = Me.bp_LeftBack + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 955
+                lr_PrintX = Me.LPos + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 955
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Penalty").InnerText
                 lr_Str = lr_Str.Replace(".", "")
-                lr_PrintX = Me.bp_LeftBack + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 987
+                lr_PrintX = Me.LPos + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 987
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//UIData/UI_PriorAmount").InnerText
                 lr_Str = lr_Str.Replace(".", "")
-                lr_PrintX = Me.bp_LeftBack + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 1018
+                lr_PrintX = Me.LPos + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 1018
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
                 lr_Str = bl_PrArgs.RpXML.SelectSingleNode("//UIData/UI_AmountDue").InnerText
                 lr_Str = lr_Str.Replace(".", "")
-                lr_PrintX = Me.bp_LeftBack + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
-                lr_PrintY = Me.bq_TopBack + 1048
+                lr_PrintX = Me.LPos + 817 - .MeasureString(lr_Str, Me.ce_Font).Width
+                lr_PrintY = Me.TPos + 1048
                 .DrawString(lr_Str, Me.ce_Font, lo_Brush, lr_PrintX, lr_PrintY)
 
             End If
@@ -511,10 +511,10 @@ Public Class cPrTX_KY_UI3
         Dim lr_PrintX, lr_PrintY As Single
 
         'Page offsets
-        lr_LeftFront = Me.bn_LeftFront - 25
-        lr_TopFront = Me.bo_TopFront - 15
-        lr_LeftBack = Me.bp_LeftBack - 25
-        lr_TopBack = Me.bq_TopBack - 15
+        lr_LeftFront = Me.LMargin - 25
+        lr_TopFront = Me.TMargin - 15
+        lr_LeftBack = Me.LPos - 25
+        lr_TopBack = Me.TPos - 15
 
         'Get drawing object, fonts and brushes
         With bl_PrArgs.Graphics
@@ -706,10 +706,10 @@ Public Class cPrTX_KY_UI3
         Dim lr_PrintX, lr_PrintY As Single
 
         'Page offsets
-        lr_LeftFront = Me.bn_LeftFront - 25
-        lr_TopFront = Me.bo_TopFront - 2
-        lr_LeftBack = Me.bp_LeftBack - 25
-        lr_TopBack = Me.bq_TopBack - 2
+        lr_LeftFront = Me.LMargin - 25
+        lr_TopFront = Me.TMargin - 2
+        lr_LeftBack = Me.LPos - 25
+        lr_TopBack = Me.TPos - 2
 
         'Get drawing object, fonts and brushes
         With bl_PrArgs.Graphics
