@@ -11,27 +11,6 @@ Partial Class cPrTX_MA_1700HI
         End Set
     End Property
 
-    Private Sub CheckPage(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Sub DrawBarcode(ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Size As Single, ByVal ab_Angle As Single)
-        DrawScissors(ab_X, ab_Y, ab_Size, ab_Angle)
-    End Sub
-
-    Private Function MoveTo(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Property pIsShowBox() As Boolean
-        Get
-            Return Permission
-        End Get
-        Set(ByVal value As Boolean)
-            Permission = value
-        End Set
-    End Property
-
     Private Property pXAdjustment() As Single
         Get
             Return LPos

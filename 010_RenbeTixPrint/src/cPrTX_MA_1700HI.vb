@@ -72,10 +72,10 @@ Public Class cPrTX_MA_1700HI
         With m_PrArgs.Graphics
             ' With no box shown, only the position is advanced and the page checked, and nothing
             ' is drawn.
-            If pIsShowBox = False Then
-                YDspl = MoveTo("", "", "None")
+            If Permission = False Then
+                YDspl = Header("", "", "None")
                 XDspl = pXAdjustment
-                CheckPage(XDspl, YDspl)
+                NoPermission(XDspl, YDspl)
                 brsh.Dispose()
                 penBold.Dispose()
                 penDash.Dispose()
@@ -111,7 +111,7 @@ Public Class cPrTX_MA_1700HI
 
                 XDspl = pXOffset + 400
                 YDspl = pYOffset + 400
-                DrawBarcode(XDspl, YDspl, 12, 0)
+                DrawScissors(XDspl, YDspl, 12, 0)
 
                 'draws the LARGER dashed line
                 fntRpt.Dispose()
