@@ -2,24 +2,6 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_MA_Form1
 
-    Private Property gclsPrPrnBowlRegionCX() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Private Property gclsPrPrnBowlRegionCY() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
-
     Private Property gcReportFont() As Font
         Get
             Return BodyFont
@@ -71,18 +53,6 @@ Partial Class cPrTX_MA_Form1
 
     Private Sub subInitPrintObject()
         Prepare()
-    End Sub
-
-    Private Sub subPrintBox(ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Size As Single, ByVal ab_Angle As Single)
-        DrawScissors(ab_X, ab_Y, ab_Size, ab_Angle)
-    End Sub
-
-    Private Function subPrintCompLine(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub subPrintMailLine(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
     End Sub
 
     ''' <summary>Holds the OutputType values this layout tells apart.</summary>

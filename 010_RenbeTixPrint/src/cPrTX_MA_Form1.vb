@@ -48,11 +48,11 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
     sglMarginX -= 2
     ' These subtract from the inherited origin fields themselves, not from copies, so each call to
     ' Print shifts the layout again. The static form is drawn from sglMarginX/Y and the report
-    ' values from gclsPrPrnBowlRegionCX/CY. The two X origins move by different amounts (2 and
+    ' values from LPos/TPos. The two X origins move by different amounts (2 and
     ' 14), so a value lined up with a printed box has to be checked against both origins.
     sglMarginY -= 43
-    gclsPrPrnBowlRegionCX -= 14
-    gclsPrPrnBowlRegionCY -= 43
+    LPos -= 14
+    TPos -= 43
 
     Dim BrushBlack, BrushGreen, BrushWhite As Brush
     Dim decRate As Decimal
@@ -79,13 +79,13 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
     With moPrArgs.Graphics
       sglHeight = .MeasureString("X", gcReportFont).Height
 
-      ' When pbPrintPage is False the whole form is skipped. The Y returned by subPrintCompLine
-      ' becomes the starting row for subPrintMailLine at the data X origin, and Print returns
+      ' When pbPrintPage is False the whole form is skipped. The Y returned by Header
+      ' becomes the starting row for NoPermission at the data X origin, and Print returns
       ' before any of the three blocks below.
       If Not pbPrintPage Then
-        sglY = subPrintCompLine("", "", "None")
-        sglX = gclsPrPrnBowlRegionCX
-        Call subPrintMailLine(sglX, sglY)
+        sglY = Header("", "", "None")
+        sglX = LPos
+        Call NoPermission(sglX, sglY)
         Call DisposeAll(Pen_LightGray, Pen_1pt, Pen_2pt, Pen_Green, BrushBlack, BrushWhite, BrushGreen)
         Exit Sub
       End If
@@ -318,7 +318,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString("Round to nearest whole dollar", loFont, BrushGreen, sglX, sglY)
         sglX = sglMarginX + 742.25F
         sglY = sglMarginY + 350.875F
-        subPrintBox(sglX, sglY, 10, 1)
+        DrawScissors(sglX, sglY, 10, 1)
 
         '=====================================================================================
         'QUARTERLY CONTRIBUTION
@@ -1223,7 +1223,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
 
       ' Left-side values: scanline, employer name and address, account numbers, wage base, UI
       ' rate, previous deferral and credit. All except the scanline are placed from
-      ' gclsPrPrnBowlRegionCX/CY.
+      ' LPos/TPos.
       If moPrArgs.IsDisplayed Or pbPrMailLine Then
 
         '======================================================================================
@@ -1240,18 +1240,18 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '-- Employer Name --------------------------------
-        sglX = gclsPrPrnBowlRegionCX + 80
+        sglX = LPos + 80
         ' The name, DBA and address lines stack downward from here, one sglHeight apart (the
         ' height of "X" in gcReportFont). The DBA row is added only when its text is non-empty, so
         ' the address moves up a row when there is none.
-        sglY = gclsPrPrnBowlRegionCY + 142
+        sglY = TPos + 142
         slTitle = moPrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText
         .DrawString(slTitle, gcReportFont, BrushBlack, sglX, sglY)
 
         '-- Employer DBA
         slTitle = moPrArgs.RpXML.SelectSingleNode("//Company/DoingBusinessAs").InnerText
         If slTitle.Length > 0 Then
-          sglX = gclsPrPrnBowlRegionCX + 80
+          sglX = LPos + 80
           sglY += sglHeight
           .DrawString("DBA: " + slTitle, gcReportFont, BrushBlack, sglX, sglY)
         End If
@@ -1262,7 +1262,7 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         ' line is upper-cased and passed to PrTruncate with a width of 225.
         For liInd = 0 To objAddr.Lines.GetUpperBound(0)
           slTitle = PrTruncate(objAddr.Lines(liInd).ToUpper(), 225, gcReportFont)
-          sglX = gclsPrPrnBowlRegionCX + 80
+          sglX = LPos + 80
           sglY += sglHeight
           .DrawString(slTitle, gcReportFont, BrushBlack, sglX, sglY)
         Next
@@ -1271,14 +1271,14 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         slTitle = moPrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
         ' The account number and FEIN are right-aligned to end at 790 from the data origin,
         ' measured in the font they are drawn in.
-        sglX = gclsPrPrnBowlRegionCX + 790 - .MeasureString(slTitle, gcReportFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 105
+        sglX = LPos + 790 - .MeasureString(slTitle, gcReportFont).Width
+        sglY = TPos + 105
         .DrawString(slTitle, gcReportFont, BrushBlack, sglX, sglY)
 
         '-- Federal ID --------------------------------
         slTitle = moPrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 790 - .MeasureString(slTitle, gcReportFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 133
+        sglX = LPos + 790 - .MeasureString(slTitle, gcReportFont).Width
+        sglY = TPos + 133
         .DrawString(slTitle, gcReportFont, BrushBlack, sglX, sglY)
 
         'Wage Base, rate
@@ -1286,8 +1286,8 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         ' "$###,###" groups thousands and drops cents: 15000 prints "$15,000" and 15000.6 rounds
         ' to "$15,001". Zero prints as "$" alone, because # placeholders drop zero digits.
         slTitle = Format(CDec(moPrArgs.RpXML.SelectSingleNode("//UIData/UI_Wagebase").InnerText), "$###,###")
-        sglX = gclsPrPrnBowlRegionCX + 399 + 16
-        sglY = gclsPrPrnBowlRegionCY + 412
+        sglX = LPos + 399 + 16
+        sglY = TPos + 412
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
         loFont = SwitchFont(loFont, New Font("Times New Roman", 9.5F, FontStyle.Regular))
         ' UI_Rate is a percentage. It is shown as a fraction with five or six decimals and as a
@@ -1297,8 +1297,8 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         decRate = CDec(moPrArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText)
         slTitle = Format(decRate / 100, "#.00000#") + " ("
         slTitle &= Format(decRate, "#.000#") + "%)"
-        sglX = gclsPrPrnBowlRegionCX + 248 + 15
-        sglY = gclsPrPrnBowlRegionCY + 540
+        sglX = LPos + 248 + 15
+        sglY = TPos + 540
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '-- Previous Quarter's Deferral Amount -------------------------
@@ -1308,8 +1308,8 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         Select Case slQrtr
           Case "2", "3"
             slTitle = moPrArgs.RpXML.SelectSingleNode("//UIAdjustments/PreviousDeferral").InnerText
-            sglX = gclsPrPrnBowlRegionCX + 763 - .MeasureString(slTitle, loFont).Width
-            sglY = gclsPrPrnBowlRegionCY + 614
+            sglX = LPos + 763 - .MeasureString(slTitle, loFont).Width
+            sglY = TPos + 614
             .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
         End Select
 
@@ -1317,8 +1317,8 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         slTitle = moPrArgs.RpXML.SelectSingleNode("//UIAdjustments/Credit").InnerText
         ' The credit is printed for every quarter. It reuses the bold 10-point font set just above
         ' the deferral Select.
-        sglX = gclsPrPrnBowlRegionCX + 763 - .MeasureString(slTitle, loFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 760
+        sglX = LPos + 763 - .MeasureString(slTitle, loFont).Width
+        sglY = TPos + 760
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
       End If
@@ -1336,16 +1336,16 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         ' Monthly counts are right-aligned in gcReportFont to end at 569, 685 and 789 from the
         ' data origin, one under each month heading. Each count has its own node, so all three
         ' must be present even when a month had no employees.
-        sglX = gclsPrPrnBowlRegionCX + 589 - 20 - .MeasureString(slTitle, gcReportFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 318.75F
+        sglX = LPos + 589 - 20 - .MeasureString(slTitle, gcReportFont).Width
+        sglY = TPos + 318.75F
         .DrawString(slTitle, gcReportFont, BrushBlack, sglX, sglY)
         slTitle = moPrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 700 - 15 - .MeasureString(slTitle, gcReportFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 318.75F
+        sglX = LPos + 700 - 15 - .MeasureString(slTitle, gcReportFont).Width
+        sglY = TPos + 318.75F
         .DrawString(slTitle, gcReportFont, BrushBlack, sglX, sglY)
         slTitle = moPrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 809 - 20 - .MeasureString(slTitle, gcReportFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 318.75F
+        sglX = LPos + 809 - 20 - .MeasureString(slTitle, gcReportFont).Width
+        sglY = TPos + 318.75F
         .DrawString(slTitle, gcReportFont, BrushBlack, sglX, sglY)
 
         '-- Total UI Subject Wages
@@ -1353,32 +1353,32 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         ' Money amounts are right-aligned to end at 754.625 from the data origin, just left of the
         ' fixed dot and the two "0" cents digits drawn in the layout block. A value that carries
         ' its own decimal part would print those cents in front of the fixed ones.
-        sglX = gclsPrPrnBowlRegionCX + 754.625F - .MeasureString(slTitle, loFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 381.125F
+        sglX = LPos + 754.625F - .MeasureString(slTitle, loFont).Width
+        sglY = TPos + 381.125F
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '-- Excess Wages
         slTitle = moPrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 754.625F - .MeasureString(slTitle, loFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 422.125F
+        sglX = LPos + 754.625F - .MeasureString(slTitle, loFont).Width
+        sglY = TPos + 422.125F
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '-- Taxable Wages
         slTitle = moPrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 754.625F - .MeasureString(slTitle, loFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 462.125F
+        sglX = LPos + 754.625F - .MeasureString(slTitle, loFont).Width
+        sglY = TPos + 462.125F
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '-- Workforce Training Fund Tax Due
         slTitle = moPrArgs.RpXML.SelectSingleNode("//UIData/WTFTaxDue").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 754.625F - .MeasureString(slTitle, loFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 507.25F
+        sglX = LPos + 754.625F - .MeasureString(slTitle, loFont).Width
+        sglY = TPos + 507.25F
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '-- Unemployment Insurance Tax Due
         slTitle = moPrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 754.625F - .MeasureString(slTitle, loFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 546.25F
+        sglX = LPos + 754.625F - .MeasureString(slTitle, loFont).Width
+        sglY = TPos + 546.25F
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         ' MaxDeferral is read only in quarters 1 and 2, matching the G layout. In quarters 3 and 4
@@ -1387,39 +1387,39 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
           Case "1", "2"
             '-- Maximum Deferral
             slTitle = moPrArgs.RpXML.SelectSingleNode("//UIAdjustments/MaxDeferral").InnerText
-            sglX = gclsPrPrnBowlRegionCX + 754.625F - .MeasureString(slTitle, loFont).Width
-            sglY = gclsPrPrnBowlRegionCY + 663.875F
+            sglX = LPos + 754.625F - .MeasureString(slTitle, loFont).Width
+            sglY = TPos + 663.875F
             .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
         End Select
 
         '-- Subtotal
         slTitle = moPrArgs.RpXML.SelectSingleNode("//UIAdjustments/SubTotalH").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 754.625F - .MeasureString(slTitle, loFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 723
+        sglX = LPos + 754.625F - .MeasureString(slTitle, loFont).Width
+        sglY = TPos + 723
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '-- Amount Due
         slTitle = moPrArgs.RpXML.SelectSingleNode("//UIAdjustments/AmountDue").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 754.625F - .MeasureString(slTitle, loFont).Width
-        sglY = gclsPrPrnBowlRegionCY + 795
+        sglX = LPos + 754.625F - .MeasureString(slTitle, loFont).Width
+        sglY = TPos + 795
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '*** CONTACT ***************************************************************************
         loFont = SwitchFont(loFont, New Font(gcReportFont.Name, 8, FontStyle.Regular))
         '-- Signatory Title
         slTitle = moPrArgs.RpXML.SelectSingleNode("//Signatory/Title").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 443
-        sglY = gclsPrPrnBowlRegionCY + 862
+        sglX = LPos + 443
+        sglY = TPos + 862
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '-- Signatory Phone
         slTitle = moPrArgs.RpXML.SelectSingleNode("//Signatory/Telephone").InnerText
-        sglX = gclsPrPrnBowlRegionCX + 590
-        sglY = gclsPrPrnBowlRegionCY + 862
+        sglX = LPos + 590
+        sglY = TPos + 862
         .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
 
         '*** Type of Organization **************************************************************
-        sglY = gclsPrPrnBowlRegionCY + 888.125F
+        sglY = TPos + 888.125F
         slTitle = moPrArgs.RpXML.SelectSingleNode("//Company/Type").InnerText
 
         ' Type is matched against these exact spellings. Anything else, including an empty Type,
@@ -1427,23 +1427,23 @@ Public Class cPrTX_MA_Form1 : Inherits cPrBase
         ' Other box.
         Select Case slTitle
           Case "Individual"
-            sglX = gclsPrPrnBowlRegionCX + 311.75F
+            sglX = LPos + 311.75F
           Case "Corporation"
-            sglX = gclsPrPrnBowlRegionCX + 382
+            sglX = LPos + 382
           Case "Estate"
-            sglX = gclsPrPrnBowlRegionCX + 465.25F
+            sglX = LPos + 465.25F
           Case "Partnership"
-            sglX = gclsPrPrnBowlRegionCX + 520.5F
+            sglX = LPos + 520.5F
           Case "Trust"
-            sglX = gclsPrPrnBowlRegionCX + 601.75F
+            sglX = LPos + 601.75F
           ' The Other description is drawn before sglX is moved to the Other box, because the
           ' shared DrawString after the Select uses sglX for the X mark. This case also reads
           ' Company/Other, so that node must exist whenever Type is not one of the named kinds.
           Case Else '-- Other -----------------------------
             slTitle = moPrArgs.RpXML.SelectSingleNode("//Company/Other").InnerText
-            sglX = gclsPrPrnBowlRegionCX + 707
+            sglX = LPos + 707
             .DrawString(slTitle, loFont, BrushBlack, sglX, sglY)
-            sglX = gclsPrPrnBowlRegionCX + 657.25F
+            sglX = LPos + 657.25F
         End Select
         ' The X is drawn 11 units right of the stored offset for the chosen box. These offsets
         ' track the checkbox positions drawn in the layout block.
