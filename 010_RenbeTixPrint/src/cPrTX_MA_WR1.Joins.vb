@@ -6,14 +6,6 @@ Partial Class cPrTX_MA_WR1
         Prepare()
     End Sub
 
-    Private Function pr_PreprintLine(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub pr_ProcessEnd(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Property xg_Brush() As Brush
         Get
             Return BodyBrush

@@ -103,9 +103,9 @@ Public Class cPrTX_MA_WR1
 		' else is drawn.
 		If Not xg_PrintNeeded Then
 
-			af_Y_ = pr_PreprintLine(" ", " ", "None")
+			af_Y_ = Header(" ", " ", "None")
 			af_X_ = xg_OrigX_Plus
-			pr_ProcessEnd(af_X_, af_Y_)
+			NoPermission(af_X_, af_Y_)
 			lr_WagePen.Dispose()
 			lr_BorderPen.Dispose()
 			Return
@@ -622,9 +622,9 @@ Public Class cPrTX_MA_WR1
 
 		If Not xg_PrintNeeded Then
 
-			af_Y_ = pr_PreprintLine(" ", " ", "None")
+			af_Y_ = Header(" ", " ", "None")
 			af_X_ = xg_OrigX_Plus
-			pr_ProcessEnd(af_X_, af_Y_)
+			NoPermission(af_X_, af_Y_)
 			lr_WagePen.Dispose()
 			lr_BorderPen.Dispose()
 			Return
