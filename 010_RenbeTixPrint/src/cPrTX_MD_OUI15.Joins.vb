@@ -24,10 +24,6 @@ Partial Class cPrTX_MD_OUI15
         End Set
     End Property
 
-    Private Function GetGridTop(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Property mn_leftmargin() As Single
         Get
             Return LMargin
@@ -81,9 +77,5 @@ Partial Class cPrTX_MD_OUI15
             TPos = value
         End Set
     End Property
-
-    Private Sub PrintGridLines(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
 
 End Class

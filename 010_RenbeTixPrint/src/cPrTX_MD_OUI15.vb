@@ -87,7 +87,7 @@ Public Class cPrTX_MD_OUI15
       ' Without the form, only grid lines are printed, and this check comes before any of the
       ' output flags.
       If Not gb_PrForm Then
-        PrintGridLines(mp_leftmargin, GetGridTop("", "", "None"))
+        NoPermission(mp_leftmargin, Header("", "", "None"))
         objPen.Dispose()
         myBrush.Dispose()
         fntCheckbox.Dispose()
