@@ -15,15 +15,6 @@ Partial Class cPrTX_MI_UIA1020
         End Set
     End Property
 
-    Private Property moBF() As Single
-        Get
-            Return LMargin
-        End Get
-        Set(ByVal value As Single)
-            LMargin = value
-        End Set
-    End Property
-
     Private Property moBr() As Brush
         Get
             Return BodyBrush
@@ -50,45 +41,6 @@ Partial Class cPrTX_MI_UIA1020
             Pr = value
         End Set
     End Property
-
-    Private Property motBF() As Single
-        Get
-            Return TMargin
-        End Get
-        Set(ByVal value As Single)
-            TMargin = value
-        End Set
-    End Property
-
-    Private Property moTF() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Private Property motTF() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
-
-    Private Function PrintAddress(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub PrintFrank(ByVal f As Font, ByVal b As Brush, ByVal ab_S As String, ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Pitch As Single)
-        PrPrintRight(f, b, ab_S, ab_X, ab_Y, ab_Pitch)
-    End Sub
-
-    Private Sub PrintRight(ByVal f As Font, ByVal b As Brush, ByVal ab_S As String, ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Pitch As Single)
-        PrPrintLeft(f, b, ab_S, ab_X, ab_Y, ab_Pitch)
-    End Sub
 
     Private Property RpFontNum() As Font
         Get

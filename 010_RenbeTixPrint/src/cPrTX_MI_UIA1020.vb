@@ -77,10 +77,10 @@ Public Class cPrTX_MI_UIA1020
 
 		' Shifts this layout by 19 left and 28 up. These are instance fields, so the shift
 		' stays in effect after this method returns.
-		moBF -= 19
-		motBF -= 28
-		moTF -= 19
-		motTF -= 28
+		LMargin -= 19
+		TMargin -= 28
+		LPos -= 19
+		TPos -= 28
 
 		fnBox1 = New System.Drawing.Font(moPrArgs.FontFamily_OCRA, 10, FontStyle.Regular)
 
@@ -96,177 +96,177 @@ Public Class cPrTX_MI_UIA1020
 		' When the form is not valid, only an empty address block and a line are printed, and
 		' the rest of the page is skipped.
 		If Not mbFormValid Then
-			dY = PrintAddress("", "", "None")
-			dX = moTF
+			dY = Header("", "", "None")
+			dX = LPos
 			PrintLine(dX, dY)
 			Exit Sub
 		End If
 
 		If moPrArgs.IsDisplayed Or mbPrintForm Then
 			'birds
-			dX = moBF + 797
-			dY = motBF + 22
+			dX = LMargin + 797
+			dY = TMargin + 22
 			gr.FillEllipse(moBr, dX, dY, 27, 27)
 
 			'birds
-			dX = moBF + 37
-			dY = motBF + 1021
+			dX = LMargin + 37
+			dY = TMargin + 1021
 			gr.FillEllipse(moBr, dX, dY, 27, 27)
 
 			fnt = New Font("Arial", 7, FontStyle.Regular)
-			dX = moBF + 51
-			dY = motBF + 47
+			dX = LMargin + 51
+			dY = TMargin + 47
 			gr.DrawString("UIA 1020", fnt, moBr, dX, dY)
 
-			dX = moBF + 51
-			dY = motBF + 58
+			dX = LMargin + 51
+			dY = TMargin + 58
 			gr.DrawString("(Rev. 6-08)", fnt, moBr, dX, dY)
 
 			'Seal
 			bmpSeal = New Bitmap(My.Resources.MI_Seal)
 			bmpSeal.MakeTransparent(Color.White)
-			dX = moBF + 63
-			dY = motBF + 85
+			dX = LMargin + 63
+			dY = TMargin + 85
 			gr.DrawImage(bmpSeal, dX, dY, 139, 117)
 			bmpSeal.Dispose()
 
 			'Mi Proud
 			bmpSeal = New Bitmap(My.Resources.MI_DOL_Seal)
 			bmpSeal.MakeTransparent(Color.White)
-			dX = moBF + 728
-			dY = motBF + 85
+			dX = LMargin + 728
+			dY = TMargin + 85
 			gr.DrawImage(bmpSeal, dX, dY, 159, 124)
 			bmpSeal.Dispose()
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 381
-			dY = motBF + 48
+			dX = LMargin + 381
+			dY = TMargin + 48
 			gr.DrawString("State of Michigan", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 319
-			dY = motBF + 60
+			dX = LMargin + 319
+			dY = TMargin + 60
 			gr.DrawString("Department of Labor & Economic Growth", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 9, FontStyle.Bold)
-			dX = moBF + 302
-			dY = motBF + 71
+			dX = LMargin + 302
+			dY = TMargin + 71
 			gr.DrawString("UNEMPLOYMENT INSURANCE AGENCY", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 359
-			dY = motBF + 85
+			dX = LMargin + 359
+			dY = TMargin + 85
 			gr.DrawString("Tax Office  Suite 11-500", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 288
-			dY = motBF + 97
+			dX = LMargin + 288
+			dY = TMargin + 97
 			gr.DrawString("3024 W. Grand Boulevard Detroit, Michigan 48202", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 368
-			dY = motBF + 111
+			dX = LMargin + 368
+			dY = TMargin + 111
 			gr.DrawString("www.michigan.gov/uia", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 11.5!, FontStyle.Bold)
-			dX = moBF + 258
-			dY = motBF + 127
+			dX = LMargin + 258
+			dY = TMargin + 127
 			gr.DrawString("EMPLOYER'S QUARTERLY TAX REPORT", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 7, FontStyle.Regular)
-			dX = moBF + 742
-			dY = motBF + 48
+			dX = LMargin + 742
+			dY = TMargin + 48
 			gr.DrawString("Authorized by", fnt, moBr, dX, dY)
 
-			dX = moBF + 717
-			dY = motBF + 60
+			dX = LMargin + 717
+			dY = TMargin + 60
 			gr.DrawString("MCL 421.1, et seq.", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8.7!, FontStyle.Bold)
-			dX = moBF + 51
-			dY = motBF + 165
+			dX = LMargin + 51
+			dY = TMargin + 165
 			gr.DrawString("Employer Name & Address:", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8.6!, FontStyle.Bold)
-			dX = moBF + 451
-			dY = motBF + 165
+			dX = LMargin + 451
+			dY = TMargin + 165
 			gr.DrawString("Mail To:", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 9.8!, FontStyle.Bold)
-			dX = moBF + 50
-			dY = motBF + 316
+			dX = LMargin + 50
+			dY = TMargin + 316
 			gr.DrawString("Do Not Make Address Corrections On This Form.", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 9.6!, FontStyle.Regular)
 			sStr = "If the pre-printed address is not correct, please call 1-800-638-3994 (in Michigan) or 313/456-2180 to obtain Form UIA 1025,"
-			dX = moBF + 50
-			dY = motBF + 334
+			dX = LMargin + 50
+			dY = TMargin + 334
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 9.5!, FontStyle.Italic)
-			dX = moBF + 50
-			dY = motBF + 348
+			dX = LMargin + 50
+			dY = TMargin + 348
 			gr.DrawString("Employer Request for Address/Name Change.", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 9.4!, FontStyle.Bold)
-			dX = moBF + 50
-			dY = motBF + 374
+			dX = LMargin + 50
+			dY = TMargin + 374
 			gr.DrawString("INSTRUCTIONS:", fnt, moBr, dX, dY)
 
-			dX = moBF + 51
-			dY = motBF + 388
+			dX = LMargin + 51
+			dY = TMargin + 388
 			gr.DrawLine(moLn, dX, dY, dX + 102, dY)
 
 			fnt = New Font("Arial", 9.4!, FontStyle.Regular)
 			sStr = "This report is due on the 25th of the month following the end of the calendar quarter and can be filed on-line"
-			dX = moBF + 155
-			dY = motBF + 374
+			dX = LMargin + 155
+			dY = TMargin + 374
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
-			dX = moBF + 50
-			dY = motBF + 390
+			dX = LMargin + 50
+			dY = TMargin + 390
 			gr.DrawString("through B2G On-Line Services at", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 9, FontStyle.Underline)
-			dX = moBF + 245
-			dY = motBF + 390
+			dX = LMargin + 245
+			dY = TMargin + 390
 			gr.DrawString("www.michigan.gov/uia.", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8.8!, FontStyle.Regular)
 			sStr = "See reverse side for detailed instructions, Statement of Authority, reporting"
-			dX = moBF + 377
-			dY = motBF + 390
+			dX = LMargin + 377
+			dY = TMargin + 390
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 			sStr = "requirements, and interest and penalty charges. Employers without a UIA account number: Note special instructions on reverse side."
-			dX = moBF + 50
-			dY = motBF + 405
+			dX = LMargin + 50
+			dY = TMargin + 405
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 9.3!, FontStyle.Bold)
-			dX = moBF + 122
-			dY = motBF + 426
+			dX = LMargin + 122
+			dY = TMargin + 426
 			gr.DrawString("CHECKS SHOULD BE MADE PAYABLE TO:", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 9.3!, FontStyle.Bold)
 			sStr = "State of Michigan - Unemployment Insurance Agency"
-			dX = moBF + 394
-			dY = motBF + 426
+			dX = LMargin + 394
+			dY = TMargin + 426
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
-			dX = moBF + 125
-			dY = motBF + 440
+			dX = LMargin + 125
+			dY = TMargin + 440
 			gr.DrawLine(moLn, dX, dY, dX + 606, dY)
 
 			sStr = "(Write your 7-digit UIA Employer AccountNumber on the front of the check.)"
-			dX = moBF + 191
-			dY = motBF + 441
+			dX = LMargin + 191
+			dY = TMargin + 441
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
-			dX = moBF + 65
-			dY = motBF + 475
+			dX = LMargin + 65
+			dY = TMargin + 475
 			gr.DrawRectangle(moLn, dX, dY, 524, 38)
 
-			dX = moBF + 331
-			dY = motBF + 482
+			dX = LMargin + 331
+			dY = TMargin + 482
 			gr.DrawRectangle(moLn, dX, dY, 250, 24)
 
 			sStr = "0"
@@ -275,12 +275,12 @@ Public Class cPrTX_MI_UIA1020
 			' Prints sample digits 0 to 9 in boxes 25 apart. Digit n sits at 336 + 25n and its
 			' right-hand divider at 356 + 25n.
 			For nLineCt = 0 To 9
-				dX = moBF + 336 + nX
-				dY = motBF + 486
+				dX = LMargin + 336 + nX
+				dY = TMargin + 486
 				gr.DrawString(sStr, fnt, moBr, dX, dY)
 
-				dX = moBF + 356 + nX
-				dY = motBF + 482
+				dX = LMargin + 356 + nX
+				dY = TMargin + 482
 				gr.DrawLine(moLn, dX, dY, dX, dY + 24)
 				nX += 25
 				sStr = CStr(CInt(sStr) + 1)
@@ -288,73 +288,73 @@ Public Class cPrTX_MI_UIA1020
 
 			fnt = New Font("Arial", 7.2!, FontStyle.Regular)
 			sStr = "To insure proper processing of this report, type/print"
-			dX = moBF + 72
-			dY = motBF + 481
+			dX = LMargin + 72
+			dY = TMargin + 481
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 			sStr = "characters in ink within the boxes as shown"
-			dX = moBF + 72
-			dY = motBF + 492
+			dX = LMargin + 72
+			dY = TMargin + 492
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
-			dX = moBF + 607
-			dY = motBF + 484
+			dX = LMargin + 607
+			dY = TMargin + 484
 			gr.DrawRectangle(penLine, dX, dY, 27, 24)
 
 			fnt = New Font("Times New Roman", 7.8!, FontStyle.Bold)
-			dX = moBF + 637
-			dY = motBF + 484
+			dX = LMargin + 637
+			dY = TMargin + 484
 			gr.DrawString("Check box, if final report.", fnt, moBr, dX, dY)
 
-			dX = moBF + 637
-			dY = motBF + 497
+			dX = LMargin + 637
+			dY = TMargin + 497
 			gr.DrawString("*See reverse side for instructions", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 92
-			dY = motBF + 541
+			dX = LMargin + 92
+			dY = TMargin + 541
 			gr.DrawString("1.", fnt, moBr, dX, dY)
 
-			dX = moBF + 108
-			dY = motBF + 536
+			dX = LMargin + 108
+			dY = TMargin + 536
 			gr.DrawString("UIA  Employer", fnt, moBr, dX, dY)
-			dX = moBF + 108
-			dY = motBF + 547
+			dX = LMargin + 108
+			dY = TMargin + 547
 			gr.DrawString("Account Number", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 484
-			dY = motBF + 541
+			dX = LMargin + 484
+			dY = TMargin + 541
 			gr.DrawString("2.", fnt, moBr, dX, dY)
 
-			dX = moBF + 500
-			dY = motBF + 536
+			dX = LMargin + 500
+			dY = TMargin + 536
 			gr.DrawString("Taxable", fnt, moBr, dX, dY)
-			dX = moBF + 500
-			dY = motBF + 547
+			dX = LMargin + 500
+			dY = TMargin + 547
 			gr.DrawString("Wage Limit", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 92
-			dY = motBF + 582
+			dX = LMargin + 92
+			dY = TMargin + 582
 			gr.DrawString("3.", fnt, moBr, dX, dY)
 
-			dX = moBF + 108
-			dY = motBF + 576
+			dX = LMargin + 108
+			dY = TMargin + 576
 			gr.DrawString("Quarter", fnt, moBr, dX, dY)
-			dX = moBF + 108
-			dY = motBF + 587
+			dX = LMargin + 108
+			dY = TMargin + 587
 			gr.DrawString("Ending Date", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 484
-			dY = motBF + 582
+			dX = LMargin + 484
+			dY = TMargin + 582
 			gr.DrawString("4.", fnt, moBr, dX, dY)
 
-			dX = moBF + 500
-			dY = motBF + 576
+			dX = LMargin + 500
+			dY = TMargin + 576
 			gr.DrawString("Federal Emp.", fnt, moBr, dX, dY)
-			dX = moBF + 500
-			dY = motBF + 587
+			dX = LMargin + 500
+			dY = TMargin + 587
 			gr.DrawString("I.D. Number", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 18, FontStyle.Bold)
@@ -365,12 +365,12 @@ Public Class cPrTX_MI_UIA1020
 			' 656 and 687. Twelve dividers from 164 to 439 cut each 322-wide box into 13
 			' cells.
 			For nIndex = 0 To 2
-				dX = moBF + 141
-				dY = motBF + 625 + nXL
+				dX = LMargin + 141
+				dY = TMargin + 625 + nXL
 				gr.DrawRectangle(penDash, dX, dY, 322, 21)
 				For nLineCt = 0 To 11
-					dX = moBF + 164 + nX
-					dY = motBF + 626 + nXL
+					dX = LMargin + 164 + nX
+					dY = TMargin + 626 + nXL
 					gr.DrawLine(penDash, dX, dY, dX, dY + 21)
 					nX += 25
 				Next nLineCt
@@ -382,206 +382,206 @@ Public Class cPrTX_MI_UIA1020
 			' period at 409 leaves the last two cells for cents.
 			nXL = 0
 			For nIndex = 0 To 2
-				dY = motBF + 624 + nXL
-				dX = moBF + 184
+				dY = TMargin + 624 + nXL
+				dX = LMargin + 184
 				gr.DrawString(",", fnt, moBr, dX, dY)
-				dX = moBF + 259
+				dX = LMargin + 259
 				gr.DrawString(",", fnt, moBr, dX, dY)
-				dX = moBF + 334
+				dX = LMargin + 334
 				gr.DrawString(",", fnt, moBr, dX, dY)
-				dX = moBF + 409
+				dX = LMargin + 409
 				gr.DrawString(".", fnt, moBr, dX, dY)
 
 				nXL += 31
 			Next nIndex
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 55
-			dY = motBF + 629
+			dX = LMargin + 55
+			dY = TMargin + 629
 			gr.DrawString("5.", fnt, moBr, dX, dY)
 
-			dX = moBF + 70
-			dY = motBF + 623
+			dX = LMargin + 70
+			dY = TMargin + 623
 			gr.DrawString("Gross", fnt, moBr, dX, dY)
-			dX = moBF + 70
-			dY = motBF + 634
+			dX = LMargin + 70
+			dY = TMargin + 634
 			gr.DrawString("Wages", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 14, FontStyle.Regular)
-			dX = moBF + 118
-			dY = motBF + 625
+			dX = LMargin + 118
+			dY = TMargin + 625
 			gr.DrawString("$", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 55
-			dY = motBF + 661
+			dX = LMargin + 55
+			dY = TMargin + 661
 			gr.DrawString("6.", fnt, moBr, dX, dY)
 
-			dX = moBF + 70
-			dY = motBF + 655
+			dX = LMargin + 70
+			dY = TMargin + 655
 			gr.DrawString("Excess", fnt, moBr, dX, dY)
-			dX = moBF + 70
-			dY = motBF + 666
+			dX = LMargin + 70
+			dY = TMargin + 666
 			gr.DrawString("Wages", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 14, FontStyle.Regular)
-			dX = moBF + 118
-			dY = motBF + 654
+			dX = LMargin + 118
+			dY = TMargin + 654
 			gr.DrawString("$", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 55
-			dY = motBF + 693
+			dX = LMargin + 55
+			dY = TMargin + 693
 			gr.DrawString("7.", fnt, moBr, dX, dY)
 
-			dX = moBF + 70
-			dY = motBF + 687
+			dX = LMargin + 70
+			dY = TMargin + 687
 			gr.DrawString("Taxable", fnt, moBr, dX, dY)
-			dX = moBF + 70
-			dY = motBF + 698
+			dX = LMargin + 70
+			dY = TMargin + 698
 			gr.DrawString("Wages", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 14, FontStyle.Regular)
-			dX = moBF + 118
-			dY = motBF + 687
+			dX = LMargin + 118
+			dY = TMargin + 687
 			gr.DrawString("$", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 55
-			dY = motBF + 731
+			dX = LMargin + 55
+			dY = TMargin + 731
 			gr.DrawString("8.", fnt, moBr, dX, dY)
 
-			dX = moBF + 70
-			dY = motBF + 731
+			dX = LMargin + 70
+			dY = TMargin + 731
 			gr.DrawString("Tax Rate", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 55
-			dY = motBF + 759
+			dX = LMargin + 55
+			dY = TMargin + 759
 			gr.DrawString("9.", fnt, moBr, dX, dY)
 
-			dX = moBF + 70
-			dY = motBF + 759
+			dX = LMargin + 70
+			dY = TMargin + 759
 			gr.DrawString("Tax Due", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 14, FontStyle.Regular)
-			dX = moBF + 145
-			dY = motBF + 752
+			dX = LMargin + 145
+			dY = TMargin + 752
 			gr.DrawString("$", fnt, moBr, dX, dY)
 
-			dX = moBF + 167
-			dY = motBF + 752
+			dX = LMargin + 167
+			dY = TMargin + 752
 			gr.DrawRectangle(penDash, dX, dY, 296, 21)
 
 			nX = 0
 			' The tax due box starts 26 further right but keeps the same comma and period
 			' positions, so its digits line up with rows 5 to 7.
 			For nLineCt = 0 To 10
-				dX = moBF + 190 + nX
-				dY = motBF + 753
+				dX = LMargin + 190 + nX
+				dY = TMargin + 753
 				gr.DrawLine(penDash, dX, dY, dX, dY + 21)
 				nX += 25
 			Next nLineCt
 
 			fnt = New Font("Arial", 18, FontStyle.Bold)
-			dY = motBF + 751
-			dX = moBF + 184
+			dY = TMargin + 751
+			dX = LMargin + 184
 			gr.DrawString(",", fnt, moBr, dX, dY)
-			dX = moBF + 259
+			dX = LMargin + 259
 			gr.DrawString(",", fnt, moBr, dX, dY)
-			dX = moBF + 334
+			dX = LMargin + 334
 			gr.DrawString(",", fnt, moBr, dX, dY)
-			dX = moBF + 409
+			dX = LMargin + 409
 			gr.DrawString(".", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 49
-			dY = motBF + 789
+			dX = LMargin + 49
+			dY = TMargin + 789
 			gr.DrawString("10.", fnt, moBr, dX, dY)
 
-			dX = moBF + 70
-			dY = motBF + 784
+			dX = LMargin + 70
+			dY = TMargin + 784
 			gr.DrawString("Prior Account", fnt, moBr, dX, dY)
-			dX = moBF + 70
-			dY = motBF + 795
+			dX = LMargin + 70
+			dY = TMargin + 795
 			gr.DrawString("Balance   As of", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 49
-			dY = motBF + 823
+			dX = LMargin + 49
+			dY = TMargin + 823
 			gr.DrawString("11.", fnt, moBr, dX, dY)
 
-			dX = moBF + 70
-			dY = motBF + 817
+			dX = LMargin + 70
+			dY = TMargin + 817
 			gr.DrawString("Amount", fnt, moBr, dX, dY)
-			dX = moBF + 70
-			dY = motBF + 828
+			dX = LMargin + 70
+			dY = TMargin + 828
 			gr.DrawString("Enclosed", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 14, FontStyle.Regular)
-			dX = moBF + 168
-			dY = motBF + 818
+			dX = LMargin + 168
+			dY = TMargin + 818
 			gr.DrawString("$", fnt, moBr, dX, dY)
 
-			dX = moBF + 190
-			dY = motBF + 818
+			dX = LMargin + 190
+			dY = TMargin + 818
 			gr.DrawRectangle(penDash, dX, dY, 273, 21)
 
 			nX = 0
 			' The amount enclosed box starts at 190 and is one thousands group shorter, so it
 			' has no comma at 184.
 			For nLineCt = 0 To 9
-				dX = moBF + 215 + nX
-				dY = motBF + 818
+				dX = LMargin + 215 + nX
+				dY = TMargin + 818
 				gr.DrawLine(penDash, dX, dY, dX, dY + 21)
 				nX += 25
 			Next nLineCt
 
 			fnt = New Font("Arial", 18, FontStyle.Bold)
-			dY = motBF + 817
-			dX = moBF + 259
+			dY = TMargin + 817
+			dX = LMargin + 259
 			gr.DrawString(",", fnt, moBr, dX, dY)
-			dX = moBF + 334
+			dX = LMargin + 334
 			gr.DrawString(",", fnt, moBr, dX, dY)
-			dX = moBF + 409
+			dX = LMargin + 409
 			gr.DrawString(".", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 479
-			dY = motBF + 609
+			dX = LMargin + 479
+			dY = TMargin + 609
 			gr.DrawString("12.", fnt, moBr, dX, dY)
 
-			dX = moBF + 501
-			dY = motBF + 609
+			dX = LMargin + 501
+			dY = TMargin + 609
 			gr.DrawString("Provide the", fnt, moBr, dX, dY)
 			fnt = New Font("Arial", 8, FontStyle.Bold Or FontStyle.Italic)
-			dX = moBF + 562
-			dY = motBF + 609
+			dX = LMargin + 562
+			dY = TMargin + 609
 			gr.DrawString("number", fnt, moBr, dX, dY)
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 606
-			dY = motBF + 609
+			dX = LMargin + 606
+			dY = TMargin + 609
 			gr.DrawString("of all", fnt, moBr, dX, dY)
 			fnt = New Font("Arial", 8, FontStyle.Bold Or FontStyle.Italic)
-			dX = moBF + 634
-			dY = motBF + 609
+			dX = LMargin + 634
+			dY = TMargin + 609
 			gr.DrawString("full-time", fnt, moBr, dX, dY)
 			fnt = New Font("Arial", 8, FontStyle.Regular)
-			dX = moBF + 681
-			dY = motBF + 609
+			dX = LMargin + 681
+			dY = TMargin + 609
 			gr.DrawString("and", fnt, moBr, dX, dY)
 			fnt = New Font("Arial", 8, FontStyle.Bold Or FontStyle.Italic)
-			dX = moBF + 704
-			dY = motBF + 609
+			dX = LMargin + 704
+			dY = TMargin + 609
 			gr.DrawString("part-time workers", fnt, moBr, dX, dY)
 			fnt = New Font("Arial", 8, FontStyle.Regular)
 			sStr = "who worked during or received pay for the pay period"
-			dX = moBF + 501
-			dY = motBF + 622
+			dX = LMargin + 501
+			dY = TMargin + 622
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 			sStr = "which includes the 12th of the month."
-			dX = moBF + 501
-			dY = motBF + 634
+			dX = LMargin + 501
+			dY = TMargin + 634
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 			nXL = 0
@@ -589,12 +589,12 @@ Public Class cPrTX_MI_UIA1020
 			' Employee count rows sit 30 apart. Five dividers from 611 give six cells per
 			' month.
 			For nIndex = 0 To 2
-				dX = moBF + 587
-				dY = motBF + 651 + nXL
+				dX = LMargin + 587
+				dY = TMargin + 651 + nXL
 				gr.DrawRectangle(penDash, dX, dY, 146, 21)
 				For nLineCt = 0 To 4
-					dX = moBF + 611 + nX
-					dY = motBF + 651 + nXL
+					dX = LMargin + 611 + nX
+					dY = TMargin + 651 + nXL
 					gr.DrawLine(penDash, dX, dY, dX, dY + 21)
 					nX += 25
 				Next nLineCt
@@ -602,146 +602,146 @@ Public Class cPrTX_MI_UIA1020
 				nXL += 30
 			Next nIndex
 
-			dX = moBF + 530
-			dY = motBF + 651
+			dX = LMargin + 530
+			dY = TMargin + 651
 			gr.DrawString("1st Month", fnt, moBr, dX, dY)
-			dX = moBF + 527
-			dY = motBF + 684
+			dX = LMargin + 527
+			dY = TMargin + 684
 			gr.DrawString("2nd Month", fnt, moBr, dX, dY)
-			dX = moBF + 530
-			dY = motBF + 715
+			dX = LMargin + 530
+			dY = TMargin + 715
 			gr.DrawString("3rd Month", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 7, FontStyle.Bold)
-			dX = moBF + 480
-			dY = motBF + 747
+			dX = LMargin + 480
+			dY = TMargin + 747
 			gr.DrawString("YOUR CERTIFICATION:", fnt, moBr, dX, dY)
 			fnt = New Font("Arial", 7, FontStyle.Regular)
 			sStr = "I declare that I have examined this report, and to"
-			dX = moBF + 593
-			dY = motBF + 747
+			dX = LMargin + 593
+			dY = TMargin + 747
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 			sStr = "the best of my knowledge and belief, it is true, correct and complete."
-			dX = moBF + 480
-			dY = motBF + 757
+			dX = LMargin + 480
+			dY = TMargin + 757
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
-			dX = moBF + 482
-			dY = motBF + 774
+			dX = LMargin + 482
+			dY = TMargin + 774
 			gr.DrawRectangle(moLn, dX, dY, 319, 37)
 
 			fnt = New Font("Arial", 6, FontStyle.Italic)
-			dX = moBF + 488
-			dY = motBF + 775
+			dX = LMargin + 488
+			dY = TMargin + 775
 			gr.DrawString("Signature", fnt, moBr, dX, dY)
 
-			dX = moBF + 482
-			dY = motBF + 816
+			dX = LMargin + 482
+			dY = TMargin + 816
 			gr.DrawRectangle(moLn, dX, dY, 319, 24)
 
-			dX = moBF + 488
-			dY = motBF + 818
+			dX = LMargin + 488
+			dY = TMargin + 818
 			gr.DrawString("Title", fnt, moBr, dX, dY)
 
-			dX = moBF + 708
-			dY = motBF + 816
+			dX = LMargin + 708
+			dY = TMargin + 816
 			gr.DrawLine(moLn, dX, dY, dX, dY + 24)
 
-			dX = moBF + 711
-			dY = motBF + 818
+			dX = LMargin + 711
+			dY = TMargin + 818
 			gr.DrawString("Date", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 11.7!, FontStyle.Bold)
 			sStr = "MAKE A COPY FOR YOUR RECORDS"
-			dX = moBF + 111
-			dY = motBF + 857
+			dX = LMargin + 111
+			dY = TMargin + 857
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 7, FontStyle.Regular)
-			dX = moBF + 450
-			dY = motBF + 864
+			dX = LMargin + 450
+			dY = TMargin + 864
 			gr.DrawString("TELEPHONE", fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 24, FontStyle.Regular)
-			dX = moBF + 510
-			dY = motBF + 841
+			dX = LMargin + 510
+			dY = TMargin + 841
 			gr.DrawString("(", fnt, moBr, dX, dY)
-			dX = moBF + 600
-			dY = motBF + 841
+			dX = LMargin + 600
+			dY = TMargin + 841
 			gr.DrawString(")", fnt, moBr, dX, dY)
 
 			' Telephone boxes take 3, 3 and 4 digits. The small filled rectangle at 695 is the
 			' dash between the second and third groups.
 			nX = 0
-			dX = moBF + 530
-			dY = motBF + 853
+			dX = LMargin + 530
+			dY = TMargin + 853
 			gr.DrawRectangle(penDash, dX, dY, 73, 21)
 
 			For nLineCt = 0 To 1
-				dX = moBF + 555 + nX
-				dY = motBF + 853
+				dX = LMargin + 555 + nX
+				dY = TMargin + 853
 				gr.DrawLine(penDash, dX, dY, dX, dY + 21)
 				nX += 25
 			Next nLineCt
 			nX = 0
-			dX = moBF + 620
-			dY = motBF + 853
+			dX = LMargin + 620
+			dY = TMargin + 853
 			gr.DrawRectangle(penDash, dX, dY, 73, 21)
 
 			For nLineCt = 0 To 1
-				dX = moBF + 645 + nX
-				dY = motBF + 853
+				dX = LMargin + 645 + nX
+				dY = TMargin + 853
 				gr.DrawLine(penDash, dX, dY, dX, dY + 21)
 				nX += 25
 			Next nLineCt
 			nX = 0
-			dX = moBF + 703
-			dY = motBF + 853
+			dX = LMargin + 703
+			dY = TMargin + 853
 			gr.DrawRectangle(penDash, dX, dY, 97, 21)
 
 			For nLineCt = 0 To 2
-				dX = moBF + 726 + nX
-				dY = motBF + 853
+				dX = LMargin + 726 + nX
+				dY = TMargin + 853
 				gr.DrawLine(penDash, dX, dY, dX, dY + 21)
 				nX += 25
 			Next nLineCt
 
-			dX = moBF + 695
-			dY = motBF + 861
+			dX = LMargin + 695
+			dY = TMargin + 861
 			gr.FillRectangle(moBr, dX, dY, 6, 4)
 
-			dX = moBF + 51
-			dY = motBF + 889
+			dX = LMargin + 51
+			dY = TMargin + 889
 			gr.FillRectangle(moBr, dX, dY, 750, 3)
 			fnt = New Font("Arial", 8.7!, FontStyle.Bold)
 			sStr = "For UIA Use Only. Do Not Write Below Line."
-			dX = moBF + 50
-			dY = motBF + 901
+			dX = LMargin + 50
+			dY = TMargin + 901
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 			fnt = New Font("Arial", 14, FontStyle.Regular)
-			dX = moBF + 52
-			dY = motBF + 923
+			dX = LMargin + 52
+			dY = TMargin + 923
 			gr.DrawString("$", fnt, moBr, dX, dY)
 
 			nX = 0
-			dX = moBF + 72
-			dY = motBF + 922
+			dX = LMargin + 72
+			dY = TMargin + 922
 			gr.DrawRectangle(penDash, dX, dY, 274, 31)
 
 			For nLineCt = 0 To 9
-				dX = moBF + 97 + nX
-				dY = motBF + 922
+				dX = LMargin + 97 + nX
+				dY = TMargin + 922
 				gr.DrawLine(penDash, dX, dY, dX, dY + 31)
 				nX += 25
 			Next nLineCt
 			fnt = New Font("Arial", 18, FontStyle.Bold)
-			dY = motBF + 932
-			dX = moBF + 141
+			dY = TMargin + 932
+			dX = LMargin + 141
 			gr.DrawString(",", fnt, moBr, dX, dY)
-			dX = moBF + 216
+			dX = LMargin + 216
 			gr.DrawString(",", fnt, moBr, dX, dY)
-			dX = moBF + 292
+			dX = LMargin + 292
 			gr.DrawString(".", fnt, moBr, dX, dY)
 
 		End If
@@ -749,8 +749,8 @@ Public Class cPrTX_MI_UIA1020
 		If moPrArgs.IsDisplayed Or mbPrintData Then
 			' Variable Area
 			' This is where data is printed
-			dX = moTF + 50
-			dY = motTF + 180
+			dX = LPos + 50
+			dY = TPos + 180
 			sStr = moPrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
 			sStr = ExFitString(sStr, 400, fnBox1)
 			gr.DrawString(sStr, fnBox1, moBr, dX, dY)
@@ -760,8 +760,8 @@ Public Class cPrTX_MI_UIA1020
 			' × (n + 1).
 			For nLineCt = 0 To MI_Addr.Lines.GetUpperBound(0)
 				sStr = ExFitString(MI_Addr.Lines(nLineCt).ToUpper, 400, fnBox1)
-				dX = moTF + 50
-				dY = motTF + 180 + fnBox1.Height * (nLineCt + 1)
+				dX = LPos + 50
+				dY = TPos + 180 + fnBox1.Height * (nLineCt + 1)
 				gr.DrawString(sStr, fnBox1, moBr, dX, dY)
 			Next nLineCt
 
@@ -771,27 +771,27 @@ Public Class cPrTX_MI_UIA1020
 			' street address; any other text, including "0" or an empty value, selects the
 			' P.O. box.
 			If sStr = "0.00" Then
-				dX = moTF + 451
-				dY = motTF + 180
+				dX = LPos + 451
+				dY = TPos + 180
 				gr.DrawString("Unemployment Insurance Agency", fnBox1, moBr, dX, dY)
-				dX = moTF + 451
-				dY = motTF + 197
+				dX = LPos + 451
+				dY = TPos + 197
 				gr.DrawString("Tax Office, Suite 11-500", fnBox1, moBr, dX, dY)
-				dX = moTF + 451
-				dY = motTF + 214
+				dX = LPos + 451
+				dY = TPos + 214
 				gr.DrawString("3024 W. Grand Boulevard", fnBox1, moBr, dX, dY)
-				dX = moTF + 451
-				dY = motTF + 231
+				dX = LPos + 451
+				dY = TPos + 231
 				gr.DrawString("Detroit, Michigan 48202", fnBox1, moBr, dX, dY)
 			Else
-				dX = moTF + 451
-				dY = motTF + 180
+				dX = LPos + 451
+				dY = TPos + 180
 				gr.DrawString("Unemployment Insurance Agency", fnBox1, moBr, dX, dY)
-				dX = moTF + 451
-				dY = motTF + 197
+				dX = LPos + 451
+				dY = TPos + 197
 				gr.DrawString("P.O. Box 33598", fnBox1, moBr, dX, dY)
-				dX = moTF + 451
-				dY = motTF + 214
+				dX = LPos + 451
+				dY = TPos + 214
 				gr.DrawString("Detroit, Michigan 48232-5598", fnBox1, moBr, dX, dY)
 			End If
 
@@ -800,40 +800,40 @@ Public Class cPrTX_MI_UIA1020
 			' barcode below.
 			If sStr.Length > 7 Then sStr = sStr.Substring(0, 7)
 			sACCT = sStr
-			dX = moTF + 212
-			dY = motTF + 539
+			dX = LPos + 212
+			dY = TPos + 539
 			gr.DrawString(sStr, fnBox1, moBr, dX, dY)
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//UIData/UI_Wagebase").InnerText
-			dX = moTF + 604
-			dY = motTF + 539
+			dX = LPos + 604
+			dY = TPos + 539
 			gr.DrawString("$" & sStr, fnBox1, moBr, dX, dY)
 
 			dt = CDate(moPrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
 			sStr = Format(dt, "MM/dd/yyyy")
-			dX = moTF + 212
-			dY = motTF + 579
+			dX = LPos + 212
+			dY = TPos + 579
 			gr.DrawString(sStr, fnBox1, moBr, dX, dY)
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-			dX = moTF + 604
-			dY = motTF + 579
+			dX = LPos + 604
+			dY = TPos + 579
 			gr.DrawString(sStr, fnBox1, moBr, dX, dY)
 
 			' UI_Rate is scaled by 0.01 before printing, so "2.7" prints as "0.027". CDbl
 			' parses with the current culture.
 			sStr = CStr(CDbl(moPrArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText) * 0.01)
-			dX = moTF + 166
-			dY = motTF + 729
+			dX = LPos + 166
+			dY = TPos + 729
 			gr.DrawString(sStr, fnBox1, moBr, dX, dY)
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//UIData/UI_Balance").InnerText
-			dX = moTF + 166
-			dY = motTF + 790
+			dX = LPos + 166
+			dY = TPos + 790
 			gr.DrawString("$" & sStr, fnBox1, moBr, dX, dY)
 
-			dX = moTF + 50
-			dY = motTF + 987
+			dX = LPos + 50
+			dY = TPos + 987
 
 			' The barcode text is a fixed prefix followed by the account number cut to 7
 			' characters. It is upper-cased because Code 39 in its standard form has no
@@ -855,11 +855,11 @@ Public Class cPrTX_MI_UIA1020
 			BC.DrawOnCanvas(moPrArgs.Graphics, New PointF(dX, dY), 1.74!)
 
 			' Human readable part of the barcode
-			dX = moBF + 80
-			dY = motBF + 1019
+			dX = LMargin + 80
+			dY = TMargin + 1019
 			' The human-readable line wraps the code in asterisks, which are the Code 39 start
 			' and stop characters. Account "1234567" prints "*102006081234567*".
-			PrintFrank(fnBox1, moBr, "*" & sBarcode & "*", dX, dY, 23)
+			PrPrintRight(fnBox1, moBr, "*" & sBarcode & "*", dX, dY, 23)
 		End If
 
 		If moPrArgs.IsDisplayed Or mbPrintEntries Then
@@ -869,49 +869,49 @@ Public Class cPrTX_MI_UIA1020
 			' Wage Entries
 
 			sStr = Replace(moPrArgs.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText, ".", "")
-			dX = moTF + 470
-			dY = motTF + 626
-			PrintRight(fnBox1, moBr, sStr, dX, dY, 25)
+			dX = LPos + 470
+			dY = TPos + 626
+			PrPrintLeft(fnBox1, moBr, sStr, dX, dY, 25)
 
 			sStr = Replace(moPrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText, ".", "")
-			dX = moTF + 470
-			dY = motTF + 657
-			PrintRight(fnBox1, moBr, sStr, dX, dY, 25)
+			dX = LPos + 470
+			dY = TPos + 657
+			PrPrintLeft(fnBox1, moBr, sStr, dX, dY, 25)
 
 			sStr = Replace(moPrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText, ".", "")
-			dX = moTF + 470
-			dY = motTF + 688
-			PrintRight(fnBox1, moBr, sStr, dX, dY, 25)
+			dX = LPos + 470
+			dY = TPos + 688
+			PrPrintLeft(fnBox1, moBr, sStr, dX, dY, 25)
 
 			sStr = Replace(moPrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText, ".", "")
-			dX = moTF + 470
-			dY = motTF + 753
-			PrintRight(fnBox1, moBr, sStr, dX, dY, 25)
+			dX = LPos + 470
+			dY = TPos + 753
+			PrPrintLeft(fnBox1, moBr, sStr, dX, dY, 25)
 
 			sStr = Replace(moPrArgs.RpXML.SelectSingleNode("//UIData/UI_Enclosed").InnerText, ".", "")
-			dX = moTF + 470
-			dY = motTF + 819
-			PrintRight(fnBox1, moBr, sStr, dX, dY, 25)
+			dX = LPos + 470
+			dY = TPos + 819
+			PrPrintLeft(fnBox1, moBr, sStr, dX, dY, 25)
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-			dX = moTF + 741
-			dY = motTF + 652
-			PrintRight(fnBox1, moBr, sStr, dX, dY, 25)
+			dX = LPos + 741
+			dY = TPos + 652
+			PrPrintLeft(fnBox1, moBr, sStr, dX, dY, 25)
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-			dX = moTF + 741
-			dY = motTF + 682
-			PrintRight(fnBox1, moBr, sStr, dX, dY, 25)
+			dX = LPos + 741
+			dY = TPos + 682
+			PrPrintLeft(fnBox1, moBr, sStr, dX, dY, 25)
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-			dX = moTF + 741
-			dY = motTF + 712
-			PrintRight(fnBox1, moBr, sStr, dX, dY, 25)
+			dX = LPos + 741
+			dY = TPos + 712
+			PrPrintLeft(fnBox1, moBr, sStr, dX, dY, 25)
 
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//Signatory/Title").InnerText
-			dX = moBF + 510
-			dY = motBF + 818
+			dX = LMargin + 510
+			dY = TMargin + 818
 			gr.DrawString(sStr, fnBox1, moBr, dX, dY)
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//Signatory/Telephone").InnerText
@@ -926,17 +926,17 @@ Public Class cPrTX_MI_UIA1020
 				' length leaves the boxes empty.
 				If sStr.Length = 10 Then
 
-					dX = moTF + 610
-					dY = motTF + 853
-					PrintRight(fnBox1, moBr, sStr.Substring(0, 3), dX, dY, 25)
+					dX = LPos + 610
+					dY = TPos + 853
+					PrPrintLeft(fnBox1, moBr, sStr.Substring(0, 3), dX, dY, 25)
 
-					dX = moTF + 700
-					dY = motTF + 853
-					PrintRight(fnBox1, moBr, sStr.Substring(3, 3), dX, dY, 25)
+					dX = LPos + 700
+					dY = TPos + 853
+					PrPrintLeft(fnBox1, moBr, sStr.Substring(3, 3), dX, dY, 25)
 
-					dX = moTF + 807
-					dY = motTF + 853
-					PrintRight(fnBox1, moBr, sStr.Substring(6, 4), dX, dY, 25)
+					dX = LPos + 807
+					dY = TPos + 853
+					PrPrintLeft(fnBox1, moBr, sStr.Substring(6, 4), dX, dY, 25)
 				End If
 			End If
 		End If
@@ -950,10 +950,10 @@ Public Class cPrTX_MI_UIA1020
 	Friend Sub PrintFollowPage(ByVal xPg As Xml.XmlNode)
 		' The continuation layout shifts by 24 left and 16 up. The fields keep the shifted
 		' values after this method returns.
-		moBF -= 24
-		motBF -= 16
-		moTF -= 24
-		motTF -= 16
+		LMargin -= 24
+		TMargin -= 16
+		LPos -= 24
+		TPos -= 16
 
 		Dim nLineCt As Integer
 		Dim dt As Date
@@ -967,63 +967,63 @@ Public Class cPrTX_MI_UIA1020
 		Dim gr As System.Drawing.Graphics = moPrArgs.Graphics
 
 		If Not mbFormValid Then
-			dY = PrintAddress("", "", "None")
-			dX = moTF
+			dY = Header("", "", "None")
+			dX = LPos
 			PrintLine(dX, dY)
 			Exit Sub
 		End If
 
 		If moPrArgs.IsDisplayed Or mbPrintForm Then
 			fnt = New Font("Times New Roman", 7, FontStyle.Bold)
-			dX = moBF + 490
-			dY = motBF + 102
+			dX = LMargin + 490
+			dY = TMargin + 102
 			gr.DrawString("Mail to:", fnt, moBr, dX, dY)
-			dX = moBF + 535
-			dY = motBF + 97
+			dX = LMargin + 535
+			dY = TMargin + 97
 			gr.DrawRectangle(moLn, dX, dY, 215, 85)
 
 			fnt = New Font("Times New Roman", 9, FontStyle.Regular)
-			dX = moBF + 542
-			dY = motBF + 102
+			dX = LMargin + 542
+			dY = TMargin + 102
 			gr.DrawString("UIA Wage Record Unit", fnt, moBr, dX, dY)
-			dX = moBF + 542
-			dY = motBF + 117
+			dX = LMargin + 542
+			dY = TMargin + 117
 			gr.DrawString("P.O. Box 9052", fnt, moBr, dX, dY)
-			dX = moBF + 542
-			dY = motBF + 132
+			dX = LMargin + 542
+			dY = TMargin + 132
 			gr.DrawString("Detroit, MI 48202-9052", fnt, moBr, dX, dY)
-			dX = moBF + 542
-			dY = motBF + 147
+			dX = LMargin + 542
+			dY = TMargin + 147
 			gr.DrawString("1-313-456-2760", fnt, moBr, dX, dY)
-			dX = moBF + 542
-			dY = motBF + 162
+			dX = LMargin + 542
+			dY = TMargin + 162
 			gr.DrawString("(TTY customers use 1-866-366-0004)", fnt, moBr, dX, dY)
 
 			'declaration
 			fnt = New Font("Times New Roman", 7, FontStyle.Regular)
-			dX = moBF + 23
-			dY = motBF + 995
+			dX = LMargin + 23
+			dY = TMargin + 995
 			gr.DrawString("I declare that I have examined this report and to the best of my knowledge " & _
 						  "and belief, it is correct and complete.", fnt, moBr, dX, dY)
 
 			fnt = New Font("Times New Roman", 7.5!, FontStyle.Regular)
-			dX = moBF + 25
-			dY = motBF + 1010
+			dX = LMargin + 25
+			dY = TMargin + 1010
 			gr.DrawRectangle(moLn, dX, dY, 452, 28)
-			dX = moBF + 30
-			dY = motBF + 1025
+			dX = LMargin + 30
+			dY = TMargin + 1025
 			gr.DrawString("Signature:", fnt, moBr, dX, dY)
-			dX = moBF + 304
-			dY = motBF + 1025
+			dX = LMargin + 304
+			dY = TMargin + 1025
 			gr.DrawString("Date:", fnt, moBr, dX, dY)
-			dX = moBF + 25
-			dY = motBF + 1042
+			dX = LMargin + 25
+			dY = TMargin + 1042
 			gr.DrawRectangle(moLn, dX, dY, 452, 28)
-			dX = moBF + 30
-			dY = motBF + 1056
+			dX = LMargin + 30
+			dY = TMargin + 1056
 			gr.DrawString("Title:", fnt, moBr, dX, dY)
-			dX = moBF + 264
-			dY = motBF + 1056
+			dX = LMargin + 264
+			dY = TMargin + 1056
 			gr.DrawString("Telephone:", fnt, moBr, dX, dY)
 		End If
 
@@ -1033,18 +1033,18 @@ Public Class cPrTX_MI_UIA1020
 
 			dt = CDate(moPrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
 			sStr = Format(dt, msDateFormat)
-			dX = moTF + 140
-			dY = motTF + 105
+			dX = LPos + 140
+			dY = TPos + 105
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 			dt = CDate(moPrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText)
 			sStr = Format(dt, msDateFormat)
-			dX = moTF + 283
-			dY = motTF + 105
+			dX = LPos + 283
+			dY = TPos + 105
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
-			dX = moTF + 120
-			dY = motTF + 150
+			dX = LPos + 120
+			dY = TPos + 150
 			sStr = moPrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
 			sStr = ExFitString(sStr, 400, fnt)
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
@@ -1052,14 +1052,14 @@ Public Class cPrTX_MI_UIA1020
 			MI_Addr = New cPrAddress(moPrArgs.RpXML.SelectSingleNode("//Company"))
 			For nLineCt = 0 To MI_Addr.Lines.GetUpperBound(0)
 				sStr = ExFitString(MI_Addr.Lines(nLineCt).ToUpper, 400, fnt)
-				dX = moTF + 120
-				dY = motTF + 150 + fnt.Height * (nLineCt + 1)
+				dX = LPos + 120
+				dY = TPos + 150 + fnt.Height * (nLineCt + 1)
 				gr.DrawString(sStr, fnt, moBr, dX, dY)
 			Next nLineCt
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-			dX = moTF + 590
-			dY = motTF + 200
+			dX = LPos + 590
+			dY = TPos + 200
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 			' Dashes and spaces are removed first, so the 7-character split counts only
@@ -1069,13 +1069,13 @@ Public Class cPrTX_MI_UIA1020
 			sStr = sStr.Replace(" ", "")
 			sbPos1 = sStr
 			If sbPos1.Length > 7 Then sbPos1 = sbPos1.Substring(0, 7)
-			dX = moTF + 650
-			dY = motTF + 234
+			dX = LPos + 650
+			dY = TPos + 234
 			gr.DrawString(sbPos1, fnt, moBr, dX, dY)
 			If sStr.Length > 7 Then
 				sbPos1 = sStr.Substring(7)
-				dX = moTF + 773
-				dY = motTF + 234
+				dX = LPos + 773
+				dY = TPos + 234
 				gr.DrawString(sbPos1, fnt, moBr, dX, dY)
 			End If
 
@@ -1084,24 +1084,24 @@ Public Class cPrTX_MI_UIA1020
 			' Only employees under this page's node are listed. Rows start at 335 and step
 			' 33.3 down the page.
 			For Each xEmp In xPg.SelectNodes("Employee")
-				dY = motTF + nY
+				dY = TPos + nY
 				sStr = xEmp.SelectSingleNode("Family").InnerText
 				' The "F" mark appears only when Family is exactly "True".
 				If sStr = "True" Then
-					dX = moTF + 40
+					dX = LPos + 40
 					gr.DrawString("F", fnt, moBr, dX, dY)
 				End If
 
 				sStr = xEmp.SelectSingleNode("SSAN").InnerText
-				dX = moTF + 140
+				dX = LPos + 140
 				gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 				sStr = xEmp.SelectSingleNode("LastName").InnerText.ToUpper
-				dX = moTF + 330
+				dX = LPos + 330
 				gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 				sStr = xEmp.SelectSingleNode("FirstName").InnerText.ToUpper
-				dX = moTF + 510
+				dX = LPos + 510
 				gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 				sStr = xEmp.SelectSingleNode("UIWages").InnerText
@@ -1115,35 +1115,35 @@ Public Class cPrTX_MI_UIA1020
 
 				' Dollars are right-aligned to end at 784 and cents at 814, so the columns
 				' line up whatever the amount's length.
-				dX = moTF + 784 - gr.MeasureString(sInt, RpFontNum).Width
+				dX = LPos + 784 - gr.MeasureString(sInt, RpFontNum).Width
 				gr.DrawString(sInt, fnt, moBr, dX, dY)
-				dX = moTF + 814 - gr.MeasureString(sDec, RpFontNum).Width
+				dX = LPos + 814 - gr.MeasureString(sDec, RpFontNum).Width
 				gr.DrawString(sDec, fnt, moBr, dX, dY)
 
 				nY += 33.3!
 			Next xEmp
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//Signatory/Title").InnerText
-			dX = moBF + 60
-			dY = motBF + 1052
+			dX = LMargin + 60
+			dY = TMargin + 1052
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 			sStr = moPrArgs.RpXML.SelectSingleNode("//Signatory/Telephone").InnerText
-			dX = moBF + 316
-			dY = motBF + 1052
+			dX = LMargin + 316
+			dY = TMargin + 1052
 			gr.DrawString(sStr, fnt, moBr, dX, dY)
 
 			' Page numbers are shown one lower than the report's Page number. Both sides are
 			' converted to strings, and the final-page test below compares those strings.
 			sCurrentPage = CStr(moPrArgs.Page - 1)
-			dX = moTF + 710 - gr.MeasureString(sCurrentPage, fnt).Width
-			dY = motTF + 1057
+			dX = LPos + 710 - gr.MeasureString(sCurrentPage, fnt).Width
+			dY = TPos + 1057
 			gr.DrawString(sCurrentPage, fnt, moBr, dX, dY)
 
 			' get last page
 			sLastPage = CStr(CInt(moPrArgs.RpXML.SelectSingleNode("//WageList/LastPage").InnerText) - 1)
-			dX = moTF + 790 - gr.MeasureString(sLastPage, fnt).Width
-			dY = motTF + 1057
+			dX = LPos + 790 - gr.MeasureString(sLastPage, fnt).Width
+			dY = TPos + 1057
 			gr.DrawString(sLastPage, fnt, moBr, dX, dY)
 
 			' The subject wages total is printed only on the page whose number matches
@@ -1155,12 +1155,12 @@ Public Class cPrTX_MI_UIA1020
 				sInt = sStr.Substring(0, sStr.Length - 2)
 				sDec = sStr.Substring(sStr.Length - 2, 2)
 
-				dX = moTF + 784 - gr.MeasureString(sInt, RpFontNum).Width
-				dY = motTF + 1010
+				dX = LPos + 784 - gr.MeasureString(sInt, RpFontNum).Width
+				dY = TPos + 1010
 				gr.DrawString(sInt, fnt, moBr, dX, dY)
 
-				dX = moTF + 814 - gr.MeasureString(sDec, RpFontNum).Width
-				dY = motTF + 1010
+				dX = LPos + 814 - gr.MeasureString(sDec, RpFontNum).Width
+				dY = TPos + 1010
 				gr.DrawString(sDec, fnt, moBr, dX, dY)
 			End If
 		End If
