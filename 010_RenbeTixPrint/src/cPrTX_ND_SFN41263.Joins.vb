@@ -2,14 +2,6 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_ND_SFN41263
 
-    Private Function Calculate_Center_X_and_Y(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub Calculate_Center_X_and_Y(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Property pblPrintData() As Boolean
         Get
             Return Permission

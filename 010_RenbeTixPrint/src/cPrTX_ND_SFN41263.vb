@@ -65,13 +65,13 @@ Public Class cPrTX_ND_SFN41263
 
         With Me
             ' With data printing off, none of the form is drawn here; the method returns right
-            ' after the two Calculate_Center_X_and_Y calls.
+            ' after the Header and NoPermission calls.
             If Not .pblPrintData Then
                 ppLine.Dispose()
                 tpLine.Dispose()
-                Yy = Calculate_Center_X_and_Y("", "", "None")
+                Yy = Header("", "", "None")
                 Xx = prDataLeft
-                Calculate_Center_X_and_Y(Xx, Yy)
+                NoPermission(Xx, Yy)
                 Return
             End If
 
@@ -1034,11 +1034,11 @@ Public Class cPrTX_ND_SFN41263
 
         With Me
             ' With data printing off, none of the continuation form is drawn; only the
-            ' Calculate_Center_X_and_Y calls run.
+            ' Header and NoPermission calls run.
             If Not .pblPrintData Then
-                Yy = Calculate_Center_X_and_Y("", "", "None")
+                Yy = Header("", "", "None")
                 Xx = prDataLeft
-                Calculate_Center_X_and_Y(Xx, Yy)
+                NoPermission(Xx, Yy)
                 Return
             End If
 
