@@ -2,8 +2,8 @@ Partial Public Class cPrTX_NV_NUCS4072
 
     ''' <summary>
     ''' Draws page 1: the form artwork when shown, then the heading data, the item 3-12 amounts, up
-    ''' to seven employee rows, page totals and counts. The artwork is offset by bn_PrLeft/bo_PrTop
-    ''' and the data by bp_PrLeft/bq_PrTop, so each can be aligned on its own.
+    ''' to seven employee rows, page totals and counts. The artwork is offset by LMargin/TMargin
+    ''' and the data by LPos/TPos, so each can be aligned on its own.
     ''' </summary>
     Friend Sub Print1(ByVal xn_PrPage As System.Xml.XmlNode)
 
@@ -26,10 +26,10 @@ Partial Public Class cPrTX_NV_NUCS4072
         v_DashValues = v_Dash
 
         'These get our corrective values from Monarch.  They are added to any adjustment in print functions below.
-        bn_PrLeft -= 0
-        bo_PrTop -= 0
-        bp_PrLeft -= 0
-        bq_PrTop -= 0
+        LMargin -= 0
+        TMargin -= 0
+        LPos -= 0
+        TPos -= 0
 
         'Init Pens and Brushes
         Dim PenBox As New Drawing.Pen(Drawing.Color.Black) 'setup a Drawing.Pen object
@@ -47,10 +47,10 @@ Partial Public Class cPrTX_NV_NUCS4072
         With PrArgs.Graphics
 
             ' With no page to print, the routine returns before any form or data is drawn.
-            If Not bl_PrPageExists Then
-                Y = CutInchesToTwips("", "", "None")
-                X = bp_PrLeft
-                CutInchesToTwips(X, Y)
+            If Not Permission Then
+                Y = Header("", "", "None")
+                X = LPos
+                NoPermission(X, Y)
                 PenBox.Dispose()
                 PenLine.Dispose()
                 PenDotHalf.Dispose()
@@ -72,149 +72,149 @@ Partial Public Class cPrTX_NV_NUCS4072
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
                 S = "Page 1"
                 ' Right-aligned to end at 784, so a label 30 wide starts at 754.
-                X = bn_PrLeft + 784 - .MeasureString(S, FontObj).Width
-                Y = bo_PrTop + 12.5F
+                X = LMargin + 784 - .MeasureString(S, FontObj).Width
+                Y = TMargin + 12.5F
                 .DrawString(S, FontObj, GetFormBrush, X, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
-                X = bn_PrLeft + 34.5F
-                Y = bo_PrTop + 18.75F
+                X = LMargin + 34.5F
+                Y = TMargin + 18.75F
                 .DrawString("DO NOT STAPLE THIS FORM", FontObj, TextBrush, X, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 12, Drawing.FontStyle.Bold))
-                X = bn_PrLeft + 239.25F
-                Y = bo_PrTop + 45
+                X = LMargin + 239.25F
+                Y = TMargin + 45
                 .DrawString("EMPLOYER'S QUARTERLY CONTRIBUTION", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 337.75F
-                Y = bo_PrTop + 64.125F
+                X = LMargin + 337.75F
+                Y = TMargin + 64.125F
                 .DrawString("AND WAGE REPORT", FontObj, GetFormBrush, X, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 87.5F
-                Y = bo_PrTop + 42.1875F
+                X = LMargin + 87.5F
+                Y = TMargin + 42.1875F
                 .DrawString("State of Nevada", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 16.6875F
+                X = LMargin + 16.6875F
                 ' The agency block is lifted 25 units. Its lines sit at 42.1875, then 53.125 to
                 ' 81.25, 9.375 apart.
-                Y = bo_PrTop + 78.125F - 25
+                Y = TMargin + 78.125F - 25
                 .DrawString("Department of Employment, Training & Rehabilitaion", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 45.3125F
-                Y = bo_PrTop + 87.5F - 25
+                X = LMargin + 45.3125F
+                Y = TMargin + 87.5F - 25
                 .DrawString("EMPLOYMENT SECURITY DIVISION", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 96.875F - 25
+                X = LMargin + 31.25F
+                Y = TMargin + 96.875F - 25
                 .DrawString("500 E. Third St., Carson City, NV  89713-0030", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 66.406F
-                Y = bo_PrTop + 106.25F - 25
+                X = LMargin + 66.406F
+                Y = TMargin + 106.25F - 25
                 .DrawString("Telephone (775) 684-6300", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 9.375F
-                Y = bo_PrTop + 102.125F
+                X = LMargin + 9.375F
+                Y = TMargin + 102.125F
                 ' The outer frame runs from 9.375 to 787.5 across and from 102.125 to 1039.625
                 ' down. The full-width rules below reuse the 9.375 start and the 778.125 length.
                 .DrawRectangle(PenBox, X, Y, 778.125F, 937.5F)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
-                X = bn_PrLeft + 14.625F
-                Y = bo_PrTop + 106.375F
+                X = LMargin + 14.625F
+                Y = TMargin + 106.375F
                 .DrawString("PLEASE CORRECT ANY NAME OR ADDRESS INFORMATION BELOW.", FontObj, TextBrush, X, Y)
-                X = bn_PrLeft + 15.625F
-                Y = bo_PrTop + 121.875F
+                X = LMargin + 15.625F
+                Y = TMargin + 121.875F
                 .DrawString("1a. EMPLOYER ACCOUNT NUMBER", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 400
-                Y = bo_PrTop + 102.125F
+                X = LMargin + 400
+                Y = TMargin + 102.125F
                 ' The divider at 400 stops at 277.25, the bottom of the header band. The one at
                 ' 612.5 runs 829 down to 931.125, just above the signature rule at 931.25.
                 .DrawLine(PenBox, X, Y, X, Y + 175.125F)
-                X = bn_PrLeft + 612.5F
-                Y = bo_PrTop + 102.125F
+                X = LMargin + 612.5F
+                Y = TMargin + 102.125F
                 .DrawLine(PenBox, X, Y, X, Y + 829)
 
-                X = bn_PrLeft + 9.375F
-                Y = bo_PrTop + 277.125F
+                X = LMargin + 9.375F
+                Y = TMargin + 277.125F
                 .DrawLine(PenBox, X, Y, X + 778.125F, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 404
-                Y = bo_PrTop + 108.125F
+                X = LMargin + 404
+                Y = TMargin + 108.125F
                 .DrawString("1b. ", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 440
-                Y = bo_PrTop + 108.125F
+                X = LMargin + 440
+                Y = TMargin + 108.125F
                 .DrawString("FOR QUARTER ENDING", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 614.5F
-                Y = bo_PrTop + 108.125F
+                X = LMargin + 614.5F
+                Y = TMargin + 108.125F
                 .DrawString("1e. ", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 648
-                Y = bo_PrTop + 108.125F
+                X = LMargin + 648
+                Y = TMargin + 108.125F
                 .DrawString("FEDERAL I.D. NO.", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 400
-                Y = bo_PrTop + 163.125F
+                X = LMargin + 400
+                Y = TMargin + 163.125F
                 .DrawLine(PenBox, X, Y, X + 387.5F, Y)
 
 
-                X = bn_PrLeft + 404
-                Y = bo_PrTop + 168.125F
+                X = LMargin + 404
+                Y = TMargin + 168.125F
                 .DrawString("1c.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 447
-                Y = bo_PrTop + 168.125F
+                X = LMargin + 447
+                Y = TMargin + 168.125F
                 .DrawString("DELINQUENT AFTER", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 400
-                Y = bo_PrTop + 215.125F
+                X = LMargin + 400
+                Y = TMargin + 215.125F
                 .DrawLine(PenBox, X, Y, X + 212.5F, Y)
 
 
-                X = bn_PrLeft + 404
-                Y = bo_PrTop + 221.125F
+                X = LMargin + 404
+                Y = TMargin + 221.125F
                 .DrawString("1d.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 466
-                Y = bo_PrTop + 221.125F
+                X = LMargin + 466
+                Y = TMargin + 221.125F
                 .DrawString("YOUR RATES", FontObj, GetFormBrush, X, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 12, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 650
-                Y = bo_PrTop + 169
+                X = LMargin + 650
+                Y = TMargin + 169
                 .DrawString("IMPORTANT", FontObj, GetFormBrush, X, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 633
-                Y = bo_PrTop + 190
+                X = LMargin + 633
+                Y = TMargin + 190
                 .DrawString("FOR YOUR PROTECTION, VERIFY", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 622
-                Y = bo_PrTop + 199
+                X = LMargin + 622
+                Y = TMargin + 199
                 .DrawString("YOUR FEDERAL I.D. NO. ABOVE. IF IT", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 633
-                Y = bo_PrTop + 208
+                X = LMargin + 633
+                Y = TMargin + 208
                 .DrawString("IS IN ERROR, PLEASE ENTER THE", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 647
-                Y = bo_PrTop + 218
+                X = LMargin + 647
+                Y = TMargin + 218
                 .DrawString("CORRECT NUMBER HERE:", FontObj, GetFormBrush, X, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
-                X = bn_PrLeft + 612.5F
-                Y = bo_PrTop + 255.125F
+                X = LMargin + 612.5F
+                Y = TMargin + 255.125F
                 ' The fill must come before the text, or the box would cover the white lettering.
                 .FillRectangle(GetFormBrush, X, Y, 175, 22)
-                X = bn_PrLeft + 624.5F
-                Y = bo_PrTop + 262.125F
+                X = LMargin + 624.5F
+                Y = TMargin + 262.125F
                 .DrawString("A REPORT MUST BE FILED", FontObj, Brushes.White, X, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 497
-                Y = bo_PrTop + 277.125F
+                X = LMargin + 497
+                Y = TMargin + 277.125F
                 .DrawString("Dollars", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 565.625F
-                Y = bo_PrTop + 279.125F
+                X = LMargin + 565.625F
+                Y = TMargin + 279.125F
                 ' 565.625 is the dollars/cents divider for items 3-12. The amount code
                 ' right-aligns dollars against this X and starts cents at 568.75, so moving the
                 ' divider means moving both.
                 .DrawLine(PenDotHalf, X, Y, X, Y + 340.625F)
-                X = bn_PrLeft + 578.25F
-                Y = bo_PrTop + 277.125F
+                X = LMargin + 578.25F
+                Y = TMargin + 277.125F
                 .DrawString("Cents", FontObj, GetFormBrush, X, Y)
 
                 'Draw 18 Lines
@@ -224,523 +224,523 @@ Partial Public Class cPrTX_NV_NUCS4072
                 ' items 13-16, and the last seven hold employee rows. Each rule ends at 612.5, the
                 ' right column line.
                 For N = 0 To 17
-                    X = bn_PrLeft + 9.375F
-                    Y = bo_PrTop + 277.125F + LineHeight + (N * LineHeight)
+                    X = LMargin + 9.375F
+                    Y = TMargin + 277.125F + LineHeight + (N * LineHeight)
                     .DrawLine(PenBox, X, Y, X + 603.125F, Y)
                 Next
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 14.625F
-                Y = bo_PrTop + 282
+                X = LMargin + 14.625F
+                Y = TMargin + 282
                 .DrawString("3.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 282
+                X = LMargin + 31.25F
+                Y = TMargin + 282
                 .DrawString("TOTAL GROSS WAGES (INCLUDING TIPS) PAID THIS QUARTER", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 297.625F
+                X = LMargin + 31.25F
+                Y = TMargin + 297.625F
                 .DrawString("(If you paid no wages, write ""NONE,"" sign report and return.)", FontObj, GetFormBrush, X, Y)
 
                 S = "(See Instructions)"
                 ' Right-aligned to end at 456.25, which is 6.25 left of the amount column line at
                 ' 462.5.
-                X = bn_PrLeft + 456.25F - .MeasureString(S, FontObj).Width
-                Y = bo_PrTop + 297.625F
+                X = LMargin + 456.25F - .MeasureString(S, FontObj).Width
+                Y = TMargin + 297.625F
                 .DrawString(S, FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 14.625F
-                Y = bo_PrTop + 316.375F
+                X = LMargin + 14.625F
+                Y = TMargin + 316.375F
                 .DrawString("4.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 316.375F
+                X = LMargin + 31.25F
+                Y = TMargin + 316.375F
                 .DrawString("LESS WAGES IN EXCESS OF", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 303.125F
-                Y = bo_PrTop + 316.375F
+                X = LMargin + 303.125F
+                Y = TMargin + 316.375F
                 .DrawString("PER INDIVIDUAL", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 332
+                X = LMargin + 31.25F
+                Y = TMargin + 332
                 .DrawString("(Cannot exceed amount in Item 3.)", FontObj, GetFormBrush, X, Y)
                 S = "(See Instructions)"
-                X = bn_PrLeft + 456.25F - .MeasureString(S, FontObj).Width
-                Y = bo_PrTop + 332
+                X = LMargin + 456.25F - .MeasureString(S, FontObj).Width
+                Y = TMargin + 332
                 .DrawString(S, FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 462.5F
-                Y = bo_PrTop + 345.875F
+                X = LMargin + 462.5F
+                Y = TMargin + 345.875F
                 .DrawLine(PenLine, X, Y, X + 150, Y)
 
-                X = bn_PrLeft + 14.625F
-                Y = bo_PrTop + 350.75F
+                X = LMargin + 14.625F
+                Y = TMargin + 350.75F
                 .DrawString("5.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 350.75F
+                X = LMargin + 31.25F
+                Y = TMargin + 350.75F
                 .DrawString("TAXABLE WAGES PAID THIS QUARTER (Item 3 less item 4.)", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 14.625F
-                Y = bo_PrTop + 385.125F
+                X = LMargin + 14.625F
+                Y = TMargin + 385.125F
                 .DrawString("6.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 385.125F
+                X = LMargin + 31.25F
+                Y = TMargin + 385.125F
                 .DrawString("UI AMOUNT DUE THIS QUARTER (Item 5 x your UI Rate shown in Item 1d.)", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 283.7546F
-                Y = bo_PrTop + 397.125F
+                X = LMargin + 283.7546F
+                Y = TMargin + 397.125F
                 .DrawLine(PenBox, X, Y, X + 11, Y)
 
 
-                X = bn_PrLeft + 14.625F
-                Y = bo_PrTop + 419.5F
+                X = LMargin + 14.625F
+                Y = TMargin + 419.5F
                 .DrawString("7.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 419.5F
+                X = LMargin + 31.25F
+                Y = TMargin + 419.5F
                 .DrawString("CEP AMOUNT DUE THIS QUARTER (Item 5 x the CEP Rate in Item 1d.)", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 287.4892F
-                Y = bo_PrTop + 431.5F
+                X = LMargin + 287.4892F
+                Y = TMargin + 431.5F
                 .DrawLine(PenBox, X, Y, X + 25, Y)
 
                 S = "(Add)"
-                X = bn_PrLeft + 456.25F - .MeasureString(S, FontObj).Width
-                Y = bo_PrTop + 419.5F
+                X = LMargin + 456.25F - .MeasureString(S, FontObj).Width
+                Y = TMargin + 419.5F
                 .DrawString(S, FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 435.125F
+                X = LMargin + 31.25F
+                Y = TMargin + 435.125F
                 .DrawString("(Do not include the CEP amount on federal unemployment tax return Form 940.)", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 14.625F
-                Y = bo_PrTop + 453.875F
+                X = LMargin + 14.625F
+                Y = TMargin + 453.875F
                 .DrawString("8.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 453.875F
+                X = LMargin + 31.25F
+                Y = TMargin + 453.875F
                 .DrawString("PRIOR CREDIT (Attach ""Statement of Employer Account"")", FontObj, GetFormBrush, X, Y)
 
                 S = "(Subtract)"
-                X = bn_PrLeft + 456.25F - .MeasureString(S, FontObj).Width
-                Y = bo_PrTop + 453.875F
+                X = LMargin + 456.25F - .MeasureString(S, FontObj).Width
+                Y = TMargin + 453.875F
                 .DrawString(S, FontObj, GetFormBrush, X, Y)
 
 
-                X = bn_PrLeft + 14.625F
-                Y = bo_PrTop + 488.25F
+                X = LMargin + 14.625F
+                Y = TMargin + 488.25F
                 .DrawString("9.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 488.25F
+                X = LMargin + 31.25F
+                Y = TMargin + 488.25F
                 .DrawString("CHARGE FOR LATE FILING OF THIS REPORT", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 503.875F
+                X = LMargin + 31.25F
+                Y = TMargin + 503.875F
                 .DrawString("(One or more days late add $5 forfeit.)", FontObj, GetFormBrush, X, Y)
                 S = "(Add)"
-                X = bn_PrLeft + 456.25F - .MeasureString(S, FontObj).Width
-                Y = bo_PrTop + 488.25F
+                X = LMargin + 456.25F - .MeasureString(S, FontObj).Width
+                Y = TMargin + 488.25F
                 .DrawString(S, FontObj, GetFormBrush, X, Y)
 
 
-                X = bn_PrLeft + 12.625F
-                Y = bo_PrTop + 522.625F
+                X = LMargin + 12.625F
+                Y = TMargin + 522.625F
                 .DrawString("10.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 522.625F
+                X = LMargin + 31.25F
+                Y = TMargin + 522.625F
                 .DrawString("ADDITIONAL CHARGE FOR LATE FILING, AFTER 10 DAYS", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 538.25F
+                X = LMargin + 31.25F
+                Y = TMargin + 538.25F
                 .DrawString("(Item 5 x 1/10% (.001) for each month or part of month delinquent.)", FontObj, GetFormBrush, X, Y)
                 S = "(Add)"
-                X = bn_PrLeft + 456.25F - .MeasureString(S, FontObj).Width
-                Y = bo_PrTop + 522.625F
+                X = LMargin + 456.25F - .MeasureString(S, FontObj).Width
+                Y = TMargin + 522.625F
                 .DrawString(S, FontObj, GetFormBrush, X, Y)
 
 
-                X = bn_PrLeft + 12.625F
-                Y = bo_PrTop + 557
+                X = LMargin + 12.625F
+                Y = TMargin + 557
                 .DrawString("11.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 557
+                X = LMargin + 31.25F
+                Y = TMargin + 557
                 .DrawString("INTEREST ON PAST DUE UI CONTRIBUTIONS", FontObj, GetFormBrush, X, Y)
                 S = "(Add)"
-                X = bn_PrLeft + 456.25F - .MeasureString(S, FontObj).Width
-                Y = bo_PrTop + 557
+                X = LMargin + 456.25F - .MeasureString(S, FontObj).Width
+                Y = TMargin + 557
                 .DrawString(S, FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 572.625F
+                X = LMargin + 31.25F
+                Y = TMargin + 572.625F
                 .DrawString("(Item 6 x 1% (.01) for each month or part of month delinquent.)", FontObj, GetFormBrush, X, Y)
                 S = "(See Instructions)"
-                X = bn_PrLeft + 456.25F - .MeasureString(S, FontObj).Width
-                Y = bo_PrTop + 572.625F
+                X = LMargin + 456.25F - .MeasureString(S, FontObj).Width
+                Y = TMargin + 572.625F
                 .DrawString(S, FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 462.5F
-                Y = bo_PrTop + 586.5F
+                X = LMargin + 462.5F
+                Y = TMargin + 586.5F
                 .DrawLine(PenLine, X, Y, X + 150, Y)
 
-                X = bn_PrLeft + 12.625F
-                Y = bo_PrTop + 591.375F
+                X = LMargin + 12.625F
+                Y = TMargin + 591.375F
                 .DrawString("12.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 591.375F
+                X = LMargin + 31.25F
+                Y = TMargin + 591.375F
                 .DrawString("TOTAL PAYMENT DUE (Total Items 6 through 11.) MAKE PAYABLE TO NEVADA", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 607
+                X = LMargin + 31.25F
+                Y = TMargin + 607
                 .DrawString("EMPLOYMENT SECURITY DIVISION.", FontObj, GetFormBrush, X, Y)
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 245.25F
-                Y = bo_PrTop + 607
+                X = LMargin + 245.25F
+                Y = TMargin + 607
                 .DrawString("Please enter Employer Account Number on check.", FontObj, TextBrush, X, Y)
 
-                X = bn_PrLeft + 462.5F
-                Y = bo_PrTop + 277.125F
+                X = LMargin + 462.5F
+                Y = TMargin + 277.125F
                 ' The amount column line runs from the header band down to 931.125.
                 .DrawLine(PenBox, X, Y, X, Y + 654)
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 12.625F
-                Y = bo_PrTop + 625.75F
+                X = LMargin + 12.625F
+                Y = TMargin + 625.75F
                 .DrawString("13.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 625.75F
+                X = LMargin + 31.25F
+                Y = TMargin + 625.75F
                 .DrawString("SOCIAL SECURITY", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 53.125F
-                Y = bo_PrTop + 639.375F
+                X = LMargin + 53.125F
+                Y = TMargin + 639.375F
                 .DrawString("NUMBER", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 146.75F
-                Y = bo_PrTop + 622.025F
+                X = LMargin + 146.75F
+                Y = TMargin + 622.025F
                 .DrawLine(PenBox, X, Y, X, Y + 309.375F)
 
-                X = bn_PrLeft + 59.16F
-                Y = bo_PrTop + 656.4F
+                X = LMargin + 59.16F
+                Y = TMargin + 656.4F
                 ' The dotted SSN separators split the three number groups. Page 1 data is drawn at
                 ' 19.5, 67.285 and 103.75 so each group falls between them.
                 .DrawLine(PenDotHalf, X, Y, X, Y + 240.625F)
-                X = bn_PrLeft + 93.625F
-                Y = bo_PrTop + 656.4F
+                X = LMargin + 93.625F
+                Y = TMargin + 656.4F
                 .DrawLine(PenDotHalf, X, Y, X, Y + 240.625F)
 
-                X = bn_PrLeft + 149.875F
-                Y = bo_PrTop + 625.75F
+                X = LMargin + 149.875F
+                Y = TMargin + 625.75F
                 .DrawString("14.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 206.125F
-                Y = bo_PrTop + 625.75F
+                X = LMargin + 206.125F
+                Y = TMargin + 625.75F
                 .DrawString("EMPLOYEE NAME", FontObj, GetFormBrush, X, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Bold))
-                X = bn_PrLeft + 162.375F
-                Y = bo_PrTop + 641.375F
+                X = LMargin + 162.375F
+                Y = TMargin + 641.375F
                 .DrawString("Do not make adjustments to prior quarters.", FontObj, TextBrush, X, Y)
 
-                X = bn_PrLeft + 343.625F
-                Y = bo_PrTop + 622.025F
+                X = LMargin + 343.625F
+                Y = TMargin + 622.025F
                 .DrawLine(PenBox, X, Y, X, Y + 309.375F)
 
                 'EMPLOYEES SMALL BOXES
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 346.75F
-                Y = bo_PrTop + 625.75F
+                X = LMargin + 346.75F
+                Y = TMargin + 625.75F
                 .DrawString("15.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 371.75F
-                Y = bo_PrTop + 625.75F
+                X = LMargin + 371.75F
+                Y = TMargin + 625.75F
                 .DrawString("TOTAL TIPS", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 371.75F
-                Y = bo_PrTop + 641.375F
+                X = LMargin + 371.75F
+                Y = TMargin + 641.375F
                 .DrawString("REPORTED", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 462.375F
-                Y = bo_PrTop + 622.025F
+                X = LMargin + 462.375F
+                Y = TMargin + 622.025F
                 .DrawLine(PenBox, X, Y, X, Y + 309.375F)
 
-                X = bn_PrLeft + 421.75F
-                Y = bo_PrTop + 656.4F
+                X = LMargin + 421.75F
+                Y = TMargin + 656.4F
                 ' This is the dollars/cents divider for the tips column. Tips right-align against
                 ' 421.75 and cents start at 424.875, the same 3.125 gap used in the wages column.
                 .DrawLine(PenDotHalf, X, Y, X, Y + 275)
 
-                X = bn_PrLeft + 468.75F
-                Y = bo_PrTop + 625.75F
+                X = LMargin + 468.75F
+                Y = TMargin + 625.75F
                 .DrawString("16.   TOTAL GROSS", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 468.75F
-                Y = bo_PrTop + 641.375F
+                X = LMargin + 468.75F
+                Y = TMargin + 641.375F
                 .DrawString("WAGES INCLUDING TIPS", FontObj, GetFormBrush, X, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 368.125F
-                Y = bo_PrTop + 656.4F
+                X = LMargin + 368.125F
+                Y = TMargin + 656.4F
                 .DrawString("Dollars", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 431.375F
-                Y = bo_PrTop + 656.4F
+                X = LMargin + 431.375F
+                Y = TMargin + 656.4F
                 .DrawString("Cents", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 500
-                Y = bo_PrTop + 656.4F
+                X = LMargin + 500
+                Y = TMargin + 656.4F
                 .DrawString("Dollars", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 575.25F
-                Y = bo_PrTop + 656.4F
+                X = LMargin + 575.25F
+                Y = TMargin + 656.4F
                 .DrawString("Cents", FontObj, GetFormBrush, X, Y)
 
 
-                X = bn_PrLeft + 565.625F
-                Y = bo_PrTop + 656.4F
+                X = LMargin + 565.625F
+                Y = TMargin + 656.4F
                 .DrawLine(PenDotHalf, X, Y, X, Y + 275)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 12.625F
-                Y = bo_PrTop + 900.75F
+                X = LMargin + 12.625F
+                Y = TMargin + 900.75F
                 .DrawString("19.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 900.75F
+                X = LMargin + 31.25F
+                Y = TMargin + 900.75F
                 .DrawString("TOTAL PAGES", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 31.25F
-                Y = bo_PrTop + 914.375F
+                X = LMargin + 31.25F
+                Y = TMargin + 914.375F
                 .DrawString("THIS REPORT", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 115.5F
-                Y = bo_PrTop + 898.75F
+                X = LMargin + 115.5F
+                Y = TMargin + 898.75F
                 ' Box for item 19. The last page number is drawn inside it at 119.75.
                 .DrawRectangle(PenBox, X, Y, 28.125F, 28.125F)
 
-                X = bn_PrLeft + 149.875F
-                Y = bo_PrTop + 900.75F
+                X = LMargin + 149.875F
+                Y = TMargin + 900.75F
                 .DrawString("20. TOTAL TIPS AND TOTAL", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 149.875F
-                Y = bo_PrTop + 916.375F
+                X = LMargin + 149.875F
+                Y = TMargin + 916.375F
                 .DrawString("WAGES THIS PAGE", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 259.25F
-                Y = bo_PrTop + 921.875F
+                X = LMargin + 259.25F
+                Y = TMargin + 921.875F
                 .DrawLine(PenBox, X, Y, X + 72, Y)
 
-                X = bn_PrLeft + 331.125F
-                Y = bo_PrTop + 917.375F
+                X = LMargin + 331.125F
+                Y = TMargin + 917.375F
                 SetDollarCent(X, Y, 6)
 
-                X = bn_PrLeft + 9.375F
-                Y = bo_PrTop + 931.25F
+                X = LMargin + 9.375F
+                Y = TMargin + 931.25F
                 .DrawLine(PenBox, X, Y, X + 778.125F, Y)
 
 
-                X = bn_PrLeft + 345.875F
-                Y = bo_PrTop + 913.25F
+                X = LMargin + 345.875F
+                Y = TMargin + 913.25F
                 .DrawString("$", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 464.75F
-                Y = bo_PrTop + 913.25F
+                X = LMargin + 464.75F
+                Y = TMargin + 913.25F
                 .DrawString("$", FontObj, GetFormBrush, X, Y)
 
 
-                X = bn_PrLeft + 15.625F
-                Y = bo_PrTop + 937.5F
+                X = LMargin + 15.625F
+                Y = TMargin + 937.5F
                 .DrawString("21.  I certify that the information contained on this report and the attachments is true and correct.", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 15.625F
-                Y = bo_PrTop + 975
+                X = LMargin + 15.625F
+                Y = TMargin + 975
                 .DrawLine(PenBox, X, Y, X + 362.5F, Y)
 
-                X = bn_PrLeft + 15.625F
-                Y = bo_PrTop + 976
+                X = LMargin + 15.625F
+                Y = TMargin + 976
                 .DrawString("Signed/Title", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 393.75F
-                Y = bo_PrTop + 975
+                X = LMargin + 393.75F
+                Y = TMargin + 975
                 .DrawLine(PenBox, X, Y, X + 387.5F, Y)
 
-                X = bn_PrLeft + 393.75F
-                Y = bo_PrTop + 976
+                X = LMargin + 393.75F
+                Y = TMargin + 976
                 .DrawString("Name of Preparer if Other Than Employer", FontObj, GetFormBrush, X, Y)
 
 
-                X = bn_PrLeft + 12.625F
-                Y = bo_PrTop + 1002.25F
+                X = LMargin + 12.625F
+                Y = TMargin + 1002.25F
                 .DrawString("(", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 57.625F
-                Y = bo_PrTop + 1002.25F
+                X = LMargin + 57.625F
+                Y = TMargin + 1002.25F
                 .DrawString(")", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 15.75F
-                Y = bo_PrTop + 1015.625F
+                X = LMargin + 15.75F
+                Y = TMargin + 1015.625F
                 .DrawLine(PenBox, X, Y, X + 193.75F, Y)
-                X = bn_PrLeft + 15.625F
-                Y = bo_PrTop + 1016.625F
+                X = LMargin + 15.625F
+                Y = TMargin + 1016.625F
                 .DrawString("Area Code  Fax Number", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 206.625F
-                Y = bo_PrTop + 1002.25F
+                X = LMargin + 206.625F
+                Y = TMargin + 1002.25F
                 .DrawString("(", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 251.625F
-                Y = bo_PrTop + 1002.25F
+                X = LMargin + 251.625F
+                Y = TMargin + 1002.25F
                 .DrawString(")", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 209.75F
-                Y = bo_PrTop + 1015.625F
+                X = LMargin + 209.75F
+                Y = TMargin + 1015.625F
                 .DrawLine(PenBox, X, Y, X + 165.625F, Y)
-                X = bn_PrLeft + 209.625F
-                Y = bo_PrTop + 1016.625F
+                X = LMargin + 209.625F
+                Y = TMargin + 1016.625F
                 .DrawString("Area Code  Telephone Number", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 391.75F
-                Y = bo_PrTop + 1002.25F
+                X = LMargin + 391.75F
+                Y = TMargin + 1002.25F
                 .DrawString("(", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 436.75F
-                Y = bo_PrTop + 1002.25F
+                X = LMargin + 436.75F
+                Y = TMargin + 1002.25F
                 .DrawString(")", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 393.75F
-                Y = bo_PrTop + 1015.625F
+                X = LMargin + 393.75F
+                Y = TMargin + 1015.625F
                 .DrawLine(PenBox, X, Y, X + 206.25F, Y)
-                X = bn_PrLeft + 393.75F
-                Y = bo_PrTop + 1016.625F
+                X = LMargin + 393.75F
+                Y = TMargin + 1016.625F
                 .DrawString("Area Code          Telephone Number", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 612.5F
-                Y = bo_PrTop + 1015.625F
+                X = LMargin + 612.5F
+                Y = TMargin + 1015.625F
                 .DrawLine(PenBox, X, Y, X + 168.75F, Y)
-                X = bn_PrLeft + 668.75F
-                Y = bo_PrTop + 1016.625F
+                X = LMargin + 668.75F
+                Y = TMargin + 1016.625F
                 .DrawString("Date", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 12.5F
-                Y = bo_PrTop + 1044
+                X = LMargin + 12.5F
+                Y = TMargin + 1044
                 .DrawString("NUC-4072 (Rev.9-06)", FontObj, GetFormBrush, X, Y)
 
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 624.5F
-                Y = bo_PrTop + 283.375F
+                X = LMargin + 624.5F
+                Y = TMargin + 283.375F
                 .DrawString("INSTRUCTIONS ENCLOSED", FontObj, GetFormBrush, X, Y)
 
 
-                X = bn_PrLeft + 612.5F
-                Y = bo_PrTop + 299
+                X = LMargin + 612.5F
+                Y = TMargin + 299
                 .DrawLine(PenBox, X, Y, X + 175, Y)
 
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 300.875F
+                X = LMargin + 618.75F
+                Y = TMargin + 300.875F
                 .DrawString("2.", FontObj, GetFormBrush, X, Y)
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Bold))
-                X = bn_PrLeft + 637.5F
-                Y = bo_PrTop + 300.875F
+                X = LMargin + 637.5F
+                Y = TMargin + 300.875F
                 .DrawString("REPORT OF CHANGES", FontObj, GetFormBrush, X, Y)
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 8, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 313.375F
+                X = LMargin + 618.75F
+                Y = TMargin + 313.375F
                 .DrawString("If any if the following changes", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 327.4375F
+                X = LMargin + 618.75F
+                Y = TMargin + 327.4375F
                 .DrawString("have occurred, please check the", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 339.9375F
+                X = LMargin + 618.75F
+                Y = TMargin + 339.9375F
                 .DrawString("appropriate box and provide", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 354
+                X = LMargin + 618.75F
+                Y = TMargin + 354
                 .DrawString("details on page 2.", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 631.25F
-                Y = bo_PrTop + 369.625F
+                X = LMargin + 631.25F
+                Y = TMargin + 369.625F
                 .DrawRectangle(PenBox, X, Y, 12.5F, 12.5F)
-                X = bn_PrLeft + 650
-                Y = bo_PrTop + 369.625F
+                X = LMargin + 650
+                Y = TMargin + 369.625F
                 .DrawString("Business Discontinued", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 631.25F
-                Y = bo_PrTop + 388.375F
+                X = LMargin + 631.25F
+                Y = TMargin + 388.375F
                 .DrawRectangle(PenBox, X, Y, 12.5F, 12.5F)
-                X = bn_PrLeft + 650
-                Y = bo_PrTop + 388.375F
+                X = LMargin + 650
+                Y = TMargin + 388.375F
                 .DrawString("Ownership Charge", FontObj, GetFormBrush, X, Y)
 
 
-                X = bn_PrLeft + 640.625F
-                Y = bo_PrTop + 407.125F
+                X = LMargin + 640.625F
+                Y = TMargin + 407.125F
                 .DrawRectangle(PenBox, X, Y, 9.375F, 9.375F)
-                X = bn_PrLeft + 654.25F
-                Y = bo_PrTop + 407.125F
+                X = LMargin + 654.25F
+                Y = TMargin + 407.125F
                 .DrawString("Entire Business Sold", FontObj, GetFormBrush, X, Y)
 
 
-                X = bn_PrLeft + 640.625F
-                Y = bo_PrTop + 425.875F
+                X = LMargin + 640.625F
+                Y = TMargin + 425.875F
                 .DrawRectangle(PenBox, X, Y, 9.375F, 9.375F)
-                X = bn_PrLeft + 654.25F
-                Y = bo_PrTop + 425.875F
+                X = LMargin + 654.25F
+                Y = TMargin + 425.875F
                 .DrawString("Part of Business Sold", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 640.625F
-                Y = bo_PrTop + 444.625F
+                X = LMargin + 640.625F
+                Y = TMargin + 444.625F
                 .DrawRectangle(PenBox, X, Y, 9.375F, 9.375F)
-                X = bn_PrLeft + 654.25F
-                Y = bo_PrTop + 444.625F
+                X = LMargin + 654.25F
+                Y = TMargin + 444.625F
                 .DrawString("Legal Ownership Change", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 631.25F
-                Y = bo_PrTop + 463.375F
+                X = LMargin + 631.25F
+                Y = TMargin + 463.375F
                 .DrawRectangle(PenBox, X, Y, 12.5F, 12.5F)
-                X = bn_PrLeft + 650
-                Y = bo_PrTop + 463.375F
+                X = LMargin + 650
+                Y = TMargin + 463.375F
                 .DrawString("Business Added", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 612.5F
-                Y = bo_PrTop + 483.375F
+                X = LMargin + 612.5F
+                Y = TMargin + 483.375F
                 .DrawLine(PenBox, X, Y, X + 175, Y)
 
-                X = bn_PrLeft + 625
-                Y = bo_PrTop + 489.625F
+                X = LMargin + 625
+                Y = TMargin + 489.625F
                 .DrawString("(FOR DIVISION USE ONLY)", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 612.5F
-                Y = bo_PrTop + 720.875F
+                X = LMargin + 612.5F
+                Y = TMargin + 720.875F
                 .DrawLine(PenBox, X, Y, X + 175, Y)
 
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 724
+                X = LMargin + 618.75F
+                Y = TMargin + 724
                 .DrawString("17. NUMBER OF WORKERS", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 736.625F
+                X = LMargin + 618.75F
+                Y = TMargin + 736.625F
                 .DrawString("      LISTED ON THIS REPORT", FontObj, GetFormBrush, X, Y)
 
 
-                X = bn_PrLeft + 650.75F
-                Y = bo_PrTop + 749.25F
+                X = LMargin + 650.75F
+                Y = TMargin + 749.25F
                 DrawBox(X, Y, 112.5F, 31.25F, 30, Color.Black)
 
 
-                X = bn_PrLeft + 612.5F
-                Y = bo_PrTop + 783.375F
+                X = LMargin + 612.5F
+                Y = TMargin + 783.375F
                 .DrawLine(PenBox, X, Y, X + 175, Y)
 
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 786.5F
+                X = LMargin + 618.75F
+                Y = TMargin + 786.5F
                 .DrawString("18. FOR EACH MONTH,", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 800.125F
+                X = LMargin + 618.75F
+                Y = TMargin + 800.125F
                 .DrawString("  REPORT THE NUMBER OF", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 813.75F
+                X = LMargin + 618.75F
+                Y = TMargin + 813.75F
                 .DrawString("  WORKERS WHO WORKED", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 827.375F
+                X = LMargin + 618.75F
+                Y = TMargin + 827.375F
                 .DrawString("  DURING OR RECEIVED", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 841
+                X = LMargin + 618.75F
+                Y = TMargin + 841
                 .DrawString("  PAY FOR THE PAYROLL", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 854.625F
+                X = LMargin + 618.75F
+                Y = TMargin + 854.625F
                 .DrawString("  PERIOD WHICH INCLUDES", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 618.75F
-                Y = bo_PrTop + 868.25F
+                X = LMargin + 618.75F
+                Y = TMargin + 868.25F
                 .DrawString("  THE 12TH OF THE MONTH.", FontObj, GetFormBrush, X, Y)
 
-                X = bn_PrLeft + 625
-                Y = bo_PrTop + 896.875F
+                X = LMargin + 625
+                Y = TMargin + 896.875F
                 ' The item 18 boxes are 50 wide, with edges at 625, 675, 725 and 775. The labels
                 ' and the month counts both use X 634.375, 684.375 and 734.375, which is 9.375
                 ' into each box.
                 .DrawRectangle(PenBox, X, Y, 150, 28.125F)
 
-                X = bn_PrLeft + 625
-                Y = bo_PrTop + 887.55F
+                X = LMargin + 625
+                Y = TMargin + 887.55F
                 .DrawLine(PenBox, X, Y, X, Y + 37.5F)
-                X = bn_PrLeft + 675
-                Y = bo_PrTop + 887.55F
+                X = LMargin + 675
+                Y = TMargin + 887.55F
                 .DrawLine(PenBox, X, Y, X, Y + 37.5F)
-                X = bn_PrLeft + 725
-                Y = bo_PrTop + 887.55F
+                X = LMargin + 725
+                Y = TMargin + 887.55F
                 .DrawLine(PenBox, X, Y, X, Y + 37.5F)
-                X = bn_PrLeft + 775
-                Y = bo_PrTop + 887.55F
+                X = LMargin + 775
+                Y = TMargin + 887.55F
                 .DrawLine(PenBox, X, Y, X, Y + 37.5F)
                 FontObj = SwitchFont(FontObj, New Drawing.Font("Arial", 6, Drawing.FontStyle.Regular))
-                X = bn_PrLeft + 634.375F
-                Y = bo_PrTop + 884.425F
+                X = LMargin + 634.375F
+                Y = TMargin + 884.425F
                 .DrawString("1 MO", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 684.375F
-                Y = bo_PrTop + 884.425F
+                X = LMargin + 684.375F
+                Y = TMargin + 884.425F
                 .DrawString("2 MO", FontObj, GetFormBrush, X, Y)
-                X = bn_PrLeft + 734.375F
-                Y = bo_PrTop + 884.425F
+                X = LMargin + 734.375F
+                Y = TMargin + 884.425F
                 .DrawString("3 MO", FontObj, GetFormBrush, X, Y)
 
             End If
@@ -752,24 +752,24 @@ Partial Public Class cPrTX_NV_NUCS4072
 
                 'State Account Number
                 S = PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText.ToUpper
-                X = bp_PrLeft + 50
-                Y = bq_PrTop + 134.375F
+                X = LPos + 50
+                Y = TPos + 134.375F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
                 TxtWidth = .MeasureString("X", GetCourier).Height - 3.125
 
                 'Company and Address
-                X = bp_PrLeft + 34.375F
-                Y = bq_PrTop + 164
+                X = LPos + 34.375F
+                Y = TPos + 164
                 S = PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper()
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                 Dim oAddr As New cPrAddress(PrArgs.RpXML.SelectSingleNode("//Company"))
                 For N = 0 To oAddr.Lines.GetUpperBound(0)
-                    S = Clean(oAddr.Lines(N).ToUpper, 280, GetCourier)
-                    X = bp_PrLeft + 34.375F
+                    S = ReduceDataToFitSize(oAddr.Lines(N).ToUpper, 280, GetCourier)
+                    X = LPos + 34.375F
                     ' The name sits at 164 and address line N at 164 + CourierDY × (N + 1), so the
                     ' first address line is one Courier line below the name.
-                    Y = bq_PrTop + 164 + (CourierDY * (N + 1))
+                    Y = TPos + 164 + (CourierDY * (N + 1))
                     .DrawString(S, GetCourier, GetFormBrush, X, Y)
                 Next
 
@@ -778,47 +778,47 @@ Partial Public Class cPrTX_NV_NUCS4072
                 ' Year and quarter are joined with a slash exactly as stored; neither is checked
                 ' or padded.
                 S = S & PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
-                X = bp_PrLeft + 404
-                Y = bq_PrTop + 119.25F
+                X = LPos + 404
+                Y = TPos + 119.25F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                 'Quarter End Date
                 S = Format(CDate(PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), DateFormat)
                 ' CDate parses DateEnd using the current culture, so the stored text must be in a
                 ' form that culture accepts. DateFormat decides the printed form.
-                X = bp_PrLeft + 462.5F
-                Y = bq_PrTop + 130.625F
+                X = LPos + 462.5F
+                Y = TPos + 130.625F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                 'Delinquent Date
                 S = Format(CDate(PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DelinquentDate").InnerText), DateFormat)
-                X = bp_PrLeft + 462.5F
-                Y = bq_PrTop + 191
+                X = LPos + 462.5F
+                Y = TPos + 191
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                 'UI Rate and CEP Rate
                 S = "UI RATE = " & PrArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText & "%"
                 ' The rate text is printed as stored with "%" appended, so it must already be a
                 ' percentage.
-                X = bp_PrLeft + 437.5F
-                Y = bq_PrTop + 239.875F
+                X = LPos + 437.5F
+                Y = TPos + 239.875F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
                 S = "CEP RATE = " & PrArgs.RpXML.SelectSingleNode("//UIData/UI_CEPRate").InnerText & "%"
-                X = bp_PrLeft + 428.125F
-                Y = bq_PrTop + 254.125F
+                X = LPos + 428.125F
+                Y = TPos + 254.125F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                 'Federal ID
                 S = PrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-                X = bp_PrLeft + 614.5F
-                Y = bq_PrTop + 126.875F
+                X = LPos + 614.5F
+                Y = TPos + 126.875F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                 ' CDec then "$#,##0.00": a stored 12345.6 prints as "$12,345.60", with group and
                 ' decimal marks taken from the current culture.
                 S = Format(CDec(PrArgs.RpXML.SelectSingleNode("//UIData/UI_Wagebase").InnerText), "$#,##0.00")
-                X = bp_PrLeft + 193.75F
-                Y = bq_PrTop + 313.25F
+                X = LPos + 193.75F
+                Y = TPos + 313.25F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
             End If
@@ -840,120 +840,120 @@ Partial Public Class cPrTX_NV_NUCS4072
                 ' separators are added.
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
-                Y = bq_PrTop + 295.625F
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
+                Y = TPos + 295.625F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
-                Y = bq_PrTop + 295.625F
+                X = LPos + 568.75F
+                Y = TPos + 295.625F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 '4 
                 S = PrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
-                Y = bq_PrTop + 332 - 2
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
+                Y = TPos + 332 - 2
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
-                Y = bq_PrTop + 332 - 2
+                X = LPos + 568.75F
+                Y = TPos + 332 - 2
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 '5 
                 S = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
-                Y = bq_PrTop + 364.375F
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
+                Y = TPos + 364.375F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
-                Y = bq_PrTop + 364.375F
+                X = LPos + 568.75F
+                Y = TPos + 364.375F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 '6 
                 S = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
-                Y = bq_PrTop + 398.75F
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
+                Y = TPos + 398.75F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
-                Y = bq_PrTop + 398.75F
+                X = LPos + 568.75F
+                Y = TPos + 398.75F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 '7 
                 S = PrArgs.RpXML.SelectSingleNode("//UIData/UI_CEPAmount").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
-                Y = bq_PrTop + 433.125F
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
+                Y = TPos + 433.125F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
-                Y = bq_PrTop + 433.125F
+                X = LPos + 568.75F
+                Y = TPos + 433.125F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 '8 
                 S = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Credit").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
-                Y = bq_PrTop + 467.5F
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
+                Y = TPos + 467.5F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
-                Y = bq_PrTop + 467.5F
+                X = LPos + 568.75F
+                Y = TPos + 467.5F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 '9 
                 S = PrArgs.RpXML.SelectSingleNode("//UIData/UI_LateFile").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
-                Y = bq_PrTop + 501.875F
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
+                Y = TPos + 501.875F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
-                Y = bq_PrTop + 501.875F
+                X = LPos + 568.75F
+                Y = TPos + 501.875F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 '10 
                 S = PrArgs.RpXML.SelectSingleNode("//UIData/UI_LateAdditional").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
-                Y = bq_PrTop + 536.25F
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
+                Y = TPos + 536.25F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
-                Y = bq_PrTop + 536.25F
+                X = LPos + 568.75F
+                Y = TPos + 536.25F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 '11 
                 S = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
-                Y = bq_PrTop + 570.625F
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
+                Y = TPos + 570.625F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
-                Y = bq_PrTop + 570.625F
+                X = LPos + 568.75F
+                Y = TPos + 570.625F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 '12 
                 S = PrArgs.RpXML.SelectSingleNode("//UIData/UI_AmountDue").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
-                Y = bq_PrTop + 607 - 2
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
+                Y = TPos + 607 - 2
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
-                Y = bq_PrTop + 607 - 2
+                X = LPos + 568.75F
+                Y = TPos + 607 - 2
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
 
@@ -967,18 +967,18 @@ Partial Public Class cPrTX_NV_NUCS4072
                     ' Rows step by 34.375, the ruled row pitch, so EmpID 2 lands at 743.15. Seven
                     ' rows fit. An eighth would start at 915.025, on the page-total line at
                     ' 916.375, and nothing here limits the count.
-                    Y = bq_PrTop + 674.4F + (EmpID * IncY)
+                    Y = TPos + 674.4F + (EmpID * IncY)
 
                     ' An 11-character SSAN is split into three boxes using characters 0-2, 4-5 and
                     ' 7-10. Characters 3 and 6 are skipped without being checked. A blank SSAN
                     ' leaves the boxes empty; a shorter non-blank one throws.
                     S = pn_Emp.SelectSingleNode("SSAN").InnerText
                     If S.Length > 0 Then
-                        X = bp_PrLeft + 19.5F
+                        X = LPos + 19.5F
                         .DrawString(S.Substring(0, 3), GetCourier, GetFormBrush, X, Y)
-                        X = bp_PrLeft + 67.285F
+                        X = LPos + 67.285F
                         .DrawString(S.Substring(4, 2), GetCourier, GetFormBrush, X, Y)
-                        X = bp_PrLeft + 103.75F
+                        X = LPos + 103.75F
                         .DrawString(S.Substring(7, 4), GetCourier, GetFormBrush, X, Y)
                     End If
 
@@ -990,7 +990,7 @@ Partial Public Class cPrTX_NV_NUCS4072
                         S = S & pn_Emp.SelectSingleNode("MiddleName").InnerText.Substring(0, 1) & ". "
                     End If
                     S = S & pn_Emp.SelectSingleNode("LastName").InnerText
-                    X = bp_PrLeft + 153
+                    X = LPos + 153
                     .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                     ' Tips follow the same split rule as the item amounts, aligned against the
@@ -998,19 +998,19 @@ Partial Public Class cPrTX_NV_NUCS4072
                     S = pn_Emp.SelectSingleNode("Tips").InnerText
                     intpos = S.IndexOf(".")
                     str = S.Substring(0, intpos)
-                    X = bp_PrLeft + 421.75F - .MeasureString(str, GetCourier).Width
+                    X = LPos + 421.75F - .MeasureString(str, GetCourier).Width
                     .DrawString(str, GetCourier, GetFormBrush, X, Y)
                     str = S.Substring(intpos + 1, 2)
-                    X = bp_PrLeft + 424.875F
+                    X = LPos + 424.875F
                     .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                     S = pn_Emp.SelectSingleNode("UIWages").InnerText
                     intpos = S.IndexOf(".")
                     str = S.Substring(0, intpos)
-                    X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
+                    X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
                     .DrawString(str, GetCourier, GetFormBrush, X, Y)
                     str = S.Substring(intpos + 1, 2)
-                    X = bp_PrLeft + 568.75F
+                    X = LPos + 568.75F
                     .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                     EmpID += 1
@@ -1018,57 +1018,57 @@ Partial Public Class cPrTX_NV_NUCS4072
 
                 ' Page totals go on the item 20 line at 916.375. They are read from this page's
                 ' node, not summed from the rows drawn above.
-                Y = bq_PrTop + 916.375F
+                Y = TPos + 916.375F
                 S = xn_PrPage.SelectSingleNode("Tips").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 421.75F - .MeasureString(str, GetCourier).Width
+                X = LPos + 421.75F - .MeasureString(str, GetCourier).Width
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 424.875F
+                X = LPos + 424.875F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 S = xn_PrPage.SelectSingleNode("UIWages").InnerText
                 intpos = S.IndexOf(".")
                 str = S.Substring(0, intpos)
-                X = bp_PrLeft + 565.625F - .MeasureString(str, GetCourier).Width
+                X = LPos + 565.625F - .MeasureString(str, GetCourier).Width
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 str = S.Substring(intpos + 1, 2)
-                X = bp_PrLeft + 568.75F
+                X = LPos + 568.75F
                 .DrawString(str, GetCourier, GetFormBrush, X, Y)
 
                 'ITEM 19
                 S = PrArgs.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
                 ' LastPage is the total page count. Print2 compares against the same value to
                 ' decide where the grand totals go.
-                X = bp_PrLeft + 119.75F
-                Y = bq_PrTop + 905
+                X = LPos + 119.75F
+                Y = TPos + 905
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                 'ITEM 17
                 S = PrArgs.RpXML.SelectSingleNode("//WageList/Employees").InnerText
-                X = bp_PrLeft + 677
-                Y = bq_PrTop + 758.625F
+                X = LPos + 677
+                Y = TPos + 758.625F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                 'ITEM 18
                 S = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-                X = bp_PrLeft + 634.375F
-                Y = bq_PrTop + 903.175F
+                X = LPos + 634.375F
+                Y = TPos + 903.175F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
                 S = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-                X = bp_PrLeft + 684.375F
-                Y = bq_PrTop + 903.175F
+                X = LPos + 684.375F
+                Y = TPos + 903.175F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
                 S = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-                X = bp_PrLeft + 734.375F
-                Y = bq_PrTop + 903.175F
+                X = LPos + 734.375F
+                Y = TPos + 903.175F
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                 'Preparer Name
                 S = PrArgs.RpXML.SelectSingleNode("//Preparer/Name").InnerText
-                X = bp_PrLeft + 393.75F
-                Y = bq_PrTop + 975 - 15
+                X = LPos + 393.75F
+                Y = TPos + 975 - 15
                 .DrawString(S, GetCourier, GetFormBrush, X, Y)
 
                 'Signatory Fax Number
@@ -1079,12 +1079,12 @@ Partial Public Class cPrTX_NV_NUCS4072
                 ' field empty.
                 If S.Trim <> "" Then
                     str = S.Substring(1, 3) 'Area Code
-                    X = bp_PrLeft + 25
-                    Y = bq_PrTop + 1000.625F
+                    X = LPos + 25
+                    Y = TPos + 1000.625F
                     .DrawString(str, GetCourier, GetFormBrush, X, Y)
                     str = S.Substring(5, 9) 'Telephone Number
-                    X = bp_PrLeft + 65.75F
-                    Y = bq_PrTop + 1000.625F
+                    X = LPos + 65.75F
+                    Y = TPos + 1000.625F
                     .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 End If
 
@@ -1093,12 +1093,12 @@ Partial Public Class cPrTX_NV_NUCS4072
                 ' Follows the same 14-character layout as the fax number.
                 If S.Trim <> "" Then
                     str = S.Substring(1, 3) 'Area Code
-                    X = bp_PrLeft + 219
-                    Y = bq_PrTop + 1000.625F
+                    X = LPos + 219
+                    Y = TPos + 1000.625F
                     .DrawString(str, GetCourier, GetFormBrush, X, Y)
                     str = S.Substring(5, 9) 'Telephone Number
-                    X = bp_PrLeft + 259.75F
-                    Y = bq_PrTop + 1000.625F
+                    X = LPos + 259.75F
+                    Y = TPos + 1000.625F
                     .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 End If
 
@@ -1107,12 +1107,12 @@ Partial Public Class cPrTX_NV_NUCS4072
                 ' Follows the same 14-character layout as the fax number.
                 If S.Trim <> "" Then
                     str = S.Substring(1, 3) 'Area Code
-                    X = bp_PrLeft + 403.125F
-                    Y = bq_PrTop + 1000.625F
+                    X = LPos + 403.125F
+                    Y = TPos + 1000.625F
                     .DrawString(str, GetCourier, GetFormBrush, X, Y)
                     str = S.Substring(5, 9) 'Telephone Number
-                    X = bp_PrLeft + 444.875F
-                    Y = bq_PrTop + 1000.625F
+                    X = LPos + 444.875F
+                    Y = TPos + 1000.625F
                     .DrawString(str, GetCourier, GetFormBrush, X, Y)
                 End If
 
