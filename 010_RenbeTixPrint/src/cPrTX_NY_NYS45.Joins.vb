@@ -74,10 +74,6 @@ Partial Class cPrTX_NY_NYS45
         End Set
     End Property
 
-    Private Sub PrintNullError(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Function PrintResult(ByVal ab_Result As PrintResults, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header("", ab_Title, ab_Period)
     End Function

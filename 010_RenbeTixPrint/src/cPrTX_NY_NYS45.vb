@@ -138,7 +138,7 @@ Public Class cPrTX_NY_NYS45
             ' for an invalid print object.
             lsngTempY = PrintResult(PrintResults.prNullPrintObject, "", "None")
             lsngTempX = mf_PrX
-            Call PrintNullError(lsngTempX, lsngTempY)
+            Call NoPermission(lsngTempX, lsngTempY)
             lfntCourier10 = Nothing
             lcolPenCorner.Dispose()
             lbrsBlack.Dispose()
@@ -1709,7 +1709,7 @@ Public Class cPrTX_NY_NYS45
         If Not mf_PrTXValid Then
             lsngTempY = PrintResult(PrintResults.prNullPrintObject, "", "None")
             lsngTempX = mf_PrX
-            PrintNullError(lsngTempX, lsngTempY)
+            NoPermission(lsngTempX, lsngTempY)
             lfntCourier10 = Nothing
             lcolPenCorner.Dispose()
             lbrsBlack.Dispose()
@@ -2424,7 +2424,7 @@ Public Class cPrTX_NY_NYS45
         If Not mf_PrTXValid Then
             lsngTempY = PrintResult(PrintResults.prNullPrintObject, "", "None")
             lsngTempX = mf_PrX
-            Call PrintNullError(lsngTempX, lsngTempY)
+            Call NoPermission(lsngTempX, lsngTempY)
             lfntCourier10 = Nothing
             lcolPenCorner.Dispose()
             lbrsBlack.Dispose()
