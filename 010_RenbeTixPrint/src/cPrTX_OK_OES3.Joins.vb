@@ -2,10 +2,6 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_OK_OES3
 
-    Private Function GetEmptyPageY(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Property PrArgsVar() As PrArgsType
         Get
             Return Pr
@@ -33,10 +29,6 @@ Partial Class cPrTX_OK_OES3
         End Set
     End Property
 
-    Private Sub PrintEmptyPage(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Property PrintOnThisPage() As Boolean
         Get
             Return Permission
@@ -53,24 +45,6 @@ Partial Class cPrTX_OK_OES3
     Private Sub PrintStrRight(ByVal f As Font, ByVal b As Brush, ByVal ab_S As String, ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Pitch As Single)
         PrPrintLeft(f, b, ab_S, ab_X, ab_Y, ab_Pitch)
     End Sub
-
-    Private Property WordDocLeft() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Private Property WordDocTop() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
 
     ''' <summary>The date format the Format calls take (cPrBase.DateFormatDefault).</summary>
     Private Property DateFormat() As String

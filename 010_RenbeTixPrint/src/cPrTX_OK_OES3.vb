@@ -104,10 +104,10 @@ Public Class cPrTX_OK_OES3
         PrintDocTop -= 9
 
         'adjust for the print word document
-        WordDocLeft -= 25
+        LPos -= 25
         ' WordDoc holds the data origin and PrintDoc the form-text origin; both move by the same
         ' 25 and 9, so data stays aligned with its labels.
-        WordDocTop -= 9
+        TPos -= 9
 
         'Set up the pens
         LineP = New Pen(Color.Black)
@@ -128,9 +128,9 @@ Public Class cPrTX_OK_OES3
         If PrintOnThisPage = False Then
             ' When this page is not selected, only the empty-page placeholder is drawn, and
             ' nothing else on the form is printed.
-            yVal = GetEmptyPageY("", "", "None")
-            xVal = WordDocLeft
-            PrintEmptyPage(xVal, yVal)
+            yVal = Header("", "", "None")
+            xVal = LPos
+            NoPermission(xVal, yVal)
             Brush.Dispose()
             LineP.Dispose()
             LineP3.Dispose()
@@ -479,21 +479,21 @@ Public Class cPrTX_OK_OES3
         ' CBool accepts True or False text, or a number where zero means False. Other text throws,
         ' and a missing UI_Disk node fails before the check.
         If CBool(PrArgsVar.RpXML.SelectSingleNode("//UIData/UI_Disk").InnerText) = True Then
-            xVal = WordDocLeft + 230
-            yVal = WordDocTop + (yMul * 7)
+            xVal = LPos + 230
+            yVal = TPos + (yMul * 7)
             g.DrawString("X", Font, Brush, xVal, yVal)
         End If
 
 
-        xVal = WordDocLeft + 730
-        yVal = WordDocTop + (yMul * 7)
+        xVal = LPos + 730
+        yVal = TPos + (yMul * 7)
         ' This is always 1 because Print sends only page 1 here.
         sVal = "1"
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Set Number of pages
-        xVal = WordDocLeft + 790
-        yVal = WordDocTop + (yMul * 7)
+        xVal = LPos + 790
+        yVal = TPos + (yMul * 7)
         ' The page count comes from the XML, not from the number of Page elements, so the two must
         ' agree for "Page x Of y" to be right.
         sVal = PrArgsVar.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
@@ -504,11 +504,11 @@ Public Class cPrTX_OK_OES3
         ' 10 to 29 give room for 20 employees; a 21st would print on the totals line.
         For Each empNode In ax_PageNode.SelectNodes("Employee")
 
-                yVal = WordDocTop + (yMul * 10) + (yMul * i)
+                yVal = TPos + (yMul * 10) + (yMul * i)
 
                 'Social Security
                 sVal = empNode.SelectSingleNode("SSAN").InnerText
-                xVal = WordDocLeft + 60
+                xVal = LPos + 60
                 PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
                 'Last Name
@@ -517,13 +517,13 @@ Public Class cPrTX_OK_OES3
                 ' capping the number of characters limits the printed width: 17 for last names, 12
                 ' for first names.
                 If sVal.Length > 17 Then sVal = sVal.Substring(0, 17)
-                xVal = WordDocLeft + 190
+                xVal = LPos + 190
                 PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
                 'First Name
                 sVal = empNode.SelectSingleNode("FirstName").InnerText.ToUpper
                 If sVal.Length > 12 Then sVal = sVal.Substring(0, 12)
-                xVal = WordDocLeft + 380
+                xVal = LPos + 380
                 PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
                 'Mid Name
@@ -532,135 +532,135 @@ Public Class cPrTX_OK_OES3
                 ' middle name is empty, nothing is printed.
                 If sVal.Length > 0 Then
                     sVal = sVal.Substring(0, 1)
-                    xVal = WordDocLeft + 520
+                    xVal = LPos + 520
                     PrintStr(Font, Brush, sVal, xVal, yVal, 10)
                 End If
 
                 'Total WAges
                 sVal = empNode.SelectSingleNode("UIWages").InnerText
-                xVal = WordDocLeft + 660
+                xVal = LPos + 660
                 PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
                 'Total Taxable Wages
                 sVal = empNode.SelectSingleNode("UITaxableWages").InnerText
-                xVal = WordDocLeft + 790
+                xVal = LPos + 790
                 PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
                 i += 1
 
         Next
 
-        yVal = WordDocTop + (yMul * 30)
+        yVal = TPos + (yMul * 30)
 
         'Total Wages
         sVal = ax_PageNode.SelectSingleNode("UIWages").InnerText
-        xVal = WordDocLeft + 660
+        xVal = LPos + 660
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Total Taxable Wages
         sVal = ax_PageNode.SelectSingleNode("UITaxableWages").InnerText
-        xVal = WordDocLeft + 790
+        xVal = LPos + 790
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         ' Monthly headcounts are right-aligned, ending at x 110, 180 and 250, under the Month 1 to
         ' 3 labels at row 37.
-        yVal = WordDocTop + (yMul * 38)
+        yVal = TPos + (yMul * 38)
         'Months Employee Count
         sVal = PrArgsVar.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-        xVal = WordDocLeft + 110
+        xVal = LPos + 110
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
         sVal = PrArgsVar.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-        xVal = WordDocLeft + 180
+        xVal = LPos + 180
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
         sVal = PrArgsVar.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-        xVal = WordDocLeft + 250
+        xVal = LPos + 250
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
-        yVal = WordDocTop + (yMul * 40)
+        yVal = TPos + (yMul * 40)
         'State Acct
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-        xVal = WordDocLeft + 60
+        xVal = LPos + 60
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         'Quarter / Year
         sVal = PrArgsVar.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
         ' Quarter and year are joined with a slash. Neither value is checked or padded.
         sVal = sVal & "/" & PrArgsVar.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText
-        xVal = WordDocLeft + 200
+        xVal = LPos + 200
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
-        yVal = WordDocTop + (yMul * 42)
+        yVal = TPos + (yMul * 42)
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-        xVal = WordDocLeft + 60
+        xVal = LPos + 60
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
         'Due Date
         sVal = Format(CDate(PrArgsVar.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText), DateFormat)
-        xVal = WordDocLeft + 200
+        xVal = LPos + 200
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         ' The taxable amount line prints the report year, then a dollar sign, then the wage base,
         ' on row 45 next to the IS label.
-        yVal = WordDocTop + (yMul * 45)
+        yVal = TPos + (yMul * 45)
 
         'Year of report
         sVal = PrArgsVar.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText
-        xVal = WordDocLeft + 60
+        xVal = LPos + 60
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         'Dollar Sign
-        xVal = WordDocLeft + 150
+        xVal = LPos + 150
         PrintStr(Font, Brush, "$", xVal, yVal, 10)
         'Wage Base
         sVal = Format(CDec(PrArgsVar.RpXML.SelectSingleNode("//UIData/UI_Wagebase").InnerText), "#####")
-        xVal = WordDocLeft + 170
+        xVal = LPos + 170
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         'Total Wages
         sVal = PrArgsVar.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText
-        xVal = WordDocLeft + 790
-        yVal = WordDocTop + (yMul * 32)
+        xVal = LPos + 790
+        yVal = TPos + (yMul * 32)
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Taxable WAges
         sVal = PrArgsVar.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
-        xVal = WordDocLeft + 790
-        yVal = WordDocTop + (yMul * 34)
+        xVal = LPos + 790
+        yVal = TPos + (yMul * 34)
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Formatted Rate
         sVal = Format(CDec(PrArgsVar.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText), "0.0000\%")
-        xVal = WordDocLeft + 790
-        yVal = WordDocTop + (yMul * 36)
+        xVal = LPos + 790
+        yVal = TPos + (yMul * 36)
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Due Tax
         sVal = PrArgsVar.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
-        xVal = WordDocLeft + 790
-        yVal = WordDocTop + (yMul * 38)
+        xVal = LPos + 790
+        yVal = TPos + (yMul * 38)
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Interest
         sVal = PrArgsVar.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText
-        xVal = WordDocLeft + 790
-        yVal = WordDocTop + (yMul * 40)
+        xVal = LPos + 790
+        yVal = TPos + (yMul * 40)
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Penalty
         sVal = PrArgsVar.RpXML.SelectSingleNode("//UIData/UI_Penalty").InnerText
-        xVal = WordDocLeft + 790
-        yVal = WordDocTop + (yMul * 42)
+        xVal = LPos + 790
+        yVal = TPos + (yMul * 42)
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Debit or Credit
         sVal = PrArgsVar.RpXML.SelectSingleNode("//UIData/UI_DebitCredit").InnerText
-        xVal = WordDocLeft + 790
-        yVal = WordDocTop + (yMul * 44)
+        xVal = LPos + 790
+        yVal = TPos + (yMul * 44)
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'PAY THIS AMOUNT
         sVal = PrArgsVar.RpXML.SelectSingleNode("//UIData/UI_PayThisAmount").InnerText
-        xVal = WordDocLeft + 790
-        yVal = WordDocTop + (yMul * 46)
+        xVal = LPos + 790
+        yVal = TPos + (yMul * 46)
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
 
@@ -672,63 +672,63 @@ Public Class cPrTX_OK_OES3
         ' The company name is capped at 35 characters and printed on all three Company Name rows,
         ' 50, 52 and 54.
         If sVal.Length > 35 Then sVal = sVal.Substring(0, 35)
-        xVal = WordDocLeft + 60
-        yVal = WordDocTop + (yMul * 50)
+        xVal = LPos + 60
+        yVal = TPos + (yMul * 50)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
-        xVal = WordDocLeft + 60
-        yVal = WordDocTop + (yMul * 52)
+        xVal = LPos + 60
+        yVal = TPos + (yMul * 52)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
-        xVal = WordDocLeft + 60
-        yVal = WordDocTop + (yMul * 54)
+        xVal = LPos + 60
+        yVal = TPos + (yMul * 54)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/Street1").InnerText.ToUpper
         If sVal.Length > 35 Then sVal = sVal.Substring(0, 35)
-        xVal = WordDocLeft + 440
-        yVal = WordDocTop + (yMul * 50)
+        xVal = LPos + 440
+        yVal = TPos + (yMul * 50)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/Street2").InnerText.ToUpper
         If sVal.Length > 35 Then sVal = sVal.Substring(0, 35)
-        xVal = WordDocLeft + 440
-        yVal = WordDocTop + (yMul * 52)
+        xVal = LPos + 440
+        yVal = TPos + (yMul * 52)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/City").InnerText.ToUpper
         ' City is capped at 20 characters so it ends before State, which starts at x 660. State
         ' and PostalCode are not capped.
         If sVal.Length > 20 Then sVal = sVal.Substring(0, 20)
-        xVal = WordDocLeft + 440
-        yVal = WordDocTop + (yMul * 54)
+        xVal = LPos + 440
+        yVal = TPos + (yMul * 54)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/State").InnerText.ToUpper
-        xVal = WordDocLeft + 660
-        yVal = WordDocTop + (yMul * 54)
+        xVal = LPos + 660
+        yVal = TPos + (yMul * 54)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/PostalCode").InnerText.ToUpper
-        xVal = WordDocLeft + 690
-        yVal = WordDocTop + (yMul * 54)
+        xVal = LPos + 690
+        yVal = TPos + (yMul * 54)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         'Title
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Signatory/Title").InnerText
-        xVal = WordDocLeft + 480
+        xVal = LPos + 480
         ' Title and phone are drawn directly rather than through PrintStr. The small upward
         ' offsets set them just above the signature lines drawn at rows 59 + 12 and 60 + 13.
-        yVal = WordDocTop + (yMul * 59) - 4
+        yVal = TPos + (yMul * 59) - 4
         g.DrawString(sVal, Font, Brush, xVal, yVal)
 
         'Phone
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Signatory/Telephone").InnerText
-        xVal = WordDocLeft + 620
-        yVal = WordDocTop + (yMul * 60) - 3
+        xVal = LPos + 620
+        yVal = TPos + (yMul * 60) - 3
         g.DrawString(sVal, Font, Brush, xVal, yVal)
 
         'Print the form ID on the bottom
-        xVal = WordDocLeft + 370
-        yVal = WordDocTop + (yMul * 60)
+        xVal = LPos + 370
+        yVal = TPos + (yMul * 60)
         PrintStr(Font, Brush, "PS64", xVal, yVal, 10)
         ' Only the local variable is cleared. The Graphics object belongs to PrArgsVar and is not
         ' disposed here.
@@ -755,8 +755,8 @@ Public Class cPrTX_OK_OES3
         PrintDocTop -= 9
 
         'adjust for the print word document
-        WordDocLeft -= 25
-        WordDocTop -= 9
+        LPos -= 25
+        TPos -= 9
 
         'Set up the pens
         LineP = New Pen(Color.Black)
@@ -777,9 +777,9 @@ Public Class cPrTX_OK_OES3
         If PrintOnThisPage = False Then
             ' When this page is not selected, only the empty-page placeholder is drawn, and
             ' nothing else on the form is printed.
-            yVal = GetEmptyPageY("", "", "None")
-            xVal = WordDocLeft
-            PrintEmptyPage(xVal, yVal)
+            yVal = Header("", "", "None")
+            xVal = LPos
+            NoPermission(xVal, yVal)
             Brush.Dispose()
             LineP.Dispose()
             LineP3.Dispose()
@@ -965,16 +965,16 @@ Public Class cPrTX_OK_OES3
         Font = SwitchFont(Font, New Font("Courier New", 11, FontStyle.Regular))
 
         'Set Page number
-        xVal = WordDocLeft + 730
-        yVal = WordDocTop + (yMul * 7)
+        xVal = LPos + 730
+        yVal = TPos + (yMul * 7)
         ' The wage list prints the actual page number, unlike the primary page, which prints a
         ' fixed 1.
         sVal = CStr(PrArgsVar.Page)
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Set Number of pages
-        xVal = WordDocLeft + 790
-        yVal = WordDocTop + (yMul * 7)
+        xVal = LPos + 790
+        yVal = TPos + (yMul * 7)
         sVal = PrArgsVar.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
@@ -983,11 +983,11 @@ Public Class cPrTX_OK_OES3
         ' 10 to 46 give room for 37 employees; a 38th would print on the totals line.
         For Each empNode In ax_PageNode.SelectNodes("Employee")
 
-                yVal = WordDocTop + (yMul * 10) + (yMul * i)
+                yVal = TPos + (yMul * 10) + (yMul * i)
 
                 'Social Security
                 sVal = empNode.SelectSingleNode("SSAN").InnerText
-                xVal = WordDocLeft + 60
+                xVal = LPos + 60
                 PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
                 'Last Name
@@ -996,13 +996,13 @@ Public Class cPrTX_OK_OES3
                 ' capping the number of characters limits the printed width: 17 for last names, 12
                 ' for first names.
                 If sVal.Length > 17 Then sVal = sVal.Substring(0, 17)
-                xVal = WordDocLeft + 190
+                xVal = LPos + 190
                 PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
                 'First Name
                 sVal = empNode.SelectSingleNode("FirstName").InnerText.ToUpper
                 If sVal.Length > 12 Then sVal = sVal.Substring(0, 12)
-                xVal = WordDocLeft + 380
+                xVal = LPos + 380
                 PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
                 'Mid Name
@@ -1012,18 +1012,18 @@ Public Class cPrTX_OK_OES3
                 ' middle name is empty, nothing is printed.
                 If sVal.Length > 0 Then
                     sVal = sVal.Substring(0, 1)
-                    xVal = WordDocLeft + 520
+                    xVal = LPos + 520
                     PrintStr(Font, Brush, sVal, xVal, yVal, 10)
                 End If
 
                 'Total WAges
                 sVal = empNode.SelectSingleNode("UIWages").InnerText
-                xVal = WordDocLeft + 660
+                xVal = LPos + 660
                 PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
                 'Total Taxable Wages
                 sVal = empNode.SelectSingleNode("UITaxableWages").InnerText
-                xVal = WordDocLeft + 790
+                xVal = LPos + 790
                 PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
                 i += 1
@@ -1032,16 +1032,16 @@ Public Class cPrTX_OK_OES3
 
         'Page Totals
         'Add Page Totals
-        yVal = WordDocTop + (yMul * 47)
+        yVal = TPos + (yMul * 47)
 
         'Total Wages
         sVal = ax_PageNode.SelectSingleNode("UIWages").InnerText
-        xVal = WordDocLeft + 660
+        xVal = LPos + 660
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Total Taxable Wages
         sVal = ax_PageNode.SelectSingleNode("UITaxableWages").InnerText
-        xVal = WordDocLeft + 790
+        xVal = LPos + 790
         PrintStrRight(Font, Brush, sVal, xVal, yVal, 10)
 
         'Print the totals stuff
@@ -1052,64 +1052,64 @@ Public Class cPrTX_OK_OES3
         ' The company name is capped at 35 characters and printed on all three Company Name rows,
         ' 50, 52 and 54.
         If sVal.Length > 35 Then sVal = sVal.Substring(0, 35)
-        xVal = WordDocLeft + 60
-        yVal = WordDocTop + (yMul * 50)
+        xVal = LPos + 60
+        yVal = TPos + (yMul * 50)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
-        xVal = WordDocLeft + 60
-        yVal = WordDocTop + (yMul * 52)
+        xVal = LPos + 60
+        yVal = TPos + (yMul * 52)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
-        xVal = WordDocLeft + 60
-        yVal = WordDocTop + (yMul * 54)
+        xVal = LPos + 60
+        yVal = TPos + (yMul * 54)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/Street1").InnerText.ToUpper
         If sVal.Length > 35 Then sVal = sVal.Substring(0, 35)
-        xVal = WordDocLeft + 440
-        yVal = WordDocTop + (yMul * 50)
+        xVal = LPos + 440
+        yVal = TPos + (yMul * 50)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/Street2").InnerText.ToUpper
         If sVal.Length > 35 Then sVal = sVal.Substring(0, 35)
-        xVal = WordDocLeft + 440
-        yVal = WordDocTop + (yMul * 52)
+        xVal = LPos + 440
+        yVal = TPos + (yMul * 52)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/City").InnerText.ToUpper
         ' City is capped at 20 characters so it ends before State, which starts at x 660. State
         ' and PostalCode are not capped.
         If sVal.Length > 20 Then sVal = sVal.Substring(0, 20)
-        xVal = WordDocLeft + 440
-        yVal = WordDocTop + (yMul * 54)
+        xVal = LPos + 440
+        yVal = TPos + (yMul * 54)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/State").InnerText.ToUpper
-        xVal = WordDocLeft + 660
-        yVal = WordDocTop + (yMul * 54)
+        xVal = LPos + 660
+        yVal = TPos + (yMul * 54)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/PostalCode").InnerText.ToUpper
-        xVal = WordDocLeft + 690
-        yVal = WordDocTop + (yMul * 54)
+        xVal = LPos + 690
+        yVal = TPos + (yMul * 54)
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         'Print the acct#, qtr/yr value below the label
 
         'Account Number
-        yVal = WordDocTop + (yMul * 57)
+        yVal = TPos + (yMul * 57)
         sVal = PrArgsVar.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-        xVal = WordDocLeft + 440
+        xVal = LPos + 440
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
         'Quarter / Year
         sVal = PrArgsVar.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
         sVal = sVal & "/" & PrArgsVar.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText
-        xVal = WordDocLeft + 590
+        xVal = LPos + 590
         PrintStr(Font, Brush, sVal, xVal, yVal, 10)
 
 
         'Print the form ID on the bottom
-        xVal = WordDocLeft + 370
-        yVal = WordDocTop + (yMul * 60)
+        xVal = LPos + 370
+        yVal = TPos + (yMul * 60)
         PrintStr(Font, Brush, "PS64", xVal, yVal, 10)
         ' Only the local variable is cleared. The Graphics object belongs to PrArgsVar and is not
         ' disposed here.
