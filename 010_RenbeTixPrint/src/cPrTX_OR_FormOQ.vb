@@ -126,12 +126,12 @@ Public Class cPrTX_OR_FormOQ
         Dim strMonthC As String
         Dim strTotal As String
 
-        ' When no form is available, the page gets only the PrintString output and nothing
+        ' When no form is available, the page gets only the Header and NoPermission output and nothing
         ' else is drawn.
         If Not IsFormAvailable Then
-            y = PrintString("", "", "None")
+            y = Header("", "", "None")
             x = PrintFormOffsetLeft
-            PrintString(x, y)
+            NoPermission(x, y)
             Exit Sub
 
         End If
@@ -634,9 +634,9 @@ Public Class cPrTX_OR_FormOQ
         Dim strValue As String
 
         If Not IsFormAvailable Then
-            y = PrintString("", "", "None")
+            y = Header("", "", "None")
             x = PrintFormOffsetLeft
-            PrintString(x, y)
+            NoPermission(x, y)
             Exit Sub
 
         End If
@@ -875,9 +875,9 @@ Public Class cPrTX_OR_FormOQ
         g = PrArgs.Graphics
 
         If Not IsFormAvailable Then
-            y = PrintString("", "", "None")
+            y = Header("", "", "None")
             x = PrintFormOffsetLeft
-            PrintString(x, y)
+            NoPermission(x, y)
             Exit Sub
 
         End If
