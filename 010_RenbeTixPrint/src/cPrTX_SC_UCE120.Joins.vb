@@ -2,10 +2,6 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_SC_UCE120
 
-    Private Function GetMonthNumber(ByVal ab_Date As Date) As Integer
-        Return GetQtr(ab_Date)
-    End Function
-
     Private Sub InitFontSizes()
         Prepare()
     End Sub
@@ -64,15 +60,6 @@ Partial Class cPrTX_SC_UCE120
         End Set
     End Property
 
-    Private Property mo_PrintBrush() As Font
-        Get
-            Return BodyFont
-        End Get
-        Set(ByVal value As Font)
-            BodyFont = value
-        End Set
-    End Property
-
     Private Property mo_PrintBrushBlack() As Brush
         Get
             Return BodyBrush
@@ -82,26 +69,9 @@ Partial Class cPrTX_SC_UCE120
         End Set
     End Property
 
-    Private Property mo_PrintBrushNarrow() As Pen
-        Get
-            Return BorderPen
-        End Get
-        Set(ByVal value As Pen)
-            BorderPen = value
-        End Set
-    End Property
-
     Private Sub PrintLPad(ByVal f As Font, ByVal b As Brush, ByVal ab_S As String, ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Pitch As Single)
         PrPrintLeft(f, b, ab_S, ab_X, ab_Y, ab_Pitch)
     End Sub
-
-    Private Sub PrintPageBreak(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function PrintString(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
 
     Private Function PrintStringFitToWidth(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
         Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)

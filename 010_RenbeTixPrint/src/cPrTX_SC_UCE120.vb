@@ -110,9 +110,9 @@ Public Class cPrTX_SC_UCE120
       ' Until mb_PageBreak is set, none of the form is drawn. Only the page break is printed, and
       ' then the method returns.
       If mb_PageBreak = False Then
-        lrn_DataPort.Y = PrintString("", "", "None")
+        lrn_DataPort.Y = Header("", "", "None")
         lrn_DataPort.X = mn_LaserOffsetX
-        PrintPageBreak(lrn_DataPort.X, lrn_DataPort.Y)
+        NoPermission(lrn_DataPort.X, lrn_DataPort.Y)
         lo_Pen.Dispose()
         Exit Sub
       End If
@@ -288,7 +288,7 @@ Public Class cPrTX_SC_UCE120
 
         lrn_DataPort.X = mn_GlobalOffsetX + 40
         lrn_DataPort.Y = mn_GlobalOffsetY + 947
-        .DrawLine(mo_PrintBrushNarrow, lrn_DataPort.X, lrn_DataPort.Y, lrn_DataPort.X + 305, lrn_DataPort.Y)
+        .DrawLine(BorderPen, lrn_DataPort.X, lrn_DataPort.Y, lrn_DataPort.X + 305, lrn_DataPort.Y)
         lrn_DataPort.X = mn_GlobalOffsetX + 43
         lrn_DataPort.Y = mn_GlobalOffsetY + 948
         .DrawString("SIGNATURE", lfn_Font, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
@@ -304,7 +304,7 @@ Public Class cPrTX_SC_UCE120
 
         lrn_DataPort.X = mn_GlobalOffsetX + 195
         lrn_DataPort.Y = mn_GlobalOffsetY + 980
-        .DrawLine(mo_PrintBrushNarrow, lrn_DataPort.X, lrn_DataPort.Y, lrn_DataPort.X + 150, lrn_DataPort.Y)
+        .DrawLine(BorderPen, lrn_DataPort.X, lrn_DataPort.Y, lrn_DataPort.X + 150, lrn_DataPort.Y)
 
         lrn_DataPort.X = mn_GlobalOffsetX + 43
         lrn_DataPort.Y = mn_GlobalOffsetY + 988
@@ -414,8 +414,8 @@ Public Class cPrTX_SC_UCE120
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
         ' The employer name is fitted to a width of 380 here and to 300 in the lower address
         ' block.
-        ls_ReportContent = PrintStringFitToWidth(ls_ReportContent.ToUpper, 380, mo_PrintBrush)
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        ls_ReportContent = PrintStringFitToWidth(ls_ReportContent.ToUpper, 380, BodyFont)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item 2
         ls_AccountNumber = PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText.Replace("-", "")
@@ -427,7 +427,7 @@ Public Class cPrTX_SC_UCE120
         If IsNumeric(ls_AccountNumber) = False Then ls_AccountNumber = ""
         lrn_DataPort.X = mn_LaserOffsetX + 495
         lrn_DataPort.Y = mn_LaserOffsetY + 99
-        .DrawString(ls_AccountNumber, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_AccountNumber, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item 3
         ld_Date = CType(PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText, Date)
@@ -437,7 +437,7 @@ Public Class cPrTX_SC_UCE120
 
         lrn_DataPort.X = mn_LaserOffsetX + 695
         lrn_DataPort.Y = mn_LaserOffsetY + 99
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
         ' Position of the barcode drawn below. lrn_DataPort is not changed again until
         ' DrawOnCanvas.
         lrn_DataPort.X = mn_LaserOffsetX + 48
@@ -482,33 +482,33 @@ Public Class cPrTX_SC_UCE120
         lrn_DataPort.X = mn_LaserOffsetX + 53
         lrn_DataPort.Y = mn_LaserOffsetY + 705
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-        ls_ReportContent = PrintStringFitToWidth(ls_ReportContent.ToUpper, 300, mo_PrintBrush)
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        ls_ReportContent = PrintStringFitToWidth(ls_ReportContent.ToUpper, 300, BodyFont)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         ' Address lines are stacked one standard font size apart, starting one line below the name
         ' at 705.
         Dim lo_Address As New cPrAddress(PrArgs.RpXML.SelectSingleNode("//Company"))
         For li_Pos = 0 To lo_Address.Lines.GetUpperBound(0)
-          ls_ReportContent = PrintStringFitToWidth(lo_Address.Lines(li_Pos).ToUpper, 300, mo_PrintBrush)
+          ls_ReportContent = PrintStringFitToWidth(lo_Address.Lines(li_Pos).ToUpper, 300, BodyFont)
           lrn_DataPort.X = mn_LaserOffsetX + 53
           lrn_DataPort.Y = mn_LaserOffsetY + 705 + (mn_FontSize_Standard * (li_Pos + 1))
-          .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+          .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
         Next
 
         'account number, quarter ending date and FEIN of the lower section
         lrn_DataPort.X = mn_LaserOffsetX + 370
         lrn_DataPort.Y = mn_LaserOffsetY + 706
-        .DrawString(ls_AccountNumber, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_AccountNumber, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         ls_ReportContent = Format(ld_Date, ps_DateFormat)
         lrn_DataPort.X = mn_LaserOffsetX + 500
         lrn_DataPort.Y = mn_LaserOffsetY + 706
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
         lrn_DataPort.X = mn_LaserOffsetX + 650
         lrn_DataPort.Y = mn_LaserOffsetY + 706
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         '3A - UI Contribution Rate
         ll_Value = CType(PrArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText, Decimal)
@@ -516,19 +516,19 @@ Public Class cPrTX_SC_UCE120
         ls_ReportContent = Format(ll_Value / 100, "#0.00###")
         lrn_DataPort.X = mn_LaserOffsetX + 450
         lrn_DataPort.Y = mn_LaserOffsetY + 843
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         ll_Value = CType(PrArgs.RpXML.SelectSingleNode("//UIData/UI_CARate").InnerText, Decimal)
         ls_ReportContent = Format(ll_Value / 100, "#0.00###")
         lrn_DataPort.X = mn_LaserOffsetX + 450
         lrn_DataPort.Y = mn_LaserOffsetY + 876
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         '5 - penalty
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Penalty").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 937
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         ' The scan line is a series of space-separated groups: "1", the account, the account check
         ' digit, year and quarter, four rate digits, one assessment rate digit, the establish
@@ -577,9 +577,9 @@ Public Class cPrTX_SC_UCE120
 
         'comparison date
         ld_Date = CType(PrArgs.RpXML.SelectSingleNode("//AdditionalData/AccomplishDate").InnerText, Date)
-        ' The two-digit year is followed by GetMonthNumber's result plus one, written with CStr.
+        ' The two-digit year is followed by GetQtr's result plus one, written with CStr.
         ' This group is therefore three or four characters long, depending on that value.
-        ls_ReportContent = Format(ld_Date, "yy") + CStr(GetMonthNumber(ld_Date) + 1)
+        ls_ReportContent = Format(ld_Date, "yy") + CStr(GetQtr(ld_Date) + 1)
         ls_FullPath += ls_ReportContent
 
         ls_FullPath += " " + psm_GenerateVerification(ls_FullPath)
@@ -598,13 +598,13 @@ Public Class cPrTX_SC_UCE120
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//WageList/LastPage").InnerText.ToUpper
         lrn_DataPort.X = mn_LaserOffsetX + 515
         lrn_DataPort.Y = mn_LaserOffsetY + 150
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item 5
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//WageList/Employees").InnerText.ToUpper
         lrn_DataPort.X = mn_LaserOffsetX + 710
         lrn_DataPort.Y = mn_LaserOffsetY + 150
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'items 6-8
         Dim li_RowCount As Integer
@@ -620,7 +620,7 @@ Public Class cPrTX_SC_UCE120
           ls_ReportContent = xn_Emp.SelectSingleNode("SSAN").InnerText
           ls_ReportContent = ls_ReportContent.Replace("-", " ")
           lrn_DataPort.X = mn_LaserOffsetX + 90
-          .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+          .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
           'Item 7
           ls_ReportContent = xn_Emp.SelectSingleNode("MiddleName").InnerText.ToUpper
@@ -630,103 +630,103 @@ Public Class cPrTX_SC_UCE120
           ls_ReportContent = xn_Emp.SelectSingleNode("FirstName").InnerText.ToUpper + " " + ls_ReportContent
           ls_ReportContent = ls_ReportContent + " " + xn_Emp.SelectSingleNode("LastName").InnerText.ToUpper
           lrn_DataPort.X = mn_LaserOffsetX + 310
-          .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+          .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
           'Item 8
           ls_ReportContent = xn_Emp.SelectSingleNode("UIWages").InnerText
           ' Right aligned: the text ends at X 790 whatever its width.
-          lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
-          .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+          lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, BodyFont).Width
+          .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
           li_RowCount += 1
         Next
 
         'item 11
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText.ToUpper
-        lrn_DataPort.X = mn_LaserOffsetX + 420 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
+        lrn_DataPort.X = mn_LaserOffsetX + 420 - .MeasureString(ls_ReportContent, BodyFont).Width
         lrn_DataPort.Y = mn_LaserOffsetY + 620
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item 9
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//Page[@Number=1]/UIWages").InnerText.ToUpper
-        lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
+        lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, BodyFont).Width
         lrn_DataPort.Y = mn_LaserOffsetY + 585
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item 10
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//WageList/UIWages").InnerText.ToUpper
-        lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
+        lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, BodyFont).Width
         lrn_DataPort.Y = mn_LaserOffsetY + 618
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'lower item 1 - covered workers per month
         lrn_DataPort.Y = mn_LaserOffsetY + 875
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-        lrn_DataPort.X = mn_LaserOffsetX + 240 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        lrn_DataPort.X = mn_LaserOffsetX + 240 - .MeasureString(ls_ReportContent, BodyFont).Width
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-        lrn_DataPort.X = mn_LaserOffsetX + 290 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        lrn_DataPort.X = mn_LaserOffsetX + 290 - .MeasureString(ls_ReportContent, BodyFont).Width
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-        lrn_DataPort.X = mn_LaserOffsetX + 340 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        lrn_DataPort.X = mn_LaserOffsetX + 340 - .MeasureString(ls_ReportContent, BodyFont).Width
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item Preparer telephone number
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//Preparer/Telephone").InnerText
         lrn_DataPort.X = mn_LaserOffsetX + 200
         lrn_DataPort.Y = mn_LaserOffsetY + 962
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'add amounts
         'item 2A
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 739
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 2B
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 772
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 2C
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 805
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 3A
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 838
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 3B
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_CATaxDue").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 871
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 4
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 904
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 6
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Credit").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 970
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 7
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TotalDue").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 1001
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
       Else
         '// Print Wagelist only *********************************************************
 
@@ -738,13 +738,13 @@ Public Class cPrTX_SC_UCE120
         ' account, date, barcode, address block, rates, penalty and scan line are left out.
         lrn_DataPort.X = mn_LaserOffsetX + 515
         lrn_DataPort.Y = mn_LaserOffsetY + 153
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item 5
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//WageList/Employees").InnerText.ToUpper
         lrn_DataPort.X = mn_LaserOffsetX + 710
         lrn_DataPort.Y = mn_LaserOffsetY + 153
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'items 6-8
         Dim li_RowCount As Integer
@@ -759,7 +759,7 @@ Public Class cPrTX_SC_UCE120
           ls_ReportContent = xn_Emp.SelectSingleNode("SSAN").InnerText
           ls_ReportContent = ls_ReportContent.Replace("-", " ")
           lrn_DataPort.X = mn_LaserOffsetX + 90
-          .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+          .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
           'Item 7
           ls_ReportContent = xn_Emp.SelectSingleNode("MiddleName").InnerText.ToUpper
@@ -767,102 +767,102 @@ Public Class cPrTX_SC_UCE120
           ls_ReportContent = xn_Emp.SelectSingleNode("FirstName").InnerText.ToUpper + " " + ls_ReportContent
           ls_ReportContent = ls_ReportContent + " " + xn_Emp.SelectSingleNode("LastName").InnerText.ToUpper
           lrn_DataPort.X = mn_LaserOffsetX + 310
-          .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+          .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
           'Item 8
           ls_ReportContent = xn_Emp.SelectSingleNode("UIWages").InnerText
-          lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
-          .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+          lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, BodyFont).Width
+          .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
           li_RowCount += 1
         Next
 
         'item 11
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText.ToUpper
-        lrn_DataPort.X = mn_LaserOffsetX + 420 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
+        lrn_DataPort.X = mn_LaserOffsetX + 420 - .MeasureString(ls_ReportContent, BodyFont).Width
         lrn_DataPort.Y = mn_LaserOffsetY + 625
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item 9
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//Page[@Number=1]/UIWages").InnerText.ToUpper
-        lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
+        lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, BodyFont).Width
         lrn_DataPort.Y = mn_LaserOffsetY + 590
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item 10
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//WageList/UIWages").InnerText.ToUpper
-        lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
+        lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, BodyFont).Width
         lrn_DataPort.Y = mn_LaserOffsetY + 623
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'lower item 1 - covered workers per month
         lrn_DataPort.Y = mn_LaserOffsetY + 869
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-        lrn_DataPort.X = mn_LaserOffsetX + 240 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        lrn_DataPort.X = mn_LaserOffsetX + 240 - .MeasureString(ls_ReportContent, BodyFont).Width
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-        lrn_DataPort.X = mn_LaserOffsetX + 290 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        lrn_DataPort.X = mn_LaserOffsetX + 290 - .MeasureString(ls_ReportContent, BodyFont).Width
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-        lrn_DataPort.X = mn_LaserOffsetX + 340 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        lrn_DataPort.X = mn_LaserOffsetX + 340 - .MeasureString(ls_ReportContent, BodyFont).Width
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item Preparer telephone number
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//Preparer/Telephone").InnerText
         lrn_DataPort.X = mn_LaserOffsetX + 200
         lrn_DataPort.Y = mn_LaserOffsetY + 957
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'add amounts
         'item 2A
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 733
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 2B
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 766
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 2C
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 799
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 3A
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 832
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 3B
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_CATaxDue").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 865
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 4
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 898
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 6
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Credit").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 964
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
 
         'item 7
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TotalDue").InnerText.Replace(".", "")
         lrn_DataPort.X = mn_LaserOffsetX + 828
         lrn_DataPort.Y = mn_LaserOffsetY + 995
-        PrintLPad(mo_PrintBrush, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
+        PrintLPad(BodyFont, mo_PrintBrushBlack, ls_ReportContent, lrn_DataPort.X, lrn_DataPort.Y, 25)
       End If
 
     End With
@@ -895,9 +895,9 @@ Public Class cPrTX_SC_UCE120
     With PrArgs.Graphics
 
       If mb_PageBreak = False Then
-        lrn_DataPort.Y = PrintString("", "", "None")
+        lrn_DataPort.Y = Header("", "", "None")
         lrn_DataPort.X = mn_LaserOffsetX
-        PrintPageBreak(lrn_DataPort.X, lrn_DataPort.Y)
+        NoPermission(lrn_DataPort.X, lrn_DataPort.Y)
         Exit Sub
       End If
 
@@ -975,8 +975,8 @@ Public Class cPrTX_SC_UCE120
         lrn_DataPort.X = mn_LaserOffsetX + 60
         lrn_DataPort.Y = mn_LaserOffsetY + 99
         ls_ReportContent = PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-        ls_ReportContent = PrintStringFitToWidth(ls_ReportContent.ToUpper, 380, mo_PrintBrush)
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        ls_ReportContent = PrintStringFitToWidth(ls_ReportContent.ToUpper, 380, BodyFont)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item 2
         ls_AccountNumber = PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText.Replace("-", "")
@@ -986,7 +986,7 @@ Public Class cPrTX_SC_UCE120
         If ls_AccountNumber.Length > 6 Then ls_AccountNumber = ls_AccountNumber.Substring(0, 6)
         lrn_DataPort.X = mn_LaserOffsetX + 495
         lrn_DataPort.Y = mn_LaserOffsetY + 99
-        .DrawString(ls_AccountNumber, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_AccountNumber, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'item 3
         ld_Date = CType(PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText, Date)
@@ -994,7 +994,7 @@ Public Class cPrTX_SC_UCE120
 
         lrn_DataPort.X = mn_LaserOffsetX + 695
         lrn_DataPort.Y = mn_LaserOffsetY + 99
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
       End If
 
@@ -1004,7 +1004,7 @@ Public Class cPrTX_SC_UCE120
         ls_ReportContent = CStr(PrArgs.Page)
         lrn_DataPort.X = mn_LaserOffsetX + 730
         lrn_DataPort.Y = mn_LaserOffsetY + 150
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
         'items 6-8
         Dim li_RowCount As Integer
@@ -1019,7 +1019,7 @@ Public Class cPrTX_SC_UCE120
           ls_ReportContent = xn_Emp.SelectSingleNode("SSAN").InnerText
           ls_ReportContent = ls_ReportContent.Replace("-", " ")
           lrn_DataPort.X = mn_LaserOffsetX + 90
-          .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+          .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
           'Item 7
           ls_ReportContent = xn_Emp.SelectSingleNode("MiddleName").InnerText.ToUpper
@@ -1027,21 +1027,21 @@ Public Class cPrTX_SC_UCE120
           ls_ReportContent = xn_Emp.SelectSingleNode("FirstName").InnerText.ToUpper + " " + ls_ReportContent
           ls_ReportContent = ls_ReportContent + " " + xn_Emp.SelectSingleNode("LastName").InnerText.ToUpper
           lrn_DataPort.X = mn_LaserOffsetX + 310
-          .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+          .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
           'Item 8
           ls_ReportContent = xn_Emp.SelectSingleNode("UIWages").InnerText
-          lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
-          .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+          lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, BodyFont).Width
+          .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
           li_RowCount += 1
         Next
 
         'item 9
         ls_ReportContent = ao_Page.SelectSingleNode("UIWages").InnerText.ToUpper
-        lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, mo_PrintBrush).Width
+        lrn_DataPort.X = mn_LaserOffsetX + 790 - .MeasureString(ls_ReportContent, BodyFont).Width
         lrn_DataPort.Y = mn_LaserOffsetY + 985
-        .DrawString(ls_ReportContent, mo_PrintBrush, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
+        .DrawString(ls_ReportContent, BodyFont, mo_PrintBrushBlack, lrn_DataPort.X, lrn_DataPort.Y)
 
       End If
 
