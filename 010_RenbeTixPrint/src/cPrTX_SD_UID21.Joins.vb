@@ -2,15 +2,6 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_SD_UID21
 
-    Private Property BottomMargin() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
-
     Private Property ClientAreaWidth() As Single
         Get
             Return LineWidth
@@ -39,15 +30,6 @@ Partial Class cPrTX_SD_UID21
         End Get
         Set(ByVal value As Single)
             LMargin = value
-        End Set
-    End Property
-
-    Private Property RightMargin() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
         End Set
     End Property
 

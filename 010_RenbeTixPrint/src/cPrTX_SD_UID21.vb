@@ -85,16 +85,16 @@ Public Class cPrTX_SD_UID21
         strSSAN = "" : strName = "" : strWages = "" : strExWages = ""
 
         ' All four margins grow before any drawing. Below, horizontal positions are offsets
-        ' from RightMargin and vertical positions are offsets from BottomMargin, both on
+        ' from LPos and vertical positions are offsets from TPos, both on
         ' screen and on the form.
-        TopMargin += 10 : LeftMargin += 2 : RightMargin += 10 : BottomMargin += 2
+        TopMargin += 10 : LeftMargin += 2 : LPos += 10 : TPos += 2
 
         With rpArgs.Graphics
             ' With no data, only a header marked "None" and the no-data notice are drawn. No
             ' screen or form fields follow.
             If Not HasData Then
                 intTop = ShowHeader("", "", "None")
-                intLeft = RightMargin
+                intLeft = LPos
                 ShowNoData(intLeft, intTop)
                 Exit Sub
             End If
@@ -110,17 +110,17 @@ Public Class cPrTX_SD_UID21
                     ClientLength = 1
                 End If
                 'Left Column
-                ColPos(0) = RightMargin + 140
+                ColPos(0) = LPos + 140
                 ColPos(1) = ColPos(0) + (420 * ClientLength)
                 'Right Column
                 ColPos(4) = ColPos(1)
                 ' The 3rd Month column ends where the amount column ends, and each earlier
-                ' month steps back 80. At scale 1, with R for RightMargin, the amounts and 3rd
+                ' month steps back 80. At scale 1, with R for LPos, the amounts and 3rd
                 ' Month end at R+560, 2nd Month at R+480 and 1st Month at R+400.
                 ColPos(3) = ColPos(4) - (80 * ClientLength)
                 ColPos(2) = ColPos(3) - (80 * ClientLength)
                 'Right Column Names
-                ColPos(10) = RightMargin + 40
+                ColPos(10) = LPos + 40
                 ' At scale 1 the name columns start at R+40 and R+240. Gross Wages ends at
                 ' R+560 and Excess Wages at R+680, so the gross figures line up under the
                 ' amounts above.
@@ -179,7 +179,7 @@ Public Class cPrTX_SD_UID21
                 .DrawString(Part2Values(2), stdFont, stdBrush, ColPos(4) - ColWidth, Y)
                 Y += SingleSpacing * 2
                 For a = 0 To 10
-                    Padding = RightMargin + 200
+                    Padding = LPos + 200
                     .DrawString(Part1Labels(a), stdFont, stdBrush, ColPos(0), Y)
                     ' ColWidth holds an x position here. The value is right-aligned so that it
                     ' ends on ColPos(1).
@@ -224,24 +224,24 @@ Public Class cPrTX_SD_UID21
             ' the preprinted form.
             If Not rpArgs.IsDisplayed And mblnStateCopy Then
                 strText = rpArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-                intLeft = RightMargin + 220
-                intTop = BottomMargin + 58
+                intLeft = LPos + 220
+                intTop = TPos + 58
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
                 strText = FormatText(strText, 360, stdFont)
-                intLeft = RightMargin + 20
-                intTop = BottomMargin + 88
+                intLeft = LPos + 20
+                intTop = TPos + 88
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 objAddress = New cPrAddress(rpArgs.RpXML.SelectSingleNode("//Company"))
                 ' Address line i sits (i+1) SingleSpacings below the name row. With
-                ' SingleSpacing 15, the first line lands at BottomMargin+103 and the second at
+                ' SingleSpacing 15, the first line lands at TPos+103 and the second at
                 ' +118.
                 For intCount = 0 To objAddress.Lines.GetUpperBound(0)
                     strText = FormatText(objAddress.Lines(intCount).ToUpper, 360, stdFont)
-                    intLeft = RightMargin + 20
-                    intTop = BottomMargin + 88 + (SingleSpacing * (intCount + 1))
+                    intLeft = LPos + 20
+                    intTop = TPos + 88 + (SingleSpacing * (intCount + 1))
                     rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
                 Next
 
@@ -250,8 +250,8 @@ Public Class cPrTX_SD_UID21
                 ' characters throws.
                 strText = rpArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
                 strText &= rpArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText.Substring(2, 2)
-                intLeft = RightMargin + 50
-                intTop = BottomMargin + 251
+                intLeft = LPos + 50
+                intTop = TPos + 251
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 Dim DateDue As Date
@@ -259,21 +259,21 @@ Public Class cPrTX_SD_UID21
                 ' date throws InvalidCastException.
                 DateDue = rpArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText
                 strText = Format(DateDue, "MM/dd/yyyy")
-                intLeft = RightMargin + 240
-                intTop = BottomMargin + 251
+                intLeft = LPos + 240
+                intTop = TPos + 251
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 ' The rates land on rows 191 and 227, the rows where the EIM block puts the
                 ' tax and fee amounts. With OutputType 2, each rate therefore prints on the
                 ' same row as its amount.
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText
-                intLeft = RightMargin + 582 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 191
+                intLeft = LPos + 582 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 191
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_IF_Rate").InnerText
-                intLeft = RightMargin + 582 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 227
+                intLeft = LPos + 582 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 227
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
             End If
@@ -282,85 +282,85 @@ Public Class cPrTX_SD_UID21
             ' fields above.
             If Not rpArgs.IsDisplayed And mblnEIM Then
 
-                intTop = BottomMargin + 355
+                intTop = TPos + 355
 
                 strText = rpArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-                intLeft = RightMargin + 120 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intLeft = LPos + 120 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-                intLeft = RightMargin + 232 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intLeft = LPos + 232 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-                intLeft = RightMargin + 342 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intLeft = LPos + 342 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
 
                 ' CBool accepts True/False text or a number, and any other text throws
                 ' InvalidCastException. The X goes at R+256 when True and at R+340 otherwise.
                 If CBool(rpArgs.RpXML.SelectSingleNode("//UIData/MultipleLocations").InnerText) Then
-                    intLeft = RightMargin + 256  'left
+                    intLeft = LPos + 256  'left
                 Else
-                    intLeft = RightMargin + 340 'right
+                    intLeft = LPos + 340 'right
                 End If
-                intTop = BottomMargin + 384
+                intTop = TPos + 384
                 rpArgs.Graphics.DrawString("X", stdFont, stdBrush, intLeft, intTop)
 
                 ' The amounts are right-aligned to R+772, on rows from +109 down to +384.
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 109
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 109
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 133
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 133
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 158
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 158
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 191
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 191
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_IF_Amount").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 227
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 227
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_TotalTaxDue").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 259
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 259
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_Adjustments").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 286
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 286
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 309
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 309
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_LateFilingPenalty").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 335
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 335
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_LatePaymentPenalty").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 359
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 359
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//UIData/UI_TotalDue").InnerText
-                intLeft = RightMargin + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 384
+                intLeft = LPos + 772 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 384
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 If Not IsNothing(rpArgs.RpXML.SelectSingleNode("//Page[@Number=1]/Employee")) Then
@@ -370,24 +370,24 @@ Public Class cPrTX_SD_UID21
                         ' Rows step 49.5 down from +454, so row n sits at 454 + 49.5n. The
                         ' tenth row (n=9) lands at +899.5, above the page totals at +954.
                         ' Nothing here caps the row count.
-                        intTop = BottomMargin + 454 + (intTemp * 49.5F)
+                        intTop = TPos + 454 + (intTemp * 49.5F)
                         ' Dashes become spaces, so the string keeps its length.
                         strText = EmpNode.SelectSingleNode("SSAN").InnerText.Replace("-", " ")
-                        intLeft = RightMargin + 30
+                        intLeft = LPos + 30
                         rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                         strText = EmpNode.SelectSingleNode("LastName").InnerText & ", " & EmpNode.SelectSingleNode("FirstName").InnerText
                         ' Names print upper case on the form but as stored on screen.
                         strText = strText.ToUpper
-                        intLeft = RightMargin + 230
+                        intLeft = LPos + 230
                         rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                         strText = EmpNode.SelectSingleNode("UIWages").InnerText
-                        intLeft = RightMargin + 595 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                        intLeft = LPos + 595 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
                         rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                         strText = EmpNode.SelectSingleNode("UIExcessWages").InnerText
-                        intLeft = RightMargin + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                        intLeft = LPos + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
                         rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
                         intTemp += 1
                     Next
@@ -397,23 +397,23 @@ Public Class cPrTX_SD_UID21
                 ' +1000. The gross totals end at R+545, left of the R+595 used by the employee
                 ' rows.
                 strText = rpArgs.RpXML.SelectSingleNode("//Page[@Number=1]/UIWages").InnerText
-                intLeft = RightMargin + 545 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 954
+                intLeft = LPos + 545 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 954
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//Page[@Number=1]/UIExcessWages").InnerText
-                intLeft = RightMargin + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 954
+                intLeft = LPos + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 954
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//WageList/UIWages").InnerText
-                intLeft = RightMargin + 545 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 1000
+                intLeft = LPos + 545 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 1000
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//WageList/UIExcessWages").InnerText
-                intLeft = RightMargin + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 1000
+                intLeft = LPos + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 1000
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
             End If
@@ -442,12 +442,12 @@ Public Class cPrTX_SD_UID21
         Dim strText As String
 
         ' These are the same margin shifts as on the primary face, applied before any drawing.
-        TopMargin += 10 : LeftMargin += 2 : RightMargin += 10 : BottomMargin += 2
+        TopMargin += 10 : LeftMargin += 2 : LPos += 10 : TPos += 2
 
         With rpArgs.Graphics
             If Not HasData Then
                 intTop = ShowHeader("", "", "None")
-                intLeft = RightMargin
+                intLeft = LPos
                 ShowNoData(intLeft, intTop)
                 Exit Sub
             End If
@@ -459,7 +459,7 @@ Public Class cPrTX_SD_UID21
                 If (ClientLength > 1) Then
                     ClientLength = 1
                 End If
-                ColPos(0) = RightMargin + 40
+                ColPos(0) = LPos + 40
                 ColPos(1) = ColPos(0) + (200 * ClientLength)
                 ColPos(2) = ColPos(1) + (320 * ClientLength)
                 ColPos(3) = ColPos(2) + (120 * ClientLength)
@@ -507,16 +507,16 @@ Public Class cPrTX_SD_UID21
                 strText = rpArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
                 ' On a continuation page the state copy adds only the account number and the
                 ' quarter/year, both on row +118.
-                intLeft = RightMargin + 110
-                intTop = BottomMargin + 118
+                intLeft = LPos + 110
+                intTop = TPos + 118
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
                 ' Same quarter/year rule as on the primary face: a Year shorter than four
                 ' characters throws.
                 strText &= rpArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText.Substring(2, 2)
-                intLeft = RightMargin + 330
-                intTop = BottomMargin + 118
+                intLeft = LPos + 330
+                intTop = TPos + 118
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
             End If
@@ -525,23 +525,23 @@ Public Class cPrTX_SD_UID21
                 ' Rows step 49.6 down from +196 here, against 49.5 from +454 on the primary
                 ' face. intCount starts at 0, the Integer default.
                 For Each ColumnNode In PageNode.SelectNodes("Employee")
-                    intTop = BottomMargin + 196 + (intCount * 49.6F)
+                    intTop = TPos + 196 + (intCount * 49.6F)
 
                     strText = ColumnNode.SelectSingleNode("SSAN").InnerText.Replace("-", " ")
-                    intLeft = RightMargin + 30
+                    intLeft = LPos + 30
                     rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                     strText = ColumnNode.SelectSingleNode("LastName").InnerText & ", " & ColumnNode.SelectSingleNode("FirstName").InnerText
                     strText = strText.ToUpper
-                    intLeft = RightMargin + 230
+                    intLeft = LPos + 230
                     rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                     strText = ColumnNode.SelectSingleNode("UIWages").InnerText
-                    intLeft = RightMargin + 595 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                    intLeft = LPos + 595 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
                     rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                     strText = ColumnNode.SelectSingleNode("UIExcessWages").InnerText
-                    intLeft = RightMargin + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                    intLeft = LPos + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
                     rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                     intCount += 1
@@ -553,24 +553,24 @@ Public Class cPrTX_SD_UID21
 
                 ' On this form the gross totals end at R+380, not at R+545 as on the primary
                 ' face.
-                intLeft = RightMargin + 380 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 940
+                intLeft = LPos + 380 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 940
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = PageNode("UIExcessWages").InnerText
 
-                intLeft = RightMargin + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 940
+                intLeft = LPos + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 940
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//WageList/UIWages").InnerText
-                intLeft = RightMargin + 380 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 987
+                intLeft = LPos + 380 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 987
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
                 strText = rpArgs.RpXML.SelectSingleNode("//WageList/UIExcessWages").InnerText
-                intLeft = RightMargin + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
-                intTop = BottomMargin + 987
+                intLeft = LPos + 770 - rpArgs.Graphics.MeasureString(strText, stdFont).Width
+                intTop = TPos + 987
                 rpArgs.Graphics.DrawString(strText, stdFont, stdBrush, intLeft, intTop)
 
             End If
