@@ -20,14 +20,14 @@ Public Class cPrTX_TX_C3
     Public Sub New(ByVal PrArgs As PrArgsType)
         MyBase.New()
 
-        pa = PrArgs
+        Pr = PrArgs
         StartPrint()
 
         ' IsDisplayed also turns on every section. SetupAndPrint draws labels, company data and
         ' figures. PrintOnly draws company data and figures. PrepOnly draws only figures. Any
         ' other OutputType leaves all three flags False, so nothing but the page-unavailable
         ' message prints unless the page is displayed.
-        Select Case pa.OutputType
+        Select Case Pr.OutputType
             Case eOutputType.SetupAndPrint
                 m_isSetup = True
                 m_secondPage = True
@@ -48,9 +48,9 @@ Public Class cPrTX_TX_C3
 #Region "Print"
     'Called from cPrint.PrintForm
     Public Sub Print()
-        ' A Page node numbered pa.Page with a PageType child must exist. Otherwise the next line
+        ' A Page node numbered Pr.Page with a PageType child must exist. Otherwise the next line
         ' dereferences Nothing.
-        Dim rNodeChild As XmlNode = pa.RpXML.SelectSingleNode("//Page[@Number=" & CStr(pa.Page) & "]")
+        Dim rNodeChild As XmlNode = Pr.RpXML.SelectSingleNode("//Page[@Number=" & CStr(Pr.Page) & "]")
         Dim pageType As String = rNodeChild.SelectSingleNode("PageType").InnerText
         ' The comparison is exact and case-sensitive. Any PageType other than "Primary" uses the
         ' later-page layout and draws that page's Employee nodes.
@@ -72,12 +72,12 @@ Public Class cPrTX_TX_C3
     ''' </summary>
     Friend Sub PrintPageMainForm()
 
-        'Pall = LeftMargin
-        'PallY = Top Margin
-        PallLM += 0
-        PallY2 += 0
-        Pall += 0
-        PallY += 0
+        'LPos = LeftMargin
+        'TPos = Top Margin
+        LMargin += 0
+        TMargin += 0
+        LPos += 0
+        TPos += 0
 
         Dim ptCnt As Integer
         Dim DueDate As Date
@@ -88,325 +88,325 @@ Public Class cPrTX_TX_C3
         Dim PrintStr, RgtStr, LftStr As String
         Dim xSS As XmlNode
         Dim xSSList As XmlNodeList
-        Dim g As Graphics = pa.Graphics
+        Dim g As Graphics = Pr.Graphics
 
         ' When the form is unavailable, only the message is output and nothing else is drawn on
         ' this page.
         If Not FormAvailable Then
             'Put a message on the screen or pts file indicating Primary Page was not created
-            Y = ptX("", "", "None")
-            X = Pall
-            ptX(X, Y)
+            Y = Header("", "", "None")
+            X = LPos
+            NoPermission(X, Y)
             Exit Sub
         End If
 
-        If pa.IsDisplayed Or m_isSetup Then
+        If Pr.IsDisplayed Or m_isSetup Then
             'Print the form
             fnt = New Font("Arial", 12, FontStyle.Bold)
-            PrintStr = pa.RpXML.SelectSingleNode("//Title").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//Title").InnerText
             PrintStr = PrintStr & " -- " & "WORKSHEET"
-            X = Pall + 20
-            Y = PallY + 18
+            X = LPos + 20
+            Y = TPos + 18
             g.DrawString(PrintStr, fnt, brush, X, Y)
 
-            PrintStr = CStr(pa.Page)
+            PrintStr = CStr(Pr.Page)
             ' LastPage is printed as the total page count in the heading.
-            PrintStr = "Page " & PrintStr & " of " & pa.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
-            X = Pall + 520
-            Y = PallY + 18
+            PrintStr = "Page " & PrintStr & " of " & Pr.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
+            X = LPos + 520
+            Y = TPos + 18
             g.DrawString(PrintStr, fnt, brush, X, Y)
             ' The warning is drawn only for setup output going to paper, never on screen.
-            If m_isSetup And Not pa.IsDisplayed Then
+            If m_isSetup And Not Pr.IsDisplayed Then
                 PrintStr = "** DO NOT FILE THIS FORM **"
-                X = Pall + 255
-                Y = PallY + 43
+                X = LPos + 255
+                Y = TPos + 43
                 g.DrawString(PrintStr, fnt, brush, X, Y)
             End If
 
             fnt.Dispose()
             fnt = New Font("Arial", 9, FontStyle.Bold)
 
-            X = Pall + 19
-            Y = PallY + 70
+            X = LPos + 19
+            Y = TPos + 70
             g.DrawString("1. Account Number", fnt, brush, X, Y)
 
-            X = Pall + 160
-            Y = PallY + 70
+            X = LPos + 160
+            Y = TPos + 70
             g.DrawString("2. County Code", fnt, brush, X, Y)
 
-            X = Pall + 300
-            Y = PallY + 70
+            X = LPos + 300
+            Y = TPos + 70
             g.DrawString("4. Tax Rate", fnt, brush, X, Y)
 
-            X = Pall + 371
-            Y = PallY + 70
+            X = LPos + 371
+            Y = TPos + 70
             g.DrawString("5. NAICS", fnt, brush, X, Y)
 
-            X = Pall + 460
-            Y = PallY + 70
+            X = LPos + 460
+            Y = TPos + 70
             g.DrawString("6. FEIN", fnt, brush, X, Y)
 
-            X = Pall + 580
-            Y = PallY + 70
+            X = LPos + 580
+            Y = TPos + 70
             g.DrawString("7. Qtr/Yr", fnt, brush, X, Y)
 
             PrintStr = "8. Employer Name and Address"
-            X = Pall + 89
-            Y = PallY + 162
+            X = LPos + 89
+            Y = TPos + 162
             g.DrawString(PrintStr, fnt, brush, X, Y)
 
-            X = Pall + 575
-            Y = PallY + 213
+            X = LPos + 575
+            Y = TPos + 213
             g.DrawString("9. Telephone", fnt, brush, X, Y)
 
-            X = Pall + 230
-            Y = PallY + 344
+            X = LPos + 230
+            Y = TPos + 344
             g.DrawString("9A. Quarter Ending", fnt, brush, X, Y)
 
-            X = Pall + 670
-            Y = PallY + 344
+            X = LPos + 670
+            Y = TPos + 344
             g.DrawString("9B. Due Date", fnt, brush, X, Y)
 
-            X = Pall + 45
-            Y = PallY + 422
+            X = LPos + 45
+            Y = TPos + 422
             g.DrawString("10. Number of Employees", fnt, brush, X, Y)
 
-            X = Pall + 45
-            Y = PallY + 388
+            X = LPos + 45
+            Y = TPos + 388
             g.DrawString("1st Month", fnt, brush, X, Y)
 
-            X = Pall + 162
-            Y = PallY + 388
+            X = LPos + 162
+            Y = TPos + 388
             g.DrawString("2nd Month", fnt, brush, X, Y)
 
-            X = Pall + 284
-            Y = PallY + 388
+            X = LPos + 284
+            Y = TPos + 388
             g.DrawString("3rd Month", fnt, brush, X, Y)
 
-            X = Pall + 390
-            Y = PallY + 403
+            X = LPos + 390
+            Y = TPos + 403
             g.DrawString("11. County Code", fnt, brush, X, Y)
 
-            X = Pall + 565
-            Y = PallY + 403
+            X = LPos + 565
+            Y = TPos + 403
             g.DrawString("12. Employees outside of", fnt, brush, X, Y)
 
-            X = Pall + 587
-            Y = PallY + 416
+            X = LPos + 587
+            Y = TPos + 416
             g.DrawString("county shown in Item 11", fnt, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//AdditionalData/OtherState").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//AdditionalData/OtherState").InnerText
             ' CBool on text accepts "True", "False" or a number. Any other text, including an
             ' empty string, throws InvalidCastException.
             If CBool(PrintStr) Then
                 PrintStr = "14A. Reporting Wages"
-                X = Pall + 598
-                Y = PallY + 453
+                X = LPos + 598
+                Y = TPos + 453
                 g.DrawString(PrintStr, fnt, brush, X, Y)
                 PrintStr = "to another state"
-                X = Pall + 628
-                Y = PallY + 466
+                X = LPos + 628
+                Y = TPos + 466
                 g.DrawString(PrintStr, fnt, brush, X, Y)
             End If
 
-            X = Pall + 75
-            Y = PallY + 470
+            X = LPos + 75
+            Y = TPos + 470
             g.DrawString("13. Gross Wages", fnt, brush, X, Y)
 
-            X = Pall + 75
-            Y = PallY + 503
+            X = LPos + 75
+            Y = TPos + 503
             g.DrawString("14. Taxable Wages", fnt, brush, X, Y)
 
-            X = Pall + 75
-            Y = PallY + 536
+            X = LPos + 75
+            Y = TPos + 536
             g.DrawString("15. Tax Due", fnt, brush, X, Y)
 
-            X = Pall + 240
-            Y = PallY + 530
+            X = LPos + 240
+            Y = TPos + 530
             g.DrawString("Tax Rate", fnt, brush, X, Y)
 
-            X = Pall + 240
-            Y = PallY + 585
+            X = LPos + 240
+            Y = TPos + 585
             g.DrawString("OA Rate", fnt, brush, X, Y)
 
-            X = Pall + 240
-            Y = PallY + 618
+            X = LPos + 240
+            Y = TPos + 618
             g.DrawString("ETA Rate", fnt, brush, X, Y)
 
-            X = Pall + 75
-            Y = PallY + 670
+            X = LPos + 75
+            Y = TPos + 670
             g.DrawString("16. Interest", fnt, brush, X, Y)
-            X = Pall + 75
-            Y = PallY + 703
+            X = LPos + 75
+            Y = TPos + 703
             g.DrawString("17. Penalty", fnt, brush, X, Y)
-            X = Pall + 75
-            Y = PallY + 736
+            X = LPos + 75
+            Y = TPos + 736
             g.DrawString("18. Prior Balance", fnt, brush, X, Y)
-            X = Pall + 75
-            Y = PallY + 770
+            X = LPos + 75
+            Y = TPos + 770
             g.DrawString("19. Total Due", fnt, brush, X, Y)
 
             PrintStr = "25. Signatory/Preparer Information"
-            X = Pall + 549
-            Y = PallY + 770
+            X = LPos + 549
+            Y = TPos + 770
             g.DrawString(PrintStr, fnt, brush, X, Y)
-            X = Pall + 569
-            Y = PallY + 805
+            X = LPos + 569
+            Y = TPos + 805
             g.DrawString("Signatory Title", fnt, brush, X, Y)
-            X = Pall + 569
-            Y = PallY + 838
+            X = LPos + 569
+            Y = TPos + 838
             g.DrawString("Preparer's Name", fnt, brush, X, Y)
-            X = Pall + 569
-            Y = PallY + 874
+            X = LPos + 569
+            Y = TPos + 874
             g.DrawString("Preparer's Telephone", fnt, brush, X, Y)
 
-            X = Pall + 39
-            Y = PallY + 830
+            X = LPos + 39
+            Y = TPos + 830
             g.DrawString("20. Social Security", fnt, brush, X, Y)
 
-            X = Pall + 179
-            Y = PallY + 830
+            X = LPos + 179
+            Y = TPos + 830
             g.DrawString("21. Employee Name", fnt, brush, X, Y)
 
-            X = Pall + 426
-            Y = PallY + 830
+            X = LPos + 426
+            Y = TPos + 830
             g.DrawString("22. Total Wages", fnt, brush, X, Y)
 
-            X = Pall + 240
-            Y = PallY + 1018
+            X = LPos + 240
+            Y = TPos + 1018
             g.DrawString("23. Page Total", fnt, brush, X, Y)
             fnt.Dispose()
 
         End If
 
-        If pa.IsDisplayed Or m_secondPage Then
+        If Pr.IsDisplayed Or m_secondPage Then
             'Print Company Info at Top of page
-            PrintStr = pa.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-            X = Pall + 19
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
+            X = LPos + 19
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//AdditionalData/CountyCode").InnerText
-            X = Pall + 160
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//AdditionalData/CountyCode").InnerText
+            X = LPos + 160
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_TotalRate").InnerText
-            X = Pall + 300
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_TotalRate").InnerText
+            X = LPos + 300
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//AdditionalData/NAICSCode").InnerText
-            X = Pall + 371
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//AdditionalData/NAICSCode").InnerText
+            X = LPos + 371
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-            X = Pall + 460
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//Company/FEIN").InnerText
+            X = LPos + 460
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
             ' Year must have at least four characters. Its third and fourth characters become the
             ' two-digit year after the quarter, such as "3-" followed by those two characters.
-            PrintStr = PrintStr & "-" & pa.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText.Substring(2, 2)
-            X = Pall + 580
-            Y = PallY + 88
+            PrintStr = PrintStr & "-" & Pr.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText.Substring(2, 2)
+            X = LPos + 580
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-            PrintStr = shpr(PrintStr, 470, fixed10)
-            X = Pall + 89
-            Y = PallY + 180
+            PrintStr = Pr.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
+            PrintStr = ReduceDataToFitSize(PrintStr, 470, fixed10)
+            X = LPos + 89
+            Y = TPos + 180
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            addr = New cPrAddress(pa.RpXML.SelectSingleNode("//Company"))
+            addr = New cPrAddress(Pr.RpXML.SelectSingleNode("//Company"))
 
             ' Address lines stack below the company name, one fixed10 line apart. Line k = 0 goes
             ' at Y 180 + fixed10FontHgt.
             For k = 0 To addr.Lines.GetUpperBound(0)
-                PrintStr = shpr(addr.Lines(k).ToUpper, 470, fixed10)
-                X = Pall + 89
-                Y = PallY + 180 + (fixed10FontHgt * (k + 1))
+                PrintStr = ReduceDataToFitSize(addr.Lines(k).ToUpper, 470, fixed10)
+                X = LPos + 89
+                Y = TPos + 180 + (fixed10FontHgt * (k + 1))
                 g.DrawString(PrintStr, fixed10, brush, X, Y)
             Next k
 
-            PrintStr = pa.RpXML.SelectSingleNode("//AdditionalData/ContactPhone").InnerText
-            X = Pall + 575
-            Y = PallY + 231
+            PrintStr = Pr.RpXML.SelectSingleNode("//AdditionalData/ContactPhone").InnerText
+            X = LPos + 575
+            Y = TPos + 231
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
             ' The same Date variable is used first for the quarter end date (9A) and then for the
             ' due date (9B). CDate parses with the current culture.
-            DueDate = CDate(pa.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
+            DueDate = CDate(Pr.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
             PrintStr = Format(DueDate, "MMM d, yyyy")
-            X = Pall + 230
-            Y = PallY + 362
+            X = LPos + 230
+            Y = TPos + 362
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            DueDate = CDate(pa.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText)
+            DueDate = CDate(Pr.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText)
             PrintStr = Format(DueDate, "MMM d, yyyy")
-            X = Pall + 670
-            Y = PallY + 362
+            X = LPos + 670
+            Y = TPos + 362
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
             ' Rates are printed as stored, with "%" appended. No scaling is applied.
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_TotalRate").InnerText
-            X = Pall + 240
-            Y = PallY + 543
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_TotalRate").InnerText
+            X = LPos + 240
+            Y = TPos + 543
             g.DrawString(PrintStr & "%", fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_OARate").InnerText
-            X = Pall + 240
-            Y = PallY + 598
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_OARate").InnerText
+            X = LPos + 240
+            Y = TPos + 598
             g.DrawString(PrintStr & "%", fixed10, brush, X, Y)
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_ETARate").InnerText
-            X = Pall + 240
-            Y = PallY + 631
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_ETARate").InnerText
+            X = LPos + 240
+            Y = TPos + 631
             g.DrawString(PrintStr & "%", fixed10, brush, X, Y)
 
         End If
 
-        If pa.IsDisplayed Or m_prepSetup Then
+        If Pr.IsDisplayed Or m_prepSetup Then
             'Print Form Info
-            PrintStr = pa.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
             ' Counts are right-aligned by subtracting the measured text width from the column's
             ' right edge (109, 229, 349, 540, 763).
-            X = Pall + 109 - g.MeasureString(PrintStr, fixed10).Width
-            Y = PallY + 403
+            X = LPos + 109 - g.MeasureString(PrintStr, fixed10).Width
+            Y = TPos + 403
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-            X = Pall + 229 - g.MeasureString(PrintStr, fixed10).Width
-            Y = PallY + 403
+            PrintStr = Pr.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
+            X = LPos + 229 - g.MeasureString(PrintStr, fixed10).Width
+            Y = TPos + 403
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-            X = Pall + 349 - g.MeasureString(PrintStr, fixed10).Width
-            Y = PallY + 403
+            PrintStr = Pr.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
+            X = LPos + 349 - g.MeasureString(PrintStr, fixed10).Width
+            Y = TPos + 403
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//AdditionalData/MostEmployees").InnerText
-            X = Pall + 540 - g.MeasureString(PrintStr, fixed10).Width
-            Y = PallY + 403
+            PrintStr = Pr.RpXML.SelectSingleNode("//AdditionalData/MostEmployees").InnerText
+            X = LPos + 540 - g.MeasureString(PrintStr, fixed10).Width
+            Y = TPos + 403
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//AdditionalData/OutsideCounty").InnerText
-            X = Pall + 763 - g.MeasureString(PrintStr, fixed10).Width
-            Y = PallY + 403
+            PrintStr = Pr.RpXML.SelectSingleNode("//AdditionalData/OutsideCounty").InnerText
+            X = LPos + 763 - g.MeasureString(PrintStr, fixed10).Width
+            Y = TPos + 403
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//AdditionalData/OtherState").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//AdditionalData/OtherState").InnerText
             ' This marks the box whose label is drawn under the same OtherState test in the label
             ' section.
             If CBool(PrintStr) Then
-                X = Pall + 578
-                Y = PallY + 453
+                X = LPos + 578
+                Y = TPos + 453
                 g.DrawString("X", fixed10, brush, X, Y)
             End If
 
             '13. Gross Wages*
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText
             ' Every amount must be text with exactly two digits after a one-character separator.
             ' Removing the character three from the end drops the separator, and the last two
             ' digits become the cents: "1234.56" becomes "123456", so RgtStr is "1234" and LftStr
@@ -414,88 +414,88 @@ Public Class cPrTX_TX_C3
             PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
             RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
             LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-            Y = PallY + 470
+            Y = TPos + 470
             ' The whole-unit part is right-aligned at X 501 and the cents at X 534, so the digits
             ' line up in the form's money columns whatever their width.
-            X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+            X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
             g.DrawString(RgtStr, fixed10, brush, X, Y)
-            X = Pall + 534 - g.MeasureString(LftStr, fixed10).Width
+            X = LPos + 534 - g.MeasureString(LftStr, fixed10).Width
             g.DrawString(LftStr, fixed10, brush, X, Y)
 
             '14. Taxable Wages*
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
             PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
             RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
             LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-            Y = PallY + 503
-            X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+            Y = TPos + 503
+            X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
             g.DrawString(RgtStr, fixed10, brush, X, Y)
-            X = Pall + 534 - g.MeasureString(LftStr, fixed10).Width
+            X = LPos + 534 - g.MeasureString(LftStr, fixed10).Width
             g.DrawString(LftStr, fixed10, brush, X, Y)
             '15. Tax Due*
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
             PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
             RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
             LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-            Y = PallY + 536
-            X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+            Y = TPos + 536
+            X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
             g.DrawString(RgtStr, fixed10, brush, X, Y)
-            X = Pall + 534 - g.MeasureString(LftStr, fixed10).Width
+            X = LPos + 534 - g.MeasureString(LftStr, fixed10).Width
             g.DrawString(LftStr, fixed10, brush, X, Y)
 
             '16. Interest
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText
             PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
             RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
             LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-            Y = PallY + 670
-            X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+            Y = TPos + 670
+            X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
             g.DrawString(RgtStr, fixed10, brush, X, Y)
-            X = Pall + 534 - g.MeasureString(LftStr, fixed10).Width
+            X = LPos + 534 - g.MeasureString(LftStr, fixed10).Width
             g.DrawString(LftStr, fixed10, brush, X, Y)
             '17. Penalty
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_Penalty").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_Penalty").InnerText
             PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
             RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
             LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-            Y = PallY + 703
-            X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+            Y = TPos + 703
+            X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
             g.DrawString(RgtStr, fixed10, brush, X, Y)
-            X = Pall + 534 - g.MeasureString(LftStr, fixed10).Width
+            X = LPos + 534 - g.MeasureString(LftStr, fixed10).Width
             g.DrawString(LftStr, fixed10, brush, X, Y)
             '18. Prior Balance
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_Balance").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_Balance").InnerText
             PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
             RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
             LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-            Y = PallY + 736
-            X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+            Y = TPos + 736
+            X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
             g.DrawString(RgtStr, fixed10, brush, X, Y)
-            X = Pall + 534 - g.MeasureString(LftStr, fixed10).Width
+            X = LPos + 534 - g.MeasureString(LftStr, fixed10).Width
             g.DrawString(LftStr, fixed10, brush, X, Y)
             '19. Total Due
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_TotalAmountDue").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_TotalAmountDue").InnerText
             PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
             RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
             LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-            Y = PallY + 770
-            X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+            Y = TPos + 770
+            X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
             g.DrawString(RgtStr, fixed10, brush, X, Y)
-            X = Pall + 534 - g.MeasureString(LftStr, fixed10).Width
+            X = LPos + 534 - g.MeasureString(LftStr, fixed10).Width
             g.DrawString(LftStr, fixed10, brush, X, Y)
 
             'First Page employees
-            If Not IsNothing(pa.RpXML.SelectSingleNode("//Page[@Number=1]/Employee")) Then
+            If Not IsNothing(Pr.RpXML.SelectSingleNode("//Page[@Number=1]/Employee")) Then
                 ptCnt = 0
-                xSSList = pa.RpXML.SelectNodes("//Page[@Number=1]/Employee")
+                xSSList = Pr.RpXML.SelectNodes("//Page[@Number=1]/Employee")
                 For Each xSS In xSSList
                     ' First-page rows start at Y 851 with a pitch of 32.7, so the third employee
                     ' (ptCnt 2) lands at 851 + 65.4 = 916.4. Later pages use a different start and
                     ' pitch.
-                    Y = PallY + 851 + (ptCnt * 32.7)
+                    Y = TPos + 851 + (ptCnt * 32.7)
 
                     PrintStr = xSS.SelectSingleNode("SSAN").InnerText
-                    X = Pall + 39
+                    X = LPos + 39
                     g.DrawString(PrintStr, fixed10, brush, X, Y)
 
                     PrintStr = xSS.SelectSingleNode("FirstName").InnerText.ToUpper
@@ -503,67 +503,67 @@ Public Class cPrTX_TX_C3
                     ' skipped, so Substring is never called on empty text.
                     If PrintStr.Length > 0 Then
                         PrintStr = PrintStr.Substring(0, 1)
-                        X = Pall + 179
+                        X = LPos + 179
                         g.DrawString(PrintStr, fixed10, brush, X, Y)
                     End If
 
                     PrintStr = xSS.SelectSingleNode("MiddleName").InnerText.ToUpper
                     If PrintStr.Length > 0 Then
                         PrintStr = PrintStr.Substring(0, 1)
-                        X = Pall + 209
+                        X = LPos + 209
                         g.DrawString(PrintStr, fixed10, brush, X, Y)
                     End If
 
                     PrintStr = xSS.SelectSingleNode("LastName").InnerText.ToUpper
                     ' On the first page the last name is shortened to 170 units so it stays clear
                     ' of the wage column.
-                    PrintStr = shpr(PrintStr, 170, fixed10)
-                    X = Pall + 240
+                    PrintStr = ReduceDataToFitSize(PrintStr, 170, fixed10)
+                    X = LPos + 240
                     g.DrawString(PrintStr, fixed10, brush, X, Y)
 
                     PrintStr = xSS.SelectSingleNode("UIWages").InnerText
                     PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
                     RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
                     LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-                    X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+                    X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
                     g.DrawString(RgtStr, fixed10, brush, X, Y)
-                    X = Pall + 534 - g.MeasureString(LftStr, fixed10).Width
+                    X = LPos + 534 - g.MeasureString(LftStr, fixed10).Width
                     g.DrawString(LftStr, fixed10, brush, X, Y)
 
                     ptCnt = ptCnt + 1
                 Next
 
                 'Page Total
-                PrintStr = pa.RpXML.SelectSingleNode("//Page[@Number=1]/UIWages").InnerText
+                PrintStr = Pr.RpXML.SelectSingleNode("//Page[@Number=1]/UIWages").InnerText
                 PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
                 RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
                 LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-                Y = PallY + 1018
-                X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+                Y = TPos + 1018
+                X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
                 g.DrawString(RgtStr, fixed10, brush, X, Y)
                 ' The page total's cents are right-aligned at 531, not 534 as in the other money
                 ' columns.
-                X = Pall + 531 - g.MeasureString(LftStr, fixed10).Width
+                X = LPos + 531 - g.MeasureString(LftStr, fixed10).Width
                 g.DrawString(LftStr, fixed10, brush, X, Y)
             End If
 
-            PrintStr = pa.RpXML.SelectSingleNode("//Signatory/Title").InnerText
-            X = Pall + 569
-            Y = PallY + 820
+            PrintStr = Pr.RpXML.SelectSingleNode("//Signatory/Title").InnerText
+            X = LPos + 569
+            Y = TPos + 820
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//Preparer/Name").InnerText
-            X = Pall + 593
-            Y = PallY + 853
+            PrintStr = Pr.RpXML.SelectSingleNode("//Preparer/Name").InnerText
+            X = LPos + 593
+            Y = TPos + 853
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//Preparer/Telephone").InnerText
-            X = Pall + 629
-            Y = PallY + 889
+            PrintStr = Pr.RpXML.SelectSingleNode("//Preparer/Telephone").InnerText
+            X = LPos + 629
+            Y = TPos + 889
             g.DrawString(PrintStr, fixed10, brush, X, Y)
         End If
 
-        ' This clears only the local reference. The Graphics object still belongs to pa.
+        ' This clears only the local reference. The Graphics object still belongs to Pr.
         g = Nothing
     End Sub  'PrintPageMainForm
 
@@ -576,12 +576,12 @@ Public Class cPrTX_TX_C3
     ''' </summary>
     Friend Sub PrintPageSecondPage(ByVal rParent As XmlNode)
 
-        'Pall = LeftMargin
-        'PallY = Top Margin
-        PallLM += 0
-        PallY2 += 0
-        Pall += 0
-        PallY += 0
+        'LPos = LeftMargin
+        'TPos = Top Margin
+        LMargin += 0
+        TMargin += 0
+        LPos += 0
+        TPos += 0
 
         Dim fnt As Font
         Dim PrintStr As String
@@ -589,177 +589,177 @@ Public Class cPrTX_TX_C3
         Dim ptCnt As Integer
         Dim LftStr, RgtStr As String
         Dim rNodeChild As XmlNode
-        Dim g As Graphics = pa.Graphics
+        Dim g As Graphics = Pr.Graphics
 
         ' This has the same early exit as the first page. No labels, company data or employees are
         ' drawn.
         If Not FormAvailable Then
             'Put a message on the screen or pts file indicating Primary Page was not created
-            Y = ptX("", "", "None")
-            X = Pall
-            ptX(X, Y)
+            Y = Header("", "", "None")
+            X = LPos
+            NoPermission(X, Y)
             Exit Sub
         End If
 
-        If pa.IsDisplayed Or m_isSetup Then
+        If Pr.IsDisplayed Or m_isSetup Then
             'Print the form
             fnt = New Font("Arial", 12, FontStyle.Bold)
-            PrintStr = pa.RpXML.SelectSingleNode("//Title").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//Title").InnerText
             PrintStr = PrintStr & " -- " & "WORKSHEET"
-            X = Pall + 20
-            Y = PallY + 18
+            X = LPos + 20
+            Y = TPos + 18
             g.DrawString(PrintStr, fnt, brush, X, Y)
 
-            PrintStr = CStr(pa.Page)
-            PrintStr = "Page " & PrintStr & " of " & pa.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
-            X = Pall + 520
-            Y = PallY + 18
+            PrintStr = CStr(Pr.Page)
+            PrintStr = "Page " & PrintStr & " of " & Pr.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
+            X = LPos + 520
+            Y = TPos + 18
             g.DrawString(PrintStr, fnt, brush, X, Y)
-            If m_isSetup And Not pa.IsDisplayed Then
+            If m_isSetup And Not Pr.IsDisplayed Then
                 PrintStr = "** DO NOT FILE THIS FORM **"
-                X = Pall + 255
-                Y = PallY + 43
+                X = LPos + 255
+                Y = TPos + 43
                 g.DrawString(PrintStr, fnt, brush, X, Y)
             End If
 
             fnt.Dispose()
             fnt = New Font("Arial", 9, FontStyle.Bold)
 
-            X = Pall + 19
-            Y = PallY + 70
+            X = LPos + 19
+            Y = TPos + 70
             g.DrawString("1. Account Number", fnt, brush, X, Y)
 
-            X = Pall + 160
-            Y = PallY + 70
+            X = LPos + 160
+            Y = TPos + 70
             g.DrawString("2. County Code", fnt, brush, X, Y)
 
-            X = Pall + 300
-            Y = PallY + 70
+            X = LPos + 300
+            Y = TPos + 70
             g.DrawString("4. Tax Rate", fnt, brush, X, Y)
 
-            X = Pall + 371
-            Y = PallY + 70
+            X = LPos + 371
+            Y = TPos + 70
             g.DrawString("5. NAICS", fnt, brush, X, Y)
 
-            X = Pall + 460
-            Y = PallY + 70
+            X = LPos + 460
+            Y = TPos + 70
             g.DrawString("6. FEIN", fnt, brush, X, Y)
 
-            X = Pall + 580
-            Y = PallY + 70
+            X = LPos + 580
+            Y = TPos + 70
             g.DrawString("7. Qtr/Yr", fnt, brush, X, Y)
 
             PrintStr = "8. Employer Name and Address"
-            X = Pall + 59
-            Y = PallY + 137
+            X = LPos + 59
+            Y = TPos + 137
             g.DrawString(PrintStr, fnt, brush, X, Y)
 
-            X = Pall + 461
-            Y = PallY + 137
+            X = LPos + 461
+            Y = TPos + 137
             g.DrawString("9A. Page No.", fnt, brush, X, Y)
-            X = Pall + 498
-            Y = PallY + 155
+            X = LPos + 498
+            Y = TPos + 155
             g.DrawString("of", fnt, brush, X, Y)
 
-            X = Pall + 39
-            Y = PallY + 235
+            X = LPos + 39
+            Y = TPos + 235
             g.DrawString("20. Social Security", fnt, brush, X, Y)
 
-            X = Pall + 179
-            Y = PallY + 235
+            X = LPos + 179
+            Y = TPos + 235
             g.DrawString("21. Employee Name", fnt, brush, X, Y)
 
-            X = Pall + 426
-            Y = PallY + 235
+            X = LPos + 426
+            Y = TPos + 235
             g.DrawString("22. Total Wages", fnt, brush, X, Y)
 
-            X = Pall + 240
-            Y = PallY + 1018
+            X = LPos + 240
+            Y = TPos + 1018
             g.DrawString("23. Page Total", fnt, brush, X, Y)
             fnt.Dispose()
 
         End If
 
-        If pa.IsDisplayed Or m_secondPage Then
+        If Pr.IsDisplayed Or m_secondPage Then
             'Print Company Info at Top of page
-            PrintStr = pa.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-            X = Pall + 19
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
+            X = LPos + 19
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//AdditionalData/CountyCode").InnerText
-            X = Pall + 160
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//AdditionalData/CountyCode").InnerText
+            X = LPos + 160
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//UIData/UI_TotalRate").InnerText
-            X = Pall + 300
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//UIData/UI_TotalRate").InnerText
+            X = LPos + 300
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//AdditionalData/NAICSCode").InnerText
-            X = Pall + 371
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//AdditionalData/NAICSCode").InnerText
+            X = LPos + 371
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//Company/FEIN").InnerText
-            X = Pall + 460
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//Company/FEIN").InnerText
+            X = LPos + 460
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
-            PrintStr = PrintStr & "-" & pa.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText.Substring(2, 2)
-            X = Pall + 580
-            Y = PallY + 88
+            PrintStr = Pr.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
+            PrintStr = PrintStr & "-" & Pr.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText.Substring(2, 2)
+            X = LPos + 580
+            Y = TPos + 88
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
-            PrintStr = pa.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-            PrintStr = shpr(PrintStr, 470, fixed10)
-            X = Pall + 59
-            Y = PallY + 155
+            PrintStr = Pr.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
+            PrintStr = ReduceDataToFitSize(PrintStr, 470, fixed10)
+            X = LPos + 59
+            Y = TPos + 155
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
         End If
 
-        If pa.IsDisplayed Or m_prepSetup Then
+        If Pr.IsDisplayed Or m_prepSetup Then
             ptCnt = 0
             For Each rNodeChild In rParent.SelectNodes("Employee")
                 ' Later-page rows start at Y 253 with a pitch of 33.2, so ptCnt 2 lands at 253 +
                 ' 66.4 = 319.4. The row count is limited only by how many Employee nodes the page
                 ' holds.
-                Y = PallY + 253 + (ptCnt * 33.2)
+                Y = TPos + 253 + (ptCnt * 33.2)
 
                 PrintStr = rNodeChild.SelectSingleNode("SSAN").InnerText
-                X = Pall + 39
+                X = LPos + 39
                 g.DrawString(PrintStr, fixed10, brush, X, Y)
 
                 PrintStr = rNodeChild.SelectSingleNode("FirstName").InnerText.ToUpper
                 If PrintStr.Length > 0 Then
                     PrintStr = PrintStr.Substring(0, 1)
-                    X = Pall + 179
+                    X = LPos + 179
                     g.DrawString(PrintStr, fixed10, brush, X, Y)
                 End If
 
                 PrintStr = rNodeChild.SelectSingleNode("MiddleName").InnerText.ToUpper
                 If PrintStr.Length > 0 Then
                     PrintStr = PrintStr.Substring(0, 1)
-                    X = Pall + 209
+                    X = LPos + 209
                     g.DrawString(PrintStr, fixed10, brush, X, Y)
                 End If
 
                 ' As on the first page, the last name is shortened to 170 units on later pages.
                 PrintStr = rNodeChild.SelectSingleNode("LastName").InnerText.ToUpper
-                PrintStr = shpr(PrintStr, 170, fixed10)
-                X = Pall + 240
+                PrintStr = ReduceDataToFitSize(PrintStr, 170, fixed10)
+                X = LPos + 240
                 g.DrawString(PrintStr, fixed10, brush, X, Y)
 
                 PrintStr = rNodeChild.SelectSingleNode("UIWages").InnerText
                 PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
                 RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
                 LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-                X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+                X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
                 g.DrawString(RgtStr, fixed10, brush, X, Y)
-                X = Pall + 534 - g.MeasureString(LftStr, fixed10).Width
+                X = LPos + 534 - g.MeasureString(LftStr, fixed10).Width
                 g.DrawString(LftStr, fixed10, brush, X, Y)
 
                 ptCnt = ptCnt + 1
@@ -767,26 +767,26 @@ Public Class cPrTX_TX_C3
 
             ' The current page number and the last page fill the "9A. Page No. __ of __" box drawn
             ' in the label section.
-            Y = PallY + 150
-            PrintStr = CStr(pa.Page)
-            X = Pall + 475
+            Y = TPos + 150
+            PrintStr = CStr(Pr.Page)
+            X = LPos + 475
             g.DrawString(PrintStr, fixed10, brush, X, Y)
-            PrintStr = pa.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
-            X = Pall + 534
+            PrintStr = Pr.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
+            X = LPos + 534
             g.DrawString(PrintStr, fixed10, brush, X, Y)
 
 
-            Y = PallY + 1018
+            Y = TPos + 1018
             ' The total comes from the UIWages node of the page being printed, so each page shows
             ' only its own sum.
-            PrintStr = pa.RpXML.SelectSingleNode("//Page[@Number=" & pa.Page.ToString & "]/UIWages").InnerText
+            PrintStr = Pr.RpXML.SelectSingleNode("//Page[@Number=" & Pr.Page.ToString & "]/UIWages").InnerText
             PrintStr = PrintStr.Remove(PrintStr.Length - 3, 1)
             RgtStr = PrintStr.Substring(0, PrintStr.Length - 2)
             LftStr = PrintStr.Substring(PrintStr.Length - 2, 2)
-            X = Pall + 501 - g.MeasureString(RgtStr, fixed10).Width
+            X = LPos + 501 - g.MeasureString(RgtStr, fixed10).Width
             g.DrawString(RgtStr, fixed10, brush, X, Y)
             ' Like the first page, the page-total cents align at 531, not 534.
-            X = Pall + 531 - g.MeasureString(LftStr, fixed10).Width
+            X = LPos + 531 - g.MeasureString(LftStr, fixed10).Width
             g.DrawString(LftStr, fixed10, brush, X, Y)
 
         End If
