@@ -69,18 +69,6 @@ Partial Class cPrTX_UT_UI3
         End Set
     End Property
 
-    Private Sub PrintPageNumber(ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Size As Single, ByVal ab_Angle As Single)
-        DrawScissors(ab_X, ab_Y, ab_Size, ab_Angle)
-    End Sub
-
-    Private Function PrintXY(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub PrintXY(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Sub SetupLine()
         Prepare()
     End Sub

@@ -118,10 +118,10 @@ Public Class cPrTX_UT_UI3
         'test the page option for primary
         If Not PrintForm Then
             ' With the form option off, none of the form or its values is drawn. Only the two base
-            ' PrintXY calls run, and the method returns.
-            lnY = PrintXY("", "", "None")
+            ' Header and NoPermission calls run, and the method returns.
+            lnY = Header("", "", "None")
             lnX = ModMarginRX
-            PrintXY(lnX, lnY)
+            NoPermission(lnX, lnY)
             loBrush.Dispose()
             loBrushWhite.Dispose()
             loBrushGray.Dispose()
@@ -521,7 +521,7 @@ Public Class cPrTX_UT_UI3
 
             lnX = ModMarginX + 410
             lnY = ModMarginY + 620
-            PrintPageNumber(lnX, lnY, 12, 0)
+            DrawScissors(lnX, lnY, 12, 0)
 
             loFont = SwitchFont(loFont, New Font("Arial", 10, FontStyle.Regular))
             lnX = ModMarginX + 380
