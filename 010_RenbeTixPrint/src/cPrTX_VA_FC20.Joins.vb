@@ -91,8 +91,4 @@ Partial Class cPrTX_VA_FC20
         End Set
     End Property
 
-    Private Function PrintX(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
 End Class

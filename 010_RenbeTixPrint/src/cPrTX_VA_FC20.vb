@@ -114,7 +114,7 @@ Public Class cPrTX_VA_FC20
       If Not mbPrintForm Then
         ' When the form is not to be printed, only this marker is drawn and nothing else on the
         ' page.
-        Call PrintX(0, mnDataX, "None")
+        Call Header(0, mnDataX, "None")
         lbrGrayBrush.Dispose()
         lbrWhite.Dispose()
         lbrGray.Dispose()
@@ -513,7 +513,7 @@ Public Class cPrTX_VA_FC20
 
       '  check if this form is to be printed
       If Not mbPrintForm Then
-        Call PrintX(0, mnDataX, "None")
+        Call Header(0, mnDataX, "None")
         lbrGray.Dispose()
         lbrWhite.Dispose()
         lpnBlackWide.Dispose()
