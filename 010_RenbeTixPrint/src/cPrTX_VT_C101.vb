@@ -106,10 +106,10 @@ Public Class cPrTX_VT_C101
 
 		' Check if the employer has an Unemployment Insurance number
 		If Not HasUINumber Then
-			sngTmpY = PS_Print("", "", "None")
+			sngTmpY = Header("", "", "None")
 
 			sngTmpX = DataPosX
-			PS_Print(sngTmpX, sngTmpY)
+			NoPermission(sngTmpX, sngTmpY)
 
 			DisposeAll(brColor_BG, fnOCR, fnOCR_Small, p1, pTable, p2)
 			Exit Sub
@@ -1033,10 +1033,10 @@ Public Class cPrTX_VT_C101
 
 		' Check if the employer has an Unemployment Insurance number
 		If Not HasUINumber Then
-			sngTmpY = PS_Print("", "", "None")
+			sngTmpY = Header("", "", "None")
 
 			sngTmpX = DataPosX
-			PS_Print(sngTmpX, sngTmpY)
+			NoPermission(sngTmpX, sngTmpY)
 
 			DisposeAll(fnOCR, p1, p2)
 			Exit Sub
