@@ -64,17 +64,17 @@ Public Class cPrTX_WA_5208
     ''' <summary>
     ''' Draws the primary quarterly tax report page (5208 A). The four origin fields are moved 28
     ''' left and 32 up by subtracting from their current values, and nothing here resets them.
-    ''' Calling a print method twice on one instance therefore shifts the layout twice. potX/potY
-    ''' position the preprinted form text and lines, and podX/podY position the report data. Keeping
+    ''' Calling a print method twice on one instance therefore shifts the layout twice. LMargin/TMargin
+    ''' position the preprinted form text and lines, and LPos/TPos position the report data. Keeping
     ''' them separate lets the data be nudged without moving the form.
     ''' </summary>
     Friend Sub Print5208A()
         '================================Variable Initializing============================================
         'Page Margin = plx to plx+805
-        potX = potX - 28.0F
-        potY = potY - 32.0F
-        podX = podX - 28.0F
-        podY = podY - 32.0F
+        LMargin = LMargin - 28.0F
+        TMargin = TMargin - 32.0F
+        LPos = LPos - 28.0F
+        TPos = TPos - 32.0F
 
         Dim pnPen, pnDashDot As Pen
 
@@ -90,10 +90,10 @@ Public Class cPrTX_WA_5208
         grfx = pr_PrArgs.Graphics
         '=================================================================================================
 
-        If Not evenNoTaxes Then
-            sY = PrintLogo("", "", "None")
-            sX = podX
-            PrDataPageNumber(sX, sY)
+        If Not Permission Then
+            sY = Header("", "", "None")
+            sX = LPos
+            NoPermission(sX, sY)
             Exit Sub
         End If
 
@@ -102,268 +102,268 @@ Public Class cPrTX_WA_5208
             '=================================================================================================
             ' Draw Department Logo
             '=================================================================================================
-            sX = potX + 65.0F
-            sY = potY + 57.0F
-            PrCodeLogoMicro(sX, sY, 23, 0)
+            sX = LMargin + 65.0F
+            sY = TMargin + 57.0F
+            DrawScissors(sX, sY, 23, 0)
 
             ' White is made transparent so the seal's background does not cover form content drawn
             ' around it.
             Dim seal_img As New System.Drawing.Bitmap(My.Resources.WA_State_Seal)
             seal_img.MakeTransparent(Color.White) 'Make the background color transparent
 
-            sX = potX + 108.0F
-            sY = potY + 39.0F
+            sX = LMargin + 108.0F
+            sY = TMargin + 39.0F
             grfx.DrawImage(seal_img, sX, sY, 57.0F, 57.0F)
             seal_img.Dispose()
 
             Dim oldFont As Font
             oldFont = New Font("Arial", 18, FontStyle.Bold)
 
-            sX = potX + 177.0F
-            sY = potY + 50.0F
+            sX = LMargin + 177.0F
+            sY = TMargin + 50.0F
             grfx.DrawString("Quarterly Tax Report", oldFont, btBrush, sX, sY)
             oldFont = New Font("Arial", 7.2, FontStyle.Regular)
-            sX = potX + 183.0F
-            sY = potY + 78.0F
+            sX = LMargin + 183.0F
+            sY = TMargin + 78.0F
             grfx.DrawString("Washington State Employment Security Department", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 8, FontStyle.Regular)
-            sX = potX + 440.0F
-            sY = potY + 62.0F
+            sX = LMargin + 440.0F
+            sY = TMargin + 62.0F
             grfx.DrawString("Form 5208 A", oldFont, btBrush, sX, sY)
 
             '================================================
-            sX = potX + 768.0F
-            sY = potY + 72.0F
-            PrCodeLogoMicro(sX, sY, 23, 0)
+            sX = LMargin + 768.0F
+            sY = TMargin + 72.0F
+            DrawScissors(sX, sY, 23, 0)
             oldFont = New Font("Arial", 10, FontStyle.Bold)
-            sX = potX + 105.0F
-            sY = potY + 100.0F
+            sX = LMargin + 105.0F
+            sY = TMargin + 100.0F
             grfx.DrawString("USE BLACK INK ONLY AND ALL CAPS", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 7, FontStyle.Bold)
-            sX = potX + 107.0F
-            sY = potY + 117.0F
+            sX = LMargin + 107.0F
+            sY = TMargin + 117.0F
             grfx.DrawString("ALSO, DO NOT STAPLE ANYTHING TO THIS FORM, YOU MAY USE PAPER CLIPS", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6, FontStyle.Regular)
-            sX = potX + 107.0F
-            sY = potY + 132.0F
+            sX = LMargin + 107.0F
+            sY = TMargin + 132.0F
             grfx.DrawString("PLEASE SEE INSTRUCTIONS FOR INFORMATION ON COMPLETING THIS FORM. YOU MUST USE CHANGE FORM 5208 C FOR ANY CHANGE TO BUSINESS STATUS", oldFont, btBrush, sX, sY)
-            sX = potX + 107.0F
-            sY = potY + 142.0F
+            sX = LMargin + 107.0F
+            sY = TMargin + 142.0F
             grfx.DrawString("OR ADDRESS. TO FIND MORE INFORMATION ON UNEMPLOYMENT INSURANCE TAX FORMS, YOU MAY REFER TO EMPLOYMENT SECURITY INTERNET SITE", oldFont, btBrush, sX, sY)
-            sX = potX + 107.0F
-            sY = potY + 152.0F
+            sX = LMargin + 107.0F
+            sY = TMargin + 152.0F
             grfx.DrawString("WWW.WA.GOV/ESD/TAX OR CALL THE EMPLOYER HELPLINE TOLL FREE AT 1-888-836-1900. TELETYPEWRITER/TELECOM(TTY), 1-800-833-6388.", oldFont, btBrush, sX, sY)
 
             '========================================================================================
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 45.0F
-            sY = potY + 175.0F
+            sX = LMargin + 45.0F
+            sY = TMargin + 175.0F
             grfx.DrawString("1) DUE DATE", oldFont, btBrush, sX, sY)
 
-            sX = potX + 185.0F
-            sY = potY + 175.0F
+            sX = LMargin + 185.0F
+            sY = TMargin + 175.0F
             grfx.DrawString("2) FEDERAL ID NUMBER", oldFont, btBrush, sX, sY)
 
-            sX = potX + 402.0F
-            sY = potY + 175.0F
+            sX = LMargin + 402.0F
+            sY = TMargin + 175.0F
             grfx.DrawString("3) UBI NUMBER", oldFont, btBrush, sX, sY)
 
-            sX = potX + 685.0F
-            sY = potY + 175.0F
+            sX = LMargin + 685.0F
+            sY = TMargin + 175.0F
             grfx.DrawString("4) QTR ENDING DATE", oldFont, btBrush, sX, sY)
 
             'Middle
             '========================================================================================
-            sX = potX + 45.0F
-            sY = potY + 234.0F
+            sX = LMargin + 45.0F
+            sY = TMargin + 234.0F
             grfx.DrawString("5) BUSINESS NAME", oldFont, btBrush, sX, sY)
 
             '========================================================================================
-            sX = potX + 582.0F
-            sY = potY + 234.0F
+            sX = LMargin + 582.0F
+            sY = TMargin + 234.0F
             grfx.DrawString("6) ES REFERENCE NUMBER", oldFont, btBrush, sX, sY)
 
             '========================================================================================
             oldFont = New Font("Arial", 6.5, FontStyle.Bold)
-            sX = potX + 595.0F
-            sY = potY + 295.0F
+            sX = LMargin + 595.0F
+            sY = TMargin + 295.0F
             grfx.DrawString("MANDATORY FIELD - IF YOU DON'T HAVE", oldFont, btBrush, sX, sY)
 
-            sX = potX + 595.0F
-            sY = potY + 305.0F
+            sX = LMargin + 595.0F
+            sY = TMargin + 305.0F
             grfx.DrawString("AN ES REFERENCE NUMBER YOU MUST", oldFont, btBrush, sX, sY)
 
-            sX = potX + 595.0F
-            sY = potY + 315.0F
+            sX = LMargin + 595.0F
+            sY = TMargin + 315.0F
             grfx.DrawString("ALSO SUBMIT A CHANGE FORM (5208C)", oldFont, btBrush, sX, sY)
 
-            sX = potX + 595.0F
-            sY = potY + 325.0F
+            sX = LMargin + 595.0F
+            sY = TMargin + 325.0F
             grfx.DrawString("WITH NAME & ADDRESS COMPLETED", oldFont, btBrush, sX, sY)
             '========================================================================================
             'Line 7
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 45.0F
-            sY = potY + 292.0F
+            sX = LMargin + 45.0F
+            sY = TMargin + 292.0F
             grfx.DrawString("7) PREPARERS INFORMATION", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
 
 
-            sX = potX + 55.0F
-            sY = potY + 311
+            sX = LMargin + 55.0F
+            sY = TMargin + 311
             grfx.DrawString("FIRST NAME", oldFont, btBrush, sX, sY)
 
-            sX = potX + 357.0F
-            sY = potY + 311
+            sX = LMargin + 357.0F
+            sY = TMargin + 311
             grfx.DrawString("AREA CODE", oldFont, btBrush, sX, sY)
 
-            sX = potX + 425.0F
-            sY = potY + 311
+            sX = LMargin + 425.0F
+            sY = TMargin + 311
             grfx.DrawString("PHONE NUMBER", oldFont, btBrush, sX, sY)
 
-            sX = potX + 55.0F
-            sY = potY + 375.0F
+            sX = LMargin + 55.0F
+            sY = TMargin + 375.0F
             grfx.DrawString("LAST NAME", oldFont, btBrush, sX, sY)
 
-            sX = potX + 420.0F
-            sY = potY + 365
+            sX = LMargin + 420.0F
+            sY = TMargin + 365
             grfx.DrawString("FAX NUMBER", oldFont, btBrush, sX, sY)
 
-            sX = potX + 420.0F
-            sY = potY + 375
+            sX = LMargin + 420.0F
+            sY = TMargin + 375
             grfx.DrawString("AREA CODE", oldFont, btBrush, sX, sY)
 
-            sX = potX + 485.0F
-            sY = potY + 375
+            sX = LMargin + 485.0F
+            sY = TMargin + 375
             grfx.DrawString("NUMBER", oldFont, btBrush, sX, sY)
 
-            sX = potX + 702.0F
-            sY = potY + 375
+            sX = LMargin + 702.0F
+            sY = TMargin + 375
             grfx.DrawString("PREPARATION DATE", oldFont, btBrush, sX, sY)
             'Line 8
             '========================================================================================
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 45.0F
-            sY = potY + 429.0F
+            sX = LMargin + 45.0F
+            sY = TMargin + 429.0F
             grfx.DrawString("8)", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 8, FontStyle.Bold)
-            sX = potX + 80.0F
-            sY = potY + 427.0F
+            sX = LMargin + 80.0F
+            sY = TMargin + 427.0F
             grfx.DrawString("NO PAYROLL THIS QUARTER", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 5.8, FontStyle.Regular)
-            sX = potX + 250.0F
-            sY = potY + 428.0F
+            sX = LMargin + 250.0F
+            sY = TMargin + 428.0F
             grfx.DrawString("COMPLETE #9 AND #10 BELOW AND MAIL OR FILE NO PAYROLL REPORTS VIA TOLL FREE EMPLOYER HELPLINE.", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 5.8, FontStyle.Bold)
-            sX = potX + 705.0F
-            sY = potY + 428.0F
+            sX = LMargin + 705.0F
+            sY = TMargin + 428.0F
             grfx.DrawString("1-888-836-1900", oldFont, btBrush, sX, sY)
             '========================================================================================
-            sX = potX + 52.0F
-            sY = potY + 449.0F
-            grfx.DrawLine(pnPen, sX, sY, potX + 805.0F, sY)
+            sX = LMargin + 52.0F
+            sY = TMargin + 449.0F
+            grfx.DrawLine(pnPen, sX, sY, LMargin + 805.0F, sY)
 
             '=================================================================================================
             'Line 9
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 45.0F
-            sY = potY + 455.0F
+            sX = LMargin + 45.0F
+            sY = TMargin + 455.0F
             grfx.DrawString("9) TOTAL EXEMPT CORPORATE OFFICERS", oldFont, btBrush, sX, sY)
 
-            sX = potX + 57.0F
-            sY = potY + 467.0F
+            sX = LMargin + 57.0F
+            sY = TMargin + 467.0F
             grfx.DrawString("EARNINGS THIS QUARTER", oldFont, btBrush, sX, sY)
 
             'Line 10
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 45.0F
-            sY = potY + 556.0F
+            sX = LMargin + 45.0F
+            sY = TMargin + 556.0F
             grfx.DrawString("10) NUMBER OF CORPORATE OFFICERS", oldFont, btBrush, sX, sY)
 
-            sX = potX + 62.0F
-            sY = potY + 568.0F
+            sX = LMargin + 62.0F
+            sY = TMargin + 568.0F
             grfx.DrawString("EXEMPT FROM COVERAGE THIS QUARTER", oldFont, btBrush, sX, sY)
 
             'Line 11
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 45.0F
-            sY = potY + 664.0F
+            sX = LMargin + 45.0F
+            sY = TMargin + 664.0F
             grfx.DrawString("11) NUMBER OF EMPLOYEES OF ALL TYPES WHO", oldFont, btBrush, sX, sY)
 
-            sX = potX + 62.0F
-            sY = potY + 676.0F
+            sX = LMargin + 62.0F
+            sY = TMargin + 676.0F
             grfx.DrawString("WERE PAID WAGES DURING THE PAYROLL PERIOD", oldFont, btBrush, sX, sY)
 
-            sX = potX + 62.0F
-            sY = potY + 688.0F
+            sX = LMargin + 62.0F
+            sY = TMargin + 688.0F
             grfx.DrawString("WHICH INCLUDES THE 12TH DAY OF THE MONTH", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.2, FontStyle.Regular)
-            sX = potX + 62.0F
-            sY = potY + 700.0F
+            sX = LMargin + 62.0F
+            sY = TMargin + 700.0F
             grfx.DrawString("(SEE INSTRUCTIONS)", oldFont, btBrush, sX, sY)
 
-            sX = potX + 51.0F
-            sY = potY + 723.0F
+            sX = LMargin + 51.0F
+            sY = TMargin + 723.0F
             grfx.DrawString("1ST MONTH", oldFont, btBrush, sX, sY)
 
-            sX = potX + 134.0F
-            sY = potY + 723.0F
+            sX = LMargin + 134.0F
+            sY = TMargin + 723.0F
             grfx.DrawString("2ND MONTH", oldFont, btBrush, sX, sY)
 
-            sX = potX + 217.0F
-            sY = potY + 723.0F
+            sX = LMargin + 217.0F
+            sY = TMargin + 723.0F
             grfx.DrawString("3RD MONTH", oldFont, btBrush, sX, sY)
 
             'Office Use Only
 
-            sX = potX + 50.0F
-            sY = potY + 817.0F
+            sX = LMargin + 50.0F
+            sY = TMargin + 817.0F
             grfx.DrawRectangle(pnPen, sX, sY, 207.0F, 120.0F)
 
-            sX = potX + 50.0F
-            sY = potY + 836.0F
+            sX = LMargin + 50.0F
+            sY = TMargin + 836.0F
             grfx.DrawLine(pnPen, sX, sY, sX + 90.0F, sY)
 
-            sX = potX + 50.0F
-            sY = potY + 868.0F
+            sX = LMargin + 50.0F
+            sY = TMargin + 868.0F
             grfx.DrawLine(pnPen, sX, sY, sX + 90.0F, sY)
 
-            sX = potX + 50.0F
-            sY = potY + 901.0F
+            sX = LMargin + 50.0F
+            sY = TMargin + 901.0F
             grfx.DrawLine(pnPen, sX, sY, sX + 207.0F, sY)
 
-            sX = potX + 140.0F
-            sY = potY + 868.0F
+            sX = LMargin + 140.0F
+            sY = TMargin + 868.0F
             grfx.DrawLine(pnPen, sX, sY, sX, sY + 32.0F)
             '========================================================================================
             oldFont = New Font("Arial", 7, FontStyle.Bold)
-            sX = potX + 107.0F
-            sY = potY + 821.0F
+            sX = LMargin + 107.0F
+            sY = TMargin + 821.0F
             grfx.DrawString("OFFICE USE ONLY", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 53.0F
-            sY = potY + 838.0F
+            sX = LMargin + 53.0F
+            sY = TMargin + 838.0F
             grfx.DrawString("DATE RECEIVED", oldFont, btBrush, sX, sY)
 
-            sX = potX + 53.0F
-            sY = potY + 870.0F
+            sX = LMargin + 53.0F
+            sY = TMargin + 870.0F
             grfx.DrawString("RECEIVED BY", oldFont, btBrush, sX, sY)
 
-            sX = potX + 143.0F
-            sY = potY + 870.0F
+            sX = LMargin + 143.0F
+            sY = TMargin + 870.0F
             grfx.DrawString("CLASS CODE", oldFont, btBrush, sX, sY)
 
-            sX = potX + 53.0F
-            sY = potY + 903.0F
+            sX = LMargin + 53.0F
+            sY = TMargin + 903.0F
             grfx.DrawString("DTO", oldFont, btBrush, sX, sY)
 
             'Office Use Only
@@ -371,226 +371,226 @@ Public Class cPrTX_WA_5208
             'Line 12 - 13 - 14 - 15- 16 - 17
             '=========================================================================================
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 345.0F
-            sY = potY + 455.0F
+            sX = LMargin + 345.0F
+            sY = TMargin + 455.0F
             grfx.DrawString("12) TOTAL GROSS WAGES", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 466.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 466.0F
             grfx.DrawString("FROM QUARTERLY WAGE DETAIL (5208 B)", oldFont, btBrush, sX, sY)
 
-            sX = potX + 365.0F
-            sY = potY + 476.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 476.0F
             grfx.DrawString("PAID FOR COVERED EMPLOYMENT THIS", oldFont, btBrush, sX, sY)
 
-            sX = potX + 365.0F
-            sY = potY + 486.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 486.0F
             grfx.DrawString("QUARTER REPORTABLE TO WASHINGTON STATE", oldFont, btBrush, sX, sY)
 
             'Line 13
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 345.0F
-            sY = potY + 504.0F
+            sX = LMargin + 345.0F
+            sY = TMargin + 504.0F
             grfx.DrawString("13) EXCESS WAGES", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 515.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 515.0F
             grfx.DrawString("ENTER TOTAL WAGES PAID DURING THIS QUARTER", oldFont, btBrush, sX, sY)
 
-            sX = potX + 365.0F
-            sY = potY + 525.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 525.0F
             grfx.DrawString("IN EXCESS OF $", oldFont, btBrush, sX, sY)
 
-            sX = potX + 365.0F
-            sY = potY + 535.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 535.0F
             grfx.DrawString("PER EMPLOYEE", oldFont, btBrush, sX, sY)
 
-            sX = potX + 365.0F
-            sY = potY + 545.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 545.0F
             grfx.DrawString("SINCE JANUARY 1 (SEE INSTRUCTIONS)", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6, FontStyle.Bold)
-            sX = potX + 365.0F
-            sY = potY + 555.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 555.0F
             grfx.DrawString("Includes out-of-state wages:", oldFont, btBrush, sX, sY)
 
-            sX = potX + 481.0F
-            sY = potY + 555.0F
+            sX = LMargin + 481.0F
+            sY = TMargin + 555.0F
             grfx.DrawRectangle(pnPen, sX, sY, 9.0F, 9.0F)
-            sX = potX + 490.0F
-            sY = potY + 555.0F
+            sX = LMargin + 490.0F
+            sY = TMargin + 555.0F
             grfx.DrawString("Yes", oldFont, btBrush, sX, sY)
 
-            sX = potX + 510.0F
-            sY = potY + 555.0F
+            sX = LMargin + 510.0F
+            sY = TMargin + 555.0F
             grfx.DrawRectangle(pnPen, sX, sY, 9.0F, 9.0F)
             ' The "X" is drawn in the No box whenever the form is drawn. No report value decides
             ' this box, and the Yes box is never marked.
-            sX = potX + 510.0F
-            sY = potY + 555.0F
+            sX = LMargin + 510.0F
+            sY = TMargin + 555.0F
             grfx.DrawString("X", oldFont, btBrush, sX, sY)
-            sX = potX + 520.0F
-            sY = potY + 555.0F
+            sX = LMargin + 520.0F
+            sY = TMargin + 555.0F
             grfx.DrawString("No", oldFont, btBrush, sX, sY)
 
             'Line 14
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 345.0F
-            sY = potY + 573.0F
+            sX = LMargin + 345.0F
+            sY = TMargin + 573.0F
             grfx.DrawString("14) TAXABLE WAGES", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 584.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 584.0F
             grfx.DrawString("SUBTRACT LINE 13 FROM LINE 12", oldFont, btBrush, sX, sY)
 
             'Line 15
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 345.0F
-            sY = potY + 607.0F
+            sX = LMargin + 345.0F
+            sY = TMargin + 607.0F
             grfx.DrawString("15) UI TAX DUE FOR THIS QUARTER", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 618.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 618.0F
             grfx.DrawString("MULTIPLY LINE 14", oldFont, btBrush, sX, sY)
 
-            sX = potX + 365.0F
-            sY = potY + 628.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 628.0F
             grfx.DrawString("BY TAX RATE", oldFont, btBrush, sX, sY)
 
             'Line 16
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 345.0F
-            sY = potY + 659.0F
+            sX = LMargin + 345.0F
+            sY = TMargin + 659.0F
             grfx.DrawString("16) EMPLOYMENT ADMINISTRATION FUND (EAF)", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 670.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 670.0F
             grfx.DrawString("MULTIPLY TAXABLE", oldFont, btBrush, sX, sY)
 
-            sX = potX + 365.0F
-            sY = potY + 680.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 680.0F
             grfx.DrawString("WAGES (LINE 14) BY", oldFont, btBrush, sX, sY)
 
             'Line 17
             oldFont = New Font("Arial", 10, FontStyle.Bold)
-            sX = potX + 342.0F
-            sY = potY + 709.0F
+            sX = LMargin + 342.0F
+            sY = TMargin + 709.0F
             grfx.DrawString("17) TOTAL TAX AMOUNT DUE", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 726.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 726.0F
             grfx.DrawString("ADD LINES 15 AND 16", oldFont, btBrush, sX, sY)
 
             'Line 18
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 345.0F
-            sY = potY + 756.0F
+            sX = LMargin + 345.0F
+            sY = TMargin + 756.0F
             grfx.DrawString("18) LATE PAYMENT PENALTY", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 767.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 767.0F
             grfx.DrawString("(SEE INSTRUCTIONS)", oldFont, btBrush, sX, sY)
 
             'Line 19
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 345.0F
-            sY = potY + 804.0F
+            sX = LMargin + 345.0F
+            sY = TMargin + 804.0F
             grfx.DrawString("19) INTEREST", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 815.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 815.0F
             grfx.DrawString("(SEE INSTRUCTIONS)", oldFont, btBrush, sX, sY)
 
             'Line 20
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 345.0F
-            sY = potY + 852.0F
+            sX = LMargin + 345.0F
+            sY = TMargin + 852.0F
             grfx.DrawString("20) LATE REPORT PENALTY", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 863.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 863.0F
             grfx.DrawString("(SEE INSTRUCTIONS)", oldFont, btBrush, sX, sY)
 
             'Line 21
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 345.0F
-            sY = potY + 896.0F
+            sX = LMargin + 345.0F
+            sY = TMargin + 896.0F
             grfx.DrawString("21) PRIOR BALANCE OR CREDITS", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 907.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 907.0F
             grfx.DrawString("(SEE INSTRUCTIONS)", oldFont, btBrush, sX, sY)
 
             'Line 22
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 345.0F
-            sY = potY + 944.0F
+            sX = LMargin + 345.0F
+            sY = TMargin + 944.0F
             grfx.DrawString("22) AMOUNT DUE", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 6.5, FontStyle.Regular)
-            sX = potX + 365.0F
-            sY = potY + 955.0F
+            sX = LMargin + 365.0F
+            sY = TMargin + 955.0F
             grfx.DrawString("ADD LINES 17, 18, 19, 20, AND 21", oldFont, btBrush, sX, sY)
 
             'Line 23
             oldFont = New Font("Arial", 10, FontStyle.Bold)
-            sX = potX + 373.0F
-            sY = potY + 986.0F
+            sX = LMargin + 373.0F
+            sY = TMargin + 986.0F
             grfx.DrawString("23) AMOUNT REMITTED", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 5.5, FontStyle.Bold)
-            sX = potX + 373.0F
-            sY = potY + 1001.0F
+            sX = LMargin + 373.0F
+            sY = TMargin + 1001.0F
             grfx.DrawString("MAKE CHECK PAYABLE TO EMPLOYMENT SECURITY", oldFont, btBrush, sX, sY)
-            sX = potX + 373.0F
-            sY = potY + 1009.0F
+            sX = LMargin + 373.0F
+            sY = TMargin + 1009.0F
             grfx.DrawString("DEPARTMENT PLEASE WRITE ES REF# ON CHECK", oldFont, btBrush, sX, sY)
 
-            sX = potX + 70.0F
-            sY = potY + 1023.0F
+            sX = LMargin + 70.0F
+            sY = TMargin + 1023.0F
             PrCodeB3of9(sX, sY, 23)
 
             '=========================================================================================
             'Line 24
             oldFont = New Font("Arial", 6, FontStyle.Regular)
-            sX = potX + 50.0F
-            sY = potY + 1062.0F
+            sX = LMargin + 50.0F
+            sY = TMargin + 1062.0F
             grfx.DrawString("EMS 5208 A", oldFont, btBrush, sX, sY)
-            sX = potX + 50.0F
-            sY = potY + 1070.0F
+            sX = LMargin + 50.0F
+            sY = TMargin + 1070.0F
             grfx.DrawString("(Rev. June 2002)", oldFont, btBrush, sX, sY)
-            sX = potX + 50.0F
-            sY = potY + 1078.0F
+            sX = LMargin + 50.0F
+            sY = TMargin + 1078.0F
             grfx.DrawString("CC 7540-032-819", oldFont, btBrush, sX, sY)
 
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sX = potX + 368.0F
-            sY = potY + 1030.0F
+            sX = LMargin + 368.0F
+            sY = TMargin + 1030.0F
             grfx.DrawString("MAIL THE COMPLETED TAX (A) & WAGE (B) REPORTS", oldFont, btBrush, sX, sY)
-            sX = potX + 368.0F
-            sY = potY + 1040.0F
+            sX = LMargin + 368.0F
+            sY = TMargin + 1040.0F
             grfx.DrawString("AND YOUR CHECK TO : EMPLOYMENT SECURITY DEPARTMENT", oldFont, btBrush, sX, sY)
-            sX = potX + 480.0F
-            sY = potY + 1050.0F
+            sX = LMargin + 480.0F
+            sY = TMargin + 1050.0F
             grfx.DrawString("PO BOX 34729 SEATTLE, WASHINGTON 98124-1729", oldFont, btBrush, sX, sY)
 
-            sX = potX + 768.0F
-            sY = potY + 1042.0F
+            sX = LMargin + 768.0F
+            sY = TMargin + 1042.0F
             PrCodeB3of9(sX, sY, 23)
 
             oldFont = New Font("Arial", 7, FontStyle.Regular)
-            sX = potX + 380.0F
-            sY = potY + 1070.0F
+            sX = LMargin + 380.0F
+            sY = TMargin + 1070.0F
             grfx.DrawString("RenbeTixB 1-0906", oldFont, btBrush, sX, sY)
             '========================================================================================
         End If
@@ -602,8 +602,8 @@ Public Class cPrTX_WA_5208
             'Line 1 - Due date
             '=========================================================================================
             sLine = Format(CDate(pr_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText), "MMddyy")
-            sDataX = podX + 57.0F
-            sDataY = podY + 200.0F
+            sDataX = LPos + 57.0F
+            sDataY = TPos + 200.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
@@ -613,8 +613,8 @@ Public Class cPrTX_WA_5208
             ' Dashes become spaces instead of being removed. The string keeps its length, so the
             ' digits after the dash stay in the same positions.
             sLine = sLine.Replace("-", " ")
-            sDataX = podX + 203.0F
-            sDataY = podY + 200.0F
+            sDataX = LPos + 203.0F
+            sDataY = TPos + 200.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
             'Line 3 - UBI Number 
@@ -624,15 +624,15 @@ Public Class cPrTX_WA_5208
             ' length-preserving reason as the FEIN.
             sLine = sLine.Replace("-", " ")
             sLine = sLine.Replace("/", " ")
-            sDataX = podX + 422.0F
-            sDataY = podY + 200.0F
+            sDataX = LPos + 422.0F
+            sDataY = TPos + 200.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
             'Line 4 - Qtr Ending Date
             '=========================================================================================
             sLine = Format(CDate(pr_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MMddyy")
-            sDataX = podX + 709.0F
-            sDataY = podY + 200.0F
+            sDataX = LPos + 709.0F
+            sDataY = TPos + 200.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
             'Line 5, - Company name
@@ -642,8 +642,8 @@ Public Class cPrTX_WA_5208
             ' the same name.
             If sLine.Length > 24 Then sLine = sLine.Substring(0, 24)
 
-            sDataX = podX + 57.0F
-            sDataY = podY + 260.0F
+            sDataX = LPos + 57.0F
+            sDataY = TPos + 260.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
             'Line 6 - ES Reference
@@ -651,8 +651,8 @@ Public Class cPrTX_WA_5208
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText.ToUpper
             sLine = sLine.Replace("-", " ")
             sLine = sLine.Replace("/", " ")
-            sDataX = podX + 600.0F
-            sDataY = podY + 260.0F
+            sDataX = LPos + 600.0F
+            sDataY = TPos + 260.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
         End If
@@ -665,22 +665,22 @@ Public Class cPrTX_WA_5208
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Wagebase").InnerText.ToUpper
             sLine = Format(CDec(sLine), "00,000")
             Dim fn As Font = New Font(prFontData.Name, 7, prFontData.Style)
-            sDataX = podX + 440.0F
-            sDataY = podY + 525.0F
+            sDataX = LPos + 440.0F
+            sDataY = TPos + 525.0F
             grfx.DrawString(sLine, fn, btBrush, sDataX, sDataY)
 
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText.ToUpper
             sLine = Format(CDec(sLine) / 100, ".0000")
             fn = New Font(prFontData.Name, 7, prFontData.Style)
-            sDataX = podX + 430.0F
-            sDataY = podY + 628.0F
+            sDataX = LPos + 430.0F
+            sDataY = TPos + 628.0F
             grfx.DrawString(sLine, fn, btBrush, sDataX, sDataY)
 
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_EAFRate").InnerText.ToUpper
             sLine = Format(CDec(sLine) / 100, ".0000")
             fn = New Font(prFontData.Name, 7, prFontData.Style)
-            sDataX = podX + 457.0F
-            sDataY = podY + 680.0F
+            sDataX = LPos + 457.0F
+            sDataY = TPos + 680.0F
             grfx.DrawString(sLine, fn, btBrush, sDataX, sDataY)
         End If
 
@@ -701,19 +701,19 @@ Public Class cPrTX_WA_5208
             If Index > 0 Then
                 s1 = sLine.Substring(0, Index).Trim
                 If s1.Length > 12 Then s1 = s1.Substring(0, 12)
-                sDataX = podX + 57.0F
-                sDataY = podY + 327.0F
+                sDataX = LPos + 57.0F
+                sDataY = TPos + 327.0F
                 grfx.DrawString(s1, prFontData, btBrush, sDataX, sDataY)
 
                 s2 = sLine.Substring(Index).Trim
                 If s2.Length > 17 Then s2 = s2.Substring(0, 17)
-                sDataX = podX + 57.0F
-                sDataY = podY + 392.0F
+                sDataX = LPos + 57.0F
+                sDataY = TPos + 392.0F
                 grfx.DrawString(s2, prFontData, btBrush, sDataX, sDataY)
             Else
                 If sLine.Length > 17 Then sLine = sLine.Substring(0, 17)
-                sDataX = podX + 57.0F
-                sDataY = podY + 392.0F
+                sDataX = LPos + 57.0F
+                sDataY = TPos + 392.0F
                 grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             End If
 
@@ -733,8 +733,8 @@ Public Class cPrTX_WA_5208
             If sLine.Length = 10 Then
                 sLine = sLine.Substring(0, 3) & " " & sLine.Substring(3)
             End If
-            sDataX = podX + 360.0F
-            sDataY = podY + 327.0F
+            sDataX = LPos + 360.0F
+            sDataY = TPos + 327.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
             'Line 7 - Preparer Fax
@@ -750,15 +750,15 @@ Public Class cPrTX_WA_5208
             If sLine.Length = 10 Then
                 sLine = sLine.Substring(0, 3) & " " & sLine.Substring(3)
             End If
-            sDataX = podX + 425.0F
-            sDataY = podY + 392.0F
+            sDataX = LPos + 425.0F
+            sDataY = TPos + 392.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
             'Line 7 - Preparation Date
             '=========================================================================================
             sLine = Format(Today, "MMddyy")
-            sDataX = podX + 705.0F
-            sDataY = podY + 392.0F
+            sDataX = LPos + 705.0F
+            sDataY = TPos + 392.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
         End If
@@ -768,8 +768,8 @@ Public Class cPrTX_WA_5208
         If pr_PrArgs.IsDisplayed Or bBody Then
 
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/OfficerExemptAmount").InnerText.ToUpper
-            sDataX = podX + 278.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 497.0F
+            sDataX = LPos + 278.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 497.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
         End If
 
@@ -777,8 +777,8 @@ Public Class cPrTX_WA_5208
         '=========================================================================================
         If pr_PrArgs.IsDisplayed Or bBody Then
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/OfficerExemptCount").InnerText.ToUpper
-            sDataX = podX + 120.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 595.0F
+            sDataX = LPos + 120.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 595.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
         End If
 
@@ -790,24 +790,24 @@ Public Class cPrTX_WA_5208
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText.ToUpper
             ' The three month counts are right-aligned at 120, 202 and 284. That spacing of 82
             ' matches the 1ST/2ND/3RD MONTH labels placed 83 apart.
-            sDataX = podX + 120.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 746.0F
+            sDataX = LPos + 120.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 746.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
             '=========================================================================================
             'Month 2
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText.ToUpper
-            sDataX = podX + 202.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 746.0F
+            sDataX = LPos + 202.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 746.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
             '=========================================================================================
             'Month 3
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText.ToUpper
-            sDataX = podX + 284.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 746.0F
+            sDataX = LPos + 284.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 746.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
@@ -815,99 +815,99 @@ Public Class cPrTX_WA_5208
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText.ToUpper
             ' Amounts are right-aligned on the 805 right margin, with the start X equal to 805
-            ' minus the measured width. For example, text 60 wide starts at podX + 745. The XML
+            ' minus the measured width. For example, text 60 wide starts at LPos + 745. The XML
             ' text is printed unchanged, with no number formatting or arithmetic. The totals the
             ' form describes (14 = 12 − 13, 17 = 15 + 16, 22 = 17 to 21) must already hold in the
             ' data.
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 465.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 465.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
             'Line 13
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 515.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 515.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
             'Line 14
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 565.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 565.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
             'Line 15
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 615.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 615.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
             'Line 16
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_EAFTaxDue").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 665.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 665.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
             'Line 17
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Balance").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 715.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 715.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
             'Line 18
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_LatePaymentPenalty").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 761.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 761.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
             'Line 19
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 810.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 810.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
             'Line 20
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_LateReportPenalty").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 859.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 859.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
             'Line 21
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_PriorBalance").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 908.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 908.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
             'Line 22
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_TotalDue").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 957.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 957.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
 
             'Line 23
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Remitted").InnerText.ToUpper
-            sDataX = podX + 805.0F - grfx.MeasureString(sLine, prFontData).Width
-            sDataY = podY + 1002.0F
+            sDataX = LPos + 805.0F - grfx.MeasureString(sLine, prFontData).Width
+            sDataY = TPos + 1002.0F
             grfx.DrawString(sLine, prFontData, btBrush, sDataX, sDataY)
             '=========================================================================================
         End If
@@ -927,10 +927,10 @@ Public Class cPrTX_WA_5208
     Friend Sub Print5208B(ByVal au_Node As XmlNode)
         '================================Variable Initializing============================================
         'Page Margin = plx to plx+805
-        potX = potX - 25.0F
-        potY = potY - 25.0F
-        podX = podX - 25.0F
-        podY = podY - 25.0F
+        LMargin = LMargin - 25.0F
+        TMargin = TMargin - 25.0F
+        LPos = LPos - 25.0F
+        TPos = TPos - 25.0F
 
         Dim pnRect, pnLine, pnLine1 As Pen
         ' This local brush hides the btBrush member that Print5208A draws with. Everything on the
@@ -957,10 +957,10 @@ Public Class cPrTX_WA_5208
         grfx = pr_PrArgs.Graphics
         '=================================================================================================
 
-        If Not evenNoTaxes Then
-            sngY = PrintLogo("", "", "None")
-            sngX = podX
-            PrDataPageNumber(sngX, sngY)
+        If Not Permission Then
+            sngY = Header("", "", "None")
+            sngX = LPos
+            NoPermission(sngX, sngY)
             Exit Sub
         End If
 
@@ -968,24 +968,24 @@ Public Class cPrTX_WA_5208
             '=================================================================================================
             ' Draw Corner Marks and Banner
             '=================================================================================================
-            sngX = potX + 27.0F
-            sngY = potY + 25.0F
+            sngX = LMargin + 27.0F
+            sngY = TMargin + 25.0F
             grfx.DrawLine(pnLine1, sngX, sngY, sngX + 40.0F, sngY)
             grfx.DrawLine(pnLine1, sngX + 1.0F, sngY - 1.0F, sngX, sngY + 39.0F)
 
-            sngX = potX + 208.0F
-            sngY = potY + 25.0F
+            sngX = LMargin + 208.0F
+            sngY = TMargin + 25.0F
             grfx.DrawRectangle(pnRect, sngX, sngY, 420.0F, 32.0F)
 
             Dim oldFont As Font
             oldFont = New Font("Arial", 14.2, FontStyle.Bold Or FontStyle.Italic)
-            sngX = potX + 215.0F
-            sngY = potY + 30.0F
+            sngX = LMargin + 215.0F
+            sngY = TMargin + 30.0F
             grfx.DrawString("To file electronically visit efile.go2ui.com", oldFont, btBrush, sngX, sngY)
 
             '=================================================================================================
-            sngX = potX + 822.0F
-            sngY = potY + 25.0F
+            sngX = LMargin + 822.0F
+            sngY = TMargin + 25.0F
 
             grfx.DrawLine(pnLine1, sngX - 40.0F, sngY, sngX, sngY)
             grfx.DrawLine(pnLine1, sngX - 1.0F, sngY - 1.0F, sngX, sngY + 39.0F)
@@ -995,137 +995,137 @@ Public Class cPrTX_WA_5208
             Dim img As New System.Drawing.Bitmap(My.Resources.WA_ESD_Logo)
 
             img.MakeTransparent(Color.White) 'Make the background color transparent
-            sngX = potX + 70.0F
-            sngY = potY + 50.0F
+            sngX = LMargin + 70.0F
+            sngY = TMargin + 50.0F
             grfx.DrawImage(img, sngX, sngY, 50.0F, 33.0F)
             img.Dispose()
             '=================================================================================================
             ' Draw Department Logo
             '=================================================================================================
             oldFont = New Font("Arial", 7.2, FontStyle.Bold)
-            sngX = potX + 125.0F
-            sngY = potY + 50.0F
+            sngX = LMargin + 125.0F
+            sngY = TMargin + 50.0F
             grfx.DrawString("Employment", oldFont, btBrush, sngX, sngY)
-            sngX = potX + 125.0F
-            sngY = potY + 63.0F
+            sngX = LMargin + 125.0F
+            sngY = TMargin + 63.0F
             grfx.DrawString("Security", oldFont, btBrush, sngX, sngY)
-            sngX = potX + 125.0F
-            sngY = potY + 76.0F
+            sngX = LMargin + 125.0F
+            sngY = TMargin + 76.0F
             grfx.DrawString("Department", oldFont, btBrush, sngX, sngY)
             oldFont = New Font("Arial", 4.8, FontStyle.Regular)
-            sngX = potX + 125.0F
-            sngY = potY + 90.0F
+            sngX = LMargin + 125.0F
+            sngY = TMargin + 90.0F
             grfx.DrawString("WASHINGTON STATE", oldFont, btBrush, sngX, sngY)
             '=================================================================================================
             oldFont = New Font("Arial", 17.2, FontStyle.Bold)
-            sngX = potX + 210.0F
-            sngY = potY + 62.0F
+            sngX = LMargin + 210.0F
+            sngY = TMargin + 62.0F
             grfx.DrawString("Quarterly Wage Detail Report", oldFont, btBrush, sngX, sngY)
             oldFont = New Font("Arial", 8.5, FontStyle.Regular)
-            sngX = potX + 555.0F
-            sngY = potY + 72.0F
+            sngX = LMargin + 555.0F
+            sngY = TMargin + 72.0F
             grfx.DrawString("(Form 5208B)", oldFont, btBrush, sngX, sngY)
             oldFont = New Font("Arial", 8, FontStyle.Regular)
-            sngX = potX + 50.0F
-            sngY = potY + 111.0F
+            sngX = LMargin + 50.0F
+            sngY = TMargin + 111.0F
             grfx.DrawString("See instructions on back of 5208A", oldFont, btBrush, sngX, sngY)
-            sngX = potX + 50.0F
-            sngY = potY + 124.0F
+            sngX = LMargin + 50.0F
+            sngY = TMargin + 124.0F
             grfx.DrawString("All capital letters and black ink required", oldFont, btBrush, sngX, sngY)
-            sngX = potX + 50.0F
-            sngY = potY + 137.0F
+            sngX = LMargin + 50.0F
+            sngY = TMargin + 137.0F
             grfx.DrawString("Do not submit copies - Use originals only", oldFont, btBrush, sngX, sngY)
 
             'Business Information - right box
             '=========================================================================================
             'Line 1 - Qtr Ending Date (MMDDYY)
             oldFont = New Font("Arial", 7, FontStyle.Bold)
-            sngX = potX + 588.0F
-            sngY = potY + 100.0F
+            sngX = LMargin + 588.0F
+            sngY = TMargin + 100.0F
             grfx.DrawString("1) QTR ENDING DATE (MMDDYY)", oldFont, btBrush, sngX, sngY)
 
             'Line 2 - Business
-            sngX = potX + 50.0F
-            sngY = potY + 152.0F
+            sngX = LMargin + 50.0F
+            sngY = TMargin + 152.0F
             grfx.DrawString("2) BUSINESS NAME", oldFont, btBrush, sngX, sngY)
 
-            sngX = potX + 588.0F
-            sngY = potY + 152.0F
+            sngX = LMargin + 588.0F
+            sngY = TMargin + 152.0F
             grfx.DrawString("3) ES REFERENCE NUMBER", oldFont, btBrush, sngX, sngY)
 
             '4, 5, 6
-            sngX = potX + 50.0F
-            sngY = potY + 210.0F
+            sngX = LMargin + 50.0F
+            sngY = TMargin + 210.0F
             grfx.DrawString("4) FEDERAL ID NUMBER", oldFont, btBrush, sngX, sngY)
 
-            sngX = potX + 280.0F
-            sngY = potY + 210.0F
+            sngX = LMargin + 280.0F
+            sngY = TMargin + 210.0F
             grfx.DrawString("5) UBI NUMBER", oldFont, btBrush, sngX, sngY)
 
-            sngX = potX + 588.0F
-            sngY = potY + 210.0F
+            sngX = LMargin + 588.0F
+            sngY = TMargin + 210.0F
             grfx.DrawString("6) DUE DATE (MMDDYY)", oldFont, btBrush, sngX, sngY)
             '=========================================================================================
             'Employee rows
-            sngX = potX + 30.0F
-            ' The row letters mark six employee bands 112 apart, from 314 to 874 below potY.
-            sngY = potY + 314.0F
+            sngX = LMargin + 30.0F
+            ' The row letters mark six employee bands 112 apart, from 314 to 874 below TMargin.
+            sngY = TMargin + 314.0F
             grfx.DrawString("A)", oldFont, btBrush, sngX, sngY)
-            sngX = potX + 30.0F
-            sngY = potY + 426.0F
+            sngX = LMargin + 30.0F
+            sngY = TMargin + 426.0F
             grfx.DrawString("B)", oldFont, btBrush, sngX, sngY)
-            sngX = potX + 30.0F
-            sngY = potY + 538.0F
+            sngX = LMargin + 30.0F
+            sngY = TMargin + 538.0F
             grfx.DrawString("C)", oldFont, btBrush, sngX, sngY)
-            sngX = potX + 30.0F
-            sngY = potY + 650.0F
+            sngX = LMargin + 30.0F
+            sngY = TMargin + 650.0F
             grfx.DrawString("D)", oldFont, btBrush, sngX, sngY)
-            sngX = potX + 30.0F
-            sngY = potY + 762.0F
+            sngX = LMargin + 30.0F
+            sngY = TMargin + 762.0F
             grfx.DrawString("E)", oldFont, btBrush, sngX, sngY)
-            sngX = potX + 30.0F
-            sngY = potY + 874.0F
+            sngX = LMargin + 30.0F
+            sngY = TMargin + 874.0F
             grfx.DrawString("F)", oldFont, btBrush, sngX, sngY)
 
             '=======================================================
             'Footer
             oldFont = New Font("Arial", 6, FontStyle.Regular)
-            sngX = potX + 25.0F
-            sngY = potY + 985.0F
+            sngX = LMargin + 25.0F
+            sngY = TMargin + 985.0F
             grfx.DrawString("EMS 5208 B (Rev. 12/05)", oldFont, btBrush, sngX, sngY)
-            sngX = potX + 25.0F
-            sngY = potY + 995.0F
+            sngX = LMargin + 25.0F
+            sngY = TMargin + 995.0F
             grfx.DrawString("CC 7540-032-820", oldFont, btBrush, sngX, sngY)
 
             oldFont = New Font("Arial", 8, FontStyle.Bold)
-            sngX = potX + 282.0F
-            sngY = potY + 985.0F
+            sngX = LMargin + 282.0F
+            sngY = TMargin + 985.0F
             grfx.DrawString("Total Gross Wages paid to ALL employees", oldFont, btBrush, sngX, sngY)
             'Line 11
-            sngX = potX + 282.0F
-            sngY = potY + 998.0F
+            sngX = LMargin + 282.0F
+            sngY = TMargin + 998.0F
             grfx.DrawString("must equal line 12 on Quarterly Tax Report", oldFont, btBrush, sngX, sngY)
 
 
             oldFont = New Font("Arial", 12, FontStyle.Bold)
-            sngX = potX + 593.0F
-            sngY = potY + 1005.0F
-            ' The dollar sign sits just left of the page total drawn at podY + 1003.
+            sngX = LMargin + 593.0F
+            sngY = TMargin + 1005.0F
+            ' The dollar sign sits just left of the page total drawn at TPos + 1003.
             grfx.DrawString("$", oldFont, btBrush, sngX, sngY)
 
-            sngX = potX + 27.0F
-            sngY = potY + 1078.0F
+            sngX = LMargin + 27.0F
+            sngY = TMargin + 1078.0F
             grfx.DrawLine(pnLine1, sngX + 1.0F, sngY - 38.0F, sngX, sngY)
             grfx.DrawLine(pnLine1, sngX, sngY - 1.0F, sngX + 40.0F, sngY - 1.0F)
 
-            sngX = potX + 822.0F
-            sngY = potY + 1078.0F
+            sngX = LMargin + 822.0F
+            sngY = TMargin + 1078.0F
             grfx.DrawLine(pnLine1, sngX, sngY - 38.0F, sngX, sngY)
             grfx.DrawLine(pnLine1, sngX - 40.0F, sngY - 1.0F, sngX, sngY - 1.0F)
 
             oldFont = New Font("Arial", 7, FontStyle.Regular)
-            sngX = potX + 380.0F
-            sngY = potY + 1065.0F
+            sngX = LMargin + 380.0F
+            sngY = TMargin + 1065.0F
             grfx.DrawString("RenbeTixB 1-0906", oldFont, btBrush, sngX, sngY)
             '========================================================================================
         End If
@@ -1134,8 +1134,8 @@ Public Class cPrTX_WA_5208
             'Line 1 - Qtr Ending date
             '=========================================================================================
             sLine = Format(CDate(pr_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MMddyy")
-            sngX = podX + 600.0F
-            sngY = podY + 125.0F
+            sngX = LPos + 600.0F
+            sngY = TPos + 125.0F
             grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY)
             '=======================================================
             'Line 2 - Business Name
@@ -1144,8 +1144,8 @@ Public Class cPrTX_WA_5208
             ' Same 24-character limit as the name on the 5208 A page.
             If sLine.Length > 24 Then sLine = sLine.Substring(0, 24)
 
-            sngX = podX + 60.0F
-            sngY = podY + 180.0F
+            sngX = LPos + 60.0F
+            sngY = TPos + 180.0F
             grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY)
             '=======================================================
             'Line 3 - ES Reference Number
@@ -1153,16 +1153,16 @@ Public Class cPrTX_WA_5208
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText.ToUpper
             sLine = sLine.Replace("-", " ")
             sLine = sLine.Replace("/", " ")
-            sngX = podX + 600.0F
-            sngY = podY + 180.0F
+            sngX = LPos + 600.0F
+            sngY = TPos + 180.0F
             grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY)
             '=========================================================================================
             'Line 4 - Federal ID #
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
             sLine = sLine.Replace("-", " ")
-            sngX = podX + 60.0F
-            sngY = podY + 235.0F
+            sngX = LPos + 60.0F
+            sngY = TPos + 235.0F
             grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY)
 
             'Line 5 - UBI Number
@@ -1170,15 +1170,15 @@ Public Class cPrTX_WA_5208
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//Company/StateAccountWH").InnerText.ToUpper
             sLine = sLine.Replace("-", " ")
             sLine = sLine.Replace("/", " ")
-            sngX = podX + 290.0F
-            sngY = podY + 235.0F
+            sngX = LPos + 290.0F
+            sngY = TPos + 235.0F
             grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY)
             '=========================================================================================
             'Line 6 - Due date
             '=========================================================================================
             sLine = Format(CDate(pr_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText), "MMddyy")
-            sngX = podX + 600.0F
-            sngY = podY + 235.0F
+            sngX = LPos + 600.0F
+            sngY = TPos + 235.0F
             grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY)
             '=========================================================================================
         End If
@@ -1194,14 +1194,14 @@ Public Class cPrTX_WA_5208
             ' missing one makes SelectSingleNode return Nothing, and reading InnerText on it
             ' throws.
             For Each xnEmp In au_Node.SelectNodes("Employee")
-                ' Each employee takes a band 112.5 units tall, starting 322 below podY. For
-                ' example, i = 0 gives podY + 322, i = 2 gives podY + 547, and i = 5 gives podY +
+                ' Each employee takes a band 112.5 units tall, starting 322 below TPos. For
+                ' example, i = 0 gives TPos + 322, i = 2 gives TPos + 547, and i = 5 gives TPos +
                 ' 884.5. The row letters A) to F) are drawn 112 apart from 314, so the data drifts
                 ' 0.5 per row against them, 2.5 by row F. The form has six bands. Nothing here
-                ' stops at six, so a seventh Employee node (i = 6) would land at podY + 997, on
+                ' stops at six, so a seventh Employee node (i = 6) would land at TPos + 997, on
                 ' top of the page total at 1003. Each Page node must carry at most six Employee
                 ' children.
-                sngY = podY + 322.0F + i * 112.5F
+                sngY = TPos + 322.0F + i * 112.5F
                 'Line 1
                 '=========================================================================================
                 'Last Name
@@ -1210,13 +1210,13 @@ Public Class cPrTX_WA_5208
                 ' Field limits per employee row: last name 20, suffix 4, first name 15 and middle
                 ' initial 1 characters. Longer values are cut, not wrapped.
                 If sLine.Length > 20 Then sLine = sLine.Substring(0, 20)
-                sngX = podX + 60.0F
+                sngX = LPos + 60.0F
                 grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY)
                 '=========================================================================================
                 'Suffix
                 sLine = xnEmp.SelectSingleNode("Suffix").InnerText.Trim.ToUpper
                 If sLine.Length > 4 Then sLine = sLine.Substring(0, 4)
-                sngX = podX + 480.0F
+                sngX = LPos + 480.0F
                 grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY)
                 '=========================================================================================
                 'SSAN
@@ -1225,7 +1225,7 @@ Public Class cPrTX_WA_5208
                 ' The SSAN keeps its length with dashes turned into spaces. It is not trimmed,
                 ' uppercased or cut.
                 sLine = sLine.Replace("-", " ")
-                sngX = podX + 610.0F
+                sngX = LPos + 610.0F
                 grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY)
                 '=========================================================================================
                 'Line 2
@@ -1234,7 +1234,7 @@ Public Class cPrTX_WA_5208
                 '=========================================================================================
                 sLine = xnEmp.SelectSingleNode("FirstName").InnerText.Trim.ToUpper
                 If sLine.Length > 15 Then sLine = sLine.Substring(0, 15)
-                sngX = podX + 60.0F
+                sngX = LPos + 60.0F
 
                 ' The second line of each employee band is drawn 48 below the first.
                 grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY + 48.0F)
@@ -1244,21 +1244,21 @@ Public Class cPrTX_WA_5208
                 sLine = xnEmp.SelectSingleNode("MiddleName").InnerText.Trim.ToUpper
                 ' Only the first character of the middle name is printed, as the middle initial.
                 If sLine.Length > 1 Then sLine = sLine.Substring(0, 1)
-                sngX = podX + 380.0F
+                sngX = LPos + 380.0F
                 grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY + 48.0F)
                 '=========================================================================================
                 'Total - Hours paid
                 '=========================================================================================
                 sLine = xnEmp.SelectSingleNode("Hours").InnerText
-                ' Hours are right-aligned at podX + 515. Wages and the page total are
-                ' right-aligned at podX + 800, not the 805 used on the tax report page.
-                sngX = podX + 515.0F - grfx.MeasureString(sLine, prFontData).Width
+                ' Hours are right-aligned at LPos + 515. Wages and the page total are
+                ' right-aligned at LPos + 800, not the 805 used on the tax report page.
+                sngX = LPos + 515.0F - grfx.MeasureString(sLine, prFontData).Width
                 grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY + 48.0F)
                 '=========================================================================================
                 'Total paid amount by each employee 
                 '=========================================================================================
                 sLine = xnEmp.SelectSingleNode("UIWages").InnerText
-                sngX = podX + 800.0F - grfx.MeasureString(sLine, prFontData).Width
+                sngX = LPos + 800.0F - grfx.MeasureString(sLine, prFontData).Width
                 grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY + 48.0F)
 
                 i += 1
@@ -1269,8 +1269,8 @@ Public Class cPrTX_WA_5208
             'Total paid to all employees of this page
             '=========================================================================================
             sLine = pr_PrArgs.RpXML.SelectSingleNode("//Page[@Number=" & pr_PrArgs.Page & "]/UIWages").InnerText
-            sngX = podX + 800.0F - grfx.MeasureString(sLine, prFontData).Width
-            sngY = podY + 1003.0F
+            sngX = LPos + 800.0F - grfx.MeasureString(sLine, prFontData).Width
+            sngY = TPos + 1003.0F
             grfx.DrawString(sLine, prFontData, btBrush, sngX, sngY)
             '=========================================================================================
         End If
