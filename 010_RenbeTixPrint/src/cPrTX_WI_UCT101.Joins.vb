@@ -20,10 +20,6 @@ Partial Class cPrTX_WI_UCT101
         End Set
     End Property
 
-    Private Function clearPage(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Property DefaultFont() As Font
         Get
             Return BodyFont
@@ -51,10 +47,6 @@ Partial Class cPrTX_WI_UCT101
         End Set
     End Property
 
-    Private Function getAddressLine(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
-        Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
-    End Function
-
     Private Sub Init()
         Prepare()
     End Sub
@@ -67,10 +59,6 @@ Partial Class cPrTX_WI_UCT101
             Permission = value
         End Set
     End Property
-
-    Private Sub printEmptyPage(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
 
     Private Sub showDecimal(ByVal f As Font, ByVal b As Brush, ByVal ab_S As String, ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Pitch As Single)
         PrPrintLeft(f, b, ab_S, ab_X, ab_Y, ab_Pitch)

@@ -107,9 +107,9 @@ Public Class cPrTX_WI_UCT101
 
         ' Si no hay datos que imprimir, salir
         If Page_Information_Available = False Then
-            PageY = clearPage("", "", "None")
+            PageY = Header("", "", "None")
             PageX = TX_DeltaX1
-            printEmptyPage(PageX, PageY)
+            NoPermission(PageX, PageY)
 
             LO_DottedPen.Dispose()
             LO_DottedPenGray.Dispose()
@@ -694,9 +694,9 @@ Public Class cPrTX_WI_UCT101
 
             Dim LO_Address As New cPrAddress(PrArgs.RpXML.SelectSingleNode("//Company"))
             For LI_Counter As Integer = 0 To LO_Address.Lines.GetUpperBound(0)
-                ' Each address line is upper-cased and passed through getAddressLine with width
+                ' Each address line is upper-cased and passed through ReduceDataToFitSize with width
                 ' 280 before drawing.
-                LD_String = getAddressLine(LO_Address.Lines(LI_Counter).ToUpper, 280, DefaultFont)
+                LD_String = ReduceDataToFitSize(LO_Address.Lines(LI_Counter).ToUpper, 280, DefaultFont)
                 PageX = TX_DeltaX1 + 53
                 ' Address lines start one CharHeight below the company name at 390. Line index 2
                 ' is drawn at 390 + 3 × CharHeight.
@@ -806,9 +806,9 @@ Public Class cPrTX_WI_UCT101
             LD_String = PrArgs.RpXML.SelectSingleNode("//Preparer/Title").InnerText
             PageX = TX_DeltaX1 + 434
             PageY = TX_DeltaY1 + 621
-            ' The title is passed through getAddressLine with width 206 measured in the OCR font,
+            ' The title is passed through ReduceDataToFitSize with width 206 measured in the OCR font,
             ' between the TITLE and DATE dividers (422 to 647 on the form layer).
-            LO_Graph.DrawString(getAddressLine(LD_String, 206, LO_BasicFont), LO_BasicFont, BrushBlack, PageX, PageY)
+            LO_Graph.DrawString(ReduceDataToFitSize(LD_String, 206, LO_BasicFont), LO_BasicFont, BrushBlack, PageX, PageY)
 
         End If
 
@@ -845,9 +845,9 @@ Public Class cPrTX_WI_UCT101
 
         ' Si no hay datos que imprimir, salir
         If Page_Information_Available = False Then
-            PageY = clearPage("", "", "None")
+            PageY = Header("", "", "None")
             PageX = TX_DeltaX1
-            printEmptyPage(PageX, PageY)
+            NoPermission(PageX, PageY)
 
             LO_BasicFont.Dispose()
             Exit Sub
