@@ -50,14 +50,6 @@ Partial Class cPrTX_WV_WVUCA154
         End Set
     End Property
 
-    Private Sub PrintFooter(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function PrintNoOutputMessage(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Property PrLeftMargin() As Single
         Get
             Return LPos
@@ -105,10 +97,6 @@ Partial Class cPrTX_WV_WVUCA154
 
     Private Function ReturnOrdinal(ByVal ab_Val As String) As String
         Return GetQtrTxt(ab_Val)
-    End Function
-
-    Private Function Left(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
-        Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
     End Function
 
 End Class

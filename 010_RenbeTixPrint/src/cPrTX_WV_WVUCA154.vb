@@ -100,9 +100,9 @@ Public Class cPrTX_WV_WVUCA154
         l_Graphics = PrArgs.Graphics
         If Not ReportOutputPrinted Then
             'Print a message that there is no output for this print function
-            l_positionY = PrintNoOutputMessage("", "", "None")
+            l_positionY = Header("", "", "None")
             l_positionX = PrLeftMargin
-            PrintFooter(l_positionX, l_positionY)
+            NoPermission(l_positionX, l_positionY)
             l_LinePen.Dispose()
             Return
         End If
@@ -596,9 +596,9 @@ Public Class cPrTX_WV_WVUCA154
 
             'Company name
             l_Text = PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText
-            ' The name and each address line are upper-cased and passed through Left with the same
+            ' The name and each address line are upper-cased and passed through ReduceDataToFitSize with the same
             ' 380 and Fnt arguments, so they share one limit.
-            l_Text = Left(l_Text.ToUpper, 380, Fnt)
+            l_Text = ReduceDataToFitSize(l_Text.ToUpper, 380, Fnt)
             l_positionX = PrLeftMargin + 45
             l_positionY = PrTopMargin + 182
             l_Graphics.DrawString(l_Text, Fnt, Br, l_positionX, l_positionY)
@@ -607,7 +607,7 @@ Public Class cPrTX_WV_WVUCA154
             l_Address = New cPrAddress(PrArgs.RpXML.SelectSingleNode("//Company"))
             For l_RowCount = 0 To l_Address.Lines.GetUpperBound(0)
                 'Print the line
-                l_Text = Left(l_Address.Lines(l_RowCount).ToUpper, 380, Fnt)
+                l_Text = ReduceDataToFitSize(l_Address.Lines(l_RowCount).ToUpper, 380, Fnt)
                 l_positionX = PrLeftMargin + 45
                 ' Address row 0 sits one CharHeight below the company name. Each further row steps
                 ' down another CharHeight.
@@ -786,9 +786,9 @@ Public Class cPrTX_WV_WVUCA154
         l_Graphics = PrArgs.Graphics
         If Not ReportOutputPrinted Then
             'Print a message that there is no output for this print function
-            l_PositionY = PrintNoOutputMessage("", "", "None")
+            l_PositionY = Header("", "", "None")
             l_PositionX = PrLeftMargin
-            PrintFooter(l_PositionX, l_PositionY)
+            NoPermission(l_PositionX, l_PositionY)
             l_LinePen.Dispose()
             Return
         End If
@@ -1034,7 +1034,7 @@ Public Class cPrTX_WV_WVUCA154
 
             'Company name
             l_Text = PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText
-            l_Text = Left(l_Text.ToUpper, 380, Fnt)
+            l_Text = ReduceDataToFitSize(l_Text.ToUpper, 380, Fnt)
             l_PositionX = PrLeftMargin + 103
             l_PositionY = PrTopMargin + 184
             l_Graphics.DrawString(l_Text, Fnt, Br, l_PositionX, l_PositionY)
@@ -1043,7 +1043,7 @@ Public Class cPrTX_WV_WVUCA154
             l_Address = New cPrAddress(PrArgs.RpXML.SelectSingleNode("//Company"))
             For l_RowCount = 0 To l_Address.Lines.GetUpperBound(0)
                 'Print the line
-                l_Text = Left(l_Address.Lines(l_RowCount).ToUpper, 380, Fnt)
+                l_Text = ReduceDataToFitSize(l_Address.Lines(l_RowCount).ToUpper, 380, Fnt)
                 l_PositionX = PrLeftMargin + 103
                 l_PositionY = PrTopMargin + 184 + (CharHeight * (l_RowCount + 1))
                 l_Graphics.DrawString(l_Text, Fnt, Br, l_PositionX, l_PositionY)
