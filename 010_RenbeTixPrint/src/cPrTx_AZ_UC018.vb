@@ -114,9 +114,9 @@ Public Class cPrTx_AZ_UC018
     With gr_PrArgs.Graphics
       ' A form that is not full size ends here, and none of the three layers is drawn.
       If Not FullSizedForm Then
-        ll_PointY = FitText("", "", "None")
+        ll_PointY = Header("", "", "None")
         ll_PointX = XOfs_P3
-        FitText(ll_PointX, ll_PointY)
+        NoPermission(ll_PointX, ll_PointY)
         Exit Sub
       End If
 
@@ -1251,9 +1251,9 @@ Public Class cPrTx_AZ_UC018
 
     With gr_PrArgs.Graphics
       If Not FullSizedForm Then
-        ll_PointY = FitText("", "", "None")
+        ll_PointY = Header("", "", "None")
         ll_PointX = XOfs_P3
-        FitText(ll_PointX, ll_PointY)
+        NoPermission(ll_PointX, ll_PointY)
         Exit Sub
       End If
       ' Parameter 1 First
