@@ -78,16 +78,4 @@ Partial Class cPrTx_CA_DE7
         Prepare()
     End Sub
 
-    Private Function NoPayroll(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub PrintLine3(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
-    Private Function ReplaceConsecutive(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
-        Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
-    End Function
-
 End Class

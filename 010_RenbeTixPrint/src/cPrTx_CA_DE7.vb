@@ -55,8 +55,8 @@ Public Class cPrTx_CA_DE7
         Dim lrGraphics As Graphics = _PrArgs.Graphics
         ' With no data, only the no-payroll line is printed and nothing else on the form is drawn.
         If Not bHasData Then
-            lsTemp2 = NoPayroll("", "", "None")
-            PrintLine3(_PrintOriginX3, lsTemp2)
+            lsTemp2 = Header("", "", "None")
+            NoPermission(_PrintOriginX3, lsTemp2)
             lrPen.Dispose()
             lrBrush.Dispose()
             lrFont.Dispose()
@@ -262,7 +262,7 @@ Public Class cPrTx_CA_DE7
 
                 'Employer's Name and Mailing Address
                 lsTemp = _PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-                lsTemp = ReplaceConsecutive(lsTemp, 435, cFontPdt)
+                lsTemp = ReduceDataToFitSize(lsTemp, 435, cFontPdt)
                 lhX = _PrintOriginX3 + 94
                 lhY = _PrintOriginY3 + 250
                 .DrawString(lsTemp, cFontPdt, cBrushPdt, lhX, lhY)
@@ -272,12 +272,12 @@ Public Class cPrTx_CA_DE7
                 ' and the address uses Lines2 pushed one line lower. For example, the first
                 ' address line goes to 250 + 2 × cHeightPdt instead of 250 + cHeightPdt.
                 If lsTemp.Length > 0 Then
-                    lsTemp = ReplaceConsecutive(lsTemp, 435, cFontPdt)
+                    lsTemp = ReduceDataToFitSize(lsTemp, 435, cFontPdt)
                     lhX = _PrintOriginX3 + 94
                     lhY = _PrintOriginY3 + 250 + cHeightPdt
                     .DrawString(lsTemp, cFontPdt, cBrushPdt, lhX, lhY)
                     For liP = 0 To lrAddress.Lines2.GetUpperBound(0)
-                        lsTemp = ReplaceConsecutive(lrAddress.Lines2(liP).ToUpper, 435, cFontPdt)
+                        lsTemp = ReduceDataToFitSize(lrAddress.Lines2(liP).ToUpper, 435, cFontPdt)
                         lhX = _PrintOriginX3 + 94
                         lhY = _PrintOriginY3 + 250 + (cHeightPdt * (liP + 1) + cHeightPdt)
                         .DrawString(lsTemp, cFontPdt, cBrushPdt, lhX, lhY)
@@ -285,7 +285,7 @@ Public Class cPrTx_CA_DE7
                 Else
                     ' Without a DBA, address lines start one line below the company name.
                     For liP = 0 To lrAddress.Lines.GetUpperBound(0)
-                        lsTemp = ReplaceConsecutive(lrAddress.Lines(liP).ToUpper, 435, cFontPdt)
+                        lsTemp = ReduceDataToFitSize(lrAddress.Lines(liP).ToUpper, 435, cFontPdt)
                         lhX = _PrintOriginX3 + 94
                         lhY = _PrintOriginY3 + 250 + (cHeightPdt * (liP + 1))
                         .DrawString(lsTemp, cFontPdt, cBrushPdt, lhX, lhY)
@@ -474,7 +474,7 @@ Public Class cPrTx_CA_DE7
 
                 'Employer's Name and Mailing Address
                 lsTemp = _PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-                lsTemp = ReplaceConsecutive(lsTemp, 435, cFontPdt)
+                lsTemp = ReduceDataToFitSize(lsTemp, 435, cFontPdt)
                 lhX = _PrintOriginX3 + 94
                 lhY = _PrintOriginY3 + 240
                 .DrawString(lsTemp, cFontPdt, cBrushPdt, lhX, lhY)
@@ -482,7 +482,7 @@ Public Class cPrTx_CA_DE7
                 ' below the name.
                 lrAddress2 = New cPrAddress(_PrArgs.RpXML.SelectSingleNode("//Company"))
                 For liP = 0 To lrAddress2.Lines.GetUpperBound(0)
-                    lsTemp = ReplaceConsecutive(lrAddress2.Lines(liP).ToUpper, 435, cFontPdt)
+                    lsTemp = ReduceDataToFitSize(lrAddress2.Lines(liP).ToUpper, 435, cFontPdt)
                     lhX = _PrintOriginX3 + 94
                     lhY = _PrintOriginY3 + 240 + (cHeightPdt * (liP + 1))
                     .DrawString(lsTemp, cFontPdt, cBrushPdt, lhX, lhY)
