@@ -78,10 +78,6 @@ Partial Class cPrTx_DC_UC30
         End Set
     End Property
 
-    Private Function PrintArea(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Sub SetupInit()
         Prepare()
     End Sub

@@ -114,7 +114,7 @@ Public Class cPrTx_DC_UC30
             ' artwork or data is drawn. The offset shift above has already been applied at
             ' this point.
             If Not mq_HasData Then
-                lf_Ypos = PrintArea("", "", "None")
+                lf_Ypos = Header("", "", "None")
                 lf_Xpos = mf_PrintAreaXOffset
                 Call MyBase.PrintAreaBreak(lf_Xpos, lf_Ypos)
                 Exit Sub
@@ -926,7 +926,7 @@ Public Class cPrTx_DC_UC30
             ' With no data, the same early exit as Print_Primary applies, after the offset
             ' shift.
             If Not mq_HasData Then
-                lf_Ypos = PrintArea("", "", "None")
+                lf_Ypos = Header("", "", "None")
                 lf_Xpos = mf_PrintAreaXOffset
                 Call MyBase.PrintAreaBreak(lf_Xpos, lf_Ypos)
                 Exit Sub
