@@ -11,18 +11,6 @@ Partial Class cPrTx_MT_UI5
         End Set
     End Property
 
-    Private Function GetLine(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
-        Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
-    End Function
-
-    Private Function GetTextYPosFromLine(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub GetTextYPosFromLine(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Property pBrush() As Brush
         Get
             Return BodyBrush

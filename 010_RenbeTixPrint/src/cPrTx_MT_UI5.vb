@@ -141,9 +141,9 @@ Public Class cPrTx_MT_UI5
             ' When pPrintForm is False, the method returns before any form art or data is
             ' drawn.
             If pPrintForm = False Then
-                llPosY = GetTextYPosFromLine("", "", "None")
+                llPosY = Header("", "", "None")
                 llPosX = pLeft
-                GetTextYPosFromLine(llPosX, llPosY)
+                NoPermission(llPosX, llPosY)
                 loBrush.Dispose()
                 loBrushardShading.Dispose()
                 loPenLine.Dispose()
@@ -857,7 +857,7 @@ Public Class cPrTx_MT_UI5
                 .DrawString(lcText, pFont, pBrush, llPosX, llPosY)
 
                 lcText = pPrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-                lcText = GetLine(lcText, 350, pFont)
+                lcText = ReduceDataToFitSize(lcText, 350, pFont)
                 llPosX = pLeft + 40
                 llPosY = pTop + 137
                 .DrawString(lcText, pFont, pBrush, llPosX, llPosY)
@@ -865,7 +865,7 @@ Public Class cPrTx_MT_UI5
                 Dim loEmployerAddress As cPrAddress = New cPrAddress(pPrArgs.RpXML.SelectSingleNode("//Company"))
 
                 For liIndex = 0 To loEmployerAddress.Lines.GetUpperBound(0)
-                    lcText = GetLine(loEmployerAddress.Lines(liIndex).ToUpper, 350, pFont)
+                    lcText = ReduceDataToFitSize(loEmployerAddress.Lines(liIndex).ToUpper, 350, pFont)
                     llPosX = pLeft + 40
                     ' Index 0 is placed one line height below the company name at 137, so the
                     ' address starts on the line after the name.
@@ -940,11 +940,11 @@ Public Class cPrTx_MT_UI5
 
                     ' The width limits of 150 and 85 fit inside the Last Name column (from x
                     ' 240) and the First Name column (from x 400, ending at the rule at 483).
-                    lcText = GetLine(loNode.SelectSingleNode("LastName").InnerText, 150, pFont)
+                    lcText = ReduceDataToFitSize(loNode.SelectSingleNode("LastName").InnerText, 150, pFont)
                     llPosX = pLeft + 240
                     .DrawString(lcText, pFont, pBrush, llPosX, llPosY)
 
-                    lcText = GetLine(loNode.SelectSingleNode("FirstName").InnerText, 85, pFont)
+                    lcText = ReduceDataToFitSize(loNode.SelectSingleNode("FirstName").InnerText, 85, pFont)
                     llPosX = pLeft + 400
                     .DrawString(lcText, pFont, pBrush, llPosX, llPosY)
 
@@ -1152,9 +1152,9 @@ Public Class cPrTx_MT_UI5
         With pPrArgs.Graphics
 
             If pPrintForm = False Then
-                llPosY = GetTextYPosFromLine("", "", "None")
+                llPosY = Header("", "", "None")
                 llPosX = pLeft
-                GetTextYPosFromLine(llPosX, llPosY)
+                NoPermission(llPosX, llPosY)
                 loPenLine.Dispose()
                 Exit Sub
             End If
@@ -1339,7 +1339,7 @@ Public Class cPrTx_MT_UI5
                 ' The name and the address lines under it are placed from pLeft/pTop. Both
                 ' origins were shifted by 25 above.
                 lcText = pPrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-                lcText = GetLine(lcText, 350, pFont)
+                lcText = ReduceDataToFitSize(lcText, 350, pFont)
                 llPosX = pLeft + 44
                 llPosY = pTop + 196
                 .DrawString(lcText, pFont, pBrush, llPosX, llPosY)
@@ -1347,7 +1347,7 @@ Public Class cPrTx_MT_UI5
                 Dim loEmployerAddress As cPrAddress = New cPrAddress(pPrArgs.RpXML.SelectSingleNode("//Company"))
 
                 For liIndex = 0 To loEmployerAddress.Lines.GetUpperBound(0)
-                    lcText = GetLine(loEmployerAddress.Lines(liIndex).ToUpper, 350, pFont)
+                    lcText = ReduceDataToFitSize(loEmployerAddress.Lines(liIndex).ToUpper, 350, pFont)
                     llPosX = pLeft + 44
                     ' Index 0 goes one line height below the name at 196, so the address
                     ' starts on the line after it.
