@@ -78,12 +78,4 @@ Partial Class cPrTx_NC_NCUI101
         End Set
     End Property
 
-    Private Function PrintContinuePageMsg(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub PrintContinuePageMsg(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
 End Class

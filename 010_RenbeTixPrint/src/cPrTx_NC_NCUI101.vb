@@ -101,9 +101,9 @@ Public Class cPrTx_NC_NCUI101
     ' This runs after the shift, so the continuation message uses the adjusted left offset. No
     ' part of the form is drawn in this case.
     If Not Me.m_PrintPageOne Then
-      yPos = Me.PrintContinuePageMsg("", "", "None")
+      yPos = Me.Header("", "", "None")
       xPos = Me.m_OffsetLeft
-      Me.PrintContinuePageMsg(xPos, yPos)
+      Me.NoPermission(xPos, yPos)
       PenBlack.Dispose()
       Brush.Dispose()
       BrushBack.Dispose()
@@ -713,9 +713,9 @@ Public Class cPrTx_NC_NCUI101
 
     ' When m_PrintPageOne is False, only the continuation message is drawn, as on page 1.
     If Not Me.m_PrintPageOne Then
-      yPos = Me.PrintContinuePageMsg("", "", "None")
+      yPos = Me.Header("", "", "None")
       xPos = Me.m_OffsetLeft
-      Me.PrintContinuePageMsg(xPos, yPos)
+      Me.NoPermission(xPos, yPos)
       PenBlack.Dispose()
       Brush.Dispose()
       BrushBack.Dispose()
