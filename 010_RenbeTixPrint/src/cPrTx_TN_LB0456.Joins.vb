@@ -20,14 +20,6 @@ Partial Class cPrTx_TN_LB0456
         End Set
     End Property
 
-    Private Function PrCtr(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Private Sub PrCtrVar(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
-
     Private Sub PrInitialize()
         Prepare()
     End Sub

@@ -166,10 +166,10 @@ Public Class cPrTx_TN_LB0456
 		'-------------------------------------
 		If Not MyBase.PrintPrep Then
 			' When PrintPrep is False nothing is drawn. Only the position is passed to
-			' PrCtrVar, and the method returns.
-			iY = PrCtr("", "", "None")
+			' NoPermission, and the method returns.
+			iY = Header("", "", "None")
 			iX = X_Header_Left
-			PrCtrVar(iX, iY)
+			NoPermission(iX, iY)
 			Exit Sub
 		End If
 
@@ -949,9 +949,9 @@ Public Class cPrTx_TN_LB0456
 		If Not MyBase.PrintPrep Then
 			' When PrintPrep is False nothing is drawn. Only the position is reported and the
 			' method returns.
-			iY = PrCtr("", "", "None")
+			iY = Header("", "", "None")
 			iX = X_Header_Left
-			PrCtrVar(iX, iY)
+			NoPermission(iX, iY)
 			Exit Sub
 		End If
 
@@ -1479,9 +1479,9 @@ Public Class cPrTx_TN_LB0456
 		'Check for print enable flag
 		'-------------------------------------
 		If Not MyBase.PrintPrep Then
-			iY = PrCtr("", "", "None")
+			iY = Header("", "", "None")
 			iX = X_Header_Left
-			PrCtrVar(iX, iY)
+			NoPermission(iX, iY)
 			Exit Sub
 		End If
 
