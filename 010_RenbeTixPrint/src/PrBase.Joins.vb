@@ -59,15 +59,6 @@ Partial Public Class cPrBase
         End Set
     End Property
 
-    Protected Property bl() As PrArgsType
-        Get
-            Return Pr
-        End Get
-        Set(ByVal value As PrArgsType)
-            Pr = value
-        End Set
-    End Property
-
 #End Region
 
 #Region "Set-up (Prepare)"
@@ -77,10 +68,6 @@ Partial Public Class cPrBase
     End Sub
 
     Protected Sub InitializePrint()
-        Prepare()
-    End Sub
-
-    Protected Sub cs()
         Prepare()
     End Sub
 
@@ -95,42 +82,6 @@ Partial Public Class cPrBase
 #End Region
 
 #Region "Margins and positions"
-
-    Protected Property bn() As Single
-        Get
-            Return LMargin
-        End Get
-        Set(ByVal value As Single)
-            LMargin = value
-        End Set
-    End Property
-
-    Protected Property bo() As Single
-        Get
-            Return TMargin
-        End Get
-        Set(ByVal value As Single)
-            TMargin = value
-        End Set
-    End Property
-
-    Protected Property bp() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Protected Property bq() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
 
     Protected Property PageMarginX() As Single
         Get
@@ -204,15 +155,6 @@ Partial Public Class cPrBase
         End Set
     End Property
 
-    Protected Property cf() As Single
-        Get
-            Return BodyHeight
-        End Get
-        Set(ByVal value As Single)
-            BodyHeight = CInt(value)
-        End Set
-    End Property
-
     Protected Property ListFont_StepY() As Single
         Get
             Return BodyHeight
@@ -234,15 +176,6 @@ Partial Public Class cPrBase
 #End Region
 
 #Region "Permission"
-
-    Protected Property bm() As Boolean
-        Get
-            Return Permission
-        End Get
-        Set(ByVal value As Boolean)
-            Permission = value
-        End Set
-    End Property
 
     Protected Property IsPageTop() As Boolean
         Get
@@ -275,15 +208,6 @@ Partial Public Class cPrBase
 
 #Region "Brushes, pens and fonts"
 
-    Protected Property cg() As Brush
-        Get
-            Return BodyBrush
-        End Get
-        Set(ByVal value As Brush)
-            BodyBrush = value
-        End Set
-    End Property
-
     Protected Property PrintBrush() As Brush
         Get
             Return BodyBrush
@@ -293,30 +217,12 @@ Partial Public Class cPrBase
         End Set
     End Property
 
-    Protected Property ch() As Pen
-        Get
-            Return BorderPen
-        End Get
-        Set(ByVal value As Pen)
-            BorderPen = value
-        End Set
-    End Property
-
     Protected Property PrintPen() As Pen
         Get
             Return BorderPen
         End Get
         Set(ByVal value As Pen)
             BorderPen = value
-        End Set
-    End Property
-
-    Protected Property ce() As Font
-        Get
-            Return BodyFont
-        End Get
-        Set(ByVal value As Font)
-            BodyFont = value
         End Set
     End Property
 
@@ -379,14 +285,6 @@ Partial Public Class cPrBase
 #End Region
 
 #Region "Title block and No Permission"
-
-    Protected Function ct(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
-    Protected Sub ct(ByVal ab_X As Single, ByVal ab_Y As Single)
-        NoPermission(ab_X, ab_Y)
-    End Sub
 
     Protected Function GetTitle(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header(ab_CompanyName, ab_Title, ab_Period)
@@ -478,10 +376,6 @@ Partial Public Class cPrBase
 #End Region
 
 #Region "Fit text (ct)"
-
-    Protected Function ct(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
-        Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
-    End Function
 
 #End Region
 
