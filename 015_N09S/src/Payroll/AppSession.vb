@@ -57,12 +57,6 @@ Friend Module AppSession
         End Get
     End Property
 
-    Public ReadOnly Property uq() As cUser
-        Get
-            Return mo_OperatorLogin
-        End Get
-    End Property
-
     Public ReadOnly Property CurrentUser() As cUser
         Get
             Return mo_OperatorLogin

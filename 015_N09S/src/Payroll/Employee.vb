@@ -109,7 +109,7 @@ Friend Class Employee
 		' A new employee starts on the check account returned by FindCkAct. Copying from a
 		' template replaces it.
 		m_IdCkAct = cGen.FindCkAct(AppSession.up.Connection)
-		m_IdUser = AppSession.uq.Id
+		m_IdUser = AppSession.CurrentUser.Id
 		m_Status = cEnum.Status.Active
 		m_ListPosition = 0
 		m_Name.Last = ""
@@ -197,7 +197,7 @@ Friend Class Employee
 		m_Id = 0
 		m_EmGUID = System.Guid.NewGuid.ToString()
 		m_IdCkAct = cGen.FindCkAct(AppSession.up.Connection)
-		m_IdUser = AppSession.uq.Id
+		m_IdUser = AppSession.CurrentUser.Id
 		m_Status = cEnum.Status.Active
 		m_ListPosition = 0
 		m_Name.Last = ""
@@ -592,7 +592,7 @@ aa_Exit:
 		lr_Dr("IdCkAct") = m_IdCkAct
 		' The session's current user is written, not m_IdUser, so the row records whoever saved it
 		' last.
-		lr_Dr("IdUser") = AppSession.uq.Id
+		lr_Dr("IdUser") = AppSession.CurrentUser.Id
 		lr_Dr("Status") = m_Status
 		lr_Dr("ListPosition") = m_ListPosition
 		lr_Dr("Prefix") = m_Name.Prefix
