@@ -89,7 +89,7 @@ Public Class clsConNemesis_Company
     Friend Shared Sub TransferCompanyData()
 
         ' AR & AP
-        Dim ar_Invoice As New RenbeTix.Invoice.cInvoice(Payroll.AppSession.UM)
+        Dim ar_Invoice As New RenbeTix.Invoice.cInvoice(Payroll.AppSession.AppMain)
 
         ' create all tables in derived database
         ar_Invoice.AddCoTables()

@@ -63,12 +63,6 @@ Friend Module AppSession
         End Get
     End Property
 
-    Public ReadOnly Property UM() As CoreType
-        Get
-            Return mo_Operator
-        End Get
-    End Property
-
     Public ReadOnly Property AppMain() As CoreType
         Get
             Return mo_Operator
