@@ -75,12 +75,6 @@ Friend Module AppSession
         End Get
     End Property
 
-    Public ReadOnly Property us() As Form
-        Get
-            Return mo_MainForm
-        End Get
-    End Property
-
     Public ReadOnly Property sty() As Form
         Get
             Return mo_MainForm

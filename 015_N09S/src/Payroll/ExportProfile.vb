@@ -292,39 +292,39 @@ Friend Class ExportProfile
         ' Prophet21_Acclaim, open no topic.
         Select Case _identifier
             Case ExIdentifier.Business
-                cGen.ShowHelpTopic(AppSession.us, "ExBusiness")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExBusiness")
             Case ExIdentifier.Charter
-                cGen.ShowHelpTopic(AppSession.us, "ExCharter")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExCharter")
             Case ExIdentifier.ComputFloor
-                cGen.ShowHelpTopic(AppSession.us, "ExCompUFloor")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExCompUFloor")
             Case ExIdentifier.CustomExport
-                cGen.ShowHelpTopic(AppSession.us, "ExCustom")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExCustom")
             Case ExIdentifier.ExportCaltaNorSolutions
-                cGen.ShowHelpTopic(AppSession.us, "ExCaltaNorSolutions")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExCaltaNorSolutions")
             Case ExIdentifier.ExportExpand
-                cGen.ShowHelpTopic(AppSession.us, "ExExpand")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExExpand")
             Case ExIdentifier.Money
-                cGen.ShowHelpTopic(AppSession.us, "ExMoney")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExMoney")
             Case ExIdentifier.MoneyManager
-                cGen.ShowHelpTopic(AppSession.us, "ExMoneyManager")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExMoneyManager")
             Case ExIdentifier.Peachtree
-                cGen.ShowHelpTopic(AppSession.us, "ExPeachtree")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExPeachtree")
             Case ExIdentifier.QuickBooks
-                cGen.ShowHelpTopic(AppSession.us, "ExQuickBooks")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExQuickBooks")
             Case ExIdentifier.Quicken
-                cGen.ShowHelpTopic(AppSession.us, "ExQuicken")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExQuicken")
             Case ExIdentifier.SoftwareTechnology
-                cGen.ShowHelpTopic(AppSession.us, "ExSoftwareTechnology")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExSoftwareTechnology")
             Case ExIdentifier.GenericGLS_Detail
-                cGen.ShowHelpTopic(AppSession.us, "ExGenericGLS_Detail")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExGenericGLS_Detail")
             Case ExIdentifier.GenericGLS_Summary
-                cGen.ShowHelpTopic(AppSession.us, "ExGenericGLS_Summary")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExGenericGLS_Summary")
             Case ExIdentifier.YesICan
-                cGen.ShowHelpTopic(AppSession.us, "ExYesICan")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExYesICan")
             Case ExIdentifier.Employee
-                cGen.ShowHelpTopic(AppSession.us, "ExEmployee")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExEmployee")
             Case ExIdentifier.Recipient
-                cGen.ShowHelpTopic(AppSession.us, "ExRecipient")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExRecipient")
         End Select
     End Sub
     ' --------------------------------------------------------------------------
@@ -336,39 +336,39 @@ Friend Class ExportProfile
         Select Case _identifier
             Case ExIdentifier.None
             Case ExIdentifier.Business
-                cGen.ShowHelpTopic(AppSession.us, "ExBusiness_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExBusiness_Setup")
             Case ExIdentifier.Charter
-                cGen.ShowHelpTopic(AppSession.us, "ExCharter_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExCharter_Setup")
             Case ExIdentifier.ComputFloor
-                cGen.ShowHelpTopic(AppSession.us, "ExCompUFloor_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExCompUFloor_Setup")
             Case ExIdentifier.CustomExport
-                cGen.ShowHelpTopic(AppSession.us, "ExCustom_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExCustom_Setup")
             Case ExIdentifier.ExportCaltaNorSolutions
-                cGen.ShowHelpTopic(AppSession.us, "ExCaltaNorSolutions_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExCaltaNorSolutions_Setup")
             Case ExIdentifier.ExportExpand
-                cGen.ShowHelpTopic(AppSession.us, "ExExpand_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExExpand_Setup")
             Case ExIdentifier.GeneralLedger
-                cGen.ShowHelpTopic(AppSession.us, "RpPD_Ledger_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "RpPD_Ledger_Setup")
             Case ExIdentifier.GLDepartment
-                cGen.ShowHelpTopic(AppSession.us, "RpPD_GLDept_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "RpPD_GLDept_Setup")
             Case ExIdentifier.Money
-                cGen.ShowHelpTopic(AppSession.us, "ExMoney_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExMoney_Setup")
             Case ExIdentifier.MoneyManager
-                cGen.ShowHelpTopic(AppSession.us, "ExMoneyManager_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExMoneyManager_Setup")
             Case ExIdentifier.Peachtree
-                cGen.ShowHelpTopic(AppSession.us, "ExPeachtree_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExPeachtree_Setup")
             Case ExIdentifier.QuickBooks
-                cGen.ShowHelpTopic(AppSession.us, "ExQuickBooks_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExQuickBooks_Setup")
             Case ExIdentifier.Quicken
-                cGen.ShowHelpTopic(AppSession.us, "ExQuicken_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExQuicken_Setup")
             Case ExIdentifier.SoftwareTechnology
-                cGen.ShowHelpTopic(AppSession.us, "ExSoftwareTechnology_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExSoftwareTechnology_Setup")
             Case ExIdentifier.GenericGLS_Detail
-                cGen.ShowHelpTopic(AppSession.us, "ExGenericGLS_Detail_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExGenericGLS_Detail_Setup")
             Case ExIdentifier.GenericGLS_Summary
-                cGen.ShowHelpTopic(AppSession.us, "ExGenericGLS_Summary_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExGenericGLS_Summary_Setup")
             Case ExIdentifier.YesICan
-                cGen.ShowHelpTopic(AppSession.us, "ExYesICan_Setup")
+                cGen.ShowHelpTopic(AppSession.MainForm, "ExYesICan_Setup")
         End Select
     End Sub
     ' --------------------------------------------------------------------------
