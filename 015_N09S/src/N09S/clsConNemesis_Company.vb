@@ -9,30 +9,30 @@ Public Class clsConNemesis_Company
         ' A company with no stored version gets "3.08.0000", which sorts below every guard, so all
         ' updates run. The guards compare strings character by character, so version parts must
         ' keep the same zero-padded width.
-        Dim lsCoVersion As String = Payroll.AppSession.UP.GetSetting("Identification", "Version", "3.08.0000")
+        Dim lsCoVersion As String = Payroll.AppSession.AppCompany.GetSetting("Identification", "Version", "3.08.0000")
 
         ' Version below 3.08.1.02
         ' Last version built before this one was made was 3.08.1.02
         If lsCoVersion < "3.08.1.02" Then
-            RenbeTix.Database.cDbCompany.Update_08_1_02(Payroll.AppSession.UP.Connection)
+            RenbeTix.Database.cDbCompany.Update_08_1_02(Payroll.AppSession.AppCompany.Connection)
         End If
 
         ' Version below 3.08.1.04
         ' Last version built before this one was made was 3.08.1.04
         If lsCoVersion < "3.08.1.04" Then
-            RenbeTix.Database.cDbCompany.Update_08_1_04(Payroll.AppSession.UP.Connection)
+            RenbeTix.Database.cDbCompany.Update_08_1_04(Payroll.AppSession.AppCompany.Connection)
         End If
 
         ' Version below 3.08.1.05
         ' Last version built before this one was made was 3.08.1.05
         If lsCoVersion < "3.08.1.05" Then
-            RenbeTix.Database.cDbCompany.Update_08_1_05(Payroll.AppSession.UP.Connection)
+            RenbeTix.Database.cDbCompany.Update_08_1_05(Payroll.AppSession.AppCompany.Connection)
         End If
 
         ' Version below 3.08.1.12
         ' Last version built before this one was made was 3.08.1.12
         If lsCoVersion < "3.08.1.12" Then
-            RenbeTix.Database.cDbCompany.Update_08_1_12(Payroll.AppSession.UP.Connection)
+            RenbeTix.Database.cDbCompany.Update_08_1_12(Payroll.AppSession.AppCompany.Connection)
         End If
 
         ' Version below 3.08.2.04
@@ -40,44 +40,44 @@ Public Class clsConNemesis_Company
         If lsCoVersion < "3.08.2.04" Then
             ' Unlike the other updates, this one goes through the UN connection and is told which
             ' company it is for by Id and remote GUID.
-            Dim lsUserPath As String = Reports.CompanyData.ReadRemoteGuid(Payroll.AppSession.UP.Database)
-            RenbeTix.Database.cDbCommon.Update_08_2_04_Co(Payroll.AppSession.UN.Connection, Payroll.AppSession.UP.Id, lsUserPath)
+            Dim lsUserPath As String = Reports.CompanyData.ReadRemoteGuid(Payroll.AppSession.AppCompany.Database)
+            RenbeTix.Database.cDbCommon.Update_08_2_04_Co(Payroll.AppSession.UN.Connection, Payroll.AppSession.AppCompany.Id, lsUserPath)
         End If
 
         ' Version below 3.08.2.05
         ' Last version built before this one was made was 3.08.2.05
         If lsCoVersion < "3.08.2.05" Then
-            RenbeTix.Database.cDbCompany.Update_08_2_05(Payroll.AppSession.UP.Connection)
+            RenbeTix.Database.cDbCompany.Update_08_2_05(Payroll.AppSession.AppCompany.Connection)
         End If
 
         ' Version below 3.08.2.07
         ' Last version built before this one was made was 3.08.2.07
         If lsCoVersion < "3.08.2.07" Then
-            RenbeTix.Database.cDbCompany.Update_08_2_07(Payroll.AppSession.UP.Connection)
+            RenbeTix.Database.cDbCompany.Update_08_2_07(Payroll.AppSession.AppCompany.Connection)
         End If
 
         ' Version below 3.08.2.11
         ' Last version built before this one was made was 3.08.2.11
         If lsCoVersion < "3.08.2.11" Then
-            RenbeTix.Database.cDbCompany.Update_08_2_11(Payroll.AppSession.UP.Connection)
+            RenbeTix.Database.cDbCompany.Update_08_2_11(Payroll.AppSession.AppCompany.Connection)
         End If
 
         ' Version below 3.08.3.15
         ' Last version built before this one was made was 3.08.3.15
         If lsCoVersion < "3.08.3.15" Then
-            RenbeTix.Database.cDbCompany.Update_08_3_15(Payroll.AppSession.UP.Connection)
+            RenbeTix.Database.cDbCompany.Update_08_3_15(Payroll.AppSession.AppCompany.Connection)
         End If
 
         ' Version below 3.08.3.21
         ' Last version built before this one was made was 3.08.3.21
         If lsCoVersion < "3.08.3.21" Then
-            RenbeTix.Database.cDbCompany.Update_08_3_21(Payroll.AppSession.UP.Connection)
+            RenbeTix.Database.cDbCompany.Update_08_3_21(Payroll.AppSession.AppCompany.Connection)
         End If
 
         ' Version below 3.08.4.04
         ' Last version built before this one was made was 3.08.4.04
         If lsCoVersion < "3.08.4.04" Then
-            RenbeTix.Database.cDbCompany.Update_08_4_04(Payroll.AppSession.UP.Connection)
+            RenbeTix.Database.cDbCompany.Update_08_4_04(Payroll.AppSession.AppCompany.Connection)
         End If
 
     End Sub
@@ -97,9 +97,9 @@ Public Class clsConNemesis_Company
         ' copy all data from original database to derived
         ar_Invoice.TransferCoData()
 
-        RenbeTix.Database.cDbCompany.Update_09_Pre2(Payroll.AppSession.UP.Connection)
-        RenbeTix.Database.cDbCompany.Update_09_Pre3(Payroll.AppSession.UP.Connection)
-        RenbeTix.Database.cDbCompany.Update_09_Pre4(Payroll.AppSession.UP.Connection)
+        RenbeTix.Database.cDbCompany.Update_09_Pre2(Payroll.AppSession.AppCompany.Connection)
+        RenbeTix.Database.cDbCompany.Update_09_Pre3(Payroll.AppSession.AppCompany.Connection)
+        RenbeTix.Database.cDbCompany.Update_09_Pre4(Payroll.AppSession.AppCompany.Connection)
 
     End Sub
 
@@ -118,7 +118,7 @@ Public Class clsConNemesis_Company
 
         ' Only memo rows keyed 'Notes' are removed, and other aCoMemo rows stay.
         Dim lo_Cmd As New OleDb.OleDbCommand
-        lo_Cmd.Connection = Payroll.AppSession.UP.Connection
+        lo_Cmd.Connection = Payroll.AppSession.AppCompany.Connection
         lo_Cmd.CommandText = "DELETE FROM aCoMemo WHERE [Key] = 'Notes'"
         lo_Cmd.ExecuteNonQuery()
 
@@ -139,7 +139,7 @@ Public Class clsConNemesis_Company
 
         ' DELETE Config related tables Company Settings
         lo_Cmd = New OleDb.OleDbCommand
-        lo_Cmd.Connection = Payroll.AppSession.UP.Connection
+        lo_Cmd.Connection = Payroll.AppSession.AppCompany.Connection
         Try
             lo_Cmd.CommandText = "DELETE FROM aCoSettingYear"
             lo_Cmd.ExecuteNonQuery()
@@ -319,7 +319,7 @@ Public Class clsConNemesis_Company
 
         ' After this is saved, ApplyVersionUpdates skips every update at or below the stored
         ' version, so this must come after the updates have run.
-        Payroll.AppSession.UP.SaveSetting("Identification", "Version", Payroll.AppSession.UN.Version)
+        Payroll.AppSession.AppCompany.SaveSetting("Identification", "Version", Payroll.AppSession.UN.Version)
 
     End Sub
 

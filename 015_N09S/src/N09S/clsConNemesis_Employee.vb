@@ -9,7 +9,7 @@ Public Class clsConNemesis_Employee
     Friend Shared Sub RollOverAccruals(ByVal aoEm As Reports.Employee)
 
         Dim lo_Cmd As New OleDb.OleDbCommand
-        lo_Cmd.Connection = Payroll.AppSession.UP.Connection
+        lo_Cmd.Connection = Payroll.AppSession.AppCompany.Connection
 
         Dim ldc_BeginningBalance As Decimal
         Dim ldc_TotalEarned As Decimal
@@ -80,7 +80,7 @@ Public Class clsConNemesis_Employee
                 ' A new command is created for each deduction because the parameters are added
                 ' without clearing. Reusing one command would pile up parameters.
                 lo_Cmd = New OleDb.OleDbCommand
-                lo_Cmd.Connection = Payroll.AppSession.UP.Connection
+                lo_Cmd.Connection = Payroll.AppSession.AppCompany.Connection
 
                 lo_Cmd.CommandText = "SELECT SUM(Amount) AS TotalDeducted FROM aPy" & _
                                     " INNER JOIN aPyDed ON aPy.Id = aPyDed.IdPy" & _
@@ -124,7 +124,7 @@ Public Class clsConNemesis_Employee
             If loCD.UseCutoff AndAlso loCD.CarryForward Then
 
                 lo_Cmd = New OleDb.OleDbCommand
-                lo_Cmd.Connection = Payroll.AppSession.UP.Connection
+                lo_Cmd.Connection = Payroll.AppSession.AppCompany.Connection
 
                 ' The sum covers open Form 1099 payments for this tax and recipient. No matching
                 ' rows gives DBNull, which is read as 0.

@@ -12,7 +12,7 @@ Public Class clsConUpdate
         'Updates Company Deduction Table as if it was built during installation.
         Try
             Dim c As New OleDb.OleDbCommand
-            c.Connection = Payroll.AppSession.up.Connection
+            c.Connection = Payroll.AppSession.AppCompany.Connection
             ' There is no WHERE clause, so every stored deduction row is visited and rows sharing
             ' an anchor all receive the same values.
             c.CommandText = "SELECT Id FROM aCoDed"
@@ -475,7 +475,7 @@ Public Class clsConUpdate
     ''' </summary>
     Public Shared Sub RpSetting()
         Dim c As New OleDb.OleDbCommand
-        c.Connection = Payroll.AppSession.up.Connection
+        c.Connection = Payroll.AppSession.AppCompany.Connection
         Try
             ' The number is joined into the text, giving "Delete FROM aRpSetting WHERE Quarter <>
             ' 6".

@@ -54,7 +54,7 @@ Public Class clsExAccount
 
         'Buscar la cuenta
         Dim l_oleCmd As New OleDbCommand
-        l_oleCmd.Connection = Payroll.AppSession.up.Connection
+        l_oleCmd.Connection = Payroll.AppSession.AppCompany.Connection
         Dim l_dtrRder As OleDbDataReader
         l_oleCmd.CommandText = "SELECT * FROM aExAccount WHERE " & _
                                 "Identifier = " & CInt(l_ExIdentifier) & _
@@ -112,7 +112,7 @@ Public Class clsExAccount
 
         'Buscar la cuenta
         Dim l_oleCmd As New OleDbCommand
-        l_oleCmd.Connection = Payroll.AppSession.up.Connection
+        l_oleCmd.Connection = Payroll.AppSession.AppCompany.Connection
         Dim l_dtrRder As OleDbDataReader
         l_oleCmd.CommandText = "SELECT * FROM aExAccount WHERE " & _
                                 "Identifier = " & CInt(l_ExIdentifier) & _
@@ -169,7 +169,7 @@ Public Class clsExAccount
         'Para guardar la cuenta en la BD, la cuenta 
         'ya asignada la cuenta contable
         Dim l_oleCmd As New OleDbCommand
-        l_oleCmd.Connection = Payroll.AppSession.up.Connection
+        l_oleCmd.Connection = Payroll.AppSession.AppCompany.Connection
         ' With Id 0 this should return no rows but still gives the table schema that NewRow and
         ' the command builder need.
         l_oleCmd.CommandText = "SELECT TOP 1 * FROM aExAccount WHERE Id =" & m_Id
@@ -224,7 +224,7 @@ Public Class clsExAccount
     ''' </summary>
     Public Function Delete() As Boolean
         Dim l_oleCmd As New OleDbCommand
-        l_oleCmd.Connection = Payroll.AppSession.up.Connection
+        l_oleCmd.Connection = Payroll.AppSession.AppCompany.Connection
 
         l_oleCmd.CommandText = "DELETE FROM aExAccount WHERE Id=" & m_Id.ToString
         Return l_oleCmd.ExecuteNonQuery() > 0
@@ -241,7 +241,7 @@ Public Class clsExAccount
         'Busca en la BD la cuenta contable de la cuenta
         'pasada como parametro
         Dim l_oleCmd As New OleDbCommand
-        l_oleCmd.Connection = Payroll.AppSession.up.Connection
+        l_oleCmd.Connection = Payroll.AppSession.AppCompany.Connection
         l_oleCmd.CommandText = "SELECT Account FROM aExAccount WHERE " & _
                                 "Identifier = " & CInt(p_ExIdentifier) & _
                                 " AND Category = " & CInt(p_ExCategory) & _
@@ -269,7 +269,7 @@ Public Class clsExAccount
         'Devuelve la cuenta contable asociada al anchor del item
         'segun el identifier, category y family
         Dim l_oleCmd As New OleDbCommand
-        l_oleCmd.Connection = Payroll.AppSession.up.Connection
+        l_oleCmd.Connection = Payroll.AppSession.AppCompany.Connection
 
         'Llamar a un case de la funcion segun sea el identifier+Family
         Select Case p_ExIdentifier

@@ -33,12 +33,6 @@ Friend Module AppSession
         End Get
     End Property
 
-    Public ReadOnly Property up() As CompanyData
-        Get
-            Return mo_Company
-        End Get
-    End Property
-
     Public ReadOnly Property pnCompany() As CompanyData
         Get
             Return mo_Company

@@ -108,7 +108,7 @@ Friend Class Employee
 		m_EmGUID = System.Guid.NewGuid.ToString()
 		' A new employee starts on the check account returned by FindCkAct. Copying from a
 		' template replaces it.
-		m_IdCkAct = cGen.FindCkAct(AppSession.up.Connection)
+		m_IdCkAct = cGen.FindCkAct(AppSession.AppCompany.Connection)
 		m_IdUser = AppSession.CurrentUser.Id
 		m_Status = cEnum.Status.Active
 		m_ListPosition = 0
@@ -196,7 +196,7 @@ Friend Class Employee
 		'Fields
 		m_Id = 0
 		m_EmGUID = System.Guid.NewGuid.ToString()
-		m_IdCkAct = cGen.FindCkAct(AppSession.up.Connection)
+		m_IdCkAct = cGen.FindCkAct(AppSession.AppCompany.Connection)
 		m_IdUser = AppSession.CurrentUser.Id
 		m_Status = cEnum.Status.Active
 		m_ListPosition = 0
@@ -258,7 +258,7 @@ Friend Class Employee
 		m_RetireDateEnrollment = #1/1/1753#
 
 		lc_CmdTxt = New OleDbCommand
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 
 		' Only the location, check account, switches, frequency, groups, department and job Ids
 		' are copied from the template. Name, SSAN, street lines, phones and dates stay blank.
@@ -413,7 +413,7 @@ Friend Class Employee
 		'Read Em Mas---------------------------------------------------------------------------------------------
 		lda_Ad = New OleDbDataAdapter
 		lc_CmdTxt = New OleDbCommand()
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.CommandText = "SELECT * FROM aEm WHERE Id = " & CStr(ai_Id)
 		lc_Rd = lc_CmdTxt.ExecuteReader
 
@@ -536,7 +536,7 @@ Friend Class Employee
 		lda_Ad.Fill(ldt_Dt)
 		For Each lr_Dr In ldt_Dt.Rows
 			ll_Id = lr_Dr("Id")
-			m_DirectDeposit = New DirectDepositRecord(AppSession.up.Connection, ll_Id)
+			m_DirectDeposit = New DirectDepositRecord(AppSession.AppCompany.Connection, ll_Id)
 			m_DDAL.Add(m_DirectDeposit)
 		Next
 
@@ -567,7 +567,7 @@ aa_Exit:
 		Dim li_Loop As Integer
 
 		lc_CmdTxt = New OleDbCommand
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.CommandText = "SELECT TOP 1 * FROM aEm WHERE Id =" & CStr(m_Id)
 		lda_Ad.SelectCommand = lc_CmdTxt
 		lcb_CmdBldr = New OleDbCommandBuilder(lda_Ad)
@@ -673,7 +673,7 @@ aa_Exit:
 		'-----------------------------------------------------------------------------
 		' Update child tables
 		'-----------------------------------------------------------------------------
-		SaveIncomeItems(AppSession.up.Connection)
+		SaveIncomeItems(AppSession.AppCompany.Connection)
 
 		For Each m_Deduction In m_DedAL
 			m_Deduction.IdEm = m_Id
@@ -713,7 +713,7 @@ aa_Exit:
 	Public Function HasNoPayments() As Boolean
 
 		Dim lc_CmdTxt As New OleDbCommand
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.CommandText = "SELECT COUNT(*) AS Total FROM aPy " &
 										"WHERE IdEm = " & CStr(m_Id) & " " &
 										"AND Status = " & cEnum.Status.Active
@@ -734,7 +734,7 @@ aa_Exit:
 		' Delete Header row
 		'--------------------------------
 		lc_CmdTxt.CommandText = "DELETE FROM aEm WHERE Id =" & CStr(m_Id)
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.ExecuteNonQuery()
 	End Sub
 
@@ -745,7 +745,7 @@ aa_Exit:
 	Public Sub LoadCustomFields()
 		Dim lc_CmdTxt As New OleDbCommand
 
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 
 		lc_CmdTxt.CommandText = "SELECT * FROM aEmCustom WHERE IdEm = " & CStr(m_Id)
 		Dim lc_Rd As OleDbDataReader = lc_CmdTxt.ExecuteReader
@@ -772,7 +772,7 @@ aa_Exit:
 	''' </summary>
 	Public Shared Function GetCustomValue(ByVal ai_IdEm As Integer, ByVal ai_Index As Integer) As String
 		Dim lc_CmdTxt As New OleDbCommand
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 
 		lc_CmdTxt.CommandText = "SELECT Custom" & CStr(ai_Index) & " FROM aEmCustom " &
 										"WHERE IdEm = " & CStr(ai_IdEm)
@@ -788,7 +788,7 @@ aa_Exit:
 	Private Sub SaveCustomFields()
 		Dim lc_CmdTxt As New OleDbCommand
 
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 
 		lc_CmdTxt.CommandText = "SELECT TOP 1 * FROM aEmCustom " &
 										"WHERE IdEm =" & CStr(m_Id)
@@ -827,7 +827,7 @@ aa_Exit:
 	Public Shared Function FindForPayrollImport(ByVal as_SSAN As String) As EmPayrollImportType
 		Dim lc_CmdTxt As New OleDbCommand
 
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.CommandText = "SELECT Id, IdDp, Status, PayByJob, Frequency FROM aEm " &
 										"WHERE Status = " & cEnum.Status.Active & " " &
 										"AND SSAN = ?"
@@ -854,7 +854,7 @@ aa_Exit:
 	Public Shared Function GetIdBySsan(ByVal as_SSAN As String) As Integer
 		Dim lc_CmdTxt As New OleDbCommand
 
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.CommandText = "SELECT Id FROM aEm " &
 										"WHERE SSAN = ?"
 		lc_CmdTxt.Parameters.AddWithValue("@SSAN", If(as_SSAN, ""))
@@ -870,7 +870,7 @@ aa_Exit:
 													  ByVal ae_FormatName As cEnum.FormatName) As String
 
 		Dim lc_CmdTxt As New OleDbCommand()
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.CommandText = "SELECT Prefix, FirstName, MiddleName, LastName, Suffix " &
 										"FROM aEm " &
 										"WHERE Id = " & CStr(ai_Id)
@@ -895,7 +895,7 @@ aa_Exit:
 	Public Shared Function GetListPosition(ByVal ai_Id As Integer) As Integer
 		Dim lc_CmdTxt As New OleDbCommand
 
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.CommandText = "SELECT ListPosition FROM aEm " &
 										"WHERE Id = " & CStr(ai_Id)
 		' With no matching row ExecuteScalar returns Nothing, which converts to 0.
@@ -910,7 +910,7 @@ aa_Exit:
 	Public Shared Function GetLastPayDate(ByVal ai_Id As Integer) As Date
 
 		Dim lc_CmdTxt As New OleDbCommand()
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.CommandText = "SELECT MAX(PayDate) as LastDate " &
 										"FROM aPy " &
 										"WHERE IdEm = " & CStr(ai_Id) & " " &
@@ -926,7 +926,7 @@ aa_Exit:
 		'Returns cEnum.Status._Missing if Em record not found
 
 		Dim lc_CmdTxt As New OleDbCommand
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.CommandText = "SELECT Count(*) FROM aEm " &
 										"WHERE Id = " & CStr(ai_Id)
 		' Counting first separates a missing row from a stored status value, so _Missing is
@@ -946,7 +946,7 @@ aa_Exit:
 		Dim lc_Group(7) As Boolean
 		Dim il_Loop As Integer
 		Dim lc_CmdTxt As New OleDbCommand
-		lc_CmdTxt.Connection = AppSession.up.Connection
+		lc_CmdTxt.Connection = AppSession.AppCompany.Connection
 		lc_CmdTxt.CommandText = "SELECT Groups FROM aEm " &
 										"WHERE Id = " & CStr(ai_Id)
 		Dim ls_Groups As String = lc_CmdTxt.ExecuteScalar

@@ -141,10 +141,10 @@ Friend Class ExportProfile
                 _debit = "Expense"
                 _credit = "Income"
                 _accountText = "Money Manager Account"
-                ' AppSession.up must already be set, because the file name comes from the open
+                ' AppSession.AppCompany must already be set, because the file name comes from the open
                 ' database. For example, a database at D:\Data\Payroll01.mdb gives C:\Program
                 ' Files\msi\connect\Payroll01.mmf.
-                _defaultFile = "C:\Program Files\msi\connect\" & Path.GetFileNameWithoutExtension(AppSession.up.Database) & ".mmf"
+                _defaultFile = "C:\Program Files\msi\connect\" & Path.GetFileNameWithoutExtension(AppSession.AppCompany.Database) & ".mmf"
                 _defaultRun = ""
                 _defaultExtension = "mmf"
                 _fileDescription = "Money Manager Import Files"
@@ -424,14 +424,14 @@ Friend Class ExportProfile
     ''' through here.
     ''' </summary>
     Public Function ReadExportSetting(ByVal sName As String, ByVal sDefault As String) As String
-        Dim sResult As String = AppSession.up.GetSetting(sRegistryKey, sName, sDefault)
+        Dim sResult As String = AppSession.AppCompany.GetSetting(sRegistryKey, sName, sDefault)
         Return (sResult)
     End Function
     ''' <summary>
     ''' Writes under the same key that ReadExportSetting reads.
     ''' </summary>
     Public Sub WriteExportSetting(ByVal sName As String, ByVal sValue As String)
-        AppSession.up.SaveSetting(sRegistryKey, sName, sValue)
+        AppSession.AppCompany.SaveSetting(sRegistryKey, sName, sValue)
     End Sub
 #End Region
 #Region "Internal Methods"
@@ -440,11 +440,11 @@ Friend Class ExportProfile
     ' --------------------------------------------------------------------------
     Friend Function LookupAccountName(ByVal iIdentifier As ExIdentifier, ByVal iCategory As ExCategory, _
                             ByVal iFamily As ExFamily, ByVal iIdItem As Integer) As String
-        ' AppSession.up.Connection must already be open, because ExecuteScalar does not open it.
+        ' AppSession.AppCompany.Connection must already be open, because ExecuteScalar does not open it.
         ' iIdentifier is used instead of the profile's own identifier, so this can read the
         ' mapping of any package.
         Dim cOleDbCmd As New OleDb.OleDbCommand
-        cOleDbCmd.Connection = AppSession.up.Connection
+        cOleDbCmd.Connection = AppSession.AppCompany.Connection
         Dim sResult As String
         cOleDbCmd.CommandText = "SELECT Account FROM aExAccount WHERE Identifier = " & iIdentifier & _
                                 " AND Category = " & iCategory & _
@@ -538,7 +538,7 @@ Friend Class ExportProfile
         ' get one DpoTitle entry per deposit of the matching TaxDed kind, with no lines. Each list
         ' is cleared first, so repeated calls replace the list rather than append to it.
         Dim cOleDbCmd As New OleDb.OleDbCommand
-        cOleDbCmd.Connection = AppSession.up.Connection
+        cOleDbCmd.Connection = AppSession.AppCompany.Connection
         Dim cOleDbDA As OleDb.OleDbDataAdapter
         Dim cExAccount As clsExAccount
         Dim cDataRow As DataRow
@@ -605,7 +605,7 @@ Friend Class ExportProfile
                 cDataTable = New DataTable
                 alPy.Clear()
                 cOleDbCmd = New OleDb.OleDbCommand
-                cOleDbCmd.Connection = AppSession.up.Connection
+                cOleDbCmd.Connection = AppSession.AppCompany.Connection
                 cOleDbDA = New OleDb.OleDbDataAdapter
                 cOleDbCmd.CommandText = "SELECT Id, Title FROM aDp WHERE Status = " & cEnum.Status.Active & " ORDER BY ListPosition"
                 cOleDbDA.SelectCommand = cOleDbCmd
@@ -618,7 +618,7 @@ Friend Class ExportProfile
                 cDataTable = New DataTable
                 alPa.Clear()
                 cOleDbCmd = New OleDb.OleDbCommand
-                cOleDbCmd.Connection = AppSession.up.Connection
+                cOleDbCmd.Connection = AppSession.AppCompany.Connection
                 cOleDbDA = New OleDb.OleDbDataAdapter
                 cOleDbCmd.CommandText = "SELECT Id, Title FROM aDp WHERE Status = " & cEnum.Status.Active & " ORDER BY ListPosition"
                 cOleDbDA.SelectCommand = cOleDbCmd
@@ -639,7 +639,7 @@ Friend Class ExportProfile
         ' Amount entries for Check and DedLiab. Each branch clears only its own list; the other
         ' lists are left as they were.
         Dim cOleDbCmd As New OleDb.OleDbCommand
-        cOleDbCmd.Connection = AppSession.up.Connection
+        cOleDbCmd.Connection = AppSession.AppCompany.Connection
         Dim cOleDbDA As OleDb.OleDbDataAdapter
         Dim iIdDpo As Integer
         Dim cExAccount As clsExAccount
@@ -889,7 +889,7 @@ Friend Class ExportProfile
         ' stored account takes clsExAccount.GetAnchorCode as its account, always looked up under
         ' ExCategory.Cash. If that code is nonempty, a later Save stores it for the item.
         Dim cOleDbCmd As New OleDb.OleDbCommand
-        cOleDbCmd.Connection = AppSession.up.Connection
+        cOleDbCmd.Connection = AppSession.AppCompany.Connection
         Dim cOleDbDA As OleDb.OleDbDataAdapter
         Dim cExAccount As clsExAccount
         Dim cDataRow As DataRow
@@ -945,7 +945,7 @@ Friend Class ExportProfile
         Dim cOleDbDA As OleDb.OleDbDataAdapter
         Dim cExAccount As clsExAccount = Nothing
         cOleDbCmd = New OleDb.OleDbCommand
-        cOleDbCmd.Connection = AppSession.up.Connection
+        cOleDbCmd.Connection = AppSession.AppCompany.Connection
         Dim cDataRow As DataRow
         Dim cDataTable As DataTable
         Select Case iCategory
@@ -1052,7 +1052,7 @@ Friend Class ExportProfile
     Friend Sub RecordMissingAccount(ByVal iCategory As ExCategory, ByVal iFamily As ExFamily, ByVal iIdItem As Integer)
         ' Adds one entry per combination of category, family and item Id to alMissingAccount;
         ' further calls for the same combination are ignored. Titles are read by Id from the
-        ' item's own table, which needs AppSession.up.Connection to be open. Fixed items (Net Pay,
+        ' item's own table, which needs AppSession.AppCompany.Connection to be open. Fixed items (Net Pay,
         ' Adjustment, placeholders) are created with item Id 1 and a fixed title; Deposit Amount
         ' keeps the deposit Id passed in.
         ' Nothing in this class clears the list, so entries build up for the life of the profile.
@@ -1070,7 +1070,7 @@ Friend Class ExportProfile
         If bNew Then
             cExMissingAccount = Nothing
             cOleDbCmd = New OleDb.OleDbCommand
-            cOleDbCmd.Connection = AppSession.up.Connection
+            cOleDbCmd.Connection = AppSession.AppCompany.Connection
             ' The side label is the debit label for earnings, company-paid deductions, headers,
             ' departments, Adjustment, placeholders, deposit lines and titles, and employer costs.
             ' It is the credit label for Net Pay, AdjustmentCredit, deductions, subtotals, Deposit
