@@ -89,12 +89,6 @@ Namespace Reports
 ''' Reports this module is found before System.AppContext.
 ''' </summary>
 Friend Module AppContext
-    Public ReadOnly Property up() As CompanyData
-        Get
-            Return AppSession.mo_Company
-        End Get
-    End Property
-
     Public ReadOnly Property gDatabase() As CompanyData
         Get
             Return AppSession.mo_Company

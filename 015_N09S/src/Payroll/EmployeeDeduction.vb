@@ -48,7 +48,7 @@ Class EmployeeDeduction
 
         ' INITIALIZE
         cmdTemp = New OleDb.OleDbCommand
-        cmdTemp.Connection = AppContext.up.Connection
+        cmdTemp.Connection = AppContext.gDatabase.Connection
         cmdTemp.CommandText = "SELECT * FROM aCoDed WHERE Id =" & mnIdCoDed
         rdrTemp = cmdTemp.ExecuteReader
         Try
@@ -85,7 +85,7 @@ Class EmployeeDeduction
         Dim cmdTemp As OleDb.OleDbCommand
 
         cmdTemp = New OleDb.OleDbCommand
-        cmdTemp.Connection = AppContext.up.Connection
+        cmdTemp.Connection = AppContext.gDatabase.Connection
         cmdTemp.CommandText = "SELECT * FROM aEmDed WHERE Id =" & ai_Id
         rdrTemp = cmdTemp.ExecuteReader
         Try
@@ -136,7 +136,7 @@ Class EmployeeDeduction
         Dim dRow As DataRow
 
         cmd = New OleDb.OleDbCommand
-        cmd.Connection = AppContext.up.Connection
+        cmd.Connection = AppContext.gDatabase.Connection
         If msStatus = Status.Active Then
             ' For a new record this select finds no row, but Fill still loads the column schema.
             ' The command builder derives its INSERT and UPDATE from this select.

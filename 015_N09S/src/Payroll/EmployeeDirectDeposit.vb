@@ -32,14 +32,14 @@ Class DirectDepositRecord
         msTransactionCode = DDTransactionCode.CheckingDepositWithNoPrenote
     End Sub
     ''' <summary>
-    ''' This constructor reads through AppContext.up.Connection, not ao_CNN. If no row has this Id,
+    ''' This constructor reads through AppContext.gDatabase.Connection, not ao_CNN. If no row has this Id,
     ''' the field reads after Read throw. A DBNull in any column fails its CType.
     ''' </summary>
     Public Sub New(ByRef ao_CNN As OleDb.OleDbConnection, ByVal ai_Id As Integer)
         Dim cmdToCNN As New OleDb.OleDbCommand
         Dim rdr As OleDb.OleDbDataReader
 
-        cmdToCNN.Connection = AppContext.up.Connection
+        cmdToCNN.Connection = AppContext.gDatabase.Connection
         cmdToCNN.CommandText = "SELECT * FROM aEmDD WHERE Id = " & ai_Id
         rdr = cmdToCNN.ExecuteReader
         Try
@@ -69,7 +69,7 @@ Class DirectDepositRecord
         ' unchanged.
         If msStatus = Status.Active Then
             cmd = New OleDb.OleDbCommand
-            cmd.Connection = AppContext.up.Connection
+            cmd.Connection = AppContext.gDatabase.Connection
             ' For a new record this select finds no row, but Fill still loads the column schema.
             ' The command builder derives its INSERT and UPDATE from this select, so the column
             ' list must include every column written below.
@@ -111,7 +111,7 @@ Class DirectDepositRecord
             ' A record that was never stored (Id 0) has nothing to delete and is skipped.
             If mnId > 0 Then
                 cmd = New OleDb.OleDbCommand
-                cmd.Connection = AppContext.up.Connection
+                cmd.Connection = AppContext.gDatabase.Connection
                 cmd.CommandText = "DELETE FROM aEmDD WHERE Id =" & mnId
                 cmd.ExecuteNonQuery()
             End If

@@ -42,7 +42,7 @@ Friend Class EducationRecord
         Dim cmd As New OleDb.OleDbCommand
         Dim rdr As OleDb.OleDbDataReader
 
-        cmd.Connection = AppContext.up.Connection
+        cmd.Connection = AppContext.gDatabase.Connection
         cmd.CommandText = "SELECT * FROM aEmEd WHERE Id = " & ai_Id
         rdr = cmd.ExecuteReader
         Try
@@ -69,7 +69,7 @@ Friend Class EducationRecord
         Dim dRow As DataRow
 
         cmd = New OleDb.OleDbCommand
-        cmd.Connection = AppContext.up.Connection
+        cmd.Connection = AppContext.gDatabase.Connection
         If msStatus = Status.Active Then
             ' For a new course this select finds no row, but Fill still loads the column schema
             ' that NewRow and the command builder need.

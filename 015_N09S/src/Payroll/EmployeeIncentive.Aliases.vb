@@ -20,7 +20,7 @@ Partial Class Income2
     ''' The employee's own rate for a company pay item (aEmInc), or 0 when the employee lacks it.
     ''' </summary>
     Public Shared Function GetIncomeRate(ByVal ai_IdEm As Integer, ByVal ai_IdCoInc As Integer) As Decimal
-        Dim oCmd As New OleDbCommand("SELECT Rate FROM aEmInc WHERE IdEm = ? AND IdCoInc = ?", AppContext.up.Connection)
+        Dim oCmd As New OleDbCommand("SELECT Rate FROM aEmInc WHERE IdEm = ? AND IdCoInc = ?", AppContext.gDatabase.Connection)
         oCmd.Parameters.AddWithValue("?", ai_IdEm)
         oCmd.Parameters.AddWithValue("?", ai_IdCoInc)
         Dim oRate As Object = oCmd.ExecuteScalar
