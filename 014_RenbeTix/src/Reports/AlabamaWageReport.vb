@@ -158,7 +158,7 @@ Friend Class AlabamaWageReport
 		' blank.
 		If sb.Chars(5).ToString = " " Then
 			sb.Remove(5, 9)
-			sb.Insert(5, New String(has, 9))
+			sb.Insert(5, New String(PadChar, 9))
 		End If
 
 		sb.Remove(73, 85)
@@ -237,12 +237,12 @@ Friend Class AlabamaWageReport
 
 		sb.Remove(1, 7)
 		sValue = xCo.SelectSingleNode("//WageList/Employees").InnerText
-		sValue = sValue.PadLeft(7, has)
+		sValue = sValue.PadLeft(7, PadChar)
 		sb.Insert(1, sValue) 'T1
 
 		sb.Remove(8, 13)
 		sValue = xCo.SelectSingleNode("//WageList/UIWages").InnerText
-		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(13, has)
+		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(13, PadChar)
 		sb.Insert(8, sValue) 'T2
 		' The padded total is parsed back to a number and summed across all companies in the file.
 		ReservedTotalA += CLng(sValue)
@@ -257,7 +257,7 @@ Friend Class AlabamaWageReport
 		Dim sValue As String
 		Dim sb As System.Text.StringBuilder = BuildFinalRecord(xco)
 		sb.Remove(1, 7)
-		sValue = CStr(TotalEmployees).PadLeft(7, has)
+		sValue = CStr(TotalEmployees).PadLeft(7, PadChar)
 		sb.Insert(1, sValue)
 		sb.Remove(8, 267)
 		sb.Insert(8, New String(" "c, 267))
@@ -381,7 +381,7 @@ Friend Class ArkansasWageReport
 
 		sb.Insert(115, New String(" "c, 13)) 'T8
 
-		sb.Insert(128, New String(has, 9)) 'T9
+		sb.Insert(128, New String(PadChar, 9)) 'T9
 
 		' Each field is inserted in front of the initial 137 spaces, so it lands at its offset
 		' only if everything before it has exactly filled the earlier offsets; cutting back to 137
@@ -541,18 +541,18 @@ Friend Class ArkansasWageReport
 		sValue = sValue.PadRight(9, " "c)
 		sb.Insert(2, sValue)
 
-		sValue = CDate(xCo.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, has)
+		sValue = CDate(xCo.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, PadChar)
 		sb.Insert(14, sValue & Format(PeriodEnd, "yy"))
 
 		sValue = xEe.SelectSingleNode("UIWages").InnerText
-		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(9, has)
+		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(9, PadChar)
 		sb.Insert(18, sValue)
 		
 		sValue = xEe.SelectSingleNode("UITaxableWages").InnerText
-		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(9, has)
+		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(9, PadChar)
 		sb.Insert(27, sValue)
 
-		sValue = xEe.SelectSingleNode("Weeks").InnerText.PadLeft(2, has)
+		sValue = xEe.SelectSingleNode("Weeks").InnerText.PadLeft(2, PadChar)
 		sb.Insert(36, sValue)
 
 		sValue = xEe.SelectSingleNode("DateHired").InnerText
@@ -579,11 +579,11 @@ Friend Class ArkansasWageReport
 		sb.Insert(51, sValue)
 
 		sValue = xEe.SelectSingleNode("WHWages").InnerText
-		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(9, has)
+		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(9, PadChar)
 		sb.Insert(53, sValue)
 		
 		sValue = xEe.SelectSingleNode("WHAmount").InnerText
-		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(8, has)
+		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(8, PadChar)
 		sb.Insert(62, sValue)
 
 		sb.Insert(70, New String(" "c, 43))
@@ -694,7 +694,7 @@ Friend Class ArizonaWageReport
 
 		sb.Remove(213, 11)
 		sValue = xEe.SelectSingleNode("UITaxableWages").InnerText
-		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(11, has)
+		sValue = sValue.Replace(CStr(DecimalSeparator), "").PadLeft(11, PadChar)
 		sb.Insert(213, sValue)
 
 		sb.Remove(226, 21)
@@ -706,7 +706,7 @@ Friend Class ArizonaWageReport
 
 		' Only the first 7 characters are kept; a shorter account is left-padded with has to 7.
 		If sValue.Length >= 7 Then sValue = sValue.Substring(0, 7)
-		sb.Insert(247, sValue.PadLeft(7, has))
+		sb.Insert(247, sValue.PadLeft(7, PadChar))
 
 		sb.Remove(254, 3)
 		sValue = "000"

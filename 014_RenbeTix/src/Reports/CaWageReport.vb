@@ -199,7 +199,7 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
         If field.Length >= 8 Then field = field.Substring(0, 8)
         ' Separators are removed, the value is cut to 8 characters, then padded to 8 with has. For
         ' example, "123-4567.8" becomes "12345678".
-        field = field.PadRight(8, has)
+        field = field.PadRight(8, PadChar)
         ' 
         record.Insert(247, field)
         '
@@ -216,7 +216,7 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
         field = employeeNode.SelectSingleNode("WHWages").InnerText()
         ' Removing the decimal separator turns a two-decimal amount into whole cents, e.g.
         ' "1234.56" becomes "123456", padded left to 11 with has.
-        field = field.Replace(DecimalSeparator, "").PadLeft(11, has)
+        field = field.Replace(DecimalSeparator, "").PadLeft(11, PadChar)
         
         ' WHWages goes into the field at 275. WHAmount, below, goes into the one at 286.
         record.Insert(275, field)
@@ -224,7 +224,7 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
         record.Remove(286, 11)
         ' 
         field = employeeNode.SelectSingleNode("WHAmount").InnerText()
-        field = field.Replace(DecimalSeparator, "").PadLeft(11, has)
+        field = field.Replace(DecimalSeparator, "").PadLeft(11, PadChar)
         '
         record.Insert(286, field)
 
@@ -260,7 +260,7 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
         record.Insert(0, "RST")
         '
         field = companyXml.SelectSingleNode("//WageList/Employees").InnerText()
-        record.Insert(3, field.PadLeft(7, has))
+        record.Insert(3, field.PadLeft(7, PadChar))
         '
         field = companyXml.SelectSingleNode("//TaxState").InnerText()
         ' The layout reserves two characters for the state code, at 11–12.
@@ -269,27 +269,27 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
         '
         field = companyXml.SelectSingleNode("//WageList/UIWages").InnerText()
         field = field.Replace(DecimalSeparator, "")
-        record.Insert(14, field.PadLeft(14, has))
+        record.Insert(14, field.PadLeft(14, PadChar))
         '
         field = companyXml.SelectSingleNode("//WageList/WHWages").InnerText()
         field = field.Replace(DecimalSeparator, "")
-        record.Insert(29, field.PadLeft(14, has))
+        record.Insert(29, field.PadLeft(14, PadChar))
         '
         field = companyXml.SelectSingleNode("//WageList/WHAmount").InnerText()
         field = field.Replace(DecimalSeparator, "")
-        record.Insert(44, field.PadLeft(14, has))
+        record.Insert(44, field.PadLeft(14, PadChar))
         '
         field = companyXml.SelectSingleNode("//EmployeeCount/Month1").InnerText()
-        record.Insert(59, field.PadLeft(7, has))
+        record.Insert(59, field.PadLeft(7, PadChar))
         ' An explicit single space separates the month counts at 66 and 74.
         record.Insert(66, " ")
         '
         field = companyXml.SelectSingleNode("//EmployeeCount/Month2").InnerText()
-        record.Insert(67, field.PadLeft(7, has))
+        record.Insert(67, field.PadLeft(7, PadChar))
         record.Insert(74, " ")
         '
         field = companyXml.SelectSingleNode("//EmployeeCount/Month3").InnerText()
-        record.Insert(75, field.PadLeft(7, has))
+        record.Insert(75, field.PadLeft(7, PadChar))
         '
         Return record
     End Function

@@ -217,7 +217,7 @@ Friend Class CoWageReport : Inherits MagneticMediaReport
         record = BuildFinalRecord(companyXml)
         record.Remove(1, 10)
         ' 
-        field = CStr(TotalEmployees).PadLeft(10, has)
+        field = CStr(TotalEmployees).PadLeft(10, PadChar)
         ' The count fills positions 1–10. For example, 42 is padded left with has to 10
         ' characters.
         record.Insert(1, field)

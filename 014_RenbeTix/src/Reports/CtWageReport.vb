@@ -99,7 +99,7 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
         record.Remove(1, 2)
         ' The month of the period end date is written as two characters. Month 12 fills both;
         ' month 3 is padded left with has.
-        field = CDate(companyXml.SelectSingleNode("//ReportPeriod/DateEnd").InnerText()).Month.ToString().PadLeft(2, has)
+        field = CDate(companyXml.SelectSingleNode("//ReportPeriod/DateEnd").InnerText()).Month.ToString().PadLeft(2, PadChar)
         record.Insert(1, field)
         '
         record.Remove(138, 10)
@@ -279,40 +279,40 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
         '
         record.Insert(0, "F")
         '
-        field = companyXml.SelectSingleNode("//WageList/Employees").InnerText.PadLeft(7, has)
+        field = companyXml.SelectSingleNode("//WageList/Employees").InnerText.PadLeft(7, PadChar)
         ' After left padding, Substring keeps the first 7 characters. A longer value therefore
         ' keeps its leading digits and drops the rest.
         record.Insert(1, field.Substring(0, 7))
         record.Insert(8, " ")
         '   
-        field = companyXml.SelectSingleNode("//UIData/UI_TaxableWages").InnerText.Replace(DecimalSeparator, "").PadLeft(16, has)
+        field = companyXml.SelectSingleNode("//UIData/UI_TaxableWages").InnerText.Replace(DecimalSeparator, "").PadLeft(16, PadChar)
         ' The amounts are in cents, 16 characters wide, e.g. "1234.56" becomes "123456" padded
         ' left with has.
         record.Insert(9, field.Substring(0, 16))
         record.Insert(25, " ")
         '
-        field = companyXml.SelectSingleNode("//UIData/UI_ExcessWages").InnerText.Replace(DecimalSeparator, "").PadLeft(16, has)
+        field = companyXml.SelectSingleNode("//UIData/UI_ExcessWages").InnerText.Replace(DecimalSeparator, "").PadLeft(16, PadChar)
         record.Insert(26, field.Substring(0, 16))
         record.Insert(42, " ")
         '
-        field = companyXml.SelectSingleNode("//UIData/UI_SubjectWages").InnerText.Replace(DecimalSeparator, "").PadLeft(16, has)
+        field = companyXml.SelectSingleNode("//UIData/UI_SubjectWages").InnerText.Replace(DecimalSeparator, "").PadLeft(16, PadChar)
         record.Insert(43, field.Substring(0, 16))
         record.Insert(59, " ")
         '
-        field = companyXml.SelectSingleNode("//UIData/UI_Remittance").InnerText.Replace(DecimalSeparator, "").PadLeft(11, has)
+        field = companyXml.SelectSingleNode("//UIData/UI_Remittance").InnerText.Replace(DecimalSeparator, "").PadLeft(11, PadChar)
         record.Insert(60, field.Substring(0, 11))
         record.Insert(71, " ")
         '
-        field = companyXml.SelectSingleNode("//EmployeeCount/Month1").InnerText.PadLeft(5, has)
+        field = companyXml.SelectSingleNode("//EmployeeCount/Month1").InnerText.PadLeft(5, PadChar)
         ' The month counts are padded to 5 characters but not cut.
         record.Insert(72, field)
         record.Insert(77, " ")
         '
-        field = companyXml.SelectSingleNode("//EmployeeCount/Month2").InnerText.PadLeft(5, has)
+        field = companyXml.SelectSingleNode("//EmployeeCount/Month2").InnerText.PadLeft(5, PadChar)
         record.Insert(78, field)
         record.Insert(83, " ")
         '
-        field = companyXml.SelectSingleNode("//EmployeeCount/Month3").InnerText.PadLeft(5, has)
+        field = companyXml.SelectSingleNode("//EmployeeCount/Month3").InnerText.PadLeft(5, PadChar)
         record.Insert(84, field)
         ' 89 + 186 = 275, the record length.
         record.Insert(89, New String(" ", 186))

@@ -194,7 +194,7 @@ Namespace Reports
 			' For example, "1234.56" loses its separator to become "123456" and is padded left to
 			' 14 with has. PadLeft never shortens, so the stripped value must fit in 14
 			' characters.
-			sb.Insert(64 - 1, wages.Replace(DecimalSeparator, "").PadLeft(14, has))
+			sb.Insert(64 - 1, wages.Replace(DecimalSeparator, "").PadLeft(14, PadChar))
 
 			'Employer account number
 			sb.Remove(147 - 1, 15)
@@ -224,22 +224,22 @@ Namespace Reports
 			Dim wages As String
 			Dim dWages As Double
 			wages = xml.SelectSingleNode("//WageList/Employees").InnerText
-			sb.Insert(2 - 1, wages.PadLeft(7, has))
+			sb.Insert(2 - 1, wages.PadLeft(7, PadChar))
 			sb.Remove(13 - 1, 14)
 			sb.Insert(13 - 1, New String(CChar(" "), 14))
 			sb.Remove(27 - 1, 14)
-			wages = xml.SelectSingleNode("//UIData/UI_SubjectWages").InnerText.Replace(DecimalSeparator, "").PadLeft(14, has)
+			wages = xml.SelectSingleNode("//UIData/UI_SubjectWages").InnerText.Replace(DecimalSeparator, "").PadLeft(14, PadChar)
 			sb.Insert(27 - 1, wages)
 			' The padded text is parsed and added to a running total so the control record can
 			' report the sum over all companies. The separator is gone, so "1234.56" counts as
 			' 123456.
 			ReservedTotalA += CLng(wages)
 			sb.Remove(41 - 1, 14)
-			wages = xml.SelectSingleNode("//UIData/UI_ExcessWages").InnerText.Replace(DecimalSeparator, "").PadLeft(14, has)
+			wages = xml.SelectSingleNode("//UIData/UI_ExcessWages").InnerText.Replace(DecimalSeparator, "").PadLeft(14, PadChar)
 			sb.Insert(41 - 1, wages)
 			ReservedTotalB += CLng(wages)
 			sb.Remove(55 - 1, 14)
-			wages = xml.SelectSingleNode("//UIData/UI_TaxableWages").InnerText.Replace(DecimalSeparator, "").PadLeft(14, has)
+			wages = xml.SelectSingleNode("//UIData/UI_TaxableWages").InnerText.Replace(DecimalSeparator, "").PadLeft(14, PadChar)
 			sb.Insert(55 - 1, wages)
 			ReservedTotalC += CLng(wages)
 			sb.Remove(82 - 1, 6)
@@ -247,27 +247,27 @@ Namespace Reports
 			' UI_Rate is a percent: 3.5 becomes 0.035 and formats as ".03500", exactly the six
 			' characters of columns 82-87. A rate of 100 or more gives seven characters.
 			wages = Format((dWages / 100), ".00000").ToString
-			sb.Insert(82 - 1, wages.PadRight(6, has))
+			sb.Insert(82 - 1, wages.PadRight(6, PadChar))
 			sb.Remove(88 - 1, 13)
 			wages = xml.SelectSingleNode("//UIData/UI_TaxDue").InnerText.Replace(DecimalSeparator, "")
-			sb.Insert(88 - 1, wages.PadLeft(13, has))
+			sb.Insert(88 - 1, wages.PadLeft(13, PadChar))
 			sb.Remove(101 - 1, 11)
 			wages = xml.SelectSingleNode("//UIData/UI_Underpayment").InnerText.Replace(DecimalSeparator, "")
-			sb.Insert(101 - 1, wages.PadLeft(11, has))
+			sb.Insert(101 - 1, wages.PadLeft(11, PadChar))
 			sb.Remove(112 - 1, 11)
 			wages = xml.SelectSingleNode("//UIData/UI_Interest").InnerText.Replace(DecimalSeparator, "")
-			sb.Insert(112 - 1, wages.PadLeft(11, has))
+			sb.Insert(112 - 1, wages.PadLeft(11, PadChar))
 			sb.Remove(123 - 1, 11)
 			wages = xml.SelectSingleNode("//UIData/UI_Penalty").InnerText.Replace(DecimalSeparator, "")
-			sb.Insert(123 - 1, wages.PadLeft(11, has))
+			sb.Insert(123 - 1, wages.PadLeft(11, PadChar))
 			sb.Remove(134 - 1, 11)
 			wages = xml.SelectSingleNode("//UIData/UI_Overpayment").InnerText.Replace(DecimalSeparator, "")
-			sb.Insert(134 - 1, wages.PadLeft(11, has))
+			sb.Insert(134 - 1, wages.PadLeft(11, PadChar))
 			sb.Remove(145 - 1, 30)
 			sb.Insert(145 - 1, New String(CChar(" "), 30))
 			sb.Remove(175 - 1, 11)
 			wages = xml.SelectSingleNode("//UIData/UI_AmountDue").InnerText.Replace(DecimalSeparator, "")
-			sb.Insert(175 - 1, wages.PadLeft(11, has))
+			sb.Insert(175 - 1, wages.PadLeft(11, PadChar))
 			sb.Remove(186 - 1, 41)
 			sb.Insert(186 - 1, New String(CChar(" "), 41))
 
@@ -276,14 +276,14 @@ Namespace Reports
 
 			sb.Remove(251 - 1, 6)
 			Dim quarterEnd As Date = CDate(xml.SelectSingleNode("//ReportPeriod/DateEnd").InnerText)
-			wages = quarterEnd.Month.ToString.PadLeft(2, has)
+			wages = quarterEnd.Month.ToString.PadLeft(2, PadChar)
 
 			' The month padded to two plus the four-digit year fills the six columns 251-256. For
 			' example, September gives "09" followed by the year.
 			sb.Insert(251 - 1, wages & quarterEnd.Year.ToString)
 			sb.Remove(258 - 1, 10)
 			wages = xml.SelectSingleNode("//Company/DocumentControlNumber").InnerText
-			sb.Insert(258 - 1, wages.PadLeft(10, has))
+			sb.Insert(258 - 1, wages.PadLeft(10, PadChar))
 			sb.Remove(268 - 1, 7)
 			wages = xml.SelectSingleNode("//Company/StateAccountUI").InnerText
 			If wages.Length > 7 Then
@@ -291,7 +291,7 @@ Namespace Reports
 			End If
 			' Unlike the employee record, the account here is padded on the left to seven, in
 			' columns 268-274.
-			wages = wages.PadLeft(7, has)
+			wages = wages.PadLeft(7, PadChar)
 			sb.Insert(268 - 1, wages)
 			sb.Remove(275 - 1, 2)
 			sb.Insert(275 - 1, New String(CChar(" "), 2))
@@ -305,26 +305,26 @@ Namespace Reports
 
 			sb.Remove(2 - 1, 10)
 			' These totals cover every company in the file, not just the one in xml.
-			Dim wages As String = TotalEmployees.ToString.PadLeft(10, has)
+			Dim wages As String = TotalEmployees.ToString.PadLeft(10, PadChar)
 			sb.Insert(2 - 1, wages)
 
 			sb.Remove(12 - 1, 10)
-			wages = TotalCompanies.ToString.PadLeft(10, has)
+			wages = TotalCompanies.ToString.PadLeft(10, PadChar)
 			sb.Insert(12 - 1, wages)
 
 			sb.Remove(26 - 1, 15)
 			sb.Insert(26 - 1, New String(CChar(" "), 15))
 
 			sb.Remove(41 - 1, 15)
-			wages = ReservedTotalA.ToString.PadLeft(15, has)
+			wages = ReservedTotalA.ToString.PadLeft(15, PadChar)
 			sb.Insert(41 - 1, wages)
 
 			sb.Remove(56 - 1, 15)
-			wages = ReservedTotalB.ToString.PadLeft(15, has)
+			wages = ReservedTotalB.ToString.PadLeft(15, PadChar)
 			sb.Insert(56 - 1, wages)
 
 			sb.Remove(71 - 1, 15)
-			wages = ReservedTotalC.ToString.PadLeft(15, has)
+			wages = ReservedTotalC.ToString.PadLeft(15, PadChar)
 			sb.Insert(71 - 1, wages)
 
 			' The 191 blanks cover columns 86-276, the end of the 276-column record.
@@ -459,7 +459,7 @@ Namespace Reports
 			' The path starts with //, so it searches the whole document from the root and reads
 			' the company's Seasonal value, not one under this employee node. The value is padded
 			' to two characters and cut to its first two.
-			wages = node.SelectSingleNode("//Company/Seasonal").InnerText.PadLeft(2, has)
+			wages = node.SelectSingleNode("//Company/Seasonal").InnerText.PadLeft(2, PadChar)
 			sb.Insert(205 - 1, wages.Substring(0, 2))
 
 			sb.Remove(212 - 1, 3)
@@ -476,21 +476,21 @@ Namespace Reports
 			'S - total # of employees
 			sb.Remove(2 - 1, 7)
 			Dim wages As String = xml.SelectSingleNode("//WageList/Employees").InnerText
-			wages = wages.PadLeft(7, has)
+			wages = wages.PadLeft(7, PadChar)
 			sb.Insert(2 - 1, wages)
 
 			'T - total subject wages, T+1 - total excess wages, 
 			'add to the global totals for the total / control record...
 			sb.Remove(27 - 1, 14)
 			wages = xml.SelectSingleNode("//UIData/UI_SubjectWages").InnerText
-			wages = wages.Replace(DecimalSeparator, "").PadLeft(14, has)
+			wages = wages.Replace(DecimalSeparator, "").PadLeft(14, PadChar)
 			sb.Insert(27 - 1, wages)
 			' Only subject wages feed ReservedTotalA. Excess wages are written per company but not
 			' totalled.
 			ReservedTotalA += CLng(wages)
 			sb.Remove(41 - 1, 14)
 			wages = xml.SelectSingleNode("//UIData/UI_ExcessWages").InnerText
-			wages = wages.Replace(DecimalSeparator, "").PadLeft(14, has)
+			wages = wages.Replace(DecimalSeparator, "").PadLeft(14, PadChar)
 			sb.Insert(41 - 1, wages)
 
 			Return sb
@@ -499,13 +499,13 @@ Namespace Reports
 		Private Function BuildInControlRecord(ByVal xml As System.Xml.XmlDocument) As System.Text.StringBuilder
 			Dim sb As System.Text.StringBuilder = Me.BuildFinalRecord(xml)
 			sb.Remove(2 - 1, 10)
-			Dim wages As String = TotalEmployees.ToString.PadLeft(10, has)
+			Dim wages As String = TotalEmployees.ToString.PadLeft(10, PadChar)
 			sb.Insert(2 - 1, wages)
 			sb.Remove(12 - 1, 10)
-			wages = TotalCompanies.ToString.PadLeft(10, has)
+			wages = TotalCompanies.ToString.PadLeft(10, PadChar)
 			sb.Insert(12 - 1, wages)
 			sb.Remove(41 - 1, 15)
-			wages = ReservedTotalA.ToString.PadLeft(15, has)
+			wages = ReservedTotalA.ToString.PadLeft(15, PadChar)
 			sb.Insert(41 - 1, wages)
 			Return sb
 		End Function
@@ -842,7 +842,7 @@ Namespace Reports
 			Dim wages As String = node.SelectSingleNode("UIWages").InnerText
 			' Kentucky puts the wage in columns 50-63, where the other states use 64-77, and
 			' blanks everything from 64 to 275.
-			sb.Insert(50 - 1, wages.Replace(DecimalSeparator, "").PadLeft(14, has))
+			sb.Insert(50 - 1, wages.Replace(DecimalSeparator, "").PadLeft(14, PadChar))
 
 			sb.Remove(64 - 1, 212)
 			sb.Insert(64 - 1, New String(CChar(" "), 212))
@@ -860,7 +860,7 @@ Namespace Reports
 			'subject...
 			sb.Remove(13 - 1, 14)
 			Dim wages As String = xml.SelectSingleNode("//UIData/UI_SubjectWages").InnerText.Replace(DecimalSeparator, "")
-			sb.Insert(13 - 1, wages.PadLeft(14, has))
+			sb.Insert(13 - 1, wages.PadLeft(14, PadChar))
 
 			'excess...
 			sb.Remove(27 - 1, 14)
@@ -869,22 +869,22 @@ Namespace Reports
 			'taxable...
 			sb.Remove(41 - 1, 14)
 			wages = xml.SelectSingleNode("//UIData/UI_ExcessWages").InnerText.Replace(DecimalSeparator, "")
-			sb.Insert(41 - 1, wages.PadLeft(14, has))
+			sb.Insert(41 - 1, wages.PadLeft(14, PadChar))
 
 			'Total Taxed...
 			sb.Remove(55 - 1, 14)
 			wages = xml.SelectSingleNode("//UIData/UI_TaxableWages").InnerText.Replace(DecimalSeparator, "")
-			sb.Insert(55 - 1, wages.PadLeft(14, has))
+			sb.Insert(55 - 1, wages.PadLeft(14, PadChar))
 
 			sb.Remove(69 - 1, 13)
 			wages = xml.SelectSingleNode("//UIData/UI_TaxDue").InnerText.Replace(DecimalSeparator, "")
-			sb.Insert(69 - 1, wages.PadLeft(13, has))
+			sb.Insert(69 - 1, wages.PadLeft(13, PadChar))
 
 			sb.Remove(82 - 1, 6)
 			Dim dWages As Double = CDbl(xml.SelectSingleNode("//UIData/UI_Rate").InnerText)
 			wages = Format((dWages / 100), ".00000").ToString
 			' This is the same rate conversion as Illinois: 3.5 gives ".03500" for columns 82-87.
-			sb.Insert(82 - 1, wages.PadRight(6, has))
+			sb.Insert(82 - 1, wages.PadRight(6, PadChar))
 
 			' Columns 227-275 keep what BuildTotalRecord wrote.
 			sb.Remove(88 - 1, 139)

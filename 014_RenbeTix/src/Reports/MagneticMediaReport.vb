@@ -68,11 +68,6 @@ Friend MustInherit Class MagneticMediaReport
             Return ZeroPad
         End Get
     End Property
-    Protected ReadOnly Property has As Char
-        Get
-            Return ZeroPad
-        End Get
-    End Property
     Protected ReadOnly Property ZeroChar As Char
         Get
             Return ZeroPad

@@ -118,11 +118,11 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
         ' Removing the separator leaves implied cents. With a period separator, 1234.56 becomes
         ' 123456 before padding to 12. An amount with other than two decimals changes the digit
         ' count.
-        s_Characters = s_Characters.Replace(DecimalSeparator, "").PadLeft(12, has)
+        s_Characters = s_Characters.Replace(DecimalSeparator, "").PadLeft(12, PadChar)
         BuildCompanyRecord11.Insert(1, s_Characters) '2 - Subject Wages
         'UI Wages
         s_Characters = oXML.SelectSingleNode("//WageList/UIWages").InnerText
-        s_Characters = s_Characters.Replace(DecimalSeparator, "").PadLeft(12, has)
+        s_Characters = s_Characters.Replace(DecimalSeparator, "").PadLeft(12, PadChar)
         BuildCompanyRecord11.Insert(13, s_Characters) '3 UI wages 
         'Medium
         Dim sFilingMethod As String = oXML.SelectSingleNode("//AdditionalData/FilingMethod").InnerText
@@ -139,7 +139,7 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
         BuildCompanyRecord11.Insert(34, New String(" "c, 9)) '5 - Reel Number
         'State account Number
         s_Characters = oXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-        s_Characters = s_Characters.PadLeft(10, has)
+        s_Characters = s_Characters.PadLeft(10, PadChar)
         BuildCompanyRecord11.Insert(43, s_Characters) '6 - State Account Number
         BuildCompanyRecord11.Insert(53, New String(" "c, 22)) '7 - Not needed
         BuildCompanyRecord11.Insert(75, "09") '8 - State Code
@@ -183,7 +183,7 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
 
         'State account Number
         sTmpValue = oXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-        sTmpValue = sTmpValue.PadLeft(10, has)
+        sTmpValue = sTmpValue.PadLeft(10, PadChar)
         fs_Individuals.Insert(43, sTmpValue) '5 - State Account Number
 
         '9 characters
@@ -201,7 +201,7 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
 
         'UI Wages
         sTmpValue = oEmployee.SelectSingleNode("UIWages").InnerText
-        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(12, has)
+        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(12, PadChar)
         fs_Individuals.Insert(63, sTmpValue) '8 - UI Wages
 
         fs_Individuals.Insert(75, "09") '9 - State Code
@@ -213,10 +213,10 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
         fs_Individuals.Insert(78, sTmpValue) '11 - Employer Name
 
         sTmpValue = oEmployee.SelectSingleNode("Weeks").InnerText
-        sTmpValue = sTmpValue.PadLeft(2, has)
+        sTmpValue = sTmpValue.PadLeft(2, PadChar)
         fs_Individuals.Insert(89, sTmpValue) '12 - Weeks Worked
         sTmpValue = oEmployee.SelectSingleNode("Hours").InnerText
-        sTmpValue = sTmpValue.PadLeft(4, has)
+        sTmpValue = sTmpValue.PadLeft(4, PadChar)
         fs_Individuals.Insert(91, sTmpValue) '13 - Hours Worked
         fs_Individuals.Insert(95, New String(" "c, 181)) '14 - Filler
 

@@ -277,7 +277,7 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
         sTmpValue = oEmployee.SelectSingleNode("UIWages").InnerText
         ' Nine characters of implied cents. An amount with more than 9 digits is not cut, so every
         ' later field would move right.
-        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(9, has)
+        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(9, PadChar)
         fs_Individuals.Insert(55, sTmpValue) '7 - UI Wages
 
         '8. State Unemployment Insurance Taxable Wages Paid This Employee    Position:   65 - 73 (Required)
@@ -285,7 +285,7 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
         ' Field Type: Numeric.
 
         sTmpValue = oEmployee.SelectSingleNode("UITaxableWages").InnerText
-        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(9, has)
+        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(9, PadChar)
         fs_Individuals.Insert(64, sTmpValue) '8 - Taxable Wages
 
         '9. Employer State Code     Position:   74 - 75   (Required)

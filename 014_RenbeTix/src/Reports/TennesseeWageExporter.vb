@@ -143,7 +143,7 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
         '4 - Weeks
         fs_Individuals.Remove(49, 14)
         ' All 14 characters of this field are refilled with has, the same count that was removed.
-        fs_Individuals.Insert(49, New String(has, 14))
+        fs_Individuals.Insert(49, New String(PadChar, 14))
         '5 - All Wages
         fs_Individuals.Remove(63, 14)
         sTmpValue = oEmployee.SelectSingleNode("UIWages").InnerText
@@ -201,14 +201,14 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
         ' The people count comes from WageList/Employees, not from the ReservedCounter tally of
         ' written records.
         sTmpValue = oXML.SelectSingleNode("//WageList/Employees").InnerText
-        sTmpValue = sTmpValue.PadLeft(7, has)
+        sTmpValue = sTmpValue.PadLeft(7, PadChar)
         fs_Totals.Insert(1, sTmpValue)
         'Amounts are written without the decimal separator
         '2. Total of All State UI Wages Paid in the Quarter          (14 characters)
         '   Field Type:   Numeric.  Right justified.  Pad left with zeros 
         fs_Totals.Remove(26, 14)
         sTmpValue = oXML.SelectSingleNode("//WageList/UIWages").InnerText
-        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(14, has)
+        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(14, PadChar)
         fs_Totals.Insert(26, sTmpValue)
         ' CLng parses the padded field, so it must hold digits only. Otherwise the conversion
         ' throws.
@@ -218,7 +218,7 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
         '   Field Type:   Numeric.  Right justified.  Pad left with zeros        
         fs_Totals.Remove(40, 14)
         sTmpValue = oXML.SelectSingleNode("//WageList/UIExcessWages").InnerText
-        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(14, has)
+        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(14, PadChar)
         fs_Totals.Insert(40, sTmpValue)
         ReservedTotalB += CLng(sTmpValue)
 
@@ -226,7 +226,7 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
         '   Field Type:   Numeric.  Right justified.  Pad left with zeros        
         fs_Totals.Remove(54, 14)
         sTmpValue = oXML.SelectSingleNode("//WageList/UITaxableWages").InnerText
-        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(14, has)
+        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(14, PadChar)
         fs_Totals.Insert(54, sTmpValue)
         ReservedTotalC += CLng(sTmpValue)
 
@@ -236,12 +236,12 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
         ' including the point. A rate of 100 or more gives seven or more characters, and PadRight
         ' never shortens.
         sTmpValue = Format(CDbl(oXML.SelectSingleNode("//UIData/UI_Rate").InnerText) / 100, ".00000").ToString
-        fs_Totals.Insert(81, sTmpValue.PadRight(6, has)) '5 - Contribution Rate
+        fs_Totals.Insert(81, sTmpValue.PadRight(6, PadChar)) '5 - Contribution Rate
 
         '6. Amount of Contributions Due                                       (13 characters)
         fs_Totals.Remove(87, 13)
         sTmpValue = oXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
-        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(13, has)
+        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(13, PadChar)
         fs_Totals.Insert(87, sTmpValue) '6 - Tax due
         '7. Filler                                       (11 characters)
         fs_Totals.Remove(100, 11)
@@ -249,11 +249,11 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
         '8. Interest                                       (11 characters)
         fs_Totals.Remove(111, 11)
         sTmpValue = oXML.SelectSingleNode("//UIData/UI_Interest").InnerText.Replace(DecimalSeparator, "")
-        fs_Totals.Insert(111, sTmpValue.PadLeft(11, has))
+        fs_Totals.Insert(111, sTmpValue.PadLeft(11, PadChar))
         '9. Penalty                                       (11 characters)
         fs_Totals.Remove(122, 11)
         sTmpValue = oXML.SelectSingleNode("//UIData/UI_Penalty").InnerText.Replace(DecimalSeparator, "")
-        fs_Totals.Insert(122, sTmpValue.PadLeft(11, has))
+        fs_Totals.Insert(122, sTmpValue.PadLeft(11, PadChar))
         '10. Filler                                       (11 characters)
         fs_Totals.Remove(133, 11)
         fs_Totals.Insert(133, New String(" "c, 11))
@@ -265,12 +265,12 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
         ' digits with the decimal implied.
         sTmpValue = Format(CDbl(oXML.SelectSingleNode("//UIData/UI_JobSkillsFeeRate").InnerText) / 100, ".0000").ToString
         sTmpValue = sTmpValue.Replace(".", "")
-        fs_Totals.Insert(144, sTmpValue.PadRight(4, has)) '11 - JSF Rate
+        fs_Totals.Insert(144, sTmpValue.PadRight(4, PadChar)) '11 - JSF Rate
 
         '12. JSF Tax Due                                       (11 characters)
         fs_Totals.Remove(148, 11)
         sTmpValue = oXML.SelectSingleNode("//UIData/UI_JobSkillsFeeTaxDue").InnerText
-        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(11, has)
+        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(11, PadChar)
         fs_Totals.Insert(148, sTmpValue) '12 - JSF tax due
         '13. Filler                                       (4 characters)
         fs_Totals.Remove(159, 4)
@@ -278,13 +278,13 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
         '14. JSF Interest                                       (11 characters)
         fs_Totals.Remove(163, 11)
         sTmpValue = oXML.SelectSingleNode("//UIData/UI_JSFInterest").InnerText
-        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(11, has)
+        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(11, PadChar)
         fs_Totals.Insert(163, sTmpValue)
 
         '15. Total Remittance                                     (11 characters)
         fs_Totals.Remove(174, 11)
         sTmpValue = oXML.SelectSingleNode("//UIData/UI_Remittance").InnerText.Replace(DecimalSeparator, "")
-        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(11, has)
+        sTmpValue = sTmpValue.Replace(DecimalSeparator, "").PadLeft(11, PadChar)
         fs_Totals.Insert(174, sTmpValue)
         ' ControlTotal sums the remittance of every company in the file.
         ControlTotal += CLng(sTmpValue)
@@ -295,18 +295,18 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
         fs_Totals.Remove(226, 7)
         ' Each month count must be an integer, because CInt adds it to the running ReservedIndex
         ' total.
-        sTmpValue = oXML.SelectSingleNode("//EmployeeCount/Month1").InnerText.PadLeft(7, has)
+        sTmpValue = oXML.SelectSingleNode("//EmployeeCount/Month1").InnerText.PadLeft(7, PadChar)
         fs_Totals.Insert(226, sTmpValue)
         ReservedIndexA += CInt(sTmpValue)
         '18. Month 2 Wage Earner Count                        (7 characters)
         fs_Totals.Remove(233, 7)
-        sTmpValue = oXML.SelectSingleNode("//EmployeeCount/Month2").InnerText.PadLeft(7, has)
+        sTmpValue = oXML.SelectSingleNode("//EmployeeCount/Month2").InnerText.PadLeft(7, PadChar)
         fs_Totals.Insert(233, sTmpValue)
         ReservedIndexB += CInt(sTmpValue)
 
         '19. Month 3 Wage Earner Count                        (7 characters)
         fs_Totals.Remove(240, 7)
-        sTmpValue = oXML.SelectSingleNode("//EmployeeCount/Month3").InnerText.PadLeft(7, has)
+        sTmpValue = oXML.SelectSingleNode("//EmployeeCount/Month3").InnerText.PadLeft(7, PadChar)
         fs_Totals.Insert(240, sTmpValue)
         ReservedIndexC += CInt(sTmpValue)
 

@@ -107,7 +107,7 @@ Namespace Reports
                     ' fresh header starts the next record with the slot counter and total reset to
                     ' zero.
                     If counter = 14 Then
-                        sbFile.Insert(718, totalUIWages.ToString.PadLeft(15, has))
+                        sbFile.Insert(718, totalUIWages.ToString.PadLeft(15, PadChar))
                         strData = Format(Now(), "MMddyy")
                         sbFile.Insert(733, strData)
                         Call Me.WriteRecord(sbFile)
@@ -141,7 +141,7 @@ Namespace Reports
 
                     strData = objEmployeeNode.SelectSingleNode("UIWages").InnerText
                     totalUIWages += CDec(strData)
-                    sbFile.Insert(81 + counter * 48, strData.PadLeft(13, has))
+                    sbFile.Insert(81 + counter * 48, strData.PadLeft(13, PadChar))
 
                     totalUIWages += CDec(0)
 
@@ -151,7 +151,7 @@ Namespace Reports
             Next
             ' The last, partly filled record is always written, even when the company has no
             ' employees, so every company yields at least one header record.
-            sbFile.Insert(718, totalUIWages.ToString.PadLeft(15, has))
+            sbFile.Insert(718, totalUIWages.ToString.PadLeft(15, PadChar))
             strData = Format(Now(), "MMddyy")
             sbFile.Insert(733, strData)
             Call Me.WriteRecord(sbFile)
@@ -161,7 +161,7 @@ Namespace Reports
             ' Header layout is 24 fill characters, the account cut or padded to 10 (24-33), the
             ' period end date (34-39) and the delinquent date (40-45). Employee slots begin at 46.
             Dim strFile As New System.Text.StringBuilder(New String(" "c, RecordLength))
-            Dim strText As New String(has, 24)
+            Dim strText As New String(PadChar, 24)
             Dim strData As String
             strFile.Insert(0, strText)
             strData = xmlDoc.SelectSingleNode("//Company/StateAccountUI").InnerText
@@ -332,14 +332,14 @@ Namespace Reports
 
             ' Worksite 1
             sbFile.Remove(105, 24)
-            sbFile.Insert(105, New String(Me.has, 24))
+            sbFile.Insert(105, New String(Me.PadChar, 24))
 
             ' Worksite 2
             sbFile.Remove(129, 2)
             strData = node.SelectSingleNode("Weeks").InnerText
-            sbFile.Insert(129, strData.PadLeft(2, Me.has))
+            sbFile.Insert(129, strData.PadLeft(2, Me.PadChar))
             sbFile.Remove(131, 3)
-            sbFile.Insert(131, New String(Me.has, 3))
+            sbFile.Insert(131, New String(Me.PadChar, 3))
             sbFile.Remove(138, 4)
             sbFile.Insert(138, New String(" "c, 4))
 
@@ -353,7 +353,7 @@ Namespace Reports
             ' Substring keeps the first 15 of a longer one.
             sbFile.Insert(146, strData.Substring(0, 15))
             sbFile.Remove(176, 28)
-            sbFile.Insert(176, New String(Me.has, 28))
+            sbFile.Insert(176, New String(Me.PadChar, 28))
 
             ' Quarter Months
             sbFile.Remove(211, 1)
@@ -380,7 +380,7 @@ Namespace Reports
             sbFile.Remove(1, 7)
 
             Dim strData As String = xmlDoc.SelectSingleNode("//WageList/Employees").InnerText
-            strData = strData.PadLeft(7, Me.has)
+            strData = strData.PadLeft(7, Me.PadChar)
             sbFile.Insert(1, strData)
 
             ' Total NUI Wages
@@ -392,7 +392,7 @@ Namespace Reports
             strData = xmlDoc.SelectSingleNode("//WageList/UIWages").InnerText
             ' Here the point is removed, not DecimalSeparator. The amount becomes whole cents,
             ' e.g. 1500.00 becomes 150000.
-            strData = strData.Replace(".", "").PadLeft(14, Me.has)
+            strData = strData.Replace(".", "").PadLeft(14, Me.PadChar)
             sbFile.Insert(26, strData)
             ' ReservedTotalA and ReservedTotalC add up each company's UI and taxable wage totals
             ' for the final record, so this total record must be built once per company.
@@ -405,7 +405,7 @@ Namespace Reports
             ' NUI Taxable Wages
             sbFile.Remove(54, 14)
             strData = xmlDoc.SelectSingleNode("//WageList/UITaxableWages").InnerText
-            strData = strData.Replace(".", "").PadLeft(14, Me.has)
+            strData = strData.Replace(".", "").PadLeft(14, Me.PadChar)
             sbFile.Insert(54, strData)
             Me.ReservedTotalC += CLng(strData)
 
@@ -422,11 +422,11 @@ Namespace Reports
             sbFile.Remove(1, 10)
             ' The employee count comes from TotalEmployees across all companies, and the company
             ' count comes from TotalCompanies.
-            Dim strData As String = CStr(Me.TotalEmployees).PadLeft(10, Me.has)
+            Dim strData As String = CStr(Me.TotalEmployees).PadLeft(10, Me.PadChar)
             sbFile.Insert(1, strData)
 
             sbFile.Remove(11, 10)
-            strData = CStr(Me.TotalCompanies).PadLeft(10, Me.has)
+            strData = CStr(Me.TotalCompanies).PadLeft(10, Me.PadChar)
             sbFile.Insert(11, strData)
 
             ' Total Spaces
@@ -435,7 +435,7 @@ Namespace Reports
 
             ' NUI Wages
             sbFile.Remove(40, 15)
-            strData = CStr(Me.ReservedTotalA).PadLeft(15, Me.has)
+            strData = CStr(Me.ReservedTotalA).PadLeft(15, Me.PadChar)
             sbFile.Insert(40, strData)
 
             ' Total Spaces
@@ -444,7 +444,7 @@ Namespace Reports
 
             ' NUI Taxable Wages
             sbFile.Remove(70, 15)
-            strData = CStr(Me.ReservedTotalC).PadLeft(15, Me.has)
+            strData = CStr(Me.ReservedTotalC).PadLeft(15, Me.PadChar)
             sbFile.Insert(70, strData)
 
             ' Remaining Spaces
@@ -606,7 +606,7 @@ Namespace Reports
 
             ' Employee Total earnings
             strData = node.SelectSingleNode("UIWages").InnerText
-            strData = strData.Replace(Me.DecimalSeparator, "").PadLeft(10, Me.has)
+            strData = strData.Replace(Me.DecimalSeparator, "").PadLeft(10, Me.PadChar)
             sb.Insert(90, strData)
             ' Cutting the length back to 100 drops the surplus blanks and anything that ran past
             ' column 100, giving the fixed record width.

@@ -169,27 +169,27 @@ Namespace Reports
             myStrBuff.Insert(1, s)
 
             myStrBuff.Remove(45, 4)
-            s = CDate(myReportXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, has)
+            s = CDate(myReportXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText).Month.ToString.PadLeft(2, PadChar)
             myStrBuff.Insert(45, s & Format(PeriodEnd, "yy"))
 
             myStrBuff.Remove(49, 14)
             s = myEmployeeNode.SelectSingleNode("UIWages").InnerText
-            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, has)
+            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, PadChar)
             myStrBuff.Insert(49, s)
 
             myStrBuff.Remove(63, 14)
             s = myEmployeeNode.SelectSingleNode("UIWages").InnerText
-            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, has)
+            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, PadChar)
             myStrBuff.Insert(63, s)
 
             myStrBuff.Remove(77, 14)
             s = myEmployeeNode.SelectSingleNode("UIExcessWages").InnerText
-            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, has)
+            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, PadChar)
             myStrBuff.Insert(77, s)
 
             myStrBuff.Remove(91, 14)
             s = myEmployeeNode.SelectSingleNode("UITaxableWages").InnerText
-            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, has)
+            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, PadChar)
             myStrBuff.Insert(91, s)
 
             myStrBuff.Remove(146, 15)
@@ -224,27 +224,27 @@ Namespace Reports
             'employee count
             myStrBuff.Remove(1, 7)
             Dim s As String = myXML.SelectSingleNode("//WageList/Employees").InnerText
-            s = s.PadLeft(7, has)
+            s = s.PadLeft(7, PadChar)
             myStrBuff.Insert(1, s)
 
             'wages
             myStrBuff.Remove(26, 14)
             s = myXML.SelectSingleNode("//WageList/UIWages").InnerText
-            s = s.Replace(".", "").PadLeft(14, has)
+            s = s.Replace(".", "").PadLeft(14, PadChar)
             myStrBuff.Insert(26, s)
             ReservedTotalA += CLng(s)
 
             'wages
             myStrBuff.Remove(40, 14)
             s = myXML.SelectSingleNode("//WageList/UIExcessWages").InnerText
-            s = s.Replace(".", "").PadLeft(14, has)
+            s = s.Replace(".", "").PadLeft(14, PadChar)
             myStrBuff.Insert(40, s)
             ReservedTotalB += CLng(s)
 
             'wages
             myStrBuff.Remove(54, 14)
             s = myXML.SelectSingleNode("//WageList/UITaxableWages").InnerText
-            s = s.Replace(".", "").PadLeft(14, has)
+            s = s.Replace(".", "").PadLeft(14, PadChar)
             myStrBuff.Insert(54, s)
             ReservedTotalC += CLng(s)
 
@@ -257,55 +257,55 @@ Namespace Reports
             'taxdue
             myStrBuff.Remove(87, 13)
             s = myXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
-            s = s.Replace(".", "").PadLeft(13, has)
+            s = s.Replace(".", "").PadLeft(13, PadChar)
             myStrBuff.Insert(87, s)
 
             'priorQtrAdjust
             myStrBuff.Remove(100, 11)
             s = myXML.SelectSingleNode("//UIData/UI_PriorQtrAdjust").InnerText
-            s = s.Replace(".", "").PadLeft(11, has)
+            s = s.Replace(".", "").PadLeft(11, PadChar)
             myStrBuff.Insert(100, s)
 
             'interest
             myStrBuff.Remove(111, 11)
             s = myXML.SelectSingleNode("//UIData/UI_Interest").InnerText
-            s = s.Replace(".", "").PadLeft(11, has)
+            s = s.Replace(".", "").PadLeft(11, PadChar)
             myStrBuff.Insert(111, s)
 
             'penalty
             myStrBuff.Remove(122, 11)
             s = myXML.SelectSingleNode("//UIData/UI_Penalty").InnerText
-            s = s.Replace(".", "").PadLeft(11, has)
+            s = s.Replace(".", "").PadLeft(11, PadChar)
             myStrBuff.Insert(122, s)
 
             'credit
             myStrBuff.Remove(133, 11)
             s = myXML.SelectSingleNode("//UIData/UI_Credit").InnerText
-            s = s.Replace(".", "").PadLeft(11, has)
+            s = s.Replace(".", "").PadLeft(11, PadChar)
             myStrBuff.Insert(133, s)
 
             'payment
             myStrBuff.Remove(174, 11)
             s = myXML.SelectSingleNode("//UIData/UI_PaymentEnclosed").InnerText
-            s = s.Replace(".", "").PadLeft(11, has)
+            s = s.Replace(".", "").PadLeft(11, PadChar)
             myStrBuff.Insert(174, s)
 
             'employee count
             myStrBuff.Remove(226, 7)
             s = myXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-            s = s.PadLeft(7, has)
+            s = s.PadLeft(7, PadChar)
             myStrBuff.Insert(226, s)
             ReservedIndexA += CInt(s)
 
             myStrBuff.Remove(233, 7)
             s = myXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-            s = s.PadLeft(7, has)
+            s = s.PadLeft(7, PadChar)
             myStrBuff.Insert(233, s)
             ReservedIndexB += CInt(s)
 
             myStrBuff.Remove(240, 7)
             s = myXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-            s = s.PadLeft(7, has)
+            s = s.PadLeft(7, PadChar)
             myStrBuff.Insert(240, s)
             ReservedIndexC += CInt(s)
 
@@ -447,33 +447,33 @@ Namespace Reports
 
             'month1
             s = myXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-            s = s.PadLeft(5, has)
+            s = s.PadLeft(5, PadChar)
             myStrBuff.Insert(13, s)
 
             'month2
             s = myXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-            s = s.PadLeft(5, has)
+            s = s.PadLeft(5, PadChar)
             myStrBuff.Insert(18, s)
 
             'month3
             s = myXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-            s = s.PadLeft(5, has)
+            s = s.PadLeft(5, PadChar)
             myStrBuff.Insert(23, s)
 
             'wages
             s = myXML.SelectSingleNode("//WageList/UIWages").InnerText
             s = s.Replace(CStr(DecimalSeparator), "")
-            s = s.PadLeft(11, has)
+            s = s.PadLeft(11, PadChar)
             myStrBuff.Insert(28, s)
 
             s = myXML.SelectSingleNode("//WageList/UIExcessWages").InnerText
             s = s.Replace(CStr(DecimalSeparator), "")
-            s = s.PadLeft(11, has)
+            s = s.PadLeft(11, PadChar)
             myStrBuff.Insert(39, s)
 
             s = myXML.SelectSingleNode("//WageList/UITaxableWages").InnerText
             s = s.Replace(CStr(DecimalSeparator), "")
-            s = s.PadLeft(11, has)
+            s = s.PadLeft(11, PadChar)
             myStrBuff.Insert(50, s)
 
             'submitter's account number
@@ -532,7 +532,7 @@ Namespace Reports
             'wages
             myStrBuff.Remove(63, 14)
             s = myEmployeeNode.SelectSingleNode("UIWages").InnerText
-            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, has)
+            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, PadChar)
             myStrBuff.Insert(63, s)
 
             'acct no
@@ -712,7 +712,7 @@ Namespace Reports
             myStrBuff.Remove(172, 15)
             Dim s As String = myXML.SelectSingleNode("//Company/StateAccountUI").InnerText
             If s.Length > 15 Then s = s.Substring(0, 15)
-            s = s.PadLeft(15, has)
+            s = s.PadLeft(15, PadChar)
             myStrBuff.Insert(172, s)
 
             myStrBuff.Remove(189, 87)
@@ -731,7 +731,7 @@ Namespace Reports
 
             myStrBuff.Remove(63, 14)
             s = myEmployeeNode.SelectSingleNode("UIWages").InnerText
-            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, has)
+            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, PadChar)
             myStrBuff.Insert(63, s)
 
             myStrBuff.Remove(77, 199)
@@ -749,7 +749,7 @@ Namespace Reports
             'employee count
             myStrBuff.Remove(1, 7)
             Dim s As String = myXML.SelectSingleNode("//WageList/Employees").InnerText
-            s = s.PadLeft(7, has)
+            s = s.PadLeft(7, PadChar)
             myStrBuff.Insert(1, s)
 
             myStrBuff.Remove(8, 18)
@@ -758,17 +758,17 @@ Namespace Reports
             'wages
             myStrBuff.Remove(26, 14)
             s = myXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText
-            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, has)
+            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, PadChar)
             myStrBuff.Insert(26, s)
 
             myStrBuff.Remove(40, 14)
             s = myXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText
-            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, has)
+            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, PadChar)
             myStrBuff.Insert(40, s)
 
             myStrBuff.Remove(54, 14)
             s = myXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
-            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, has)
+            s = s.Replace(CStr(DecimalSeparator), "").PadLeft(14, PadChar)
             myStrBuff.Insert(54, s)
 
             'contributions
@@ -914,7 +914,7 @@ Namespace Reports
             'employer account number
             myStrBuff.Remove(175, 12)
             Dim s As String = myXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-            s = s.PadLeft(12, has)
+            s = s.PadLeft(12, PadChar)
             myStrBuff.Insert(175, s)
 
             'blanks
@@ -972,7 +972,7 @@ Namespace Reports
             'Reported Wage for current local
             myStrBuff.Remove(131, 9)
             s = myEmployeeNode.SelectSingleNode("UIWages").InnerText
-            s = s.Replace(".", "").PadLeft(9, has)
+            s = s.Replace(".", "").PadLeft(9, PadChar)
             myStrBuff.Insert(131, s)
 
             'blanks
@@ -1000,7 +1000,7 @@ Namespace Reports
             'no. of employees
             myStrBuff.Remove(1, 7)
             s = myXML.SelectSingleNode("//WageList/Employees").InnerText
-            s = s.PadLeft(7, has)
+            s = s.PadLeft(7, PadChar)
             myStrBuff.Insert(1, s)
 
             'blanks
@@ -1010,7 +1010,7 @@ Namespace Reports
             'totals for all employees
             myStrBuff.Remove(34, 13)
             s = myXML.SelectSingleNode("//WageList/UIWages").InnerText
-            s = s.Replace(".", "").PadLeft(13, has)
+            s = s.Replace(".", "").PadLeft(13, PadChar)
             myStrBuff.Insert(34, s)
 
             'blanks
