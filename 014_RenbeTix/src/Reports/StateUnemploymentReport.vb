@@ -96,7 +96,7 @@ Friend Class StateUnemploymentReport
       consolidated.DateEnd = Me.DateEnd2
       consolidated.DateString = Me.Period
       consolidated.Quarter = Support.cGen.Quarter(Me.DateEnd2)
-      consolidated.uod()
+      consolidated.CalculateUIData()
       s = consolidated.UIData
 
       ownerid = AppState.Company.Id
@@ -115,7 +115,7 @@ Friend Class StateUnemploymentReport
                       outclient.DateEnd = Me.DateEnd2
                       outclient.DateString = Me.Period
                       outclient.Quarter = Support.cGen.Quarter(Me.DateEnd2)
-                      outclient.uod()
+                      outclient.CalculateUIData()
 
 
                       ' Excess and taxable wages are summed as each company calculated them. They

@@ -5,7 +5,7 @@ Imports RenbeTix.Support.cEnum
 Namespace Reports
 ''' <summary>
 ''' The quarterly unemployment insurance report of a state that has no form of its own (State Tax
-''' Reports ▸ generic UI, RpIdentifier.TX_XX_UI, printed by cPrTX_XX_UI). uod works out the
+''' Reports ▸ generic UI, RpIdentifier.TX_XX_UI, printed by cPrTX_XX_UI). CalculateUIData works out the
 ''' quarter's figures (UIData) from the pay records: employees on the payroll in each month, total,
 ''' exempt, excess and taxable wages of the state's unemployment deduction (anchor FUTA, the state),
 ''' the company's tax and the employees' share (anchor StateUnemployment). uoc turns UIData into
@@ -107,7 +107,7 @@ Friend Class TaxStateOne
             ResetReport()
             ShowDisplayWindow(True)
         ElseIf PromptDates(State2) = DialogResult.OK Then
-            uod()
+            CalculateUIData()
             uoc()
         Else
             AppState.Session.FormStack.Pop()
@@ -121,7 +121,7 @@ Friend Class TaxStateOne
             ResetReport()
         Else
             SetDatesAndPrinter(dateStart, dateEnd, periodText, printerSettings)
-            uod()
+            CalculateUIData()
             BuildDocument()
         End If
         If toFile Then
@@ -132,7 +132,7 @@ Friend Class TaxStateOne
     End Sub
 
     ''' <summary>Works out UIData for the state and the quarter of DateStart to DateEnd.</summary>
-    Friend Sub uod()
+    Friend Sub CalculateUIData()
         Dim uiId As Integer = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.StateUI, State2)
         Dim emId As Integer = RenbeTix.Deduction.FindIdByAnchor(DedAnchor.StateUnemployment, State2)
         Dim employee As EmItemType
