@@ -142,12 +142,12 @@ Friend Class StateUnemploymentReport
 
       outc = consolidated
 
-      ' Reattach the starting company before uoc runs. Until then, the last company opened by the
+      ' Reattach the starting company before ShowReport runs. Until then, the last company opened by the
       ' loop is current.
       RenbeTix.clsCMain.OpenCompany(Support.cEnum.OpenCoCaller.AttachToCoConsolidation, ownerid, "")
-      ' s was read out before the loop, so it is assigned back before uoc uses it.
+      ' s was read out before the loop, so it is assigned back before ShowReport uses it.
       outc.UIData = s
-      outc.uoc()
+      outc.ShowReport()
 
 
   End Sub

@@ -8,9 +8,9 @@ Namespace Reports
 ''' Reports ▸ generic UI, RpIdentifier.TX_XX_UI, printed by cPrTX_XX_UI). CalculateUIData works out the
 ''' quarter's figures (UIData) from the pay records: employees on the payroll in each month, total,
 ''' exempt, excess and taxable wages of the state's unemployment deduction (anchor FUTA, the state),
-''' the company's tax and the employees' share (anchor StateUnemployment). uoc turns UIData into
+''' the company's tax and the employees' share (anchor StateUnemployment). ShowReport turns UIData into
 ''' the report document and shows it. StateUnemploymentReport adds up the UIData of several
-''' companies before uoc.
+''' companies before ShowReport.
 ''' </summary>
 Friend Class TaxStateOne
     Inherits WageListReportBase
@@ -108,7 +108,7 @@ Friend Class TaxStateOne
             ShowDisplayWindow(True)
         ElseIf PromptDates(State2) = DialogResult.OK Then
             CalculateUIData()
-            uoc()
+            ShowReport()
         Else
             AppState.Session.FormStack.Pop()
         End If
@@ -165,7 +165,7 @@ Friend Class TaxStateOne
     End Sub
 
     ''' <summary>Builds the report from UIData and shows it.</summary>
-    Friend Sub uoc()
+    Friend Sub ShowReport()
         BuildDocument()
         ShowDisplayWindow(True)
     End Sub
