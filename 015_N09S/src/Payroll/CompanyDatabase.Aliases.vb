@@ -10,6 +10,11 @@ Namespace Reports
 Partial Class CompanyData
 
 #Region " Settings (aCoSetting) "
+    ' Kept for callers outside the project, which read a setting by this name.
+    Public Function atx(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
+        Return GetSetting(section, key, defaultValue)
+    End Function
+
     Public Function ReadSetting(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
         Return GetSetting(section, key, defaultValue)
     End Function
