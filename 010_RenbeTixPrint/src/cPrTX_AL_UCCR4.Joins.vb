@@ -10,10 +10,6 @@ Partial Class cPrTX_AL_UCCR4
         Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
     End Function
 
-    Private Function ConvTwipsY(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
-        Return Header(ab_CompanyName, ab_Title, ab_Period)
-    End Function
-
     Private Property FntBrush() As Brush
         Get
             Return BodyBrush

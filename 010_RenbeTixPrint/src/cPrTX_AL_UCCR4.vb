@@ -88,7 +88,7 @@ Public Class cPrTX_AL_UCCR4 : Inherits cPrBase
 
             'Adjust up (in case we print a mag-only)...
             If Not Me.PrintThisUIForm Then
-                Y = ConvTwipsY("", "", "None")
+                Y = Header("", "", "None")
                 X = MagXAdjust : ConvTwipsX(X, Y)
                 Exit Sub
             End If
@@ -308,7 +308,7 @@ Public Class cPrTX_AL_UCCR4 : Inherits cPrBase
 
             'Adjust up (in case we print a mag-only)...
             If Not Me.PrintThisUIForm Then
-                Y = ConvTwipsY("", "", "None")
+                Y = Header("", "", "None")
                 X = MagXAdjust : ConvTwipsX(X, Y)
                 Exit Sub
             End If
