@@ -61,10 +61,6 @@ Partial Class cPrTX_FL_UCT6
         NoPermission(ab_X, ab_Y)
     End Sub
 
-    Private Sub PrintMatrixHorizontal(ByVal f As Font, ByVal b As Brush, ByVal ab_S As String, ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Pitch As Single)
-        PrPrintRight(f, b, ab_S, ab_X, ab_Y, ab_Pitch)
-    End Sub
-
     ''' <summary>
     ''' The primary page: the employee rows, page totals and report totals of this page's node,
     ''' drawn on the same layout as a continuation sheet.

@@ -194,7 +194,7 @@ Partial Public Class cPrTX_FL_UCT6
     sngX = PrFormEPLeft + 53
     sngY = PrFormEPTop + 200
 
-    PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
+    PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
     ' FEIN
     ' ------------------------------------------------------
@@ -207,7 +207,7 @@ Partial Public Class cPrTX_FL_UCT6
     sngX = PrFormEPLeft + 232
     sngY = PrFormEPTop + 200
 
-    PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
+    PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
     ' quarter ended ----------------------------------------------
     ' ----------------------------------------------------------
@@ -219,7 +219,7 @@ Partial Public Class cPrTX_FL_UCT6
     sngX = PrFormEPLeft + 411
     sngY = PrFormEPTop + 200
 
-    PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
+    PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
     ' total from previous pages ---------------------------------------
     ' just going to print the total. 200 is the starting line. 
@@ -246,7 +246,7 @@ Partial Public Class cPrTX_FL_UCT6
       If strLine = "" Then strLine = "000000000"
 
       sngX = PrFormEPLeft + 53
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
 
       ' last name
@@ -255,7 +255,7 @@ Partial Public Class cPrTX_FL_UCT6
       If strLine.Length > 15 Then strLine = strLine.Substring(0, 15)
       sngX = PrFormEPLeft + 232
 
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
       ' middle initial
       Dim middleInitial As String = xmlEmp.SelectSingleNode("MiddleName").InnerText
@@ -277,11 +277,11 @@ Partial Public Class cPrTX_FL_UCT6
       End If
 
       sngX = PrFormEPLeft + 411
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, firstname, sngX, sngY, 10.0F)
+      PrPrintRight(cPrFontCourier, cBrush, firstname, sngX, sngY, 10.0F)
 
       ' middle initial
       sngX = PrFormEPLeft + 553
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, middleInitial, sngX, sngY, 10.0F)
+      PrPrintRight(cPrFontCourier, cBrush, middleInitial, sngX, sngY, 10.0F)
 
 
       ' current wages amount
@@ -292,7 +292,7 @@ Partial Public Class cPrTX_FL_UCT6
       ' throws.
       strLine = strLine.Remove(strLine.Length - 3, 1)
       sngX = PrFormEPLeft + 593
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
       iLine += 1
 
@@ -325,7 +325,7 @@ Partial Public Class cPrTX_FL_UCT6
     strLine = strLine.Remove(strLine.Length - 3, 1)
     ' This is the same amount as the employee total 
     sngX = PrFormEPLeft + 593
-    PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
+    PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
     ' -----------------------------------------------------------------------------
     ' Total wage report
@@ -349,7 +349,7 @@ Partial Public Class cPrTX_FL_UCT6
       strLine = "0"
     End If
     sngX = PrFormEPLeft + 593
-    PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
+    PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
     fontOCRA.Dispose()
     fontPageHead.Dispose()
