@@ -242,18 +242,18 @@ Public Class cPrTX_GA_DOL4NII
       strLine = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
       sngX = PrFormEPLeft + 366
 
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 25.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 25.0F)
 
 
       strLine = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
       sngX = PrFormEPLeft + 528
 
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 25.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 25.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
       sngX = PrFormEPLeft + 690
 
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 25.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 25.0F)
 
       ' line number 2 - Total gross wages paid this quarter
       ' Note the x should be on the far right.
@@ -263,7 +263,7 @@ Public Class cPrTX_GA_DOL4NII
       strLine = strLine.Replace(".", "")
 
       sngY = PrFormEPTop + 185
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText
@@ -271,21 +271,21 @@ Public Class cPrTX_GA_DOL4NII
       strLine = strLine.Replace(".", "")
 
       sngY = PrFormEPTop + 218
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
 
       sngY = PrFormEPTop + 251
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
 
       sngY = PrFormEPTop + 284
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_AAAmount").InnerText
       ' The .DOL4 folks want no separators at all.
@@ -293,32 +293,32 @@ Public Class cPrTX_GA_DOL4NII
 
       sngX = PrFormEPLeft + 704
       sngY = PrFormEPTop + 317
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       sngX = PrFormEPLeft + 704
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
       sngY = PrFormEPTop + 350
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Penalty").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
       sngY = PrFormEPTop + 383
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Balance").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
       sngY = PrFormEPTop + 416
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TotalAmountDue").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
       sngY = PrFormEPTop + 449
-      PrintMatrixHorizontal(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
+      PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
     End If
 
     ' This only clears the local reference. The Graphics object stays with PrArgs.
