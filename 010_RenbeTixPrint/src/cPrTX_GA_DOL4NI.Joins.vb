@@ -61,10 +61,6 @@ Partial Class cPrTX_GA_DOL4NI
         NoPermission(ab_X, ab_Y)
     End Sub
 
-    Private Sub PrintMatrixVertical(ByVal f As Font, ByVal b As Brush, ByVal ab_S As String, ByVal ab_X As Single, ByVal ab_Y As Single, ByVal ab_Pitch As Single)
-        PrPrintRightVert(f, b, ab_S, ab_X, ab_Y, ab_Pitch)
-    End Sub
-
     Private Property PrPageLineLeft() As Single
         Get
             Return LMargin

@@ -279,7 +279,7 @@ Public Class cPrTX_GA_DOL4NI
         ' in the text.
         sngX = PrFormEPLeft + 735
 
-        PrintMatrixVertical(cPrFontCourier, cBrush, strLine, sngX, sngY, 20.0F)
+        PrPrintRightVert(cPrFontCourier, cBrush, strLine, sngX, sngY, 20.0F)
 
         iNameList += 1
       Next
@@ -291,7 +291,7 @@ Public Class cPrTX_GA_DOL4NI
 
       sngX = PrFormEPLeft + 735
       sngY = PrFormEPTop + 862
-      PrintMatrixVertical(cPrFontCourier, cBrush, strLine, sngX, sngY, 20.0F)
+      PrPrintRightVert(cPrFontCourier, cBrush, strLine, sngX, sngY, 20.0F)
 
       ' The all-pages total is printed on every page, not just the last one.
       strLine = PrArgs.RpXML.SelectSingleNode("//WageList/UIWages").InnerText
@@ -303,7 +303,7 @@ Public Class cPrTX_GA_DOL4NI
 
       sngY = PrFormEPTop + 895
 
-      PrintMatrixVertical(cPrFontCourier, cBrush, strLine, sngX, sngY, 20.0F)
+      PrPrintRightVert(cPrFontCourier, cBrush, strLine, sngX, sngY, 20.0F)
 
       ' This page
       ' ------------------------------------------------------------
