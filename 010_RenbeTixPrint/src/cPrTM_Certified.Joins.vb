@@ -2,10 +2,6 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTM_Certified
 
-    Private Function GetDayNumber(ByVal ab_Date As Date) As String
-        Return GetDOW(ab_Date)
-    End Function
-
     ''' <summary>The OutputType values this layout tells apart, in the order its Select Case takes them.</summary>
     Private Enum OutputTypeEnum
         export_Pdf = 1

@@ -826,7 +826,7 @@ Public Class cPrTM_Certified
         ' name and year go into the three separate blanks of "___ day of ______, ____".
         llfn_Date = CDate(MyBase.PrArgs.RpXML.SelectSingleNode("//Project/WeekBeginning").InnerText)
         lsng_X = MyBase.PageMarginX_Printer + 10 : lsng_Y = MyBase.PageMarginY_Printer + 245
-        .DrawString(Me.GetDayNumber(llfn_Date), llfn_Font1, MyBase.PrintBrush, lsng_X, lsng_Y)
+        .DrawString(Me.GetDOW(llfn_Date), llfn_Font1, MyBase.PrintBrush, lsng_X, lsng_Y)
         lsng_X = MyBase.PageMarginX_Printer + 90 : lsng_Y = MyBase.PageMarginY_Printer + 245
         ' "MMMM" gives the full month name in the current culture.
         .DrawString(Format(llfn_Date, "MMMM"), llfn_Font1, MyBase.PrintBrush, lsng_X, lsng_Y)
@@ -837,7 +837,7 @@ Public Class cPrTM_Certified
         ' ending the".
         llfn_Date = CDate(MyBase.PrArgs.RpXML.SelectSingleNode("//Project/WeekEnding").InnerText)
         lsng_X = MyBase.PageMarginX_Printer + 305 : lsng_Y = MyBase.PageMarginY_Printer + 245
-        .DrawString(Me.GetDayNumber(llfn_Date), llfn_Font1, MyBase.PrintBrush, lsng_X, lsng_Y)
+        .DrawString(Me.GetDOW(llfn_Date), llfn_Font1, MyBase.PrintBrush, lsng_X, lsng_Y)
         lsng_X = MyBase.PageMarginX_Printer + 380 : lsng_Y = MyBase.PageMarginY_Printer + 245
         .DrawString(Format(llfn_Date, "MMMM"), llfn_Font1, MyBase.PrintBrush, lsng_X, lsng_Y)
         lsng_X = MyBase.PageMarginX_Printer + 470 : lsng_Y = MyBase.PageMarginY_Printer + 245
