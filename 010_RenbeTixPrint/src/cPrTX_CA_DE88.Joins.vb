@@ -11,42 +11,6 @@ Partial Class cPrTX_CA_DE88
         End Set
     End Property
 
-    Private Property mPrTX() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Private Property mPrTY() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
-
-    Private Property mPrX() As Single
-        Get
-            Return LMargin
-        End Get
-        Set(ByVal value As Single)
-            LMargin = value
-        End Set
-    End Property
-
-    Private Property mPrY() As Single
-        Get
-            Return TMargin
-        End Get
-        Set(ByVal value As Single)
-            TMargin = value
-        End Set
-    End Property
-
     Private Function PrLN(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header(ab_CompanyName, ab_Title, ab_Period)
     End Function

@@ -54,17 +54,17 @@ Public Class cPrTX_CA_DE88
 
         Dim DY, DX, dR As Single
 
-        ' Rows sit at DY * n - DX. Example: row 5 is at 16.66667 * 5 - 17 = 66.33 below mPrY.
+        ' Rows sit at DY * n - DX. Example: row 5 is at 16.66667 * 5 - 17 = 66.33 below TMargin.
         DY = 16.66667F
         DX = 17.0
         dR = 14.0
 
         ' Printed output is shifted 26 left and 12 up. Displayed output adds the X shift back but
         ' keeps the Y shift.
-        mPrX = -26.0
-        mPrY = -12.0
-        mPrTX = -26.0
-        mPrTY = -12.0
+        LMargin = -26.0
+        TMargin = -12.0
+        LPos = -26.0
+        TPos = -12.0
 
         aPen1 = New Pen(Color.Black)
         aPen2 = New Pen(Color.Black)
@@ -80,7 +80,7 @@ Public Class cPrTX_CA_DE88
         '----------------------------------------------------------
         If Me.BlnNeedPaper = False Then
             ya = Me.PrLN("", "", "None")
-            xa = mPrTX
+            xa = LPos
             Me.PrLN(xa, ya)
             aPen1.Dispose()
             aPen2.Dispose()
@@ -104,137 +104,137 @@ Public Class cPrTX_CA_DE88
 
         '----------------------------------------------
         If Me.PrArgs.IsDisplayed Then
-            mPrTX += 26.0F
-            mPrX += 26.0F
+            LPos += 26.0F
+            LMargin += 26.0F
         End If
 
         If Me.PrArgs.IsDisplayed Or Me.mHF Then
             '---Lines (Half Folding)---
             aFont1 = NextFont(aFont1, New Font("Arial", 7, FontStyle.Regular))
-            xa = mPrX + 800.0F
-            ya = mPrY
+            xa = LMargin + 800.0F
+            ya = TMargin
             g.DrawLine(aPen2, xa, ya, xa, ya + DY * 22.0F + 25.0F)
             ' After a -90 degree rotation, a point (x, y) lands on the page at (y, -x). That is
             ' why the page Y is negated into xa and the page X goes into ya. The rotation must be
             ' undone before anything else is drawn.
             g.RotateTransform(-90.0)
-            xa = (-mPrY - 215.0F)
-            ya = (mPrX + 800.0F + 10)
+            xa = (-TMargin - 215.0F)
+            ya = (LMargin + 800.0F + 10)
             g.DrawString("Cut Here", aFont1, aBrush1, xa, ya)
             g.RotateTransform(90.0)
-            xa = mPrX
-            ya = mPrY + DY * 22.0F
+            xa = LMargin
+            ya = TMargin + DY * 22.0F
             g.DrawLine(aPen2, xa, ya, xa + 825.0F, ya)
-            xa = mPrX + 400.0F
-            ya = mPrY + DY * 22.0F + 10
+            xa = LMargin + 400.0F
+            ya = TMargin + DY * 22.0F + 10
             g.DrawString("Cut Here", aFont1, aBrush1, xa, ya)
 
 
             '---Punch Hole Markers---
-            xa = mPrX + 25.0F
-            ya = mPrY + 25.0F
+            xa = LMargin + 25.0F
+            ya = TMargin + 25.0F
             g.FillRectangle(aBrush1, xa, ya, 25, 25)
 
-            xa = mPrX + 800 - 30 - 25
-            ya = mPrY + DY * 22.0F - 25 - 25
+            xa = LMargin + 800 - 30 - 25
+            ya = TMargin + DY * 22.0F - 25 - 25
             g.FillRectangle(aBrush1, xa, ya, 25, 25)
 
             '-----------------------------------------------------
             aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
-            xa = mPrX + 400.0F - dR
-            ya = mPrY + DY * 5.0F - DX
+            xa = LMargin + 400.0F - dR
+            ya = TMargin + DY * 5.0F - DX
             g.DrawString("NB", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 400.0F - dR
-            ya = mPrY + DY * 7.0F - DX
+            xa = LMargin + 400.0F - dR
+            ya = TMargin + DY * 7.0F - DX
             g.DrawString("SW", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 400.0F - dR
-            ya = mPrY + DY * 9.0F - DX
+            xa = LMargin + 400.0F - dR
+            ya = TMargin + DY * 9.0F - DX
             g.DrawString("M", aFont1, aBrush1, xa, ya)
             aFont1 = NextFont(aFont1, New Font("Courier New", 7, FontStyle.Regular))
             g.DrawString("tly", aFont1, aBrush1, xa + 12, ya + 6)
 
             aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
-            xa = mPrX + 400.0F - dR
-            ya = mPrY + DY * 11.0F - DX
+            xa = LMargin + 400.0F - dR
+            ya = TMargin + DY * 11.0F - DX
             g.DrawString("Q", aFont1, aBrush1, xa, ya)
             aFont1 = NextFont(aFont1, New Font("Courier New", 7, FontStyle.Regular))
             g.DrawString("tly", aFont1, aBrush1, xa + 12, ya + 6)
 
             aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
-            xa = mPrX + 60.0F - dR
-            ya = mPrY + DY * 11.0F - DX
+            xa = LMargin + 60.0F - dR
+            ya = TMargin + DY * 11.0F - DX
             g.DrawString("EDD 05069", aFont1, aBrush1, xa, ya)
 
             aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
-            xa = mPrX + 170.0F - dR
-            ya = mPrY + DY * 15.0F - DX
+            xa = LMargin + 170.0F - dR
+            ya = TMargin + DY * 15.0F - DX
             g.DrawString("EMPLOYMENT DEVELOPMENT DEPT", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 510.0F - dR
-            ya = mPrY + DY * 5.0F - DX
+            xa = LMargin + 510.0F - dR
+            ya = TMargin + DY * 5.0F - DX
             g.DrawString("UI", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 510.0F - dR
-            ya = mPrY + DY * 7.0F - DX
+            xa = LMargin + 510.0F - dR
+            ya = TMargin + DY * 7.0F - DX
             g.DrawString("ETT", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 510.0F - dR
-            ya = mPrY + DY * 9.0F - DX
+            xa = LMargin + 510.0F - dR
+            ya = TMargin + DY * 9.0F - DX
             g.DrawString("DI", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 510.0F - dR
-            ya = mPrY + DY * 11.0F - DX
+            xa = LMargin + 510.0F - dR
+            ya = TMargin + DY * 11.0F - DX
             g.DrawString("PIT", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 510.0F - dR
-            ya = mPrY + DY * 13.0F - DX
+            xa = LMargin + 510.0F - dR
+            ya = TMargin + DY * 13.0F - DX
             g.DrawString("PEN", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 510.0F - dR
-            ya = mPrY + DY * 15.0F - DX
+            xa = LMargin + 510.0F - dR
+            ya = TMargin + DY * 15.0F - DX
             g.DrawString("INT", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 510.0F - dR
-            ya = mPrY + DY * 17.0F - DX
+            xa = LMargin + 510.0F - dR
+            ya = TMargin + DY * 17.0F - DX
             g.DrawString("TOT", aFont1, aBrush1, xa, ya)
 
             aFont1 = NextFont(aFont1, New Font("Arial", 16, FontStyle.Regular))
-            xa = mPrX + 570.0F - dR
-            ya = mPrY + DY * 17.0F - DX - 4
+            xa = LMargin + 570.0F - dR
+            ya = TMargin + DY * 17.0F - DX - 4
             g.DrawString("$", aFont1, aBrush1, xa, ya)
 
             '------------------------------------------
             aFont1 = NextFont(aFont1, New Font("Courier New", 8, FontStyle.Regular))
 
-            xa = mPrX + 50.0F - dR
-            ya = mPrY + DY * 20.0F - DX
+            xa = LMargin + 50.0F - dR
+            ya = TMargin + DY * 20.0F - DX
             g.DrawString("PREPARER", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 280.0F - dR
-            ya = mPrY + DY * 20.0F - DX
+            xa = LMargin + 280.0F - dR
+            ya = TMargin + DY * 20.0F - DX
             g.DrawString("PHONE NUMBER", aFont1, aBrush1, xa, ya)
 
-            xa = mPrX + 30.0F
-            ya = mPrY + DY * 22.0F
+            xa = LMargin + 30.0F
+            ya = TMargin + DY * 22.0F
             g.DrawLine(aPen1, xa, ya - 5, xa + 320, ya - 5)
 
 
             '-----------------------------------------------------------
             aFont1 = NextFont(aFont1, New Font("Arial", 7, FontStyle.Regular))
-            xa = mPrX + 600.0F - dR + 2
-            ya = mPrY + DY * 21.0F - DX + 2
+            xa = LMargin + 600.0F - dR + 2
+            ya = TMargin + DY * 21.0F - DX + 2
             g.DrawString("DE 88 Rev. 14(3-01)", aFont1, aBrush1, xa, ya)
 
             aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Bold))
-            xa = mPrX + 740.0F - dR
-            ya = mPrY + DY * 17.0F - DX
+            xa = LMargin + 740.0F - dR
+            ya = TMargin + DY * 17.0F - DX
             g.DrawString(".", aFont1, aBrush1, xa, ya)
 
             aFont1 = NextFont(aFont1, New Font("Courier New", 12, FontStyle.Regular))
-            xa = mPrX + 210.0F - dR
-            ya = mPrY + DY * 18.0F - DX
+            xa = LMargin + 210.0F - dR
+            ya = TMargin + DY * 18.0F - DX
             ' The account number follows a fixed prefix on this line, so it must already be
             ' exactly eight characters.
             g.DrawString("00880198" & myST, aFont1, aBrush1, xa, ya)
@@ -246,12 +246,12 @@ Public Class cPrTX_CA_DE88
 
             '---Data---
             myTP = Me.PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-            xa = mPrTX + 60.0F - dR
-            ya = mPrTY + DY * 8.0F - DX
+            xa = LPos + 60.0F - dR
+            ya = TPos + DY * 8.0F - DX
             g.DrawString(myTP, aFont1, aBrush1, xa, ya)
             myTP = Me.PrArgs.RpXML.SelectSingleNode("//Company//DoingBusinessAs").InnerText.ToUpper
-            xa = mPrTX + 60.0F - dR
-            ya = mPrTY + DY * 9.0F - DX
+            xa = LPos + 60.0F - dR
+            ya = TPos + DY * 9.0F - DX
             g.DrawString(myTP, aFont1, aBrush1, xa, ya)
 
             ' Here "00000000" is the value set above when no usable state account was found, so
@@ -259,8 +259,8 @@ Public Class cPrTX_CA_DE88
             If myST = "00000000" Then
                 myTP = Me.PrArgs.RpXML.SelectSingleNode("//Company//FEIN").InnerText.ToUpper
                 myTP = myTP.Replace("-", "")
-                xa = mPrTX + 60.0F - dR
-                ya = mPrTY + DY * 10.0F - DX
+                xa = LPos + 60.0F - dR
+                ya = TPos + DY * 10.0F - DX
                 g.DrawString(myTP, aFont1, aBrush1, xa, ya)
             End If
 
@@ -270,8 +270,8 @@ Public Class cPrTX_CA_DE88
             ' MMddyy always yields six digits, one per box. Example: 5 March 2024 gives "030524".
             myTP = Format(myDT, "MMddyy")
             For R = 0 To 5
-                xa = mPrTX + (210.0F - dR) + R * 20
-                ya = mPrTY + DY * 5.0F - DX
+                xa = LPos + (210.0F - dR) + R * 20
+                ya = TPos + DY * 5.0F - DX
                 g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
             Next
 
@@ -279,19 +279,19 @@ Public Class cPrTX_CA_DE88
             ' digit. Example: "12345678" prints as 123, 4567 and 8.
             myTP = myST.Substring(0, 3)
             For R = 0 To 2
-                xa = mPrTX + (130.0F - dR) + R * 20
-                ya = mPrTY + DY * 13.0F - DX
+                xa = LPos + (130.0F - dR) + R * 20
+                ya = TPos + DY * 13.0F - DX
                 g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
             Next
             myTP = myST.Substring(3, 4)
             For R = 0 To 3
-                xa = mPrTX + (210.0F - dR) + R * 20
-                ya = mPrTY + DY * 13.0F - DX
+                xa = LPos + (210.0F - dR) + R * 20
+                ya = TPos + DY * 13.0F - DX
                 g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
             Next
             '---State Account Number Check Digit---
-            xa = mPrTX + 310.0F - dR
-            ya = mPrTY + DY * 13.0F - DX
+            xa = LPos + 310.0F - dR
+            ya = TPos + DY * 13.0F - DX
             g.DrawString(myST.Substring(7, 1), aFont1, aBrush1, xa, ya)
 
             ' Year must have at least four characters; its last two plus the quarter form the
@@ -300,8 +300,8 @@ Public Class cPrTX_CA_DE88
             myTP = Me.PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText.Substring(2, 2)
             myTP &= Me.PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
             For R = 0 To 2
-                xa = mPrTX + (420.0F - dR) + R * 20
-                ya = mPrTY + DY * 13.0F - DX
+                xa = LPos + (420.0F - dR) + R * 20
+                ya = TPos + DY * 13.0F - DX
                 g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
             Next
 
@@ -320,8 +320,8 @@ Public Class cPrTX_CA_DE88
             Else
                 R = 9
             End If
-            xa = mPrTX + 460.0F - dR
-            ya = mPrTY + DY * R - DX
+            xa = LPos + 460.0F - dR
+            ya = TPos + DY * R - DX
             g.DrawString("X", aFont1, aBrush1, xa, ya)
 
             myTP = Me.PrArgs.RpXML.SelectSingleNode("//Data/UI").InnerText
@@ -334,8 +334,8 @@ Public Class cPrTX_CA_DE88
                 myTP = myTP.Replace(".", "")
                 myTP = myTP.PadLeft(9, CType(" ", Char))
                 For R = 0 To 8
-                    xa = mPrTX + (610.0F - dR) + R * 20
-                    ya = mPrTY + DY * 5.0F - DX
+                    xa = LPos + (610.0F - dR) + R * 20
+                    ya = TPos + DY * 5.0F - DX
                     g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
                 Next
             End If
@@ -344,8 +344,8 @@ Public Class cPrTX_CA_DE88
                 myTP = myTP.Replace(".", "")
                 myTP = myTP.PadLeft(9, CType(" ", Char))
                 For R = 0 To 8
-                    xa = mPrTX + (610.0F - dR) + R * 20
-                    ya = mPrTY + DY * 7.0F - DX
+                    xa = LPos + (610.0F - dR) + R * 20
+                    ya = TPos + DY * 7.0F - DX
                     g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
                 Next
             End If
@@ -354,8 +354,8 @@ Public Class cPrTX_CA_DE88
                 myTP = myTP.Replace(".", "")
                 myTP = myTP.PadLeft(9, CType(" ", Char))
                 For R = 0 To 8
-                    xa = mPrTX + (610.0F - dR) + R * 20
-                    ya = mPrTY + DY * 9.0F - DX
+                    xa = LPos + (610.0F - dR) + R * 20
+                    ya = TPos + DY * 9.0F - DX
                     g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
                 Next
             End If
@@ -365,8 +365,8 @@ Public Class cPrTX_CA_DE88
                 myTP = myTP.Replace(".", "")
                 myTP = myTP.PadLeft(9, CType(" ", Char))
                 For R = 0 To 8
-                    xa = mPrTX + (610.0F - dR) + R * 20
-                    ya = mPrTY + DY * 11.0F - DX
+                    xa = LPos + (610.0F - dR) + R * 20
+                    ya = TPos + DY * 11.0F - DX
                     g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
                 Next
             End If
@@ -375,8 +375,8 @@ Public Class cPrTX_CA_DE88
                 myTP = myTP.Replace(".", "")
                 myTP = myTP.PadLeft(9, CType(" ", Char))
                 For R = 0 To 8
-                    xa = mPrTX + (610.0F - dR) + R * 20
-                    ya = mPrTY + DY * 13.0F - DX
+                    xa = LPos + (610.0F - dR) + R * 20
+                    ya = TPos + DY * 13.0F - DX
                     g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
                 Next
             End If
@@ -385,8 +385,8 @@ Public Class cPrTX_CA_DE88
                 myTP = myTP.Replace(".", "")
                 myTP = myTP.PadLeft(9, CType(" ", Char))
                 For R = 0 To 8
-                    xa = mPrTX + (610.0F - dR) + R * 20
-                    ya = mPrTY + DY * 15.0F - DX
+                    xa = LPos + (610.0F - dR) + R * 20
+                    ya = TPos + DY * 15.0F - DX
                     g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
                 Next
             End If
@@ -395,16 +395,16 @@ Public Class cPrTX_CA_DE88
                 myTP = myTP.Replace(".", "")
                 myTP = myTP.PadLeft(9, CType(" ", Char))
                 For R = 0 To 8
-                    xa = mPrTX + (610.0F - dR) + R * 20
-                    ya = mPrTY + DY * 17.0F - DX
+                    xa = LPos + (610.0F - dR) + R * 20
+                    ya = TPos + DY * 17.0F - DX
                     g.DrawString(myTP.Substring(R, 1), aFont1, aBrush1, xa, ya)
                 Next
             End If
 
             myTP = Me.PrArgs.RpXML.SelectSingleNode("//Preparer/Telephone").InnerText
             ' The phone number is right-aligned so that its text ends at x 355.
-            xa = mPrTX + 355.0F - g.MeasureString(myTP, aFont1).Width
-            ya = mPrTY + DY * 22.0F - DX - 5
+            xa = LPos + 355.0F - g.MeasureString(myTP, aFont1).Width
+            ya = TPos + DY * 22.0F - DX - 5
             g.DrawString(myTP, aFont1, aBrush1, xa, ya)
         End If
         '-------------------
