@@ -65,15 +65,6 @@ Partial Class cPrTX_LA_ES4
         End Set
     End Property
 
-    Private Property gs_FontColor() As Brush
-        Get
-            Return BodyBrush
-        End Get
-        Set(ByVal value As Brush)
-            BodyBrush = value
-        End Set
-    End Property
-
     Private Function headFit(ByVal ab_String As String, ByVal ab_Length As Single, ByVal ab_Font As Font) As String
         Return ReduceDataToFitSize(ab_String, ab_Length, ab_Font)
     End Function
@@ -81,15 +72,6 @@ Partial Class cPrTX_LA_ES4
     Private Sub init()
         Prepare()
     End Sub
-
-    Private Property Pen5() As Pen
-        Get
-            Return BorderPen
-        End Get
-        Set(ByVal value As Pen)
-            BorderPen = value
-        End Set
-    End Property
 
     Private Function printDrawString(ByVal ab_CompanyName As String, ByVal ab_Title As String, ByVal ab_Period As String) As Single
         Return Header(ab_CompanyName, ab_Title, ab_Period)

@@ -124,17 +124,17 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_BoldFont, New Font("Arial", 14, FontStyle.Bold))
             lf_X = gl_MarginLeft + 176
             lf_Y = gl_MarginTop + 44
-            g.DrawString("EMPLOYER'S QUARTERLY WAGE" + " & " + "TAX REPORT", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("EMPLOYER'S QUARTERLY WAGE" + " & " + "TAX REPORT", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 83
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X + 312, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 100
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 310, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 310, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 103
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 310, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 310, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 83
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 117)
@@ -148,7 +148,7 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 86
-            g.DrawString("1. EMPLOYER NAME, DBA & ADDRESS", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("1. EMPLOYER NAME, DBA & ADDRESS", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             ' The logo resource is copied into a new Bitmap and white is made transparent, so its
             ' background does not cover anything already drawn there. It is scaled to 35 by 65.
@@ -163,74 +163,74 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 391
             lf_Y = gl_MarginTop + 86
-            g.DrawString("MAIL OR FAX TO:", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("MAIL OR FAX TO:", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 490
             lf_Y = gl_MarginTop + 86
-            g.DrawString("LOUISIANA DEPARTMENT OF LABOR", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("LOUISIANA DEPARTMENT OF LABOR", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 490
             lf_Y = gl_MarginTop + 106
-            g.DrawString("OFFICE OF UNEMPLOYMENT INSURANCE ADMINISTRATION", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("OFFICE OF UNEMPLOYMENT INSURANCE ADMINISTRATION", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 490
             lf_Y = gl_MarginTop + 122
-            g.DrawString("P O BOX 94050", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("P O BOX 94050", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 490
             lf_Y = gl_MarginTop + 139
-            g.DrawString("BATON ROUGE LA. 70804-9050", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("BATON ROUGE LA. 70804-9050", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 490
             lf_Y = gl_MarginTop + 156
-            g.DrawString("FAX NO: 225-342-5822", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("FAX NO: 225-342-5822", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 200
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 580, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 580, lf_Y)
 
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 230
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 774, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 774, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 233
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 774, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 774, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 201
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 422)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 422)
             lf_X = gl_MarginLeft + 122
             lf_Y = gl_MarginTop + 173
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 57)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 57)
             lf_X = gl_MarginLeft + 252
             lf_Y = gl_MarginTop + 173
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 57)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 57)
             lf_X = gl_MarginLeft + 337
             lf_Y = gl_MarginTop + 173
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 57)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 57)
             lf_X = gl_MarginLeft + 490
             lf_Y = gl_MarginTop + 173
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 57)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 57)
             lf_X = gl_MarginLeft + 606
             lf_Y = gl_MarginTop + 173
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 60)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 60)
 
             swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 187
-            g.DrawString("2. Due Date", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("2. Due Date", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 124
             lf_Y = gl_MarginTop + 187
-            g.DrawString("3 State ID. No.", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("3 State ID. No.", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 254
             lf_Y = gl_MarginTop + 187
-            g.DrawString("4. Rate %", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("4. Rate %", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 187
-            g.DrawString("5. Federal ID. Number", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("5. Federal ID. Number", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 493
             lf_Y = gl_MarginTop + 187
-            g.DrawString("6. Year/Quarter", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("6. Year/Quarter", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             swapFont(lb_ItalicFont, New Font("Arial", 9, FontStyle.Regular))
             lf_X = gl_MarginLeft + 630
             lf_Y = gl_MarginTop + 184
-            g.DrawString("# of Continuation Sheet(s)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("# of Continuation Sheet(s)", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 640
             lf_Y = gl_MarginTop + 203
             g.DrawRectangle(PenDash, lf_X, lf_Y, 50, 22)
@@ -241,57 +241,57 @@ Public Class cPrTX_LA_ES4
             For li_i = 0 To 12
                 lf_X = gl_MarginLeft + 26
                 lf_Y = gl_MarginTop + 255 + CSng(li_i * 25.1)
-                g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 774, lf_Y)
+                g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 774, lf_Y)
             Next
 
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 560
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 774, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 774, lf_Y)
 
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 230
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 25)
             lf_X = gl_MarginLeft + 252
             lf_Y = gl_MarginTop + 233
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 322)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 322)
             lf_X = gl_MarginLeft + 490
             lf_Y = gl_MarginTop + 233
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 322)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 322)
             lf_X = gl_MarginLeft + 800
             lf_Y = gl_MarginTop + 230
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 325)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 325)
 
             swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 241
-            g.DrawString("7. EMPLOYEE SOC. SEC. NUMBER", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("7. EMPLOYEE SOC. SEC. NUMBER", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 254
             lf_Y = gl_MarginTop + 241
-            g.DrawString("8. EMPLOYEE TOTAL WAGES (no cents)", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("8. EMPLOYEE TOTAL WAGES (no cents)", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 494
             lf_Y = gl_MarginTop + 241
-            g.DrawString("9. EMPLOYEE NAME", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("9. EMPLOYEE NAME", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             swapFont(lb_ItalicFont, New Font("Arial", 10, FontStyle.Bold))
             lf_X = gl_MarginLeft + 610
             lf_Y = gl_MarginTop + 239
-            g.DrawString("(first initial, last name)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("(first initial, last name)", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 623
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 340, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 340, lf_Y)
             lf_X = gl_MarginLeft + 338
             lf_Y = gl_MarginTop + 622
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X + 461, lf_Y)
             lf_X = gl_MarginLeft + 123
             lf_Y = gl_MarginTop + 560
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 62)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 62)
             lf_X = gl_MarginLeft + 338
             lf_Y = gl_MarginTop + 560
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 62)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 62)
             lf_X = gl_MarginLeft + 490
             lf_Y = gl_MarginTop + 560
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 62)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 62)
             lf_X = gl_MarginLeft + 800
             lf_Y = gl_MarginTop + 556
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 67)
@@ -299,33 +299,33 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_ItalicFont, New Font("Arial", 7.8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 578
-            g.DrawString("10. WAGE", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("10. WAGE", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 592
-            g.DrawString("TOTAL THIS", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("TOTAL THIS", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 606
-            g.DrawString("PAGE", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("PAGE", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 340
             lf_Y = gl_MarginTop + 564
-            g.DrawString("11. TOTAL WAGES", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("11. TOTAL WAGES", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 340
             lf_Y = gl_MarginTop + 578
-            g.DrawString("INCLUDING", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("INCLUDING", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 340
             lf_Y = gl_MarginTop + 592
-            g.DrawString("CONTINUATION SHEET(S)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("CONTINUATION SHEET(S)", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 340
             lf_Y = gl_MarginTop + 606
-            g.DrawString("TOTALS", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("TOTALS", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 637
             lf_Y = gl_MarginTop + 642
-            g.DrawString("rev. 12/08", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("rev. 12/08", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 692
             lf_Y = gl_MarginTop + 642
-            g.DrawString("LDOL ES-4b/web", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("LDOL ES-4b/web", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             ' The dotted line at +675 is the cut line. Everything below it is the separate
             ' quarterly tax report, with its own header boxes, totals and signature block.
@@ -335,10 +335,10 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 628
-            g.DrawString("IMPORTANT: RULE 309 requires employers who report 250 or more employees quarterly to report by magnetic media.", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("IMPORTANT: RULE 309 requires employers who report 250 or more employees quarterly to report by magnetic media.", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 150
             lf_Y = gl_MarginTop + 658
-            g.DrawString("CUT HERE TO SEPARATE THE QUARTERLY REPORT AND WAGE REPORT PRIOR TO MAILING.", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("CUT HERE TO SEPARATE THE QUARTERLY REPORT AND WAGE REPORT PRIOR TO MAILING.", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 696
@@ -346,10 +346,10 @@ Public Class cPrTX_LA_ES4
 
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 713
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 580, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 580, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 716
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 580, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 580, lf_Y)
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 750
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X + 580, lf_Y)
@@ -361,25 +361,25 @@ Public Class cPrTX_LA_ES4
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 17)
             lf_X = gl_MarginLeft + 122
             lf_Y = gl_MarginTop + 716
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 32)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 32)
             lf_X = gl_MarginLeft + 252
             lf_Y = gl_MarginTop + 696
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 17)
             lf_X = gl_MarginLeft + 252
             lf_Y = gl_MarginTop + 716
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 32)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 32)
             lf_X = gl_MarginLeft + 337
             lf_Y = gl_MarginTop + 696
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 17)
             lf_X = gl_MarginLeft + 337
             lf_Y = gl_MarginTop + 716
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 114)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 114)
             lf_X = gl_MarginLeft + 490
             lf_Y = gl_MarginTop + 696
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 17)
             lf_X = gl_MarginLeft + 490
             lf_Y = gl_MarginTop + 716
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 32)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 32)
             lf_X = gl_MarginLeft + 606
             lf_Y = gl_MarginTop + 696
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 55)
@@ -388,64 +388,64 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 699
-            g.DrawString("1. DUE DATE", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("1. DUE DATE", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 124
             lf_Y = gl_MarginTop + 699
-            g.DrawString("2. STATE ID NO.", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("2. STATE ID NO.", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 254
             lf_Y = gl_MarginTop + 699
-            g.DrawString("3. Rate", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("3. Rate", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 699
-            g.DrawString("4. FEDERAL ID Number", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("4. FEDERAL ID Number", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 493
             lf_Y = gl_MarginTop + 699
-            g.DrawString("5. YEAR/QTR", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("5. YEAR/QTR", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 790
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 310, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 310, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 807
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 310, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 310, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 831
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 310, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 310, lf_Y)
             lf_X = gl_MarginLeft + 122
             lf_Y = gl_MarginTop + 790
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 41)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 41)
             lf_X = gl_MarginLeft + 252
             lf_Y = gl_MarginTop + 790
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 41)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 41)
 
             swapFont(lb_ItalicFont, New Font("Arial", 7.5, FontStyle.Regular))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 752
-            g.DrawString("6. Number of covered workers who worked or", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("6. Number of covered workers who worked or", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 765
-            g.DrawString(" received pay for the payroll period which", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(" received pay for the payroll period which", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 776
-            g.DrawString("includes the 12th of each month If none, enter zero", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("includes the 12th of each month If none, enter zero", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 792
-            g.DrawString("1ST MONTH", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("1ST MONTH", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 124
             lf_Y = gl_MarginTop + 792
-            g.DrawString("2ND MONTH", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("2ND MONTH", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 254
             lf_Y = gl_MarginTop + 792
-            g.DrawString("3RD MONTH", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("3RD MONTH", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 847
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 310, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 310, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 850
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 310, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 310, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 920
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X + 310, lf_Y)
@@ -456,7 +456,7 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 833
-            g.DrawString("7. EMPLOYER NAME, DBA & ADDRESS", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("7. EMPLOYER NAME, DBA & ADDRESS", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 606
             lf_Y = gl_MarginTop + 760
@@ -489,69 +489,69 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 762
-            g.DrawString("8. TOTAL WAGES THIS QUARTER", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("8. TOTAL WAGES THIS QUARTER", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 792
-            g.DrawString("9. LESS: WAGES IN EXCESS THIS QUARTER", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("9. LESS: WAGES IN EXCESS THIS QUARTER", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 819
-            g.DrawString("10. TAXABLE WAGES THIS QUARTER", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("10. TAXABLE WAGES THIS QUARTER", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 853
-            g.DrawString("11. CONTRIBUTIONS (TAX DUE)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("11. CONTRIBUTIONS (TAX DUE)", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 492
             lf_Y = gl_MarginTop + 867
-            g.DrawString("(Do not round)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("(Do not round)", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 887
-            g.DrawString("12. SUBTRACT TAX OVERPAYMENT AMOUNT", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("12. SUBTRACT TAX OVERPAYMENT AMOUNT", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 903
-            g.DrawString("OR ADD PRIOR QUARTER DELINQUENCY", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("OR ADD PRIOR QUARTER DELINQUENCY", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 937
-            g.DrawString("13 TOTAL AMOUNT OF REMITTANCE", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("13 TOTAL AMOUNT OF REMITTANCE", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 957
-            g.DrawString("(including interest and penalty, if appliable)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("(including interest and penalty, if appliable)", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 610
             lf_Y = gl_MarginTop + 957
-            g.DrawString("(NO CASH OR CHANGE)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("(NO CASH OR CHANGE)", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 937
-            g.DrawString("I CERTIFY THAT THE INFORMATION ON THIS", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("I CERTIFY THAT THE INFORMATION ON THIS", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 957
-            g.DrawString("REPORT IS TRUE AND CORRECT", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("REPORT IS TRUE AND CORRECT", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 1012
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 580, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 580, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 1047
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X + 580, lf_Y)
 
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 999
-            g.DrawString("Signature", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("Signature", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 999
-            g.DrawString("DATE:", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("DATE:", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 1032
-            g.DrawString("Title", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("Title", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 339
             lf_Y = gl_MarginTop + 1032
-            g.DrawString("Phone", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("Phone", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 597
             lf_Y = gl_MarginTop + 1032
-            g.DrawString("rev. 12/08", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("rev. 12/08", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 692
             lf_Y = gl_MarginTop + 1032
-            g.DrawString("LDOL ES-4c/web", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("LDOL ES-4c/web", lb_BoldFont, BodyBrush, lf_X, lf_Y)
         End If
 
         ' The constructor sets gb_PrintClientCopy to True for every OutputType, so this block runs
@@ -565,7 +565,7 @@ Public Class cPrTX_LA_ES4
             ' access throws NullReferenceException.
             ls_Value = prArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
             ls_Value = headFit(ls_Value.ToUpper, 290, gf_Font)
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             lo_Address = New cPrAddress(prArgs.RpXML.SelectSingleNode("//Company"))
 
@@ -581,19 +581,19 @@ Public Class cPrTX_LA_ES4
                 ls_Value = headFit(ls_Value.ToUpper, 290, gf_Font)
                 lf_X = gl_PrintableLeft + 30
                 lf_Y = gl_PrintableTop + 108 + gl_LineHeight
-                g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
                 For li_i = 0 To lo_Address.Lines2.GetUpperBound(0)
                     ls_Value = headFit(lo_Address.Lines2(li_i).ToUpper, 290, gf_Font)
                     lf_X = gl_PrintableLeft + 30
                     lf_Y = gl_PrintableTop + 108 + (gl_LineHeight * (li_i + 1) + gl_LineHeight)
-                    g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                    g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
                 Next
             Else
                 For li_i = 0 To lo_Address.Lines.GetUpperBound(0)
                     ls_Value = headFit(lo_Address.Lines(li_i).ToUpper, 290, gf_Font)
                     lf_X = gl_PrintableLeft + 30
                     lf_Y = gl_PrintableTop + 108 + (gl_LineHeight * (li_i + 1))
-                    g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                    g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
                 Next
             End If
             '''''''''''''''''''''''''' ENDOF DBA '''''''''''''''''''''''''''''
@@ -607,18 +607,18 @@ Public Class cPrTX_LA_ES4
             ' at +728 in the tax report below it, whose boxes carry the same fields.
             lf_X = gl_PrintableLeft + 35
             lf_Y = gl_PrintableTop + 209
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
             lf_X = gl_PrintableLeft + 35
             lf_Y = gl_PrintableTop + 728
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
             lf_X = gl_PrintableLeft + 145
             lf_Y = gl_PrintableTop + 209
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
             lf_X = gl_PrintableLeft + 145
             lf_Y = gl_PrintableTop + 728
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             lc_MoneyAmt = CDec(prArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText)
             ' Prints at least two decimals and at most six, rounding beyond that. Example: 2.7
@@ -627,27 +627,27 @@ Public Class cPrTX_LA_ES4
             ls_Value = Format(lc_MoneyAmt, "0.00####")
             lf_X = gl_PrintableLeft + 275
             lf_Y = gl_PrintableTop + 209
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
             lf_X = gl_PrintableLeft + 275
             lf_Y = gl_PrintableTop + 728
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
             lf_X = gl_PrintableLeft + 370
             lf_Y = gl_PrintableTop + 209
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
             lf_X = gl_PrintableLeft + 370
             lf_Y = gl_PrintableTop + 728
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText
             ls_Value = ls_Value & "/" & prArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
             lf_X = gl_PrintableLeft + 520
             lf_Y = gl_PrintableTop + 209
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
             lf_X = gl_PrintableLeft + 520
             lf_Y = gl_PrintableTop + 728
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ' LastPage counts the main page as well, so the number of continuation sheets is one
             ' less. Example: LastPage 4 prints 3, and LastPage 1 prints 0. CInt throws if the text
@@ -658,7 +658,7 @@ Public Class cPrTX_LA_ES4
             ' its number of digits.
             lf_X = gl_PrintableLeft + 682 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 207
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             li_i = 0
             ' Employees for the main page are always read from Page Number 1, not from the node
@@ -673,14 +673,14 @@ Public Class cPrTX_LA_ES4
 
                 ls_Value = lxn_Wages.SelectSingleNode("SSAN").InnerText
                 lf_X = gl_PrintableLeft + 80
-                g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
                 ls_Value = lxn_Wages.SelectSingleNode("UIWages").InnerText
                 ' Right-aligned: the measured width is subtracted from the column's right edge at
                 ' +450, so a wider amount starts further left. The amount is drawn as stored in
                 ' the XML, with no rounding or formatting here.
                 lf_X = gl_PrintableLeft + 450 - g.MeasureString(ls_Value, gf_Font).Width
-                g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
                 ls_Value = lxn_Wages.SelectSingleNode("FirstName").InnerText.ToUpper
                 ' Only the first letter of the first name is printed, to match the "(first
@@ -690,11 +690,11 @@ Public Class cPrTX_LA_ES4
                 If ls_Value.Length > 0 Then
                     ls_Value = ls_Value.Substring(0, 1)
                     lf_X = gl_PrintableLeft + 510
-                    g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                    g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
                 End If
                 ls_Value = lxn_Wages.SelectSingleNode("LastName").InnerText
                 lf_X = gl_PrintableLeft + 530
-                g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
                 li_i += 1
             Next
 
@@ -704,12 +704,12 @@ Public Class cPrTX_LA_ES4
 
             lf_X = gl_PrintableLeft + 290 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 585
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//WageList/UIWages").InnerText
             lf_X = gl_PrintableLeft + 720 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 585
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ' The monthly worker counts are right-aligned to the ends of their three boxes (+106,
             ' +230, +320). Nothing is substituted for an empty element, so a zero has to be
@@ -717,23 +717,23 @@ Public Class cPrTX_LA_ES4
             ls_Value = prArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
             lf_X = gl_PrintableLeft + 106 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 813
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
             lf_X = gl_PrintableLeft + 230 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 813
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
             lf_X = gl_PrintableLeft + 320 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 813
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_PrintableLeft + 30
             lf_Y = gl_PrintableTop + 855
             ls_Value = prArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
             ls_Value = headFit(ls_Value.ToUpper, 290, gf_Font)
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//Company/DoingBusinessAs").InnerText.ToUpper
             ' The lower employer box repeats the DBA layout of the upper one, starting at +855.
@@ -742,61 +742,61 @@ Public Class cPrTX_LA_ES4
                 ls_Value = headFit(ls_Value.ToUpper, 290, gf_Font)
                 lf_X = gl_PrintableLeft + 30
                 lf_Y = gl_PrintableTop + 855 + gl_LineHeight
-                g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
                 For li_i = 0 To lo_Address.Lines2.GetUpperBound(0)
                     ls_Value = headFit(lo_Address.Lines2(li_i).ToUpper, 290, gf_Font)
                     lf_X = gl_PrintableLeft + 30
                     lf_Y = gl_PrintableTop + 855 + (gl_LineHeight * (li_i + 1) + gl_LineHeight)
-                    g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                    g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
                 Next
             Else
                 For li_i = 0 To lo_Address.Lines.GetUpperBound(0)
                     ls_Value = headFit(lo_Address.Lines(li_i).ToUpper, 290, gf_Font)
                     lf_X = gl_PrintableLeft + 30
                     lf_Y = gl_PrintableTop + 855 + (gl_LineHeight * (li_i + 1))
-                    g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                    g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
                 Next
             End If
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText
             lf_X = gl_PrintableLeft + 780 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 770
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//UIData/UI_ExcessWages").InnerText
             lf_X = gl_PrintableLeft + 780 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 797
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
             lf_X = gl_PrintableLeft + 780 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 826
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
             lf_X = gl_PrintableLeft + 780 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 860
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//UIData/UI_SubTotal").InnerText
             lf_X = gl_PrintableLeft + 780 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 895
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//UIData/UI_Remittance").InnerText
             lf_X = gl_PrintableLeft + 780 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 930
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//Signatory/Title").InnerText
             lf_X = gl_PrintableLeft + 70
             lf_Y = gl_PrintableTop + 1030
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
             ls_Value = prArgs.RpXML.SelectSingleNode("//Signatory/Telephone").InnerText
             lf_X = gl_PrintableLeft + 390
             lf_Y = gl_PrintableTop + 1030
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
         End If
 
         swapFont(lb_BoldFont, Nothing)
@@ -857,17 +857,17 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_BoldFont, New Font("Arial", 14, FontStyle.Bold))
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 144
-            g.DrawString("EMPLOYER'S QUARTERLY WAGE REPORT" & " - CONTINUATION SHEET", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("EMPLOYER'S QUARTERLY WAGE REPORT" & " - CONTINUATION SHEET", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 220
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X + 312, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 237
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 310, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 310, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 240
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 310, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 310, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 220
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 117)
@@ -881,7 +881,7 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 223
-            g.DrawString("1. EMPLOYER NAME, DBA & ADDRESS", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("1. EMPLOYER NAME, DBA & ADDRESS", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             lb_Image = New Bitmap(My.Resources.LA_Logo)
             lb_Image.MakeTransparent(Color.White)
@@ -894,76 +894,76 @@ Public Class cPrTX_LA_ES4
             swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Regular))
             lf_X = gl_MarginLeft + 386
             lf_Y = gl_MarginTop + 190
-            g.DrawString("MAIL OR FAX TO:", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("MAIL OR FAX TO:", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 484
             lf_Y = gl_MarginTop + 190
-            g.DrawString("LOUISIANA DEPARTMENT OF LABOR", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("LOUISIANA DEPARTMENT OF LABOR", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 484
             lf_Y = gl_MarginTop + 207
-            g.DrawString("OFFICE OF UNEMPLOYMENT INSURANCE ADMINISTRATION", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("OFFICE OF UNEMPLOYMENT INSURANCE ADMINISTRATION", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 484
             lf_Y = gl_MarginTop + 224
-            g.DrawString("P O BOX 94050", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("P O BOX 94050", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 484
             lf_Y = gl_MarginTop + 243
-            g.DrawString("BATON ROUGE LA. 70804-9050", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("BATON ROUGE LA. 70804-9050", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 484
             lf_Y = gl_MarginTop + 260
-            g.DrawString("FAX NO: 225-342-5822", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("FAX NO: 225-342-5822", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 337
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 455, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 455, lf_Y)
 
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 360
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 756, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 756, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 363
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 756, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 756, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 332
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 31)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 31)
             lf_X = gl_MarginLeft + 121
             lf_Y = gl_MarginTop + 310
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 50)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 50)
             lf_X = gl_MarginLeft + 237
             lf_Y = gl_MarginTop + 310
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 50)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 50)
             lf_X = gl_MarginLeft + 335
             lf_Y = gl_MarginTop + 310
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 50)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 50)
             lf_X = gl_MarginLeft + 481
             lf_Y = gl_MarginTop + 310
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 50)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 50)
 
             swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 322
-            g.DrawString("2. Due Date", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("2. Due Date", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 123
             lf_Y = gl_MarginTop + 322
-            g.DrawString("3 State ID. No.", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("3 State ID. No.", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 239
             lf_Y = gl_MarginTop + 322
-            g.DrawString("4. Year/Quarter", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("4. Year/Quarter", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 337
             lf_Y = gl_MarginTop + 322
-            g.DrawString("5. Federal ID. Number", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("5. Federal ID. Number", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 482
             lf_Y = gl_MarginTop + 322
-            g.DrawString("6. SHEET NUMBER", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("6. SHEET NUMBER", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             lf_X = gl_MarginLeft + 590
             lf_Y = gl_MarginTop + 335
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 62, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 62, lf_Y)
             lf_X = gl_MarginLeft + 672
             lf_Y = gl_MarginTop + 322
-            g.DrawString("OF", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("OF", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 706
             lf_Y = gl_MarginTop + 335
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 74, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 74, lf_Y)
 
             lf_X = gl_MarginLeft + 25
             lf_Y = gl_MarginTop + 386
@@ -973,38 +973,38 @@ Public Class cPrTX_LA_ES4
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X, lf_Y + 27)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 363
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 525)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 525)
             lf_X = gl_MarginLeft + 237
             lf_Y = gl_MarginTop + 363
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 525)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 525)
             lf_X = gl_MarginLeft + 481
             lf_Y = gl_MarginTop + 363
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 525)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 525)
             lf_X = gl_MarginLeft + 782
             lf_Y = gl_MarginTop + 360
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 528)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 528)
             swapFont(lb_BoldFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 28
             lf_Y = gl_MarginTop + 371
-            g.DrawString("7. EMPLOYEE SOC. SEC. NUMBER", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("7. EMPLOYEE SOC. SEC. NUMBER", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 239
             lf_Y = gl_MarginTop + 371
-            g.DrawString("8. EMPLOYEE TOTAL WAGES (no cents)", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("8. EMPLOYEE TOTAL WAGES (no cents)", lb_BoldFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 486
             lf_Y = gl_MarginTop + 371
-            g.DrawString("9. EMPLOYEE NAME", lb_BoldFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("9. EMPLOYEE NAME", lb_BoldFont, BodyBrush, lf_X, lf_Y)
 
             swapFont(lb_ItalicFont, New Font("Arial", 9, FontStyle.Bold))
             lf_X = gl_MarginLeft + 607
             lf_Y = gl_MarginTop + 371
-            g.DrawString("(first initial, last name)", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("(first initial, last name)", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             ' 20 lines from +411 to about +887.9 give 19 writing rows above the thick line at
             ' +886. The employee loop below uses the same 25.1 pitch.
             For li_i = 0 To 19
                 lf_X = gl_MarginLeft + 26
                 lf_Y = gl_MarginTop + 411 + CSng(li_i * 25.1)
-                g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 756, lf_Y)
+                g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 756, lf_Y)
             Next
 
             lf_X = gl_MarginLeft + 26
@@ -1012,40 +1012,40 @@ Public Class cPrTX_LA_ES4
             g.DrawLine(PenBlack, lf_X, lf_Y, lf_X + 756, lf_Y)
             lf_X = gl_MarginLeft + 590
             lf_Y = gl_MarginTop + 889
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 39)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 39)
             lf_X = gl_MarginLeft + 782
             lf_Y = gl_MarginTop + 889
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X, lf_Y + 39)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X, lf_Y + 39)
             lf_X = gl_MarginLeft + 590
             lf_Y = gl_MarginTop + 925
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 192, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 192, lf_Y)
             lf_X = gl_MarginLeft + 590
             lf_Y = gl_MarginTop + 928
-            g.DrawLine(Pen5, lf_X, lf_Y, lf_X + 192, lf_Y)
+            g.DrawLine(BorderPen, lf_X, lf_Y, lf_X + 192, lf_Y)
 
             swapFont(lb_ItalicFont, New Font("Arial", 9, FontStyle.Bold))
             lf_X = gl_MarginLeft + 486
             lf_Y = gl_MarginTop + 888
-            g.DrawString("10. Total this", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("10. Total this", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 484
             lf_Y = gl_MarginTop + 904
-            g.DrawString("page", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("page", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             swapFont(lb_ItalicFont, New Font("Arial", 8.5, FontStyle.Regular))
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 930
-            g.DrawString("NOTE: The total of this page and each additional continuation sheet must included in the", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("NOTE: The total of this page and each additional continuation sheet must included in the", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 949
-            g.DrawString("sum total on Line 11 of the Employer's Quarterly Wage Report.", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("sum total on Line 11 of the Employer's Quarterly Wage Report.", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
 
             swapFont(lb_ItalicFont, New Font("Arial", 8, FontStyle.Bold))
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 980
-            g.DrawString("LDOL-ES 61/WEB", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("LDOL-ES 61/WEB", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
             lf_X = gl_MarginLeft + 26
             lf_Y = gl_MarginTop + 999
-            g.DrawString("REV. 12/08", lb_ItalicFont, gs_FontColor, lf_X, lf_Y)
+            g.DrawString("REV. 12/08", lb_ItalicFont, BodyBrush, lf_X, lf_Y)
         End If
 
         If prArgs.IsDisplayed Or gb_PrintPrintCopy Or gb_PrintClientCopy Then
@@ -1054,7 +1054,7 @@ Public Class cPrTX_LA_ES4
             lf_Y = gl_PrintableTop + 245
             ls_Value = prArgs.RpXML.SelectSingleNode("//Company/Name").InnerText
             ls_Value = headFit(ls_Value.ToUpper, 290, gf_Font)
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             lo_Address = New cPrAddress(prArgs.RpXML.SelectSingleNode("//Company"))
             '''''''''''''''''''''''''' DBA '''''''''''''''''''''''''''''
@@ -1066,20 +1066,20 @@ Public Class cPrTX_LA_ES4
                 ls_Value = headFit(ls_Value.ToUpper, 290, gf_Font)
                 lf_X = gl_PrintableLeft + 30
                 lf_Y = gl_PrintableTop + 245 + gl_LineHeight
-                g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
                 For li_i = 0 To lo_Address.Lines2.GetUpperBound(0)
                     ls_Value = headFit(lo_Address.Lines2(li_i).ToUpper, 290, gf_Font)
                     lf_X = gl_PrintableLeft + 30
                     lf_Y = gl_PrintableTop + 245 + (gl_LineHeight * (li_i + 1) + gl_LineHeight)
-                    g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                    g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
                 Next
             Else
                 For li_i = 0 To lo_Address.Lines.GetUpperBound(0)
                     ls_Value = headFit(lo_Address.Lines(li_i).ToUpper, 290, gf_Font)
                     lf_X = gl_PrintableLeft + 30
                     lf_Y = gl_PrintableTop + 245 + (gl_LineHeight * (li_i + 1))
-                    g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                    g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
                 Next
             End If
 
@@ -1087,23 +1087,23 @@ Public Class cPrTX_LA_ES4
             ls_Value = Format(ldt_Value, gs_DateFormat)
             lf_X = gl_PrintableLeft + 30
             lf_Y = gl_PrintableTop + 342
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
             lf_X = gl_PrintableLeft + 136
             lf_Y = gl_PrintableTop + 342
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText
             ls_Value = ls_Value & "/" & prArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
             lf_X = gl_PrintableLeft + 254
             lf_Y = gl_PrintableTop + 342
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ls_Value = prArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
             lf_X = gl_PrintableLeft + 352
             lf_Y = gl_PrintableTop + 342
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ' Sheets are numbered by report page, and the main page is page 1, so the first
             ' continuation sheet shows 2. With three continuation sheets (LastPage 4) the sheets
@@ -1111,14 +1111,14 @@ Public Class cPrTX_LA_ES4
             ls_Value = CStr(prArgs.Page)
             lf_X = gl_PrintableLeft + 640 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 318
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
             ' LastPage is printed here unchanged as the total page count, while the main page
             ' prints it minus one.
             ls_Value = prArgs.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
             lf_X = gl_PrintableLeft + 760 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 318
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
 
             li_i = 0
@@ -1130,11 +1130,11 @@ Public Class cPrTX_LA_ES4
 
                 ls_Value = lxn_WagesList.SelectSingleNode("SSAN").InnerText
                 lf_X = gl_PrintableLeft + 80
-                g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
                 ls_Value = lxn_WagesList.SelectSingleNode("UIWages").InnerText
                 lf_X = gl_PrintableLeft + 450 - g.MeasureString(ls_Value, gf_Font).Width
-                g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
                 ' Same first-initial rule as the main page; the length check keeps Substring from
                 ' throwing on an empty first name.
@@ -1142,11 +1142,11 @@ Public Class cPrTX_LA_ES4
                 If ls_Value.Length > 0 Then
                     ls_Value = ls_Value.Substring(0, 1)
                     lf_X = gl_PrintableLeft + 510
-                    g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                    g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
                 End If
                 ls_Value = lxn_WagesList.SelectSingleNode("LastName").InnerText
                 lf_X = gl_PrintableLeft + 530
-                g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+                g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
                 li_i += 1
             Next
@@ -1156,7 +1156,7 @@ Public Class cPrTX_LA_ES4
             ls_Value = u_Page.SelectSingleNode("UIWages").InnerText.ToUpper
             lf_X = gl_PrintableLeft + 770 - g.MeasureString(ls_Value, gf_Font).Width
             lf_Y = gl_PrintableTop + 900
-            g.DrawString(ls_Value, gf_Font, gs_FontColor, lf_X, lf_Y)
+            g.DrawString(ls_Value, gf_Font, BodyBrush, lf_X, lf_Y)
 
 
         End If
