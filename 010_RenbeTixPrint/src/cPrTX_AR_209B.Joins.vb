@@ -47,15 +47,6 @@ Partial Class cPrTX_AR_209B
         End Set
     End Property
 
-    Private Property SpaceMode() As Font
-        Get
-            Return BodyFont
-        End Get
-        Set(ByVal value As Font)
-            BodyFont = value
-        End Set
-    End Property
-
     Private Property XPos() As Single
         Get
             Return LPos

@@ -978,7 +978,7 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ' This reuses sRowPos as the line height of the fill-in font. The address line at
                 ' index i goes at 218 + height × (i + 1), so with a height of 14 the first two
                 ' lines fall at 232 and 246, below the name at 208.
-                sRowPos = .MeasureString("X", SpaceMode).Height
+                sRowPos = .MeasureString("X", BodyFont).Height
 
                 '----------
                 sXPos = XPos + 118
@@ -988,13 +988,13 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ' inside the barcode layer. Data-only output therefore omits them unless the page
                 ' is displayed.
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 Address = New cPrAddress(mudt_PrArgs.RpXML.SelectSingleNode("//Company"))
                 For i = 0 To Address.Lines.GetUpperBound(0)
                     sXPos = XPos + 118
                     sYPos = YPos + 218 + sRowPos + i * sRowPos
-                    .DrawString(Address.Lines(i).ToUpper, SpaceMode, Brush_Black, sXPos, sYPos)
+                    .DrawString(Address.Lines(i).ToUpper, BodyFont, Brush_Black, sXPos, sYPos)
                 Next i
 
                 sXPos = XPos + 687
@@ -1002,33 +1002,33 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ' dashes, not in the stripped form used for the barcode check.
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
                 sYPos = YPos + 216
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ' A "/" in a custom date format is replaced by the current culture's date
                 ' separator.
                 ssQtrEnd = Format(CDate(mudt_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MM/dd/yy")
                 sYPos = YPos + 232
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//Company/FEIN").InnerText
                 sYPos = YPos + 251
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ssQtrEnd = Format(CDate(mudt_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText), "MM/dd/yy")
                 sYPos = YPos + 267
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ' line 3
                 ssQtrEnd = Format(CDec(mudt_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Wagebase").InnerText), "$#,##0.00")
                 sXPos = XPos + 221
                 sYPos = YPos + 379
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ' line 5
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText & "%"
                 sXPos = XPos + 777
                 sYPos = YPos + 423
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ' line 6
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//UIData/UI_Rate").InnerText
@@ -1042,13 +1042,13 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
 
                 sXPos = XPos + 488
                 sYPos = YPos + 451.0
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ' due date
                 ssQtrEnd = Format(CDate(mudt_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateDue").InnerText), m_PingDateFormat)
                 sXPos = XPos + 522
                 sYPos = YPos + 1040
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
             End If
 
@@ -1063,16 +1063,16 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ' Counts are right-aligned by subtracting the measured width from each column's
                 ' right edge (623, 731, 832), so any number of digits ends in the same place.
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-                sXPos = XPos + 623 - .MeasureString(ssQtrEnd, SpaceMode).Width
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 623 - .MeasureString(ssQtrEnd, BodyFont).Width
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-                sXPos = XPos + 731 - .MeasureString(ssQtrEnd, SpaceMode).Width
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 731 - .MeasureString(ssQtrEnd, BodyFont).Width
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-                sXPos = XPos + 832 - .MeasureString(ssQtrEnd, SpaceMode).Width
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 832 - .MeasureString(ssQtrEnd, BodyFont).Width
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 'line 2
@@ -1089,11 +1089,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ' Whole dollars are right-aligned to end at 792 and cents to end at 822. This
                 ' places them on either side of the decimal point the form layer draws at 786, so
                 ' both anchors must move together with that point.
-                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 822 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 822 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 'line 3
@@ -1102,11 +1102,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
                 sYPos = YPos + 377
-                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 822 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 822 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 'line 4
@@ -1115,11 +1115,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
                 sYPos = YPos + 402
-                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 822 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 822 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 'line 6
@@ -1128,11 +1128,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
                 sYPos = YPos + 449
-                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 822 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 822 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 'line 7
@@ -1141,11 +1141,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
                 sYPos = YPos + 468
-                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 822 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 822 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 'line 8
@@ -1154,11 +1154,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
                 sYPos = YPos + 486
-                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 822 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 822 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 'line 9
@@ -1167,11 +1167,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
                 sYPos = YPos + 508
-                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 822 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 822 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 'line 10
@@ -1180,11 +1180,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
                 sYPos = YPos + 531
-                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 822 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 822 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 'line 11
@@ -1193,11 +1193,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
                 sYPos = YPos + 555
-                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 822 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 822 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 'line 12
@@ -1206,11 +1206,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
                 sYPos = YPos + 578
-                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 792 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 822 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 822 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
                 '-----------------------------------------------------------------
@@ -1229,29 +1229,29 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                     ssQtrEnd = Emp.SelectSingleNode("SSAN").InnerText.Replace("-", "")
                     If ssQtrEnd <> "" And ssQtrEnd.Length = 9 Then
                         sXPos = XPos + 77.0
-                        .DrawString(ssQtrEnd.Substring(0, 3), SpaceMode, Brush_Black, sXPos, sYPos)
+                        .DrawString(ssQtrEnd.Substring(0, 3), BodyFont, Brush_Black, sXPos, sYPos)
 
                         sXPos = XPos + 138.0
-                        .DrawString(ssQtrEnd.Substring(3, 2), SpaceMode, Brush_Black, sXPos, sYPos)
+                        .DrawString(ssQtrEnd.Substring(3, 2), BodyFont, Brush_Black, sXPos, sYPos)
 
                         sXPos = XPos + 177.0
-                        .DrawString(ssQtrEnd.Substring(5, 4), SpaceMode, Brush_Black, sXPos, sYPos)
+                        .DrawString(ssQtrEnd.Substring(5, 4), BodyFont, Brush_Black, sXPos, sYPos)
                     End If
 
                     sXPos = XPos + 263.0
                     ssQtrEnd = Emp.SelectSingleNode("FirstName").InnerText.ToUpper
-                    .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                    .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                     sXPos = XPos + 435.0
                     ssQtrEnd = Emp.SelectSingleNode("MiddleName").InnerText.ToUpper
                     ' Only the first character of the middle name is printed. An empty middle name
                     ' draws an empty string and does not throw.
                     If ssQtrEnd.Length > 0 Then ssQtrEnd = ssQtrEnd.Substring(0, 1)
-                    .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                    .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                     sXPos = XPos + 467.0
                     ssQtrEnd = Emp.SelectSingleNode("LastName").InnerText.ToUpper
-                    .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                    .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                     '-- Total Wages -----
                     ssQtrEnd = Emp.SelectSingleNode("UIWages").InnerText.Replace(".", "")
@@ -1261,11 +1261,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                     ssAccountMidle = ssQtrEnd.Substring(0, ssQtrEnd.Length - 2)
                     ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
-                    sXPos = XPos + 777 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                    .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                    sXPos = XPos + 777 - .MeasureString(ssAccountMidle, BodyFont).Width
+                    .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                    sXPos = XPos + 807 - .MeasureString(ssAccountLast, SpaceMode).Width
-                    .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                    sXPos = XPos + 807 - .MeasureString(ssAccountLast, BodyFont).Width
+                    .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                     i = i + 1
                 Next
@@ -1274,16 +1274,16 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
                 ' LastPage fills "PAGE ONE OF ___ PAGE(S)". It is right-aligned to end at 195, the
                 ' end of the blank drawn from 140 to 192.
-                sXPos = XPos + 195 - .MeasureString(ssQtrEnd, SpaceMode).Width
+                sXPos = XPos + 195 - .MeasureString(ssQtrEnd, BodyFont).Width
                 sYPos = YPos + 960
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ' The report-wide employee count is right-aligned to end at 439, over the blank
                 ' drawn from 386 to 437.
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//WageList/Employees").InnerText
-                sXPos = XPos + 439 - .MeasureString(ssQtrEnd, SpaceMode).Width
+                sXPos = XPos + 439 - .MeasureString(ssQtrEnd, BodyFont).Width
                 sYPos = YPos + 974
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 'Total Wages This Page
                 ssQtrEnd = au_Page.SelectSingleNode("UIWages").InnerText.Replace(".", "")
@@ -1294,11 +1294,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountLast = ssQtrEnd.Substring(ssQtrEnd.Length - 2, 2)
 
                 sYPos = YPos + 957
-                sXPos = XPos + 777 - .MeasureString(ssAccountMidle, SpaceMode).Width
-                .DrawString(ssAccountMidle, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 777 - .MeasureString(ssAccountMidle, BodyFont).Width
+                .DrawString(ssAccountMidle, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 807 - .MeasureString(ssAccountLast, SpaceMode).Width
-                .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 807 - .MeasureString(ssAccountLast, BodyFont).Width
+                .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                 '-----------------------------------------------------------------
 
@@ -1307,18 +1307,18 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//Signatory/Title").InnerText
                 sXPos = XPos + 369
                 sYPos = YPos + 1016
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ' This prints the date the form is printed, not any date from the report period.
                 ssQtrEnd = Format(Today, "MM/dd/yy")
                 sXPos = XPos + 561
                 sYPos = YPos + 1016
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ssQtrEnd = mudt_PrArgs.RpXML.SelectSingleNode("//Signatory/Telephone").InnerText
                 sXPos = XPos + 721
                 sYPos = YPos + 1016
-                .DrawString(ssQtrEnd, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssQtrEnd, BodyFont, Brush_Black, sXPos, sYPos)
 
             End If
 
@@ -1638,24 +1638,24 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssData = mudt_PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
                 sXPos = XPos + 337
                 sYPos = YPos + 207
-                .DrawString(ssData, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssData, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ssData = Format(CDate(mudt_PrArgs.RpXML.SelectSingleNode("//ReportPeriod/DateEnd").InnerText), "MM/dd/yy")
                 sXPos = XPos + 694
                 sYPos = YPos + 207
-                .DrawString(ssData, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssData, BodyFont, Brush_Black, sXPos, sYPos)
 
                 sXPos = XPos + 317
                 sYPos = YPos + 225
                 ssData = mudt_PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText.ToUpper
-                .DrawString(ssData, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssData, BodyFont, Brush_Black, sXPos, sYPos)
 
                 Dim Address As New cPrAddress(mudt_PrArgs.RpXML.SelectSingleNode("//Company"))
                 sXPos = XPos + 317
                 sYPos = YPos + 225 + 16
                 ' Only Lines2(1) is printed, on the Town line at 241, just above its underline at
                 ' 256.
-                .DrawString(Address.Lines2(1).ToUpper, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(Address.Lines2(1).ToUpper, BodyFont, Brush_Black, sXPos, sYPos)
             End If
 
             If mudt_PrArgs.IsDisplayed Or m_Data Then
@@ -1663,12 +1663,12 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 Dim ssPageNo As String = mudt_PrArgs.Page
                 sXPos = XPos + 694
                 sYPos = YPos + 225 + 16
-                .DrawString(ssPageNo, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssPageNo, BodyFont, Brush_Black, sXPos, sYPos)
 
                 ssPageNo = mudt_PrArgs.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
                 sXPos = XPos + 764
                 sYPos = YPos + 225 + 16
-                .DrawString(ssPageNo, SpaceMode, Brush_Black, sXPos, sYPos)
+                .DrawString(ssPageNo, BodyFont, Brush_Black, sXPos, sYPos)
 
                 Dim Emp As Xml.XmlNode
 
@@ -1688,28 +1688,28 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                     If ssAccountNo <> "" And ssAccountNo.Length = 9 Then
 
                         sXPos = XPos + 88.0
-                        .DrawString(ssAccountNo.Substring(0, 3), SpaceMode, Brush_Black, sXPos, sYPos)
+                        .DrawString(ssAccountNo.Substring(0, 3), BodyFont, Brush_Black, sXPos, sYPos)
 
                         sXPos = XPos + 138.0
-                        .DrawString(ssAccountNo.Substring(3, 2), SpaceMode, Brush_Black, sXPos, sYPos)
+                        .DrawString(ssAccountNo.Substring(3, 2), BodyFont, Brush_Black, sXPos, sYPos)
 
                         sXPos = XPos + 174.0
-                        .DrawString(ssAccountNo.Substring(5, 4), SpaceMode, Brush_Black, sXPos, sYPos)
+                        .DrawString(ssAccountNo.Substring(5, 4), BodyFont, Brush_Black, sXPos, sYPos)
 
                     End If
 
                     sXPos = XPos + 247.0
                     Dim ssAccountMiddle As String = Emp.SelectSingleNode("FirstName").InnerText.ToUpper
-                    .DrawString(ssAccountMiddle, SpaceMode, Brush_Black, sXPos, sYPos)
+                    .DrawString(ssAccountMiddle, BodyFont, Brush_Black, sXPos, sYPos)
 
                     sXPos = XPos + 424.0
                     ssAccountMiddle = Emp.SelectSingleNode("MiddleName").InnerText.ToUpper
                     If ssAccountMiddle.Length > 0 Then ssAccountMiddle = ssAccountMiddle.Substring(0, 1)
-                    .DrawString(ssAccountMiddle, SpaceMode, Brush_Black, sXPos, sYPos)
+                    .DrawString(ssAccountMiddle, BodyFont, Brush_Black, sXPos, sYPos)
 
                     sXPos = XPos + 457.0
                     ssAccountMiddle = Emp.SelectSingleNode("LastName").InnerText.ToUpper
-                    .DrawString(ssAccountMiddle, SpaceMode, Brush_Black, sXPos, sYPos)
+                    .DrawString(ssAccountMiddle, BodyFont, Brush_Black, sXPos, sYPos)
 
                     '-- Total Wages -----
                     Dim ssAccountLast As String
@@ -1720,11 +1720,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                     ssAccountNo1 = ssAccountNo.Substring(0, ssAccountNo.Length - 2)
                     ssAccountLast = ssAccountNo.Substring(ssAccountNo.Length - 2, 2)
 
-                    sXPos = XPos + 746 - .MeasureString(ssAccountNo1, SpaceMode).Width
-                    .DrawString(ssAccountNo1, SpaceMode, Brush_Black, sXPos, sYPos)
+                    sXPos = XPos + 746 - .MeasureString(ssAccountNo1, BodyFont).Width
+                    .DrawString(ssAccountNo1, BodyFont, Brush_Black, sXPos, sYPos)
 
-                    sXPos = XPos + 776 - .MeasureString(ssAccountLast, SpaceMode).Width
-                    .DrawString(ssAccountLast, SpaceMode, Brush_Black, sXPos, sYPos)
+                    sXPos = XPos + 776 - .MeasureString(ssAccountLast, BodyFont).Width
+                    .DrawString(ssAccountLast, BodyFont, Brush_Black, sXPos, sYPos)
 
                     i = i + 1
                 Next
@@ -1743,11 +1743,11 @@ Public Class cPrTX_AR_209B : Inherits cPrBase
                 ssAccountL = ssAccountNo_.Substring(ssAccountNo_.Length - 2, 2)
 
                 sYPos = YPos + 977
-                sXPos = XPos + 746 - .MeasureString(ssAccountMid, SpaceMode).Width
-                .DrawString(ssAccountMid, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 746 - .MeasureString(ssAccountMid, BodyFont).Width
+                .DrawString(ssAccountMid, BodyFont, Brush_Black, sXPos, sYPos)
 
-                sXPos = XPos + 776 - .MeasureString(ssAccountL, SpaceMode).Width
-                .DrawString(ssAccountL, SpaceMode, Brush_Black, sXPos, sYPos)
+                sXPos = XPos + 776 - .MeasureString(ssAccountL, BodyFont).Width
+                .DrawString(ssAccountL, BodyFont, Brush_Black, sXPos, sYPos)
                 '-----------------------------------------------------------------
 
                 '-----------------------------------------------------------------
