@@ -20,15 +20,6 @@ Partial Class cPrTX_ME_941C1
         End Set
     End Property
 
-    Private Property brushCompBox() As Pen
-        Get
-            Return BorderPen
-        End Get
-        Set(ByVal value As Pen)
-            BorderPen = value
-        End Set
-    End Property
-
     Private Sub CheckCrystalReportPrinting()
         Prepare()
     End Sub

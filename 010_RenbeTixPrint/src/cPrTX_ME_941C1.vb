@@ -196,16 +196,16 @@ Public Class cPrTX_ME_941C1
                 .DrawString("File On or Before:", fFont, Me.brushComp, f_PosX, f_PosY)
 
                 f_PosX = Me.f_X + 47 : f_PosY = Me.f_Y + 206
-                .DrawRectangle(Me.brushCompBox, f_PosX, f_PosY, 750, 840)
+                .DrawRectangle(Me.BorderPen, f_PosX, f_PosY, 750, 840)
 
                 f_PosX = Me.f_X + 47 : f_PosY = Me.f_Y + 361
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 750, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 750, f_PosY)
 
                 f_PosX = Me.f_X + 47 : f_PosY = Me.f_Y + 696
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 750, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 750, f_PosY)
 
                 f_PosX = Me.f_X + 47 : f_PosY = Me.f_Y + 764
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 750, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 750, f_PosY)
 
 
                 fFont = New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline)
@@ -392,23 +392,23 @@ Public Class cPrTX_ME_941C1
                 f_PosX = Me.f_X + 55 : f_PosY = Me.f_Y + 805
                 .DrawString("Signature:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 107 : f_PosY = Me.f_Y + 815
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 437, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 437, f_PosY)
                 f_PosX = Me.f_X + 595 : f_PosY = Me.f_Y + 805
                 .DrawString("Date:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 623 : f_PosY = Me.f_Y + 815
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 159, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 159, f_PosY)
                 f_PosX = Me.f_X + 55 : f_PosY = Me.f_Y + 838
                 .DrawString("Print Name:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 112 : f_PosY = Me.f_Y + 848
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 230, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 230, f_PosY)
                 f_PosX = Me.f_X + 358 : f_PosY = Me.f_Y + 838
                 .DrawString("Telephone:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 411 : f_PosY = Me.f_Y + 848
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 105, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 105, f_PosY)
                 f_PosX = Me.f_X + 525 : f_PosY = Me.f_Y + 838
                 .DrawString("Contact person e-mail:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 630 : f_PosY = Me.f_Y + 848
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 155, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 155, f_PosY)
 
                 fFont = New Font("Arial", 10, FontStyle.Bold Or FontStyle.Underline)
                 f_PosX = Me.f_X + 341 : f_PosY = Me.f_Y + 870
@@ -418,23 +418,23 @@ Public Class cPrTX_ME_941C1
                 f_PosX = Me.f_X + 60 : f_PosY = Me.f_Y + 900
                 .DrawString("Paid Preparer's Signature:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 181 : f_PosY = Me.f_Y + 910
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 250, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 250, f_PosY)
                 f_PosX = Me.f_X + 438 : f_PosY = Me.f_Y + 900
                 .DrawString("Date:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 465 : f_PosY = Me.f_Y + 910
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 95, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 95, f_PosY)
                 f_PosX = Me.f_X + 560 : f_PosY = Me.f_Y + 900
                 .DrawString("Telephone:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 610 : f_PosY = Me.f_Y + 910
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 180, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 180, f_PosY)
                 f_PosX = Me.f_X + 60 : f_PosY = Me.f_Y + 932
                 .DrawString("Firm's Name (or yours, if self-employed):", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 245 : f_PosY = Me.f_Y + 942
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 200, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 200, f_PosY)
                 f_PosX = Me.f_X + 60 : f_PosY = Me.f_Y + 972
                 .DrawString("Address:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 110 : f_PosY = Me.f_Y + 982
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 340, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 340, f_PosY)
 
                 fFont = New Font("Arial", 7, FontStyle.Regular)
                 f_PosX = Me.f_X + 60 : f_PosY = Me.f_Y + 1004
@@ -461,7 +461,7 @@ Public Class cPrTX_ME_941C1
                 .DrawString("Augusta, ME 04332-9103", fFont, Me.brushComp, f_PosX, f_PosY)
 
                 f_PosX = Me.f_X + 584 : f_PosY = Me.f_Y + 1006
-                .DrawRectangle(Me.brushCompBox, f_PosX, f_PosY, 212, 40)
+                .DrawRectangle(Me.BorderPen, f_PosX, f_PosY, 212, 40)
 
                 fFont = New Font("Arial", 8, FontStyle.Regular)
                 f_PosX = Me.f_X + 591 : f_PosY = Me.f_Y + 1021
@@ -952,15 +952,15 @@ PageEnd:
                 ' item rows above the subtotal row, which runs from 665 to 693.
                 For ix As Integer = 0 To 2
                     f_PosX = Me.f_X + 47 + (ix * 255) : f_PosY = Me.f_Y + 303
-                    .DrawRectangle(Me.brushCompBox, f_PosX, f_PosY, 241, 390)
+                    .DrawRectangle(Me.BorderPen, f_PosX, f_PosY, 241, 390)
                     f_PosX = Me.f_X + 131 + (ix * 255) : f_PosY = Me.f_Y + 303
-                    .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX, f_PosY + 390)
+                    .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX, f_PosY + 390)
                     f_PosX = Me.f_X + 210 + (ix * 255) : f_PosY = Me.f_Y + 303
-                    .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX, f_PosY + 390)
+                    .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX, f_PosY + 390)
 
                     For iy As Integer = 0 To 11
                         f_PosX = Me.f_X + 47 + (ix * 255) : f_PosY = Me.f_Y + 335 + (iy * 30)
-                        .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 241, f_PosY)
+                        .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 241, f_PosY)
                     Next
                 Next
 
@@ -1044,7 +1044,7 @@ PageEnd:
 
 
                 f_PosX = Me.f_X + 46 : f_PosY = Me.f_Y + 868
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 750, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 750, f_PosY)
                 fFont = New Font("Arial", 10.9, FontStyle.Bold)
                 f_PosX = Me.f_X + 93 : f_PosY = Me.f_Y + 874
                 .DrawString("For the Third Quarter Only:", fFont, Me.brushComp, f_PosX, f_PosY)
@@ -1052,18 +1052,18 @@ PageEnd:
                 f_PosX = Me.f_X + 300 : f_PosY = Me.f_Y + 874
                 .DrawString("all employers or non-payroll filers, please check if applicable:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 95 : f_PosY = Me.f_Y + 890
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 650, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 650, f_PosY)
                 fFont = New Font("Arial", 7.9, FontStyle.Regular)
                 f_PosX = Me.f_X + 94 : f_PosY = Me.f_Y + 905
                 .DrawString("I file my return electronically or my return is prepared by a tax preparer and I do not need Maine tax forms mailed to me next year.", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 46 : f_PosY = Me.f_Y + 928
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 750, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 750, f_PosY)
 
                 fFont = New Font("Arial", 7, FontStyle.Regular)
                 f_PosX = Me.f_X + 45 : f_PosY = Me.f_Y + 1040
                 .DrawString("For Field Advisor Use:", fFont, Me.brushComp, f_PosX, f_PosY)
                 f_PosX = Me.f_X + 144 : f_PosY = Me.f_Y + 1051
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 275, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 275, f_PosY)
 
             End If
 
@@ -1319,7 +1319,7 @@ PageEnd:
 
 
                 f_PosX = Me.f_X + 47 : f_PosY = Me.f_Y + 150
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 752, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 752, f_PosY)
 
                 fFont = New Font("Arial", 10.8, FontStyle.Bold Or FontStyle.Underline)
                 f_PosX = Me.f_X + 115 : f_PosY = Me.f_Y + 153
@@ -1353,11 +1353,11 @@ PageEnd:
                     f_PosX = Me.f_X + 50 : f_PosY = Me.f_Y + 240 + CSng(iy * 33.3)
                     .DrawString(Chr(iy + 97), fFont, Me.brushComp, f_PosX, f_PosY)
                     f_PosX = Me.f_X + 72 : f_PosY = Me.f_Y + 251 + CSng(iy * 33.3)
-                    .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 162, f_PosY)
+                    .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 162, f_PosY)
                 Next
 
                 f_PosX = Me.f_X + 47 : f_PosY = Me.f_Y + 990
-                .DrawLine(Me.brushCompBox, f_PosX, f_PosY, f_PosX + 753, f_PosY)
+                .DrawLine(Me.BorderPen, f_PosX, f_PosY, f_PosX + 753, f_PosY)
 
                 fFont = New Font("Arial", 7, FontStyle.Regular)
                 f_PosX = Me.f_X + 47 : f_PosY = Me.f_Y + 1008
