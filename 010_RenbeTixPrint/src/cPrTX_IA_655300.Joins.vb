@@ -2,24 +2,6 @@
 ' title and fit routines), each joined to the member it stands for.
 Partial Class cPrTX_IA_655300
 
-    Private Property bin_fnt() As Font
-        Get
-            Return BodyFont
-        End Get
-        Set(ByVal value As Font)
-            BodyFont = value
-        End Set
-    End Property
-
-    Private Property bl_BrStd() As Brush
-        Get
-            Return BodyBrush
-        End Get
-        Set(ByVal value As Brush)
-            BodyBrush = value
-        End Set
-    End Property
-
     Private Property bl_PnStd() As Pen
         Get
             Return BorderPen
