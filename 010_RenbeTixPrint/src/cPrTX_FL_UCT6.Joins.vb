@@ -26,24 +26,6 @@ Partial Class cPrTX_FL_UCT6
         End Get
     End Property
 
-    Private Property PrFormEPLeft() As Single
-        Get
-            Return LPos
-        End Get
-        Set(ByVal value As Single)
-            LPos = value
-        End Set
-    End Property
-
-    Private Property PrFormEPTop() As Single
-        Get
-            Return TPos
-        End Get
-        Set(ByVal value As Single)
-            TPos = value
-        End Set
-    End Property
-
     Private Property PrFormPartIsEnabled() As Boolean
         Get
             Return Permission
@@ -68,23 +50,5 @@ Partial Class cPrTX_FL_UCT6
     Friend Sub PrintPrimaryPage()
         PrintContinuedPage(PrArgs.RpXML.SelectSingleNode("//Page[@Number=" & PrArgs.Page & "]"))
     End Sub
-
-    Private Property PrPageLineLeft() As Single
-        Get
-            Return LMargin
-        End Get
-        Set(ByVal value As Single)
-            LMargin = value
-        End Set
-    End Property
-
-    Private Property PrPageLineTop() As Single
-        Get
-            Return TMargin
-        End Get
-        Set(ByVal value As Single)
-            TMargin = value
-        End Set
-    End Property
 
 End Class

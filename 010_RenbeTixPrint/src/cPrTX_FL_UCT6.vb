@@ -42,12 +42,12 @@ Partial Public Class cPrTX_FL_UCT6
 
     ' The continuation sheet is shifted up and to the left in order to keep
     ' it consistent with the main form.
-    PrPageLineLeft = PrPageLineLeft - 31
+    LMargin = LMargin - 31
     ' These change the shared origin fields in place. Everything drawn afterwards on this page,
     ' including the blank-line helpers, uses the shifted origin.
-    PrPageLineTop = PrPageLineTop - 37
-    PrFormEPLeft = PrFormEPLeft - 31
-    PrFormEPTop = PrFormEPTop - 37
+    TMargin = TMargin - 37
+    LPos = LPos - 31
+    TPos = TPos - 37
 
     Dim fontOCRA As System.Drawing.Font = New Font(PrArgs.FontFamily_OCRA, 10, System.Drawing.FontStyle.Regular)
 
@@ -63,7 +63,7 @@ Partial Public Class cPrTX_FL_UCT6
       ' When the part is disabled, only the EasyPrint text is drawn and the rest of the sheet is
       ' skipped.
       strLine = PrintEasyPrint("", "", "None")
-      sngX = PrFormEPLeft
+      sngX = LPos
 
       PrintEasyPrint(sngX, strLine)
       fontOCRA.Dispose()
@@ -73,8 +73,8 @@ Partial Public Class cPrTX_FL_UCT6
     ' The barcode content is this fixed code rather than report data, so every continuation page
     ' carries the same symbol.
     Dim sMatrixCode As String = "08006805403112"
-    sngX = PrPageLineLeft + 13
-    sngY = PrPageLineTop + 35
+    sngX = LMargin + 13
+    sngY = TMargin + 35
 
     '========================================================================
     ' create matrix barcode
@@ -103,58 +103,58 @@ Partial Public Class cPrTX_FL_UCT6
     Dim fontPageHead As New Font("Arial", 13, FontStyle.Bold)
 
     ' State of Florida, Employers quarterly...
-    sngX = PrPageLineLeft + 338
-    sngY = PrPageLineTop + 27
+    sngX = LMargin + 338
+    sngY = TMargin + 27
     g.DrawString("Florida Department of Revenue", fontPageHead, cBrush, sngX, sngY)
 
     strLine = "Employer's Quarterly Report Continuation Sheet"
-    sngX = PrPageLineLeft + 265
-    sngY = PrPageLineTop + 45
+    sngX = LMargin + 265
+    sngY = TMargin + 45
     g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
     Dim fontIDF As New Font("Arial", 6.5, FontStyle.Regular)
 
     strLine = "Employers are required to file quarterly tax/wage reports regardless of employment activity or whether any taxes are due."
-    sngX = PrPageLineLeft + 243
-    sngY = PrPageLineTop + 64
+    sngX = LMargin + 243
+    sngY = TMargin + 64
     g.DrawString(strLine, fontIDF, cBrush, sngX, sngY)
 
     ' Form number, revision, Page __ of ___
     Dim fontPageFoot As New Font("Arial", 8, FontStyle.Bold)
-    sngX = PrPageLineLeft + 782
-    sngY = PrPageLineTop + 41
+    sngX = LMargin + 782
+    sngY = TMargin + 41
     g.DrawString("UCT-6A", fontPageFoot, cBrush, sngX, sngY)
-    sngX = PrPageLineLeft + 779
-    sngY = PrPageLineTop + 54
+    sngX = LMargin + 779
+    sngY = TMargin + 54
     g.DrawString("R. 01/08", fontPageFoot, cBrush, sngX, sngY)
 
-    sngX = PrPageLineLeft + 744
-    sngY = PrPageLineTop + 68
+    sngX = LMargin + 744
+    sngY = TMargin + 68
     g.DrawString("Page", fontPageFoot, cBrush, sngX, sngY)
-    sngX = PrPageLineLeft + 792
-    sngY = PrPageLineTop + 68
+    sngX = LMargin + 792
+    sngY = TMargin + 68
     g.DrawString("of", fontPageFoot, cBrush, sngX, sngY)
 
-    sngX = PrPageLineLeft + 775
-    sngY = PrPageLineTop + 80
+    sngX = LMargin + 775
+    sngY = TMargin + 80
     g.DrawLine(cPen, sngX, sngY, sngX + 16, sngY)
-    sngX = PrPageLineLeft + 807
-    sngY = PrPageLineTop + 80
+    sngX = LMargin + 807
+    sngY = TMargin + 80
     g.DrawLine(cPen, sngX, sngY, sngX + 16, sngY)
 
     Dim fontSmall As New Font("Arial", 6, FontStyle.Regular)
     ' employer's name
-    sngX = PrPageLineLeft + 239
-    sngY = PrPageLineTop + 117
+    sngX = LMargin + 239
+    sngY = TMargin + 117
     g.DrawString("EMPLOYER'S NAME", fontSmall, cBrush, sngX, sngY)
     ' underline
-    sngX = PrPageLineLeft + 322
-    sngY = PrPageLineTop + 128
+    sngX = LMargin + 322
+    sngY = TMargin + 128
     g.DrawLine(cPen, sngX, sngY, sngX + 312, sngY)
 
     strLine = PrArgs.RpXML.SelectSingleNode("//AdditionalData/RenbeTixCompanyID").InnerText
-    sngX = PrPageLineLeft + 788
-    sngY = PrPageLineTop + 27
+    sngX = LMargin + 788
+    sngY = TMargin + 27
     g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
     ' finally, print the things that are different for each page
@@ -164,20 +164,20 @@ Partial Public Class cPrTX_FL_UCT6
 
     ' Per-page values are placed from the form origin, while the static art uses the page-line
     ' origin. Both were shifted by the same amounts above.
-    sngY = PrFormEPTop + 66
+    sngY = TPos + 66
 
     strLine = PrArgs.Page
-    sngX = PrFormEPLeft + 777
+    sngX = LPos + 777
     g.DrawString(strLine, fontPageFoot, cBrush, sngX, sngY)
 
     strLine = PrArgs.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
-    sngX = PrFormEPLeft + 809
+    sngX = LPos + 809
     g.DrawString(strLine, fontPageFoot, cBrush, sngX, sngY)
 
     ' Employer Name
     strLine = PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText
-    sngX = PrFormEPLeft + 330
-    sngY = PrFormEPTop + 110
+    sngX = LPos + 330
+    sngY = TPos + 110
     g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
     ' Account number ---------------------------------------
@@ -191,8 +191,8 @@ Partial Public Class cPrTX_FL_UCT6
     If strLine.Length < 7 Then strLine = "0000000"
     If strLine.Length > 7 Then strLine = strLine.Substring(0, 7)
 
-    sngX = PrFormEPLeft + 53
-    sngY = PrFormEPTop + 200
+    sngX = LPos + 53
+    sngY = TPos + 200
 
     PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
@@ -204,8 +204,8 @@ Partial Public Class cPrTX_FL_UCT6
     ' A short value becomes nine zeros. Unlike the account number, a longer value is not cut.
     If strLine.Length < 9 Then strLine = "000000000"
 
-    sngX = PrFormEPLeft + 232
-    sngY = PrFormEPTop + 200
+    sngX = LPos + 232
+    sngY = TPos + 200
 
     PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
@@ -216,15 +216,15 @@ Partial Public Class cPrTX_FL_UCT6
 
     ' The quarter is followed by characters 3 and 4 of the year text, so quarter 2 with a year
     ' ending in 15 gives "215". The year text needs at least 4 characters or Substring throws.
-    sngX = PrFormEPLeft + 411
-    sngY = PrFormEPTop + 200
+    sngX = LPos + 411
+    sngY = TPos + 200
 
     PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
     ' total from previous pages ---------------------------------------
     ' just going to print the total. 200 is the starting line. 
-    sngX = PrFormEPLeft + 593
-    sngY = PrFormEPTop + 200
+    sngX = LPos + 593
+    sngY = TPos + 200
     ' This box always gets a literal 0, whatever the earlier pages held.
     g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
@@ -234,7 +234,7 @@ Partial Public Class cPrTX_FL_UCT6
     ' Rows are 33.6 units apart from 233 below the form top. The fourth employee (iLine 3) lands
     ' at 233 + 100.8 = 333.8.
     For Each xmlEmp As XmlNode In aPageNode.SelectNodes("Employee")
-      sngY = PrFormEPTop + 233 + CSng(iLine * 33.6)
+      sngY = TPos + 233 + CSng(iLine * 33.6)
 
       ' social security number
       strLine = xmlEmp.SelectSingleNode("SSAN").InnerText
@@ -245,7 +245,7 @@ Partial Public Class cPrTX_FL_UCT6
       ' stands.
       If strLine = "" Then strLine = "000000000"
 
-      sngX = PrFormEPLeft + 53
+      sngX = LPos + 53
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
 
@@ -253,7 +253,7 @@ Partial Public Class cPrTX_FL_UCT6
       strLine = xmlEmp.SelectSingleNode("LastName").InnerText
       ' The last name is limited to 15 characters.
       If strLine.Length > 15 Then strLine = strLine.Substring(0, 15)
-      sngX = PrFormEPLeft + 232
+      sngX = LPos + 232
 
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
@@ -276,11 +276,11 @@ Partial Public Class cPrTX_FL_UCT6
         End If
       End If
 
-      sngX = PrFormEPLeft + 411
+      sngX = LPos + 411
       PrPrintRight(cPrFontCourier, cBrush, firstname, sngX, sngY, 10.0F)
 
       ' middle initial
-      sngX = PrFormEPLeft + 553
+      sngX = LPos + 553
       PrPrintRight(cPrFontCourier, cBrush, middleInitial, sngX, sngY, 10.0F)
 
 
@@ -291,7 +291,7 @@ Partial Public Class cPrTX_FL_UCT6
       ' are exactly two decimals. "1234.56" becomes "123456". A value shorter than 3 characters
       ' throws.
       strLine = strLine.Remove(strLine.Length - 3, 1)
-      sngX = PrFormEPLeft + 593
+      sngX = LPos + 593
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
       iLine += 1
@@ -307,15 +307,15 @@ Partial Public Class cPrTX_FL_UCT6
     ' -----------------------------------------------------------------------------
     ' Total this page
     ' --------------------------------------------------------------------------
-    sngY = PrFormEPTop + 872
+    sngY = TPos + 872
     ' just going to print the total
-    sngX = PrFormEPLeft + 53
+    sngX = LPos + 53
     g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
-    sngX = PrFormEPLeft + 232
+    sngX = LPos + 232
     g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
-    sngX = PrFormEPLeft + 411
+    sngX = LPos + 411
     g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
 
@@ -324,21 +324,21 @@ Partial Public Class cPrTX_FL_UCT6
     strLine = PrArgs.RpXML.SelectSingleNode("//Page[@Number=" & PrArgs.Page.ToString & "]/UIWages").InnerText
     strLine = strLine.Remove(strLine.Length - 3, 1)
     ' This is the same amount as the employee total 
-    sngX = PrFormEPLeft + 593
+    sngX = LPos + 593
     PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
     ' -----------------------------------------------------------------------------
     ' Total wage report
     ' --------------------------------------------------------------------------
-    sngY = PrFormEPTop + 905
+    sngY = TPos + 905
     ' just going to print the total.
-    sngX = PrFormEPLeft + 53
+    sngX = LPos + 53
     g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
-    sngX = PrFormEPLeft + 232
+    sngX = LPos + 232
     g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
-    sngX = PrFormEPLeft + 411
+    sngX = LPos + 411
     g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
     ' last page print total. Otherwise print 0
@@ -348,7 +348,7 @@ Partial Public Class cPrTX_FL_UCT6
     Else
       strLine = "0"
     End If
-    sngX = PrFormEPLeft + 593
+    sngX = LPos + 593
     PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 10.0F)
 
     fontOCRA.Dispose()
@@ -472,19 +472,19 @@ Partial Public Class cPrTX_FL_UCT6
     Dim sngY As Single
 
     Dim g As System.Drawing.Graphics = PrArgs.Graphics
-    sngY = PrFormEPTop + 935 + (17 * LineNumberPrinted)
+    sngY = TPos + 935 + (17 * LineNumberPrinted)
 
     For iLoopCount As Integer = 0 To 4 - LineNumberPrinted
-      sngX = PrFormEPLeft + 53
+      sngX = LPos + 53
       g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 232
+      sngX = LPos + 232
       g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 413
+      sngX = LPos + 413
       g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 595
+      sngX = LPos + 595
       g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
       sngY = sngY + 17
@@ -504,23 +504,23 @@ Partial Public Class cPrTX_FL_UCT6
     Dim sngY As Single
 
     Dim g As System.Drawing.Graphics = PrArgs.Graphics
-    sngY = PrFormEPTop + 233 + CSng(LineNumberPrinted * 33.6)
+    sngY = TPos + 233 + CSng(LineNumberPrinted * 33.6)
 
     For iLoopCount As Integer = 0 To 18 - LineNumberPrinted
       ' keep the SSN x value
-      sngX = PrFormEPLeft + 53
+      sngX = LPos + 53
       g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
       ' last name x value
-      sngX = PrFormEPLeft + 232
+      sngX = LPos + 232
       g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
       ' firstname
-      sngX = PrFormEPLeft + 411
+      sngX = LPos + 411
       g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
       ' amount
-      sngX = PrFormEPLeft + 593
+      sngX = LPos + 593
       g.DrawString("0", cPrFontCourier, cBrush, sngX, sngY)
 
       sngY = sngY + 33.6F
