@@ -39,10 +39,10 @@ Public Class cPrTX_GA_DOL4NII
 
     ' The layout moves down 10 units with the left edge unchanged. This changes the shared
     ' origin fields in place.
-    PrPageLineLeft = PrPageLineLeft - 0
-    PrPageLineTop = PrPageLineTop + 10
-    PrFormEPLeft = PrFormEPLeft - 0
-    PrFormEPTop = PrFormEPTop + 10
+    LMargin = LMargin - 0
+    TMargin = TMargin + 10
+    LPos = LPos - 0
+    TPos = TPos + 10
 
     Dim fontPageHead As Font
     Dim strLine As String
@@ -59,7 +59,7 @@ Public Class cPrTX_GA_DOL4NII
       'print the EasyPrint information instead.
       '======================================================================
       strLine = PrintEasyPrint("", "", "None")
-      sngX = PrFormEPLeft
+      sngX = LPos
 
       PrintEasyPrint(sngX, strLine)
       Exit Sub
@@ -72,15 +72,15 @@ Public Class cPrTX_GA_DOL4NII
     If (PrArgs.IsDisplayed) Or (bPrintTitle) Then
       fontPageHead = New Font("Arial", 12, FontStyle.Bold)
       strLine = PrArgs.RpXML.SelectSingleNode("//Title").InnerText & " -- WORKSHEET"
-      sngX = PrFormEPLeft + 20
-      sngY = PrFormEPTop - 12
+      sngX = LPos + 20
+      sngY = TPos - 12
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
       ' The warning prints only on non-displayed output of type 1.
       If (bPrintTitle) And (Not PrArgs.IsDisplayed) Then
         strLine = "** DO NOT FILE THIS FORM **"
-        sngX = PrFormEPLeft + 255
-        sngY = PrFormEPTop + 13
+        sngX = LPos + 255
+        sngY = TPos + 13
         g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
       End If
 
@@ -90,20 +90,20 @@ Public Class cPrTX_GA_DOL4NII
 
       ' Employer account ----------------------------------
 
-      sngX = PrFormEPLeft + 270
-      sngY = PrFormEPTop + 37
+      sngX = LPos + 270
+      sngY = TPos + 37
       g.DrawString("Account Number", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 425
-      sngY = PrFormEPTop + 37
+      sngX = LPos + 425
+      sngY = TPos + 37
       g.DrawString("Qtr/Yr", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 469
-      sngY = PrFormEPTop + 37
+      sngX = LPos + 469
+      sngY = TPos + 37
       g.DrawString("Total Tax Rate", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 580
-      sngY = PrFormEPTop + 37
+      sngX = LPos + 580
+      sngY = TPos + 37
       g.DrawString("Form must be Filed By", fontPageHead, cBrush, sngX, sngY)
 
 
@@ -111,50 +111,50 @@ Public Class cPrTX_GA_DOL4NII
       ' ------------------------------------------------------------------------
       ' number of employees, wages  labels
 
-      sngX = PrFormEPLeft + 30
-      sngY = PrFormEPTop + 148
+      sngX = LPos + 30
+      sngY = TPos + 148
       g.DrawString("1. Number of covered workers", fontPageHead, cBrush, sngX, sngY)
 
-      sngY = PrFormEPTop + 132
+      sngY = TPos + 132
 
       ' Month headings are right-aligned by subtracting their measured width, so they end at
       ' 355, 516 and 678 whatever the font size.
-      sngX = PrFormEPLeft + 355 - g.MeasureString("Month 1", fontPageHead).Width
+      sngX = LPos + 355 - g.MeasureString("Month 1", fontPageHead).Width
       g.DrawString("Month 1", fontPageHead, cBrush, sngX, sngY)
 
 
-      sngX = PrFormEPLeft + 516 - g.MeasureString("Month 2", fontPageHead).Width
+      sngX = LPos + 516 - g.MeasureString("Month 2", fontPageHead).Width
       g.DrawString("Month 2", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 678 - g.MeasureString("Month 3", fontPageHead).Width
+      sngX = LPos + 678 - g.MeasureString("Month 3", fontPageHead).Width
       g.DrawString("Month 3", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 30
-      sngY = PrFormEPTop + 183
+      sngX = LPos + 30
+      sngY = TPos + 183
       g.DrawString("2. Total gross wages paid this quarter", fontPageHead, cBrush, sngX, sngY)
 
-      sngY = PrFormEPTop + 216
+      sngY = TPos + 216
       g.DrawString("3. Minus non-taxable wages paid this quarter", fontPageHead, cBrush, sngX, sngY)
 
-      sngY = PrFormEPTop + 249
+      sngY = TPos + 249
       g.DrawString("4. Taxable wages paid this quarter", fontPageHead, cBrush, sngX, sngY)
 
-      sngY = PrFormEPTop + 282
+      sngY = TPos + 282
       g.DrawString("5. Contribution tax due", fontPageHead, cBrush, sngX, sngY)
 
-      sngY = PrFormEPTop + 315
+      sngY = TPos + 315
       g.DrawString("6. Administrative assessment due", fontPageHead, cBrush, sngX, sngY)
 
-      sngY = PrFormEPTop + 348
+      sngY = TPos + 348
       g.DrawString("7. Interest on lines 5 and 6", fontPageHead, cBrush, sngX, sngY)
 
-      sngY = PrFormEPTop + 381
+      sngY = TPos + 381
       g.DrawString("8. Penalty for filing late", fontPageHead, cBrush, sngX, sngY)
 
-      sngY = PrFormEPTop + 414
+      sngY = TPos + 414
       g.DrawString("9. Balance", fontPageHead, cBrush, sngX, sngY)
 
-      sngY = PrFormEPTop + 447
+      sngY = TPos + 447
       g.DrawString("10. Total amount due", fontPageHead, cBrush, sngX, sngY)
 
       ' x taxable wages (line 4), for lines 5 and 6
@@ -162,12 +162,12 @@ Public Class cPrTX_GA_DOL4NII
       fontPageHead = New Font("Arial", 7, FontStyle.Regular)
 
       strLine = "X  taxable wages (line 4)"
-      sngX = PrFormEPLeft + 65
-      sngY = PrFormEPTop + 298
+      sngX = LPos + 65
+      sngY = TPos + 298
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 65
-      sngY = PrFormEPTop + 331
+      sngX = LPos + 65
+      sngY = TPos + 331
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
       fontPageHead.Dispose()
 
@@ -178,22 +178,22 @@ Public Class cPrTX_GA_DOL4NII
     If (PrArgs.IsDisplayed) Or (bPrintStateID) Then
       ' Account number
       strLine = PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-      sngX = PrFormEPLeft + 270
-      sngY = PrFormEPTop + 55
+      sngX = LPos + 270
+      sngY = TPos + 55
       g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
       ' total rate
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TotalRate").InnerText
-      sngX = PrFormEPLeft + 499
-      sngY = PrFormEPTop + 55
+      sngX = LPos + 499
+      sngY = TPos + 55
       g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
       ' Q/Y ending
       ' ---------------------------------------------------------------
       strLine = PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
       strLine += "/" + PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText
-      sngX = PrFormEPLeft + 425
-      sngY = PrFormEPTop + 55
+      sngX = LPos + 425
+      sngY = TPos + 55
       g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
 
@@ -203,8 +203,8 @@ Public Class cPrTX_GA_DOL4NII
       Dim sDate As String = Format(dtReportDate, "MM/dd/yyyy")
 
       ' Form must be filed by (Delinquency Date)
-      sngX = PrFormEPLeft + 580
-      sngY = PrFormEPTop + 55
+      sngX = LPos + 580
+      sngY = TPos + 55
       g.DrawString(sDate, cPrFontCourier, cBrush, sngX, sngY)
 
       ' contribution rate for line 5
@@ -214,8 +214,8 @@ Public Class cPrTX_GA_DOL4NII
       ' decimals, with no leading zero below 1. "2.7" becomes ".0270" and "100" becomes
       ' "1.0000". Text that does not parse makes CDec throw.
       strLine = Format(CDec(strLine) / 100, "#.0000###")
-      sngX = PrFormEPLeft + 35
-      sngY = PrFormEPTop + 298
+      sngX = LPos + 35
+      sngY = TPos + 298
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
       ' administrative assessment rate for line 6
@@ -223,8 +223,8 @@ Public Class cPrTX_GA_DOL4NII
       fontPageHead = New Font("Arial", 7, FontStyle.Regular)
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_AARate").InnerText
       strLine = Format(CDec(strLine) / 100, "#.0000###")
-      sngX = PrFormEPLeft + 35
-      sngY = PrFormEPTop + 331
+      sngX = LPos + 35
+      sngY = TPos + 331
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
       fontPageHead.Dispose()
     End If
@@ -236,33 +236,33 @@ Public Class cPrTX_GA_DOL4NII
       ' line number 1
       ' ---------------------------------------------------
 
-      sngY = PrFormEPTop + 150
+      sngY = TPos + 150
 
       ' Counts start just right of each month heading's right edge, at character spacing 25.
       strLine = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month1").InnerText
-      sngX = PrFormEPLeft + 366
+      sngX = LPos + 366
 
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 25.0F)
 
 
       strLine = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month2").InnerText
-      sngX = PrFormEPLeft + 528
+      sngX = LPos + 528
 
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 25.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//EmployeeCount/Month3").InnerText
-      sngX = PrFormEPLeft + 690
+      sngX = LPos + 690
 
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 25.0F)
 
       ' line number 2 - Total gross wages paid this quarter
       ' Note the x should be on the far right.
-      sngX = PrFormEPLeft + 704
+      sngX = LPos + 704
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_SubjectWages").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
 
-      sngY = PrFormEPTop + 185
+      sngY = TPos + 185
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
 
@@ -270,54 +270,54 @@ Public Class cPrTX_GA_DOL4NII
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
 
-      sngY = PrFormEPTop + 218
+      sngY = TPos + 218
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxableWages").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
 
-      sngY = PrFormEPTop + 251
+      sngY = TPos + 251
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TaxDue").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
 
-      sngY = PrFormEPTop + 284
+      sngY = TPos + 284
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_AAAmount").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
 
-      sngX = PrFormEPLeft + 704
-      sngY = PrFormEPTop + 317
+      sngX = LPos + 704
+      sngY = TPos + 317
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
-      sngX = PrFormEPLeft + 704
+      sngX = LPos + 704
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Interest").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
-      sngY = PrFormEPTop + 350
+      sngY = TPos + 350
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Penalty").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
-      sngY = PrFormEPTop + 383
+      sngY = TPos + 383
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_Balance").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
-      sngY = PrFormEPTop + 416
+      sngY = TPos + 416
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TotalAmountDue").InnerText
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
-      sngY = PrFormEPTop + 449
+      sngY = TPos + 449
       PrPrintRight(cPrFontCourier, cBrush, strLine, sngX, sngY, 39.0F)
     End If
 
