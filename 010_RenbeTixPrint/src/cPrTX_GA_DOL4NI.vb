@@ -48,10 +48,10 @@ Public Class cPrTX_GA_DOL4NI
 
     ' The whole layout moves down 10 units, while the left edge stays put. The shift changes the
     ' shared origin fields in place.
-    PrPageLineLeft = PrPageLineLeft - 0
-    PrPageLineTop = PrPageLineTop + 10
-    PrFormEPLeft = PrFormEPLeft - 0
-    PrFormEPTop = PrFormEPTop + 10
+    LMargin = LMargin - 0
+    TMargin = TMargin + 10
+    LPos = LPos - 0
+    TPos = TPos + 10
 
     Dim strLine As String
     Dim sngX As Single, sngY As Single
@@ -74,7 +74,7 @@ Public Class cPrTX_GA_DOL4NI
       'print the EasyPrint information instead.
       '======================================================================
       strLine = PrintEasyPrint("", "", "None")
-      sngX = PrFormEPLeft
+      sngX = LPos
 
       PrintEasyPrint(sngX, strLine)
       Exit Sub
@@ -88,15 +88,15 @@ Public Class cPrTX_GA_DOL4NI
       Dim fontPageHead As New Font("Arial", 12, FontStyle.Bold)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//Title").InnerText & " -- WORKSHEET"
-      sngX = PrFormEPLeft + iLineHeight
-      sngY = PrFormEPTop - 12
+      sngX = LPos + iLineHeight
+      sngY = TPos - 12
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
       ' The warning prints only on non-displayed output of type 1, never on screen.
       If (bPrintTitle) And (Not PrArgs.IsDisplayed) Then
         strLine = "** DO NOT FILE THIS FORM **"
-        sngX = PrFormEPLeft + 255
-        sngY = PrFormEPTop + 13
+        sngX = LPos + 255
+        sngY = TPos + 13
         g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
       End If
 
@@ -105,72 +105,72 @@ Public Class cPrTX_GA_DOL4NI
       fontPageHead.Dispose()
       fontPageHead = New Font("Arial", 9, FontStyle.Bold)
 
-      sngX = PrFormEPLeft + 270
-      sngY = PrFormEPTop + 37
+      sngX = LPos + 270
+      sngY = TPos + 37
       g.DrawString("Account Number", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 425
-      sngY = PrFormEPTop + 37
+      sngX = LPos + 425
+      sngY = TPos + 37
       g.DrawString("Qtr/Yr", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 469
-      sngY = PrFormEPTop + 37
+      sngX = LPos + 469
+      sngY = TPos + 37
       g.DrawString("Total Tax Rate", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 580
-      sngY = PrFormEPTop + 37
+      sngX = LPos + 580
+      sngY = TPos + 37
       g.DrawString("Form must be Filed By", fontPageHead, cBrush, sngX, sngY)
 
       ' employers adddress labels
       strLine = "Employer Name and Address"
-      sngX = PrFormEPLeft + 420
-      sngY = PrFormEPTop + 144
+      sngX = LPos + 420
+      sngY = TPos + 144
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
 
       ' column heading for employeename, etc
 
       strLine = "Social Security"
-      sngX = PrFormEPLeft + 30
-      sngY = PrFormEPTop + 327
+      sngX = LPos + 30
+      sngY = TPos + 327
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
       strLine = "Employee Name"
-      sngX = PrFormEPLeft + 220
-      sngY = PrFormEPTop + 327
+      sngX = LPos + 220
+      sngY = TPos + 327
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
       strLine = "Wages Paid"
-      sngX = PrFormEPLeft + 650
-      sngY = PrFormEPTop + 327
+      sngX = LPos + 650
+      sngY = TPos + 327
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
       strLine = "Total Wages This Page"
-      sngX = PrFormEPLeft + 385
-      sngY = PrFormEPTop + 862
+      sngX = LPos + 385
+      sngY = TPos + 862
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
       strLine = "Total Wages All Pages"
-      sngX = PrFormEPLeft + 385
-      sngY = PrFormEPTop + 895
+      sngX = LPos + 385
+      sngY = TPos + 895
       g.DrawString(strLine, fontPageHead, cBrush, sngX, sngY)
 
       ' this page and last page labels
       ' ---------------------------------------------------------
-      sngX = PrFormEPLeft + 15
-      sngY = PrFormEPTop + 827
+      sngX = LPos + 15
+      sngY = TPos + 827
       g.DrawString("This", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 15
-      sngY = PrFormEPTop + 840
+      sngX = LPos + 15
+      sngY = TPos + 840
       g.DrawString("Page", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 70
-      sngY = PrFormEPTop + 827
+      sngX = LPos + 70
+      sngY = TPos + 827
       g.DrawString("Last", fontPageHead, cBrush, sngX, sngY)
 
-      sngX = PrFormEPLeft + 70
-      sngY = PrFormEPTop + 840
+      sngX = LPos + 70
+      sngY = TPos + 840
       g.DrawString("Page", fontPageHead, cBrush, sngX, sngY)
       fontPageHead.Dispose()
     End If
@@ -180,21 +180,21 @@ Public Class cPrTX_GA_DOL4NI
     If (PrArgs.IsDisplayed) Or (bPrintStateID) Then
 
       strLine = PrArgs.RpXML.SelectSingleNode("//Company/StateAccountUI").InnerText
-      sngX = PrFormEPLeft + 270
-      sngY = PrFormEPTop + 55
+      sngX = LPos + 270
+      sngY = TPos + 55
       g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
       strLine = PrArgs.RpXML.SelectSingleNode("//UIData/UI_TotalRate").InnerText
-      sngX = PrFormEPLeft + 499
-      sngY = PrFormEPTop + 55
+      sngX = LPos + 499
+      sngY = TPos + 55
       g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
       ' ---------------------------------------------------------------
       ' Q/Y ending
       strLine = PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Quarter").InnerText
       strLine += "/" + PrArgs.RpXML.SelectSingleNode("//ReportPeriod/Year").InnerText
-      sngX = PrFormEPLeft + 425
-      sngY = PrFormEPTop + 55
+      sngX = LPos + 425
+      sngY = TPos + 55
       g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
       Dim sDate As String
@@ -204,16 +204,16 @@ Public Class cPrTX_GA_DOL4NI
       sDate = Format(dtReportDate, "MM/dd/yyyy")
 
       ' Form must be filed by (Delinquency Date)
-      sngX = PrFormEPLeft + 580
-      sngY = PrFormEPTop + 55
+      sngX = LPos + 580
+      sngY = TPos + 55
       g.DrawString(sDate, cPrFontCourier, cBrush, sngX, sngY)
 
       ' employers adddress
       ' employer's name ---------------------------------------------
 
       strLine = PrArgs.RpXML.SelectSingleNode("//Company/Name").InnerText
-      sngX = PrFormEPLeft + 420
-      sngY = PrFormEPTop + 162
+      sngX = LPos + 420
+      sngY = TPos + 162
       g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
       Dim addEmployer As New cPrAddress(PrArgs.RpXML.SelectSingleNode("//Company"))
@@ -222,8 +222,8 @@ Public Class cPrTX_GA_DOL4NI
         strLine = addEmployer.Lines(iLine)
 
         ' print the employer address information
-        sngX = PrFormEPLeft + 420
-        sngY = PrFormEPTop + 162 + (cPrLineHeight * (iLine + 1))
+        sngX = LPos + 420
+        sngY = TPos + 162 + (cPrLineHeight * (iLine + 1))
         g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
       Next
 
@@ -241,12 +241,12 @@ Public Class cPrTX_GA_DOL4NI
 
         ' Rows are 33.4 units apart from 345 below the form top. Row index 2 lands at 411.8. The
         ' row count is not limited here.
-        sngY = PrFormEPTop + 345 + CSng(iNameList * 33.4)
+        sngY = TPos + 345 + CSng(iNameList * 33.4)
 
         ' social security number
         ' ---------------------
         strLine = xmlEmp.SelectSingleNode("SSAN").InnerText
-        sngX = PrFormEPLeft + 30
+        sngX = LPos + 30
         g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
 
@@ -268,7 +268,7 @@ Public Class cPrTX_GA_DOL4NI
           crEmployeeName += " " & strLine
         End If
 
-        sngX = PrFormEPLeft + 220
+        sngX = LPos + 220
         g.DrawString(crEmployeeName, cPrFontCourier, cBrush, sngX, sngY)
 
         strLine = xmlEmp.SelectSingleNode("UIWages").InnerText
@@ -277,7 +277,7 @@ Public Class cPrTX_GA_DOL4NI
 
         ' Only periods are removed, so "1234.56" prints as "123456". Any other separator stays
         ' in the text.
-        sngX = PrFormEPLeft + 735
+        sngX = LPos + 735
 
         PrPrintRightVert(cPrFontCourier, cBrush, strLine, sngX, sngY, 20.0F)
 
@@ -289,8 +289,8 @@ Public Class cPrTX_GA_DOL4NI
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
 
-      sngX = PrFormEPLeft + 735
-      sngY = PrFormEPTop + 862
+      sngX = LPos + 735
+      sngY = TPos + 862
       PrPrintRightVert(cPrFontCourier, cBrush, strLine, sngX, sngY, 20.0F)
 
       ' The all-pages total is printed on every page, not just the last one.
@@ -299,23 +299,23 @@ Public Class cPrTX_GA_DOL4NI
       ' The .DOL4 folks want no separators at all.
       strLine = strLine.Replace(".", "")
 
-      sngX = PrFormEPLeft + 735
+      sngX = LPos + 735
 
-      sngY = PrFormEPTop + 895
+      sngY = TPos + 895
 
       PrPrintRightVert(cPrFontCourier, cBrush, strLine, sngX, sngY, 20.0F)
 
       ' This page
       ' ------------------------------------------------------------
       strLine = PrArgs.Page
-      sngX = PrFormEPLeft + 30
-      sngY = PrFormEPTop + 858
+      sngX = LPos + 30
+      sngY = TPos + 858
       g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
 
       ' Last Page
       strLine = PrArgs.RpXML.SelectSingleNode("//WageList/LastPage").InnerText
-      sngX = PrFormEPLeft + 85
-      sngY = PrFormEPTop + 858
+      sngX = LPos + 85
+      sngY = TPos + 858
       g.DrawString(strLine, cPrFontCourier, cBrush, sngX, sngY)
     End If
 
