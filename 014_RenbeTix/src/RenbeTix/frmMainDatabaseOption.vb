@@ -146,15 +146,15 @@ Namespace RenbeTix
         End Sub
 
         Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelp.Click
-            Luh()
+            ShowHelp()
         End Sub
 
-        Private Sub Luh_HelpRequested(ByVal sender As Object, ByVal hlpev As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
+        Private Sub frmMainDatabaseOption_HelpRequested(ByVal sender As Object, ByVal hlpev As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
             hlpev.Handled = True
-            Luh()
+            ShowHelp()
         End Sub
 
-        Private Sub Luh()
+        Private Sub ShowHelp()
             cGen.ShowHelpTopic(AppState.MainForm, "SysCommonData")
         End Sub
 

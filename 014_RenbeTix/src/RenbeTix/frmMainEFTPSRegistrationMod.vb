@@ -90,18 +90,18 @@ Namespace RenbeTix
         End Sub
 
         Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnHelp.Click
-            Luh()
+            ShowHelp()
         End Sub
 
         ''' <summary>
         ''' Marking it handled stops the help request from also reaching the parent form.
         ''' </summary>
-        Private Sub Luh_HelpRequest(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
+        Private Sub frmMainEFTPSRegistrationMod_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
             hlpevent.Handled = True
-            Luh()
+            ShowHelp()
         End Sub
 
-        Private Sub Luh()
+        Private Sub ShowHelp()
             cGen.ShowHelpTopic(AppState.MainForm, "PmtEFTPSBatchRegistration")
         End Sub
 
