@@ -195,11 +195,11 @@ Public Class frmPmtEFTPSBatchCoSel
         ' ----------------------
         ' Invoke the show help topic method.
         ' ----------------------
-        aeShowHelp()
+        ShowHelp()
 
     End Sub
 
-    Private Sub aeHelpRequested(ByVal ao_Sender As Object, ByVal ao_E As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
+    Private Sub frmPmtEFTPSBatchCoSel_HelpRequested(ByVal ao_Sender As Object, ByVal ao_E As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
 
         ' --------------------
         ' Set the eHandled flag to prevent the form's
@@ -208,11 +208,11 @@ Public Class frmPmtEFTPSBatchCoSel
         ' help topic.
         ' --------------------
         ao_E.Handled = True
-        aeShowHelp()
+        ShowHelp()
 
     End Sub
 
-    Private Sub aeShowHelp()
+    Private Sub ShowHelp()
 
         ' ---------------------
         ' Use the standard routine for showing a help topic.
