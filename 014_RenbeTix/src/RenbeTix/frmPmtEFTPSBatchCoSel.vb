@@ -18,11 +18,11 @@ Public Class frmPmtEFTPSBatchCoSel
 
     Private Sub frmPmtEFTPSBatchCoSel_Load(ByVal ao_Sender As Object, ByVal ao_E As System.EventArgs) Handles MyBase.Load
 
-        leg()
+        LoadList()
 
     End Sub
 
-    Private Sub leg()
+    Private Sub LoadList()
 
         ' --------------------
         ' Dim all working areas
