@@ -4,7 +4,7 @@ Public Class frmPmtEFTPSBatchCoSel
     ''' <summary>
     ''' Registration Id given to the constructor; it limits which companies are loaded.
     ''' </summary>
-    Private ivs As Integer
+    Private mi_IdRegistration As Integer
 
     Public Sub New(ByVal ai_Id As Integer)
 
@@ -12,7 +12,7 @@ Public Class frmPmtEFTPSBatchCoSel
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        ivs = ai_Id
+        mi_IdRegistration = ai_Id
 
     End Sub
 
@@ -52,7 +52,7 @@ Public Class frmPmtEFTPSBatchCoSel
             ' ListPosition.
             lo_Cmd.CommandText = _
                 "SELECT * FROM aCompany " & _
-                "WHERE EFTPSIdRegistration = " & ivs & " AND Status = " & _
+                "WHERE EFTPSIdRegistration = " & mi_IdRegistration & " AND Status = " & _
                 1 & " ORDER BY ListPosition"
 
             lo_Da = New OleDb.OleDbDataAdapter
