@@ -54,14 +54,14 @@ Public Class frmRpStackCover
 		lo_LayoutHelp.ShowLayoutEditor(True)
 	End Sub
 	Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
-		mzfs_ShowHelp()
+		ShowHelp()
 	End Sub
 	Private Sub Form_CshRequested(ByVal sender As Object, ByVal e As System.Windows.Forms.HelpEventArgs) Handles Me.HelpRequested
 		' Marks the event handled so the help request goes no further once the topic is shown.
 		e.Handled = True
-		mzfs_ShowHelp()
+		ShowHelp()
 	End Sub
-	Private Sub mzfs_ShowHelp()
+	Private Sub ShowHelp()
 		cGen.ShowHelpTopic(Reports.AppState.MainForm, "RpStack_Setup")
 	End Sub
 End Class
