@@ -19,7 +19,7 @@ Public Class frmSpLabels
     Private bo_EditEnroute As Boolean = False
     Dim rp As RpIdentifier
 
-    Private Sub cP(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSpLabels_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Select Case rp
             Case RpIdentifier.Company
