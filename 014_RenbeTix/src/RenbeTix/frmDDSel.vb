@@ -31,7 +31,7 @@ Public Class frmDDSel
 
 		'Company option
 		If CInt(AppState.Program.GetSetting("Direct Deposit", "Company Option", CStr(DDCoOption.One))) = DDCoOption.One Then
-			' CheckedChanged calls OKOK, which reads the combo's selected item, so the combo must
+			' CheckedChanged calls UpdateOKButton, which reads the combo's selected item, so the combo must
 			' be filled before this.
 			Me.rdoOne.Checked = True
 		Else
@@ -105,7 +105,7 @@ Public Class frmDDSel
 			lst.Enabled = True
 			txtCoName.Enabled = False
 		End If
-		OKOK()
+		UpdateOKButton()
 	End Sub
 
 	Private Sub LoadCompanies()
@@ -161,7 +161,7 @@ Public Class frmDDSel
 			Next ldr
 		End If
 
-		OKOK()
+		UpdateOKButton()
 	End Sub
 
 	Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
@@ -171,7 +171,7 @@ Public Class frmDDSel
 '======================================================================================================
 ' Housekeeping
 '======================================================================================================
-	Private Sub OKOK()
+	Private Sub UpdateOKButton()
 			' OK needs a real originator, plus check-writing permission for one company, or at
 			' least one ticked company for many.
 			If CType(Me.cboOriginator.SelectedItem, cListItem).Id = 0 Or Me.cboOriginator.SelectedIndex = -1 Then
@@ -194,7 +194,7 @@ Public Class frmDDSel
 	''' instead.
 	''' </summary>
 	Private Sub lst_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lst.MouseUp
-		OKOK()
+		UpdateOKButton()
 	End Sub
 
 	Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
