@@ -47,7 +47,7 @@ Public Class frmUtRestore
         ' accepts both forms.
         RestoreCommonCheckBox.Checked = CBool(AppState.Program.GetSetting("Utilities", "Restore to Common", ls_Default))
 
-        Call Me.hsm_FileNameData()
+        Call Me.LoadFileNameData()
     End Sub
 
     Private Sub frmUtRestore_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
@@ -63,9 +63,9 @@ Public Class frmUtRestore
 
 #Region " Methods "
 
-#Region " hsm_FileNameData -- load the file name data from BACKUP.xml "
+#Region " LoadFileNameData -- load the file name data from BACKUP.xml "
 
-    Private Sub hsm_FileNameData()
+    Private Sub LoadFileNameData()
         Dim lo_UnZipNet As CDUnZipNET
         Dim ls_FileNameData As String
         Dim li_FNDStartIndex As Integer
@@ -357,7 +357,7 @@ Public Class frmUtRestore
 
     Private Sub RestoreCommonCheckBox_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RestoreCommonCheckBox.Click
         ' Skipped until Load has filled the fields once.
-        If (m_b_XMLDocument = True) Then Call Me.hsm_FileNameData()
+        If (m_b_XMLDocument = True) Then Call Me.LoadFileNameData()
     End Sub
 
 #End Region
