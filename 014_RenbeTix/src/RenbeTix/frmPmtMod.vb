@@ -323,7 +323,7 @@ Public Class frmPmtMod
             Next
         Next
 
-        m_clsPmt.itu()
+        m_clsPmt.Save()
 
         'Update collection
         clsPMain.IdSelected = m_clsPmt.Id

@@ -465,13 +465,9 @@ Namespace Reports
         End Sub
 
         ''' <summary>
-        ''' Other names callers use: itu is Save, itv is UpdateCheckNumber, itw is SetSwitch and (shared)
+        ''' Other names callers use: itv is UpdateCheckNumber, itw is SetSwitch and (shared)
         ''' PmtSelect.
         ''' </summary>
-        Public Sub itu()
-            Save()
-        End Sub
-
         Public Sub itv()
             UpdateCheckNumber()
         End Sub
