@@ -300,7 +300,7 @@ Public Class clsEx_Quicken
                                 writer.WriteLine("N*****")
                             Case Else
                                 taxDeposit.CheckNumber = nextCheckNumber
-                                taxDeposit.itv()
+                                taxDeposit.UpdateCheckNumber()
                                 writer.WriteLine("N" & taxDeposit.CheckNumber)
                                 nextCheckNumber += 1
                         End Select
@@ -395,7 +395,7 @@ Public Class clsEx_Quicken
                                 writer.WriteLine("N*****")
                             Case Else
                                 taxDeposit.CheckNumber = nextCheckNumber
-                                taxDeposit.itv()
+                                taxDeposit.UpdateCheckNumber()
                                 writer.WriteLine("N" & taxDeposit.CheckNumber)
                                 nextCheckNumber += 1
                         End Select

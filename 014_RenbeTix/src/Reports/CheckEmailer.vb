@@ -165,7 +165,7 @@ Friend Class CheckEmailer
                     newNumber = checkAccount.LastCheckNumber + numberStep
                     oldNumber = deposit.CheckNumber
                     deposit.CheckNumber = newNumber
-                    deposit.itv()
+                    deposit.UpdateCheckNumber()
 
                     ' Unlike paychecks and 1099 payments, the account's last number is saved here
                     ' before the message is sent. A failed send then restores both the deposit
@@ -319,7 +319,7 @@ Friend Class CheckEmailer
                     form1099Pay.UpdateCheckNumber()
                 Case Support.cEnum.CkFamily.Deposit, Support.cEnum.CkFamily.Payment
                     deposit.CheckNumber = oldNumber
-                    deposit.itv()
+                    deposit.UpdateCheckNumber()
                     checkAccount.LastCheckNumber = newNumber - numberStep
                     checkAccount.SaveCheckNumber()
             End Select

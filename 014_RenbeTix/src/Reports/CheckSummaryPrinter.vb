@@ -244,7 +244,7 @@ Friend Class CheckSummaryPrinter
                 '' change the check number and save it
                 Dim deposit As New TaxDeposit(selected.IdRecord, False)
                 deposit.CheckNumber = checkNumber
-                deposit.itv()
+                deposit.UpdateCheckNumber()
 
                 If IsNothing(Document.SelectSingleNode("//Payment/Number[@IsCheck='True']")) Then
                 Else

@@ -465,13 +465,9 @@ Namespace Reports
         End Sub
 
         ''' <summary>
-        ''' Other names callers use: itv is UpdateCheckNumber, itw is SetSwitch and (shared)
+        ''' Other names callers use: itw is SetSwitch and (shared)
         ''' PmtSelect.
         ''' </summary>
-        Public Sub itv()
-            UpdateCheckNumber()
-        End Sub
-
         Friend Sub itw(ByVal ae_Switch As PySwitches, ByVal ab_State As Boolean)
             SetSwitch(ae_Switch, ab_State)
         End Sub
