@@ -534,7 +534,7 @@ Public Class clsEx_P21_Acclaim
             Next
 
             ' and flag it as exported
-            odp.itw(PySwitches.DoNotExport, True)
+            odp.SetSwitch(PySwitches.DoNotExport, True)
 
           Else
             LogInfo.PmtTaxSkipped += 1
@@ -642,7 +642,7 @@ Public Class clsEx_P21_Acclaim
             Next
 
             ' and flag it as exported
-            odp.itw(PySwitches.DoNotExport, True)
+            odp.SetSwitch(PySwitches.DoNotExport, True)
 
           Else
             LogInfo.PmtDedSkipped += 1

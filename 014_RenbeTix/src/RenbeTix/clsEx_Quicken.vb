@@ -563,7 +563,7 @@ Public Class clsEx_Quicken
                 payCheck.SetSwitch(PySwitches.IS_EXPORTED, True)
             Next
             For Each taxDeposit In exportedDeposits
-                taxDeposit.itw(PySwitches.IS_EXPORTED, True)
+                taxDeposit.SetSwitch(PySwitches.IS_EXPORTED, True)
             Next
             For Each payRecord In exportedRecords
                 payRecord.SetSwitch(PySwitches.IS_EXPORTED, True)

@@ -279,7 +279,7 @@ Friend Class TaxDepositReport
 
     System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
     ' These stored settings, with their defaults, are passed unchanged into the query built by
-    ' TaxDeposit.itw.
+    ' TaxDeposit.PmtSelect.
     PaymentIdMode = CInt(AppState.Session.Co.GetSetting("Payment", "Include Id", "-1"))
     iTaxPeriodId = CInt(AppState.Session.Co.GetSetting("Payment", "Period Index", "0"))
     PaymentSortByIdx = CInt(AppState.Session.Co.GetSetting("Payment", "Sort By Index", "3"))
@@ -293,7 +293,7 @@ Friend Class TaxDepositReport
 
     TotalAmount = 0
     HeadingWritten = True
-    AppState.Session.Co.Cmd.CommandText = TaxDeposit.itw(PaymentIdMode, iTaxPeriodId,
+    AppState.Session.Co.Cmd.CommandText = TaxDeposit.PmtSelect(PaymentIdMode, iTaxPeriodId,
                                           PaymentSortByIdx, PaymentSortOrderIdx)
     DR = AppState.Session.Co.Cmd.ExecuteReader
     Do While DR.Read

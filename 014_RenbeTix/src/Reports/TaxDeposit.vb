@@ -464,18 +464,6 @@ Namespace Reports
             lo_Cmd.ExecuteNonQuery()
         End Sub
 
-        ''' <summary>
-        ''' Other names callers use: itw is SetSwitch and (shared)
-        ''' PmtSelect.
-        ''' </summary>
-        Friend Sub itw(ByVal ae_Switch As PySwitches, ByVal ab_State As Boolean)
-            SetSwitch(ae_Switch, ab_State)
-        End Sub
-
-        Public Shared Function itw(ByVal ai_IdInclude As Integer, ByVal ai_IndexPeriod As Integer, ByVal ai_IndexSortBy As Integer, ByVal ai_IndexSortOrder As Integer) As String
-            Return PmtSelect(ai_IdInclude, ai_IndexPeriod, ai_IndexSortBy, ai_IndexSortOrder)
-        End Function
-
     '============================================================================
         'Properties
         '============================================================================
