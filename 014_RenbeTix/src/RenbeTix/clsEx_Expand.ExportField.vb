@@ -55,7 +55,7 @@ Partial Public Class clsEx_Expand
                 ' clsExAccount.
                 If oRow.Category = cEnum.ExCategory.Vendor OrElse
                    oRow.Category = cEnum.ExCategory.Commission Then
-                    sInfo = ConfigStore.etv(ConfigStore.Identifier, oRow.Category, oRow.Family, oRow.CoId)
+                    sInfo = ConfigStore.LoadAccountName(ConfigStore.Identifier, oRow.Category, oRow.Family, oRow.CoId)
                 Else
                     ' Each id defaults to 1 and is only replaced when a breakout flagged
                     ' SendToXDataFile asks for it. An account built for a run with no such
@@ -105,7 +105,7 @@ Partial Public Class clsEx_Expand
                 ' Nothing and an empty string are treated alike. Both end as an empty account, so
                 ' the field is still written and the columns after it do not shift.
                 If IsNothing(sInfo) OrElse sInfo.Length = 0 Then
-                    ConfigStore.etv(oRow.Category, oRow.Family, oRow.CoId)
+                    ConfigStore.RecordMissingAccount(oRow.Category, oRow.Family, oRow.CoId)
                     sInfo = ""
                 End If
 

@@ -74,7 +74,7 @@ Partial Public Class frmExFileFormat_Expand
 				' survives a change in list order. A stored value that CInt cannot convert throws,
 				' and an Id with no matching item falls through to the default below.
 				For q = 0 To cboGroup.Items.Count - 1
-					If DirectCast(cboGroup.Items(q), cListItem).Id = CInt(_logger.EtV("Sort ItemsPy", 400)) Then
+					If DirectCast(cboGroup.Items(q), cListItem).Id = CInt(_logger.ReadSetting("Sort ItemsPy", 400)) Then
 						cboGroup.SelectedIndex = q
 						Exit For
 					End If
@@ -91,7 +91,7 @@ Partial Public Class frmExFileFormat_Expand
 				cboDelimiter.Items.Add(New cListItem("None", 504))
 				cboDelimiter.Items.Add(New cListItem("Other", 505))
 				For q = 0 To cboDelimiter.Items.Count - 1
-					If DirectCast(cboDelimiter.Items(q), cListItem).Id = CInt(_logger.EtV("DelimiterPy", 500)) Then
+					If DirectCast(cboDelimiter.Items(q), cListItem).Id = CInt(_logger.ReadSetting("DelimiterPy", 500)) Then
 						cboDelimiter.SelectedIndex = q
 						Exit For
 					End If
@@ -110,15 +110,15 @@ Partial Public Class frmExFileFormat_Expand
 				End If
 				' The text is loaded even while the box is hidden, so a previously entered Other
 				' delimiter is kept if the user switches back to Other.
-				txtDelimiter.Text = _logger.EtV("OtherDelPy", "")
+				txtDelimiter.Text = _logger.ReadSetting("OtherDelPy", "")
 				' CBool converts the stored string, so "1" reads as True and "0" as False. With
 				' nothing saved, quoting starts switched on.
-				chkQuotes.Checked = CBool(_logger.EtV("QuotesPy", "1"))
+				chkQuotes.Checked = CBool(_logger.ReadSetting("QuotesPy", "1"))
 				'name format
 				cboFullName.Items.Clear()
 				FillFormatList(cboFullName)
 				For q = 0 To cboFullName.Items.Count - 1
-					If DirectCast(cboFullName.Items(q), cListItem).Id = CInt(_logger.EtV("Name FormatPy", 23)) Then
+					If DirectCast(cboFullName.Items(q), cListItem).Id = CInt(_logger.ReadSetting("Name FormatPy", 23)) Then
 						cboFullName.SelectedIndex = q
 						Exit For
 					End If
@@ -137,7 +137,7 @@ Partial Public Class frmExFileFormat_Expand
 				' Add calls is what the saved value means. For example, the default "1" selects
 				' MM/DD/YYYY. A stored value of -1 falls back to index 0, while any value above 4
 				' makes the ComboBox throw ArgumentOutOfRangeException.
-				cboPayDate.SelectedIndex = CInt(_logger.EtV("Date FormatPy", "1"))
+				cboPayDate.SelectedIndex = CInt(_logger.ReadSetting("Date FormatPy", "1"))
 				If cboPayDate.SelectedIndex = -1 Then cboPayDate.SelectedIndex = 0
 				'Adjustments 
 				cboAdj.Items.Clear()
@@ -146,12 +146,12 @@ Partial Public Class frmExFileFormat_Expand
 				cboAdj.Items.Add(New cListItem("Include By Employee", 601))
 				cboAdj.Items.Add(New cListItem("Include Based on Entire Payroll Selection", 602))
 				For q = 0 To cboAdj.Items.Count - 1
-					If DirectCast(cboAdj.Items(q), cListItem).Id = CInt(_logger.EtV("Include AdjustmentsPy", 602)) Then
+					If DirectCast(cboAdj.Items(q), cListItem).Id = CInt(_logger.ReadSetting("Include AdjustmentsPy", 602)) Then
 						cboAdj.SelectedIndex = q
 						Exit For
 					End If
 				Next
-				' The fallback index 2 is the 602 entry, which matches the default passed to EtV.
+				' The fallback index 2 is the 602 entry, which matches the default passed to ReadSetting.
 				If cboAdj.SelectedIndex = -1 Then cboAdj.SelectedIndex = 2
 				'NoDetail
 				cmbNoJobs.Items.Clear()
@@ -160,7 +160,7 @@ Partial Public Class frmExFileFormat_Expand
 				cmbNoJobs.Items.Add(New cListItem("Export As Blank", 701))
 				cmbNoJobs.Items.Add(New cListItem("Export As:", 702))
 				For q = 0 To cmbNoJobs.Items.Count - 1
-					If DirectCast(cmbNoJobs.Items(q), cListItem).Id = CInt(_logger.EtV("Export No Jobs AsPy", 700)) Then
+					If DirectCast(cmbNoJobs.Items(q), cListItem).Id = CInt(_logger.ReadSetting("Export No Jobs AsPy", 700)) Then
 						cmbNoJobs.SelectedIndex = q
 						Exit For
 					End If
@@ -173,7 +173,7 @@ Partial Public Class frmExFileFormat_Expand
 				Else
 					txtNoJobs.Visible = False
 				End If
-				txtNoJobs.Text = _logger.EtV("Export No Jobs TextPy", "")
+				txtNoJobs.Text = _logger.ReadSetting("Export No Jobs TextPy", "")
 
 			' This branch follows the same steps as the payroll one but uses Pa keys and recipient
 			' wording.
@@ -186,7 +186,7 @@ Partial Public Class frmExFileFormat_Expand
 				cboGroup.Items.Add(New cListItem("Recipients", 400))
 				cboGroup.Items.Add(New cListItem("Form 1099 Data", 401))
 				For q = 0 To cboGroup.Items.Count - 1
-					If DirectCast(cboGroup.Items(q), cListItem).Id = CInt(_logger.EtV("Sort ItemsPa", 400)) Then
+					If DirectCast(cboGroup.Items(q), cListItem).Id = CInt(_logger.ReadSetting("Sort ItemsPa", 400)) Then
 						cboGroup.SelectedIndex = q
 						Exit For
 					End If
@@ -202,7 +202,7 @@ Partial Public Class frmExFileFormat_Expand
 				cboDelimiter.Items.Add(New cListItem("None", 504))
 				cboDelimiter.Items.Add(New cListItem("Other", 505))
 				For q = 0 To cboDelimiter.Items.Count - 1
-					If DirectCast(cboDelimiter.Items(q), cListItem).Id = CInt(_logger.EtV("DelimiterPa", 500)) Then
+					If DirectCast(cboDelimiter.Items(q), cListItem).Id = CInt(_logger.ReadSetting("DelimiterPa", 500)) Then
 						cboDelimiter.SelectedIndex = q
 						Exit For
 					End If
@@ -213,13 +213,13 @@ Partial Public Class frmExFileFormat_Expand
 				Else
 					txtDelimiter.Visible = False
 				End If
-				txtDelimiter.Text = _logger.EtV("OtherDelPa", "")
-				chkQuotes.Checked = CBool(_logger.EtV("QuotesPa", "1"))
+				txtDelimiter.Text = _logger.ReadSetting("OtherDelPa", "")
+				chkQuotes.Checked = CBool(_logger.ReadSetting("QuotesPa", "1"))
 				'name format
 				cboFullName.Items.Clear()
 				FillFormatList(cboFullName)
 				For q = 0 To cboFullName.Items.Count - 1
-					If DirectCast(cboFullName.Items(q), cListItem).Id = CInt(_logger.EtV("Name FormatPa", 23)) Then
+					If DirectCast(cboFullName.Items(q), cListItem).Id = CInt(_logger.ReadSetting("Name FormatPa", 23)) Then
 						cboFullName.SelectedIndex = q
 						Exit For
 					End If
@@ -234,7 +234,7 @@ Partial Public Class frmExFileFormat_Expand
 				cboPayDate.Items.Add("YYYYMMDD")
 				' Index-based like the payroll branch: saved "3" means YYYY/MM/DD, and moving an
 				' Add call changes the meaning of every saved value.
-				cboPayDate.SelectedIndex = CInt(_logger.EtV("Date FormatPa", "1"))
+				cboPayDate.SelectedIndex = CInt(_logger.ReadSetting("Date FormatPa", "1"))
 				If cboPayDate.SelectedIndex = -1 Then cboPayDate.SelectedIndex = 0
 				'Adjustments 
 				cboAdj.Items.Clear()
@@ -243,7 +243,7 @@ Partial Public Class frmExFileFormat_Expand
 				cboAdj.Items.Add(New cListItem("Include By Recipient", 601))
 				cboAdj.Items.Add(New cListItem("Include Based on Entire 1099 Data Selection", 602))
 				For q = 0 To cboAdj.Items.Count - 1
-					If DirectCast(cboAdj.Items(q), cListItem).Id = CInt(_logger.EtV("Include AdjustmentsPa", 602)) Then
+					If DirectCast(cboAdj.Items(q), cListItem).Id = CInt(_logger.ReadSetting("Include AdjustmentsPa", 602)) Then
 						cboAdj.SelectedIndex = q
 						Exit For
 					End If
@@ -256,7 +256,7 @@ Partial Public Class frmExFileFormat_Expand
 				cmbNoJobs.Items.Add(New cListItem("Export As Blank", 701))
 				cmbNoJobs.Items.Add(New cListItem("Export As:", 702))
 				For q = 0 To cmbNoJobs.Items.Count - 1
-					If DirectCast(cmbNoJobs.Items(q), cListItem).Id = CInt(_logger.EtV("Export No Jobs AsPa", 700)) Then
+					If DirectCast(cmbNoJobs.Items(q), cListItem).Id = CInt(_logger.ReadSetting("Export No Jobs AsPa", 700)) Then
 						cmbNoJobs.SelectedIndex = q
 						Exit For
 					End If
@@ -267,7 +267,7 @@ Partial Public Class frmExFileFormat_Expand
 				Else
 					txtNoJobs.Visible = False
 				End If
-				txtNoJobs.Text = _logger.EtV("Export No Jobs TextPa", "")
+				txtNoJobs.Text = _logger.ReadSetting("Export No Jobs TextPa", "")
 
 		End Select
 		'PAYROLL DATA

@@ -1502,24 +1502,6 @@ Friend Class ExportProfile
 		End Get
 	End Property
 
-	''' <summary>
-	''' Names the Expand export (frmExFileFormat_Expand, clsEx_Expand) uses: EtV(key, default) reads a
-	''' setting, EtV(identifier, category, family, id) loads an account and EtV(category, family, id)
-	''' records a missing one.
-	''' </summary>
-	Public Function EtV(ByVal Key As String, ByVal DefaultValue As String) As String
-		Return ReadSetting(Key, DefaultValue)
-	End Function
-
-	Friend Function EtV(ByVal Identifier As Support.cEnum.ExIdentifier, ByVal Category As Support.cEnum.ExCategory, _
-	ByVal Family As Support.cEnum.ExFamily, ByVal IdItem As Integer) As String
-		Return LoadAccountName(Identifier, Category, Family, IdItem)
-	End Function
-
-	Friend Sub EtV(ByVal Category As Support.cEnum.ExCategory, ByVal Family As Support.cEnum.ExFamily, ByVal Id As Integer)
-		RecordMissingAccount(Category, Family, Id)
-	End Sub
-
 #End Region
 
 End Class 'ExportProfile
