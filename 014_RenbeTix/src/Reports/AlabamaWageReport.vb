@@ -57,8 +57,8 @@ Friend Class AlabamaWageReport
 						End If
 					End If
 
-					ReportLogger.pvo("")
-					ReportLogger.pvo(coXml.SelectSingleNode("//Company/Name").InnerText)
+					ReportLogger.AddItem("")
+					ReportLogger.AddItem(coXml.SelectSingleNode("//Company/Name").InnerText)
 
 					WriteRecord(RecT21_2711AF_1(coXml))
 
@@ -80,7 +80,7 @@ Friend Class AlabamaWageReport
 
 					WriteRecord(RecT21_2711EF_1(coXml))
 
-					ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+					ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
 				Next
 
 				' Written once, after every company. The employee count is the running total across
@@ -308,8 +308,8 @@ Friend Class ArkansasWageReport
 						End If
 					End If
 
-					ReportLogger.pvo("")
-					ReportLogger.pvo(coXml.SelectSingleNode("//Company/Name").InnerText)
+					ReportLogger.AddItem("")
+					ReportLogger.AddItem(coXml.SelectSingleNode("//Company/Name").InnerText)
 
 					WriteRecord(RecE1(coXml))
 					WriteRecord(RecE2(coXml))
@@ -330,7 +330,7 @@ Friend Class ArkansasWageReport
 						Next
 					Next
 
-					ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+					ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
 				Next
 			End If
 
@@ -351,7 +351,7 @@ Friend Class ArkansasWageReport
 
 		zSSAN = xCo.SelectSingleNode("//Company/FEIN").InnerText
 		' An invalid FEIN is logged but still written. It is padded to 9 characters and never cut.
-		If Not IsValidTaxIdPrefix(zSSAN, False) Then ReportLogger.pvo("  Error: Company's FEIN is missing or invalid.")
+		If Not IsValidTaxIdPrefix(zSSAN, False) Then ReportLogger.AddItem("  Error: Company's FEIN is missing or invalid.")
 		zSSAN = zSSAN.Replace("-", "")
 		zSSAN = zSSAN.PadRight(9, " "c)
 		sb.Insert(6, zSSAN) 'T3
@@ -366,7 +366,7 @@ Friend Class ArkansasWageReport
 
 		sValue = xCo.SelectSingleNode("//Company/Street1").InnerText & " "
 		sValue &= xCo.SelectSingleNode("//Company/Street2").InnerText
-		If sValue.Trim.Length = 0 Then ReportLogger.pvo("  Error: Company's street address is missing.")
+		If sValue.Trim.Length = 0 Then ReportLogger.AddItem("  Error: Company's street address is missing.")
 		sValue = sValue.ToUpper.PadRight(40, " "c)
 		If sValue.Length > 40 Then sValue = sValue.Substring(0, 40)
 		sb.Insert(74, sValue) 'T6
@@ -397,13 +397,13 @@ Friend Class ArkansasWageReport
 		sb.Insert(0, "2E") 'T1
 
 		sValue = xCo.SelectSingleNode("//Company/City").InnerText
-		If sValue.Trim.Length = 0 Then ReportLogger.pvo("  Error: Company's city is missing.")
+		If sValue.Trim.Length = 0 Then ReportLogger.AddItem("  Error: Company's city is missing.")
 		sValue = sValue.ToUpper.PadRight(25, " "c)
 		If sValue.Length > 25 Then sValue = sValue.Substring(0, 25)
 		sb.Insert(2, sValue) 'T3
 
 		sValue = xCo.SelectSingleNode("//Company/State").InnerText
-		If sValue.Trim.Length = 0 Then ReportLogger.pvo("  Error: Company's state is missing.")
+		If sValue.Trim.Length = 0 Then ReportLogger.AddItem("  Error: Company's state is missing.")
 		sValue = sValue.ToUpper.PadRight(2, " "c)
 		sb.Insert(27, sValue) 'T4
 
@@ -414,7 +414,7 @@ Friend Class ArkansasWageReport
 		' there is no four-digit part, 37 to 41 stay blank.
 		sb.Insert(37, sValue) 'T5
 		sValue = ExtractPart(5, xCo.SelectSingleNode("//Company/PostalCode").InnerText)
-		If sValue.Trim.Length <> 5 Then ReportLogger.pvo("  Error: Company's postal code is missing or invalid.")
+		If sValue.Trim.Length <> 5 Then ReportLogger.AddItem("  Error: Company's postal code is missing or invalid.")
 		sb.Insert(42, sValue) 'T5
 
 		sb.Insert(47, " ") 'T6
@@ -458,7 +458,7 @@ Friend Class ArkansasWageReport
 		sValue = xEe.SelectSingleNode("SSAN").InnerText.Replace("-", "").Trim
 		' Unlike the other two states, a bad SSN is logged with the worker's name and then written
 		' as zeros.
-		If sValue = "" Or Not IsValidSsn(sValue) Then ReportLogger.pvo("  Error: " & Wkr & " SSAN is missing or invalid.") : sValue = "000000000"
+		If sValue = "" Or Not IsValidSsn(sValue) Then ReportLogger.AddItem("  Error: " & Wkr & " SSAN is missing or invalid.") : sValue = "000000000"
 		sb.Insert(2, sValue)
 
 		sValue = xEe.SelectSingleNode("LastName").InnerText.Trim
@@ -478,7 +478,7 @@ Friend Class ArkansasWageReport
 		sb.Insert(61, sValue)
 
 		sValue = xEe.SelectSingleNode("Address/Street1").InnerText.ToUpper
-		If sValue = "" Then ReportLogger.pvo("  Error: " & Wkr & "  delivery address is missing.")
+		If sValue = "" Then ReportLogger.AddItem("  Error: " & Wkr & "  delivery address is missing.")
 		If xEe.SelectSingleNode("Address/Street2").InnerText <> "" Then sValue &= " " & xEe.SelectSingleNode("Address/Street2").InnerText
 		If sValue.Length > 40 Then sValue = sValue.Substring(0, 40)
 		sb.Insert(65, sValue)
@@ -487,31 +487,31 @@ Friend Class ArkansasWageReport
 		' ones take city, state and the split ZIP.
 		If CBool(xEe.SelectSingleNode("Address/UseCountryCode").InnerText.ToUpper) Then
 			sValue = xEe.SelectSingleNode("Address/Province").InnerText.ToUpper
-			If sValue = "" Then ReportLogger.pvo("  Error: " & Wkr & "  province is missing.")
+			If sValue = "" Then ReportLogger.AddItem("  Error: " & Wkr & "  province is missing.")
 			sValue = sValue.PadRight(25, " "c)
 			If sValue.Length > 25 Then sValue = sValue.Substring(0, 25)
 			sb.Insert(105, sValue)
 			sValue = xEe.SelectSingleNode("Address/CountryCode").InnerText
-			If sValue = "" Then ReportLogger.pvo("  Error: " & Wkr & "  Country Code is missing.")
+			If sValue = "" Then ReportLogger.AddItem("  Error: " & Wkr & "  Country Code is missing.")
 			sb.Insert(130, sValue.PadRight(10, " "c))
 			sValue = xEe.SelectSingleNode("Address/PostalCode").InnerText
-			If sValue = "" Then ReportLogger.pvo("  Error: " & Wkr & "  postal code is missing.")
+			If sValue = "" Then ReportLogger.AddItem("  Error: " & Wkr & "  postal code is missing.")
 			sb.Insert(140, sValue.PadLeft(10, " "c))
 		Else
 			sValue = xEe.SelectSingleNode("Address/City").InnerText.ToUpper
-			If sValue = "" Then ReportLogger.pvo("  Error: " & Wkr & "  city is missing.")
+			If sValue = "" Then ReportLogger.AddItem("  Error: " & Wkr & "  city is missing.")
 			sValue = sValue.PadRight(25, " "c)
 			If sValue.Length > 25 Then sValue = sValue.Substring(0, 25)
 			sb.Insert(105, sValue)
 			sValue = xEe.SelectSingleNode("Address/State").InnerText
-			If sValue = "" Then ReportLogger.pvo("  Error: " & Wkr & "  State/Province is missing.")
+			If sValue = "" Then ReportLogger.AddItem("  Error: " & Wkr & "  State/Province is missing.")
 			sb.Insert(130, sValue.PadRight(10, " "c))
 			sValue = ExtractPart(4, xEe.SelectSingleNode("Address/PostalCode").InnerText)
 			' A hyphen is added only when a four-digit part exists.
 			If Not sValue = "" Then sValue = "-" & sValue
 			sb.Insert(140, sValue)
 			sValue = ExtractPart(5, xEe.SelectSingleNode("Address/PostalCode").InnerText)
-			If sValue = "" Then ReportLogger.pvo("  Error: " & Wkr & "  postal code is missing.")
+			If sValue = "" Then ReportLogger.AddItem("  Error: " & Wkr & "  postal code is missing.")
 			sb.Insert(145, sValue)
 		End If
 
@@ -640,8 +640,8 @@ Friend Class ArizonaWageReport
 						End If
 					End If
 
-					ReportLogger.pvo("")
-					ReportLogger.pvo(coXml.SelectSingleNode("//Company/Name").InnerText)
+					ReportLogger.AddItem("")
+					ReportLogger.AddItem(coXml.SelectSingleNode("//Company/Name").InnerText)
 
 					TotalCompanies += 1
 
@@ -658,7 +658,7 @@ Friend Class ArizonaWageReport
 						Next
 					Next
 
-					ReportLogger.pvo("Total RS Records (Employees): " & ReservedCounter)
+					ReportLogger.AddItem("Total RS Records (Employees): " & ReservedCounter)
 				Next
 
 				' One final record for the whole file, built from the last company processed.

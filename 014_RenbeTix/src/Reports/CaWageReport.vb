@@ -78,8 +78,8 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
                         End If
                     End If
                     ' 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(companyXml.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.AddItem("")
+                    ReportLogger.AddItem(companyXml.SelectSingleNode("//Company/Name").InnerText)
                     '
                     ' Company 
                     WriteRecord(BuildCompanyHeader(companyXml))
@@ -102,7 +102,7 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
                             TotalEmployees += 1
                         Next
                     Next
-                    ReportLogger.pvo("Total RS Records (Employees): " & ReservedCounter)
+                    ReportLogger.AddItem("Total RS Records (Employees): " & ReservedCounter)
                     '
                     ' Report total 
                     WriteRecord(BuildTotalRecord(companyXml))

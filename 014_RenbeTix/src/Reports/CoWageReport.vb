@@ -87,8 +87,8 @@ Friend Class CoWageReport : Inherits MagneticMediaReport
                         End If
                     End If
                     ' 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(companyXml.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.AddItem("")
+                    ReportLogger.AddItem(companyXml.SelectSingleNode("//Company/Name").InnerText)
                     '
                     TotalCompanies += 1
                     '
@@ -100,7 +100,7 @@ Friend Class CoWageReport : Inherits MagneticMediaReport
                             TotalEmployees += 1
                         Next
                     Next
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                    ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
                     '
                 Next
                 '

@@ -62,8 +62,8 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
                         End If
                     End If
                     ' 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(companyXml.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.AddItem("")
+                    ReportLogger.AddItem(companyXml.SelectSingleNode("//Company/Name").InnerText)
                     ' 
                     ' Company header 
                     WriteRecord(BuildCompanyHeader(companyXml))
@@ -117,7 +117,7 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
         ' An invalid postal code is logged but still written, so the file is produced and the
         ' error appears in the log.
         If field.Trim.Length <> 5 Then
-            ReportLogger.pvo("  Error: Company's postal code is missing or invalid.")
+            ReportLogger.AddItem("  Error: Company's postal code is missing or invalid.")
         End If
         record.Insert(153, field)
         ' Alpha
@@ -146,7 +146,7 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
         ' Hyphens are removed. A blank number is logged but still written, as 7 spaces.
         field = companyXml.SelectSingleNode("//Company/StateAccountUI").InnerText().Replace("-", "")
         If field.Trim.Length = 0 Then
-            ReportLogger.pvo("  Error: Company's UI Registration Number is missing or invalid.")
+            ReportLogger.AddItem("  Error: Company's UI Registration Number is missing or invalid.")
         End If
         field = field.PadRight(7, " ")
         ' Padding and then cutting to 7 characters keeps the field exactly 7 wide, so longer
@@ -207,7 +207,7 @@ Friend Class CtWageReport : Inherits MagneticMediaReport
         field = employeeNode.SelectSingleNode("SSAN").InnerText.Replace("-", "").Trim
         ' A missing or invalid SSN is logged with the employee's name.
         If field = "" Or Not IsValidSsn(field) Then
-            ReportLogger.pvo("  Error: " & employeeName & " SSAN is missing or invalid.")
+            ReportLogger.AddItem("  Error: " & employeeName & " SSAN is missing or invalid.")
             ' Nine 9s keep the SSN field at 9 characters so that later offsets do not shift.
             field = "999999999"
         End If

@@ -93,8 +93,8 @@ Namespace Reports
                                 Continue For
                             End If
                         End If
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
                         Me.WriteRecord(Me.BuildIlCompanyRecord(xmlDoc))
                         TotalCompanies += 1
                         ' ReservedCounter counts one company's employees for the log line only. The
@@ -112,7 +112,7 @@ Namespace Reports
                             Next
                         Next
                         Me.WriteRecord(Me.BuildIlContributionRecord(xmlDoc))
-                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                        ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
                     Next
                     ' This is built after the company loop because it reads TotalEmployees,
                     ' TotalCompanies and ReservedTotalA to C, which are only complete once every
@@ -383,8 +383,8 @@ Namespace Reports
                                 Continue For
                             End If
                         End If
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
                         Me.WriteRecord(Me.BuildInCompanyRecord(xmlDoc))
                         TotalCompanies += 1
                         ReservedCounter = 0
@@ -398,7 +398,7 @@ Namespace Reports
                             Next
                         Next
                         Me.WriteRecord(Me.BuildInTotalRecord(xmlDoc))
-                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                        ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
                     Next
                     Me.WriteRecord(Me.BuildInControlRecord(xmlDoc))
                 End If
@@ -557,8 +557,8 @@ Namespace Reports
                                 Continue For
                             End If
                         End If
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
                         Me.WriteRecord(Me.BuildKsCompanyRecord(xmlDoc))
                         TotalCompanies += 1
                         ReservedCounter = 0
@@ -571,7 +571,7 @@ Namespace Reports
                                 TotalEmployees += 1
                             Next
                         Next
-                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                        ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
                     Next
                 End If
             Finally
@@ -766,8 +766,8 @@ Namespace Reports
                                 Continue For
                             End If
                         End If
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(xmlDoc.SelectSingleNode("//Company/Name").InnerText)
                         Me.WriteRecord(Me.BuildKyCompanyRecord(xmlDoc))
                         TotalCompanies += 1
                         ReservedCounter = 0
@@ -781,7 +781,7 @@ Namespace Reports
                             Next
                         Next
                         Me.WriteRecord(Me.BuildKyTotalRecord(xmlDoc))
-                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                        ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
                     Next
                 End If
             Finally

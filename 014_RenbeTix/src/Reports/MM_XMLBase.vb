@@ -750,7 +750,7 @@ Namespace Reports
         End Sub
 #End Region
 
-        ' The wage files write their log lines as WriteLine, Write, WriteToFilingHistoryLog or pvo:
+        ' The wage files write their log lines as WriteLine, Write or WriteToFilingHistoryLog:
         ' each is AddItem.
         Friend Sub WriteLine(ByVal itemText As String)
             AddItem(itemText)
@@ -761,10 +761,6 @@ Namespace Reports
         End Sub
 
         Friend Sub WriteToFilingHistoryLog(ByVal itemText As String)
-            AddItem(itemText)
-        End Sub
-
-        Friend Sub pvo(ByVal itemText As String)
             AddItem(itemText)
         End Sub
 

@@ -71,8 +71,8 @@ Friend Class RhodeIslandWageExporter : Inherits MagneticMediaReport
                         End If
                     End If
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.AddItem("")
+                    ReportLogger.AddItem(oOurXML.SelectSingleNode("//Company/Name").InnerText)
                     WriteRecord(BuildCompanyRecord11(oOurXML))
                     TotalCompanies += 1
                     ' ReservedCounter counts the W records of the current company only. TotalEmployees

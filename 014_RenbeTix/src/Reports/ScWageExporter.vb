@@ -70,8 +70,8 @@ Friend Class ScWageExporter : Inherits MagneticMediaReport
                         End If
                     End If
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.AddItem("")
+                    ReportLogger.AddItem(oOurXML.SelectSingleNode("//Company/Name").InnerText)
                     WriteRecord(fs_StateUI(oOurXML))
                     TotalCompanies += 1
                     ReservedCounter = 0
@@ -86,7 +86,7 @@ Friend Class ScWageExporter : Inherits MagneticMediaReport
                         Next oEmpNode
                     Next
                     WriteRecord(fs_Totals(oOurXML))
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                    ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
                 Next
                 ' Uses oOurXML as it stands after the loop, that is, the XML of the last company
                 ' processed.

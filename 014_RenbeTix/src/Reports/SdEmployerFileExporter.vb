@@ -67,8 +67,8 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
                         End If
                     End If
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.AddItem("")
+                    ReportLogger.AddItem(oOurXML.SelectSingleNode("//Company/Name").InnerText)
                     WriteRecord(BuildCompanyRecord13(oOurXML))
                     TotalCompanies += 1
                     ReservedCounter = 0
@@ -82,7 +82,7 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
                     Next
                     ' Logs the S record count for this company only, because ReservedCounter is reset
                     ' per company.
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                    ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
                 Next
 
             End If
@@ -137,7 +137,7 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
         sTmpValue = sTmpValue.Replace(" ", "")
         If sTmpValue.Length > 6 Then sTmpValue = sTmpValue.Substring(0, 6)
         If sTmpValue.Length < 6 Then
-            ReportLogger.pvo("  Error: Company's Account # is missing or invalid.")
+            ReportLogger.AddItem("  Error: Company's Account # is missing or invalid.")
         End If
         BuildCompanyRecord13.Insert(5, sTmpValue) '4 - Employer's State Account Number
 
@@ -148,7 +148,7 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
         sTmpValue = oXML.SelectSingleNode("//Company/FEIN").InnerText
         ' The FEIN is validated before its dashes are removed.
         If Not IsValidTaxIdPrefix(sTmpValue, False) Then
-            ReportLogger.pvo("  Error: Company's FEIN is missing or invalid.")
+            ReportLogger.AddItem("  Error: Company's FEIN is missing or invalid.")
         End If
         sTmpValue = sTmpValue.Replace("-", "")
         ' Padding brings a short FEIN up to 9 characters. A longer one is not cut.
@@ -163,7 +163,7 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
         sTmpValue = oXML.SelectSingleNode("//Company/Name").InnerText
         ' A blank name is only logged. It is still written as 35 blanks.
         If sTmpValue.Trim.Length = 0 Then
-            ReportLogger.pvo("  Error: Company's name is missing.")
+            ReportLogger.AddItem("  Error: Company's name is missing.")
         End If
         ' Padding and then cutting makes the name exactly 35 characters, whatever its input
         ' length.
@@ -230,7 +230,7 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
         sTmpValue = sTmpValue.Replace("-", "").Trim
         'SSN can be 9 characters or 8 characters if no leading zero
         If sTmpValue = "" Or Not IsValidSsn(sTmpValue) Then
-            ReportLogger.pvo("  Error: " & sLastFirstMidName & " social security number is missing or invalid.")
+            ReportLogger.AddItem("  Error: " & sLastFirstMidName & " social security number is missing or invalid.")
             sTmpValue = "         "
         End If
         fs_Individuals.Insert(1, sTmpValue) '2 - Employees SSN
@@ -306,7 +306,7 @@ Friend Class SdEmployerFileExporter : Inherits MagneticMediaReport
         sTmpValue = sTmpValue.Replace(" ", "")
         If sTmpValue.Length > 6 Then sTmpValue = sTmpValue.Substring(0, 6)
         If sTmpValue.Length < 6 Then
-            ReportLogger.pvo("  Error: Company's Account # is missing or invalid.")
+            ReportLogger.AddItem("  Error: Company's Account # is missing or invalid.")
         End If
 
         fs_Individuals.Insert(75, sTmpValue) '10 - Employer's State Account Number 

@@ -68,8 +68,8 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
                         End If
                     End If
 
-                    ReportLogger.pvo("")
-                    ReportLogger.pvo(oOurXML.SelectSingleNode("//Company/Name").InnerText)
+                    ReportLogger.AddItem("")
+                    ReportLogger.AddItem(oOurXML.SelectSingleNode("//Company/Name").InnerText)
                     WriteRecord(fs_StateUI(oOurXML))
                     TotalCompanies += 1
                     ReservedCounter = 0
@@ -82,7 +82,7 @@ Friend Class TennesseeWageExporter : Inherits MagneticMediaReport
                         Next oEmpNode
                     Next
                     WriteRecord(fs_Totals(oOurXML))
-                    ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                    ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
                 Next
                 ' Built from the XML of the last company processed.
                 WriteRecord(fs_Transmitter(oOurXML))

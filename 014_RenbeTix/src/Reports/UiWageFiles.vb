@@ -68,22 +68,22 @@ Namespace Reports
                             End If
                         End If
 
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
                         TotalCompanies += 1
 
                         Dim strData As String
                         ' Check for valid Account Number.
                         strData = objXmlDoc.SelectSingleNode("//Company/StateAccountUI").InnerText.Trim
                         If strData = "" Then
-                            ReportLogger.pvo("  Error:  UI Account number is missing or invalid.")
+                            ReportLogger.AddItem("  Error:  UI Account number is missing or invalid.")
                         End If
 
                         ' ReservedCounter counts employees for this company only and goes to the log.
                         ' TotalEmployees keeps running across all companies.
                         ReservedCounter = 0
                         WriteEmployeeRecords(objXmlDoc)
-                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                        ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
                     Next
                 End If
 
@@ -123,7 +123,7 @@ Namespace Reports
 
                     strData = objEmployeeNode.SelectSingleNode("SSAN").InnerText.Replace("-", "").Trim
                     If strData = "" Or Not Me.IsValidSsn(strData) Then
-                        ReportLogger.pvo("  Error: " & temp & " SSAN is missing or invalid.")
+                        ReportLogger.AddItem("  Error: " & temp & " SSAN is missing or invalid.")
                         ' A missing or invalid SSN is logged and then written as nine zeros, so
                         ' the slot keeps its 9-character width.
                         strData = "000000000"
@@ -235,8 +235,8 @@ Namespace Reports
                         End If
 
 
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
 
                         Me.WriteRecord(Me.BuildIaCompanyRecord(objXmlDoc))
                         TotalCompanies += 1
@@ -251,7 +251,7 @@ Namespace Reports
                         Next
                         Me.WriteRecord(Me.BuildIaTotalRecord(objXmlDoc))
 
-                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                        ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
                     Next
 
                     ' The final record is built from the last company's XML. Its counts and amounts
@@ -503,8 +503,8 @@ Namespace Reports
                             End If
                         End If
 
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(objXmlDoc.SelectSingleNode("//Company/Name").InnerText)
 
                         TotalCompanies += 1
                         ReservedCounter = 0
@@ -516,7 +516,7 @@ Namespace Reports
                                 ReservedCounter += 1 : TotalEmployees += 1
                             Next
                         Next
-                        ReportLogger.pvo("Total Employees: " & ReservedCounter)
+                        ReportLogger.AddItem("Total Employees: " & ReservedCounter)
                     Next
                 End If
             Finally
@@ -552,7 +552,7 @@ Namespace Reports
             ' SSAN
             strData = node.SelectSingleNode("SSAN").InnerText.Replace("-", "").Trim
             If strData = "" Or Not Me.IsValidSsn(strData) Then
-                ReportLogger.pvo("  Error: " & strLine & " social security number is missing or invalid.")
+                ReportLogger.AddItem("  Error: " & strLine & " social security number is missing or invalid.")
                 ' A missing or invalid SSN is logged and written as nine blanks, so the next field
                 ' still starts at column 29.
                 strData = "         "
@@ -568,7 +568,7 @@ Namespace Reports
             ' Any account that is not exactly 10 characters after spaces are removed is logged but
             ' still written, cut or padded to its 10 columns.
             If strData.Length = 0 Or strData.Length < 10 Or strData.Length > 10 Then
-                ReportLogger.pvo("  Error: Account Number is missing or invalid.")
+                ReportLogger.AddItem("  Error: Account Number is missing or invalid.")
             End If
             If strData.Length > 10 Then strData = strData.Substring(0, 10)
             strData = strData.PadRight(10, " "c)

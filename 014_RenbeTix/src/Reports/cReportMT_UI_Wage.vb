@@ -79,8 +79,8 @@ Namespace Reports
 
                         End If
 
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(myReportXML.SelectSingleNode("//Company/Name").InnerText)
 
                         WriteRecord(BuildStateCompanyRecord(myReportXML))
 
@@ -106,7 +106,7 @@ Namespace Reports
 
 
 
-                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                        ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
 
                     Next i
 
@@ -397,8 +397,8 @@ Namespace Reports
 
                         WriteRecord(BuildStateSummaryRecord(myReportXML))
 
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(myReportXML.SelectSingleNode("//Company/Name").InnerText)
 
                         WriteRecord(BuildStateCompanyRecord(myReportXML))
 
@@ -632,8 +632,8 @@ Namespace Reports
 
                         End If
 
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(myReportXML.SelectSingleNode("//Company/Name").InnerText)
 
                         WriteRecord(BuildStateCompanyRecord(myReportXML))
 
@@ -657,7 +657,7 @@ Namespace Reports
 
                         WriteRecord(BuildStateTotalRecord(myReportXML))
 
-                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                        ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
 
                     Next i
 
@@ -854,8 +854,8 @@ Namespace Reports
 
                         End If
 
-                        ReportLogger.pvo("")
-                        ReportLogger.pvo(myReportXML.SelectSingleNode("//Company/Name").InnerText)
+                        ReportLogger.AddItem("")
+                        ReportLogger.AddItem(myReportXML.SelectSingleNode("//Company/Name").InnerText)
 
                         WriteRecord(BuildStateCompanyRecord(myReportXML))
 
@@ -872,7 +872,7 @@ Namespace Reports
                         Next l
                         WriteRecord(BuildStateTotalRecord(myReportXML))
 
-                        ReportLogger.pvo("Total S Records (Employees): " & ReservedCounter)
+                        ReportLogger.AddItem("Total S Records (Employees): " & ReservedCounter)
 
                     Next i
 
