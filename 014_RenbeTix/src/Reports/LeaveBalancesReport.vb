@@ -42,7 +42,7 @@ Namespace Reports
                 ResetReport()                                   'Recover default setting
                 ShowDisplayWindow(True)                         'Request report generation
             Else
-                pcd()
+                SetDatesToToday()
                 ' With Select Automatic (the default), the report is built from the query.
                 ' Otherwise the employee selector shows, and its ClickDisplay event builds the
                 ' report.
@@ -69,7 +69,7 @@ Namespace Reports
             If Not CanChangeLayout Then                     'Recover report default properties
                 ResetReport()
             Else
-                pcd()
+                SetDatesToToday()
                 SetDatesAndPrinter(DateStart2, DateEnd2, Period, vrPrinter)
                 BuildReportData(GetEmployeeIds())
             End If
@@ -82,7 +82,7 @@ Namespace Reports
         End Sub
         'Get Employyes List
         ' The balances are as of today, whatever dates a caller hands in.
-        Private Sub pcd()
+        Private Sub SetDatesToToday()
             DateStart2 = Today
             DateEnd2 = Today
         End Sub
