@@ -195,7 +195,7 @@ Inherits ReportPrinterBase
             ' The page count is converted from forms to physical pages and rounded up. For
             ' example, 7 forms at 2 forms per page gives Ceiling(3.5) = 4 pages.
             LastPage2 = CInt(Math.Ceiling(LastPage2 / tiFpp))
-            mix = mf_Form.chkPause.Checked
+            PrintPagesIndividually = mf_Form.chkPause.Checked
             OffsetX = CSng(mf_Form.nudDataLR.Value)
             OffsetY = CSng(mf_Form.nudDataUD.Value)
             OffsetX2 = CSng(mf_Form.nudFormLR.Value)
@@ -204,7 +204,7 @@ Inherits ReportPrinterBase
 
             'Save current form settings
             WriteSetting("Output Type", StartPage)
-            WriteSetting("Page Pause", mix)
+            WriteSetting("Page Pause", PrintPagesIndividually)
             WriteSetting("Offset Data LR", OffsetX)
             WriteSetting("Offset Data UD", OffsetY)
             WriteSetting("Offset Form LR", OffsetX2)

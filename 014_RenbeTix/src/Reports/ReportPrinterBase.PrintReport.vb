@@ -6,16 +6,8 @@ Partial Friend MustInherit Class ReportPrinterBase
 	Protected PrintPagesIndividually As Boolean	'Print pages one at a time
 	' Set by the tax returns when they print the voucher only; nothing reads it yet.
 	Protected min As Boolean
-	' The page pause (print pages one at a time) under the names ReportBase's print options (mix),
+	' The page pause (print pages one at a time) under the names
 	' the label printers (mb_RxPause), the check printer (PausePrinting) and PrintPage (SinglePage) use.
-	Protected Property mix() As Boolean
-		Get
-			Return PrintPagesIndividually
-		End Get
-		Set(ByVal value As Boolean)
-			PrintPagesIndividually = value
-		End Set
-	End Property
 	Protected Property mb_RxPause() As Boolean
 		Get
 			Return PrintPagesIndividually
