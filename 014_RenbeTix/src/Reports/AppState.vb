@@ -13,7 +13,7 @@ Namespace Reports
         Public PermissionFlags(280) As Boolean
         ''' <summary>
         ''' Other names callers use for the fields above: Session2 is Session, RegistrySettings is
-        ''' Program, AppSettings2 is Company, AppSettings is User and MainForm2 is MainForm.
+        ''' Program, AppSettings2 is Company and AppSettings is User.
         ''' </summary>
         Public ReadOnly Property Session2() As RenbeTix.Common.CoreType
             Get
@@ -36,12 +36,6 @@ Namespace Reports
         Public ReadOnly Property AppSettings() As RenbeTix.Common.cUser
             Get
                 Return User
-            End Get
-        End Property
-
-        Public ReadOnly Property MainForm2() As RenbeTix.frmMain
-            Get
-                Return MainForm
             End Get
         End Property
 

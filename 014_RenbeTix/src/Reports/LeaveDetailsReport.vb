@@ -267,7 +267,7 @@ Partial Friend Class LeaveDetailsReport
         Cursor.Current = Cursors.WaitCursor
 
         '-- begin the progress updates.
-        AppState.MainForm2.ProgressStart("Printing Reports", employeeIds.Count)
+        AppState.MainForm.ProgressStart("Printing Reports", employeeIds.Count)
 
         Dim index As Integer = 0
         ' The index sent is zero-based and goes out before the employee is loaded, so the last
@@ -275,7 +275,7 @@ Partial Friend Class LeaveDetailsReport
         For index = 0 To employeeIds.Count - 1 Step 1
 
             '-- update the progress.
-            AppState.MainForm2.ProgressUpdate(index, "")
+            AppState.MainForm.ProgressUpdate(index, "")
 
             '-- create report data.
             LoadEmployeeReport(employeeIds(index))
@@ -286,7 +286,7 @@ Partial Friend Class LeaveDetailsReport
         Next
 
         '-- end the progress updates.
-        AppState.MainForm2.ProgressEnd()
+        AppState.MainForm.ProgressEnd()
 
         '-- reset the cursor.
         Cursor.Current = Cursors.Default
@@ -312,12 +312,12 @@ Partial Friend Class LeaveDetailsReport
             Cursor.Current = Cursors.WaitCursor
 
             '-- begin the progress updates.
-            AppState.MainForm2.ProgressStart("Posting Reports", employeeIds.Count)
+            AppState.MainForm.ProgressStart("Posting Reports", employeeIds.Count)
 
             For index = 0 To employeeIds.Count - 1 Step 1
 
                 '-- update the progress.
-                AppState.MainForm2.ProgressUpdate(index, "")
+                AppState.MainForm.ProgressUpdate(index, "")
 
                 '-- create report data.
                 LoadEmployeeReport(employeeIds(index))
@@ -343,7 +343,7 @@ Partial Friend Class LeaveDetailsReport
             Next
 
             '-- end the progress updates.
-            AppState.MainForm2.ProgressEnd()
+            AppState.MainForm.ProgressEnd()
 
             '-- reset the cursor.
             Cursor.Current = Cursors.Default

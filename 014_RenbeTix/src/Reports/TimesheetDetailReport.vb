@@ -105,13 +105,13 @@ Friend Class TimesheetDetailReport
         ' last employee in the list.
         Dim EmployeeOrdinal As Integer
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        AppState.MainForm2.ProgressStart("Printing Reports", EmployeeIds.Count)
+        AppState.MainForm.ProgressStart("Printing Reports", EmployeeIds.Count)
         For EmployeeOrdinal = 0 To EmployeeIds.Count - 1
-            AppState.MainForm2.ProgressUpdate(EmployeeOrdinal, "")
+            AppState.MainForm.ProgressUpdate(EmployeeOrdinal, "")
             LoadEmployee(EmployeeIds.Item(EmployeeOrdinal))
             PrintReport()
         Next
-        AppState.MainForm2.ProgressEnd()
+        AppState.MainForm.ProgressEnd()
         System.Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
     Private Sub EmSelect_ClickPost(ByVal EmployeeIds As List(Of Integer)) Handles EmSelect.ClickPost
@@ -129,9 +129,9 @@ Friend Class TimesheetDetailReport
         If RenbeTix.AppSession.CurrentUserIsValid = False Then Exit Sub
 
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        AppState.MainForm2.ProgressStart("Posting Reports", EmployeeIds.Count)
+        AppState.MainForm.ProgressStart("Posting Reports", EmployeeIds.Count)
         For EmployeeOrdinal = 0 To EmployeeIds.Count - 1
-            AppState.MainForm2.ProgressUpdate(EmployeeOrdinal, "")
+            AppState.MainForm.ProgressUpdate(EmployeeOrdinal, "")
             LoadEmployee(EmployeeIds.Item(EmployeeOrdinal))
             ' NotAvailable only sets a flag and is not counted as a failure, and the loop carries
             ' on with the remaining employees.
@@ -141,7 +141,7 @@ Friend Class TimesheetDetailReport
                 Case Else : FailCount += 1
             End Select
         Next
-        AppState.MainForm2.ProgressEnd()
+        AppState.MainForm.ProgressEnd()
         System.Windows.Forms.Cursor.Current = Cursors.Default
 
         PostReport = Period & ControlChars.CrLf
