@@ -120,8 +120,8 @@ Public Class frmRmEmployeeSel
         Dim savResult As Result
 
         'get the default tax code for employees
-        idDefault = Reports.AppState.AppSettings2.ReadSetting("Employees", "Id Default", "0")
-        state = Reports.AppState.AppSettings2.ReadSetting("Address", "State", "")
+        idDefault = Reports.AppState.Company.ReadSetting("Employees", "Id Default", "0")
+        state = Reports.AppState.Company.ReadSetting("Address", "State", "")
 
         'if automatic numbering is enabled for employees,
         'get the last employee number assigned and assign
@@ -129,12 +129,12 @@ Public Class frmRmEmployeeSel
         autoEmNum = ""
         ' With auto numbering on, a numeric "Last Em Number" of "41" becomes "42", and with
         ' padding at 6 digits, "000042". A non-numeric stored value is kept unchanged.
-        If Reports.AppState.AppSettings2.ReadSetting("Employees", "Auto Increment Em Number", "0") Then
-            autoEmNum = Reports.AppState.AppSettings2.ReadSetting("Employees", "Last Em Number", "0")
+        If Reports.AppState.Company.ReadSetting("Employees", "Auto Increment Em Number", "0") Then
+            autoEmNum = Reports.AppState.Company.ReadSetting("Employees", "Last Em Number", "0")
             If IsNumeric(autoEmNum) Then
                 autoEmNum = CStr(CDbl(autoEmNum) + 1)
-                If Reports.AppState.AppSettings2.ReadSetting("Employees", "Auto Pad Em Number", "0") Then
-                    autoEmNumDig = Reports.AppState.AppSettings2.ReadSetting("Employees", "Digits in Em Number", "6")
+                If Reports.AppState.Company.ReadSetting("Employees", "Auto Pad Em Number", "0") Then
+                    autoEmNumDig = Reports.AppState.Company.ReadSetting("Employees", "Digits in Em Number", "6")
                     autoEmNum = autoEmNum.PadLeft(autoEmNumDig, "0")
                 End If
             End If

@@ -178,7 +178,7 @@ Public Class frmRmPayrollAdd_Email
         Try
 
             ' Without a From address no message can be built, so nothing is sent.
-            strHostFrom = AppState.AppSettings2.GetSetting("Settings", "Email From Address", "")
+            strHostFrom = AppState.Company.GetSetting("Settings", "Email From Address", "")
 
             If strHostFrom.Length = 0 Then
                 MessageBox.Show("Email Failed! There is no 'From' address in the company setup.", _

@@ -383,7 +383,7 @@ Public Class frmRmUserMod
             End If
 
             as_From = _
-            AppState.AppSettings2.GetSetting("Settings", "Email From Address", "")
+            AppState.Company.GetSetting("Settings", "Email From Address", "")
             If as_From.Length = 0 Then
                 Using af_Co As New frmCoModEmail
                     af_Co.txt.Text = as_From

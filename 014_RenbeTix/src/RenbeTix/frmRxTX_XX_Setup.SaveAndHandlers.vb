@@ -432,10 +432,10 @@ Partial Public Class frmRxTX_XX_Setup
                 ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.SC, "SC", 0, _setupIndex, "Interest", txtSC_Interest.Text)
                 ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.SC, "SC", 0, _setupIndex, "Penalty", txtSC_Penalty.Text)
                 ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.SC, "SC", 0, _setupIndex, "Credit", txtSC_Credit.Text)
-                ' These dates go to AppState.AppSettings2, not to the report settings or to
+                ' These dates go to AppState.Company, not to the report settings or to
                 ' CompanyFormats like the IN county.
-                AppState.AppSettings2.SaveSetting("State Additional SC", "Establish Date", dtpSC_Establish.Value)
-                AppState.AppSettings2.SaveSetting("State Additional SC", "Accomplish Date", dtpSC_Accomplish.Value)
+                AppState.Company.SaveSetting("State Additional SC", "Establish Date", dtpSC_Establish.Value)
+                AppState.Company.SaveSetting("State Additional SC", "Accomplish Date", dtpSC_Accomplish.Value)
 
             Case cEnum.RpIdentifier.SD           '1420
                 ReportPrinterBase.WriteSetting(cEnum.RpIdentifier.SD, "SD", 0, _setupIndex, "Adjustments", txtSD_Adjustments.Text)

@@ -734,10 +734,10 @@ Partial Public Class frmRxTX_XX_Setup
         txtSC_Interest.Text = ReportPrinterBase.ReadSetting(RpIdentifier.State_SC, "SC", 0, _setupIndex, "Interest", "0.00")
         txtSC_Penalty.Text = ReportPrinterBase.ReadSetting(RpIdentifier.State_SC, "SC", 0, _setupIndex, "Penalty", "0.00")
         txtSC_Credit.Text = ReportPrinterBase.ReadSetting(RpIdentifier.State_SC, "SC", 0, _setupIndex, "Credit", "0.00")
-        ' These dates come from AppSettings2, not ReportPrinterBase, so they are not keyed by
+        ' These dates come from AppState.Company, not ReportPrinterBase, so they are not keyed by
         ' _setupIndex.
-        dtpSC_Establish.Value = AppState.AppSettings2.GetSetting("State Additional SC", "Establish Date", CStr(#1/1/1753#))
-        dtpSC_Accomplish.Value = AppState.AppSettings2.GetSetting("State Additional SC", "Accomplish Date", CStr(#1/1/1753#))
+        dtpSC_Establish.Value = AppState.Company.GetSetting("State Additional SC", "Establish Date", CStr(#1/1/1753#))
+        dtpSC_Accomplish.Value = AppState.Company.GetSetting("State Additional SC", "Accomplish Date", CStr(#1/1/1753#))
         pnlSC.Parent = Me
         pnlSC.Location = loc
         pnlSC.Visible = True

@@ -53,27 +53,27 @@ Public Class frmSpSelectForm
             ' name is not set.
             Case Support.cEnum.Selection.Group
                 Me.Text = " Select by Group"
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Em Groups", "Group 0", "Group A"), 0))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Em Groups", "Group 1", "Group B"), 1))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Em Groups", "Group 2", "Group C"), 2))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Em Groups", "Group 3", "Group D"), 3))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Em Groups", "Group 4", "Group E"), 4))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Em Groups", "Group 5", "Group F"), 5))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Em Groups", "Group 6", "Group G"), 6))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Em Groups", "Group 7", "Group H"), 7))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Em Groups", "Group 0", "Group A"), 0))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Em Groups", "Group 1", "Group B"), 1))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Em Groups", "Group 2", "Group C"), 2))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Em Groups", "Group 3", "Group D"), 3))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Em Groups", "Group 4", "Group E"), 4))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Em Groups", "Group 5", "Group F"), 5))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Em Groups", "Group 6", "Group G"), 6))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Em Groups", "Group 7", "Group H"), 7))
 
             ' Client groups use the same eight Ids 0 to 7, with labels taken from the "Rc Groups"
             ' settings instead.
             Case Support.cEnum.Selection.ARGroup
                 Me.Text = " Select by Group"
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Rc Groups", "Group 0", "Group A"), 0))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Rc Groups", "Group 1", "Group B"), 1))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Rc Groups", "Group 2", "Group C"), 2))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Rc Groups", "Group 3", "Group D"), 3))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Rc Groups", "Group 4", "Group E"), 4))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Rc Groups", "Group 5", "Group F"), 5))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Rc Groups", "Group 6", "Group G"), 6))
-                lst.Items.Add(New cListItem(Reports.AppState.AppSettings2.GetSetting("Rc Groups", "Group 7", "Group H"), 7))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Rc Groups", "Group 0", "Group A"), 0))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Rc Groups", "Group 1", "Group B"), 1))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Rc Groups", "Group 2", "Group C"), 2))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Rc Groups", "Group 3", "Group D"), 3))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Rc Groups", "Group 4", "Group E"), 4))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Rc Groups", "Group 5", "Group F"), 5))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Rc Groups", "Group 6", "Group G"), 6))
+                lst.Items.Add(New cListItem(Reports.AppState.Company.GetSetting("Rc Groups", "Group 7", "Group H"), 7))
 
             ' Departments come from aDp in ListPosition order. A Title or Id that is DBNull makes
             ' the CType conversion throw.
@@ -90,7 +90,7 @@ Public Class frmSpSelectForm
                 ' ExecuteReader needs the shared connection to be open already. This dialog never
                 ' opens or closes the connection itself.
                 loCommand = New OleDb.OleDbCommand(lcCommand, _
-                                                   Reports.AppState.AppSettings2.Connection)
+                                                   Reports.AppState.Company.Connection)
                 loReader = loCommand.ExecuteReader
 
                 lst.DisplayMember = "Display"
@@ -114,7 +114,7 @@ Public Class frmSpSelectForm
                 'Load Company Job Codes into listview
                 lcCommand = "SELECT Id, Title FROM aJ1 ORDER BY ListPosition"
                 loCommand = New OleDb.OleDbCommand(lcCommand, _
-                                                   Reports.AppState.AppSettings2.Connection)
+                                                   Reports.AppState.Company.Connection)
                 loReader = loCommand.ExecuteReader
 
                 lst.DisplayMember = "Display"
@@ -135,7 +135,7 @@ Public Class frmSpSelectForm
                 'Load Company Job Classifications into listview
                 lcCommand = "SELECT Id, Title FROM aJ2 ORDER BY ListPosition"
                 loCommand = New OleDb.OleDbCommand(lcCommand, _
-                                                   Reports.AppState.AppSettings2.Connection)
+                                                   Reports.AppState.Company.Connection)
                 loReader = loCommand.ExecuteReader
 
                 lst.DisplayMember = "Display"
@@ -156,7 +156,7 @@ Public Class frmSpSelectForm
                 'Load Company Job Categories into listview
                 lcCommand = "SELECT Id, Title FROM aJ3 ORDER BY ListPosition"
                 loCommand = New OleDb.OleDbCommand(lcCommand, _
-                                                   Reports.AppState.AppSettings2.Connection)
+                                                   Reports.AppState.Company.Connection)
                 loReader = loCommand.ExecuteReader
 
                 lst.DisplayMember = "Display"
@@ -229,7 +229,7 @@ Public Class frmSpSelectForm
         ' That costs one database round trip per item in the calling list, so a list of 500 rows
         ' runs 500 queries.
         loCommand = New OleDb.OleDbCommand
-        loCommand.Connection = Reports.AppState.AppSettings2.Connection
+        loCommand.Connection = Reports.AppState.Company.Connection
 
         ' Every item in the calling control is set to selected or not selected, so the result
         ' replaces the caller's earlier selection rather than adding to it. A ListBox needs a

@@ -13,7 +13,7 @@ Namespace Reports
         Public PermissionFlags(280) As Boolean
         ''' <summary>
         ''' Other names callers use for the fields above: Session2 is Session, RegistrySettings is
-        ''' Program, AppSettings2 is Company and AppSettings is User.
+        ''' Program and AppSettings is User.
         ''' </summary>
         Public ReadOnly Property Session2() As RenbeTix.Common.CoreType
             Get
@@ -24,12 +24,6 @@ Namespace Reports
         Public ReadOnly Property RegistrySettings() As RenbeTix.Common.cProgram
             Get
                 Return Program
-            End Get
-        End Property
-
-        Public ReadOnly Property AppSettings2() As CompanyData
-            Get
-                Return Company
             End Get
         End Property
 

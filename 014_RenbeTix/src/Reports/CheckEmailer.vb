@@ -46,8 +46,8 @@ Friend Class CheckEmailer
 
         ' Both settings are read once per batch. CBool needs a number or True/False text; the
         ' default "0" gives False.
-        assignNumbers = CBool(AppState.AppSettings2.GetSetting("Summary Options", "Assign Numbers Email", "0"))
-        includeZeroChecks = CBool(AppState.AppSettings2.GetSetting("Summary Options", "Payroll Include Zero Check", "0"))
+        assignNumbers = CBool(AppState.Company.GetSetting("Summary Options", "Assign Numbers Email", "0"))
+        includeZeroChecks = CBool(AppState.Company.GetSetting("Summary Options", "Payroll Include Zero Check", "0"))
 
         Cursor.Current = Cursors.WaitCursor
         For Each check In checks
@@ -221,25 +221,25 @@ Friend Class CheckEmailer
                         ' The payee's address field may hold several addresses separated by commas
                         ' or semicolons.
                         GetRecipients(message, checkEmployee.EMailAddress)
-                        message.Subject = AppState.AppSettings2.GetSetting("Summary Options", "Payroll Report Title", "Payroll Summary") & " " & _
+                        message.Subject = AppState.Company.GetSetting("Summary Options", "Payroll Report Title", "Payroll Summary") & " " & _
                          Format(paycheckRecord.PayDate, AppState.Session2.CompanyFormats.DateFormat)
                         message.Body = BuildPayrollBody(paycheckRecord, checkEmployee)
 
                     Case Support.cEnum.CkFamily.Form1099
                         GetRecipients(message, formRecipient.EMailAddress)
-                        message.Subject = AppState.AppSettings2.GetSetting("Summary Options", "Form 1099 Report Title", "Pay Summary") & " " & _
+                        message.Subject = AppState.Company.GetSetting("Summary Options", "Form 1099 Report Title", "Pay Summary") & " " & _
                          Format(form1099Pay.PayDate, AppState.Session2.CompanyFormats.DateFormat)
                         message.Body = BuildForm1099Body(form1099Pay, formRecipient)
 
                     Case Support.cEnum.CkFamily.Deposit
                         GetRecipients(message, dpo.EmailAddress)
-                        message.Subject = AppState.AppSettings2.GetSetting("Summary Options", "Tax Deposit Report Title", "Deposit Summary") & " " & _
+                        message.Subject = AppState.Company.GetSetting("Summary Options", "Tax Deposit Report Title", "Deposit Summary") & " " & _
                          Format(deposit.DateOfPayment, AppState.Session2.CompanyFormats.DateFormat)
                         message.Body = BuildPaymentBody(deposit, dpo)
 
                     Case Support.cEnum.CkFamily.Payment
                         GetRecipients(message, dpo.EmailAddress)
-                        message.Subject = AppState.AppSettings2.GetSetting("Summary Options", "Ded Payment Report Title", "Payment Summary") & " " & _
+                        message.Subject = AppState.Company.GetSetting("Summary Options", "Ded Payment Report Title", "Payment Summary") & " " & _
                          Format(deposit.DateOfPayment, AppState.Session2.CompanyFormats.DateFormat)
                         message.Body = BuildPaymentBody(deposit, dpo)
 

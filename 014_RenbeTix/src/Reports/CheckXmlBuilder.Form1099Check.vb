@@ -145,7 +145,7 @@ Partial Friend Class CheckXmlBuilder
                             Case 0 : text = ""
                             Case 1 : text = AppState.Session2.CompanyFormats.GetSetting("Check Options", "Form 1099 Memo Text", "")
                             Case 2 : text = recipientInfo.CkMemo
-                            Case 3 : text = Format(pay.BeginDate, AppState.AppSettings2.DateFormat) & " - " & Format(pay.EndDate, AppState.AppSettings2.DateFormat)
+                            Case 3 : text = Format(pay.BeginDate, AppState.Company.DateFormat) & " - " & Format(pay.EndDate, AppState.Company.DateFormat)
                         End Select
                         el.InnerText = text
 
@@ -181,7 +181,7 @@ Partial Friend Class CheckXmlBuilder
                             Case 0 : text = ""
                             Case 1 : text = AppState.Session2.CompanyFormats.GetSetting("Check Options", "Form 1099 Memo Text", "")
                             Case 2 : text = recipientInfo.CkMemo
-                            Case 3 : text = Format(pay.BeginDate, AppState.AppSettings2.DateFormat) & " - " & Format(pay.EndDate, AppState.AppSettings2.DateFormat)
+                            Case 3 : text = Format(pay.BeginDate, AppState.Company.DateFormat) & " - " & Format(pay.EndDate, AppState.Company.DateFormat)
                         End Select
                         ' This recomputes the memo text only to decide whether the memo prints.
                         ' The memo option handling here has to match the _xl_Memo and _xl_NoteUnit
@@ -580,7 +580,7 @@ Partial Friend Class CheckXmlBuilder
                             Case 0 : text = ""
                             Case 1 : text = AppState.Session2.CompanyFormats.GetSetting("Check Options", "Form 1099 Memo Text", "")
                             Case 2 : text = recipientInfo.CkMemo
-                            Case 3 : text = Format(pay.BeginDate, AppState.AppSettings2.DateFormat) & " - " & Format(pay.EndDate, AppState.AppSettings2.DateFormat)
+                            Case 3 : text = Format(pay.BeginDate, AppState.Company.DateFormat) & " - " & Format(pay.EndDate, AppState.Company.DateFormat)
                         End Select
                         el.InnerText = text
 

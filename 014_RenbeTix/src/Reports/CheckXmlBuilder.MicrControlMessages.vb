@@ -157,7 +157,7 @@ Partial Friend Class CheckXmlBuilder
         IT = Document.CreateElement("Form1099Msg")
 
 
-        Select Case CInt(AppState.AppSettings2.GetSetting("Check Options", "Form 1099 Message Option", "0"))
+        Select Case CInt(AppState.Company.GetSetting("Check Options", "Form 1099 Message Option", "0"))
 
             Case 0  'Load Defaults
                 'Skip as if Defaults

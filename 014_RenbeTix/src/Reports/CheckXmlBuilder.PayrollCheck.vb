@@ -134,7 +134,7 @@ Partial Friend Class CheckXmlBuilder
                 Case 2    'employee memo
                   nodeText = emp.CkMemo
                 Case 3    'pay period
-                  nodeText = Format(payRecord.BeginDate, AppState.AppSettings2.DateFormat) & " - " & Format(payRecord.EndDate, AppState.AppSettings2.DateFormat)
+                  nodeText = Format(payRecord.BeginDate, AppState.Company.DateFormat) & " - " & Format(payRecord.EndDate, AppState.Company.DateFormat)
               End Select
               dataNode.InnerText = nodeText
             Case RenbeTix.Support.cEnum.CkElement.NonNegotiable
@@ -175,7 +175,7 @@ Partial Friend Class CheckXmlBuilder
                 Case 2    'employee memo
                   nodeText = emp.CkMemo
                 Case 3    'pay period
-                  nodeText = Format(payRecord.BeginDate, AppState.AppSettings2.DateFormat) & " - " & Format(payRecord.EndDate, AppState.AppSettings2.DateFormat)
+                  nodeText = Format(payRecord.BeginDate, AppState.Company.DateFormat) & " - " & Format(payRecord.EndDate, AppState.Company.DateFormat)
               End Select
               If nodeText.Length > 0 Then
                 nodeText = "True"
@@ -524,7 +524,7 @@ Partial Friend Class CheckXmlBuilder
                   ' The begin date uses the company date format while the end date uses the
                   ' application date format. Other pay-period memos use the application format for
                   ' both.
-                  nodeText = Format(payRecord.BeginDate, AppState.Session2.CompanyFormats.DateFormat) & " - " & Format(payRecord.EndDate, AppState.AppSettings2.DateFormat)
+                  nodeText = Format(payRecord.BeginDate, AppState.Session2.CompanyFormats.DateFormat) & " - " & Format(payRecord.EndDate, AppState.Company.DateFormat)
               End Select
               dataNode.InnerText = nodeText
 

@@ -77,7 +77,7 @@ Friend Class Deduction2
                  ByVal ai_Quarter As Integer)
 
     Dim x_Cmd As New System.Data.OleDb.OleDbCommand
-    x_Cmd.Connection = AppState.AppSettings2.Connection
+    x_Cmd.Connection = AppState.Company.Connection
     ' The WHERE on aEmDed.Id keeps only rows where the employee entry exists. Each result pairs
     ' that entry with its aCoDed definition.
     x_Cmd.CommandText = "SELECT Title, Abbreviation, Anchor, ListPosition, IdHook, IsPaired, Payer, TaxDed, Wagebase, ReportCode, TaxState, IsLocalTax, Rate0, Rate1, Rate2, Rate3, aEmDed.IdEm, aEmDed.IdCoDed, aEmDed.Calculation, aEmDed.Rate, aEmDed.Basis, aEmDed.MaritalStatus, aEmDed.ExemptionsA, aEmDed.ExemptionsB, aEmDed.Flags, aEmDed.UseCutoff, aEmDed.Cutoff FROM aCoDed LEFT JOIN aEmDed ON aCoDed.Id = aEmDed.IdCoDed WHERE (aEmDed.Id = " & ai_IdEmDed & ")"
@@ -168,7 +168,7 @@ Friend Class Deduction2
            cEnum.DedCalculation.Bracket,
            cEnum.DedCalculation.BracketCT,
            cEnum.DedCalculation.BracketPA
-        x_Round = AppState.AppSettings2.GetSetting("Federal", "Round", "0")
+        x_Round = AppState.Company.GetSetting("Federal", "Round", "0")
         ' A blank setting becomes "0" because converting an empty string to Boolean throws. "0"
         ' converts to False.
         If x_Round = "" Then x_Round = "0"
@@ -186,7 +186,7 @@ Friend Class Deduction2
       Case cEnum.DedCalculation.Taxable
         Select Case mo_Anchor
           Case cEnum.DedAnchor.Federal
-            x_Round = AppState.AppSettings2.GetSetting("Federal", "Round", "0")
+            x_Round = AppState.Company.GetSetting("Federal", "Round", "0")
             If x_Round = "" Then x_Round = "0"
             mo_Round = x_Round
           Case cEnum.DedAnchor.State
@@ -239,7 +239,7 @@ Friend Class Deduction2
 
 
     Dim x_Cmd As New System.Data.OleDb.OleDbCommand
-    x_Cmd.Connection = AppState.AppSettings2.Connection
+    x_Cmd.Connection = AppState.Company.Connection
     x_Cmd.CommandText = "SELECT Title, Abbreviation, Anchor, ListPosition, IdHook, IsPaired, Payer, TaxDed, ReportCode, TaxState, aPyDed.Id, aPyDed.IdPy, aPyDed.IdCoDed, aPyDed.Calculation, aPyDed.Pot, aPyDed.Rate, aPyDed.Amount, aPyDed.Basis, aPyDed.Wagebase, aPyDed.MaritalStatus, aPyDed.ExemptionsA, aPyDed.ExemptionsB, aPyDed.Switches, aPyDed.Flags FROM aCoDed LEFT JOIN aPyDed ON aCoDed.Id = aPyDed.IdCoDed WHERE aPyDed.Id = " & ai_Id & " ORDER BY ListPosition"
     Dim x_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
     Try
@@ -287,7 +287,7 @@ Friend Class Deduction2
                  ByVal ai_Quarter As Integer)
 
     Dim x_Cmd As New System.Data.OleDb.OleDbCommand
-    x_Cmd.Connection = AppState.AppSettings2.Connection
+    x_Cmd.Connection = AppState.Company.Connection
     x_Cmd.CommandText = "SELECT * FROM aCoDed WHERE Id = " & ai_IdCoDed
     Dim x_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
     Try
@@ -393,7 +393,7 @@ Friend Class Deduction2
 
       '  Quick access to table.
       Dim x_Cmd As New System.Data.OleDb.OleDbCommand
-      x_Cmd.Connection = AppState.AppSettings2.Connection
+      x_Cmd.Connection = AppState.Company.Connection
       x_Cmd.CommandText = "SELECT TOP 1 * FROM aPyDed WHERE Id =" & mo_Id
 
       '  Adapter for update.

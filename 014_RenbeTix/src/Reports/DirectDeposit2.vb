@@ -16,7 +16,7 @@ Friend Class DirectDeposit2
     '
 
     Dim x_Cmd As New System.Data.OleDb.OleDbCommand
-    x_Cmd.Connection = AppState.AppSettings2.Connection
+    x_Cmd.Connection = AppState.Company.Connection
     x_Cmd.CommandText = "SELECT * FROM aEmDD WHERE Id = " & ai_IdEmDD
 
     Dim aio_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
@@ -51,7 +51,7 @@ Friend Class DirectDeposit2
     '
 
     Dim x_Cmd As New System.Data.OleDb.OleDbCommand
-    x_Cmd.Connection = AppState.AppSettings2.Connection
+    x_Cmd.Connection = AppState.Company.Connection
     x_Cmd.CommandText = "SELECT * FROM aPyDD WHERE Id = " & ai_Id
 
     Dim aio_DataReader As System.Data.OleDb.OleDbDataReader = x_Cmd.ExecuteReader()
@@ -82,7 +82,7 @@ Friend Class DirectDeposit2
 
     '          Quick access to table.
     Dim x_Cmd As New System.Data.OleDb.OleDbCommand
-    x_Cmd.Connection = AppState.AppSettings2.Connection
+    x_Cmd.Connection = AppState.Company.Connection
     ' The select also gives the command builder the table's columns and key, which it needs to
     ' generate the INSERT or UPDATE run by Update below.
     x_Cmd.CommandText = "SELECT TOP 1 * FROM aPyDD WHERE Id = " & mo_Id

@@ -92,7 +92,7 @@ Friend Class Form1099Report2
         Buff = Record.IdDp & " " & JobRecord.GetTitle(Record.IdDp, cEnum.JobType.Department)
         BasicInfoX.SetAttribute("Department", Buff)
 
-        Buff = Record.IdCkAct & " " & RenbeTix.Check.cCkAct.GetTitle(AppState.AppSettings2.Connection, Record.IdCkAct)
+        Buff = Record.IdCkAct & " " & RenbeTix.Check.cCkAct.GetTitle(AppState.Company.Connection, Record.IdCkAct)
         BasicInfoX.SetAttribute("CheckingAccount", Buff)
 
         If Record.PayByJob Then
@@ -102,11 +102,11 @@ Friend Class Form1099Report2
         End If
         BasicInfoX.SetAttribute("PayByJob", Buff)
 
-        BasicInfoX.SetAttribute("PayDate", Format(Record.PayDate, AppState.AppSettings2.DateFormat))
-        BasicInfoX.SetAttribute("BeginDate", Format(Record.BeginDate, AppState.AppSettings2.DateFormat))
-        BasicInfoX.SetAttribute("EndDate", Format(Record.EndDate, AppState.AppSettings2.DateFormat))
+        BasicInfoX.SetAttribute("PayDate", Format(Record.PayDate, AppState.Company.DateFormat))
+        BasicInfoX.SetAttribute("BeginDate", Format(Record.BeginDate, AppState.Company.DateFormat))
+        BasicInfoX.SetAttribute("EndDate", Format(Record.EndDate, AppState.Company.DateFormat))
 
-        Buff = RenbeTix.Common.cUser.GetName(AppState.RegistrySettings.Connection, Record.IdUser, AppState.AppSettings2.NameFormat)
+        Buff = RenbeTix.Common.cUser.GetName(AppState.RegistrySettings.Connection, Record.IdUser, AppState.Company.NameFormat)
         BasicInfoX.SetAttribute("User", Buff)
 
         ' A negative check number prints as "None".

@@ -19,7 +19,7 @@ Friend Class LeaveBalance
 #Region " Methods "
 
     ''' <summary>
-    ''' Runs its queries on the shared connection from AppSettings2. The earned and used totals
+    ''' Runs its queries on the shared connection from AppState.Company. The earned and used totals
     ''' include only Status 1 pay rows dated on or before asOfDate.
     ''' </summary>
     Friend Sub New(ByVal companyLeaveId As Integer, ByVal employeeId As Integer, ByVal asOfDate As Date)
@@ -27,7 +27,7 @@ Friend Class LeaveBalance
         Dim command As New OleDb.OleDbCommand
 
         '-- get the connection.
-        command.Connection = AppState.AppSettings2.Connection
+        command.Connection = AppState.Company.Connection
 
         '-- get leave details.
 

@@ -94,7 +94,7 @@ Friend Class PayrollRecordReport
         StrTmp = anKeyPayroll.IdDp & " " & JobRecord.GetTitle(anKeyPayroll.IdDp, RenbeTix.Support.cEnum.JobType.Department)
         xnlChild.SetAttribute("Department", StrTmp)
 
-        StrTmp = anKeyPayroll.IdCkAct & " " & RenbeTix.Check.cCkAct.GetTitle(AppState.AppSettings2.Connection, anKeyPayroll.IdCkAct)
+        StrTmp = anKeyPayroll.IdCkAct & " " & RenbeTix.Check.cCkAct.GetTitle(AppState.Company.Connection, anKeyPayroll.IdCkAct)
         xnlChild.SetAttribute("CheckingAccount", StrTmp)
         If anKeyPayroll.PayByJob Then
             StrTmp = "Yes"
@@ -102,11 +102,11 @@ Friend Class PayrollRecordReport
             StrTmp = "No"
         End If
         xnlChild.SetAttribute("PayByJob", StrTmp)
-        xnlChild.SetAttribute("PayDate", Format(anKeyPayroll.PayDate, AppState.AppSettings2.DateFormat))
+        xnlChild.SetAttribute("PayDate", Format(anKeyPayroll.PayDate, AppState.Company.DateFormat))
 
-        xnlChild.SetAttribute("BeginDate", Format(anKeyPayroll.BeginDate, AppState.AppSettings2.DateFormat))
+        xnlChild.SetAttribute("BeginDate", Format(anKeyPayroll.BeginDate, AppState.Company.DateFormat))
 
-        xnlChild.SetAttribute("EndDate", Format(anKeyPayroll.EndDate, AppState.AppSettings2.DateFormat))
+        xnlChild.SetAttribute("EndDate", Format(anKeyPayroll.EndDate, AppState.Company.DateFormat))
 
         Cu = New RenbeTix.Common.cUser(anKeyPayroll.IdUser, AppState.RegistrySettings.Connection)
         If Cu.Status = 0 Then
@@ -273,13 +273,13 @@ Friend Class PayrollRecordReport
                 If cLeaveAL.BeginDate = #1/1/1753# Then
                     StrTmp = "No Date"
                 Else
-                    StrTmp = Format(cLeaveAL.BeginDate, AppState.AppSettings2.DateFormat)
+                    StrTmp = Format(cLeaveAL.BeginDate, AppState.Company.DateFormat)
                 End If
                 xnlGrandChild.SetAttribute("Lv_BeginDate", StrTmp)
                 If cLeaveAL.EndDate = #1/1/1753# Then
                     StrTmp = "No Date"
                 Else
-                    StrTmp = Format(cLeaveAL.EndDate, AppState.AppSettings2.DateFormat)
+                    StrTmp = Format(cLeaveAL.EndDate, AppState.Company.DateFormat)
                 End If
                 xnlGrandChild.SetAttribute("Lv_EndDate", StrTmp)
 

@@ -72,7 +72,7 @@ Friend Class RecipientCompensationReport
         ReportDataNode = Document.CreateElement("ReportData")
         AllPayrollsArray.Clear()
 
-        ListName = Recipient.GetFormattedName(aiIdRc, AppState.AppSettings2.NameFormat)
+        ListName = Recipient.GetFormattedName(aiIdRc, AppState.Company.NameFormat)
 
         AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT aRcCmp.Id FROM aCoCmp INNER JOIN aRcCmp ON aCoCmp.Id = aRcCmp.IdCoCmp WHERE aRcCmp.IdRc = " &
                                     aiIdRc & " ORDER BY ListPosition"

@@ -77,7 +77,7 @@ Friend Class RecipientTaxReport
         ReportDataNode = Document.CreateElement("ReportData")
         AllTaxesArray.Clear()
 
-        ListName = Recipient.GetFormattedName(aiIdRc, AppState.AppSettings2.NameFormat)
+        ListName = Recipient.GetFormattedName(aiIdRc, AppState.Company.NameFormat)
 
         AppState.Session2.CompanyFormats.Cmd.CommandText = "SELECT aRcTax.Id FROM aCoTax INNER JOIN aRcTax ON aCoTax.Id = aRcTax.IdCoTax WHERE aRcTax.IdRc = " &
                                     aiIdRc & " ORDER BY ListPosition"

@@ -1601,7 +1601,7 @@ Namespace Reports
                         Select Case wCmItem.IdItem
 
                             Case 2 ' Name
-                                wCmItem.Text = cGen.FormatName(AppState.AppSettings2.NameFormat, CStr(dr.Item("FirstName")), _
+                                wCmItem.Text = cGen.FormatName(AppState.Company.NameFormat, CStr(dr.Item("FirstName")), _
                                                                 CStr(dr.Item("MiddleName")), CStr(dr.Item("LastName")), _
                                                                 CStr(dr.Item("Prefix")), CStr(dr.Item("Suffix")))
                             Case 3 ' SSN/TIN

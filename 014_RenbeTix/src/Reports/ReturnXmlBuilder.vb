@@ -408,14 +408,14 @@ Friend Class ReturnXmlBuilder
 
     ''' <summary>
     ''' When the ThirdPartyDesignee feature is on and Use Common is true, values come from
-    ''' RegistrySettings. Otherwise they come from AppSettings2.GetSetting, which is also where the Use
+    ''' RegistrySettings. Otherwise they come from AppState.Company.GetSetting, which is also where the Use
     ''' Common flag is read.
     ''' </summary>
     Private Function BuildThirdPartyDesignee() As Xml.XmlElement
         Dim llThirdPartyCommon As Boolean
 
         If AppState.Session2.SettingsStore.Feature(RenbeTix.Support.cEnum.ProgramFeature.ThirdPartyDesignee) Then
-            If AppState.AppSettings2.GetSetting("3rd Party Designee", "Use Common", "0") Then
+            If AppState.Company.GetSetting("3rd Party Designee", "Use Common", "0") Then
                 llThirdPartyCommon = True
             Else
                 llThirdPartyCommon = False
@@ -441,7 +441,7 @@ Friend Class ReturnXmlBuilder
         If llThirdPartyCommon Then
             lcValue = AppState.RegistrySettings.GetSetting("3rd Party Designee", "Name", "")
         Else
-            lcValue = AppState.AppSettings2.GetSetting("3rd Party Designee", "Name", "")
+            lcValue = AppState.Company.GetSetting("3rd Party Designee", "Name", "")
         End If
         loSub = Document.CreateElement("DesigneeName")
         loSub.InnerText = lcValue
@@ -450,7 +450,7 @@ Friend Class ReturnXmlBuilder
         If llThirdPartyCommon Then
             lcValue = AppState.RegistrySettings.GetSetting("3rd Party Designee", "Telephone", "")
         Else
-            lcValue = AppState.AppSettings2.GetSetting("3rd Party Designee", "Telephone", "")
+            lcValue = AppState.Company.GetSetting("3rd Party Designee", "Telephone", "")
         End If
         loSub = Document.CreateElement("DesigneePhone")
         loSub.InnerText = RenbeTix.Support.cGen.FilterString(lcValue, "()- ")
@@ -459,7 +459,7 @@ Friend Class ReturnXmlBuilder
         If llThirdPartyCommon Then
             lcValue = AppState.RegistrySettings.GetSetting("3rd Party Designee", "PIN", "")
         Else
-            lcValue = AppState.AppSettings2.GetSetting("3rd Party Designee", "PIN", "")
+            lcValue = AppState.Company.GetSetting("3rd Party Designee", "PIN", "")
         End If
         loSub = Document.CreateElement("DPIN")
         loSub.InnerText = lcValue

@@ -134,7 +134,7 @@ Friend Class StackPrintJob
             End If
             ' The issued label uses the application date format. The applied label below uses the
             ' company's date format.
-            Dim PayIssuedUpToStr As String = Format$(AdjustedDateFrom, AppState.AppSettings2.DateFormat)
+            Dim PayIssuedUpToStr As String = Format$(AdjustedDateFrom, AppState.Company.DateFormat)
 
             ' This is the same lookup as above, run against aPa instead of aPy. The command text
             ' is replaced and the parameters are rebound in the same start-then-end order.

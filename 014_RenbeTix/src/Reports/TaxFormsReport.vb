@@ -269,7 +269,7 @@ Friend Class TaxFormsReport
                 ' user may not print, marked "(NO PERMISSION)".
                 prF1099.PermissionOK = clsCMain.CheckPermissions(AppState.Permissions, Recipient.GetAccessFlags(prRcId), UserPermission.Rp1099s_Create)
                 prF1099.IsPrimary = True
-                prF1099.Name = cGen.FormatName(AppState.AppSettings2.NameFormat, CStr(prRow("FirstName")), CStr(prRow("MiddleName")), CStr(prRow("LastName")), CStr(prRow("Prefix")), CStr(prRow("Suffix")))
+                prF1099.Name = cGen.FormatName(AppState.Company.NameFormat, CStr(prRow("FirstName")), CStr(prRow("MiddleName")), CStr(prRow("LastName")), CStr(prRow("Prefix")), CStr(prRow("Suffix")))
                 prF1099.ControlNumber = prStr
                 prF1099.State0 = ""
                 prF1099.State1 = ""
@@ -301,7 +301,7 @@ Friend Class TaxFormsReport
                         ' print dollar amounts on the primary form only, so continuation forms
                         ' carry just the extra state and local lines.
                         If prIndex4 = 1 Then prF1099.IsPrimary = True Else prF1099.IsPrimary = False
-                        prF1099.Name = cGen.FormatName(AppState.AppSettings2.NameFormat, CStr(prRow("FirstName")), CStr(prRow("MiddleName")), CStr(prRow("LastName")), CStr(prRow("Prefix")), CStr(prRow("Suffix")))
+                        prF1099.Name = cGen.FormatName(AppState.Company.NameFormat, CStr(prRow("FirstName")), CStr(prRow("MiddleName")), CStr(prRow("LastName")), CStr(prRow("Prefix")), CStr(prRow("Suffix")))
                         prF1099.ControlNumber = prStr
                         ' A letter is appended only when the recipient needs more than one form
                         ' (more than two states or locals). Chr(64 + 1) is "A", so the forms
@@ -833,7 +833,7 @@ Friend Class TaxFormsReport
         Dim prNameFormat As FormatName
         ' Sensitive output forces the 3-letter name format. Otherwise the report's own name
         ' setting is used, with _3lfmi as its default.
-        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.GetSetting("Report:TX_Form1099_MISC", "Name Format", CInt(FormatName._3lfmi))
+        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.Company.GetSetting("Report:TX_Form1099_MISC", "Name Format", CInt(FormatName._3lfmi))
         Dim prRc As New Recipient(prF1099List.IdRc)
         Dim prRc1099 As New Rc1099Record(prF1099List.IdRc)
 
@@ -887,7 +887,7 @@ Friend Class TaxFormsReport
         End With
 
         Dim prOleDbCommand As New OleDb.OleDbCommand
-        prOleDbCommand.Connection = AppState.AppSettings2.Connection
+        prOleDbCommand.Connection = AppState.Company.Connection
         ' The totals cover every current payment of the recipient, whichever form is being built.
         ' The continuation forms load the same totals, and printing shows them only when IsPrimary
         ' is set.
@@ -956,7 +956,7 @@ Friend Class TaxFormsReport
     '-------------------------------------------------------------------
     Friend Shared Function LoadDivData(ByVal prF1099List As F1099ListType, Optional ByVal prSensitive As Boolean = False) As F1099DIVType
         Dim prNameFormat As FormatName
-        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.GetSetting("Report:TX_Form1099_DIV", "Name Format", CInt(FormatName._3lfmi))
+        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.Company.GetSetting("Report:TX_Form1099_DIV", "Name Format", CInt(FormatName._3lfmi))
         Dim prRc As New Recipient(prF1099List.IdRc)
         Dim prRc1099 As New Rc1099Record(prF1099List.IdRc)
 
@@ -988,7 +988,7 @@ Friend Class TaxFormsReport
         Dim prPossibleQualified As Boolean
         Dim prAmount As Decimal
         Dim prOleDbCommand As New OleDb.OleDbCommand
-        prOleDbCommand.Connection = AppState.AppSettings2.Connection
+        prOleDbCommand.Connection = AppState.Company.Connection
         prOleDbCommand.CommandText = "SELECT aPaCmp.Amount, aCoCmp.ReportCode, aCoCmp.Box FROM aPa INNER JOIN (aCoCmp INNER JOIN aPaCmp ON aCoCmp.Id = aPaCmp.IdCoCmp) ON aPa.Id = aPaCmp.IdPa WHERE aPa.IdRc = " & prF1099.Common.IdRc & " AND aPa.Status = " & CInt(Status.Current)
         Dim prDR As OleDb.OleDbDataReader = prOleDbCommand.ExecuteReader
         While prDR.Read
@@ -1058,7 +1058,7 @@ Friend Class TaxFormsReport
     '-------------------------------------------------------------------
     Friend Shared Function LoadIntData(ByVal prF1099List As F1099ListType, Optional ByVal prSensitive As Boolean = False) As F1099INTType
         Dim prNameFormat As FormatName
-        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.GetSetting("Report:TX_Form1099_INT", "Name Format", CInt(FormatName._3lfmi))
+        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.Company.GetSetting("Report:TX_Form1099_INT", "Name Format", CInt(FormatName._3lfmi))
         Dim prRc As New Recipient(prF1099List.IdRc)
         Dim prRc1099 As New Rc1099Record(prF1099List.IdRc)
 
@@ -1090,7 +1090,7 @@ Friend Class TaxFormsReport
         End With
 
         Dim prOleDbCommand As New OleDb.OleDbCommand
-        prOleDbCommand.Connection = AppState.AppSettings2.Connection
+        prOleDbCommand.Connection = AppState.Company.Connection
         prOleDbCommand.CommandText = "SELECT aPaCmp.Amount, aCoCmp.Box FROM aPa INNER JOIN (aCoCmp INNER JOIN aPaCmp ON aCoCmp.Id = aPaCmp.IdCoCmp) ON aPa.Id = aPaCmp.IdPa WHERE aPa.IdRc = " & prF1099.Common.IdRc & " AND aPa.Status = " & CInt(Status.Current)
         Dim prDR As OleDb.OleDbDataReader = prOleDbCommand.ExecuteReader
         While prDR.Read
@@ -1142,7 +1142,7 @@ Friend Class TaxFormsReport
     '-------------------------------------------------------------------
     Friend Shared Function LoadRData(ByVal prF1099List As F1099ListType, Optional ByVal prSensitive As Boolean = False) As F1099RType
         Dim prNameFormat As FormatName
-        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.AppSettings2.GetSetting("Report:TX_Form1099_r", "Name Format", CInt(FormatName._3lfmi))
+        If prSensitive = True Then prNameFormat = FormatName._3ltr Else prNameFormat = AppState.Company.GetSetting("Report:TX_Form1099_r", "Name Format", CInt(FormatName._3lfmi))
         Dim prRc As New Recipient(prF1099List.IdRc)
         Dim prRc1099 As New Rc1099Record(prF1099List.IdRc)
 
@@ -1212,7 +1212,7 @@ Friend Class TaxFormsReport
         End With
 
         Dim prOleDbCommand As New OleDb.OleDbCommand
-        prOleDbCommand.Connection = AppState.AppSettings2.Connection
+        prOleDbCommand.Connection = AppState.Company.Connection
         prOleDbCommand.CommandText = "SELECT aPaCmp.Amount, aCoCmp.Box, aCoCmp.ReportCode FROM aPa INNER JOIN (aCoCmp INNER JOIN aPaCmp ON aCoCmp.Id = aPaCmp.IdCoCmp) ON aPa.Id = aPaCmp.IdPa WHERE aPa.IdRc = " & prF1099.Common.IdRc & " AND aPa.Status = " & CInt(Status.Current)
         Dim prDR As OleDb.OleDbDataReader = prOleDbCommand.ExecuteReader
         While prDR.Read

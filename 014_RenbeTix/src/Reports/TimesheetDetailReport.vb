@@ -252,7 +252,7 @@ Friend Class TimesheetDetailReport
                 ' not a person's name. It becomes the Item text and the Date column of the export.
                 nd.EntryMode = Reader.Item("EntryMode")
                 nd.Status = Reader.Item("Status")
-                nd.Name = Format(CDate(Reader.Item("PunchIn")), AppState.AppSettings2.DateFormat)
+                nd.Name = Format(CDate(Reader.Item("PunchIn")), AppState.Company.DateFormat)
                 If IsDBNull(Reader.Item("aDp.Abbreviation")) Then nd.Department = "" Else nd.Department = Reader.Item("aDp.Abbreviation")
                 If IsDBNull(Reader.Item("aJ1.Abbreviation")) Then nd.JobCode = "" Else nd.JobCode = Reader.Item("aJ1.Abbreviation")
                 If IsDBNull(Reader.Item("aJ2.Abbreviation")) Then nd.JobClass = "" Else nd.JobClass = Reader.Item("aJ2.Abbreviation")
@@ -357,8 +357,8 @@ Friend Class TimesheetDetailReport
         IncludeAmount = CBool(ReadDefaultSetting("Include Amount", "0"))
 
         ' Get the clock options
-        ClockOptionType1 = AppState.AppSettings2.GetSetting("Timesheet", "Type-1 Clock Option", 1)
-        ClockOptionType3 = AppState.AppSettings2.GetSetting("Timesheet", "Type-3 Clock Option", 1)
+        ClockOptionType1 = AppState.Company.GetSetting("Timesheet", "Type-1 Clock Option", 1)
+        ClockOptionType3 = AppState.Company.GetSetting("Timesheet", "Type-3 Clock Option", 1)
 
         ' Initialize the xml document
         BuildReportXml()

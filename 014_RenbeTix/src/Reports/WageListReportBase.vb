@@ -322,7 +322,7 @@ Friend MustInherit Class WageListReportBase : Inherits ReportBase
         Dim lastPayId As Integer = 0
         Dim result As WageListDataType : result = New WageListDataType
         command = New OleDb.OleDbCommand
-        command.Connection = AppState.AppSettings2.Connection
+        command.Connection = AppState.Company.Connection
         ' Sorted by pay Id so all income lines of one pay arrive together; the weeks logic below
         ' depends on that grouping.
         command.CommandText = "SELECT aPy.Id, aPy.Weeks, aCoInc.ReportCode, aPyInc.Amount, aPyInc.Flags, " & _
