@@ -219,13 +219,13 @@ Public Class frmCoLvMod
 #Region " Auto Capitals Routines "
 
     Private Sub txtTitle_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtTitle.Validating
-        If AppState.AppSettings.Setting_AutoCapitals Then txtTitle.Text = ProperNoun(txtTitle.Text)
+        If AppState.User.Setting_AutoCapitals Then txtTitle.Text = ProperNoun(txtTitle.Text)
     End Sub
     Private Sub txtShortTitle_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtShortTitle.Validating
-        If AppState.AppSettings.Setting_AutoCapitals Then txtShortTitle.Text = ProperNoun(txtShortTitle.Text)
+        If AppState.User.Setting_AutoCapitals Then txtShortTitle.Text = ProperNoun(txtShortTitle.Text)
     End Sub
     Private Sub txtAbbreviation_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtAbbreviation.Validating
-        If AppState.AppSettings.Setting_AutoCapitals Then txtAbbreviation.Text = ProperNoun(txtAbbreviation.Text)
+        If AppState.User.Setting_AutoCapitals Then txtAbbreviation.Text = ProperNoun(txtAbbreviation.Text)
     End Sub
 
 #End Region
@@ -234,7 +234,7 @@ Public Class frmCoLvMod
 
     Private Sub TabOnEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtTitle.KeyPress, txtAbbreviation.KeyPress, txtShortTitle.KeyPress, chkOvertime.KeyPress, cboAccrue.KeyPress
         ' Handled stops the Enter key from being processed any further once the tab has been sent.
-        If Convert.ToInt32(e.KeyChar) = Keys.Enter And AppState.AppSettings.Setting_TabOnEnter Then
+        If Convert.ToInt32(e.KeyChar) = Keys.Enter And AppState.User.Setting_TabOnEnter Then
             SendTab()
             e.Handled = True
         End If

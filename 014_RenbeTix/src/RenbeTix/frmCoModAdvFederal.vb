@@ -33,7 +33,7 @@ Public Class frmCoModAdvFederal
     ' Enter (character 13) acts as Tab when the TabOnEnter setting is on; marking it handled keeps
     ' the keystroke from reaching the checkbox.
     If Convert.ToInt32(e_E.KeyChar) = 13 And _
-    Reports.AppState.AppSettings.Setting_TabOnEnter Then
+    Reports.AppState.User.Setting_TabOnEnter Then
       Support.cGen.SendTab()
 
       e_E.Handled = True

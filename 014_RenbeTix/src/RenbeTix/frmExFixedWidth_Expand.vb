@@ -35,7 +35,7 @@ Public Class frmExFixedWidth_Expand
 #Region " Form Events "
     Private Sub txtMaxRecord_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs) Handles txtMaxRecord.KeyPress, ChkFixed.KeyPress, grd.KeyPress
         ' Enter (13) moves to the next control only when the tab-on-Enter setting is on.
-        If Convert.ToInt32(e.KeyChar) = 13 And Reports.AppState.AppSettings.Setting_TabOnEnter = True Then
+        If Convert.ToInt32(e.KeyChar) = 13 And Reports.AppState.User.Setting_TabOnEnter = True Then
             cGen.SendTab() : e.Handled = True
         End If
     End Sub

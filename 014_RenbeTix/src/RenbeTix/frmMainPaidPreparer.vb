@@ -140,7 +140,7 @@ Public Class frmMainPaidPreparer
         txtCity.Validating, _
         txtServiceName.Validating, _
         txtFirm.Validating
-        If AppState.AppSettings.Setting_AutoCapitals Then
+        If AppState.User.Setting_AutoCapitals Then
             CType(sender, TextBox).Text = ProperNoun(CType(sender, TextBox).Text)
         End If
     End Sub
@@ -152,7 +152,7 @@ Public Class frmMainPaidPreparer
     Private Sub TelephoneFormatting(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles _
         txtTelephone.Validating, _
         txtFax.Validating
-        If AppState.AppSettings.Setting_AutoTelephone Then
+        If AppState.User.Setting_AutoTelephone Then
             CType(sender, TextBox).Text = FormatString(CType(sender, TextBox).Text, ValidateDataType.Telephone, False)
         End If
     End Sub

@@ -149,19 +149,19 @@ Public Class frmUserMod
 	 Handles txtLast.Validating
 		' Runs when focus leaves the box. Help has CausesValidation off, so pressing it does not
 		' trigger this.
-		If AppState.AppSettings.Setting_AutoCapitals = True Then
+		If AppState.User.Setting_AutoCapitals = True Then
 			txtLast.Text = Support.cGen.ProperNoun(txtLast.Text)
 		End If
 	End Sub
 	Private Sub txtFirst_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) _
 	 Handles txtFirst.Validating
-		If AppState.AppSettings.Setting_AutoCapitals = True Then
+		If AppState.User.Setting_AutoCapitals = True Then
 			txtFirst.Text = Support.cGen.ProperNoun(txtFirst.Text)
 		End If
 	End Sub
 	Private Sub txtMiddle_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) _
 	 Handles txtMiddle.Validating
-		If AppState.AppSettings.Setting_AutoCapitals = True Then
+		If AppState.User.Setting_AutoCapitals = True Then
 			txtMiddle.Text = Support.cGen.ProperNoun(txtMiddle.Text)
 		End If
 	End Sub
@@ -172,7 +172,7 @@ Public Class frmUserMod
 	  chkAddUser.KeyPress, chkAddCompany.KeyPress, _
 	  txtLogon.KeyPress, txtPassword.KeyPress
 		' Character 13 is Enter. It is consumed only when tab-on-Enter is turned on.
-		If Convert.ToInt32(e.KeyChar) = 13 And AppState.AppSettings.Setting_TabOnEnter = True Then
+		If Convert.ToInt32(e.KeyChar) = 13 And AppState.User.Setting_TabOnEnter = True Then
 			Support.cGen.SendTab()
 			e.Handled = True
 		End If

@@ -12,8 +12,8 @@ Namespace Reports
         ''' </summary>
         Public PermissionFlags(280) As Boolean
         ''' <summary>
-        ''' Other names callers use for the fields above: Session2 is Session, RegistrySettings is
-        ''' Program and AppSettings is User.
+        ''' Other names callers use for the fields above: Session2 is Session and RegistrySettings is
+        ''' Program.
         ''' </summary>
         Public ReadOnly Property Session2() As RenbeTix.Common.CoreType
             Get
@@ -24,12 +24,6 @@ Namespace Reports
         Public ReadOnly Property RegistrySettings() As RenbeTix.Common.cProgram
             Get
                 Return Program
-            End Get
-        End Property
-
-        Public ReadOnly Property AppSettings() As RenbeTix.Common.cUser
-            Get
-                Return User
             End Get
         End Property
 

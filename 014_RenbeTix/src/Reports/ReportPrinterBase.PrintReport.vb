@@ -98,7 +98,7 @@ Partial Friend MustInherit Class ReportPrinterBase
 		Document2.PrinterSettings.FromPage = FirstPageNumber
 		Document2.PrinterSettings.ToPage = MarginRight
 
-		If AppState.AppSettings.Setting_SetDefaultPrinter Then
+		If AppState.User.Setting_SetDefaultPrinter Then
 			SetDefaultPrinter(Document2.PrinterSettings.PrinterName)
 		End If
 		' Under Mono the preview (and the print dialog) leave their own controller on the document,
@@ -125,7 +125,7 @@ Partial Friend MustInherit Class ReportPrinterBase
 			MessageBox.Show("Check the printer.", "Unable to Print", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
 		Finally
-			If AppState.AppSettings.Setting_SetDefaultPrinter Then
+			If AppState.User.Setting_SetDefaultPrinter Then
 				SetDefaultPrinter(DefaultPrinterName)
 			End If
 		End Try
