@@ -82,7 +82,7 @@ Namespace Reports
         ''' Recalculates totals on the document already built, so BuildReportData must have run
         ''' first or the UIData lookups return Nothing.
         ''' </summary>
-        Private Sub mpRq() Handles bf_Display.ClickSetup
+        Private Sub mpClickSetup() Handles bf_Display.ClickSetup
             Dim oForm As frmRxTX_XX_Setup
 
             oForm = New frmRxTX_XX_Setup(Identifier2, MaxRows, Period, "")
