@@ -180,7 +180,7 @@ Partial Friend MustInherit Class ReportPrinterBase
             Case RpIdentifier.N1800List : ResolveTitle = TaxStatusReport.ReportTitleText(reportId)
             Case RpIdentifier.N1802List : ResolveTitle = LiabilityReport.GetReportTitle5(reportId)
             Case RpIdentifier.N1804List : ResolveTitle = LiabilityReport.GetReportTitle5(reportId)
-            Case RpIdentifier.N1806List : ResolveTitle = RetirementReport.ReportTitle33()
+            Case RpIdentifier.N1806List : ResolveTitle = RetirementReport.GetTitle()
 
             ' Unlike the other setup-list cases around it, this title depends on number. It
             ' receives 0 when the argument is omitted.

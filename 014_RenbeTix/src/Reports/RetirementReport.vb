@@ -48,7 +48,7 @@ Friend Class RetirementReport
     Friend Sub New()
 
         Me.Identifier2 = RpIdentifier.RpDN_Retirement
-        Me.ReportTitle = ReportTitle33()
+        Me.ReportTitle = GetTitle()
 
         Me.HasData2 = True
 
@@ -76,7 +76,7 @@ Friend Class RetirementReport
 
 #Region " Title "
 
-    Public Shared Function ReportTitle33() As String
+    Public Shared Function GetTitle() As String
         Return ReportPrinterBase.ReadDefaultSetting(RpIdentifier.RpDN_Retirement, "Title", "Retirement Plan Summary Report")
     End Function
 
