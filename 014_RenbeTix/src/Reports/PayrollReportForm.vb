@@ -87,7 +87,7 @@ Friend Class PayrollReportForm
     ''' <summary>
     ''' The title is the same string as the help topic.
     ''' </summary>
-    Public Shared Function ReportTitle18(ByVal renIdentifier As RpIdentifier) As String
+    Public Shared Function GetTitle(ByVal renIdentifier As RpIdentifier) As String
         Return GetHelpTopic(renIdentifier)
     End Function
 

@@ -208,13 +208,13 @@ Partial Friend MustInherit Class ReportPrinterBase
             Case RpIdentifier.rp1142_GL_with_Prior_Year_Budget_YTD_Activity
                 Return PayrollReport2.GetReportName(RpIdentifier.rp1142_GL_with_Prior_Year_Budget_YTD_Activity)
             Case RpIdentifier.rp1143_GL_with_Transaction_Notes '1143
-                Return PayrollReportForm.ReportTitle18(RpIdentifier.rp1143_GL_with_Transaction_Notes)
+                Return PayrollReportForm.GetTitle(RpIdentifier.rp1143_GL_with_Transaction_Notes)
             Case RpIdentifier.rp1144_GL_with_Generic_Columns '1144
                 Return ExcessTipsReport.GetReportName()
             Case RpIdentifier.rp320_monthTotals
-                Return PayrollReportForm.ReportTitle18(RpIdentifier.rp320_monthTotals)
+                Return PayrollReportForm.GetTitle(RpIdentifier.rp320_monthTotals)
             Case RpIdentifier.rp321_quarterTotals
-                Return PayrollReportForm.ReportTitle18(RpIdentifier.rp321_quarterTotals)
+                Return PayrollReportForm.GetTitle(RpIdentifier.rp321_quarterTotals)
             Case RpIdentifier.rp370_monthAccountsPayDistr
                 Return ReportController.ReportCodeFor(RpIdentifier.rp370_monthAccountsPayDistr)
             Case RpIdentifier.rp371_quarterAccountsPayDistr
