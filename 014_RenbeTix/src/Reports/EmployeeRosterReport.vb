@@ -40,7 +40,7 @@ Friend Class EmployeeRosterReport
     ''' The title, help topic and report items all come from the identifier.
     ''' </summary>
     Friend Sub New(ByVal RpIdentifier As RpIdentifier)
-        ReportTitle = GetReportTitle4(RpIdentifier)
+        ReportTitle = GetTitle(RpIdentifier)
         HasData2 = True
 
         Identifier2 = RpIdentifier
@@ -83,8 +83,8 @@ Friend Class EmployeeRosterReport
         End Select
     End Function
 
-    Public Shared Function GetReportTitle4(ByVal RpIdentifier As RpIdentifier) As String
-        GetReportTitle4 = ReadDefaultSetting(RpIdentifier, "Title", "")
+    Public Shared Function GetTitle(ByVal RpIdentifier As RpIdentifier) As String
+        GetTitle = ReadDefaultSetting(RpIdentifier, "Title", "")
     End Function
 
     Public Shared Function HasReportPermission(ByVal RpIdentifier As RpIdentifier) As Boolean

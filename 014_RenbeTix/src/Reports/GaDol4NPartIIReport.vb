@@ -44,7 +44,7 @@ Friend Class GaDol4NPartIIReport
 
     End Sub
 
-    Public Shared Function ReportTitle26() As String
+    Public Shared Function GetTitle() As String
         Return msRpName
     End Function
 

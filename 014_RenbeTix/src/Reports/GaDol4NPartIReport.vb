@@ -51,7 +51,7 @@ Friend Class GaDol4NPartIReport
         ApplyPrinterSettings(True, False, "**", 0)
     End Sub
 
-    Public Shared Function ReportTitle25() As String
+    Public Shared Function GetTitle() As String
         Return msRpName
     End Function
 

@@ -63,7 +63,7 @@ Friend Class HiUcB6Report
     End Sub
 
     ' Return the RP Name 
-    Public Shared Function ReportTitle27() As String
+    Public Shared Function GetTitle() As String
         ' THIS IS THE REPORT NAME THAT APEARS IN THE REPORT LIST
         Return msRpName
     End Function

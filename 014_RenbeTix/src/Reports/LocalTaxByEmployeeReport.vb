@@ -64,10 +64,10 @@ Friend Class LocalTaxByEmployeeReport
 	''' <summary>
 	''' Returns the same title the constructor sets, without creating the report.
 	''' </summary>
-	Public Shared Function ReportTitle22(ByVal ai_Local As Integer) As String
+	Public Shared Function GetTitle(ByVal ai_Local As Integer) As String
 
 		' local declarations
-		ReportTitle22 = Deduction.GetTitle(ai_Local) & TitleSuffix
+		GetTitle = Deduction.GetTitle(ai_Local) & TitleSuffix
 
 	End Function
 
@@ -469,10 +469,10 @@ Friend Class LocalTaxByEmployeeAddressReport
 
 #Region "Methods"
 
-	Public Shared Function ReportTitle23(ByVal ai_Local As Integer) As String
+	Public Shared Function GetTitle(ByVal ai_Local As Integer) As String
 
 		' local declarations
-		ReportTitle23 = Deduction.GetTitle(ai_Local) & TitleSuffix
+		GetTitle = Deduction.GetTitle(ai_Local) & TitleSuffix
 
 	End Function
 

@@ -130,7 +130,7 @@ Namespace Reports
         Friend Sub New(ByVal rpId As RenbeTix.Support.cEnum.RpIdentifier)
             MyBase.New()
 
-            ReportTitle = GetReportTitle3(rpId)
+            ReportTitle = GetTitle(rpId)
             HasData2 = True
             Identifier2 = rpId
 
@@ -192,7 +192,7 @@ Namespace Reports
         End Function
 
         ' Public Methods
-        Public Shared Function GetReportTitle3(ByVal fPrintName As RenbeTix.Support.cEnum.RpIdentifier) As String
+        Public Shared Function GetTitle(ByVal fPrintName As RenbeTix.Support.cEnum.RpIdentifier) As String
             ' The third argument is the built-in title, passed as the default.
             Select Case fPrintName
                 Case Support.cEnum.RpIdentifier.prLaborDistributionDepartmentOverview
