@@ -24,10 +24,6 @@ Partial Public Class cPsBase
         Prepare()
     End Sub
 
-    Protected Sub m_Init()
-        Prepare()
-    End Sub
-
     ''' <summary>
     ''' The report's data, which the form's values are drawn from: the ReportData element the
     ''' report classes write (return header and the form's amounts), or the element the path

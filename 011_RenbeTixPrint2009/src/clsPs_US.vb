@@ -12,7 +12,7 @@ Inherits cPsBase
     Public Sub New(ByVal au_PrArgs As cPrBase.PrArgsType)
         MyBase.New()
         Me.m_PrArgs = au_PrArgs
-        Me.m_Init()
+        Me.Prepare()
 
         ' Output types 1 to 4 set all three flags; any other value leaves them all False, their
         ' default.
@@ -80,7 +80,7 @@ Inherits cPsBase
     Public Sub New(ByVal au_PrArgs As cPrBase.PrArgsType)
         MyBase.New()
         Me.m_PrArgs = au_PrArgs
-        Me.m_Init()
+        Me.Prepare()
 
         ' Same mapping as the Form 941 printer: only types 1 to 4 set a flag, and others leave all
         ' three False.
@@ -145,7 +145,7 @@ Inherits cPsBase
     Public Sub New(ByVal au_PrArgs As cPrBase.PrArgsType)
         MyBase.New()
         Me.m_PrArgs = au_PrArgs
-        Me.m_Init()
+        Me.Prepare()
 
         ' Output types outside 1 to 4 leave all three flags False.
         Select Case m_PrArgs.OutputType
@@ -203,7 +203,7 @@ Inherits cPsBase
     Public Sub New(ByVal au_PrArgs As cPrBase.PrArgsType)
         MyBase.New()
         Me.m_PrArgs = au_PrArgs
-        Me.m_Init()
+        Me.Prepare()
 
         ' Output types outside 1 to 4 leave all three flags False.
         Select Case m_PrArgs.OutputType
@@ -267,7 +267,7 @@ Inherits cPsBase
     Public Sub New(ByVal au_PrArgs As cPrBase.PrArgsType)
         MyBase.New()
         Me.m_PrArgs = au_PrArgs
-        Me.m_Init()
+        Me.Prepare()
 
         ' Output types outside 1 to 4 leave all three flags False.
         Select Case m_PrArgs.OutputType
@@ -317,7 +317,7 @@ Inherits cPsBase
     Public Sub New(ByVal au_PrArgs As cPrBase.PrArgsType)
         MyBase.New()
         Me.m_PrArgs = au_PrArgs
-        Me.m_Init()
+        Me.Prepare()
 
     End Sub
 #End Region
@@ -614,7 +614,7 @@ Inherits cPsBase
     Public Sub New(ByVal au_PrArgs As cPrBase.PrArgsType)
         MyBase.New()
         Me.m_PrArgs = au_PrArgs
-        Me.m_Init()
+        Me.Prepare()
 
         ' For type 2, a blank run turns both Color and Black off. Types outside 1 to 3 leave all
         ' three flags False.
