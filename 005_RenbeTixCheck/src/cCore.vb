@@ -30,7 +30,7 @@ Partial Friend Class cCore
             ' The field is set before the ini write, so a failing write still leaves the new value
             ' in memory.
             mst_Rx4WInput = ast_Value
-            Ini.Write(RenbeTix.Support.cEnum.Section.General, RenbeTix.Support.cEnum.Key.Rx4WInput, ast_Value)
+            fo_Core.Ini.Write(RenbeTix.Support.cEnum.Section.General, RenbeTix.Support.cEnum.Key.Rx4WInput, ast_Value)
         End Set
     End Property
 
