@@ -17,31 +17,31 @@ Namespace PSR
         
         ''' <summary>
         ''' This class is the SOAP client for the service. Each operation has a blocking form, a
-        ''' Begin/End pair and an event-based Async form. Each field from here to fo holds the
+        ''' Begin/End pair and an event-based Async form. Each field from here to PySetList_GetByCoGUIDOperationCompleted holds the
         ''' completion callback for one operation's Async form and stays Nothing until that form is
         ''' first used.
         ''' </summary>
-        Private fe As System.Threading.SendOrPostCallback
+        Private User_SetIdRateOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private ff As System.Threading.SendOrPostCallback
+        Private User_GetCustomerEmailOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private fg As System.Threading.SendOrPostCallback
+        Private User_GetClientListByCoGUIDOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private fh As System.Threading.SendOrPostCallback
+        Private GetLogOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private fi As System.Threading.SendOrPostCallback
+        Private ExposeLogEnumsOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private fj As System.Threading.SendOrPostCallback
+        Private PySet_PostNewOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private fk As System.Threading.SendOrPostCallback
+        Private PySet_PostHoldOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private fl As System.Threading.SendOrPostCallback
+        Private PySet_PostCompleteOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private fm As System.Threading.SendOrPostCallback
+        Private PySet_GetByIdOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private fn As System.Threading.SendOrPostCallback
+        Private PySet_ProcessByIdOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private fo As System.Threading.SendOrPostCallback
+        Private PySetList_GetByCoGUIDOperationCompleted As System.Threading.SendOrPostCallback
         
         '''<remarks/>
         <System.Web.Services.Protocols.SoapDocumentMethodAttribute("http://www.renbetix.com/User_SetIdRate", RequestNamespace:="http://www.renbetix.com/", ResponseNamespace:="http://www.renbetix.com/", Use:=System.Web.Services.Description.SoapBindingUse.Literal, ParameterStyle:=System.Web.Services.Protocols.SoapParameterStyle.Wrapped)>  _
@@ -80,13 +80,13 @@ Namespace PSR
             ' not allocate a new delegate each time. InvokeAsync posts it through the
             ' synchronization context that is current when the call starts. Started from a Windows
             ' Forms UI thread, the completed event therefore runs on that UI thread.
-            If (Me.fe Is Nothing) Then
-                Me.fe = AddressOf Me.onUser_SetIdRateOperationCompleted
+            If (Me.User_SetIdRateOperationCompleted Is Nothing) Then
+                Me.User_SetIdRateOperationCompleted = AddressOf Me.onUser_SetIdRateOperationCompleted
             End If
             ' A userState that is not Nothing identifies this pending call and is the key
             ' CancelAsync uses. Passing the same userState again while an earlier call is still
             ' pending throws ArgumentException.
-            Me.InvokeAsync("User_SetIdRate", New Object() {ao_NewUser, ab_IsNew, ai_CustomerNo, ae_ItemType, ai_IdRate, as_MontlyRate_Old, as_MonthlyRate_New}, Me.fe, userState)
+            Me.InvokeAsync("User_SetIdRate", New Object() {ao_NewUser, ab_IsNew, ai_CustomerNo, ae_ItemType, ai_IdRate, as_MontlyRate_Old, as_MonthlyRate_New}, Me.User_SetIdRateOperationCompleted, userState)
         End Sub
         
         Private Sub onUser_SetIdRateOperationCompleted(ByVal arg As Object)
@@ -142,13 +142,13 @@ Namespace PSR
         Public Overloads Sub User_GetCustomerEmailAsync(ByVal userState As Object)
             ' Reading and assigning the field without a lock is harmless here, because the worst
             ' case is two equal delegates pointing at the same method.
-            If (Me.ff Is Nothing) Then
-                Me.ff = AddressOf Me.onUser_GetCustomerEmailOperationCompleted
+            If (Me.User_GetCustomerEmailOperationCompleted Is Nothing) Then
+                Me.User_GetCustomerEmailOperationCompleted = AddressOf Me.onUser_GetCustomerEmailOperationCompleted
             End If
             ' The string passed to InvokeAsync must match the blocking method's name for the same
             ' reason the one given to Invoke must. The empty array again means the operation takes
             ' no parameters.
-            Me.InvokeAsync("User_GetCustomerEmail", New Object(-1) {}, Me.ff, userState)
+            Me.InvokeAsync("User_GetCustomerEmail", New Object(-1) {}, Me.User_GetCustomerEmailOperationCompleted, userState)
         End Sub
         
         Private Sub onUser_GetCustomerEmailOperationCompleted(ByVal arg As Object)
@@ -191,10 +191,10 @@ Namespace PSR
         Public Overloads Sub User_GetClientListByCoGUIDAsync(ByVal ao_CoGUID As System.Guid, ByVal userState As Object)
             ' Each operation keeps its own callback field, so each completion is routed only to
             ' its own event.
-            If (Me.fg Is Nothing) Then
-                Me.fg = AddressOf Me.onUser_GetClientListByCoGUIDOperationCompleted
+            If (Me.User_GetClientListByCoGUIDOperationCompleted Is Nothing) Then
+                Me.User_GetClientListByCoGUIDOperationCompleted = AddressOf Me.onUser_GetClientListByCoGUIDOperationCompleted
             End If
-            Me.InvokeAsync("User_GetClientListByCoGUID", New Object() {ao_CoGUID}, Me.fg, userState)
+            Me.InvokeAsync("User_GetClientListByCoGUID", New Object() {ao_CoGUID}, Me.User_GetClientListByCoGUIDOperationCompleted, userState)
         End Sub
         
         Private Sub onUser_GetClientListByCoGUIDOperationCompleted(ByVal arg As Object)
@@ -233,12 +233,12 @@ Namespace PSR
         
         '''<remarks/>
         Public Overloads Sub GetLogAsync(ByVal as_DateCondition As String, ByVal ad_DateFrom As Date, ByVal ad_DateTo As Date, ByVal ab_UserSelected As Boolean, ByVal ai_UserType As Integer, ByVal ai_CustNum As Integer, ByVal as_ClientState As String, ByVal ai_ClientNum As Integer, ByVal ai_Actions() As Integer, ByVal userState As Object)
-            If (Me.fh Is Nothing) Then
-                Me.fh = AddressOf Me.onGetLogOperationCompleted
+            If (Me.GetLogOperationCompleted Is Nothing) Then
+                Me.GetLogOperationCompleted = AddressOf Me.onGetLogOperationCompleted
             End If
             ' The GetLog and GetLogAsync forms build the same nine-element array. A change to the
             ' parameter list must be made in all of them together.
-            Me.InvokeAsync("GetLog", New Object() {as_DateCondition, ad_DateFrom, ad_DateTo, ab_UserSelected, ai_UserType, ai_CustNum, as_ClientState, ai_ClientNum, ai_Actions}, Me.fh, userState)
+            Me.InvokeAsync("GetLog", New Object() {as_DateCondition, ad_DateFrom, ad_DateTo, ab_UserSelected, ai_UserType, ai_CustNum, as_ClientState, ai_ClientNum, ai_Actions}, Me.GetLogOperationCompleted, userState)
         End Sub
         
         Private Sub onGetLogOperationCompleted(ByVal arg As Object)
@@ -276,10 +276,10 @@ Namespace PSR
         
         '''<remarks/>
         Public Overloads Sub ExposeLogEnumsAsync(ByVal userState As Object)
-            If (Me.fi Is Nothing) Then
-                Me.fi = AddressOf Me.onExposeLogEnumsOperationCompleted
+            If (Me.ExposeLogEnumsOperationCompleted Is Nothing) Then
+                Me.ExposeLogEnumsOperationCompleted = AddressOf Me.onExposeLogEnumsOperationCompleted
             End If
-            Me.InvokeAsync("ExposeLogEnums", New Object(-1) {}, Me.fi, userState)
+            Me.InvokeAsync("ExposeLogEnums", New Object(-1) {}, Me.ExposeLogEnumsOperationCompleted, userState)
         End Sub
         
         Private Sub onExposeLogEnumsOperationCompleted(ByVal arg As Object)
@@ -317,10 +317,10 @@ Namespace PSR
         
         '''<remarks/>
         Public Overloads Sub PySet_PostNewAsync(ByVal ao_PySet As cPySet, ByVal userState As Object)
-            If (Me.fj Is Nothing) Then
-                Me.fj = AddressOf Me.onPySet_PostNewOperationCompleted
+            If (Me.PySet_PostNewOperationCompleted Is Nothing) Then
+                Me.PySet_PostNewOperationCompleted = AddressOf Me.onPySet_PostNewOperationCompleted
             End If
-            Me.InvokeAsync("PySet_PostNew", New Object() {ao_PySet}, Me.fj, userState)
+            Me.InvokeAsync("PySet_PostNew", New Object() {ao_PySet}, Me.PySet_PostNewOperationCompleted, userState)
         End Sub
         
         ''' <summary>
@@ -360,10 +360,10 @@ Namespace PSR
         
         '''<remarks/>
         Public Overloads Sub PySet_PostHoldAsync(ByVal ao_PySet As cPySet, ByVal userState As Object)
-            If (Me.fk Is Nothing) Then
-                Me.fk = AddressOf Me.onPySet_PostHoldOperationCompleted
+            If (Me.PySet_PostHoldOperationCompleted Is Nothing) Then
+                Me.PySet_PostHoldOperationCompleted = AddressOf Me.onPySet_PostHoldOperationCompleted
             End If
-            Me.InvokeAsync("PySet_PostHold", New Object() {ao_PySet}, Me.fk, userState)
+            Me.InvokeAsync("PySet_PostHold", New Object() {ao_PySet}, Me.PySet_PostHoldOperationCompleted, userState)
         End Sub
         
         Private Sub onPySet_PostHoldOperationCompleted(ByVal arg As Object)
@@ -400,10 +400,10 @@ Namespace PSR
         
         '''<remarks/>
         Public Overloads Sub PySet_PostCompleteAsync(ByVal ao_PySet As cPySet, ByVal userState As Object)
-            If (Me.fl Is Nothing) Then
-                Me.fl = AddressOf Me.onPySet_PostCompleteOperationCompleted
+            If (Me.PySet_PostCompleteOperationCompleted Is Nothing) Then
+                Me.PySet_PostCompleteOperationCompleted = AddressOf Me.onPySet_PostCompleteOperationCompleted
             End If
-            Me.InvokeAsync("PySet_PostComplete", New Object() {ao_PySet}, Me.fl, userState)
+            Me.InvokeAsync("PySet_PostComplete", New Object() {ao_PySet}, Me.PySet_PostCompleteOperationCompleted, userState)
         End Sub
         
         Private Sub onPySet_PostCompleteOperationCompleted(ByVal arg As Object)
@@ -442,10 +442,10 @@ Namespace PSR
         
         '''<remarks/>
         Public Overloads Sub PySet_GetByIdAsync(ByVal ai_Id As Integer, ByVal userState As Object)
-            If (Me.fm Is Nothing) Then
-                Me.fm = AddressOf Me.onPySet_GetByIdOperationCompleted
+            If (Me.PySet_GetByIdOperationCompleted Is Nothing) Then
+                Me.PySet_GetByIdOperationCompleted = AddressOf Me.onPySet_GetByIdOperationCompleted
             End If
-            Me.InvokeAsync("PySet_GetById", New Object() {ai_Id}, Me.fm, userState)
+            Me.InvokeAsync("PySet_GetById", New Object() {ai_Id}, Me.PySet_GetByIdOperationCompleted, userState)
         End Sub
         
         Private Sub onPySet_GetByIdOperationCompleted(ByVal arg As Object)
@@ -483,10 +483,10 @@ Namespace PSR
         
         '''<remarks/>
         Public Overloads Sub PySet_ProcessByIdAsync(ByVal ai_Id As Integer, ByVal as_CoName As String, ByVal userState As Object)
-            If (Me.fn Is Nothing) Then
-                Me.fn = AddressOf Me.onPySet_ProcessByIdOperationCompleted
+            If (Me.PySet_ProcessByIdOperationCompleted Is Nothing) Then
+                Me.PySet_ProcessByIdOperationCompleted = AddressOf Me.onPySet_ProcessByIdOperationCompleted
             End If
-            Me.InvokeAsync("PySet_ProcessById", New Object() {ai_Id, as_CoName}, Me.fn, userState)
+            Me.InvokeAsync("PySet_ProcessById", New Object() {ai_Id, as_CoName}, Me.PySet_ProcessByIdOperationCompleted, userState)
         End Sub
         
         Private Sub onPySet_ProcessByIdOperationCompleted(ByVal arg As Object)
@@ -524,10 +524,10 @@ Namespace PSR
         
         '''<remarks/>
         Public Overloads Sub PySetList_GetByCoGUIDAsync(ByVal ao_CoGUID As System.Guid, ByVal userState As Object)
-            If (Me.fo Is Nothing) Then
-                Me.fo = AddressOf Me.onPySetList_GetByCoGUIDOperationCompleted
+            If (Me.PySetList_GetByCoGUIDOperationCompleted Is Nothing) Then
+                Me.PySetList_GetByCoGUIDOperationCompleted = AddressOf Me.onPySetList_GetByCoGUIDOperationCompleted
             End If
-            Me.InvokeAsync("PySetList_GetByCoGUID", New Object() {ao_CoGUID}, Me.fo, userState)
+            Me.InvokeAsync("PySetList_GetByCoGUID", New Object() {ao_CoGUID}, Me.PySetList_GetByCoGUIDOperationCompleted, userState)
         End Sub
         
         Private Sub onPySetList_GetByCoGUIDOperationCompleted(ByVal arg As Object)

@@ -64,28 +64,6 @@ Namespace PSR
         
         Private User_GetIdRateOperationCompleted As System.Threading.SendOrPostCallback
         
-        Private User_SetIdRateOperationCompleted As System.Threading.SendOrPostCallback
-        
-        Private User_GetCustomerEmailOperationCompleted As System.Threading.SendOrPostCallback
-        
-        Private User_GetClientListByCoGUIDOperationCompleted As System.Threading.SendOrPostCallback
-        
-        Private GetLogOperationCompleted As System.Threading.SendOrPostCallback
-        
-        Private ExposeLogEnumsOperationCompleted As System.Threading.SendOrPostCallback
-        
-        Private PySet_PostNewOperationCompleted As System.Threading.SendOrPostCallback
-        
-        Private PySet_PostHoldOperationCompleted As System.Threading.SendOrPostCallback
-        
-        Private PySet_PostCompleteOperationCompleted As System.Threading.SendOrPostCallback
-        
-        Private PySet_GetByIdOperationCompleted As System.Threading.SendOrPostCallback
-        
-        Private PySet_ProcessByIdOperationCompleted As System.Threading.SendOrPostCallback
-        
-        Private PySetList_GetByCoGUIDOperationCompleted As System.Threading.SendOrPostCallback
-        
         Private PySet_SetStatusAndAvailabilityOperationCompleted As System.Threading.SendOrPostCallback
         
         Private PySet_GetAvailabilityOperationCompleted As System.Threading.SendOrPostCallback
