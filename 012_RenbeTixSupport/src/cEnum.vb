@@ -3540,7 +3540,6 @@ Public Class cEnum
         C_Works_Bank = GeneralLedger_Dept
         Department = GeneralLedger_Dept
         ExReportFormatUniversal = GeneralLedger_Dept
-        imr = GeneralLedger_Dept
         IdCoInc = CompUFloor
         CbCompUFloor = CompUFloor
         ExComputerizedFLOOR = CompUFloor
@@ -8267,7 +8266,6 @@ Public Class cEnum
         UT_DWS_UI_3_Employer_Quarterly_Report = TX_UT_UI3
         RPT_2019_PmtEFTPSBatchFilingJournal = MC_EFTPSBatchJournal
         RPT_2018_PmtEFTPSBatchFilingLog = MC_EFTPSBatchLog
-        myp = MC_ImLog
         Efile_94x_Submission_Log = MC_EFile94xLog
         GenerateSummaryEmailLogReport = MC_SummaryEmailLog
         CkSm = CK_Summary
@@ -8276,8 +8274,6 @@ Public Class cEnum
         RemotePayrolNotes = MC_RmPyNotes
         Intercept = MC_DDIntercept
         ExportSetup = MC_ExSetup
-        doi = MC_ExSetup
-        imr = MC_GLSetup
         oaLedger = PD_GeneralLedger
         LayoutPreview = PreviewReport
         Rp2200_ChecksPreprinted = CK_Check

@@ -27,10 +27,10 @@ Friend Class ExportReport
 		mExIdentifier = b
 		Select Case mExIdentifier
 			' The doi and glo identifiers share the same report identifier, title and help topic;
-			' only imr prints as the General Ledger setup.
-			Case cEnum.ExIdentifier.doi : Identifier2 = cEnum.RpIdentifier.doi : ReportTitle = "Export Setup" : HelpTopic = "RpPD_GLDept"
-			Case cEnum.ExIdentifier.glo : Identifier2 = cEnum.RpIdentifier.doi : ReportTitle = "Export Setup" : HelpTopic = "RpPD_GLDept"
-			Case cEnum.ExIdentifier.imr : Identifier2 = cEnum.RpIdentifier.imr : ReportTitle = "General Ledger Setup" : HelpTopic = "RpPD_GLDept"
+			' only GeneralLedger_Dept prints as the General Ledger setup.
+			Case cEnum.ExIdentifier.doi : Identifier2 = cEnum.RpIdentifier.MC_ExSetup : ReportTitle = "Export Setup" : HelpTopic = "RpPD_GLDept"
+			Case cEnum.ExIdentifier.glo : Identifier2 = cEnum.RpIdentifier.MC_ExSetup : ReportTitle = "Export Setup" : HelpTopic = "RpPD_GLDept"
+			Case cEnum.ExIdentifier.GeneralLedger_Dept : Identifier2 = cEnum.RpIdentifier.MC_GLSetup : ReportTitle = "General Ledger Setup" : HelpTopic = "RpPD_GLDept"
 		End Select
 		CanChangeLayout = True : IsPageNumbered = False
 		Me.ApplyPrinterSettings(False, False, "**", 0)
@@ -85,8 +85,8 @@ Friend Class ExportReport
 					Case 7 : alBr.Add(New clsRpBreakout(cEnum.BreakoutFamily.general, 1, cEnum.Breakout.aJb2))
 					Case 8 : alBr.Add(New clsRpBreakout(cEnum.BreakoutFamily.general, 1, cEnum.Breakout.aJb3))
 				End Select
-			Case cEnum.ExIdentifier.glo : alBr = ReportItemBase.LoadBreakouts(cEnum.RpIdentifier.doi) 'RpPD_GLDept
-			Case cEnum.ExIdentifier.imr : alBr = ReportItemBase.LoadBreakouts(cEnum.RpIdentifier.oaLedger) 'RpOA_Ledger
+			Case cEnum.ExIdentifier.glo : alBr = ReportItemBase.LoadBreakouts(cEnum.RpIdentifier.MC_ExSetup) 'RpPD_GLDept
+			Case cEnum.ExIdentifier.GeneralLedger_Dept : alBr = ReportItemBase.LoadBreakouts(cEnum.RpIdentifier.oaLedger) 'RpOA_Ledger
 		End Select
 		' With no breakouts, one page is counted but no Page element is written, because AddLine
 		' is never called.

@@ -11,7 +11,7 @@ Friend Class ImportLogReport
 	Friend Sub New()
 		MyBase.New()
 		' Set Data Values (In Report Base Class and Here)
-		Identifier2 = cEnum.RpIdentifier.myp : ReportTitle = "Import Log"
+		Identifier2 = cEnum.RpIdentifier.MC_ImLog : ReportTitle = "Import Log"
 		CanChangeLayout = True : IsPageNumbered = False
 		Me.ApplyPrinterSettings(False, False, "**", 0)
 	End Sub
