@@ -89,7 +89,7 @@ Public Class cCkBlock
         Select Case Identifier
             ' An Identifier not listed in any Case leaves all base values at zero.
             Case CkBlock.aNone, CkBlock.Executed, CkBlock.PCH, _
-                  CkBlock.dot_oo1, CkBlock.dot_o1, CkBlock.dot_io2
+                  CkBlock.Message, CkBlock.CheckHandwritten, CkBlock.StubHandwritten
                 m_BaseLeft = 25
                 m_BaseTop = 25
                 m_BaseWidth = 800

@@ -459,9 +459,6 @@ Public Class cEnum
         aNone = 0
         Executed = Check
         PCH = Stub
-        dot_oo1 = Message
-        dot_o1 = CheckHandwritten
-        dot_io2 = StubHandwritten
         Inkless = ZCheck
         NewStyle1 = ZStub
         NewStyle2 = ZAddress
