@@ -93,6 +93,7 @@ Public Class cUser
             ed_recGET = ec_cmdGET.ExecuteReader
             Do While ed_recGET.Read
                 bx_Id = CInt(ed_recGET.Item("Id"))
+                p_ListPosition = CInt(ed_recGET.Item("ListPosition"))
                 p_Name.Last = CStr(ed_recGET.Item("LastName"))
                 ' Ordinals 3 and 4 are taken to be FirstName and MiddleName. Reordering the
                 ' columns of aUser changes which field these checks test.

@@ -122,4 +122,28 @@ Public Class CommonTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AStoredUserKeepsItsListPosition()
+        Dim ls_Dir As String = Path.Combine(Path.GetTempPath(), "CommonTests_" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(ls_Dir)
+        Dim lo_Cnx As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(ls_Dir, "N09.cmn"))
+        Try
+            Assert.Equal(RenbeTix.Database.cDbCommon.CommonDataReturnCode.OK, New RenbeTix.Database.cDbCommon().CreateJET(ls_Dir))
+            Dim lo_Cmd As New OleDbCommand("UPDATE aUser SET ListPosition = 3", lo_Cnx)
+            lo_Cnx.Open()
+            lo_Cmd.ExecuteNonQuery()
+            lo_Cmd.CommandText = "SELECT Id FROM aUser"
+            Dim li_Id As Integer = CInt(lo_Cmd.ExecuteScalar())
+            lo_Cnx.Close()
+
+            Call New cUser(li_Id, lo_Cnx).Save(lo_Cnx)
+            lo_Cnx.Open()
+            lo_Cmd.CommandText = "SELECT ListPosition FROM aUser"
+            Assert.Equal(3, CInt(lo_Cmd.ExecuteScalar()))
+        Finally
+            lo_Cnx.Close()
+            Directory.Delete(ls_Dir, True)
+        End Try
+    End Sub
+
 End Class
