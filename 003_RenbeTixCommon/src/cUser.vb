@@ -202,8 +202,8 @@ Public Class cUser
 
     ''' <summary>
     ''' Returns the formatted name of the user with this Id without loading the whole record. It
-    ''' opens and closes the passed connection and expects the row to exist with all three name
-    ''' columns filled.
+    ''' opens and closes the passed connection and expects the row to exist with its last name
+    ''' filled; an empty first or middle name reads as "".
     ''' </summary>
     Public Shared Function GetName(ByVal ao_CmnCNN As OleDb.OleDbConnection, ByVal ai_Id As Integer, ByVal ae_Format As Support.cEnum.FormatName) As String
         ao_CmnCNN.Open()
@@ -214,7 +214,7 @@ Public Class cUser
         Dim lo_rec As OleDb.OleDbDataReader
         lo_rec = lo_cmd.ExecuteReader
         lo_rec.Read()
-        Dim lc_Name As String = Support.cGen.FormatName(ae_Format, CStr(lo_rec("FirstName")), CStr(lo_rec("MiddleName")), CStr(lo_rec("LastName")), "", "")
+        Dim lc_Name As String = Support.cGen.FormatName(ae_Format, lo_rec("FirstName").ToString, lo_rec("MiddleName").ToString, CStr(lo_rec("LastName")), "", "")
         lo_rec.Close()
         If ao_CmnCNN.State = ConnectionState.Open Then
             ao_CmnCNN.Close()

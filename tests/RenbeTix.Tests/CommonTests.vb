@@ -123,7 +123,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub AStoredUserKeepsItsListPosition()
+    Public Sub AStoredUserKeepsItsListPositionAndGivesItsName()
         Dim ls_Dir As String = Path.Combine(Path.GetTempPath(), "CommonTests_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(ls_Dir)
         Dim lo_Cnx As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(ls_Dir, "N09.cmn"))
@@ -135,6 +135,8 @@ Public Class CommonTests
             lo_Cmd.CommandText = "SELECT Id FROM aUser"
             Dim li_Id As Integer = CInt(lo_Cmd.ExecuteScalar())
             lo_Cnx.Close()
+            ' The Administrator that CreateJET seeds has no first or middle name.
+            Assert.StartsWith("Administrator", cUser.GetName(lo_Cnx, li_Id, cEnum.FormatName.LastFirst_Middle))
 
             Call New cUser(li_Id, lo_Cnx).Save(lo_Cnx)
             lo_Cnx.Open()
