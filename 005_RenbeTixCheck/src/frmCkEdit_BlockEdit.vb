@@ -770,7 +770,7 @@ Public Class frmCkEdit_BlockEdit
                     pnl.Controls.Remove(lfrm_Element)
 
                     For Each obj_Element In Me.Block.ElementAL
-                        If obj_Element.Index = lfrm_Element.Index Then
+                        If obj_Element.Index = lfrm_Element.Index AndAlso obj_Element.Status = Support.cEnum.Status.Active Then
                             obj_Element.Status = Support.cEnum.Status.Deleted
                             ' Clearing the selection disables the coordinate boxes and the Delete
                             ' button.

@@ -747,7 +747,7 @@ Friend Class frmCkSF_BlockEdit
                     pnl.Controls.Remove(lfrm_Element)
 
                     For Each obj_Element In Me.Block.ElementAL
-                        If obj_Element.Index = lfrm_Element.Index Then
+                        If obj_Element.Index = lfrm_Element.Index AndAlso obj_Element.Status = Support.cEnum.Status.Active Then
                             ' Clearing the selection afterwards disables the coordinate boxes and
                             ' the Delete button.
                             obj_Element.Status = Support.cEnum.Status.Deleted

@@ -178,4 +178,26 @@ Public Class CheckDatabaseTests
         Assert.False(CBool(Scalar(Path.Combine(ms_Folder, "N09.cmn"), "SELECT HasMessage FROM aCkStyle WHERE Title = 'Maple Message'")))
     End Sub
 
+    <Fact>
+    Public Sub AnElementDeletedInABlockAfterAnEarlierDeleteIsDeleted()
+        ' Modify a block, delete its first element, OK; Modify it again and delete the other one.
+        For Each ls_Form As String In New String() {"RenbeTix.Check.frmCkEdit_BlockEdit", "RenbeTix.Check.frmCkSF_BlockEdit"}
+            Dim lo_Block As New RenbeTix.Check.cCkBlock(RenbeTix.Support.cEnum.CkBlock.Check)
+            lo_Block.ElementAL.Add(New RenbeTix.Check.cCkElement(RenbeTix.Support.cEnum.CkElement.Digits))
+            lo_Block.ElementAL.Add(New RenbeTix.Check.cCkElement(RenbeTix.Support.cEnum.CkElement.MemoX))
+            For li_Pass As Integer = 1 To 2
+                Dim lo_Form As Form = CType(Activator.CreateInstance(GetType(RenbeTix.Check.cCkBlock).Assembly.GetType(ls_Form), _
+                    Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic, Nothing, New Object() {lo_Block, False}, Nothing), Form)
+                lo_Form.Show()
+                Dim lo_Label As Control = lo_Form.Controls.Find("pnl", True)(0).Controls.Cast(Of Control)().First(Function(x) TypeOf x Is Label)
+                GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lo_Label, New Object() {New MouseEventArgs(MouseButtons.Right, 1, 5, 5, 0)})
+                CType(lo_Form.Controls.Find("btnDelete", True)(0), Button).PerformClick()
+                CType(lo_Form.Controls.Find("btnOK", True)(0), Button).PerformClick()
+            Next
+            For Each lo_Element As RenbeTix.Check.cCkElement In lo_Block.ElementAL
+                Assert.Equal(RenbeTix.Support.cEnum.Status.Deleted, lo_Element.Status)
+            Next
+        Next
+    End Sub
+
 End Class
