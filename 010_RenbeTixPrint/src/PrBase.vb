@@ -161,6 +161,7 @@ Public Class cPrBase
 
         Dim TmpPaperSize As String = Pr.RpXML.SelectSingleNode("//Layout/PaperSize").InnerText 'Paper Size
         PageWidth = Pr.RpXML.SelectSingleNode("//Layout/PageWidth").InnerText 'Paper Width
+        PageHeight = Pr.RpXML.SelectSingleNode("//Layout/PageHeight").InnerText 'Paper Height
 
         'Set left margin (the left edge of the page)
         MarginSize = Pr.RpXML.SelectSingleNode("//Layout/LeftMargin").InnerText 'Left Edge

@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.Reflection
 Imports System.Xml
 Imports RenbeTix.Print
 Imports Xunit
@@ -243,6 +244,24 @@ Public Class PrintTests
         Dim lo_Doc As New XmlDocument()
         lo_Doc.LoadXml("<Company><Street1></Street1><Street2>Suite 4</Street2><City>Fresno</City><State>CA</State><PostalCode>93701</PostalCode></Company>")
         Assert.Equal("Suite 4", New cPrAddress(lo_Doc.DocumentElement).Lines2(0))
+    End Sub
+
+    ''' <summary>The print arguments of page 1 of a report made of the DE 6 tests' layout and the given XML.</summary>
+    Private Shared Function LayoutArgs(ByVal as_Xml As String) As cPrBase.PrArgsType
+        Dim lo_Doc As New XmlDocument()
+        lo_Doc.LoadXml("<Report>" & String.Format(LayoutXml, "True") & as_Xml & "</Report>")
+        Dim lu_Args As New cPrBase.PrArgsType
+        lu_Args.RpXML = lo_Doc.DocumentElement
+        lu_Args.Page = 1
+        lu_Args.OutputType = 1
+        Return lu_Args
+    End Function
+
+    <Fact>
+    Public Sub PrepareGivesTheHeightOfThePageBetweenItsTopAndBottomMargins()
+        ' Letter, 1100 high, with top and bottom margins of 25.
+        Dim lo_Form As New cPrTX_CA_DE6(LayoutArgs(""))
+        Assert.Equal(1050.0F, CSng(GetType(cPrBase).GetField("LineHeight", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(lo_Form)))
     End Sub
 
 End Class
