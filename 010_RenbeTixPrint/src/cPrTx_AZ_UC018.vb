@@ -1552,9 +1552,9 @@ Public Class cPrTx_AZ_UC018
       ' An account of 8 or more characters keeps only its first 7. Any 8th character is dropped
       ' and the check digit is recomputed below.
       If ls_Line.Length > 7 Then ls_Line = ls_Line.Substring(0, 7)
-      ' Short accounts are padded with zeros on the right, so 12345 becomes 1234500. Every
+      ' Short accounts are padded with zeros on the left, so 12345 becomes 0012345. Every
       ' character must be a digit, or CInt throws in the sums below.
-      If ls_Line.Length < 7 Then ls_Line = ls_Line.PadRight(7, "0")
+      If ls_Line.Length < 7 Then ls_Line = ls_Line.PadLeft(7, "0")
     End If
 
     ''<Year>2005</Year>

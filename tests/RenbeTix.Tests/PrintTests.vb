@@ -264,4 +264,18 @@ Public Class PrintTests
         Assert.Equal(1050.0F, CSng(GetType(cPrBase).GetField("LineHeight", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(lo_Form)))
     End Sub
 
+    ''' <summary>The scan number of an Arizona UC-018 for the given UI account.</summary>
+    Private Shared Function ArizonaScanNumber(ByVal as_Account As String) As String
+        Dim lo_Form As New cPrTx_AZ_UC018(LayoutArgs("<Company><StateAccountUI>" & as_Account & "</StateAccountUI></Company>" &
+            "<AdditionalData><Reimbursable>0</Reimbursable><MagMedia>0</MagMedia><Branch>1</Branch></AdditionalData>"))
+        Return CStr(GetType(cPrTx_AZ_UC018).GetMethod("Generate_ANS", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Form, Nothing))
+    End Function
+
+    <Fact>
+    Public Sub ArizonaScanNumberFillsAShortAccountWithLeadingZeros()
+        ' Account 12345 is account 0012345, whose check digits follow it.
+        Assert.StartsWith("0012345", ArizonaScanNumber("12345"))
+        Assert.Equal(ArizonaScanNumber("0012345"), ArizonaScanNumber("12345"))
+    End Sub
+
 End Class
