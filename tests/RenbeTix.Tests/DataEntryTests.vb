@@ -258,4 +258,18 @@ Public Class DataEntryTests
 
         Assert.Equal(li_IdDp, CInt(Scalar("SELECT IdDp FROM aPa WHERE IdRc = ?", LastId("aRc"))))
     End Sub
+
+    <Fact>
+    Public Sub RemotePayrollButtonsWithTheSelectionClearedDoNothing()
+        ' Enter Payroll Data, Remote: one payroll set listed, its selection cleared by a click on the
+        ' list's empty area, then Process, Delete and Notes.
+        Using lo_Form As New frmRmPayrollSel()
+            Dim lo_List As ListView = CType(Field(lo_Form, "lsvPy"), ListView)
+            lo_List.Items.Add(New ListViewItem(New String() {"7", "04/03/2009", "April 3 payroll", "Ready", "Complete"}))
+            For Each ls_Handler As String In New String() {"btnPyProcess_Click", "btnPyDelete_Click", "btnNotes_Click"}
+                Invoke(lo_Form, ls_Handler, lo_Form, EventArgs.Empty)
+            Next
+            Assert.Equal(1, lo_List.Items.Count)
+        End Using
+    End Sub
 End Class

@@ -175,9 +175,9 @@ SignIn:
 #Region " Set Controls "
 
     ''' <summary>
-    ''' When the list has rows, the first is selected, so the Process, Delete and Notes handlers can
-    ''' always read SelectedItems(0). When it is empty, those buttons are disabled so that read is
-    ''' never reached.
+    ''' When the list has rows, the first is selected for the Process, Delete and Notes handlers to
+    ''' read as SelectedItems(0); a click on the list's empty area can still clear it, so each of them
+    ''' does nothing without a selection. When the list is empty, those buttons are disabled.
     ''' </summary>
     Private Sub SetControls()
 
@@ -206,6 +206,8 @@ SignIn:
 
     Private Sub btnPyProcess_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnPyProcess.Click
 
+        ' A click on the list's empty area clears the selection, and then there is nothing to process.
+        If lsvPy.SelectedItems.Count = 0 Then Exit Sub
         ' get the PySetId
         Dim pId As Integer = CInt(lsvPy.SelectedItems(0).SubItems(0).Text)
 
@@ -263,6 +265,7 @@ SignIn:
 
     Private Sub btnPyDelete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnPyDelete.Click
 
+        If lsvPy.SelectedItems.Count = 0 Then Exit Sub
         ' get the PySetId
         Dim pId As Integer = CInt(lsvPy.SelectedItems(0).SubItems(0).Text)
         Dim rs As PSR.Result
@@ -392,6 +395,7 @@ SignIn:
 
     Private Sub btnNotes_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnNotes.Click
 
+        If lsvPy.SelectedItems.Count = 0 Then Exit Sub
         ' setup export environment.
         Cursor.Current = Cursors.WaitCursor
 
