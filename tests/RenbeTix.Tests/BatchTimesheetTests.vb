@@ -114,6 +114,38 @@ Public Class BatchTimesheetTests
     End Sub
 
     <Fact>
+    Public Sub ModeCAndGRowsSavedAgainStayOneRecordEach()
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        Dim lo_Employees As New ArrayList
+        lo_Employees.Add(New cListItem("Lee", lo_Em.Id))
+
+        ' Mode C: in at 8:00, out at 12:00 on 03/09/2009 in the first segment, saved, then saved again from the same screen.
+        Using lo_Form As New frmTmModeC(lo_Employees)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Field(lo_Form, "dtp").Value = New Date(2009, 3, 9)
+            Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "grd"), RenbeTix.Controls.Grid)
+            lo_Grid.Row(0).Cell(5).Text = "8:00"
+            lo_Grid.Row(0).Cell(6).Text = "12:00"
+            Invoke(lo_Form, "CellComplete", 0, 6)
+            Assert.True(CBool(Invoke(lo_Form, "GridToTables")))
+            Assert.True(CBool(Invoke(lo_Form, "GridToTables")))
+        End Using
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ? AND EntryMode = ?", lo_Em.Id, CInt(TGeneral.ppTmMode.C_Mode))))
+
+        ' Mode G: 8 in the first item's cell on the first day shown, saved, then saved again from the same screen.
+        Using lo_Form As New frmTmModeG(lo_Employees)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "EntryGrid"), RenbeTix.Controls.Grid)
+            lo_Grid.Row(0).Cell(5).Text = "8"
+            Assert.True(CBool(Invoke(lo_Form, "fb_ProcessChanges")))
+            Assert.True(CBool(Invoke(lo_Form, "fb_ProcessChanges")))
+        End Using
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ? AND EntryMode <> ?", lo_Em.Id, CInt(TGeneral.ppTmMode.C_Mode))))
+    End Sub
+
+    <Fact>
     Public Sub ADayPastItsCutoffInAPeriodPastItsCutoffPaysTheDaysOvertime()
         Dim lo_Em As New Employee("1", 0, "")
         lo_Em.Name.Last = "Lee"

@@ -462,6 +462,9 @@ Public Class frmTmModeC
                             .Hours = lcur_Hours
                             .Save()
                         End With
+                        ' The segment now holds its record's id, so saving again after "stop and fix the data"
+                        ' changes that record instead of adding the time a second time.
+                        grd.Row(ln_Row).Cell(3).Text = CStr(lclsTm.Id)
                     End If
                 Else
                     'Existing
@@ -534,6 +537,7 @@ Public Class frmTmModeC
                             .Hours = lcur_Hours
                             .Save()
                         End With
+                        grd.Row(ln_Row).Cell(8).Text = CStr(lclsTm.Id)
                     End If
                 Else
                     'Existing

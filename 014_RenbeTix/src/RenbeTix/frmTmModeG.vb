@@ -486,6 +486,9 @@ Public Class frmTmModeG
                                     End If
                                     lc_Tm.Hours = lu_Hours
                                     lc_Tm.Save()
+                                    ' The cell now holds its record's id, so saving again after "stop and fix the
+                                    ' data" changes that record instead of adding the amount a second time.
+                                    EntryGrid.Row(li_Em).Cell(3 + (li_Field - 1) * 3).Text = CType(lc_Tm.Id, String)
                                 End If
                             Case ppTmMode.GPiece_Mode
                                 If lu_Hours <> 0 Then
@@ -495,6 +498,7 @@ Public Class frmTmModeG
                                     lc_Tm.IdCoInc = CType(wvc_RpItemAL.Item(li_Field - 1), clsRpItem).IdItem
                                     lc_Tm.Hours = lu_Hours
                                     lc_Tm.Save()
+                                    EntryGrid.Row(li_Em).Cell(3 + (li_Field - 1) * 3).Text = CType(lc_Tm.Id, String)
                                 End If
                             Case ppTmMode.GSales_Mode
                                 If lu_Hours <> 0 Then
@@ -504,6 +508,7 @@ Public Class frmTmModeG
                                     lc_Tm.IdCoInc = CType(wvc_RpItemAL.Item(li_Field - 1), clsRpItem).IdItem
                                     lc_Tm.Hours = lu_Hours
                                     lc_Tm.Save()
+                                    EntryGrid.Row(li_Em).Cell(3 + (li_Field - 1) * 3).Text = CType(lc_Tm.Id, String)
                                 End If
                             Case ppTmMode.GOther_Mode
                                 If lu_Hours <> 0 Then
@@ -513,6 +518,7 @@ Public Class frmTmModeG
                                     lc_Tm.IdCoInc = CType(wvc_RpItemAL.Item(li_Field - 1), clsRpItem).IdItem
                                     lc_Tm.Hours = lu_Hours
                                     lc_Tm.Save()
+                                    EntryGrid.Row(li_Em).Cell(3 + (li_Field - 1) * 3).Text = CType(lc_Tm.Id, String)
                                 End If
                         End Select
                     ElseIf EntryGrid.Row(li_Em).Cell(3 + (li_Field - 1) * 3 + 1).Text <> CType(Status.Locked, String) Then
