@@ -146,6 +146,48 @@ Public Class BatchTimesheetTests
     End Sub
 
     <Fact>
+    Public Sub ModeDEFAndLRowsSavedAgainStayOneRecordEach()
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        Dim lo_Employees As New ArrayList
+        lo_Employees.Add(New cListItem("Lee", lo_Em.Id))
+
+        ' Each mode: one entry typed in the first row, saved, then saved again from the same screen; one record more each time.
+        ' Mode D: 8 in the first item's cell.
+        Using lo_Form As New frmTmModeD(lo_Employees)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            CType(Field(lo_Form, "EntryGrid"), RenbeTix.Controls.Grid).Row(0).Cell(5).Text = "8"
+            Assert.True(CBool(Invoke(lo_Form, "Save")))
+            Assert.True(CBool(Invoke(lo_Form, "Save")))
+        End Using
+        Assert.Equal(1, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ?", lo_Em.Id)))
+        ' Mode E: 8 hours.
+        Using lo_Form As New frmTmModeE(lo_Employees)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            CType(Field(lo_Form, "grd"), RenbeTix.Controls.Grid).Row(0).Cell(5).Text = "8"
+            Assert.True(CBool(Invoke(lo_Form, "RowSave")))
+            Assert.True(CBool(Invoke(lo_Form, "RowSave")))
+        End Using
+        Assert.Equal(2, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ?", lo_Em.Id)))
+        ' Modes F and L: in at 8:00, out at 12:00, 4 hours.
+        For Each ls_Mode As String In New String() {"F", "L"}
+            Dim lo_Form As Form = If(ls_Mode = "F", CType(New frmTmModeF(lo_Employees), Form), New frmTmModeL(lo_Employees))
+            Using lo_Form
+                Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+                Dim lo_Row As Object = CType(Field(lo_Form, If(ls_Mode = "F", "EntryGrid", "grd")), RenbeTix.Controls.Grid).Row(0)
+                lo_Row.Cell(5).Text = "8:00"
+                lo_Row.Cell(6).Text = "12:00"
+                lo_Row.Cell(7).Text = "4.00"
+                Dim ls_Save As String = If(ls_Mode = "F", "EnterData", "SaveData")
+                Assert.True(CBool(Invoke(lo_Form, ls_Save)))
+                Assert.True(CBool(Invoke(lo_Form, ls_Save)))
+            End Using
+        Next
+        Assert.Equal(4, CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ?", lo_Em.Id)))
+    End Sub
+
+    <Fact>
     Public Sub ADayPastItsCutoffInAPeriodPastItsCutoffPaysTheDaysOvertime()
         Dim lo_Em As New Employee("1", 0, "")
         lo_Em.Name.Last = "Lee"

@@ -331,6 +331,9 @@ Partial Public Class frmTmModeD
                                     End If
                                     lo_Tm.Hours = ln_Hours
                                     lo_Tm.Save()
+                                    ' The cell now holds its record's id, so saving again after "stop and fix the data"
+                                    ' changes that record instead of adding the amount a second time.
+                                    EntryGrid.Row(lr_Row).Cell(3 + (lr_Item - 1) * 3).Text = CStr(lo_Tm.Id)
                                 End If
                             Case TGeneral.ppTmMode.DPiece_Mode
                                 If ln_Hours <> 0 Then
@@ -340,6 +343,7 @@ Partial Public Class frmTmModeD
                                     lo_Tm.IdCoInc = CType(mc_RpIc.Item(lr_Item - 1), clsRpItem).IdItem
                                     lo_Tm.Hours = ln_Hours
                                     lo_Tm.Save()
+                                    EntryGrid.Row(lr_Row).Cell(3 + (lr_Item - 1) * 3).Text = CStr(lo_Tm.Id)
                                 End If
 
                             Case TGeneral.ppTmMode.DSales_Mode
@@ -350,6 +354,7 @@ Partial Public Class frmTmModeD
                                     lo_Tm.IdCoInc = CType(mc_RpIc.Item(lr_Item - 1), clsRpItem).IdItem
                                     lo_Tm.Hours = ln_Hours
                                     lo_Tm.Save()
+                                    EntryGrid.Row(lr_Row).Cell(3 + (lr_Item - 1) * 3).Text = CStr(lo_Tm.Id)
                                 End If
 
                             Case TGeneral.ppTmMode.DOther_Mode
@@ -360,6 +365,7 @@ Partial Public Class frmTmModeD
                                     lo_Tm.IdCoInc = CType(mc_RpIc.Item(lr_Item - 1), clsRpItem).IdItem
                                     lo_Tm.Hours = ln_Hours
                                     lo_Tm.Save()
+                                    EntryGrid.Row(lr_Row).Cell(3 + (lr_Item - 1) * 3).Text = CStr(lo_Tm.Id)
                                 End If
 
                         End Select

@@ -302,6 +302,9 @@ Public Class frmTmModeE
             Tm.PunchOut = dt_DateTime
             Tm.Hours = Val
             Tm.Save()
+            ' The row now holds its record's id, so saving again after "stop and fix the data"
+            ' changes that record instead of adding the hours a second time.
+            grd.Row(lng_Row).Cell(3).Text = CStr(Tm.Id)
           End If
         Else
           Tm = New TimeEntry(lng_Status)

@@ -371,6 +371,9 @@ Public Class frmTmModeF
                         ' punches.
                         oTm.Hours = hours
                         oTm.Save()
+                        ' The row now holds its record's id, so saving again after "stop and fix the data"
+                        ' changes that record instead of adding the hours a second time.
+                        EntryGrid.Row(liItr).Cell(3).Text = CStr(oTm.Id)
                     End If
                 Else              'Modify the existing data. 
                     oTm = New TimeEntry(idTm)

@@ -415,6 +415,9 @@ Public Class frmTmModeL
                             .Hours = lde_Hours
                             .Save()
                         End With
+                        ' The pair now holds its record's id, so saving again after "stop and fix the data"
+                        ' changes that record instead of adding the time a second time.
+                        Me.grd.Row(li_Count).Cell(3).Text = CStr(lo_Tm.Id)
                     End If
                 Else
                     lo_Tm = New TimeEntry(li_Id)
@@ -476,6 +479,7 @@ Public Class frmTmModeL
                             .Hours = lde_Hours
                             .Save()
                         End With
+                        Me.grd.Row(li_Count).Cell(8).Text = CStr(lo_Tm.Id)
                     End If
                 Else
                     lo_Tm = New TimeEntry(li_Id)
