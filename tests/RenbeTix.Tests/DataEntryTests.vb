@@ -272,4 +272,40 @@ Public Class DataEntryTests
             Assert.Equal(1, lo_List.Items.Count)
         End Using
     End Sub
+
+    ''' <summary>
+    ''' The second row of an employee list selected and moved up by the Up button's handler, then the
+    ''' list refilled as Modify, Delete and Add refill it; gives each row's text in the given column.
+    ''' </summary>
+    Private Shared Function MoveSecondRowUp(ByVal ao_Form As frmEmMod, ByVal as_List As String, ByVal as_Refill As String, _
+            ByVal as_MoveUp As String, ByVal ai_Column As Integer) As String
+        Invoke(ao_Form, as_Refill)
+        ' Mono keeps no selection in a list view without its window.
+        Dim lo_List As ListView = CType(Field(ao_Form, as_List), ListView)
+        Dim lo_Handle As IntPtr = lo_List.Handle
+        For Each lo_Item As ListViewItem In lo_List.Items
+            lo_Item.Selected = (lo_Item.Index = 1)
+        Next
+        Invoke(ao_Form, as_MoveUp)
+        Invoke(ao_Form, as_Refill)
+        Return String.Join(" ", lo_List.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(ai_Column).Text))
+    End Function
+
+    <Fact>
+    Public Sub EducationAndDepositLinesMovedUpKeepTheirPlaceWhenTheListIsRefilled()
+        ' Courses A, B, C and deposits to accounts 1, 2, 3.
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.Last = "Lee"
+        For Each ls_Course As String In New String() {"A", "B", "C"}
+            lo_Em.EdAL.Add(New EducationRecord With {.Course = ls_Course})
+        Next
+        lo_Em.Save()
+        Using lo_Form As New frmEmMod(New Employee(lo_Em.Id, True))
+            For Each ls_Account As String In New String() {"1", "2", "3"}
+                Field(lo_Form, "_employee").DDAL.Add(New DirectDepositRecord(lo_Em.Id) With {.Account = ls_Account})
+            Next
+            Assert.Equal("B A C", MoveSecondRowUp(lo_Form, "lsvEd", "RefreshEducationList", "MoveSelectedUp", 0))
+            Assert.Equal("2 1 3", MoveSecondRowUp(lo_Form, "lsvDD", "RefreshDirectDeposits", "MoveDirectDepositUp", 2))
+        End Using
+    End Sub
 End Class

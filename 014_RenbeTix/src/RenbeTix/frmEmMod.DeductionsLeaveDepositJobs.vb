@@ -452,8 +452,8 @@ Partial Public Class frmEmMod
     End Sub
 
     ''' <summary>
-    ''' Only the ListView order changes here. A later RefreshDirectDeposits rebuilds the list in
-    ''' DDAL order.
+    ''' The moved row's record goes just before or after the record of the row it passed, so DDAL
+    ''' keeps the ListView order and a later RefreshDirectDeposits rebuilds the list as shown.
     ''' </summary>
     Private Sub MoveDirectDepositUp() Handles rptDDUp.Click
         Dim index As Integer
@@ -466,6 +466,7 @@ Partial Public Class frmEmMod
             lsvDD.Items.RemoveAt(lsvDD.SelectedItems(0).Index) ' remove this item 
             lsvDD.Items.Insert(index, item) ' re-insert at new place
             lsvDD.Items(index).Selected = True ' reselect the moved item
+            MoveDirectDepositRecord(item, lsvDD.Items(index + 1), 0)
         Else
             Beep()
         End If
@@ -484,12 +485,27 @@ Partial Public Class frmEmMod
             lsvDD.Items.RemoveAt(lsvDD.SelectedItems(0).Index) ' remove this item 
             lsvDD.Items.Insert(index, item) ' re-insert at new place
             lsvDD.Items(index).Selected = True ' reselect the moved item
+            MoveDirectDepositRecord(item, lsvDD.Items(index - 1), 1)
         Else
             Beep()
         End If
         ' The change flag is set even when the item is already at the bottom and only a beep
         ' results.
         _directDepositDirty = True ' flag for change
+    End Sub
+    ''' <summary>
+    ''' Puts the record of a moved row just before (after = 0) or after (after = 1) the record of
+    ''' the row it passed. Column 0 of each row shows its record's Index.
+    ''' </summary>
+    Private Sub MoveDirectDepositRecord(ByVal moved As ListViewItem, ByVal passed As ListViewItem, ByVal after As Integer)
+        Dim movedDep As Reports.DirectDepositRecord = Nothing
+        Dim passedDep As Reports.DirectDepositRecord = Nothing
+        For Each dep As Reports.DirectDepositRecord In _employee.DDAL
+            If dep.Index = CInt(moved.SubItems(0).Text) Then movedDep = dep
+            If dep.Index = CInt(passed.SubItems(0).Text) Then passedDep = dep
+        Next
+        _employee.DDAL.Remove(movedDep)
+        _employee.DDAL.Insert(_employee.DDAL.IndexOf(passedDep) + after, movedDep)
     End Sub
     Private Sub DeleteDirectDeposit(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDDDelete.Click
         Dim id As Integer

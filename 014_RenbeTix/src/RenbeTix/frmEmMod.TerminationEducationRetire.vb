@@ -201,11 +201,12 @@ Partial Public Class frmEmMod
           lsvEd.SelectedItems(0)
         vdx -= 1
         If vdx >= 0 Then
-            ' The row is removed and inserted one place higher. Only the listview order changes;
-            ' EdAL is not reordered.
+            ' The row is removed and inserted one place higher, and its record goes just before
+            ' the record of the row it passed, so EdAL keeps the listview order.
             lsvEd.Items.RemoveAt(lsvEd.SelectedItems(0).Index)
             lsvEd.Items.Insert(vdx, newItem)
             lsvEd.Items(vdx).Selected = True
+            MoveEdRecord(newItem, lsvEd.Items(vdx + 1), 0)
         Else
             ' The row is already at the top.
             vb.Beep()
@@ -226,10 +227,26 @@ Partial Public Class frmEmMod
             lsvEd.Items.RemoveAt(lsvEd.SelectedItems(0).Index)
             lsvEd.Items.Insert(vdx, newItem)
             lsvEd.Items(vdx).Selected = True
+            MoveEdRecord(newItem, lsvEd.Items(vdx - 1), 1)
         Else
             vb.Beep()
         End If
         _earningsChanged = True
+    End Sub
+
+    ' M O V E   E D   R E C O R D
+    ' Puts the record of a moved row just before (after = 0) or after (after = 1) the record of
+    ' the row it passed. Column 3 of each row holds its record's IdTemp.
+    Private Sub MoveEdRecord(ByVal moved As Windows.Forms.ListViewItem, _
+      ByVal passed As Windows.Forms.ListViewItem, ByVal after As Integer)
+        Dim movedEd As EducationRecord = Nothing
+        Dim passedEd As EducationRecord = Nothing
+        For Each edL As EducationRecord In _employee.EdAL
+            If edL.IdTemp = CInt(moved.SubItems(3).Text) Then movedEd = edL
+            If edL.IdTemp = CInt(passed.SubItems(3).Text) Then passedEd = edL
+        Next
+        _employee.EdAL.Remove(movedEd)
+        _employee.EdAL.Insert(_employee.EdAL.IndexOf(passedEd) + after, movedEd)
     End Sub
 
 #End Region
