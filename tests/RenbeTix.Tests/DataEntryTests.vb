@@ -308,4 +308,19 @@ Public Class DataEntryTests
             Assert.Equal("2 1 3", MoveSecondRowUp(lo_Form, "lsvDD", "RefreshDirectDeposits", "MoveDirectDepositUp", 2))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AnEmployeePayingFromAnAccountPayFromDoesNotListSavesThePayTab()
+        ' The employee pays from the "<None>" account, which Pay From leaves out; a check memo typed.
+        Dim li_IdEm As Integer = AddHourlyEmployee("Lee")
+        Dim li_IdNone As Integer = CInt(Scalar("SELECT Id FROM aCkAct WHERE RecordType = ?", CInt(cEnum.RecordType.Fixed)))
+        Exec("UPDATE aEm SET IdCkAct = ? WHERE Id = ?", li_IdNone, li_IdEm)
+        Using lo_Form As New frmEmMod(New Employee(li_IdEm, True))
+            Invoke(lo_Form, "LoadPayFields")
+            CType(Field(lo_Form, "txtPayCkMemo"), TextBox).Text = "Weekly pay"
+            Invoke(lo_Form, "SavePayment")
+            Assert.Equal("Weekly pay", CStr(Field(lo_Form, "_employee").CkMemo))
+            Assert.Equal(li_IdNone, CInt(Field(lo_Form, "_employee").IdCkAct))
+        End Using
+    End Sub
 End Class

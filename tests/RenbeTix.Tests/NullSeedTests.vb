@@ -128,4 +128,22 @@ Public Class NullSeedTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ARecipientPayingFromAnAccountPayFromDoesNotListSavesTheAccountTab()
+        ' The recipient pays from the "<None>" account, which Pay From leaves out; an account number typed, OK.
+        Dim lo_Rc As New Recipient(cEnum.Form1099Type.Misc)
+        lo_Rc.Name.Last = "Dale"
+        lo_Rc.Save()
+        Dim li_IdNone As Integer = CInt(Scalar("SELECT Id FROM aCkAct WHERE RecordType = ?", CInt(cEnum.RecordType.Fixed)))
+        Exec("UPDATE aRc SET IdCkAct = ? WHERE Id = ?", li_IdNone, lo_Rc.Id)
+        Using lo_Form As New frmRcMod(New Recipient(lo_Rc.Id))
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Invoke(lo_Form, "ShowAccountFields")
+            CType(Field(lo_Form, "txtAccountNumber"), TextBox).Text = "A-17"
+            Assert.True(CBool(Invoke(lo_Form, "SaveRecipient")))
+        End Using
+        Assert.Equal("A-17", CStr(Scalar("SELECT Account FROM aRc WHERE Id = ?", lo_Rc.Id)))
+        Assert.Equal(li_IdNone, CInt(Scalar("SELECT IdCkAct FROM aRc WHERE Id = ?", lo_Rc.Id)))
+    End Sub
+
 End Class

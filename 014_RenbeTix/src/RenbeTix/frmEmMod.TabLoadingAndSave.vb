@@ -501,8 +501,9 @@ Partial Public Class frmEmMod
             Case 6 : Me._employee.Frequency = cEnum.Frequency.Semiannually
             Case 7 : Me._employee.Frequency = cEnum.Frequency.Annually
         End Select
-        ' A cListItem must be selected in cboPayPayFrom, because Id is read from the selection.
-        Me._employee.IdCkAct = CType(cboPayPayFrom.SelectedItem, cListItem).Id : _employee.CkMemo = txtPayCkMemo.Text
+        ' With no item selected (an IdCkAct that Pay From does not list) the stored account is kept.
+        If cboPayPayFrom.SelectedItem IsNot Nothing Then Me._employee.IdCkAct = CType(cboPayPayFrom.SelectedItem, cListItem).Id
+        _employee.CkMemo = txtPayCkMemo.Text
         Me._balanceChanged = False
     End Sub
     Private Sub SaveBenefits()

@@ -385,9 +385,10 @@ Partial Public Class frmRcMod
 
     Private Sub ReadAccountFields()
         _recipient.Account = txtAccountNumber.Text
-        ' This requires an item to be selected in cboAccountPayFrom, since its Id is read straight
-        ' from the selected cListItem.
-        _recipient.IdCkAct = CType(cboAccountPayFrom.SelectedItem, cListItem).Id
+        ' With no item selected (an IdCkAct that Pay From does not list) the stored account is kept.
+        If cboAccountPayFrom.SelectedItem IsNot Nothing Then
+            _recipient.IdCkAct = CType(cboAccountPayFrom.SelectedItem, cListItem).Id
+        End If
         _recipient.CkMemo = txtAccountCkMemo.Text
         _recipient.Contract = txtAccountTitle.Text
         _recipient.DateStart = dtpAccountStart.Value
