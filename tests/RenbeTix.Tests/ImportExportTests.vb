@@ -371,6 +371,30 @@ Public Class ImportExportTests
         Assert.Equal(5001, CInt(Scalar("SELECT CheckNumber FROM aPy")))
         Assert.Contains("""Net Pay"",""5001""", File.ReadAllText(ls_Out))
     End Sub
+
+    <Fact>
+    Public Sub ExportsThatNumberTheChecksSaveTheNextNumberForTheNextRun()
+        PayBobRay(20D)
+        Dim ls_Key As String = "Next Check Number: " & CStr(Scalar("SELECT IdCkAct FROM aPy"))
+        ' Custom, C-Store Books and Universal Export, each told to number the check from 5001.
+        For Each le_Id As cEnum.ExIdentifier In New cEnum.ExIdentifier() {cEnum.ExIdentifier.Custom, cEnum.ExIdentifier.CaltaNorSolutions, cEnum.ExIdentifier.Expand}
+            Dim lo_Profile As New ExportProfile(le_Id)
+            lo_Profile.WriteSetting("Export File", Path.Combine(ms_Folder, "Numbered" & CInt(le_Id) & ".csv"))
+            lo_Profile.WriteSetting("Checking Account", "0")
+            lo_Profile.WriteSetting("Include All Items", "1")
+            lo_Profile.WriteSetting("Check Number Option", "New")
+            lo_Profile.WriteSetting(ls_Key, "5001")
+            Select Case le_Id
+                Case cEnum.ExIdentifier.Custom : clsEx_Custom.ExportCheckRegister(lo_Profile, PayDate, PayDate)
+                Case cEnum.ExIdentifier.CaltaNorSolutions : clsEx_CaltaNorSolutions.ExportPeriod(lo_Profile, PayDate, PayDate)
+                Case Else : clsEx_Expand.ExportData(lo_Profile, PayDate, PayDate)
+            End Select
+
+            ' The check took 5001, so the next run starts at 5002.
+            Assert.Equal(5001, CInt(Scalar("SELECT CheckNumber FROM aPy")))
+            Assert.Equal("5002", New ExportProfile(le_Id).ReadSetting(ls_Key, "0"))
+        Next
+    End Sub
     <Fact>
     Public Sub CustomExportFindsThePayDateUnderADayFirstDateFormat()
         PayBobRay(20D)

@@ -112,6 +112,7 @@ Public Class clsEx_CaltaNorSolutions
         Dim CoRecipient As Recipient
         Dim eRow As DataRow
         Dim fs As StreamWriter = Nothing
+        Dim lCkAct(0) As Integer
         Payroll_New = Nothing
         Account = Nothing
         Dim DpAL As DataTable
@@ -204,7 +205,6 @@ Public Class clsEx_CaltaNorSolutions
             ' lCkAct is indexed by checking account Id, so it is sized to the highest Id, active or not.
             ' ReDim without Preserve does no harm because the array is filled only after this
             ' loop. Example: Ids 1, 2 and 5 give indexes 0 to 5.
-            Dim lCkAct(0) As Integer
 
             While objDataReader.Read()
                 aCkActKey = CInt(objDataReader("Id"))
@@ -1421,6 +1421,12 @@ Public Class clsEx_CaltaNorSolutions
             If Not IsNothing(fs) Then fs.Close()
 
             _ExLogType.MissingAL = exProfile.MissingAccountAL
+
+            ' The counters go back to their settings, also after a failure, so numbers already
+            ' stored on records are not given out again by the next run.
+            For intCkActIndex = 0 To lCkAct.GetUpperBound(0)
+                exProfile.WriteSetting("Next Check Number: " & CStr(intCkActIndex), CStr(lCkAct(intCkActIndex)))
+            Next
 
             Cursor.Current = Cursors.Default
         End Try

@@ -915,6 +915,11 @@ Namespace RenbeTix
                 ' failure.
                 ept.MissingAL = ExConfig.MissingAccountAL
                 Reports.AppState.MainForm.ProgressEnd()
+                ' The counters go back to their settings, also after a failure, so numbers already
+                ' stored on items are not given out again by the next run.
+                For I = 0 To CheckNumbers.GetUpperBound(0)
+                    ExConfig.WriteSetting("Next Check Number: " & CStr(I), CStr(CheckNumbers(I)))
+                Next I
                 Cursor.Current = Cursors.Default
             End Try
         End Sub

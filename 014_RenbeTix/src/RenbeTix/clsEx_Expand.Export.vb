@@ -3727,6 +3727,11 @@ Partial Public Class clsEx_Expand
 				OutputWriter.Close()
 			End If
 			_logType.MissingAL = ConfigStore.MissingAccountAL
+			' The counters go back to their settings, also after a failure, so numbers already
+			' stored on items are not given out again by the next run.
+			For intCol = 0 To intNextCheckNumbers.GetUpperBound(0)
+				ConfigStore.WriteSetting("Next Check Number: " & CStr(intCol), CStr(intNextCheckNumbers(intCol)))
+			Next
 			Cursor.Current = Cursors.Default
 		End Try
 
