@@ -264,6 +264,29 @@ Public Class ImportExportTests
         Assert.Contains("""NM"",""" & Format(PayDate, "MM/dd/yyyy") & ""","""",""150.00"",""Other Income""", File.ReadAllText(ls_Out))
     End Sub
 
+    ' A Universal Export payroll layout of item, hours and rate columns, written for the pay date.
+    Private Function UniversalHoursAndRateLines() As String()
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Universal.csv")
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Expand)
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Checking Account", "0")
+        lo_Profile.WriteSetting("Header CounterPy", "2")
+        lo_Profile.WriteSetting("Header ItemPy0", CInt(cEnum.ppExpandExport.ppExpandExportCheckTitle) & ":0")
+        lo_Profile.WriteSetting("Header ItemPy1", CInt(cEnum.ppExpandExport.ppExpandExportHours) & ":0")
+        lo_Profile.WriteSetting("Header ItemPy2", CInt(cEnum.ppExpandExport.ppExpandExportHoursWeights) & ":0")
+        clsEx_Expand.ExportData(lo_Profile, PayDate, PayDate)
+        Return File.ReadAllLines(ls_Out)
+    End Function
+
+    <Fact>
+    Public Sub UniversalExportWritesTheHoursOfAnIncomeMadeInactiveSinceItWasPaid()
+        PayBobRay(20D)
+        Exec("UPDATE aCoInc SET Status = ? WHERE Anchor = ?", CInt(cEnum.Status.Inactive), CInt(cEnum.IncAnchor.RegularWages))
+
+        ' One field per column: the 25 hours stand before the 20.00 rate.
+        Assert.Contains("""Regular Hourly Wages"",""25.00"",""20.00""", UniversalHoursAndRateLines())
+    End Sub
+
     <Fact>
     Public Sub CustomExportDebitsACompanyPaidDeductionAndNetPayUnderTheirOwnSetupRows()
         ' An employee paid 25 hours at 10.48: the company's Medicare, 1.45% of 262.00, is 3.80 on the pay record.

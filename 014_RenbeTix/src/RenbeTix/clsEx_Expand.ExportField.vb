@@ -27,6 +27,7 @@ Partial Public Class clsEx_Expand
         Dim oBreakout As clsRpBreakout
         Dim iAddSpaces As Integer
         Dim oCalcInfo As CalcInfoType
+        Dim bCalcFound As Boolean
         Dim sInfo As String
         Dim oAcct As clsExAccount
 
@@ -166,6 +167,7 @@ Partial Public Class clsEx_Expand
                             'only process if dealing with a taxable 
                             'against hours type of deduction
 
+                            bCalcFound = False
                             For Each oCalcInfo In _calcInfoList
                                 'look for only taxable against hours deductions
                                 If oCalcInfo.Family = oRow.Family And
@@ -207,8 +209,19 @@ Partial Public Class clsEx_Expand
                                             End If
                                         End If
                                     End If
+                                    ' The first matching entry decides the one field; an item
+                                    ' with no entry shows its hours.
+                                    bCalcFound = True
+                                    Exit For
                                 End If
                             Next
+                            If Not bCalcFound Then
+                                If _isPreviewing Then
+                                    LineBuffer.Insert(iColIdx, Format(oRow.Hours, "0.00####").PadLeft(_pageHeight))
+                                Else
+                                    LineBuffer.Insert(iColIdx, Format(oRow.Hours, "0.00####"))
+                                End If
+                            End If
                         Else
                             iAddSpaces = iColIdx - _lineCount
                             If iAddSpaces < 1 Then iAddSpaces = 0
@@ -231,6 +244,7 @@ Partial Public Class clsEx_Expand
                             'only process if dealing with a taxable 
                             'against hours type of deduction
 
+                            bCalcFound = False
                             For Each oCalcInfo In _calcInfoList
                                 'look for only taxable against hours deductions
                                 If oCalcInfo.Family = oRow.Family And
@@ -252,8 +266,11 @@ Partial Public Class clsEx_Expand
                                             OutputWriter.Write(QuoteMark & Format(oRow.Hours, "0.00####") & QuoteMark & Delimiter)
                                         End If
                                     End If
+                                    bCalcFound = True
+                                    Exit For
                                 End If
                             Next
+                            If Not bCalcFound Then OutputWriter.Write(QuoteMark & Format(oRow.Hours, "0.00####") & QuoteMark & Delimiter)
                         Else
                             OutputWriter.Write(QuoteMark & QuoteMark & Delimiter)
                         End If
