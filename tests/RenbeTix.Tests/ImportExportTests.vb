@@ -288,6 +288,60 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
+    Public Sub UniversalExportGivesEachJobOfACheckItsOwnRate()
+        ' Bob's check paid by job: 10 hours at 12.00 on one job, 15 hours at 16.00 on another.
+        PayBobRay(20D)
+        Exec("UPDATE aPy SET PayByJob = 1")
+        For Each la_Job As Decimal() In New Decimal()() {New Decimal() {10D, 12D}, New Decimal() {15D, 16D}}
+            Dim lo_Job As New PayrollJob With {.PayrollId = CInt(Scalar("SELECT Id FROM aPy")), .Dimension1Id = 1, .Dimension2Id = 1, .Dimension3Id = 1}
+            Dim lo_Inc As New PayrollJobIncrement(CInt(Scalar("SELECT Id FROM aCoInc WHERE Anchor = ?", CInt(cEnum.IncAnchor.RegularWages))))
+            lo_Inc.Hours = la_Job(0) : lo_Inc.Rate = la_Job(1)
+            lo_Job.JbIncAL.Add(lo_Inc)
+            lo_Job.CalculateTotals()
+            lo_Job.Save()
+        Next
+
+        Dim la_Lines() As String = UniversalHoursAndRateLines()
+        Assert.Contains("""Regular Hourly Wages"",""10.00"",""12.00""", la_Lines)
+        Assert.Contains("""Regular Hourly Wages"",""15.00"",""16.00""", la_Lines)
+    End Sub
+
+    <Fact>
+    Public Sub UniversalExportGivesEachJobOfAForm1099PaymentItsOwnHoursAndRate()
+        ' Hall's "Other Income", an hourly compensation, paid by job: 2 hours at 30.00 and 3 hours at 40.00.
+        Exec("UPDATE aCoCmp SET Calculation = ? WHERE Title = 'Other Income'", CInt(cEnum.CmpCalculation.Hourly))
+        Dim lo_Rc As New Recipient(cEnum.Form1099Type.MISC)
+        lo_Rc.Name.Last = "Hall"
+        lo_Rc.Save()
+        Dim lo_Payment As New PayRecord(PayDate, PayDate.AddDays(-6), PayDate, lo_Rc.Id)
+        lo_Payment.Components.Cast(Of PayrollItem)().Single(Function(lo_C) lo_C.Title = "Other Income").Amount = 180D
+        lo_Payment.CalculateTotals(False)
+        lo_Payment.Save()
+        Exec("UPDATE aPa SET PayByJob = 1")
+        For Each la_Job As Decimal() In New Decimal()() {New Decimal() {2D, 30D}, New Decimal() {3D, 40D}}
+            Exec("INSERT INTO aPaJb (IdPa, IdJ1, IdJ2, IdJ3) VALUES (?, 1, 1, 1)", lo_Payment.Id)
+            Exec("INSERT INTO aPaJbCmp (IdPaJb, IdCoCmp, Calculation, Hours, Rate, Amount) SELECT ?, Id, Calculation, ?, ?, ? FROM aCoCmp WHERE Title = 'Other Income'", _
+                 LastId("aPaJb"), la_Job(0), la_Job(1), la_Job(0) * la_Job(1))
+        Next
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Universal.csv")
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Expand)
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Checking Account", "0")
+        lo_Profile.WriteSetting("Include Payroll", "0")
+        lo_Profile.WriteSetting("Include Form 1099", "1")
+        lo_Profile.WriteSetting("Header CounterPa", "2")
+        lo_Profile.WriteSetting("Header ItemPa0", CInt(cEnum.ppExpandExport.ppExpandExportCheckTitle) & ":0")
+        lo_Profile.WriteSetting("Header ItemPa1", CInt(cEnum.ppExpandExport.ppExpandExportHours) & ":0")
+        lo_Profile.WriteSetting("Header ItemPa2", CInt(cEnum.ppExpandExport.ppExpandExportHoursWeights) & ":0")
+
+        clsEx_Expand.ExportData(lo_Profile, PayDate, PayDate)
+
+        Dim la_Lines() As String = File.ReadAllLines(ls_Out)
+        Assert.Contains("""Other Income"",""2.00"",""30.00""", la_Lines)
+        Assert.Contains("""Other Income"",""3.00"",""40.00""", la_Lines)
+    End Sub
+
+    <Fact>
     Public Sub CustomExportDebitsACompanyPaidDeductionAndNetPayUnderTheirOwnSetupRows()
         ' An employee paid 25 hours at 10.48: the company's Medicare, 1.45% of 262.00, is 3.80 on the pay record.
         Dim lo_Check As PayCheck = PayBobRay(10.48D)

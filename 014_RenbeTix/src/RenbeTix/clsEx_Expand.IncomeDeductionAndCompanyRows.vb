@@ -258,11 +258,16 @@ Partial Public Class clsEx_Expand
 
             row.Amount = jobIncome.Amount * pMultiplier
 
-            Select Case income.Calculation
+            ' The rate is the job increment's own; a BasisRate increment reports the Basis of the
+            ' check's income of the same item.
+            Select Case jobIncome.Calculation
                Case IncCalculation.BasisRate
-                  row.Rate = income.Basis
+                  row.Rate = 0
+                  For Each income In check.IncAL
+                     If income.IdCoInc = jobIncome.IdCoInc Then row.Rate = income.Basis
+                  Next
                Case Else
-                  row.Rate = income.Rate
+                  row.Rate = jobIncome.Rate
             End Select
             row.Hours = jobIncome.Hours * pMultiplier
             row.CoId = jobIncome.IdCoInc
@@ -714,11 +719,11 @@ Partial Public Class clsEx_Expand
             row.CoId = jobComponent.IdCoCmp
             row.ItemTitle = jobComponent.Title
             jobTotal = jobTotal + row.Amount
-            row.Rate = component.Rate
-            row.Hours = component.Hours
+            row.Rate = jobComponent.Rate
+            row.Hours = jobComponent.Hours
             _allRows.Add(row)
 
-            If component.Amount <> 0 And component.NonMonetary = True Then
+            If jobComponent.Amount <> 0 And jobComponent.NonMonetary = True Then
                TotalJobAmount = TotalJobAmount + row.Amount
                TotalTax = TotalTax + row.Amount
                _footerItems.Add(row)
