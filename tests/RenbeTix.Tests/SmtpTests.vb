@@ -75,4 +75,55 @@ Public Class SmtpTests
         Assert.Equal("Failed: 530 5.7.0 Authentication required", SendInvoice(0).TrimEnd())
         Assert.Empty(Directory.GetFiles(mo_Smtp.MailDir, "*.eml"))
     End Sub
+
+    <Fact>
+    Public Sub ANewRemoteClientIsMailedAPasswordOfItsOwn()
+        ' The remote data service stand-in on free ports, holding the bureau's account, and a mail
+        ' server that asks for no sign-in.
+        Dim la_Ports(2) As Integer
+        For li_Port As Integer = 0 To 2
+            Dim lo_Probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            lo_Probe.Start() : la_Ports(li_Port) = CType(lo_Probe.LocalEndpoint, Net.IPEndPoint).Port : lo_Probe.Stop()
+        Next
+        Dim lo_Services As New RenbeTix.WebServices.Services(Path.Combine(ms_Folder, "Services"))
+        lo_Services.AddUser("psr", "bureau", "Secret1", New Dictionary(Of String, String) From {{"CustomerNo", "1001"}, {"FirstName", "Bea"}, {"LastName", "Bureau"}})
+        lo_Services.Start(la_Ports(0), la_Ports(1), la_Ports(2))
+        Dim lo_Smtp As New SmtpServer(Path.Combine(ms_Folder, "OpenMail"), 0)
+        lo_Smtp.Start()
+        Try
+            AppState.Program.SaveSetting("Email", "SMTP Server", "127.0.0.1")
+            AppState.Program.SaveSetting("Email", "Port", CStr(lo_Smtp.Port))
+            AppState.Company.SaveSetting("Settings", "Email From Address", "bureau@example.test")
+            RenbeTix.AppSession.Init()
+            RenbeTix.AppSession.Service.Url = RenbeTix.AppSession.Service.Url.Replace(":8401/", ":" & la_Ports(0) & "/")
+            RenbeTix.AppSession.CurrentUser = RenbeTix.AppSession.Service.User_SignIn("bureau", "Secret1")
+            RenbeTix.AppSession.CurrentUserValid = True
+
+            ' Add Client, with the new client the client list hands the form; "Client Added" is answered OK.
+            Using lo_Form As New RenbeTix.frmRmUserMod(New RenbeTix.About.PSR.cUser With {.CustomerNo = 1001, .Password = "PASSWORD"})
+                Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+                CType(Field(lo_Form, "txtUserName"), System.Windows.Forms.TextBox).Text = "annlee"
+                CType(Field(lo_Form, "txtLastName"), System.Windows.Forms.TextBox).Text = "Lee"
+                CType(Field(lo_Form, "txtEmail"), System.Windows.Forms.TextBox).Text = "ann@example.test"
+                Dim lo_Timer As New System.Windows.Forms.Timer With {.Interval = 200}
+                AddHandler lo_Timer.Tick, Sub()
+                                              For Each lo_Open As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
+                                                  If lo_Open IsNot lo_Form AndAlso lo_Open.Modal Then lo_Open.DialogResult = System.Windows.Forms.DialogResult.OK : Exit For
+                                              Next
+                                          End Sub
+                lo_Timer.Start()
+                Invoke(Field(lo_Form, "btnOK"), "OnClick", EventArgs.Empty)
+                lo_Timer.Stop()
+            End Using
+
+            ' The mailed password is the new client's own, and signs it in.
+            Dim ls_Password As String = Text.RegularExpressions.Regex.Match(File.ReadAllText(Directory.GetFiles(lo_Smtp.MailDir, "*.eml").Single()), "Password: (\S+)").Groups(1).Value
+            Assert.NotEqual("PASSWORD", ls_Password)
+            Assert.Equal(RenbeTix.PSR.Result.OK, CType(RenbeTix.AppSession.Service.User_SignIn("annlee", ls_Password).Result, RenbeTix.PSR.Result))
+        Finally
+            RenbeTix.AppSession.Service = Nothing
+            lo_Smtp.Stop()
+            lo_Services.Stop()
+        End Try
+    End Sub
 End Class

@@ -129,6 +129,11 @@ Public Class frmRmUserMod
         End If
 
         If mew_User.Id = 0 Then
+            ' A client told by email gets a password of its own, to be changed at the first sign-in.
+            If chkEmail.Checked Then
+                mew_User.Password = cVALSANEX_Support.GenerateRandomPassword()
+                mew_User.ForceChange = True
+            End If
             and_Result = AppSession.Service.User_Add(mew_User)
         Else
             If ab_Prop = True Then
@@ -419,7 +424,7 @@ Public Class frmRmUserMod
             as_Process = as_Process & "  > Select RenbeTix Payroll Remote Data Client" & vbCrLf & vbCrLf
             as_Process = as_Process & "Use the following data to sign-in:" & vbCrLf & vbCrLf
             as_Process = as_Process & "  User Name: " & txtUserName.Text & vbCrLf
-            as_Process = as_Process & "  Password: PASSWORD" & vbCrLf & vbCrLf
+            as_Process = as_Process & "  Password: " & If(mew_User.Id = 0, mew_User.Password, "PASSWORD") & vbCrLf & vbCrLf
             as_Process = as_Process & "You will be asked to change your password for security the first time you sign-in." & vbCrLf & vbCrLf
             as_Process = as_Process & "If you have any questions please contact " & as_Name & "."
             ams_Mail.Body = as_Process
