@@ -1,4 +1,5 @@
 Imports System.Drawing
+Imports System.IO
 Imports System.Reflection
 Imports System.Xml
 Imports RenbeTix.Print
@@ -276,6 +277,32 @@ Public Class PrintTests
         ' Account 12345 is account 0012345, whose check digits follow it.
         Assert.StartsWith("0012345", ArizonaScanNumber("12345"))
         Assert.Equal(ArizonaScanNumber("0012345"), ArizonaScanNumber("12345"))
+    End Sub
+
+    ''' <summary>Company "Acme" opened, for the reports of the payroll program, which read its settings.</summary>
+    Private NotInheritable Class AcmeCompany
+        Inherits AcmeCompanyTests
+    End Class
+
+    ''' <summary>An S record of Michigan's UIA 1017 file as MichiganUiReport writes it, with the given family flag.</summary>
+    Private Shared Function MichiganSRecord(ByVal as_Family As String) As String
+        Return "S" & "1234567" & "000" & "2009" & "2" & "123456789" & Space(7) & "DOE".PadRight(16) & "JOHN".PadRight(12) & "Q" & "0000150000" & as_Family
+    End Function
+
+    <Fact>
+    Public Sub TheUiQuarterlyJournalShowsYesForAnEmployeeMarkedFamily()
+        Dim ls_File As String = Path.GetTempFileName()
+        File.WriteAllText(ls_File, MichiganSRecord("F") & vbCrLf & MichiganSRecord(" ") & vbCrLf)
+        Using New AcmeCompany()
+            Dim lo_Source As New XmlDocument()
+            lo_Source.LoadXml("<R><Title>UIA 1017</Title><ReportPeriod><Display>2nd Quarter 2009</Display></ReportPeriod></R>")
+            Dim lo_Report As New Reports.UiQuarterlyRecordBuilder()
+            lo_Report.LoadDocument(lo_Source, ls_File)
+            lo_Report.ParseFile(ls_File)
+            File.Delete(ls_File)
+            Dim lo_Data As XmlElement = CType(GetType(Reports.MagneticMediaJournalReport).GetField("_reportDataElement", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(lo_Report), XmlElement)
+            Assert.Equal(New String() {"YES", "NO"}, lo_Data.SelectNodes("*/Record/Family").Cast(Of XmlNode)().Select(Function(n) n.InnerText).ToArray())
+        End Using
     End Sub
 
 End Class

@@ -473,7 +473,8 @@ Namespace Reports
             el.AppendChild(ch)
             ch = Document.CreateElement("Family")
             ch.SetAttribute("Label", "Family Member:")
-            If s.Substring(71, 1) = "True" Then
+            ' MichiganUiReport writes "F" here for a member of the employer's immediate family.
+            If s.Substring(71, 1) = "F" Then
                 ch.InnerText = "YES"
             Else
                 ch.InnerText = "NO"
