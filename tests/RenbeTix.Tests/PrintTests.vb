@@ -305,4 +305,32 @@ Public Class PrintTests
         End Using
     End Sub
 
+    ''' <summary>The lines of the labels that a mag-media label report's private builder (with its arguments) puts in its document.</summary>
+    Private Shared Function LabelLines(ByVal ao_Labels As Object, ByVal as_Build As String, ByVal ParamArray aa_Args() As Object) As String()
+        ao_Labels.GetType().GetMethod(as_Build, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(ao_Labels, aa_Args)
+        Dim lo_Doc As XmlDocument = CType(GetType(Reports.ReportPrinterBase).GetField("Document", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(ao_Labels), XmlDocument)
+        Return lo_Doc.SelectNodes("//Label/Line[last()]").Cast(Of XmlNode)().Select(Function(n) n.InnerText).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub IndividualMagMediaLabelsEachReadVolumeOneOfOne()
+        Using New AcmeCompany()
+            ' The label option is left at Individual, with two labels, for Pennsylvania and Arizona.
+            Reports.ReportPrinterBase.WriteDefaultSetting(RenbeTix.Support.cEnum.RpIdentifier.PA_UIMagMedia, "MM Label Individual Count", "2")
+            Reports.ReportPrinterBase.WriteDefaultSetting(RenbeTix.Support.cEnum.RpIdentifier.AZ_Mag_Media_Label, "MM Label Individual Count", "2")
+            Dim lo_Data As New XmlDocument()
+            lo_Data.LoadXml("<Report><Identifier>" & CInt(RenbeTix.Support.cEnum.RpIdentifier.PA_UIMagMedia) & "</Identifier>" &
+                "<ReportPeriod><DateEnd>6/30/2009</DateEnd></ReportPeriod><Company><Name>Acme</Name></Company></Report>")
+            Assert.Equal(New String() {"Vol. 1 of 1", "Vol. 1 of 1"}, LabelLines(New Reports.PennsylvaniaMagMediaLabel(), "Pennsylvania_MagMedia", lo_Data))
+
+            Dim ls_File As String = Path.GetTempFileName()
+            File.WriteAllText(ls_File, "RS" & vbCrLf)
+            lo_Data.LoadXml("<Report><Identifier>" & CInt(RenbeTix.Support.cEnum.RpIdentifier.AZ_Mag_Media_Label) & "</Identifier>" &
+                "<ReportPeriod><Quarter>2</Quarter><Year>2009</Year></ReportPeriod><Company><Name>Acme</Name><StateAccountUI>1234567</StateAccountUI></Company>" &
+                "<Contact><Name>Ann Lee</Name><Telephone>555-0100</Telephone></Contact></Report>")
+            Assert.Equal(New String() {"Records:  1   Vol 1 of 1", "Records:  1   Vol 1 of 1"}, LabelLines(New Reports.ArizonaLabelReport(), "MakePdf", lo_Data, ls_File))
+            File.Delete(ls_File)
+        End Using
+    End Sub
+
 End Class

@@ -119,10 +119,14 @@ Namespace Reports
          oLine.InnerText = "Telephone: " + sPhone
          oLabel.AppendChild(oLine)
          oLine = Document.CreateElement("Line")
-         ' Every label shows the same record count. Only the volume number changes, running from 1
-         ' to LabelCount.
-         oLine.InnerText = "Records:  " + CStr(nLineCount) + _
-                            "   Vol " & i & " of " & LabelCount
+         ' Every label shows the same record count. Only "Multi" numbers the volumes, running from
+         ' 1 to LabelCount; otherwise every label reads Vol 1 of 1.
+         If bSingleReport Then
+            oLine.InnerText = "Records:  " + CStr(nLineCount) + _
+                               "   Vol " & i & " of " & LabelCount
+         Else
+            oLine.InnerText = "Records:  " + CStr(nLineCount) + "   Vol 1 of 1"
+         End If
          oLabel.AppendChild(oLine)
          oPage.AppendChild(oLabel)
          LabelStartPosition += 1

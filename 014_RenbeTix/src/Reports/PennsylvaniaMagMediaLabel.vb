@@ -79,10 +79,15 @@ Friend Class PennsylvaniaMagMediaLabel : Inherits LabelPrinter
             v_Node3.InnerText = "Quarter Ending: " & v_QuarterEnding
             v_Node1.AppendChild(v_Node3)
 
-            ' This line always numbers the volume against LabelCount, whatever the "MM Label
-            ' Option" setting holds, so 4 labels read Vol. 1 of 4 through Vol. 4 of 4.
+            ' Only "Multi" numbers the volumes against LabelCount, so 4 labels read Vol. 1 of 4
+            ' through Vol. 4 of 4; otherwise every label reads Vol. 1 of 1.
             v_Node3 = Me.Document.CreateElement("Line")
-            v_Node3.InnerText = "Vol. " & v_LoopCounter & " of " & Me.LabelCount
+            If v_MultipleVolumes Then
+                v_Seq = "Vol. " & v_LoopCounter & " of " & Me.LabelCount
+            Else
+                v_Seq = "Vol. 1 of 1"
+            End If
+            v_Node3.InnerText = v_Seq
             v_Node1.AppendChild(v_Node3)
 
             v_Node2.AppendChild(v_Node1)
