@@ -499,4 +499,25 @@ Public Class ReportsTests
         lo_Report.WriteReportXml()
         Assert.Equal("Total", ReportDocument(lo_Report).SelectSingleNode("//Page[last()]/Row[last()]/@Type").Value)
     End Sub
+    <Fact>
+    Public Sub ThePayrollSummaryByEmployeeTotalsTaxesAndDeductionsEachInTheirOwnColumn()
+        ' A check of 800.00 with 40.00 state tax and 50.00 union dues.
+        Dim li_IdEm As Integer = AddHourlyEmployee()
+        NewCheck(li_IdEm, New Date(2009, 3, 13), 40D).Save()
+        Dim lo_Report As New PayrollReportForm(cEnum.RpIdentifier.TipsPayrollSummary)
+        lo_Report._rpItems = New ArrayList
+        For Each le_Item As cEnum.RpPredefinedItem In New cEnum.RpPredefinedItem() {cEnum.RpPredefinedItem.TotalTaxes, cEnum.RpPredefinedItem.TotalDeductions, cEnum.RpPredefinedItem.TotalTaxesAndDeductions}
+            Dim lo_Item As New clsRpItem(cEnum.RpIdentifier.TipsPayrollSummary, cEnum.RpItemFamily.Predefined, le_Item)
+            lo_Item.ColNumber = lo_Report._rpItems.Count + 1
+            lo_Report._rpItems.Add(lo_Item)
+        Next
+        SetDates(lo_Report, New Date(2009, 3, 1), New Date(2009, 3, 31), "March 2009")
+        lo_Report.BuildReportXml(li_IdEm)
+
+        Dim lo_Amounts As New List(Of String)
+        For Each lx_Item As XmlNode In ReportDocument(lo_Report).SelectNodes("//Row[@Type='Data'][1]/Item")
+            lo_Amounts.Add(lx_Item.InnerText)
+        Next
+        Assert.Equal(New String() {"40.00", "50.00", "90.00"}, lo_Amounts.ToArray())
+    End Sub
 End Class

@@ -960,7 +960,7 @@ Friend Class PayrollReportForm
                         End If
 
                         If irBox_.Family = 1 Then
-                            ' Federal Deductions (aka Federal Income Tax)
+                            ' Total Taxes (employee-paid)
                             If irBox_.IdItem = 8 AndAlso
                                 (obPyDed.TaxDed = RenbeTix.Support.cEnum.TaxDeductionKind.Federal And
                                 obPyDed.Payer = cEnum.DedPayer.Employee) Then
@@ -973,9 +973,9 @@ Friend Class PayrollReportForm
                                 irRowGrand.SmItemAL(nIx) = irBoxDx
                             End If
 
-                            ' State Deductions (aka State Income Tax)
+                            ' Total Deductions (employee-paid)
                             If irBox_.IdItem = 9 AndAlso
-                                (obPyDed.TaxDed = RenbeTix.Support.cEnum.TaxDeductionKind.State And
+                                (obPyDed.TaxDed = RenbeTix.Support.cEnum.TaxDeductionKind.Deduction And
                                 obPyDed.Payer = cEnum.DedPayer.Employee) Then
                                 irBox_.IsInUse = True
                                 irBox_.Amount += obPyDed.Amount
@@ -986,7 +986,7 @@ Friend Class PayrollReportForm
                                 irRowGrand.SmItemAL(nIx) = irBoxDx
                             End If
 
-                            ' Fica Deductions
+                            ' Total Taxes and Deductions (employee-paid)
                             If irBox_.IdItem = 10 AndAlso
                                 obPyDed.Payer = cEnum.DedPayer.Employee Then
                                 irBox_.IsInUse = True
