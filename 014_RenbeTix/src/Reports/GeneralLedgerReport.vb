@@ -288,7 +288,7 @@ Namespace Reports
      End If
     Next
 
-    ' For example, income of 1000.00 and 200.00 plus an employee deduction of 50.00 give debits of
+    ' For example, income of 1000.00 and 200.00 plus a company-paid deduction of 50.00 give debits of
     ' 1250.00.
     lvSectionNode.AppendChild(AppendItemNode("Totals:", "", lvDebits, lvCredits, "Total"))
     '********************************************************************************
