@@ -448,4 +448,20 @@ Public Class TaxFormsTests
         Assert.Equal("03090001234561234567   ", ls_Record.Substring(127, 23))
     End Sub
 
+    <Fact>
+    Public Sub TheQuarterlyEditListPassesOnAnEmployeeRecordTooShortToRead()
+        ' An E record, then an S record that ends after the SSN.
+        Dim ls_File As String = Path.GetTempFileName()
+        File.WriteAllLines(ls_File, New String() {"E".PadRight(75), "S234567890"})
+        Try
+            Dim lo_Source As New Xml.XmlDocument()
+            lo_Source.LoadXml("<R><Title>UI</Title><ReportPeriod><Display>2009</Display></ReportPeriod></R>")
+            Dim lo_Report As New LegacyWageImporter()
+            lo_Report.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Report.ImportFile(ls_File))
+        Finally
+            File.Delete(ls_File)
+        End Try
+    End Sub
+
 End Class

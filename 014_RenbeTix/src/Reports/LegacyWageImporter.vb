@@ -10,8 +10,8 @@ Friend Class LegacyWageImporter
     Private _firstRecord As Boolean = True
 
     ''' <summary>
-    ''' ImportFile catches its own read errors, so the report data is still attached and the window
-    ''' still opens with whatever records were built before the failure.
+    ''' A read error in ImportFile is passed on to the caller, so the window does not open on the
+    ''' records built before the failure.
     ''' </summary>
     Friend Sub Import(ByVal xmlDoc As Xml.XmlDocument, ByVal fileName As String)
         'Performs the Quarterly Edit List's initial setup 
@@ -89,8 +89,6 @@ Friend Class LegacyWageImporter
                 If valueElement IsNot Nothing Then AppendRecord(valueElement)
 
             Loop
-
-        Catch errExc As Exception
 
         Finally
             'Closes the file 
