@@ -464,4 +464,20 @@ Public Class TaxFormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub NevadaLabelsPassOnAWageFileTotalRecordTooShortToRead()
+        ' An E record, then an F record that ends before its remittance columns.
+        Dim ls_File As String = Path.GetTempFileName()
+        File.WriteAllLines(ls_File, New String() {"E", "F000012345"})
+        Try
+            Dim lo_Doc As New Xml.XmlDocument()
+            lo_Doc.LoadXml("<Report><ReportPeriod><Quarter>1</Quarter><Year>2009</Year></ReportPeriod><Company><Name>Acme</Name>" &
+                "<Street1>1 Main St</Street1><City>Reno</City><State>NV</State><PostalCode>89501</PostalCode></Company></Report>")
+            Dim lo_Error As Exception = Assert.Throws(Of TargetInvocationException)(Sub() Invoke(New NevadaMagMediaLabels(), "FillNevadaPages", lo_Doc, ls_File))
+            Assert.IsType(Of ArgumentOutOfRangeException)(lo_Error.InnerException)
+        Finally
+            File.Delete(ls_File)
+        End Try
+    End Sub
+
 End Class

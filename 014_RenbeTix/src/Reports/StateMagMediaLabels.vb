@@ -155,8 +155,8 @@ Friend Class NevadaMagMediaLabels : Inherits LabelPrinter
 		street = ""
 		cityStateZip = ""
 		remitTotal = 0
-		' If the file is missing or a record fails to parse, the scan stops. The labels still
-		' print with whatever counts were gathered up to that point.
+		' If the file is missing or a record fails to parse, the scan stops and the error is
+		' passed on once the file is closed, so no labels print with partial counts.
 		Try
 			reader = New IO.StreamReader(fileName)
 			While reader.Peek >= 0
@@ -171,7 +171,6 @@ Friend Class NevadaMagMediaLabels : Inherits LabelPrinter
 					remitTotal += CType(record.Substring(60, 9) + "." + record.Substring(69, 2), Decimal)
 				End If
 			End While
-		Catch exc As Exception
 		Finally
 			If reader IsNot Nothing Then reader.Close()
 		End Try
