@@ -480,4 +480,27 @@ Public Class TaxFormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheNewYorkWageFileJournalsPassOnAnEmployeeRecordTooShortToRead()
+        Dim lo_Source As New Xml.XmlDocument()
+        lo_Source.LoadXml("<R><Title>NYS-45</Title><ReportPeriod><Display>2009</Display></ReportPeriod></R>")
+        Dim ls_File As String = Path.GetTempFileName()
+        Try
+            ' An employee record that ends after its record type.
+            File.WriteAllLines(ls_File, New String() {"S"})
+            Dim lo_Quarterly As New QuarterlyFilingWriter()
+            lo_Quarterly.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Quarterly.ParseFile(ls_File))
+            Dim lo_Employer As New EmployerEmployeeWriter()
+            lo_Employer.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Employer.ParseFile(ls_File))
+            File.WriteAllLines(ls_File, New String() {"RS"})
+            Dim lo_Resubmission As New ResubmissionRecordWriter()
+            lo_Resubmission.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Resubmission.ParseFile(ls_File))
+        Finally
+            File.Delete(ls_File)
+        End Try
+    End Sub
+
 End Class

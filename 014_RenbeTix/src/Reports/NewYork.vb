@@ -48,9 +48,9 @@ Namespace Reports
 			'Top position on first row of first page
 			Dim lngPosition As Single = Layout.StartPosition
 
-			' Any exception ends the read at that line. This includes Substring on a line shorter
-			' than a field it reads. An empty line is passed over. Pages built so far stay in the
-			' document, and LastPage2 is still set to the page count reached.
+			' Any exception ends the read at that line and is passed on to the caller once the file
+			' is closed. This includes Substring on a line shorter than a field it reads. An empty
+			' line is passed over.
 			Try
 				'Open file
 				objSR = New System.IO.StreamReader(strLine)
@@ -97,8 +97,6 @@ Namespace Reports
 					'set the data to the xmlpage
 					If xmlEle IsNot Nothing Then Call SetData(xmlEle)
 				End While
-			Catch e As Exception
-				' problem reading file
 			Finally
 				If objSR IsNot Nothing Then objSR.Close()
 			End Try
@@ -675,8 +673,6 @@ Namespace Reports
 					If xmlEle IsNot Nothing Then Call SetData(xmlEle)
 				End While
 
-			Catch e As Exception
-				' problem reading file
 			Finally
 				If objSR IsNot Nothing Then objSR.Close()
 			End Try
@@ -890,8 +886,6 @@ Namespace Reports
 					'Add the records
 					If xmlEle IsNot Nothing Then Call SetData(xmlEle)
 				End While
-			Catch e As Exception
-				' problem reading file
 			Finally
 				If objSR IsNot Nothing Then objSR.Close()
 			End Try
