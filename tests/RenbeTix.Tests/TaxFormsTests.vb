@@ -503,4 +503,20 @@ Public Class TaxFormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheDe9wJournalPassesOnAnEmployeeRecordTooShortToRead()
+        ' An S record that ends after its record type.
+        Dim ls_File As String = Path.GetTempFileName()
+        File.WriteAllLines(ls_File, New String() {"S"})
+        Try
+            Dim lo_Source As New Xml.XmlDocument()
+            lo_Source.LoadXml("<R><Title>DE-9W</Title><ReportPeriod><Display>2009</Display></ReportPeriod></R>")
+            Dim lo_Report As New RecordFileImporter()
+            lo_Report.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Report.ParseRecordFile(ls_File))
+        Finally
+            File.Delete(ls_File)
+        End Try
+    End Sub
+
 End Class

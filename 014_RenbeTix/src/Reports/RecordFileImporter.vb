@@ -122,12 +122,11 @@ Namespace Reports
             If oNode IsNot Nothing Then AddNodeToRecord(oNode)
 
          End While
-      Catch exErr As Exception
       Finally
          If oSR IsNot Nothing Then oSR.Close()
       End Try
 
-      ' Stays 1 when the file fits on one page or cannot be read.
+      ' Stays 1 when the file fits on one page.
       Me.LastPage2 = nCurrentPage
 
    End Sub ' ParseRecordFile
