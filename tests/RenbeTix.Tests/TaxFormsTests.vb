@@ -519,4 +519,16 @@ Public Class TaxFormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheW2EFileJournalPassesOnAWageRecordTooShortToRead()
+        ' An RW record that ends after the SSN.
+        Dim ls_File As String = Path.GetTempFileName()
+        File.WriteAllLines(ls_File, New String() {"RW234567890"})
+        Try
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() Call New W2JournalBuilder().BuildReport(ls_File, "**"))
+        Finally
+            File.Delete(ls_File)
+        End Try
+    End Sub
+
 End Class

@@ -20,8 +20,8 @@ Friend Class W2JournalBuilder
     End Sub
 
     ''' <summary>
-    ''' Builds the whole report before showing it. Because BuildReport swallows read errors, the
-    ''' window still opens when the file stopped part way.
+    ''' Builds the whole report before showing it. BuildReport passes a read error on, so the
+    ''' window does not open on part of the file.
     ''' </summary>
     Friend Sub ImportFile(ByVal fcFullName As String, Optional ByVal stateCode As String = "**")
         BuildReport(fcFullName, stateCode)
@@ -64,9 +64,8 @@ Friend Class W2JournalBuilder
         RightMargin = Layout.BreakPosition + 25.0F
         'Use line numbers for keeping track of space on the page.
         Dim linesUsed As Single = Nothing  'this helps us decide when to start a new page.
-        ' Any failure in reading or parsing ends the loop with no message, for example a short
-        ' record or a blank amount given to CDec. Pages already appended are kept, and the page in
-        ' progress is not added.
+        ' Any failure in reading or parsing, for example a short record or a blank amount given to
+        ' CDec, ends the loop and is passed on to the caller once the file is closed.
         Try
             StreamRead = New System.IO.StreamReader(fcFullName)
             ' Peek returns -1 at end of file. An empty file yields no pages and a LastPage2 of 0.
@@ -194,7 +193,6 @@ Friend Class W2JournalBuilder
             If Not startNewPage Then
                 ReportDataNode.AppendChild(rootNode)
             End If
-        Catch ex As Exception
         Finally
             If StreamRead IsNot Nothing Then StreamRead.Close()
         End Try
@@ -1131,8 +1129,8 @@ Friend Class W2JournalBuilder
         RV_IN_Record.SetAttribute("Type", "RV_IN")
 
         eFileName = Document.CreateElement("TotalRecords")
-        ' A count above 2147483647 overflows CInt and ends the import through the Catch in
-        ' BuildReport.
+        ' A count above 2147483647 overflows CInt and ends the import with that error, which
+        ' BuildReport passes on.
         eFileName.InnerText = CInt(TextLine.Substring(4, 13)) 'Employees / records
         RV_IN_Record.AppendChild(eFileName)
 
