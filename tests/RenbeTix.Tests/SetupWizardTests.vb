@@ -140,4 +140,37 @@ Public Class SetupWizardTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AnInactiveEmployeeDialogClosedWithoutOKIsNotTakenAsRemove()
+        ' The conversion's question for an inactive employee: closed by its close box (as Alt+F4
+        ' closes it), then answered Remove and OK.
+        Payroll.AppSession.mo_MainForm = New Form
+        Dim lo_Results As New List(Of DialogResult)
+        Try
+            For Each lb_Remove As Boolean In New Boolean() {False, True}
+                Using lo_Form As New N09S.frmWizardEmInactive(cEnum.Status.Inactive, "Lee, Ann", cEnum.ProgramMode.N09)
+                    Dim lo_Timer As New Timer With {.Interval = 200}
+                    AddHandler lo_Timer.Tick, Sub()
+                                                  lo_Timer.Stop()
+                                                  If lb_Remove Then
+                                                      lo_Form.rdoRemove.Checked = True
+                                                      lo_Form.btnOK.PerformClick()
+                                                  Else
+                                                      lo_Form.Close()
+                                                  End If
+                                              End Sub
+                    lo_Timer.Start()
+                    lo_Results.Add(lo_Form.ShowDialog())
+                    lo_Timer.Dispose()
+                End Using
+            Next
+        Finally
+            Payroll.AppSession.mo_MainForm.Dispose()
+            Payroll.AppSession.mo_MainForm = Nothing
+        End Try
+        ' frmWizard reads Cancel as remove and any answer but OK, Retry, Abort and Cancel as inactive.
+        Assert.DoesNotContain(lo_Results(0), New DialogResult() {DialogResult.OK, DialogResult.Retry, DialogResult.Abort, DialogResult.Cancel})
+        Assert.Equal(DialogResult.Cancel, lo_Results(1))
+    End Sub
+
 End Class

@@ -2,7 +2,8 @@ Imports RenbeTix.Support
 Namespace N09S
 ''' <summary>
 ''' Reports the choice through DialogResult: OK means active, Retry inactive, Abort archive and
-''' Cancel remove.
+''' Cancel remove. Closed without OK (close box or Alt+F4), it gives Ignore, which the caller takes
+''' as inactive.
 ''' </summary>
 Public Class frmWizardEmInactive
 
@@ -25,6 +26,7 @@ Public Class frmWizardEmInactive
     Private ie_Mode As cEnum.ProgramMode
     Private ie_AcStatus As cEnum.Status
     Private is_Name As String
+    Private ib_Answered As Boolean
 
     Private Sub Initialization()
 
@@ -89,6 +91,7 @@ Public Class frmWizardEmInactive
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' With no option checked, OK falls through to Cancel, which the caller reads as remove.
+        ib_Answered = True
         If rdoActive.Checked = True Then
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         ElseIf rdoInactive.Checked = True Then
@@ -100,6 +103,11 @@ Public Class frmWizardEmInactive
         End If
 
         Me.Close()
+    End Sub
+
+    Private Sub frmWizardEmInactive_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        ' The close box and Alt+F4 set Cancel, which the caller reads as remove; only OK answers.
+        If Not ib_Answered Then Me.DialogResult = System.Windows.Forms.DialogResult.Ignore
     End Sub
 
     Private Sub frmWizardEmInactive_HelpRequested(ByVal sender As Object, ByVal hlpevent As System.Windows.Forms.HelpEventArgs) Handles MyBase.HelpRequested
