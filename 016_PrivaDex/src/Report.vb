@@ -2182,6 +2182,9 @@ Public Class Report
                         'Id
                         dr_Row.Item("Id") = p_Tax.IdCoTax
 
+                        'Type
+                        dr_Row.Item("Type") = ppxEnum.ReportingType.TaxDeduction_1099
+
                         'Description
                         dr_Row.Item("Description") = ident.Title
 

@@ -232,4 +232,36 @@ Public Class PrivaDexTests
         lo_Co.Close()
     End Sub
 
+    <Fact>
+    Public Sub AForm1099DetailGivesEveryRowOfAPaymentWithATaxItsReportingType()
+        Dim ls_File As String = NewCompany("Detail Co")
+        Dim lo_Co As New PrivaDex.Company("Detail Co", True)
+        Dim lo_Rc As New PrivaDex.Recipient(PrivaDex.ppxEnum.FormType.MISC)
+        lo_Rc.LastName = "Lund"
+        lo_Rc.SSAN = "222334444"
+        lo_Rc.Save()
+        ' A tax of 1.00 an hour (calculation 6) on the recipient's hourly compensations.
+        Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_File)
+            lo_Cnn.Open()
+            Dim lo_Cmd As New OleDbCommand("INSERT INTO aRcTax (IdCoTax, IdRc, Calculation, Rate, Basis, MaritalStatus, ExemptionsA, ExemptionsB, UseCutoff, CarryForward, Cutoff) " & _
+                "SELECT MIN(Id), ?, 6, 1, 0, 0, 0, 0, 1, 0, -1 FROM aCoTax", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@IdRc", lo_Rc.Id)
+            lo_Cmd.ExecuteNonQuery()
+            lo_Cmd = New OleDbCommand("UPDATE aRcCmp SET Flags = ? WHERE IdRc = ?", lo_Cnn)
+            lo_Cmd.Parameters.AddWithValue("@Flags", New String("F"c, 70))
+            lo_Cmd.Parameters.AddWithValue("@IdRc", lo_Rc.Id)
+            lo_Cmd.ExecuteNonQuery()
+        End Using
+        Dim lo_Doc As New System.Xml.XmlDocument
+        lo_Doc.LoadXml("<PayrollData><MetaData><Version>1.0</Version></MetaData><Form1099_Record><Recipient_SSAN>222334444</Recipient_SSAN><Compensation_Hourly>" & _
+            "<Compensation_Abbreviation>Rg Cmp</Compensation_Abbreviation><Compensation_Hours>10</Compensation_Hours><Compensation_Rate>20</Compensation_Rate></Compensation_Hourly></Form1099_Record></PayrollData>")
+        Assert.True(CBool(PrivaDex.Payroll.PayRecipients(lo_Doc, #3/20/2009#, #3/14/2009#, #3/20/2009#, PrivaDex.ppxEnum.ExistingRecordOption.Skip).Tables("Result").Rows(0)("Paid")))
+        ' The compensation of 200.00, the net pay of 190.00 and the tax of 10.00, in that order.
+        Dim lo_Rows As DataRowCollection = PrivaDex.Report.Detail(#1/1/2009#, #12/31/2009#, False, False, False, True).Tables("Detail").Rows
+        Assert.Equal(New Object() {CInt(PrivaDex.ppxEnum.ReportingType.Compensation), CInt(PrivaDex.ppxEnum.ReportingType.NetPay), CInt(PrivaDex.ppxEnum.ReportingType.TaxDeduction_1099)}, _
+            lo_Rows.Cast(Of DataRow)().Select(Function(r) r("Type")).ToArray())
+        Assert.Equal(10D, CDec(lo_Rows(2)("Credit")))
+        lo_Co.Close()
+    End Sub
+
 End Class
