@@ -323,4 +323,30 @@ Public Class DataEntryTests
             Assert.Equal(li_IdNone, CInt(Field(lo_Form, "_employee").IdCkAct))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub EFTPSCompanySelectionSaysSoWhenItsCompaniesCannotBeRead()
+        ' The company is under registration 1 with an include flag never set (NULL).
+        AppState.Program.Connection.Open()
+        Try
+            Dim lo_Cmd As New OleDbCommand("UPDATE aCompany SET Status = 1, EFTPSIdRegistration = 1, EFTPSInclude = NULL", AppState.Program.Connection)
+            Assert.Equal(1, lo_Cmd.ExecuteNonQuery())
+        Finally
+            AppState.Program.Connection.Close()
+        End Try
+        Dim lo_Titles As New List(Of String)
+        Using lo_Form As New frmPmtEFTPSBatchCoSel(1)
+            ' Closes the message the selection shows, so its modal loop returns.
+            Dim lo_Timer As New Timer With {.Interval = 200}
+            AddHandler lo_Timer.Tick, Sub()
+                                          For Each lo_Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                              If lo_Open IsNot lo_Form AndAlso lo_Open.Modal Then lo_Titles.Add(lo_Open.Text) : lo_Open.Close()
+                                          Next
+                                      End Sub
+            lo_Timer.Start()
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            lo_Timer.Stop()
+        End Using
+        Assert.Equal(New String() {"EFTPS Batch Company Selection"}, lo_Titles.ToArray())
+    End Sub
 End Class

@@ -88,7 +88,8 @@ Public Class frmPmtEFTPSBatchCoSel
 
             Next
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "EFTPS Batch Company Selection", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             ' The connection is shared through AppState, so it is closed here to leave it free for
             ' the next Open.
