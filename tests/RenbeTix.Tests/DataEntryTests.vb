@@ -349,4 +349,20 @@ Public Class DataEntryTests
         End Using
         Assert.Equal(New String() {"EFTPS Batch Company Selection"}, lo_Titles.ToArray())
     End Sub
+
+    <Fact>
+    Public Sub ASavedCheckWhoseLeaveLineCannotBeReadFailsToLoad()
+        ' Lee's check holds a line of the first leave type, of which Lee has no leave record.
+        Dim li_IdEm As Integer = AddHourlyEmployee("Lee")
+        Exec("DELETE FROM aEmLv WHERE IdEm = ?", li_IdEm)
+        Dim ld_PayDate As New Date(CInt(AppState.Program.Year), 3, 13)
+        Exec("INSERT INTO aPy (IdEm, IdDp, IdCkAct, IdUser, PayByJob, PayByTime, Status, PayDate, CheckNumber, Cleared, GrossPay, DDAmount, NetPay, BeginDate, EndDate, Weeks, Switches, Frequency) " & _
+            "VALUES (?, ?, ?, 1, 0, 0, ?, ?, 1001, 0, 800, 0, 800, ?, ?, 1, '00', 52)", li_IdEm, CInt(Scalar("SELECT MIN(Id) FROM aDp")), CInt(Scalar("SELECT MIN(Id) FROM aCkAct")), _
+            CInt(cEnum.CheckStatus.Printed), ld_PayDate, ld_PayDate.AddDays(-6), ld_PayDate)
+        Dim li_IdPy As Integer = LastId("aPy")
+        Exec("INSERT INTO aPyLv (IdPy, IdCoLv, UseEarn, Calculation, AnnualUpdate, BeginDate, EndDate, Rate, Amount) VALUES (?, ?, 1, 0, 0, ?, ?, 0, 8)", _
+            li_IdPy, CInt(Scalar("SELECT MIN(Id) FROM aCoLv")), ld_PayDate, ld_PayDate)
+        ' The load fails with the reader's error instead of giving the check a blank leave line (Id 0).
+        Assert.ThrowsAny(Of Exception)(Function() New PayCheck(li_IdPy, False))
+    End Sub
 End Class

@@ -88,7 +88,8 @@ Class LeavePolicy
 
     ''' <summary>
     ''' Loads a stored payroll entry for one employee. The inner joins mean the row needs a matching
-    ''' leave type and an employee leave record for that type, or nothing is read.
+    ''' leave type and an employee leave record for that type; with none, or with a null column, the
+    ''' load fails and the error is passed on to the caller.
     ''' </summary>
     Public Sub New(ByVal ai_Id As Integer, ByVal ai_IdEm As Integer)
         Dim ac_Cms As OleDb.OleDbCommand
@@ -135,6 +136,7 @@ Class LeavePolicy
             md_BeginningBalance = ac_Rd.Item("BeginningBalance") 'BeginningBalance
             md_MaxBalance = ac_Rd.Item("MaxBalance")             'MaxBalance
         Catch ex As Exception
+            Throw
         Finally
             If ac_Rd IsNot Nothing Then ac_Rd.Close()
         End Try
