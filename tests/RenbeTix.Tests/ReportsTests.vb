@@ -499,6 +499,7 @@ Public Class ReportsTests
         lo_Report.WriteReportXml()
         Assert.Equal("Total", ReportDocument(lo_Report).SelectSingleNode("//Page[last()]/Row[last()]/@Type").Value)
     End Sub
+
     <Fact>
     Public Sub ThePayrollSummaryByEmployeeTotalsTaxesAndDeductionsEachInTheirOwnColumn()
         ' A check of 800.00 with 40.00 state tax and 50.00 union dues.
@@ -520,4 +521,28 @@ Public Class ReportsTests
         Next
         Assert.Equal(New String() {"40.00", "50.00", "90.00"}, lo_Amounts.ToArray())
     End Sub
+
+    <Fact>
+    Public Sub AWageFileJournalPassesOverABlankLineButFailsOnARecordTooShortForItsLayout()
+        ' The Illinois (S) journal: a record cut short passes its error on, so no partial journal is shown;
+        ' a blank line is still passed over.
+        Dim lo_Source As New XmlDocument()
+        lo_Source.LoadXml("<R><Title>UI</Title><ReportPeriod><Display>1st Quarter 2009</Display></ReportPeriod></R>")
+        Dim ls_File As String = Path.GetTempFileName()
+        Try
+            For Each lo_Case As Object() In New Object()() {New Object() {New ExtendedWageImporter(), "S"}}
+                Dim lo_Report As MagneticMediaJournalReport = CType(lo_Case(0), MagneticMediaJournalReport)
+                Dim ls_Parse As String = If(TypeOf lo_Report Is FixedWidthReport, "ReadFixedWidthRecords", "ParseFile")
+                lo_Report.LoadDocument(lo_Source, ls_File)
+                File.WriteAllText(ls_File, vbCrLf)
+                Invoke(lo_Report, ls_Parse, ls_File)
+                File.WriteAllText(ls_File, CStr(lo_Case(1)) & vbCrLf)
+                Dim lo_Error As TargetInvocationException = Assert.Throws(Of TargetInvocationException)(Sub() Invoke(lo_Report, ls_Parse, ls_File))
+                Assert.IsType(Of ArgumentOutOfRangeException)(lo_Error.InnerException)
+            Next
+        Finally
+            File.Delete(ls_File)
+        End Try
+    End Sub
+
 End Class

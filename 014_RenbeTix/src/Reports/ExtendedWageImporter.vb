@@ -96,13 +96,11 @@ Namespace Reports
 
                 Loop
 
-            Catch ex As System.Exception
             Finally
                 If reader IsNot Nothing Then reader.Close()
             End Try
 
-            ' Set after the Try, so it holds the number of pages started even if reading stops
-            ' early.
+            ' Set after the Try, once reading has finished without an error.
             LastPage2 = pageNumber
 
         End Sub
