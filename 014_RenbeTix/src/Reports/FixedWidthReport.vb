@@ -71,13 +71,11 @@ Friend Class FixedWidthReport
                 AppendRecord(FunctionReturn)
             End While
 
-        Catch ex As Exception
-            'Error in processing the search file
         Finally
             If StreamObj IsNot Nothing Then StreamObj.Close()
         End Try
 
-        ' Runs even after a read error, so the pages already built are still counted.
+        ' Runs only once reading has finished without an error, which is passed on to the caller.
         LastPage2 = PageNumber
     End Sub
 
