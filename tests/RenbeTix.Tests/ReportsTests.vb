@@ -524,13 +524,13 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub AWageFileJournalPassesOverABlankLineButFailsOnARecordTooShortForItsLayout()
-        ' The Illinois (S) and fixed-width (Y) journals: a record cut short passes its error on, so no partial
-        ' journal is shown; a blank line is still passed over.
+        ' The Illinois (S), fixed-width (Y) and RE/RS/RST (RS) journals: a record cut short passes its error
+        ' on, so no partial journal is shown; a blank line is still passed over.
         Dim lo_Source As New XmlDocument()
         lo_Source.LoadXml("<R><Title>UI</Title><ReportPeriod><Display>1st Quarter 2009</Display></ReportPeriod></R>")
         Dim ls_File As String = Path.GetTempFileName()
         Try
-            For Each lo_Case As Object() In New Object()() {New Object() {New ExtendedWageImporter(), "S"}, New Object() {New FixedWidthReport(), "Y"}}
+            For Each lo_Case As Object() In New Object()() {New Object() {New ExtendedWageImporter(), "S"}, New Object() {New FixedWidthReport(), "Y"}, New Object() {New ReRecordImporter(), "RS"}}
                 Dim lo_Report As MagneticMediaJournalReport = CType(lo_Case(0), MagneticMediaJournalReport)
                 Dim ls_Parse As String = If(TypeOf lo_Report Is FixedWidthReport, "ReadFixedWidthRecords", "ParseFile")
                 lo_Report.LoadDocument(lo_Source, ls_File)

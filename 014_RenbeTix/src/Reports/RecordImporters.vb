@@ -30,9 +30,9 @@ Namespace Reports
         End Sub
 
         ''' <summary>
-        ''' Any exception ends the loop through the Catch, including a line too short for one of the
-        ''' fixed offsets. Records appended until then are kept, and LastPage2 still gets the page
-        ''' number reached.
+        ''' Any exception, including a line too short for one of the fixed offsets, ends the loop and
+        ''' is passed on to the caller once the file is closed, so no partial report is shown.
+        ''' LastPage2 gets the page number reached once every line is read.
         ''' </summary>
         Friend Sub ParseFile(ByVal srcFN As String) 'Read File top down
 
@@ -79,7 +79,6 @@ Namespace Reports
                     RecLength = 0
                     If elNew IsNot Nothing Then CreateSection2(elNew)
                 Loop
-            Catch ex As Exception
             Finally
                 If reader IsNot Nothing Then reader.Close()
             End Try
