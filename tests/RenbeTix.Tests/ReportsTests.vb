@@ -545,4 +545,33 @@ Public Class ReportsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheGeorgiaTransmittalWarnsThatAnEmployerRecordTooShortToReadLeavesEmployersOffTheForm()
+        ' An N record that ends before its wage field (columns 30-40).
+        Dim ls_File As String = Path.GetTempFileName()
+        File.WriteAllLines(ls_File, New String() {"N12345"})
+        Dim ls_Message As String = Nothing
+        Dim lo_Timer As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler lo_Timer.Tick, Sub()
+                                      For Each lo_Open As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
+                                          If lo_Open.Modal Then ls_Message = lo_Open.Text : lo_Open.DialogResult = System.Windows.Forms.DialogResult.OK : Exit For
+                                      Next
+                                  End Sub
+        Try
+            Dim lo_Report As New GeorgiaMagneticMediaReport()
+            Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+            GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Report, Nothing)
+            Dim lx_Input As New XmlDocument()
+            lx_Input.LoadXml("<Report/>")
+            GetType(GeorgiaMagneticMediaReport).GetField("_inputDocument", le_Flags).SetValue(lo_Report, lx_Input)
+            GetType(GeorgiaMagneticMediaReport).GetField("_reportDataElement", le_Flags).SetValue(lo_Report, ReportDocument(lo_Report).CreateElement("ReportData"))
+            GetType(GeorgiaMagneticMediaReport).GetField("_currentPageElement", le_Flags).SetValue(lo_Report, ReportDocument(lo_Report).CreateElement("Page1"))
+            lo_Timer.Start()
+            lo_Report.BuildEmployerPages(ls_File)
+        Finally
+            lo_Timer.Stop()
+            File.Delete(ls_File)
+        End Try
+        Assert.Equal("Magnetic Media File", ls_Message)
+    End Sub
 End Class

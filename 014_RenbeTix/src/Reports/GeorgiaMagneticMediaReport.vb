@@ -147,8 +147,8 @@ Friend Class GeorgiaMagneticMediaReport
             While lstrm_General.Peek >= 0
                 lstr_Line = lstrm_General.ReadLine()
                 ' An empty line matches no record type. Errors other than IOException end
-                ' reading silently: employers already stored still print, but the one in progress
-                ' is dropped.
+                ' reading with a warning: employers already stored still print, but the one in
+                ' progress is dropped.
                 If lstr_Line.StartsWith("N", StringComparison.Ordinal) Then
                     If lbln_HaveAnyCompaniesBeenRead = True Then
                         larr_Processed_Companies.Add(lstru_Employer)
@@ -198,6 +198,7 @@ Friend Class GeorgiaMagneticMediaReport
         Catch eX_IO As System.IO.IOException
             MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch eX As Exception
+            MessageBox.Show("The magnetic media file could not be read completely. Some employers may be missing from the form.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             If lstrm_General IsNot Nothing Then lstrm_General.Close()
         End Try
