@@ -546,32 +546,34 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
-    Public Sub TheGeorgiaTransmittalWarnsThatAnEmployerRecordTooShortToReadLeavesEmployersOffTheForm()
-        ' An N record that ends before its wage field (columns 30-40).
-        Dim ls_File As String = Path.GetTempFileName()
-        File.WriteAllLines(ls_File, New String() {"N12345"})
-        Dim ls_Message As String = Nothing
-        Dim lo_Timer As New System.Windows.Forms.Timer With {.Interval = 200}
-        AddHandler lo_Timer.Tick, Sub()
-                                      For Each lo_Open As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
-                                          If lo_Open.Modal Then ls_Message = lo_Open.Text : lo_Open.DialogResult = System.Windows.Forms.DialogResult.OK : Exit For
-                                      Next
-                                  End Sub
-        Try
-            Dim lo_Report As New GeorgiaMagneticMediaReport()
-            Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-            GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Report, Nothing)
-            Dim lx_Input As New XmlDocument()
-            lx_Input.LoadXml("<Report/>")
-            GetType(GeorgiaMagneticMediaReport).GetField("_inputDocument", le_Flags).SetValue(lo_Report, lx_Input)
-            GetType(GeorgiaMagneticMediaReport).GetField("_reportDataElement", le_Flags).SetValue(lo_Report, ReportDocument(lo_Report).CreateElement("ReportData"))
-            GetType(GeorgiaMagneticMediaReport).GetField("_currentPageElement", le_Flags).SetValue(lo_Report, ReportDocument(lo_Report).CreateElement("Page1"))
-            lo_Timer.Start()
-            lo_Report.BuildEmployerPages(ls_File)
-        Finally
-            lo_Timer.Stop()
-            File.Delete(ls_File)
-        End Try
-        Assert.Equal("Magnetic Media File", ls_Message)
+    Public Sub TheGeorgiaAndDcTransmittalsWarnThatAnEmployerRecordTooShortToReadLeavesEmployersOffTheForm()
+        ' An employer record (N for Georgia, E for the District of Columbia) that ends before its fields.
+        For Each lt_Report As Type In New Type() {GetType(GeorgiaMagneticMediaReport), GetType(DcMagneticMediaReport)}
+            Dim ls_File As String = Path.GetTempFileName()
+            File.WriteAllLines(ls_File, New String() {If(lt_Report Is GetType(GeorgiaMagneticMediaReport), "N12345", "E12345")})
+            Dim ls_Message As String = Nothing
+            Dim lo_Timer As New System.Windows.Forms.Timer With {.Interval = 200}
+            AddHandler lo_Timer.Tick, Sub()
+                                          For Each lo_Open As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
+                                              If lo_Open.Modal Then ls_Message = lo_Open.Text : lo_Open.DialogResult = System.Windows.Forms.DialogResult.OK : Exit For
+                                          Next
+                                      End Sub
+            Try
+                Dim lo_Report As Object = Activator.CreateInstance(lt_Report, True)
+                Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+                GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Report, Nothing)
+                Dim lx_Input As New XmlDocument()
+                lx_Input.LoadXml("<Report/>")
+                lt_Report.GetField("_inputDocument", le_Flags).SetValue(lo_Report, lx_Input)
+                lt_Report.GetField("_reportDataElement", le_Flags).SetValue(lo_Report, ReportDocument(lo_Report).CreateElement("ReportData"))
+                lt_Report.GetField("_currentPageElement", le_Flags).SetValue(lo_Report, ReportDocument(lo_Report).CreateElement("Page1"))
+                lo_Timer.Start()
+                lt_Report.GetMethod("BuildEmployerPages", le_Flags).Invoke(lo_Report, New Object() {ls_File})
+            Finally
+                lo_Timer.Stop()
+                File.Delete(ls_File)
+            End Try
+            Assert.Equal("Magnetic Media File", ls_Message)
+        Next
     End Sub
 End Class

@@ -147,8 +147,8 @@ Friend Class DcMagneticMediaReport
             While lstrm_General.Peek >= 0
                 lstr_Line = lstrm_General.ReadLine()
                 ' An empty line matches no record type. Any error other than IOException ends
-                ' reading silently: employers already stored still print, but the one being read
-                ' is dropped.
+                ' reading with a warning: employers already stored still print, but the one being
+                ' read is dropped.
                 If lstr_Line.StartsWith("E", StringComparison.Ordinal) Then
                     If lbln_HaveAnyCompaniesBeenRead = True Then
                         ' The previous employer is stored only when the next E record starts, so
@@ -186,6 +186,7 @@ Friend Class DcMagneticMediaReport
         Catch eX_IO As System.IO.IOException
             MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch eX As Exception
+            MessageBox.Show("The magnetic media file could not be read completely. Some employers may be missing from the form.", "Magnetic Media File", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             If lstrm_General IsNot Nothing Then lstrm_General.Close()
         End Try
