@@ -465,16 +465,20 @@ Public Class TaxFormsTests
     End Sub
 
     <Fact>
-    Public Sub NevadaLabelsPassOnAWageFileTotalRecordTooShortToRead()
-        ' An E record, then an F record that ends before its remittance columns.
+    Public Sub NevadaAndArizonaLabelsPassOnAWageFileTheyCannotRead()
+        ' For Nevada an E record, then an F record that ends before its remittance columns.
         Dim ls_File As String = Path.GetTempFileName()
         File.WriteAllLines(ls_File, New String() {"E", "F000012345"})
         Try
             Dim lo_Doc As New Xml.XmlDocument()
             lo_Doc.LoadXml("<Report><ReportPeriod><Quarter>1</Quarter><Year>2009</Year></ReportPeriod><Company><Name>Acme</Name>" &
-                "<Street1>1 Main St</Street1><City>Reno</City><State>NV</State><PostalCode>89501</PostalCode></Company></Report>")
+                "<Street1>1 Main St</Street1><City>Reno</City><State>NV</State><PostalCode>89501</PostalCode><StateAccountUI>1234567</StateAccountUI></Company>" &
+                "<Contact><Name>Ann Lee</Name><Telephone>555-0100</Telephone></Contact><Identifier>" & CInt(cEnum.RpIdentifier.AZ_Mag_Media_Label) & "</Identifier></Report>")
             Dim lo_Error As Exception = Assert.Throws(Of TargetInvocationException)(Sub() Invoke(New NevadaMagMediaLabels(), "FillNevadaPages", lo_Doc, ls_File))
             Assert.IsType(Of ArgumentOutOfRangeException)(lo_Error.InnerException)
+            ' For Arizona a wage file that is not there.
+            lo_Error = Assert.Throws(Of TargetInvocationException)(Sub() Invoke(New ArizonaLabelReport(), "MakePdf", lo_Doc, ls_File & ".none"))
+            Assert.IsType(Of FileNotFoundException)(lo_Error.InnerException)
         Finally
             File.Delete(ls_File)
         End Try

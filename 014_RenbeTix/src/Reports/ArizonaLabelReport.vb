@@ -71,6 +71,7 @@ Namespace Reports
 
 
       '  Use the wage and tax file to get the total number of records
+      '  A missing or unreadable file is passed on, so no labels print a count of 0
       Try
          Using oTaxText As StreamReader = New StreamReader(sFileNi)
             Dim sline As String
@@ -82,6 +83,7 @@ Namespace Reports
             End While
          End Using
       Catch exErr As Exception
+         Throw
       End Try
 
 
