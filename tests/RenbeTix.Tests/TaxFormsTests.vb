@@ -449,16 +449,36 @@ Public Class TaxFormsTests
     End Sub
 
     <Fact>
-    Public Sub TheQuarterlyEditListPassesOnAnEmployeeRecordTooShortToRead()
-        ' An E record, then an S record that ends after the SSN.
+    Public Sub TheWageFileJournalsPassOnARecordTooShortToRead()
+        ' Each journal's file holds a record that ends before the fields it reads, so no journal
+        ' opens on the part read before it.
+        Dim lo_Source As New Xml.XmlDocument()
+        lo_Source.LoadXml("<R><Title>UI</Title><ReportPeriod><Display>2009</Display></ReportPeriod></R>")
         Dim ls_File As String = Path.GetTempFileName()
-        File.WriteAllLines(ls_File, New String() {"E".PadRight(75), "S234567890"})
         Try
-            Dim lo_Source As New Xml.XmlDocument()
-            lo_Source.LoadXml("<R><Title>UI</Title><ReportPeriod><Display>2009</Display></ReportPeriod></R>")
-            Dim lo_Report As New LegacyWageImporter()
-            lo_Report.LoadDocument(lo_Source, ls_File)
-            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Report.ImportFile(ls_File))
+            ' The quarterly edit list: an E record, then an S record that ends after the SSN.
+            File.WriteAllLines(ls_File, New String() {"E".PadRight(75), "S234567890"})
+            Dim lo_EditList As New LegacyWageImporter()
+            lo_EditList.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_EditList.ImportFile(ls_File))
+            ' The New York and DE-9W journals: an employee record that ends after its record type.
+            File.WriteAllLines(ls_File, New String() {"S"})
+            Dim lo_Quarterly As New QuarterlyFilingWriter()
+            lo_Quarterly.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Quarterly.ParseFile(ls_File))
+            Dim lo_Employer As New EmployerEmployeeWriter()
+            lo_Employer.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Employer.ParseFile(ls_File))
+            Dim lo_De9w As New RecordFileImporter()
+            lo_De9w.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_De9w.ParseRecordFile(ls_File))
+            File.WriteAllLines(ls_File, New String() {"RS"})
+            Dim lo_Resubmission As New ResubmissionRecordWriter()
+            lo_Resubmission.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Resubmission.ParseFile(ls_File))
+            ' The W-2 e-file journal: an RW record that ends after the SSN.
+            File.WriteAllLines(ls_File, New String() {"RW234567890"})
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() Call New W2JournalBuilder().BuildReport(ls_File, "**"))
         Finally
             File.Delete(ls_File)
         End Try
@@ -479,57 +499,6 @@ Public Class TaxFormsTests
             ' For Arizona a wage file that is not there.
             lo_Error = Assert.Throws(Of TargetInvocationException)(Sub() Invoke(New ArizonaLabelReport(), "MakePdf", lo_Doc, ls_File & ".none"))
             Assert.IsType(Of FileNotFoundException)(lo_Error.InnerException)
-        Finally
-            File.Delete(ls_File)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub TheNewYorkWageFileJournalsPassOnAnEmployeeRecordTooShortToRead()
-        Dim lo_Source As New Xml.XmlDocument()
-        lo_Source.LoadXml("<R><Title>NYS-45</Title><ReportPeriod><Display>2009</Display></ReportPeriod></R>")
-        Dim ls_File As String = Path.GetTempFileName()
-        Try
-            ' An employee record that ends after its record type.
-            File.WriteAllLines(ls_File, New String() {"S"})
-            Dim lo_Quarterly As New QuarterlyFilingWriter()
-            lo_Quarterly.LoadDocument(lo_Source, ls_File)
-            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Quarterly.ParseFile(ls_File))
-            Dim lo_Employer As New EmployerEmployeeWriter()
-            lo_Employer.LoadDocument(lo_Source, ls_File)
-            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Employer.ParseFile(ls_File))
-            File.WriteAllLines(ls_File, New String() {"RS"})
-            Dim lo_Resubmission As New ResubmissionRecordWriter()
-            lo_Resubmission.LoadDocument(lo_Source, ls_File)
-            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Resubmission.ParseFile(ls_File))
-        Finally
-            File.Delete(ls_File)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub TheDe9wJournalPassesOnAnEmployeeRecordTooShortToRead()
-        ' An S record that ends after its record type.
-        Dim ls_File As String = Path.GetTempFileName()
-        File.WriteAllLines(ls_File, New String() {"S"})
-        Try
-            Dim lo_Source As New Xml.XmlDocument()
-            lo_Source.LoadXml("<R><Title>DE-9W</Title><ReportPeriod><Display>2009</Display></ReportPeriod></R>")
-            Dim lo_Report As New RecordFileImporter()
-            lo_Report.LoadDocument(lo_Source, ls_File)
-            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Report.ParseRecordFile(ls_File))
-        Finally
-            File.Delete(ls_File)
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub TheW2EFileJournalPassesOnAWageRecordTooShortToRead()
-        ' An RW record that ends after the SSN.
-        Dim ls_File As String = Path.GetTempFileName()
-        File.WriteAllLines(ls_File, New String() {"RW234567890"})
-        Try
-            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() Call New W2JournalBuilder().BuildReport(ls_File, "**"))
         Finally
             File.Delete(ls_File)
         End Try
