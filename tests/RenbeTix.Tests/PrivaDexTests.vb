@@ -126,15 +126,14 @@ Public Class PrivaDexTests
         lo_Co.Close()
     End Sub
 
-    <Fact>
-    Public Sub PayRecipientsCountsEachHourOnceForATaxOnHours()
-        Dim ls_File As String = NewCompany("Hours Co")
-        Dim lo_Co As New PrivaDex.Company("Hours Co", True)
+    ''' <summary>Opens a new company whose recipient Lund (SSN 222-33-4444) has a tax of 1.00 an hour (calculation 6) on both hourly compensations a new recipient gets.</summary>
+    Private Function CompanyWithARecipientTaxedByTheHour(ByVal as_Name As String) As PrivaDex.Company
+        Dim ls_File As String = NewCompany(as_Name)
+        Dim lo_Co As New PrivaDex.Company(as_Name, True)
         Dim lo_Rc As New PrivaDex.Recipient(PrivaDex.ppxEnum.FormType.MISC)
         lo_Rc.LastName = "Lund"
         lo_Rc.SSAN = "222334444"
         lo_Rc.Save()
-        ' A tax of 1.00 an hour (calculation 6) on both hourly compensations a new recipient gets.
         Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_File)
             lo_Cnn.Open()
             Dim lo_Cmd As New OleDbCommand("INSERT INTO aRcTax (IdCoTax, IdRc, Calculation, Rate, Basis, MaritalStatus, ExemptionsA, ExemptionsB, UseCutoff, CarryForward, Cutoff) " & _
@@ -146,6 +145,12 @@ Public Class PrivaDexTests
             lo_Cmd.Parameters.AddWithValue("@IdRc", lo_Rc.Id)
             lo_Cmd.ExecuteNonQuery()
         End Using
+        Return lo_Co
+    End Function
+
+    <Fact>
+    Public Sub PayRecipientsCountsEachHourOnceForATaxOnHours()
+        Dim lo_Co As PrivaDex.Company = CompanyWithARecipientTaxedByTheHour("Hours Co")
         Dim lo_Doc As New System.Xml.XmlDocument
         lo_Doc.LoadXml("<PayrollData><MetaData><Version>1.0</Version></MetaData><Form1099_Record><Recipient_SSAN>222-33-4444</Recipient_SSAN>" & _
             "<Compensation_Hourly><Compensation_Abbreviation>Rg Cmp</Compensation_Abbreviation><Compensation_Hours>10</Compensation_Hours><Compensation_Rate>20</Compensation_Rate></Compensation_Hourly>" & _
@@ -234,24 +239,7 @@ Public Class PrivaDexTests
 
     <Fact>
     Public Sub AForm1099DetailGivesEveryRowOfAPaymentWithATaxItsReportingType()
-        Dim ls_File As String = NewCompany("Detail Co")
-        Dim lo_Co As New PrivaDex.Company("Detail Co", True)
-        Dim lo_Rc As New PrivaDex.Recipient(PrivaDex.ppxEnum.FormType.MISC)
-        lo_Rc.LastName = "Lund"
-        lo_Rc.SSAN = "222334444"
-        lo_Rc.Save()
-        ' A tax of 1.00 an hour (calculation 6) on the recipient's hourly compensations.
-        Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ls_File)
-            lo_Cnn.Open()
-            Dim lo_Cmd As New OleDbCommand("INSERT INTO aRcTax (IdCoTax, IdRc, Calculation, Rate, Basis, MaritalStatus, ExemptionsA, ExemptionsB, UseCutoff, CarryForward, Cutoff) " & _
-                "SELECT MIN(Id), ?, 6, 1, 0, 0, 0, 0, 1, 0, -1 FROM aCoTax", lo_Cnn)
-            lo_Cmd.Parameters.AddWithValue("@IdRc", lo_Rc.Id)
-            lo_Cmd.ExecuteNonQuery()
-            lo_Cmd = New OleDbCommand("UPDATE aRcCmp SET Flags = ? WHERE IdRc = ?", lo_Cnn)
-            lo_Cmd.Parameters.AddWithValue("@Flags", New String("F"c, 70))
-            lo_Cmd.Parameters.AddWithValue("@IdRc", lo_Rc.Id)
-            lo_Cmd.ExecuteNonQuery()
-        End Using
+        Dim lo_Co As PrivaDex.Company = CompanyWithARecipientTaxedByTheHour("Detail Co")
         Dim lo_Doc As New System.Xml.XmlDocument
         lo_Doc.LoadXml("<PayrollData><MetaData><Version>1.0</Version></MetaData><Form1099_Record><Recipient_SSAN>222334444</Recipient_SSAN><Compensation_Hourly>" & _
             "<Compensation_Abbreviation>Rg Cmp</Compensation_Abbreviation><Compensation_Hours>10</Compensation_Hours><Compensation_Rate>20</Compensation_Rate></Compensation_Hourly></Form1099_Record></PayrollData>")
