@@ -365,4 +365,32 @@ Public Class DataEntryTests
         ' The load fails with the reader's error instead of giving the check a blank leave line (Id 0).
         Assert.ThrowsAny(Of Exception)(Function() New PayCheck(li_IdPy, False))
     End Sub
+
+    <Fact>
+    Public Sub PasswordOptionsCancelledAtTheNewSystemPasswordLeaveTheCompaniesUnderTheProgramsOption()
+        ' No protection and no system password yet; "Use passwords" with a system password is chosen and OK pressed.
+        Using lo_Form As New frmMainPasswordOption
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            CType(Field(lo_Form, "rdoPassword"), RadioButton).Checked = True
+            CType(Field(lo_Form, "chkPasswordSystem"), CheckBox).Checked = True
+            CType(Field(lo_Form, "chkPasswordCompany"), CheckBox).Checked = False
+            ' The new system password dialog is cancelled.
+            Dim lo_Timer As New Timer With {.Interval = 200}
+            AddHandler lo_Timer.Tick, Sub()
+                                          For Each lo_Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                              If lo_Open IsNot lo_Form AndAlso lo_Open.Modal Then lo_Open.DialogResult = DialogResult.Cancel : Exit For
+                                          Next
+                                      End Sub
+            lo_Timer.Start()
+            Invoke(Field(lo_Form, "btnOK"), "OnClick", EventArgs.Empty)
+            lo_Timer.Stop()
+        End Using
+
+        Dim ls_Option As String = AppState.Program.GetSetting("Program", "Authorization", "1")
+        Using lo_Cnn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source =" & ms_CoFile)
+            lo_Cnn.Open()
+            Dim lo_Cmd As New OleDbCommand("SELECT [Value] FROM aCoSetting WHERE [Section] = 'Identification' AND [Key] = 'Lock Option'", lo_Cnn)
+            Assert.Equal(ls_Option, CStr(lo_Cmd.ExecuteScalar()))
+        End Using
+    End Sub
 End Class

@@ -98,7 +98,8 @@ Public Class frmMainPasswordOption
         If Me.msngChanged Then
 
             ' Companies are stamped before any new-password dialog below. If that dialog is not
-            ' answered Yes, the program setting is not saved and this form stays open.
+            ' answered Yes, the program setting is not saved, the companies are stamped back with
+            ' the option it still holds, and this form stays open.
             ProcessCompanies(intOption)
 
             Select Case intOption
@@ -125,6 +126,8 @@ Public Class frmMainPasswordOption
                             AppState.Program.SaveSetting("Program", "Authorization", intOption)
                             clsPMain.Init()
                             Me.Close()
+                        Else
+                            ProcessCompanies(Me.mintOptionAuthorization)
                         End If
                         frmMainPasswordNew.Dispose()
 
@@ -159,6 +162,8 @@ Public Class frmMainPasswordOption
                                 AppState.Program.SaveSetting("Program", "Company Password", Me.chkPasswordCompany.Checked)
                                 clsPMain.Init()
                                 Me.Close()
+                            Else
+                                ProcessCompanies(Me.mintOptionAuthorization)
                             End If
                             frmMainPasswordNew.Dispose()
                         Else
