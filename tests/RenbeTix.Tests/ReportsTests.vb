@@ -576,4 +576,43 @@ Public Class ReportsTests
             Assert.Equal("Magnetic Media File", ls_Message)
         Next
     End Sub
+
+    <Fact>
+    Public Sub TheMontanaAndNorthDakotaTransmittalsWarnThatAnEmployerRecordTooShortToReadLeavesEmployersOffTheForm()
+        ' An E record that ends before the employer's name (columns 24-73).
+        Dim ls_File As String = Path.GetTempFileName()
+        File.WriteAllLines(ls_File, New String() {"E12345"})
+        Dim lx_Source As New XmlDocument()
+        lx_Source.LoadXml("<Report><ReportPeriod><DateDue>2009-04-30</DateDue><DateEnd>2009-03-31</DateEnd></ReportPeriod>" &
+            "<UIData><UI_Rate/><UI_AFRate/><UI_CombinedRate/><UI_Wagebase/><UI_Credit/><UI_PaymentEnclosed/></UIData>" &
+            "<Company><StateAccountUI/><FEIN/></Company></Report>")
+        Try
+            For Each lt_Form As Type In New Type() {GetType(MontanaMagneticMediaForm), GetType(NorthDakotaMagneticMediaForm)}
+                Dim ls_Message As String = Nothing
+                Dim lo_Timer As New System.Windows.Forms.Timer With {.Interval = 200}
+                AddHandler lo_Timer.Tick, Sub()
+                                              For Each lo_Open As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
+                                                  If lo_Open.Modal Then ls_Message = lo_Open.Text : lo_Open.DialogResult = System.Windows.Forms.DialogResult.OK : Exit For
+                                              Next
+                                          End Sub
+                Try
+                    Dim lo_Form As Object = Activator.CreateInstance(lt_Form)
+                    Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+                    GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Form, Nothing)
+                    lt_Form.GetField("SourceDocument", le_Flags).SetValue(lo_Form, lx_Source)
+                    lt_Form.GetField("ReportDataElement", le_Flags).SetValue(lo_Form, ReportDocument(lo_Form).CreateElement("ReportData"))
+                    lt_Form.GetField("PageElement", le_Flags).SetValue(lo_Form, ReportDocument(lo_Form).CreateElement("Page1"))
+                    ' North Dakota takes the quarter and the year from the period text.
+                    If lt_Form Is GetType(NorthDakotaMagneticMediaForm) Then lt_Form.GetField("ReportDisplay", le_Flags).SetValue(lo_Form, "1st Quarter 2009")
+                    lo_Timer.Start()
+                    lt_Form.GetMethod("AppendEmployerPages", le_Flags).Invoke(lo_Form, New Object() {ls_File})
+                Finally
+                    lo_Timer.Stop()
+                End Try
+                Assert.Equal("Magnetic Media File", ls_Message)
+            Next
+        Finally
+            File.Delete(ls_File)
+        End Try
+    End Sub
 End Class

@@ -317,7 +317,7 @@ Namespace Reports
                     S = SR.ReadLine()
                     ' An empty line matches no record type. A short E line below makes Substring
                     ' throw ArgumentOutOfRangeException, and the general handler then ends reading
-                    ' with no message.
+                    ' with a warning.
                     If S.StartsWith("E", StringComparison.Ordinal) Then
                         ' Each record is added only when the next E line starts, and the last one
                         ' after the loop. first stays False until an E line is seen, so the empty
@@ -345,6 +345,8 @@ Namespace Reports
                 MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", _
                 MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Catch ex As Exception
+                MessageBox.Show("The magnetic media file could not be read completely. Some employers may be missing from the form.", "Magnetic Media File", _
+                MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Finally
                 If SR IsNot Nothing Then SR.Close()
             End Try

@@ -231,11 +231,13 @@ Friend Class NorthDakotaMagneticMediaForm
             End If
 
         Catch ex As System.IO.IOException
-            ' Only IOException warns the user. On any exception the employers already added are
-            ' still paged, but the record held in ERecord at that moment is not.
+            ' Any exception warns the user. The employers already added are still paged, but the
+            ' record held in ERecord at that moment is not.
             MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", _
             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex As Exception
+            MessageBox.Show("The magnetic media file could not be read completely. Some employers may be missing from the form.", "Magnetic Media File", _
+            MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             If SR IsNot Nothing Then
                 SR.Close()
