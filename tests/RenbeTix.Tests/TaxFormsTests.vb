@@ -504,4 +504,33 @@ Public Class TaxFormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AWageFileWhoseDiskFillsEndsThereWhenTheNextDiskIsCancelled()
+        ' The disk has room for two records, and the prompt for another disk is cancelled.
+        Dim lo_Report As New MinnesotaW2Report()
+        Dim lf As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim ls_File As String = Path.GetTempFileName()
+        Dim lo_Stream As New FileStream(ls_File, FileMode.Create)
+        GetType(MagneticMediaReport).GetField("outputStream", lf).SetValue(lo_Report, lo_Stream)
+        GetType(MagneticMediaReport).GetField("outputWriter", lf).SetValue(lo_Report, New StreamWriter(lo_Stream))
+        GetType(MagneticMediaReport).GetField("freeSectors", lf).SetValue(lo_Report, 3L)
+        GetType(MagneticMediaReport).GetField("ReportLogger", lf).SetValue(lo_Report, New MagneticMediaLogReport("UI", "2009"))
+        Dim lo_Timer As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler lo_Timer.Tick, Sub()
+                                      For Each lo_Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                          If lo_Open.Modal Then lo_Open.DialogResult = DialogResult.Cancel : Exit For
+                                      Next
+                                  End Sub
+        Try
+            lo_Timer.Start()
+            For li As Integer = 1 To 3
+                Invoke(lo_Report, "WriteRecord", New System.Text.StringBuilder("E"))
+            Next
+            Assert.Equal(2, File.ReadAllLines(ls_File).Length)
+        Finally
+            lo_Timer.Stop()
+            File.Delete(ls_File)
+        End Try
+    End Sub
+
 End Class

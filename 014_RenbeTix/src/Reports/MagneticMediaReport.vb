@@ -32,8 +32,8 @@ Friend MustInherit Class MagneticMediaReport
     Private outputStream As FileStream                  ' File stream
     Private outputWriter As StreamWriter                ' Stream writer
     ''' <summary>
-    ''' Record slots free, from CheckDisk. 0 means the drive was not ready or the check was
-    ''' cancelled.
+    ''' Record slots free, from CheckDisk. 0 means the drive was not ready or the check, or the
+    ''' next-disk prompt of WriteRecord, was cancelled.
     ''' </summary>
     Private freeSectors As Long                         ' Total sectors free on disk
     ''' <summary>
@@ -411,6 +411,9 @@ Friend MustInherit Class MagneticMediaReport
     ''' spaces.
     ''' </summary>
     Protected Sub WriteRecord(sb As StringBuilder)
+        ' After Cancel on the next-disk prompt the file is closed, so nothing more is written.
+        If freeSectors = 0 Then Exit Sub
+
         ' Set the length
         sb.Length = RecordLength
 
@@ -462,6 +465,9 @@ InsertNewDisk:
                     FileSequence -= 1
                     GoTo InsertNewDisk
                 End Try
+            Else
+                ReportLogger.AddItem("The disk is full. The records after this point were not written.")
+                freeSectors = 0
             End If
         End If
 
@@ -532,8 +538,8 @@ InsertNewDisk:
         End Try
 
         If WriteControlTotal Then
-            ' freeSectors is 0 only when OpenOutputFile found no space, or its check was
-            ' cancelled, and returned before creating the stream.
+            ' freeSectors is 0 when OpenOutputFile found no space, or its check was cancelled,
+            ' and returned before creating the stream, or when the next-disk prompt was cancelled.
             If freeSectors = 0 Then
                 ReportLogger.AddItem("Drive not ready or no space available on disk.")
             Else
