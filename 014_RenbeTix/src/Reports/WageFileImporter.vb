@@ -10,8 +10,8 @@ Friend Class WageFileImporter
     Private _firstRecord As Boolean = True
 
     ''' <summary>
-    ''' ImportFile catches its own read errors, so the report data is still attached and the window
-    ''' still opens with whatever records were built before the failure.
+    ''' ImportFile passes a read error on, so the window does not open on the records built before
+    ''' the failure.
     ''' </summary>
     Friend Sub Import(ByVal xmlDoc As Xml.XmlDocument, ByVal fileName As String)
         'Performs the Year End Edit List's initial setup
@@ -114,8 +114,6 @@ Friend Class WageFileImporter
                 AppendRecord(valueElement)
 
             Loop
-
-        Catch errExc As Exception
 
         Finally
             If infileText IsNot Nothing Then infileText.Close()
