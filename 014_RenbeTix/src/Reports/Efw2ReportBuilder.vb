@@ -25,8 +25,8 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
     End Sub
     ''' <summary>
     ''' Reads line by line until Peek reports the end. An empty line matches no record type and is
-    ''' passed over. Any exception ends the loop, including one from a line too short for its
-    ''' layout. Pages already appended remain, and LastPage2 is still set.
+    ''' passed over. Any exception, including one from a line too short for its layout, ends the
+    ''' loop and is passed on to the caller once the file is closed, so no partial report is shown.
     ''' </summary>
     Friend Sub ProcessFile(ByVal fileName As String)
         Dim height As Integer
@@ -82,11 +82,10 @@ Friend Class Efw2ReportBuilder : Inherits MagneticMediaJournalReport
                 height = 0
                 If record IsNot Nothing Then AppendRecord(record)
             End While
-        Catch ex As Exception
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
-        ' Runs even when reading stopped early, so it holds the number of pages actually started.
+        ' Runs once every line is read, so it holds the number of pages started.
         LastPage2 = pageNumber
     End Sub
     ''' <summary>
