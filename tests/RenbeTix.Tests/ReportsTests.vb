@@ -524,15 +524,17 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub AWageFileJournalPassesOverABlankLineButFailsOnARecordTooShortForItsLayout()
-        ' The Illinois (S), fixed-width (Y), RE/RS/RST (RS), year-end edit list (S) and EFW2 (S) journals: a
-        ' record cut short passes its error on, so no partial journal is shown; a blank line is still passed over.
+        ' The Illinois (S), fixed-width (Y), RE/RS/RST (RS), year-end edit list (S), EFW2 (S), A/B/E/S/T/F (S)
+        ' and E/S summary (S) journals: a record cut short passes its error on, so no partial journal is shown; a
+        ' blank line is still passed over.
         Dim lo_Source As New XmlDocument()
         lo_Source.LoadXml("<R><Title>UI</Title><ReportPeriod><Display>1st Quarter 2009</Display></ReportPeriod></R>")
         Dim ls_File As String = Path.GetTempFileName()
         Try
             For Each lo_Case As Object() In New Object()() {New Object() {New ExtendedWageImporter(), "S", "ParseFile"}, New Object() {New FixedWidthReport(), "Y", "ReadFixedWidthRecords"},
                                                             New Object() {New ReRecordImporter(), "RS", "ParseFile"}, New Object() {New WageFileImporter(), "S", "ImportFile"},
-                                                            New Object() {New Efw2ReportBuilder(), "S", "ProcessFile"}}
+                                                            New Object() {New Efw2ReportBuilder(), "S", "ProcessFile"}, New Object() {New MixedRecordExporter(), "S", "ReadRecords"},
+                                                            New Object() {New SummaryRecordExporter(), "S", "ReadRecords"}}
                 Dim lo_Report As MagneticMediaJournalReport = CType(lo_Case(0), MagneticMediaJournalReport)
                 Dim ls_Parse As String = CStr(lo_Case(2))
                 lo_Report.LoadDocument(lo_Source, ls_File)

@@ -472,6 +472,10 @@ Public Class TaxFormsTests
             Dim lo_De9w As New RecordFileImporter()
             lo_De9w.LoadDocument(lo_Source, ls_File)
             Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_De9w.ParseRecordFile(ls_File))
+            ' The employee-line journal, whose lines hold no record type: a line of one character.
+            Dim lo_Employee As New EmployeeRecordExporter2()
+            lo_Employee.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Employee.ReadRecords(ls_File))
             File.WriteAllLines(ls_File, New String() {"RS"})
             Dim lo_Resubmission As New ResubmissionRecordWriter()
             lo_Resubmission.LoadDocument(lo_Source, ls_File)

@@ -43,7 +43,7 @@ Friend Class EmployeeRecordExporter2
         Dim lastY As Single = Layout.StartPosition
 
         ' Any exception here, such as an unreadable file or a line too short for a Substring, ends
-        ' reading silently, and LastPage2 still gets the page number reached so far.
+        ' reading and is passed on to the caller once the file is closed.
         Try
 
             ' Read the Records & format them for the XML file.
@@ -76,7 +76,6 @@ Friend Class EmployeeRecordExporter2
 
             Loop
 
-        Catch ex As Exception
         Finally
             If receive IsNot Nothing Then receive.Close()
         End Try
@@ -256,7 +255,6 @@ Friend Class MixedRecordExporter
                 If rowElement IsNot Nothing Then AddRecord(rowElement)
             Loop
 
-        Catch ex As Exception
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
@@ -917,7 +915,6 @@ Friend Class SummaryRecordExporter
 
             Loop
 
-        Catch ex As Exception
         Finally
             If reader IsNot Nothing Then reader.Close()
         End Try
