@@ -92,8 +92,8 @@ Public Class cCkStyle
             Next
 
         Catch lo_Exception As Exception
-            ' Any failure resets the fields to the defaults of New(). Id = 0 means a later Save
-            ' inserts a new row instead of updating.
+            ' Any failure resets the fields to the defaults of New() and is passed on to the caller
+            ' with the connection closed, so no half-loaded style with Id 0 is saved as a new row.
             Me.mi_Id = 0
             Me.ms_Title = ""
             Me.me_Anchor = 0
@@ -104,6 +104,8 @@ Public Class cCkStyle
             Me.mi_Slot2 = 700 'default
             Me.mb_IsMicr = False
             Me.mb_HasMessage = False
+            ao_CNN.Close()
+            Throw
 
         End Try
 

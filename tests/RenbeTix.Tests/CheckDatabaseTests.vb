@@ -84,6 +84,16 @@ Public Class CheckDatabaseTests
     End Sub
 
     <Fact>
+    Public Sub ACheckStyleThatCannotBeReadFailsToLoad()
+        ' Id 0 has no row. The load passes the error on instead of giving a blank style with Id 0,
+        ' and leaves the connection closed for the next load.
+        Dim lo_Core As RenbeTix.Common.CoreType = EditorCore(New Form())
+        Assert.ThrowsAny(Of Exception)(Function() New RenbeTix.Check.cCkStyle(lo_Core.Program.Connection, 0))
+        Dim li_Id As Integer = CInt(Scalar(Path.Combine(ms_Folder, "N09.cmn"), "SELECT MIN(Id) FROM aCkStyle"))
+        Assert.Equal(li_Id, New RenbeTix.Check.cCkStyle(lo_Core.Program.Connection, li_Id).Id)
+    End Sub
+
+    <Fact>
     Public Sub ACheckingAccountIsSavedAndLoadedBack()
         Dim ls_File As String = Path.Combine(ms_Folder, "Acme.D09")
         Assert.Equal(RenbeTix.Support.cEnum.NewCoStatus.DONE, New RenbeTix.Database.cDbCompany().CreateJet("Acme", "3.09.2.04", ls_File))
