@@ -734,10 +734,10 @@ Public Class frmCkEdit_BlockEdit
         obj_Element = CType(e.Data.GetData(Me.dataFormat.Name), cCkElement)
 
         ' e.X and e.Y are screen coordinates. The form's and pnl's Left and Top are subtracted
-        ' along with fixed offsets of 10 and 25, and the result is stored as X and Y, which
-        ' NewElement then divides by 1.2.
-        obj_Element.X = e.X - Me.Left - Me.pnl.Left - 10
-        obj_Element.Y = e.Y - Me.Top - Me.pnl.Top - 25
+        ' along with fixed offsets of 10 and 25, and the pixels times 1.2 are stored as X and Y,
+        ' which NewElement then divides by 1.2, so the label lands where it was dropped.
+        obj_Element.X = (e.X - Me.Left - Me.pnl.Left - 10) * 1.2!
+        obj_Element.Y = (e.Y - Me.Top - Me.pnl.Top - 25) * 1.2!
 
         ' The element joins the block at once, before OK, and Cancel does not take it out.
         Me.Block.ElementAL.Add(obj_Element)

@@ -715,9 +715,9 @@ Friend Class frmCkSF_BlockEdit
         obj_Element = CType(e.Data.GetData(Me.dataFormat.Name), cCkElement)
 
         ' Screen coordinates less the form's and pnl's Left and Top and fixed offsets of 10 and
-        ' 25. The result is stored as X and Y, which NewElement divides by 1.2.
-        obj_Element.X = e.X - Me.Left - Me.pnl.Left - 10
-        obj_Element.Y = e.Y - Me.Top - Me.pnl.Top - 25
+        ' 25. The pixels times 1.2 are stored as X and Y, which NewElement divides by 1.2.
+        obj_Element.X = (e.X - Me.Left - Me.pnl.Left - 10) * 1.2!
+        obj_Element.Y = (e.Y - Me.Top - Me.pnl.Top - 25) * 1.2!
 
         ' Joins the block at once; Cancel does not take it out.
         Me.Block.ElementAL.Add(obj_Element)

@@ -210,4 +210,25 @@ Public Class CheckDatabaseTests
         Next
     End Sub
 
+    <Fact>
+    Public Sub AnElementDroppedOnABlockLandsWhereItIsDropped()
+        ' The amount in words dragged from the list and dropped 100 px right and 50 px down in pnl.
+        For Each ls_Form As String In New String() {"RenbeTix.Check.frmCkEdit_BlockEdit", "RenbeTix.Check.frmCkSF_BlockEdit"}
+            Dim lo_Block As New RenbeTix.Check.cCkBlock(RenbeTix.Support.cEnum.CkBlock.Check)
+            Dim lo_Form As Form = CType(Activator.CreateInstance(GetType(RenbeTix.Check.cCkBlock).Assembly.GetType(ls_Form), _
+                Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic, Nothing, New Object() {lo_Block, False}, Nothing), Form)
+            Try
+                lo_Form.Show()
+                Dim lo_Pnl As Control = lo_Form.Controls.Find("pnl", True)(0)
+                Dim lo_Data As New DataObject("CkElementFormat", New RenbeTix.Check.cCkElement(RenbeTix.Support.cEnum.CkElement.AmountAsWords))
+                lo_Form.GetType().GetMethod("pnl_DragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(lo_Form, New Object() {lo_Pnl, _
+                    New DragEventArgs(lo_Data, 0, lo_Form.Left + lo_Pnl.Left + 10 + 100, lo_Form.Top + lo_Pnl.Top + 25 + 50, DragDropEffects.Copy, DragDropEffects.Copy)})
+                Dim lo_Label As Control = lo_Pnl.Controls.Cast(Of Control)().First(Function(x) TypeOf x Is Label)
+                Assert.Equal(New Point(100, 50), lo_Label.Location)
+            Finally
+                lo_Form.Close()
+            End Try
+        Next
+    End Sub
+
 End Class
