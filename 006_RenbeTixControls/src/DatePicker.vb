@@ -56,6 +56,7 @@ Public Class DatePicker
                 End If
                 If mDate < dtp.MaxDate Then
                     mDate = mDate.AddDays(1)
+                    If mDate >= dtp.MinDate And mDate <= dtp.MaxDate Then dtp.Value = mDate
                     ValueToTxtAndRaiseEvent()
                 Else
                     Beep()
@@ -68,6 +69,7 @@ Public Class DatePicker
                 End If
                 If mDate > dtp.MinDate Then
                     mDate = mDate.AddDays(-1)
+                    If mDate >= dtp.MinDate And mDate <= dtp.MaxDate Then dtp.Value = mDate
                     ValueToTxtAndRaiseEvent()
                 Else
                     Beep()
@@ -77,6 +79,7 @@ Public Class DatePicker
             Case Asc("t"c), Asc("T"c)
                 If Today <= dtp.MaxDate And Today >= dtp.MinDate Then
                     mDate = Today
+                    dtp.Value = mDate
                     ValueToTxtAndRaiseEvent()
                 Else
                     Beep()

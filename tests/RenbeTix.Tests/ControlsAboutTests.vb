@@ -27,6 +27,19 @@ Public Class ControlsAboutTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DatePickerKeepsAKeyedDateWhenItsCalendarClosesWithoutAPick()
+        For Each lo_Case As Object() In New Object()() {New Object() {"+"c, #3/16/2009#}, New Object() {"-"c, #3/14/2009#}, New Object() {"t"c, Today}}
+            Using dp As New RenbeTix.Controls.DatePicker
+                dp.Value = #3/15/2009#
+                GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dp.Controls.Find("txt", True)(0), New Object() {New KeyPressEventArgs(CChar(lo_Case(0)))})
+                ' The calendar opened and closed again without a day picked.
+                GetType(DateTimePicker).GetMethod("OnCloseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(dp.Controls.Find("dtp", True)(0), New Object() {EventArgs.Empty})
+                Assert.Equal(CDate(lo_Case(1)), dp.Value)
+            End Using
+        Next
+    End Sub
+
     ''' <summary>A one-column grid of three editable rows, its edit box on the first row.</summary>
     Private Shared Function EditingGrid() As RenbeTix.Controls.Grid
         Dim grd As New RenbeTix.Controls.Grid
