@@ -134,6 +134,10 @@ Public Class cUser
 
         Catch ex As System.Exception
             p_Status = Support.cEnum.Status.Inactive ' Set user updatibility to D.A. so catastrophic failure
+            ' An error once the row is found is passed on, so a half-filled user never reaches the
+            ' caller to be saved over its row. An error before that leaves Id 0, and a missing row
+            ' is no error.
+            If bx_Id <> 0 Then Throw
         Finally
             ' Runs on success and on failure, so the connection comes back closed either way.
             If ao_CmnCNN.State = ConnectionState.Open Then

@@ -123,7 +123,7 @@ Public Class CommonTests
     End Sub
 
     <Fact>
-    Public Sub AStoredUserKeepsItsListPositionAndGivesItsName()
+    Public Sub AStoredUserKeepsItsListPositionAndGivesItsNameAndOneThatCannotBeReadFailsToLoad()
         Dim ls_Dir As String = Path.Combine(Path.GetTempPath(), "CommonTests_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(ls_Dir)
         Dim lo_Cnx As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Path.Combine(ls_Dir, "N09.cmn"))
@@ -142,6 +142,13 @@ Public Class CommonTests
             lo_Cnx.Open()
             lo_Cmd.CommandText = "SELECT ListPosition FROM aUser"
             Assert.Equal(3, CInt(lo_Cmd.ExecuteScalar()))
+
+            ' A row with a null column fails to load instead of giving a half-filled user that a
+            ' Save would write over the row.
+            lo_Cmd.CommandText = "UPDATE aUser SET LastFour0 = NULL"
+            lo_Cmd.ExecuteNonQuery()
+            lo_Cnx.Close()
+            Assert.ThrowsAny(Of InvalidCastException)(Function() New cUser(li_Id, lo_Cnx))
         Finally
             lo_Cnx.Close()
             Directory.Delete(ls_Dir, True)
