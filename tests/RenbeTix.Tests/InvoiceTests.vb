@@ -70,7 +70,7 @@ Public Class InvoiceTests
     End Sub
 
     <Fact>
-    Public Sub InvoiceTotalComesFromItsLinesAndIsStored()
+    Public Sub InvoiceTotalComesFromItsLinesAndIsStoredAndALineThatCannotBeReadFailsTheLoad()
         ' 25 checks at 0.40, a 110.00 service fee, a 20.00 credit, and a 99.00 line kept out of
         ' the total.
         AddCoItem(cEnum.InCalculation.Checks, 25, 0.4D, 0, False, True, 1)
@@ -93,6 +93,11 @@ Public Class InvoiceTests
         Assert.Equal(4, lo_Back.ItemList.Count)
         lo_Back.Calculate()
         Assert.Equal(100D, lo_Back.Total)
+
+        ' The stored service fee line with a null rate fails the load instead of coming back blank
+        ' with Id 0, which the next Save would store again as a new line.
+        Call New OleDbCommand("UPDATE aInItem SET Rate = NULL WHERE Amount = 110", mo_Cnx).ExecuteNonQuery()
+        Assert.ThrowsAny(Of InvalidCastException)(Function() New InvoiceRecord(lo_In.Id))
     End Sub
 
     <Fact>

@@ -46,8 +46,8 @@ Public Class cInItem
       ' connection must already be open before ExecuteReader runs.
       fu_Core.Co.Cmd.CommandText = "SELECT * FROM aInItem WHERE Id =" & ai_Id
       Using lrdr_Temp As System.Data.OleDb.OleDbDataReader = fu_Core.Co.Cmd.ExecuteReader
-      ' If no row has this Id, Read returns False and the first field access throws. The catch
-      ' then leaves every field at its default, so Id stays 0.
+      ' If no row has this Id, Read returns False and the first field access throws. That error,
+      ' like any other here, is passed on to the caller, as cInDefaultItem's is.
       lrdr_Temp.Read()
       mi_Id = lrdr_Temp("Id")
       mi_IdIn = lrdr_Temp("IdIn")
@@ -70,6 +70,7 @@ Public Class cInItem
       lrdr_Temp.Close()
       End Using
     Catch ex As Exception
+      Throw
     End Try
   End Sub
 
