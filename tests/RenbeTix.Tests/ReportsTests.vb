@@ -619,4 +619,13 @@ Public Class ReportsTests
             File.Delete(ls_File)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub AReportLayoutThatFallsBackOnAnUnreadableDefaultLayoutFailsToLoad()
+        ' The local withholding report has no layout of its own, so it takes the payroll (Identifier 1)
+        ' layout, whose body font size is null: the load fails instead of leaving the layout with no
+        ' fonts and zero margins.
+        Exec("UPDATE aRpLayout SET BodyFontSize = NULL WHERE Identifier = 1")
+        Assert.ThrowsAny(Of InvalidCastException)(Function() New cRxLayout(cEnum.RpIdentifier.PayLocalWithholdingTax, "**", 0))
+    End Sub
 End Class

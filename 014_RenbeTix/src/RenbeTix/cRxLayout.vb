@@ -225,8 +225,8 @@ Public Class cRxLayout
 
     ''' <summary>
     ''' Reads the first Identifier 1 row and ignores state and IdRef. IsDefault is set first, so it
-    ''' stays True even when no row is found or the query fails. When no row is found, fonts stay
-    ''' Nothing.
+    ''' stays True even when no row is found. When no row is found, fonts stay Nothing. A failed
+    ''' query or an unreadable column is passed on to the caller.
     ''' </summary>
     Private Sub mGet_Default_Layout()
         Dim lodr_Layout As OleDbDataReader = Nothing
@@ -299,12 +299,12 @@ Public Class cRxLayout
             End If
 
         Catch
-            '* well, nothing I can do about it
-            'don't know if there is any real harm in this happening
-            Return
+            ' A failed query or a column that can't be read is passed on, as in the constructor,
+            ' instead of leaving the layout with no fonts and zero margins.
+            Throw
 
         Finally
-            ' This also runs after the Return in Catch.
+            ' This also runs when the error is passed on.
             If lodr_Layout IsNot Nothing AndAlso lodr_Layout.IsClosed = False Then lodr_Layout.Close()
         End Try
 
