@@ -549,19 +549,30 @@ Public Class ReportsTests
         End Try
     End Sub
 
+    ' The caption of the message box that ao_Action shows, answered OK; Nothing if it shows none.
+    Private Shared Function CaptionOfTheMessageShownBy(ByVal ao_Action As Action) As String
+        Dim ls_Message As String = Nothing
+        Dim lo_Timer As New System.Windows.Forms.Timer With {.Interval = 200}
+        AddHandler lo_Timer.Tick, Sub()
+                                      For Each lo_Open As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
+                                          If lo_Open.Modal Then ls_Message = lo_Open.Text : lo_Open.DialogResult = System.Windows.Forms.DialogResult.OK : Exit For
+                                      Next
+                                  End Sub
+        lo_Timer.Start()
+        Try
+            ao_Action()
+        Finally
+            lo_Timer.Stop()
+        End Try
+        Return ls_Message
+    End Function
+
     <Fact>
     Public Sub TheGeorgiaAndDcTransmittalsWarnThatAnEmployerRecordTooShortToReadLeavesEmployersOffTheForm()
         ' An employer record (N for Georgia, E for the District of Columbia) that ends before its fields.
         For Each lt_Report As Type In New Type() {GetType(GeorgiaMagneticMediaReport), GetType(DcMagneticMediaReport)}
             Dim ls_File As String = Path.GetTempFileName()
             File.WriteAllLines(ls_File, New String() {If(lt_Report Is GetType(GeorgiaMagneticMediaReport), "N12345", "E12345")})
-            Dim ls_Message As String = Nothing
-            Dim lo_Timer As New System.Windows.Forms.Timer With {.Interval = 200}
-            AddHandler lo_Timer.Tick, Sub()
-                                          For Each lo_Open As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
-                                              If lo_Open.Modal Then ls_Message = lo_Open.Text : lo_Open.DialogResult = System.Windows.Forms.DialogResult.OK : Exit For
-                                          Next
-                                      End Sub
             Try
                 Dim lo_Report As Object = Activator.CreateInstance(lt_Report, True)
                 Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
@@ -571,13 +582,10 @@ Public Class ReportsTests
                 lt_Report.GetField("_inputDocument", le_Flags).SetValue(lo_Report, lx_Input)
                 lt_Report.GetField("_reportDataElement", le_Flags).SetValue(lo_Report, ReportDocument(lo_Report).CreateElement("ReportData"))
                 lt_Report.GetField("_currentPageElement", le_Flags).SetValue(lo_Report, ReportDocument(lo_Report).CreateElement("Page1"))
-                lo_Timer.Start()
-                lt_Report.GetMethod("BuildEmployerPages", le_Flags).Invoke(lo_Report, New Object() {ls_File})
+                Assert.Equal("Magnetic Media File", CaptionOfTheMessageShownBy(Sub() lt_Report.GetMethod("BuildEmployerPages", le_Flags).Invoke(lo_Report, New Object() {ls_File})))
             Finally
-                lo_Timer.Stop()
                 File.Delete(ls_File)
             End Try
-            Assert.Equal("Magnetic Media File", ls_Message)
         Next
     End Sub
 
@@ -592,28 +600,15 @@ Public Class ReportsTests
             "<Company><StateAccountUI/><FEIN/></Company></Report>")
         Try
             For Each lt_Form As Type In New Type() {GetType(MontanaMagneticMediaForm), GetType(NorthDakotaMagneticMediaForm)}
-                Dim ls_Message As String = Nothing
-                Dim lo_Timer As New System.Windows.Forms.Timer With {.Interval = 200}
-                AddHandler lo_Timer.Tick, Sub()
-                                              For Each lo_Open As System.Windows.Forms.Form In System.Windows.Forms.Application.OpenForms.Cast(Of System.Windows.Forms.Form).ToList()
-                                                  If lo_Open.Modal Then ls_Message = lo_Open.Text : lo_Open.DialogResult = System.Windows.Forms.DialogResult.OK : Exit For
-                                              Next
-                                          End Sub
-                Try
-                    Dim lo_Form As Object = Activator.CreateInstance(lt_Form)
-                    Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-                    GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Form, Nothing)
-                    lt_Form.GetField("SourceDocument", le_Flags).SetValue(lo_Form, lx_Source)
-                    lt_Form.GetField("ReportDataElement", le_Flags).SetValue(lo_Form, ReportDocument(lo_Form).CreateElement("ReportData"))
-                    lt_Form.GetField("PageElement", le_Flags).SetValue(lo_Form, ReportDocument(lo_Form).CreateElement("Page1"))
-                    ' North Dakota takes the quarter and the year from the period text.
-                    If lt_Form Is GetType(NorthDakotaMagneticMediaForm) Then lt_Form.GetField("ReportDisplay", le_Flags).SetValue(lo_Form, "1st Quarter 2009")
-                    lo_Timer.Start()
-                    lt_Form.GetMethod("AppendEmployerPages", le_Flags).Invoke(lo_Form, New Object() {ls_File})
-                Finally
-                    lo_Timer.Stop()
-                End Try
-                Assert.Equal("Magnetic Media File", ls_Message)
+                Dim lo_Form As Object = Activator.CreateInstance(lt_Form)
+                Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+                GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Form, Nothing)
+                lt_Form.GetField("SourceDocument", le_Flags).SetValue(lo_Form, lx_Source)
+                lt_Form.GetField("ReportDataElement", le_Flags).SetValue(lo_Form, ReportDocument(lo_Form).CreateElement("ReportData"))
+                lt_Form.GetField("PageElement", le_Flags).SetValue(lo_Form, ReportDocument(lo_Form).CreateElement("Page1"))
+                ' North Dakota takes the quarter and the year from the period text.
+                If lt_Form Is GetType(NorthDakotaMagneticMediaForm) Then lt_Form.GetField("ReportDisplay", le_Flags).SetValue(lo_Form, "1st Quarter 2009")
+                Assert.Equal("Magnetic Media File", CaptionOfTheMessageShownBy(Sub() lt_Form.GetMethod("AppendEmployerPages", le_Flags).Invoke(lo_Form, New Object() {ls_File})))
             Next
         Finally
             File.Delete(ls_File)
