@@ -476,6 +476,11 @@ Public Class TaxFormsTests
             Dim lo_Employee As New EmployeeRecordExporter2()
             lo_Employee.LoadDocument(lo_Source, ls_File)
             Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Employee.ReadRecords(ls_File))
+            ' The A/B/E/S/T/F transmitter journal, which also passes on a file that is not there.
+            Dim lo_Transmitter As New TransmitterReportWriter()
+            lo_Transmitter.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Transmitter.ReadTransmitterRecordFile(ls_File))
+            Assert.Throws(Of FileNotFoundException)(Sub() lo_Transmitter.ReadTransmitterRecordFile(ls_File & ".none"))
             File.WriteAllLines(ls_File, New String() {"RS"})
             Dim lo_Resubmission As New ResubmissionRecordWriter()
             lo_Resubmission.LoadDocument(lo_Source, ls_File)

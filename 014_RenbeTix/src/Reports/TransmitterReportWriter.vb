@@ -23,9 +23,9 @@ Friend Class TransmitterReportWriter
     End Sub
 
     ''' <summary>
-    ''' Reads line by line until Peek returns -1 at the end of the stream. Any exception ends the
-    ''' read, such as one from a line too short for its Substring offsets. Records added before it
-    ''' stay in the report, and LastPage2 still gets the page count reached.
+    ''' Reads line by line until Peek returns -1 at the end of the stream. Any exception, such as
+    ''' one from a line too short for its Substring offsets or a file that can't be opened, ends the
+    ''' read and is passed on to the caller once the file is closed, so no partial report is shown.
     ''' </summary>
     Friend Sub ReadTransmitterRecordFile(ByVal sFile As String)
         Dim RecCtr As Integer
@@ -86,12 +86,10 @@ Friend Class TransmitterReportWriter
                 If objRec IsNot Nothing Then AddW2Record(objRec)
             Loop
 
-        Catch ex As Exception
-            Dim strError As String = ex.Message
         Finally
             If objFile IsNot Nothing Then objFile.Close()
         End Try
-        ' Set after the Try so the page count is kept even when reading stopped early.
+        ' Set after the Try, once every line has been read.
         LastPage2 = iPage
     End Sub
     ''' <summary>
