@@ -16,9 +16,9 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
 #Region " Methods "
 
     ''' <summary>
-    ''' ReadRecords catches its own exceptions, so a missing or unreadable file still reaches
-    ''' ShowDisplayWindow with whatever records were read. The report data element is attached to
-    ''' the document only after every record has been appended to it.
+    ''' ReadRecords passes a missing or unreadable file, or a record it cannot read, on to the
+    ''' caller, so ShowDisplayWindow is not reached with part of the file. The report data element
+    ''' is attached to the document only after every record has been appended to it.
     ''' </summary>
     Friend Sub Generate(ByVal xml As XmlDocument, ByVal strFileSpec As String)
 
@@ -60,9 +60,9 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
             Do While objReader.Peek() >= 0
                 strLine = objReader.ReadLine()
 
-                ' A line shorter than a field offset in a builder makes Substring throw. The empty
-                ' Catch then ends reading and keeps the records already appended. Lines starting
-                ' with any other character, and empty lines, add no height and no record.
+                ' A line shorter than a field offset in a builder makes Substring throw, which ends
+                ' reading and is passed on to the caller. Lines starting with any other character,
+                ' and empty lines, add no height and no record.
                 Select Case strLine.PadRight(1).Substring(0, 1)
                     Case "A"
                         xmlNode = BuildTransmitterRecord(strLine)
@@ -110,14 +110,11 @@ Friend Class W2FileBuilder : Inherits MagneticMediaJournalReport
                 If xmlNode IsNot Nothing Then AppendNodeToParent(xmlNode)
 
             Loop
-        Catch ex As Exception
-
         Finally
             If objReader IsNot Nothing Then objReader.Close()
         End Try
 
-        ' This is set even when reading stopped on an exception, so it counts the pages started up
-        ' to that point.
+        ' This is set once every line has been read, so it counts the pages started.
         LastPage2 = intPage
 
     End Sub
