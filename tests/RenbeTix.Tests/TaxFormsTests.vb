@@ -476,7 +476,8 @@ Public Class TaxFormsTests
             Dim lo_Employee As New EmployeeRecordExporter2()
             lo_Employee.LoadDocument(lo_Source, ls_File)
             Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Employee.ReadRecords(ls_File))
-            ' The A/B/E/S/T/F transmitter and W-2 file journals, which also pass on a file that is not there.
+            ' The A/B/E/S/T/F transmitter and W-2 file journals and the E/S employer journal; the first two
+            ' also pass on a file that is not there.
             Dim lo_Transmitter As New TransmitterReportWriter()
             lo_Transmitter.LoadDocument(lo_Source, ls_File)
             Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_Transmitter.ReadTransmitterRecordFile(ls_File))
@@ -485,6 +486,9 @@ Public Class TaxFormsTests
             lo_W2File.LoadDocument(lo_Source, ls_File)
             Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_W2File.ReadRecords(ls_File))
             Assert.Throws(Of FileNotFoundException)(Sub() lo_W2File.ReadRecords(ls_File & ".none"))
+            Dim lo_EmployerFile As New EmployerReportWriter()
+            lo_EmployerFile.LoadDocument(lo_Source, ls_File)
+            Assert.Throws(Of ArgumentOutOfRangeException)(Sub() lo_EmployerFile.ReadEmployerRecordFile(ls_File))
             File.WriteAllLines(ls_File, New String() {"RS"})
             Dim lo_Resubmission As New ResubmissionRecordWriter()
             lo_Resubmission.LoadDocument(lo_Source, ls_File)

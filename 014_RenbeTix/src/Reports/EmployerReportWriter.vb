@@ -59,8 +59,6 @@ Class EmployerReportWriter
                 AddW7Record(objRec)
             Loop
 
-        Catch ex As Exception
-            Dim strError As String = ex.Message
         Finally
             If objFile IsNot Nothing Then objFile.Close()
         End Try
