@@ -616,6 +616,39 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub TheNorthCarolinaAndVirginiaTransmittalsWarnThatAMediaFileTheyCannotReadLeavesEmployersOffTheForm()
+        ' North Carolina: an N record that ends before its seven-character account. Virginia: an RE
+        ' record that ends before its federal ID, an RE record with no record after it, and a file
+        ' that is not there.
+        Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim lx_Source As New XmlDocument()
+        lx_Source.LoadXml("<Report><Media>Diskette</Media><ReportPeriod><Quarter>1</Quarter><Year>2009</Year></ReportPeriod></Report>")
+        Dim ls_File As String = Path.GetTempFileName()
+        Try
+            File.WriteAllLines(ls_File, New String() {"N12"})
+            Dim lo_Nc As New NorthCarolinaMagneticMediaForm()
+            GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Nc, Nothing)
+            GetType(NorthCarolinaMagneticMediaForm).GetField("SourceDocument", le_Flags).SetValue(lo_Nc, lx_Source)
+            GetType(NorthCarolinaMagneticMediaForm).GetField("ReportDataElement", le_Flags).SetValue(lo_Nc, ReportDocument(lo_Nc).CreateElement("ReportData"))
+            GetType(NorthCarolinaMagneticMediaForm).GetField("PageElement", le_Flags).SetValue(lo_Nc, ReportDocument(lo_Nc).CreateElement("Page1"))
+            Assert.Equal("Magnetic Media File", CaptionOfTheMessageShownBy(Sub() lo_Nc.AppendAccountPages(ls_File)))
+
+            For Each ls_Lines As String() In New String()() {New String() {"RE12345"}, New String() {"RE".PadRight(20, "1"c)}, Nothing}
+                If ls_Lines Is Nothing Then File.Delete(ls_File) Else File.WriteAllLines(ls_File, ls_Lines)
+                Dim lo_Va As New VirginiaMagneticMediaReport()
+                GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Va, Nothing)
+                GetType(VirginiaMagneticMediaReport).GetField("SourceDocument", le_Flags).SetValue(lo_Va, lx_Source)
+                GetType(VirginiaMagneticMediaReport).GetField("ReportDataElement", le_Flags).SetValue(lo_Va, ReportDocument(lo_Va).CreateElement("ReportData"))
+                GetType(VirginiaMagneticMediaReport).GetField("CurrentPage6", le_Flags).SetValue(lo_Va, ReportDocument(lo_Va).CreateElement("Page1"))
+                lo_Va.ReportPeriod = "1st Quarter 2009"
+                Assert.Equal("Magnetic Media File", CaptionOfTheMessageShownBy(Sub() lo_Va.BuildSubmissionData(ls_File)))
+            Next
+        Finally
+            File.Delete(ls_File)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AReportLayoutThatFallsBackOnAnUnreadableDefaultLayoutFailsToLoad()
         ' The local withholding report has no layout of its own, so it takes the payroll (Identifier 1)
         ' layout, whose body font size is null: the load fails instead of leaving the layout with no

@@ -221,11 +221,12 @@ Friend Class NorthCarolinaMagneticMediaForm
             Loop
 
         Catch ex As System.IO.IOException
-            ' Only IOException warns the user. Any other exception ends reading silently, and the
-            ' accounts already added stay on their pages.
+            ' Any exception warns the user. The accounts already added stay on their pages.
             MessageBox.Show("The magnetic media file could not be opened.", "Magnetic Media File", _
             MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Catch ex As Exception
+            MessageBox.Show("The magnetic media file could not be read completely. Some employers may be missing from the form.", "Magnetic Media File", _
+            MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         Finally
             If SR IsNot Nothing Then SR.Close()
         End Try

@@ -255,7 +255,10 @@ Friend Class VirginiaMagneticMediaReport
 				End Select
 			End While
 		Catch objException As Exception
-			'Leave output file short so error will be noticed
+			' A missing file, a record too short to read or an RE record with no record after it warns
+			' the user. The companies already added stay on the form, but the one being read does not.
+			MessageBox.Show("The magnetic media file could not be read completely. Some employers may be missing from the form.", "Magnetic Media File", _
+			MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 		Finally
 			If objReader IsNot Nothing Then objReader.Close()
 		End Try
