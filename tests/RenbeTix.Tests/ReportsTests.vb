@@ -649,6 +649,19 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub TheInvoicingReportEndsInAGrandTotalOfNoInvoicesAndFailsOnAnInvoiceItCannotRead()
+        ' With no invoices the grand total, 0, still stands on page 1.
+        Dim lo_Report As New InvoicingReport()
+        lo_Report.BuildInvoiceReport()
+        Assert.Equal("0", ReportDocument(lo_Report).SelectSingleNode("//ReportData/Page[@Number='1']/GrandTotal").InnerText)
+        Assert.Equal(1, CInt(Field(lo_Report, "LastPage2")))
+        ' An invoice with a null suffix stops the report, instead of a report without it, the invoices
+        ' after it and the grand total.
+        Exec("INSERT INTO aIn (Status, ExternalNote, InvoiceNumber, Suffix, InvoiceDate, InvoicePeriod, Total) VALUES (1, '', '1001', NULL, ?, 'March 2009', 100)", New Date(2009, 3, 31))
+        Assert.Throws(Of InvalidCastException)(Sub() Call New InvoicingReport().BuildInvoiceReport())
+    End Sub
+
+    <Fact>
     Public Sub AReportLayoutThatFallsBackOnAnUnreadableDefaultLayoutFailsToLoad()
         ' The local withholding report has no layout of its own, so it takes the payroll (Identifier 1)
         ' layout, whose body font size is null: the load fails instead of leaving the layout with no

@@ -145,6 +145,13 @@ Friend Class InvoicingReport
             dr.Close()
             'Grand Total
             xeItem = Document.CreateElement("GrandTotal")
+            ' With no rows no page was opened, so page 1 is opened for the grand total of 0.
+            If xeNode Is Nothing Then
+                intLinePageCounter = 1
+                xeNode = Document.CreateElement("Page")
+                xeNode.SetAttribute("Number", CStr(intLinePageCounter))
+                FirstOnPage = False
+            End If
             ' The grand total goes into the last Page node, whether or not that node is already in
             ' ReportData.
             xeItem.InnerText = CStr(GrandTotal)
@@ -156,10 +163,9 @@ Friend Class InvoicingReport
             End If
             
         Catch ex As Exception
-            ' With no rows xeNode is still Nothing, so adding the grand total throws. That, and
-            ' any row conversion error, ends here with a page count of 1, keeping whatever pages
-            ' were already added.
-            intLinePageCounter = 1
+            ' A row that can't be read is passed on, so no report is shown without it, the rows
+            ' after it and the grand total.
+            Throw
         Finally
             If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
