@@ -342,6 +342,41 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
+    Public Sub UniversalExportSumsAForm1099PaymentByTheRecipientsDepartmentThenJobClass()
+        ' Hall, in the department 007 makes, paid 150.00 "Other Income".
+        Dim lo_Rc As New Recipient(cEnum.Form1099Type.MISC)
+        lo_Rc.Name.Last = "Hall"
+        lo_Rc.Save()
+        Exec("UPDATE aRc SET IdDp = (SELECT MAX(Id) FROM aDp)")
+        Dim lo_Payment As New PayRecord(PayDate, PayDate.AddDays(-6), PayDate, lo_Rc.Id)
+        lo_Payment.Components.Cast(Of PayrollItem)().Single(Function(lo_C) lo_C.Title = "Other Income").Amount = 150D
+        lo_Payment.CalculateTotals(False)
+        lo_Payment.Save()
+        ' Universal Export's breakouts: Department first, then Job Class.
+        Dim li_Position As Integer = 0
+        For Each le_Breakout As cEnum.Breakout In New cEnum.Breakout() {cEnum.Breakout.Department, cEnum.Breakout.JobClass}
+            Dim lo_Breakout As New clsRpBreakout(cEnum.BreakoutFamily.Job, cEnum.RpIdentifier.ExportBreakouts, le_Breakout)
+            li_Position += 1
+            lo_Breakout.ListPosition = li_Position
+            lo_Breakout.Save()
+        Next
+        ' The Form 1099 items are summed, "Other Income" broken down by the breakouts.
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Universal.csv")
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Expand)
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Checking Account", "0")
+        lo_Profile.WriteSetting("Include Payroll", "0")
+        lo_Profile.WriteSetting("Include Form 1099", "1")
+        lo_Profile.WriteSetting("Sort ItemsPa", CStr(CInt(cEnum.ppExpandExport.Summary)))
+        lo_Profile.WriteSetting("OneJobPa", CInt(cEnum.ExFamily.RcPayment) & "," & CInt(Scalar("SELECT Id FROM aCoCmp WHERE Title = 'Other Income'")) & ":")
+
+        clsEx_Expand.ExportData(lo_Profile, PayDate, PayDate)
+
+        ' The 150.00 debit summed for Hall's department and job class.
+        Assert.Contains("""" & Format(PayDate, "MM/dd/yyyy") & """,""150.00"","""",""Other Income""", File.ReadAllText(ls_Out))
+    End Sub
+
+    <Fact>
     Public Sub CustomExportDebitsACompanyPaidDeductionAndNetPayUnderTheirOwnSetupRows()
         ' An employee paid 25 hours at 10.48: the company's Medicare, 1.45% of 262.00, is 3.80 on the pay record.
         Dim lo_Check As PayCheck = PayBobRay(10.48D)

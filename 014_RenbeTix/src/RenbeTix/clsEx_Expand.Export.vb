@@ -3089,7 +3089,7 @@ Partial Public Class clsEx_Expand
 														blnIsAlreadyUsed = False
 														Select Case jbPy1.Breakout	'Breakout 1
 															Case cEnum.Breakout.Department
-																If jbPy1.IdJob = rd.Payroll.IdDp Then
+																If jbPy1.IdJob = rd.Form1099Data.IdDp Then
 																	blnIsAlreadyUsed = True
 																End If
 															Case cEnum.Breakout.Job2
@@ -3149,7 +3149,7 @@ Partial Public Class clsEx_Expand
 															blnIsAlreadyUsed = False
 															Select Case jbPy1.Breakout	'Breakout 1
 																Case cEnum.Breakout.Department
-																	If jbPy1.IdJob = rd.Payroll.IdDp Then
+																	If jbPy1.IdJob = rd.Form1099Data.IdDp Then
 																		blnIsAlreadyUsed = True
 																	End If
 																Case cEnum.Breakout.Job2
@@ -3169,7 +3169,7 @@ Partial Public Class clsEx_Expand
 																blnIsAlreadyUsed = False
 																Select Case jbPy2.Breakout	'Breakout 2
 																	Case cEnum.Breakout.Department
-																		If jbPy2.IdJob = rd.Payroll.IdDp Then
+																		If jbPy2.IdJob = rd.Form1099Data.IdDp Then
 																			blnIsAlreadyUsed = True
 																		End If
 																	Case cEnum.Breakout.Job2
@@ -3232,7 +3232,7 @@ Partial Public Class clsEx_Expand
 																blnIsAlreadyUsed = False
 																Select Case jbPy1.Breakout	'Breakout 1
 																	Case cEnum.Breakout.Department
-																		If jbPy1.IdJob = rd.Payroll.IdDp Then
+																		If jbPy1.IdJob = rd.Form1099Data.IdDp Then
 																			blnIsAlreadyUsed = True
 																		End If
 																	Case cEnum.Breakout.Job2
@@ -3252,7 +3252,7 @@ Partial Public Class clsEx_Expand
 																	blnIsAlreadyUsed = False
 																	Select Case jbPy2.Breakout	'Breakout 2
 																		Case cEnum.Breakout.Department
-																			If jbPy2.IdJob = rd.Payroll.IdDp Then
+																			If jbPy2.IdJob = rd.Form1099Data.IdDp Then
 																				blnIsAlreadyUsed = True
 																			End If
 																		Case cEnum.Breakout.Job2
@@ -3273,7 +3273,7 @@ Partial Public Class clsEx_Expand
 																	blnIsAlreadyUsed = False
 																	Select Case jbPy3.Breakout	'Breakout 3
 																		Case cEnum.Breakout.Department
-																			If jbPy3.IdJob = rd.Payroll.IdDp Then
+																			If jbPy3.IdJob = rd.Form1099Data.IdDp Then
 																				blnIsAlreadyUsed = True
 																			End If
 																		Case cEnum.Breakout.Job2
