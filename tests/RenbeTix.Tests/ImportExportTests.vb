@@ -342,6 +342,31 @@ Public Class ImportExportTests
     End Sub
 
     <Fact>
+    Public Sub UniversalExportCostingDeductionsToOneJobWritesTheRateAmountOfACalculation15Deduction()
+        ' Bob's 500.00 check; its Social Security deductions are calculation 15, at 10% for the quarter: 50.00 each, not the 31.00 stored.
+        PayBobRay(20D)
+        Dim li_Employee As Integer = CInt(Scalar("SELECT Id FROM aCoDed WHERE Title = 'Social Security - Employee'"))
+        Dim li_Company As Integer = CInt(Scalar("SELECT Id FROM aCoDed WHERE Title = 'Social Security - Company'"))
+        Exec("UPDATE aPyDed SET Calculation = 15 WHERE IdCoDed IN (?, ?)", li_Employee, li_Company)
+        Exec("UPDATE aCoDed SET Rate0 = 10, Rate1 = 10, Rate2 = 10, Rate3 = 10 WHERE Id IN (?, ?)", li_Employee, li_Company)
+        ' Deductions costed by job, the employee's withholding and the company's fringe each assigned to one job.
+        Dim ls_Out As String = Path.Combine(ms_Folder, "Universal.csv")
+        Dim lo_Profile As New ExportProfile(cEnum.ExIdentifier.Expand)
+        lo_Profile.WriteSetting("Export File", ls_Out)
+        lo_Profile.WriteSetting("Checking Account", "0")
+        lo_Profile.WriteSetting("No Allocation DeductionsPy", "1")
+        lo_Profile.WriteSetting("AssignOnePy", "3,1:" & CInt(cEnum.ExFamily.Additive) & "," & li_Employee & ":" & CInt(cEnum.ExFamily.Fringe) & "," & li_Company & ":")
+
+        clsEx_Expand.ExportData(lo_Profile, PayDate, PayDate)
+
+        ' Job code, account, date, debit, credit, item: the company's fringe debit and the employee's credit, as the spread rows and totals take them.
+        Dim ls_File As String = File.ReadAllText(ls_Out)
+        Dim ls_Date As String = """" & Format(PayDate, "MM/dd/yyyy") & ""","
+        Assert.Contains(ls_Date & """50.00"","""",""Social Security - Company""", ls_File)
+        Assert.Contains(ls_Date & """"",""50.00"",""Social Security - Employee""", ls_File)
+    End Sub
+
+    <Fact>
     Public Sub UniversalExportSumsAForm1099PaymentByTheRecipientsDepartmentThenJobClass()
         ' Hall, in the department 007 makes, paid 150.00 "Other Income".
         Dim lo_Rc As New Recipient(cEnum.Form1099Type.MISC)

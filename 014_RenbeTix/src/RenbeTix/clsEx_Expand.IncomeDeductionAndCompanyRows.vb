@@ -369,7 +369,7 @@ Partial Public Class clsEx_Expand
                      row.IdJobCHJ3 = 1
                      row.IdJob = 1
                      row.JobTitle = ""
-                     row.Amount = deduction.Amount * pMultiplier
+                     row.Amount = amount
                      TotalJobAmount = TotalJobAmount + row.Amount
                      ExportRows.Add(row)
                   Else
@@ -427,7 +427,7 @@ Partial Public Class clsEx_Expand
                         row.IdJobCHJ3 = 1
                         row.IdJob = 1
                         row.JobTitle = ""
-                        row.Amount = deduction.Amount * pMultiplier
+                        row.Amount = amount
                         _discountAmount = _discountAmount + row.Amount
                         _detailItems.Add(row)
                      Else
