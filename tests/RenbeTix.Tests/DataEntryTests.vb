@@ -171,6 +171,26 @@ Public Class DataEntryTests
     End Sub
 
     <Fact>
+    Public Sub ANewDeductionSavedWhenTheListIsFullIsNotTakenAsSaved()
+        ' The company holds the most taxes and deductions it can (Ids 1 to 279).
+        For li_Id As Integer = 1 To 279
+            If CInt(Scalar("SELECT COUNT(*) FROM aCoDed WHERE Id = ?", li_Id)) = 0 Then Exec("INSERT INTO aCoDed (Id, Title) VALUES (?, 'Dues')", li_Id)
+        Next
+        Dim li_Count As Integer = CInt(Scalar("SELECT COUNT(*) FROM aCoDed"))
+        ' A new deduction saved by N09P's setup and by N09S's: each save fails instead of returning as if done.
+        Dim lo_Ded As New Deduction(cEnum.TaxDeductionKind.Deduction) With {.Title = "Union"}
+        Assert.ThrowsAny(Of Exception)(Sub() lo_Ded.Save())
+        Payroll.AppSession.mo_Company = AppState.Company
+        Try
+            Dim lo_CoDed As New N09S.CompanyDeduction(cEnum.TaxDed.Deduction) With {.Title = "Union"}
+            Assert.ThrowsAny(Of Exception)(Sub() lo_CoDed.Save())
+        Finally
+            Payroll.AppSession.mo_Company = Nothing
+        End Try
+        Assert.Equal(li_Count, CInt(Scalar("SELECT COUNT(*) FROM aCoDed")))
+    End Sub
+
+    <Fact>
     Public Sub PayrollEntryReopensOnItsLockedPayDateWhereDatesAreDayFirst()
         ' A user whose dates are day first locks the pay date 13 March; the form saves it as it closes.
         Dim lo_Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture

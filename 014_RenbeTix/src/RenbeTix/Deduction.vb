@@ -625,14 +625,14 @@ Public Class Deduction
   Public Sub Save()
 
     Dim li_NewId As Integer
-    ' A new Id is found before anything is written. If that lookup throws, Save returns with
-    ' nothing written and Id still 0.
+    ' A new Id is found before anything is written. If that lookup throws, nothing is written,
+    ' Id stays 0 and the error is passed on to the caller, as Deduction2.Save does.
     If mi_Id = 0 Then
       Try
         Dim conco As OleDbConnection = AppState.Company.Connection
         li_NewId = cDbCompany.Find_NextIdCoDed(conco)
       Catch ex As Exception
-        Return
+        Throw
       End Try
     End If
 

@@ -124,14 +124,14 @@ Public Class CompanyDeduction
     End Sub
     Public Sub Save()
         Dim li_Id As Integer
-        ' An Id of 0 marks an unsaved record. If no new Id can be obtained, Save returns without
-        ' writing anything and the record stays unsaved.
+        ' An Id of 0 marks an unsaved record. If no new Id can be obtained, nothing is written, the
+        ' record stays unsaved and the error is passed on to the caller.
         If mi_Id = 0 Then
             Try
                 Dim lo_Cn As OleDb.OleDbConnection = AppSession.AppCompany.Connection
                 li_Id = RenbeTix.Database.cDbCompany.Find_NextIdCoDed(lo_Cn)
             Catch ex As Exception
-                Exit Sub
+                Throw
             End Try
         End If
 
