@@ -191,6 +191,51 @@ Public Class DataEntryTests
     End Sub
 
     <Fact>
+    Public Sub PostingAReportStackPostsItsEducationAndTrainingReport()
+        ' The remote data service stand-in on a free port, holding the bureau's account; the company linked to it.
+        Dim la_Ports(2) As Integer
+        For li_Port As Integer = 0 To 2
+            Dim lo_Probe As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            lo_Probe.Start() : la_Ports(li_Port) = CType(lo_Probe.LocalEndpoint, Net.IPEndPoint).Port : lo_Probe.Stop()
+        Next
+        Dim lo_Services As New RenbeTix.WebServices.Services(Path.Combine(ms_Folder, "Services"))
+        lo_Services.AddUser("psr", "bureau", "Secret1", New Dictionary(Of String, String) From {{"CustomerNo", "1001"}})
+        lo_Services.Start(la_Ports(0), la_Ports(1), la_Ports(2))
+        Try
+            AppState.Company.SaveSetting("Identification", "Remote GUID", Guid.NewGuid.ToString)
+            RenbeTix.AppSession.Init()
+            RenbeTix.AppSession.Service.Url = RenbeTix.AppSession.Service.Url.Replace(":8401/", ":" & la_Ports(0) & "/")
+            RenbeTix.AppSession.CurrentUser = RenbeTix.AppSession.Service.User_SignIn("bureau", "Secret1")
+            RenbeTix.AppSession.CurrentUserValid = True
+
+            ' A stack holding the Education and Training report, posted for this year as its Post button posts it.
+            Dim lo_Stack As New clsRpStack
+            lo_Stack.Name = "Staff"
+            lo_Stack.ItemAL.Add(New clsRpStackItem(0, cEnum.RpIdentifier.EducationTraining))
+            lo_Stack.Save()
+            Dim lo_Job As New StackPrintJob(New clsRpStack(lo_Stack.Id))
+            lo_Job.SetDates(New Date(CInt(AppState.Program.Year), 1, 1), New Date(CInt(AppState.Program.Year), 12, 31))
+            ' Any message shown on the way is closed.
+            Dim lo_Timer As New Timer With {.Interval = 200}
+            AddHandler lo_Timer.Tick, Sub()
+                                          For Each lo_Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                              If lo_Open.Modal Then lo_Open.Close()
+                                          Next
+                                      End Sub
+            lo_Timer.Start()
+            Invoke(lo_Job, "PrintItems", True)
+            lo_Timer.Stop()
+        Finally
+            RenbeTix.AppSession.Service = Nothing
+            lo_Services.Stop()
+        End Try
+
+        Dim lo_Posted As New Xml.XmlDocument
+        lo_Posted.Load(Path.Combine(ms_Folder, "Services", "psr.xml"))
+        Assert.Equal(CStr(CInt(cEnum.RpIdentifier.EducationTraining)), lo_Posted.SelectSingleNode("/Store/Reports/Row/Identifier")?.InnerText)
+    End Sub
+
+    <Fact>
     Public Sub PayrollEntryReopensOnItsLockedPayDateWhereDatesAreDayFirst()
         ' A user whose dates are day first locks the pay date 13 March; the form saves it as it closes.
         Dim lo_Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture

@@ -98,7 +98,7 @@ Friend Class EducationTrainingReport
 		ShowDisplayWindow(True)
 	End Sub
 
-	Public Overloads Sub PrintReport(ByVal dialogPrinterSettings As System.Drawing.Printing.PrinterSettings)
+	Public Overloads Sub PrintReport(ByVal dialogPrinterSettings As System.Drawing.Printing.PrinterSettings, ByVal preview As Boolean)
 
 		If Not CanChangeLayout Then
 			'Not available to the user
@@ -110,8 +110,13 @@ Friend Class EducationTrainingReport
 			BuildEducationReport()
 		End If
 
-		' Prints in both branches, including the empty report shown without permission.
-		PrintReport()
+		' In both branches, including the empty report shown without permission, the report is posted
+		' (SaveReport) when preview is set, as the stack's other items are, and printed otherwise.
+		If preview Then
+			SaveReport()
+		Else
+			PrintReport()
+		End If
 
 	End Sub
 

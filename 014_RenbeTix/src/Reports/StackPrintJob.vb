@@ -580,7 +580,7 @@ Friend Class StackPrintJob
                         report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
                     Case cEnum.RpIdentifier.EducationTraining
                         Dim report As New EducationTrainingReport()
-                        report.PrintReport(settings)
+                        report.PrintReport(settings, preview)
                     Case cEnum.RpIdentifier.EmployeeRosterBirthday
                         Dim report As New EmployeeRosterReport(cEnum.RpIdentifier.EmployeeRosterBirthday)
                         report.GenerateReport(dateStart, dateEnd, periodText, settings, preview)
