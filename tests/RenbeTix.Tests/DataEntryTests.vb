@@ -458,4 +458,25 @@ Public Class DataEntryTests
             Assert.Equal(ls_Option, CStr(lo_Cmd.ExecuteScalar()))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ARecipientsTabReachedByKeyboardShowsItsStoredFieldsAndKeepsThemOnSave()
+        ' Dale's home phone is stored; the Personal tab is reached with Ctrl+Tab (no click) and an e-mail typed, OK.
+        Dim lo_Rc As New Recipient(cEnum.Form1099Type.Misc)
+        lo_Rc.Name.Last = "Dale"
+        lo_Rc.HomePhone = "(512) 555-0100"
+        lo_Rc.Save()
+        Using lo_Form As New frmRcMod(New Recipient(lo_Rc.Id))
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Dim lo_Tabs As TabControl = CType(Field(lo_Form, "MainTabs"), TabControl)
+            ' The tabs made on screen, as when the form is shown, so a change of tab raises its events.
+            Dim lo_Handle As IntPtr = lo_Tabs.Handle
+            lo_Tabs.SelectedTab = CType(Field(lo_Form, "tabPersonal"), TabPage)
+            Assert.Equal("(512) 555-0100", CType(Field(lo_Form, "txtPersonalHomePhone"), TextBox).Text)
+            CType(Field(lo_Form, "txtPersonalEmailAddress"), TextBox).Text = "dale@example.com"
+            Assert.True(CBool(Invoke(lo_Form, "SaveRecipient")))
+        End Using
+        Assert.Equal("(512) 555-0100", CStr(Scalar("SELECT HomePhone FROM aRc WHERE Id = ?", lo_Rc.Id)))
+        Assert.Equal("dale@example.com", CStr(Scalar("SELECT EMailAddress FROM aRc WHERE Id = ?", lo_Rc.Id)))
+    End Sub
 End Class

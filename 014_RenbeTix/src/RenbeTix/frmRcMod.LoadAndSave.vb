@@ -173,7 +173,7 @@ Partial Public Class frmRcMod
         MainTabs.SelectedIndex = 0
         MainTabs.Visible = True
         ' Name and address are filled now because the first tab needs them. Other tabs are filled
-        ' when first clicked.
+        ' when first selected, by mouse or keyboard.
         ShowNameFields()
         ShowAddressFields()
         txtFirstName.Focus()
@@ -504,7 +504,7 @@ Partial Public Class frmRcMod
     ''' The tab is picked by its Name string, so renaming a tab page stops its data from loading
     ''' here. Tabs removed at load never reach this code.
     ''' </summary>
-    Private Sub OnTabSelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MainTabs.Click
+    Private Sub OnTabSelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MainTabs.SelectedIndexChanged
         'Prepare the fields
         With DirectCast(sender, TabControl).SelectedTab
             Select Case .Name
@@ -750,7 +750,7 @@ Partial Public Class frmRcMod
         End If
 
         ' This is set on every visit, because the compensation list is rebuilt each time the tab
-        ' is clicked rather than loaded once.
+        ' is selected rather than loaded once.
         _compNeedsRefresh = True
         _compDirty = False
     End Sub

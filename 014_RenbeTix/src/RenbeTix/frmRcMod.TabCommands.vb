@@ -28,7 +28,7 @@ Partial Public Class frmRcMod
         'Flag to indicate if the user has made any changes within this tab (group changes)
         'Flag to indicate if user has changed
         'Flag to see if the user has changed the notes.
-        'Flag to indicate whether the Job Setup info has been read in. Only read in on the first time the tab is clicked.
+        'Flag to indicate whether the Job Setup info has been read in. Only read in on the first time the tab is selected.
         'Flag for the AutoCapitals on nouns setting
 
 #End Region
