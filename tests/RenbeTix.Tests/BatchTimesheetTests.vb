@@ -188,6 +188,39 @@ Public Class BatchTimesheetTests
     End Sub
 
     <Fact>
+    Public Sub ModeLPairsSavedAgainAfterStopAndFixTheDataKeepTheirRecords()
+        Dim lo_Em As New Employee("1", 0, "")
+        lo_Em.Name.Last = "Lee"
+        lo_Em.Save()
+        Dim lo_Employees As New ArrayList
+        lo_Employees.Add(New cListItem("Lee", lo_Em.Id))
+
+        ' Mode L: the second day's pair always holds 25 hours until fixed, so each save asks "stop and fix the data?", answered Yes.
+        Using lo_Form As New frmTmModeL(lo_Employees)
+            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+            Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "grd"), RenbeTix.Controls.Grid)
+            Dim lo_Timer As New Timer With {.Interval = 200}
+            AddHandler lo_Timer.Tick, Sub()
+                                          For Each lo_Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                              If lo_Open IsNot lo_Form AndAlso lo_Open.Modal Then lo_Open.DialogResult = DialogResult.Yes : Exit For
+                                          Next
+                                      End Sub
+            lo_Timer.Start()
+            lo_Grid.Row(1).Cell(7).Text = "25"
+            ' The first day in at 8:00, out at 12:00, 4 hours; saved, stopped, saved again.
+            For Each ls_Hours As String In New String() {"4.00", "4.00", "", "4.00"}
+                lo_Grid.Row(0).Cell(5).Text = If(ls_Hours = "", "", "8:00")
+                lo_Grid.Row(0).Cell(6).Text = If(ls_Hours = "", "", "12:00")
+                lo_Grid.Row(0).Cell(7).Text = ls_Hours
+                Assert.False(CBool(Invoke(lo_Form, "SaveData")))
+                ' One record while the times are there, none once they are cleared.
+                Assert.Equal(If(ls_Hours = "", 0, 1), CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ?", lo_Em.Id)))
+            Next
+            lo_Timer.Stop()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ADayPastItsCutoffInAPeriodPastItsCutoffPaysTheDaysOvertime()
         Dim lo_Em As New Employee("1", 0, "")
         lo_Em.Name.Last = "Lee"

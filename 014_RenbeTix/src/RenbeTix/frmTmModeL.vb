@@ -426,6 +426,9 @@ Public Class frmTmModeL
                     ' next save.
                     If lde_Hours = 0D Then
                         lo_Tm.Status = Status.Deleted
+                        ' The pair has no record now, so times typed in again after "stop and fix
+                        ' the data" are added as a new record instead of lost.
+                        Me.grd.Row(li_Count).Cell(3).Text = "0"
                     Else
                         ls_Hours = Me.grd.Row(li_Count).Cell(5).Text
                         lde_Minutes = TimeAsMinutes(ls_Hours, m_e_ClockOption)
@@ -485,6 +488,7 @@ Public Class frmTmModeL
                     lo_Tm = New TimeEntry(li_Id)
                     If lde_Hours = 0D Then
                         lo_Tm.Status = Status.Deleted
+                        Me.grd.Row(li_Count).Cell(8).Text = "0"
                     Else
                         ls_Hours = Me.grd.Row(li_Count).Cell(10).Text
                         lde_Minutes = TimeAsMinutes(ls_Hours, m_e_ClockOption)
