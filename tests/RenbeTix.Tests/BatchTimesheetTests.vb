@@ -188,36 +188,49 @@ Public Class BatchTimesheetTests
     End Sub
 
     <Fact>
-    Public Sub ModeLPairsSavedAgainAfterStopAndFixTheDataKeepTheirRecords()
+    Public Sub ModeCDAndLEntriesSavedAgainAfterStopAndFixTheDataKeepTheirRecords()
         Dim lo_Em As New Employee("1", 0, "")
         lo_Em.Name.Last = "Lee"
         lo_Em.Save()
+        Dim lo_Ortiz As New Employee("1", 0, "")
+        lo_Ortiz.Name.Last = "Ortiz"
+        lo_Ortiz.Save()
         Dim lo_Employees As New ArrayList
         lo_Employees.Add(New cListItem("Lee", lo_Em.Id))
+        lo_Employees.Add(New cListItem("Ortiz", lo_Ortiz.Id))
+        ' Each "stop and fix the data?" is answered Yes.
+        Dim lo_Timer As New Timer With {.Interval = 200}
+        AddHandler lo_Timer.Tick, Sub()
+                                      For Each lo_Open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                          If lo_Open.Modal Then lo_Open.DialogResult = DialogResult.Yes : Exit For
+                                      Next
+                                  End Sub
+        lo_Timer.Start()
 
-        ' Mode L: the second day's pair always holds 25 hours until fixed, so each save asks "stop and fix the data?", answered Yes.
-        Using lo_Form As New frmTmModeL(lo_Employees)
-            Invoke(lo_Form, "OnLoad", EventArgs.Empty)
-            Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, "grd"), RenbeTix.Controls.Grid)
-            Dim lo_Timer As New Timer With {.Interval = 200}
-            AddHandler lo_Timer.Tick, Sub()
-                                          For Each lo_Open As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                              If lo_Open IsNot lo_Form AndAlso lo_Open.Modal Then lo_Open.DialogResult = DialogResult.Yes : Exit For
-                                          Next
-                                      End Sub
-            lo_Timer.Start()
-            lo_Grid.Row(1).Cell(7).Text = "25"
-            ' The first day in at 8:00, out at 12:00, 4 hours; saved, stopped, saved again.
-            For Each ls_Hours As String In New String() {"4.00", "4.00", "", "4.00"}
-                lo_Grid.Row(0).Cell(5).Text = If(ls_Hours = "", "", "8:00")
-                lo_Grid.Row(0).Cell(6).Text = If(ls_Hours = "", "", "12:00")
-                lo_Grid.Row(0).Cell(7).Text = ls_Hours
-                Assert.False(CBool(Invoke(lo_Form, "SaveData")))
-                ' One record while the times are there, none once they are cleared.
-                Assert.Equal(If(ls_Hours = "", 0, 1), CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ?", lo_Em.Id)))
-            Next
-            lo_Timer.Stop()
-        End Using
+        ' Modes L (Lee's days), C (one row an employee, 03/09/2009) and D (one row an employee, first item): the second row
+        ' holds invalid time until fixed. Lee's first entry (8:00 to 12:00, 4 hours) is saved, saved again, cleared and
+        ' saved, then typed in again and saved: one record while it is there, none once it is cleared.
+        For Each ls_Mode As String In New String() {"L", "C", "D"}
+            Dim lo_Form As Form = If(ls_Mode = "L", CType(New frmTmModeL(lo_Employees), Form), If(ls_Mode = "C", CType(New frmTmModeC(lo_Employees), Form), New frmTmModeD(lo_Employees)))
+            Using lo_Form
+                Invoke(lo_Form, "OnLoad", EventArgs.Empty)
+                If ls_Mode = "C" Then Field(lo_Form, "dtp").Value = New Date(2009, 3, 9)
+                Dim lo_Grid As RenbeTix.Controls.Grid = CType(Field(lo_Form, If(ls_Mode = "D", "EntryGrid", "grd")), RenbeTix.Controls.Grid)
+                Dim li_Cell As Integer = If(ls_Mode = "D", 5, 7)
+                lo_Grid.Row(1).Cell(li_Cell).Text = "25x"
+                For Each ls_Hours As String In New String() {"4.00", "4.00", "", "4.00"}
+                    If ls_Mode <> "D" Then
+                        lo_Grid.Row(0).Cell(5).Text = If(ls_Hours = "", "", "8:00")
+                        lo_Grid.Row(0).Cell(6).Text = If(ls_Hours = "", "", "12:00")
+                    End If
+                    lo_Grid.Row(0).Cell(li_Cell).Text = ls_Hours
+                    Assert.False(CBool(Invoke(lo_Form, If(ls_Mode = "L", "SaveData", If(ls_Mode = "C", "GridToTables", "Save")))))
+                    Assert.Equal(If(ls_Hours = "", 0, 1), CInt(Scalar("SELECT COUNT(*) FROM aTm WHERE IdEm = ?", lo_Em.Id)))
+                Next
+                Exec("DELETE FROM aTm")
+            End Using
+        Next
+        lo_Timer.Stop()
     End Sub
 
     <Fact>

@@ -473,6 +473,9 @@ Public Class frmTmModeC
                     ' than updated, while a cleared segment with Id 0 writes nothing at all.
                     If lcur_Hours = 0 Then
                         lclsTm.Status = cEnum.Status.Deleted
+                        ' The segment has no record now, so times typed in again after "stop and
+                        ' fix the data" are added as a new record instead of lost.
+                        grd.Row(ln_Row).Cell(3).Text = "0"
                     Else
                         lstr_Punch = grd.Row(ln_Row).Cell(5).Text
                         lMins = TGeneral.TimeAsMinutes(lstr_Punch, mppTmClockOption)
@@ -544,6 +547,7 @@ Public Class frmTmModeC
                     lclsTm = New TimeEntry(lInc)
                     If lcur_Hours = 0 Then
                         lclsTm.Status = cEnum.Status.Deleted
+                        grd.Row(ln_Row).Cell(8).Text = "0"
                     Else
                         lstr_Punch = grd.Row(ln_Row).Cell(10).Text
                         lMins = TGeneral.TimeAsMinutes(lstr_Punch, mppTmClockOption)

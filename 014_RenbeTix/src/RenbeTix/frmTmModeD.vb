@@ -378,6 +378,9 @@ Partial Public Class frmTmModeD
                         ' amount.
                         If ln_Hours = 0 Then
                             lo_Tm.Status = Status.Deleted
+                            ' The cell has no record now, so an amount typed in again after "stop
+                            ' and fix the data" is added as a new record instead of lost.
+                            EntryGrid.Row(lr_Row).Cell(3 + (lr_Item - 1) * 3).Text = "0"
                         Else
                             lo_Tm.Hours = ln_Hours
                         End If
