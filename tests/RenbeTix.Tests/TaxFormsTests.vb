@@ -550,4 +550,20 @@ Public Class TaxFormsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub TheCaliforniaWageFileGivesABranchOfOneDigitItsLeadingZeros()
+        ' An employee of a company whose CA branch is "1".
+        AppState.Company.SaveSetting("State Additional CA", "Branch", "1")
+        Dim lo_Doc As New Xml.XmlDocument()
+        lo_Doc.LoadXml("<Report><TaxState>CA</TaxState><Company><StateAccountUI>12345678</StateAccountUI></Company>" &
+            "<ReportPeriod><DateEnd>2009-03-31</DateEnd></ReportPeriod><Employee><SSAN>234-56-7890</SSAN>" &
+            "<LastName>Lee</LastName><FirstName>Ann</FirstName><MiddleName>B</MiddleName><Suffix></Suffix>" &
+            "<Address><Street1>1 Main St</Street1><Street2></Street2><City>Fresno</City><State>CA</State><PostalCode>93721</PostalCode>" &
+            "<UseCountryCode>False</UseCountryCode></Address><UIWages>1234.56</UIWages><DateHired>1753-01-01</DateHired>" &
+            "<DateTerminated>1753-01-01</DateTerminated><WHWages>1234.56</WHWages><WHAmount>12.34</WHAmount></Employee></Report>")
+        Dim ls_Record As String = Invoke(New CaWageReport(), "BuildEmployeeLine", lo_Doc, lo_Doc.SelectSingleNode("//Employee")).ToString()
+        ' The account, the branch with its leading zeros at 256, 17 blanks, then the wages in cents.
+        Assert.Equal("12345678001" & New String(" "c, 17) & "00000123456", ls_Record.Substring(247, 39))
+    End Sub
+
 End Class

@@ -206,7 +206,9 @@ Friend Class CaWageReport : Inherits MagneticMediaReport
         record.Remove(255, 3)
         ' 
         field = AppState.Company.GetSetting("State Additional CA", "Branch", "000")
-        ' The branch code defaults to "000" and fills 255–257.
+        ' The branch code defaults to "000" and fills 255–257: a shorter one gets leading zeros,
+        ' e.g. "1" becomes "001".
+        field = field.PadLeft(3, PadChar)
         record.Insert(255, field)
         '
         record.Remove(258, 17)
