@@ -567,6 +567,18 @@ Public Class ReportsTests
         Return ls_Message
     End Function
 
+    ' A transmittal form ready to read its media file: its report begun, its source document and its
+    ' report data and page elements set in the fields that the form names them by.
+    Private Shared Function TransmittalReading(ByVal at_Form As Type, ByVal ax_Source As XmlDocument, ByVal as_Source As String, ByVal as_Data As String, ByVal as_Page As String) As Object
+        Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim lo_Form As Object = Activator.CreateInstance(at_Form, True)
+        GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Form, Nothing)
+        at_Form.GetField(as_Source, le_Flags).SetValue(lo_Form, ax_Source)
+        at_Form.GetField(as_Data, le_Flags).SetValue(lo_Form, ReportDocument(lo_Form).CreateElement("ReportData"))
+        at_Form.GetField(as_Page, le_Flags).SetValue(lo_Form, ReportDocument(lo_Form).CreateElement("Page1"))
+        Return lo_Form
+    End Function
+
     <Fact>
     Public Sub TheGeorgiaAndDcTransmittalsWarnThatAnEmployerRecordTooShortToReadLeavesEmployersOffTheForm()
         ' An employer record (N for Georgia, E for the District of Columbia) that ends before its fields.
@@ -574,15 +586,10 @@ Public Class ReportsTests
             Dim ls_File As String = Path.GetTempFileName()
             File.WriteAllLines(ls_File, New String() {If(lt_Report Is GetType(GeorgiaMagneticMediaReport), "N12345", "E12345")})
             Try
-                Dim lo_Report As Object = Activator.CreateInstance(lt_Report, True)
-                Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-                GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Report, Nothing)
                 Dim lx_Input As New XmlDocument()
                 lx_Input.LoadXml("<Report/>")
-                lt_Report.GetField("_inputDocument", le_Flags).SetValue(lo_Report, lx_Input)
-                lt_Report.GetField("_reportDataElement", le_Flags).SetValue(lo_Report, ReportDocument(lo_Report).CreateElement("ReportData"))
-                lt_Report.GetField("_currentPageElement", le_Flags).SetValue(lo_Report, ReportDocument(lo_Report).CreateElement("Page1"))
-                Assert.Equal("Magnetic Media File", CaptionOfTheMessageShownBy(Sub() lt_Report.GetMethod("BuildEmployerPages", le_Flags).Invoke(lo_Report, New Object() {ls_File})))
+                Dim lo_Report As Object = TransmittalReading(lt_Report, lx_Input, "_inputDocument", "_reportDataElement", "_currentPageElement")
+                Assert.Equal("Magnetic Media File", CaptionOfTheMessageShownBy(Sub() lt_Report.GetMethod("BuildEmployerPages", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(lo_Report, New Object() {ls_File})))
             Finally
                 File.Delete(ls_File)
             End Try
@@ -600,12 +607,8 @@ Public Class ReportsTests
             "<Company><StateAccountUI/><FEIN/></Company></Report>")
         Try
             For Each lt_Form As Type In New Type() {GetType(MontanaMagneticMediaForm), GetType(NorthDakotaMagneticMediaForm)}
-                Dim lo_Form As Object = Activator.CreateInstance(lt_Form)
+                Dim lo_Form As Object = TransmittalReading(lt_Form, lx_Source, "SourceDocument", "ReportDataElement", "PageElement")
                 Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
-                GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Form, Nothing)
-                lt_Form.GetField("SourceDocument", le_Flags).SetValue(lo_Form, lx_Source)
-                lt_Form.GetField("ReportDataElement", le_Flags).SetValue(lo_Form, ReportDocument(lo_Form).CreateElement("ReportData"))
-                lt_Form.GetField("PageElement", le_Flags).SetValue(lo_Form, ReportDocument(lo_Form).CreateElement("Page1"))
                 ' North Dakota takes the quarter and the year from the period text.
                 If lt_Form Is GetType(NorthDakotaMagneticMediaForm) Then lt_Form.GetField("ReportDisplay", le_Flags).SetValue(lo_Form, "1st Quarter 2009")
                 Assert.Equal("Magnetic Media File", CaptionOfTheMessageShownBy(Sub() lt_Form.GetMethod("AppendEmployerPages", le_Flags).Invoke(lo_Form, New Object() {ls_File})))
@@ -620,26 +623,17 @@ Public Class ReportsTests
         ' North Carolina: an N record that ends before its seven-character account. Virginia: an RE
         ' record that ends before its federal ID, an RE record with no record after it, and a file
         ' that is not there.
-        Dim le_Flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
         Dim lx_Source As New XmlDocument()
         lx_Source.LoadXml("<Report><Media>Diskette</Media><ReportPeriod><Quarter>1</Quarter><Year>2009</Year></ReportPeriod></Report>")
         Dim ls_File As String = Path.GetTempFileName()
         Try
             File.WriteAllLines(ls_File, New String() {"N12"})
-            Dim lo_Nc As New NorthCarolinaMagneticMediaForm()
-            GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Nc, Nothing)
-            GetType(NorthCarolinaMagneticMediaForm).GetField("SourceDocument", le_Flags).SetValue(lo_Nc, lx_Source)
-            GetType(NorthCarolinaMagneticMediaForm).GetField("ReportDataElement", le_Flags).SetValue(lo_Nc, ReportDocument(lo_Nc).CreateElement("ReportData"))
-            GetType(NorthCarolinaMagneticMediaForm).GetField("PageElement", le_Flags).SetValue(lo_Nc, ReportDocument(lo_Nc).CreateElement("Page1"))
+            Dim lo_Nc As NorthCarolinaMagneticMediaForm = CType(TransmittalReading(GetType(NorthCarolinaMagneticMediaForm), lx_Source, "SourceDocument", "ReportDataElement", "PageElement"), NorthCarolinaMagneticMediaForm)
             Assert.Equal("Magnetic Media File", CaptionOfTheMessageShownBy(Sub() lo_Nc.AppendAccountPages(ls_File)))
 
             For Each ls_Lines As String() In New String()() {New String() {"RE12345"}, New String() {"RE".PadRight(20, "1"c)}, Nothing}
                 If ls_Lines Is Nothing Then File.Delete(ls_File) Else File.WriteAllLines(ls_File, ls_Lines)
-                Dim lo_Va As New VirginiaMagneticMediaReport()
-                GetType(ReportPrinterBase).GetMethod("BuildReportXml", le_Flags).Invoke(lo_Va, Nothing)
-                GetType(VirginiaMagneticMediaReport).GetField("SourceDocument", le_Flags).SetValue(lo_Va, lx_Source)
-                GetType(VirginiaMagneticMediaReport).GetField("ReportDataElement", le_Flags).SetValue(lo_Va, ReportDocument(lo_Va).CreateElement("ReportData"))
-                GetType(VirginiaMagneticMediaReport).GetField("CurrentPage6", le_Flags).SetValue(lo_Va, ReportDocument(lo_Va).CreateElement("Page1"))
+                Dim lo_Va As VirginiaMagneticMediaReport = CType(TransmittalReading(GetType(VirginiaMagneticMediaReport), lx_Source, "SourceDocument", "ReportDataElement", "CurrentPage6"), VirginiaMagneticMediaReport)
                 lo_Va.ReportPeriod = "1st Quarter 2009"
                 Assert.Equal("Magnetic Media File", CaptionOfTheMessageShownBy(Sub() lo_Va.BuildSubmissionData(ls_File)))
             Next
