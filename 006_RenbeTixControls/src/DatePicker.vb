@@ -55,9 +55,7 @@ Public Class DatePicker
                     mDate = Today
                 End If
                 If mDate < dtp.MaxDate Then
-                    mDate = mDate.AddDays(1)
-                    If mDate >= dtp.MinDate And mDate <= dtp.MaxDate Then dtp.Value = mDate
-                    ValueToTxtAndRaiseEvent()
+                    Value = mDate.AddDays(1)
                 Else
                     Beep()
                 End If
@@ -68,9 +66,7 @@ Public Class DatePicker
                     mDate = Today
                 End If
                 If mDate > dtp.MinDate Then
-                    mDate = mDate.AddDays(-1)
-                    If mDate >= dtp.MinDate And mDate <= dtp.MaxDate Then dtp.Value = mDate
-                    ValueToTxtAndRaiseEvent()
+                    Value = mDate.AddDays(-1)
                 Else
                     Beep()
                 End If
@@ -78,9 +74,7 @@ Public Class DatePicker
 
             Case Asc("t"c), Asc("T"c)
                 If Today <= dtp.MaxDate And Today >= dtp.MinDate Then
-                    mDate = Today
-                    dtp.Value = mDate
-                    ValueToTxtAndRaiseEvent()
+                    Value = Today
                 Else
                     Beep()
                 End If
